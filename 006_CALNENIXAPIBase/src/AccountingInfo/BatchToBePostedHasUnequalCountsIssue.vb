@@ -1,0 +1,43 @@
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
+
+Namespace AccountingInfo
+    ''' <summary>
+    ''' Error on a batch being posted or marked for posting when its control count differs from its
+    ''' calculated count.
+    ''' </summary>
+    <Serializable()> _
+    Public Class BatchToBePostedHasUnequalCountsIssue
+        Inherits CALNENIX.API.Core.Validation.IssueBase
+
+
+#Region " Constructors "
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Batch to be Posted/Marked for Posting has unequal Control and Calculated Counts.")
+        End Sub
+
+        ''' <summary>
+        ''' Guid plus full type name, so each batch has one key for this issue.
+        ''' </summary>
+        Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(BatchToBePostedHasUnequalCountsIssue).FullName)
+        End Function
+
+        ''' <summary>
+        ''' True adds the error and False removes it. The counts are compared by the caller.
+        ''' </summary>
+        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As Core.IBusinessObject)
+            If Expression Then
+                BusinessObject.ValidationIssues.Add(New BatchToBePostedHasUnequalCountsIssue(BusinessObject))
+            Else
+                BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject))
+            End If
+        End Sub
+
+
+#End Region
+
+    End Class
+
+
+End Namespace

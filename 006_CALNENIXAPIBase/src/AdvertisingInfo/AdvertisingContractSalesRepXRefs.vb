@@ -1,0 +1,8 @@
+Imports CALNENIX.API.Core
+Imports CALNENIX.CommunicationLayer
+Imports CALNENIX.SqlObjects
+
+Namespace AdvertisingInfo
+Partial Public Class AdvertisingContractSalesRepXRefs
+End Class
+End Namespace

@@ -1,0 +1,8 @@
+Imports CALNENIX.API.Core
+Imports CALNENIX.CommunicationLayer
+
+Namespace ApplicationInfo
+Partial Public Class ApplicationCodeXRef
+
+End Class  'ApplicationCodeXRef
+End Namespace

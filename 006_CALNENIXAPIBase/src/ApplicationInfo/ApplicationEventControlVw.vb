@@ -1,0 +1,7 @@
+Imports CALNENIX.API.ApplicationInfo
+
+Namespace ApplicationInfo
+Partial Public Class ApplicationEventControlVw
+
+End Class  'ApplicationEventControlVw
+End Namespace

@@ -1,0 +1,34 @@
+Namespace ApplicationInfo
+    ''' <summary>
+    ''' Validation issue keyed per object and type, so each object holds at most one instance.
+    ''' </summary>
+    <Serializable()> _
+Public Class ImageMustExistInAppImageTable
+        Inherits Core.Validation.IssueBase
+
+        ''' <summary>
+        ''' Returns a key to uniquelly identify this Issue when appling it to a BusinessObject's ValidationIssues property.
+        ''' </summary>
+        ''' <param name="BusinessObject">The BusinessObject for which this invalid state is being validated.</param>
+        Public Shared Function GetKey(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
+
+            ' Assert(False) removes the issue by this key, so it must match the key the issue is
+            ' stored under.
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ImageMustExistInAppImageTable).FullName)
+        End Function
+
+        ''' <summary>
+        ''' Asserts an instance of Me and adds it to the BusinessObject's ValidationIssues Collection 
+        ''' or exert the instance from the ValidationIssues Collection.
+        ''' </summary>
+        ''' <param name="Expression">Determines if the Issue should be asserted or exerted.</param>    
+        ''' <param name="BusinessObject">The BusinessObject for which this invalid state is being validated.</param>    
+        Public Shared Sub Assert(ByVal Expression As Boolean, ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            If Expression Then
+                BusinessObject.ValidationIssues.Add(New ImageMustExistInAppImageTable(BusinessObject))
+            Else
+                BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject))
+            End If
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,3 @@
+Namespace CustomerInfo
+
+End Namespace

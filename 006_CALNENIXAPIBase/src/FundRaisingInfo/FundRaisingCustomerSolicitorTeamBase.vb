@@ -1,0 +1,26 @@
+Imports CALNENIX.API.Core.Attributes
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.Interfaces
+Imports CALNENIX.API.Generated
+Imports CALNENIX.API.Generated.FundRaisingInfo
+Imports SF = SFBulkAPIConnector
+Imports PD = Personify.DataServices.Common
+Imports CALNENIX.API.Core
+Imports CALNENIX.Common
+Imports CALNENIX.Interfaces
+Imports CALNENIX.DataAccess
+Imports CALNENIX.API.DataCache
+Imports CALNENIX.Shared
+
+Namespace FundRaisingInfo
+
+#Region "FundRaisingCustomerSolicitorTeam"
+
+    <Serializable()> Partial Public Class FundRaisingCustomerSolicitorTeam
+        Inherits CALNENIX.API.Generated.FundRaisingInfo.FundRaisingCustomerSolicitorTeam
+
+    End Class
+
+#End Region
+
+End Namespace

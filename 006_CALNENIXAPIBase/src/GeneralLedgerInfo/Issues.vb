@@ -1,0 +1,4 @@
+Namespace GeneralLedgerInfo
+
+
+End Namespace

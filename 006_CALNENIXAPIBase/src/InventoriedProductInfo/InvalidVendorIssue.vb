@@ -1,0 +1,36 @@
+Namespace InventoriedProductInfo
+    ''' <summary>
+    ''' Error-level issue for a vendor that is not found. There is no Assert helper, so callers add
+    ''' and remove it themselves.
+    ''' </summary>
+    <Serializable()> Public Class InvalidVendorIssue
+        Inherits CALNENIX.API.Core.Validation.IssueBase
+
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            MyBase.New(BusinessObject, _
+                "", _
+                CALNENIX.API.Core.Validation.IssueSeverityEnum.Error, _
+                Nothing, _
+                False, _
+                "Vendor does not exist in the database", _
+                New String() {})
+
+        End Sub
+
+#Region "Shared Key"
+
+        ''' <summary>
+        ''' Key is the object's Guid plus the short type name, which identifies this issue kind on
+        ''' one object.
+        ''' </summary>
+        Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
+            Return String.Format("{0}:{1}:", _
+                BusinessObject.Guid, _
+                GetType(InvalidVendorIssue).Name)
+        End Function
+
+#End Region
+
+    End Class
+
+End Namespace

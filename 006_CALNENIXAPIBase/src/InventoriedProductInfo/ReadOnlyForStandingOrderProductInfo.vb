@@ -1,0 +1,36 @@
+Namespace InventoriedProductInfo
+    ''' <summary>
+    ''' Information-level notice that a property cannot be set on a standing order product. There is
+    ''' no Assert helper.
+    ''' </summary>
+    <Serializable()> Public Class ReadOnlyForStandingOrderProductInfo
+        Inherits CALNENIX.API.Core.Validation.IssueBase
+
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            MyBase.New(BusinessObject, _
+                "", _
+                CALNENIX.API.Core.Validation.IssueSeverityEnum.Information, _
+                Nothing, _
+                False, _
+                "Property can not be set for a standing order product", _
+                New String() {})
+
+        End Sub
+
+#Region "Shared Key"
+
+        ''' <summary>
+        ''' Key is the object's Guid plus the short type name, which identifies this notice on one
+        ''' object.
+        ''' </summary>
+        Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
+            Return String.Format("{0}:{1}:", _
+                BusinessObject.Guid, _
+                GetType(ReadOnlyForStandingOrderProductInfo).Name)
+        End Function
+
+#End Region
+
+    End Class
+
+End Namespace

@@ -1,0 +1,36 @@
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.Core
+
+Namespace MeetingInfo
+''' <summary>
+''' Error raised when the predefine conference room inventory flag changes after rooms are assigned.
+''' </summary>
+<System.Serializable()> _
+Public Class CannotChangeEnforceMasterBlockFlag
+    Inherits IssueBase
+
+
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Rooms already assigned. Cannot change the Predefine Conference Room Inventory flag now.")
+    End Sub
+
+    Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
+
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(CannotChangeEnforceMasterBlockFlag).FullName)
+
+    End Function
+
+    ''' <summary>
+    ''' True adds the issue. False removes it by the object's Guid-based key.
+    ''' </summary>
+    Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        If Expression Then
+            BusinessObject.ValidationIssues.Add(New CannotChangeEnforceMasterBlockFlag(BusinessObject))
+        Else
+            BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject))
+        End If
+
+    End Sub
+
+End Class
+End Namespace

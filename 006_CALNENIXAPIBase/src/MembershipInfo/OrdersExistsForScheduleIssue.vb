@@ -1,0 +1,32 @@
+Imports System.Web.HttpUtility
+Imports CALNENIX.API.Core.Validation
+
+Namespace MembershipInfo
+    <Serializable()> _
+    Public Class OrdersExistsForScheduleIssue
+        Inherits IssueBase
+
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            ' Severity is None rather than Error, unlike most issues in this group. The message
+            ' warns that existing orders block changes to Associates Allowed.
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.None, Nothing, False, "Orders exists cannot modify Associates Allowed.")
+        End Sub
+
+        Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(OrdersExistsForScheduleIssue).FullName)
+        End Function
+
+        ''' <summary>
+        ''' True adds the issue and false removes it by key. BusinessObject must not be Nothing,
+        ''' because its ValidationIssues and Guid are read.
+        ''' </summary>
+        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            If Expression Then
+                BusinessObject.ValidationIssues.Add(New OrdersExistsForScheduleIssue(BusinessObject))
+            Else
+                BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject))
+            End If
+        End Sub
+
+    End Class
+End Namespace

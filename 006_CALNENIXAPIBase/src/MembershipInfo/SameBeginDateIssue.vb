@@ -1,0 +1,31 @@
+Imports System.Web.HttpUtility
+Imports CALNENIX.API.Core.Validation
+
+Namespace MembershipInfo
+    <Serializable()> _
+    Public Class SameBeginDateIssue
+        Inherits IssueBase
+
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            ' Raised when another subscription benefit has the same Effective Begin Date as this
+            ' record.
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "There is another subscription benefit with the same Effective Begin Date.")
+        End Sub
+
+        Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(SameBeginDateIssue).FullName)
+        End Function
+
+        ''' <summary>
+        ''' True adds the issue and false removes it by key. BusinessObject must not be Nothing,
+        ''' because its ValidationIssues and Guid are read.
+        ''' </summary>
+        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            If Expression Then
+                BusinessObject.ValidationIssues.Add(New SameBeginDateIssue(BusinessObject))
+            Else
+                BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject))
+            End If
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,29 @@
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
+
+Namespace OrderInfo
+    <Serializable()> _
+    Public Class UnReturnedShippedProductIssue
+        Inherits IssueBase
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal ProductCode As String)
+
+            MyBase.New(BusinessObject)
+
+            ' A warning with no responses. The product code leads the message; because & treats
+            ' Nothing as empty, a missing code makes the text start with " has been".
+            Severity = IssueSeverityEnum.Warning
+            ResponseRequired = False
+            Caption = "Un-returned shipped product Issue"
+            Message = ProductCode & " has been shipped and not recorded as returned,therefore product cannot be cancelled."
+        End Sub
+
+
+        ''' <summary>
+        ''' The key has no product code in it, so issues for different products on one record share
+        ''' a key.
+        ''' </summary>
+        Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(UnReturnedShippedProductIssue).FullName)
+        End Function
+    End Class
+End Namespace

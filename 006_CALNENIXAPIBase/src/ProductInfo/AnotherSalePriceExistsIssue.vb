@@ -1,0 +1,34 @@
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.Interfaces.ProductInfo
+
+
+Namespace ProductInfo
+	<Serializable()>
+	Partial Public Class AnotherSalePriceExistsIssue
+		Inherits CALNENIX.API.Core.Validation.YesNoIssue
+
+#Region " Shared Methods "
+
+		''' <summary>
+		''' Key is the Guid and type name only, so there is one key per object.
+		''' </summary>
+		Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
+			Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(AnotherSalePriceExistsIssue).FullName)
+		End Function
+
+		''' <summary>
+		''' This YesNoIssue is raised from the object alone; false clears it by key.
+		''' </summary>
+		Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+			If (Expression) Then
+				BusinessObject.ValidationIssues.Add(New AnotherSalePriceExistsIssue(BusinessObject))
+			Else
+				BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject))
+			End If
+		End Sub
+
+#End Region
+
+	End Class
+
+End Namespace

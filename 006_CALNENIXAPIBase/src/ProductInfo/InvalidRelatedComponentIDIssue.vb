@@ -1,0 +1,42 @@
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.Interfaces.ProductInfo
+
+Namespace ProductInfo
+	<Serializable()>
+	Public Class InvalidRelatedComponentIDIssue
+		Inherits CALNENIX.API.Core.Validation.IssueBase
+
+#Region " Constructors "
+
+		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+			MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Related Component defined.")
+		End Sub
+
+#End Region
+
+		''' <summary>
+		''' Example key: "&lt;Guid&gt;:CALNENIX.API.Base.ProductInfo.InvalidRelatedComponentIDIssue:";
+		''' Assert clears by this exact string.
+		''' </summary>
+		Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
+			Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidRelatedComponentIDIssue).FullName)
+		End Function
+
+#Region " Shared Methods "
+		''' <summary>
+		''' True raises the blocking error and false removes it, so call this after every component
+		''' change.
+		''' </summary>
+		Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+			If Expression Then
+				BusinessObject.ValidationIssues.Add(New InvalidRelatedComponentIDIssue(BusinessObject))
+			Else
+				BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject))
+			End If
+		End Sub
+
+#End Region
+
+	End Class
+
+End Namespace

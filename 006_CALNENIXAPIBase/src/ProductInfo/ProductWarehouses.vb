@@ -1,0 +1,41 @@
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.ProductInfo
+
+Namespace ProductInfo
+  ''' <summary>
+  ''' Collection of product warehouse records. It adds only constructors, so all behaviour comes
+  ''' from the generated base collection.
+  ''' </summary>
+  <Serializable()> _
+  Public Class ProductWarehouses
+    Inherits CALNENIX.API.Generated.ProductInfo.ProductWarehouses
+
+#Region " Constructors"
+
+    Public Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
+      MyBase.New(info, context)
+    End Sub
+
+    Public Sub New()
+      MyBase.New()
+    End Sub
+
+    ''' <summary>
+    ''' This constructor initializes the organization context of the collection
+    ''' </summary>
+    ''' <param name="OrgId"></param>
+    ''' <param name="OrgUnitId"></param>
+    ''' <remarks></remarks>
+    Public Sub New(ByVal OrgId As String, ByVal OrgUnitId As String)
+
+      MyBase.New(OrgId, OrgUnitId)
+
+    End Sub
+
+    Public Sub New(ByVal Name As String, ByVal ParentObject As IBusinessObject)
+      MyBase.New(Name, ParentObject)
+    End Sub
+
+#End Region
+  End Class
+End Namespace

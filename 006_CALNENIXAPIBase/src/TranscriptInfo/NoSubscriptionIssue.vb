@@ -1,0 +1,31 @@
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
+
+Namespace TranscriptInfo
+  <Serializable()>
+  Public Class NoSubscriptionIssue
+    Inherits IssueBase
+
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+      MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, Message)
+    End Sub
+
+    Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
+      Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(NoSubscriptionIssue).FullName)
+    End Function
+
+    ''' <summary>
+    ''' True adds the error and False removes it. Every call for one object acts on the same key.
+    ''' </summary>
+    Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject)
+      If Expression Then
+        BusinessObject.ValidationIssues.Add(New NoSubscriptionIssue(BusinessObject, "Subscription issues not defined for the product."))
+      Else
+        Dim Key As String = GetKey(BusinessObject)
+        If BusinessObject.ValidationIssues.Contains(Key) Then BusinessObject.ValidationIssues.Remove(Key)
+      End If
+    End Sub
+
+  End Class
+
+End Namespace

@@ -1,0 +1,78 @@
+Namespace API.Core
+
+	''' <summary>
+	''' Contains a list of schema definitions.
+	''' </summary>
+	<Serializable()> _
+	Public Class SchemaCollection
+		Inherits CollectionBase
+		Implements ISchemaCollection
+
+#Region "Private Variables"
+		''' <summary>
+		''' Maps each lower-cased schema name to its list index, so name lookups ignore case.
+		''' </summary>
+		Dim _ixName As New SortedList
+#End Region
+
+		Default Public ReadOnly Property Item(ByVal Index As Integer) As ISchema Implements ISchemaCollection.Item
+			Get
+				' An index out of range returns Nothing instead of throwing.
+				If Index >= 0 AndAlso Index < List.Count Then
+					Return DirectCast(List(Index), ISchema)
+				Else
+					Return Nothing
+				End If
+			End Get
+		End Property
+
+		Default Public ReadOnly Property Item(ByVal Name As String) As ISchema Implements ISchemaCollection.Item
+			Get
+				' Name must not be Nothing.
+				Dim key As String = Name.ToLower
+				If _ixName.Contains(key) Then
+					Return Item(CInt(_ixName(key)))
+				End If
+
+				Return Nothing
+			End Get
+		End Property
+
+		Public Function Contains(ByVal Name As String) As Boolean
+			Return _ixName.Contains(Name.ToLower)
+		End Function
+
+
+		Public Function Add(ByVal Item As ISchema) As Integer Implements ISchemaCollection.Add
+			List.Add(Item)
+		End Function
+
+		Public Sub Remove(ByVal Item As ISchema) Implements ISchemaCollection.Remove
+			List.Remove(Item)
+		End Sub
+
+		Protected Overrides Sub OnClearComplete()
+			' Clearing the list also empties the name index.
+			_ixName.Clear()
+		End Sub
+
+		Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
+			Dim key As String = CType(value, ISchema).Name.ToLower
+			' A later schema with the same name takes over the key, so name lookup returns the
+			' newest one.
+			If _ixName.Contains(key) Then
+				_ixName(key) = index
+			Else
+				_ixName.Add(key, index)
+			End If
+		End Sub
+
+		Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
+			Dim key As String = CType(value, ISchema).Name.ToLower
+			If _ixName.Contains(key) Then
+				_ixName.Remove(key)
+			End If
+		End Sub
+	End Class
+
+End Namespace

@@ -1,0 +1,33 @@
+Imports CALNENIX.Common
+
+Namespace API.Core.Validation
+    ''' <summary>
+    ''' A question that requires a response, offering Yes and No.
+    ''' </summary>
+    <Serializable()> _
+    Public Class YesNoIssue
+        Inherits IssueBase
+
+        Public Sub New(ByVal Businessobject As IBusinessObject, ByVal AdditionalKey As String, ByVal Reference As Object, ByVal Subsystem As String, ByVal MessageId As Integer, ByVal ParamArray Parameters() As String)
+            MyBase.New(Businessobject, AdditionalKey, IssueSeverityEnum.Question, Reference, True, Subsystem, MessageId, Parameters)
+            AddResponses()
+        End Sub
+
+        Public Sub New(ByVal Businessobject As IBusinessObject, ByVal AdditionalKey As String, Optional ByRef Reference As Object = Nothing)
+            ' The message is empty here. With an empty AdditionalKey, the key allows one such
+            ' issue per business object.
+            MyBase.New(Businessobject, AdditionalKey, IssueSeverityEnum.Question, Reference, True, "", New String() {})
+            AddResponses()
+        End Sub
+
+        ''' <summary>
+        ''' Add replaces entries by value, so calling this twice still leaves two entries.
+        ''' </summary>
+        Private Sub AddResponses()
+            With Responses
+                .Add(New IssueResponse(StandardResponseEnum.Yes, Nothing, "Yes"))
+                .Add(New IssueResponse(StandardResponseEnum.No, Nothing, "No"))
+            End With
+        End Sub
+    End Class
+End Namespace
