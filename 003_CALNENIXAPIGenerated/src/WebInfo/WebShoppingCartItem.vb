@@ -1,4 +1,4 @@
-#If CONFIG <= 1 Then
+#If True Then
 Imports System.ComponentModel
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.CustomerInfo
