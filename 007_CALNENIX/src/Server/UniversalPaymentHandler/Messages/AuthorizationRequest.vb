@@ -1,0 +1,13 @@
+Namespace Server.UniversalPaymentHandler.Messages
+  ''' <summary>
+  ''' Authorizes (reserves) an amount on a card or a PayPal account.
+  ''' </summary>
+  <Serializable()>
+  Public Class AuthorizationRequest
+    Inherits PaymentRequest
+
+    Public Sub New()
+      MyBase.New("PRE-SALE")
+    End Sub
+  End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Server.UniversalPaymentHandler.Messages
+  ''' <summary>
+  ''' Asks the gateway for the state of an earlier transaction (OriginalTransactionReference).
+  ''' </summary>
+  <Serializable()>
+  Public Class InquireRequest
+    Inherits PaymentRequest
+
+    Public Sub New()
+      MyBase.New("INQUIRE")
+    End Sub
+  End Class
+End Namespace
