@@ -745,7 +745,7 @@ Public Class Vantiv
         End Set
     End Property
     Private _paypalToken As String
-    Public Property PaypalToken As String
+    Public Property PaypalToken As String Implements IUniversalPaymentHandler.PaypalToken
         Get
             Return _paypalToken
         End Get
@@ -755,7 +755,7 @@ Public Class Vantiv
     End Property
 
     Private _paypalPayorId As String
-    Public Property PaypalPayorId As String
+    Public Property PaypalPayorId As String Implements IUniversalPaymentHandler.PaypalPayorId
         Get
             Return _paypalPayorId
         End Get
@@ -765,7 +765,7 @@ Public Class Vantiv
     End Property
 
     Private _paypalTransactionId As String
-    Public Property PaypalTransactionId As String
+    Public Property PaypalTransactionId As String Implements IUniversalPaymentHandler.PaypalTransactionId
         Get
             Return _paypalTransactionId
         End Get

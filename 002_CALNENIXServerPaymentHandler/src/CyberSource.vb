@@ -132,7 +132,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
     Public Sub AuthorizeTransaction() Implements IUniversalPaymentHandler.AuthorizeTransaction
 
         Dim request As New RequestMessage
-        Dim Config As New Configuration
+        Dim Config As New Global.CyberSource.Clients.Configuration
         Dim reply As ReplyMessage
 
         Dim rspMsg As String = ""
@@ -253,7 +253,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
 
 
         Dim request As New RequestMessage
-        Dim Config As New Configuration
+        Dim Config As New Global.CyberSource.Clients.Configuration
         Dim reply As ReplyMessage
 
         Dim rspMsg As String = ""
@@ -338,7 +338,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
     Public Sub CreditTransaction() Implements IUniversalPaymentHandler.CreditTransaction
 
         Dim request As New RequestMessage
-        Dim Config As New Configuration
+        Dim Config As New Global.CyberSource.Clients.Configuration
         Dim reply As ReplyMessage
 
         Dim rspMsg As String = ""
@@ -418,7 +418,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
     Public Sub ManualAuthorizeTransaction() Implements IUniversalPaymentHandler.ManualAuthorizeTransaction
 
         Dim request As New RequestMessage
-        Dim Config As New Configuration
+        Dim Config As New Global.CyberSource.Clients.Configuration
         Dim reply As ReplyMessage
 
         Dim rspMsg As String = ""
@@ -502,7 +502,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
     Public Sub VoidAuthorizedTransaction() Implements IUniversalPaymentHandler.VoidAuthorizedTransaction
 
         Dim request As New RequestMessage
-        Dim Config As New Configuration
+        Dim Config As New Global.CyberSource.Clients.Configuration
         Dim reply As ReplyMessage
 
         Dim rspMsg As String = ""
@@ -582,7 +582,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
     Public Sub CustomerProfileTransaction() Implements IUniversalPaymentHandler.CustomerProfileTransaction
 
         Dim request As New RequestMessage
-        Dim Config As New Configuration
+        Dim Config As New Global.CyberSource.Clients.Configuration
         Dim reply As ReplyMessage
         Dim rspMsg As String = String.Empty
         Dim errMsg As String
@@ -747,7 +747,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
 
     Public Sub ReferenceTransaction() Implements IUniversalPaymentHandler.ReferenceTransaction
         Dim request As New RequestMessage
-        Dim Config As New Configuration
+        Dim Config As New Global.CyberSource.Clients.Configuration
         Dim reply As ReplyMessage
 
         Dim rspMsg As String = ""
@@ -870,7 +870,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
     ''' returns String.Empty; problems surface as exceptions instead, for example from CDbl on the
     ''' timeout. As a side effect it clears the stored card number and CVV.
     ''' </summary>
-    Private Function FillValues(ByRef Config As Configuration, ByRef request As RequestMessage) As String
+    Private Function FillValues(ByRef Config As Global.CyberSource.Clients.Configuration, ByRef request As RequestMessage) As String
         ' MUST BE SET BEFORE USING SOAP CLIENT
         With Config
             .ConnectionLimit = 25

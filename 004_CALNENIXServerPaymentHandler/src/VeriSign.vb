@@ -5,6 +5,7 @@ Imports PayPal.Payments.Transactions
 Imports PayPal.Payments.Common
 Imports PayPal.Payments.Common.Utility
 Imports PayPal.Payments.DataObjects
+Imports Currency = PayPal.Payments.DataObjects.Currency
 Imports System.Data
 Imports System.Globalization
 Imports CALNENIX.Common
@@ -1546,8 +1547,6 @@ Public Class VeriSign
             End If
             Dim startTime As Date = Now
             Dim trans As InquiryTransaction = New InquiryTransaction(OriginalTransactionReference, User, Connection, PayflowUtility.RequestId)
-            Inv.CustRef = "000000000133"
-            trans = New InquiryTransaction("", User, Connection, Inv, PayflowUtility.RequestId)
 
             trans.Verbosity = "HIGH"
             Resp = trans.SubmitTransaction()

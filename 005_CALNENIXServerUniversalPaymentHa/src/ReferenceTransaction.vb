@@ -14,7 +14,7 @@ Public Class ReferenceTransaction
             resp = x.ReferenceTransaction()
             Return resp
         Catch ex As Exception
-            Return ex.Message
+            Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}
         Finally
             resp = Nothing
         End Try

@@ -14,7 +14,7 @@ Public Class Settlement
             resp = x.SettleTransaction()
             Return resp
         Catch ex As Exception
-            Return ex.Message
+            Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}
         Finally
             resp = Nothing
         End Try

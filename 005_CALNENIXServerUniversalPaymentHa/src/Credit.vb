@@ -1,0 +1,21 @@
+Imports CALNENIX.Messaging
+Imports CALNENIX.Server.UniversalPaymentHandler.Messages
+
+Public Class Credit
+    Implements ISynchronousMessageProcessor
+
+    Public Function ProcessSync(ByVal message As Messaging.IMessage) As Messaging.IMessage Implements ISynchronousMessageProcessor.ProcessSync
+        Dim req As CreditRequest = message
+        Dim resp As Response
+        Try
+            Dim x As New ProcessTransaction(req)
+            resp = x.CreditTransaction()
+            Return resp
+        Catch ex As Exception
+            Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}
+        Finally
+            resp = Nothing
+        End Try
+
+    End Function
+End Class

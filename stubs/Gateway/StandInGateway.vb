@@ -1,0 +1,125 @@
+' Stand-in for the payment gateways' servers (Vantiv/Litle, CyberSource, Payflow): a local,
+' in-process gateway that the SDK stand-ins send every transaction to.
+Imports System.Net
+Imports System.Threading
+
+Namespace CALNENIX.Stubs
+  ''' <summary>
+  ''' The local stand-in gateway. It answers only when the setting CALNENIX_PAYMENT_GATEWAY (an
+  ''' environment variable) names this machine: localhost, a loopback address or the machine name,
+  ''' alone or as the host of a URL. Otherwise Send throws a WebException (ConnectFailure), as an
+  ''' unreachable gateway would.
+  ''' It decides from the input, in this order:
+  ''' error when no merchant is given, the amount is negative or zero where money moves (CAPTURE,
+  ''' SALE, CREDIT, RECURRING, ECHECK), the operation is unknown, or neither card, reference nor
+  ''' bank account is given; declined when the reference is unknown, the card number fails the
+  ''' Luhn check, the expiry is missing, invalid or past, or the amount is over AmountLimit
+  ''' (10,000.00); approved otherwise.
+  ''' Every answer carries a newly generated reference. Approved transactions are kept (for this
+  ''' process) so that later captures, voids, credits, inquiries and token or profile charges can
+  ''' name them by reference; such a transaction without card data uses the card of the one it
+  ''' names.
+  ''' </summary>
+  Public NotInheritable Class StandInGateway
+    Public Const SettingName As String = "CALNENIX_PAYMENT_GATEWAY"
+    Public Const AmountLimit As Decimal = 10000D
+
+    Private Shared ReadOnly Operations As String() = {"AUTHORIZE", "CAPTURE", "SALE", "CREDIT", "VOID", "INQUIRY", "PROFILE", "RECURRING", "ECHECK"}
+    Private Shared ReadOnly MoneyOperations As String() = {"CAPTURE", "SALE", "CREDIT", "RECURRING", "ECHECK"}
+    Private Shared ReadOnly Approved As New Dictionary(Of String, GatewayRequest)
+    Private Shared ReadOnly Generator As New Random()
+    Private Shared _lastReference As Long = DateTime.UtcNow.Ticks Mod 100000000000L
+
+    Private Sub New()
+    End Sub
+
+    Public Shared Function Send(request As GatewayRequest) As GatewayReply
+      Dim setting As String = Environment.GetEnvironmentVariable(SettingName)
+      If Not IsThisMachine(setting) Then
+        Throw New WebException("No payment gateway answers at '" & setting & "'. Set " & SettingName & " to this machine (e.g. localhost).", WebExceptionStatus.ConnectFailure)
+      End If
+      Dim reply As New GatewayReply With {.Reference = CStr(Interlocked.Increment(_lastReference) * 10 + Generator.Next(10)), .Time = Now}
+      SyncLock Approved
+        Decide(request, reply)
+        If reply.Outcome = GatewayOutcome.Approved Then Approved(reply.Reference) = request
+      End SyncLock
+      Return reply
+    End Function
+
+    Private Shared Sub Decide(request As GatewayRequest, reply As GatewayReply)
+      Dim original As GatewayRequest = Nothing
+      If Not String.IsNullOrEmpty(request.Reference) AndAlso Approved.TryGetValue(request.Reference, original) AndAlso String.IsNullOrEmpty(request.CardNumber) Then
+        request.CardNumber = original.CardNumber
+        request.ExpiryMonth = original.ExpiryMonth
+        request.ExpiryYear = original.ExpiryYear
+        request.BankAccount = original.BankAccount
+      End If
+
+      If String.IsNullOrEmpty(request.Merchant) Then
+        Answer(reply, GatewayOutcome.Error, "MERCHANT", "No merchant is given.")
+      ElseIf request.Amount < 0 OrElse (request.Amount = 0 AndAlso Array.IndexOf(MoneyOperations, request.Operation) >= 0) Then
+        Answer(reply, GatewayOutcome.Error, "AMOUNT", "The amount must be positive.")
+      ElseIf Array.IndexOf(Operations, request.Operation) < 0 Then
+        Answer(reply, GatewayOutcome.Error, "OPERATION", "No known transaction is requested.")
+      ElseIf Not String.IsNullOrEmpty(request.Reference) AndAlso original Is Nothing Then
+        Answer(reply, GatewayOutcome.Declined, "REFERENCE", "Reference " & request.Reference & " is unknown.")
+      ElseIf String.IsNullOrEmpty(request.CardNumber) AndAlso String.IsNullOrEmpty(request.BankAccount) AndAlso original Is Nothing Then
+        Answer(reply, GatewayOutcome.Error, "PAYMENT", "Neither a card, a bank account nor a reference is given.")
+      ElseIf Not String.IsNullOrEmpty(request.CardNumber) AndAlso Not PassesLuhn(request.CardNumber) Then
+        Answer(reply, GatewayOutcome.Declined, "CARD-NUMBER", "The card number is not valid.")
+      ElseIf Not String.IsNullOrEmpty(request.CardNumber) AndAlso Not IsCurrent(request.ExpiryMonth, request.ExpiryYear) Then
+        Answer(reply, GatewayOutcome.Declined, "EXPIRY", "The card has expired or its expiry date is not valid.")
+      ElseIf request.Amount > AmountLimit Then
+        Answer(reply, GatewayOutcome.Declined, "LIMIT", "The amount is over the limit of " & AmountLimit.ToString("N2") & ".")
+      Else
+        Answer(reply, GatewayOutcome.Approved, "APPROVED", "Approved")
+        reply.AuthCode = Generator.Next(100000, 1000000).ToString()
+      End If
+
+      If String.IsNullOrEmpty(request.Street) Then
+        reply.AvsResult = If(String.IsNullOrEmpty(request.PostalCode), "U", "Z")
+      Else
+        reply.AvsResult = If(String.IsNullOrEmpty(request.PostalCode), "A", "Y")
+      End If
+      If Not String.IsNullOrEmpty(request.Cvv) Then
+        reply.CvvResult = If(request.Cvv.Length >= 3 AndAlso request.Cvv.Length <= 4 AndAlso request.Cvv.All(AddressOf Char.IsDigit), "M", "N")
+      End If
+    End Sub
+
+    Private Shared Sub Answer(reply As GatewayReply, outcome As GatewayOutcome, reason As String, message As String)
+      reply.Outcome = outcome
+      reply.Reason = reason
+      reply.Message = message
+    End Sub
+
+    ''' <summary>The Luhn check digit test: "4111111111111111" passes, "4111111111111112" fails.</summary>
+    Public Shared Function PassesLuhn(number As String) As Boolean
+      If number.Length < 12 OrElse Not number.All(AddressOf Char.IsDigit) Then Return False
+      Dim sum As Integer = 0
+      For i As Integer = 0 To number.Length - 1
+        Dim digit As Integer = AscW(number(number.Length - 1 - i)) - AscW("0"c)
+        If i Mod 2 = 1 Then digit = If(digit * 2 > 9, digit * 2 - 9, digit * 2)
+        sum += digit
+      Next
+      Return sum Mod 10 = 0
+    End Function
+
+    ''' <summary>True when month (1-12) and year (two or four digits) name this month or a later one.</summary>
+    Public Shared Function IsCurrent(month As String, year As String) As Boolean
+      Dim m, y As Integer
+      If Not Integer.TryParse(month, m) OrElse Not Integer.TryParse(year, y) OrElse m < 1 OrElse m > 12 Then Return False
+      If year.Length <= 2 Then y += 2000
+      Return New Date(y, m, 1) >= New Date(Today.Year, Today.Month, 1)
+    End Function
+
+    Private Shared Function IsThisMachine(setting As String) As Boolean
+      If String.IsNullOrEmpty(setting) Then Return False
+      Dim host As String = setting.Trim()
+      Dim uri As Uri = Nothing
+      If host.Contains("://") AndAlso Uri.TryCreate(host, UriKind.Absolute, uri) Then host = uri.Host
+      Dim address As IPAddress = Nothing
+      If IPAddress.TryParse(host.Trim("["c, "]"c), address) Then Return IPAddress.IsLoopback(address)
+      Return String.Equals(host, "localhost", StringComparison.OrdinalIgnoreCase) OrElse String.Equals(host, Environment.MachineName, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(host, Dns.GetHostName(), StringComparison.OrdinalIgnoreCase)
+    End Function
+  End Class
+End Namespace
