@@ -1,7 +1,6 @@
 ' Stand-in for the payment gateways' servers (Vantiv/Litle, CyberSource, Payflow): a local,
 ' in-process gateway that the SDK stand-ins send every transaction to.
 Imports System.Net
-Imports System.Threading
 
 Namespace CALNENIX.Stubs
   ''' <summary>
@@ -38,8 +37,10 @@ Namespace CALNENIX.Stubs
       If Not IsThisMachine(setting) Then
         Throw New WebException("No payment gateway answers at '" & setting & "'. Set " & SettingName & " to this machine (e.g. localhost).", WebExceptionStatus.ConnectFailure)
       End If
-      Dim reply As New GatewayReply With {.Reference = CStr(Interlocked.Increment(_lastReference) * 10 + Generator.Next(10)), .Time = Now}
+      Dim reply As New GatewayReply With {.Time = Now}
       SyncLock Approved
+        _lastReference += 1
+        reply.Reference = CStr(_lastReference * 10 + Generator.Next(10))
         Decide(request, reply)
         If reply.Outcome = GatewayOutcome.Approved Then Approved(reply.Reference) = request
       End SyncLock
