@@ -383,7 +383,7 @@ Namespace AdvertisingInfo
                 Dim qr As New SqlObjects.QueryRequest(spr, Nothing)
                 ' The call runs synchronously inside the constructor, so building this object
                 ' blocks until the database answers.
-                Dim qRes As CALNENIX.SqlObjects.IQueryResult = CALNENIX.Client.Implementation.Global.App.Execute(qr)
+                Dim qRes As CALNENIX.SqlObjects.IQueryResult = CALNENIX.[Global].App.Execute(qr)
 
 
                 ' Only the first result table is read. A missing DataSet or an empty one leaves DT

@@ -235,7 +235,7 @@ Namespace CustomerInfo
             invocationParameterItem = New StoredProcedureParameterItem("Potential_Match_Customer_ID", Match_Customer_ID, ParameterDirection.Output)
             invocationParameters.Add(invocationParameterItem)
             Dim request As IQueryRequest = New QueryRequest(storePCustomerrocedureRequest, Nothing)
-            Dim result As IQueryResult = CALNENIX.Client.Implementation.Global.App.Execute(request)
+            Dim result As IQueryResult = CALNENIX.[Global].App.Execute(request)
             Dim returnArray() As String = Nothing
             If result.Success AndAlso result.DataSet.Tables("ParameterReturnValues").Rows.Count = 3 Then
                 ' In the return table the parameter names carry an @ prefix. A probability that is
@@ -327,7 +327,7 @@ Namespace CustomerInfo
                                     strSql.Append(QuoteString(CStr(oCustomer.SubCustomerId)))
                                     strSql.Append(" ,'Y', 'ALWAYS' ) ")
                                     Dim oRequest As New CALNENIX.DataAccess.SimpleRequest("ExecuteSQL", strSql.ToString, Nothing)
-                                    CALNENIX.Client.Implementation.Global.GetData(oRequest)
+                                    CALNENIX.[Global].GetData(oRequest)
                                     ' Stopping at the first matching code keeps the insert to one
                                     ' row per customer.
                                     Exit For

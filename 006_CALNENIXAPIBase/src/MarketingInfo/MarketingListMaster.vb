@@ -731,7 +731,7 @@ Namespace MarketingInfo
             Dim strMessage As String = "File path not defined"
             'Read the file path of the uploaded file
             If Me.ListFilePath.Length > 0 Then
-                strMessage = CALNENIX.ThirdPartyInterfaces.FileOperation.UploadFile(CALNENIX.Server.BusinessMessages.FileUploadDownload.UploadResourceType.ListFile, ListFilePath, CALNENIX.Client.Implementation.Global.App.Context.UserId, True, "")
+                strMessage = CALNENIX.ThirdPartyInterfaces.FileOperation.UploadFile(CALNENIX.Server.BusinessMessages.FileUploadDownload.UploadResourceType.ListFile, ListFilePath, CALNENIX.[Global].App.Context.UserId, True, "")
                 Return strMessage
             Else
 

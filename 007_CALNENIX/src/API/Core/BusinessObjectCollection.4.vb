@@ -505,7 +505,7 @@ Namespace API.Core
                     Next
                 End If
 
-                If IgnoreContext = False AndAlso CALNENIX.Client.Implementation.Global.UseContextInQuery Then
+                If IgnoreContext = False AndAlso CALNENIX.[Global].UseContextInQuery Then
                     ' The ORG_ID term is added only when the filter SQL does not already contain
                     ' "ORG_ID=" or "ORG_ID =" in any case, so a caller's own ORG_ID condition is
                     ' kept.
@@ -729,7 +729,7 @@ Namespace API.Core
                 sql.Append(ItemKey.GetWhereClause(Me.Schema))
                 rs = New CALNENIX.DataAccess.RequestSet
                 rs.Add(New CALNENIX.DataAccess.SimpleRequest(Me.Schema.TableName, sql.ToString, Nothing))
-                resp = CALNENIX.Client.Implementation.Global.App.GetData(rs)
+                resp = CALNENIX.[Global].App.GetData(rs)
                 ds = resp.Unpack()
                 If ds.Tables(0).Rows.Count > 0 Then
                     ' Only the first returned row is added, appended to the current items.

@@ -5,7 +5,7 @@ Imports CALNENIX.Server.UniversalPaymentHandler.Messages
 
 Namespace API.Core
 Partial Public Class CCProcessingInterface
-    Implements CALNENIX.Client.Implementation.ICCProcessingInterface
+    Implements ICCProcessingInterface
 
 
 #Region " Credit card processing "

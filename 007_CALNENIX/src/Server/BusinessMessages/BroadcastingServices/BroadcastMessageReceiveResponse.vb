@@ -1,0 +1,11 @@
+Imports CALNENIX.API.Core
+Imports CALNENIX.MiscellaneousServices
+
+Namespace Server.BusinessMessages.BroadcastingServices
+  <Serializable()>
+  Public Class BroadcastMessageReceiveResponse
+    Inherits Messaging.Authentication.MessageWithAccessToken
+
+    Public Property Messages As BroadcastMessages
+  End Class
+End Namespace

@@ -1,0 +1,6 @@
+Namespace Server.BusinessMessages.PublishingServices
+  <Serializable()>
+  Public Class ScreenUploadResponse
+    Inherits Messaging.Authentication.MessageWithAccessToken
+  End Class
+End Namespace
