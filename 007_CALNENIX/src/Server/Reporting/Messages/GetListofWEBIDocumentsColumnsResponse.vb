@@ -1,0 +1,9 @@
+Namespace Server.Reporting.Messages
+  <Serializable()>
+  Public Class GetListofWEBIDocumentsColumnsResponse
+    Inherits ReportingResponse
+
+    Public Property DocumentListing As DataSet
+    Public Property ColumnListing As DataSet
+  End Class
+End Namespace
