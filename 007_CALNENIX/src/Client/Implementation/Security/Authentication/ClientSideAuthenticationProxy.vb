@@ -9,7 +9,6 @@ Namespace Client.Implementation.Security.Authentication
   ''' Sends through the processor the context held when the proxy was built, putting the seat's
   ''' access token on each message that carries one; it is also the context's token storage.
   ''' </summary>
-  <Serializable()>
   Public Class ClientSideAuthenticationProxy
     Implements IMessageProcessor, INetworkAccessTokenStorage
 
