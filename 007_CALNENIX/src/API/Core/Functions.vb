@@ -5,6 +5,7 @@ Imports System.Text.RegularExpressions
 Namespace API.Core
   <Serializable()> _
   Public Class Functions
+    Inherits CALNENIX.Common.Functions
 
 #Region "Public Methods"
 
