@@ -4,10 +4,10 @@ Imports CommunicationLayer = CALNENIX.CommunicationLayer
 Imports CALNENIX_Core = CALNENIX.API.Core
 Imports SharedInterfaces = CALNENIX.Interfaces
 Imports System.Runtime.CompilerServices
-Imports Personify.DataServices.Common.PersonifyAPIIntegration
+Imports Milerel.DataServices.Common.MilerelAPIIntegration
 Imports System.Timers
 Imports System.Text
-Imports Personify.Logging
+Imports Milerel.Logging
 Imports System.IO
 
 ''' <summary>

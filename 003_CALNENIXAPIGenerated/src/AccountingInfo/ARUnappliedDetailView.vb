@@ -390,7 +390,7 @@ End Sub
     Public Shared Function PropertyDescriptors() As PropertyDescriptorCollection
         ' The item type is resolved from the interface at run time, so descriptors follow whatever
         ' type App maps to it.
-        Dim t As System.Type =  CALNENIX.Shared.App.GetAPITypeForInterface(GetType(CALNENIX.API.AccountingInfo.IARUnappliedDetailView))
+        Dim t As System.Type =  [Global].App.GetAPITypeForInterface(GetType(CALNENIX.API.AccountingInfo.IARUnappliedDetailView))
         ' FlattenHierarchy lets a public static PropertyDescriptors declared on a base of the
         ' resolved item type count as well.
         Dim mi As System.Reflection.MethodInfo = t.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.FlattenHierarchy)
@@ -568,7 +568,7 @@ End Property
         ' SortList. A new column property needs both an entry here and a larger SortList.
         Attributes(0) = New System.ComponentModel.BindableAttribute(True)
 
-        Return App.TypeCache.GetProperties(CALNENIX.Shared.App.GetAPITypeForInterface(GetType(CALNENIX.API.AccountingInfo.IARUnappliedDetailView)), Attributes).Sort(SortList)
+        Return App.TypeCache.GetProperties([Global].App.GetAPITypeForInterface(GetType(CALNENIX.API.AccountingInfo.IARUnappliedDetailView)), Attributes).Sort(SortList)
     End Function
 
 End Class

@@ -151,7 +151,7 @@ Namespace FundRaisingInfo
         .KeyPosition = 2
         ' The length comes from a runtime parameter, not a fixed number. Values are upper-cased
         ' and left-padded with "0", so with a length of 8, "abc12" becomes "000ABC12".
-        .MaxLength = CALNENIX.Shared.App.ApplicationRuntimeParameters.CustomerIDLength 
+        .MaxLength = [Global].App.ApplicationRuntimeParameters.CustomerIDLength 
         .Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.UpperCase
         .PaddingDirection = CALNENIX.Enumerations.StringPaddingDirectionEnum.Left
         .PaddingCharacter = "0"C

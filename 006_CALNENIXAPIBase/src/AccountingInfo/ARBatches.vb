@@ -1,4 +1,4 @@
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.Core
 

@@ -8,7 +8,7 @@ Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace AccountingInfo
 Partial Public Class ARReceipt

@@ -25,7 +25,7 @@ Imports CALNENIX.Enumerations.AccountingInfo
 Imports CALNENIX.API.Core.SerializationSupport
 Imports System.Text
 
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports System.Web.Security.AntiXss
 Imports CALNENIX.Enumerations
 

@@ -9,7 +9,7 @@ Imports CALNENIX.API.Interfaces
 Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.Generated
 Imports CALNENIX.Client.Implementation
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.OrderInfo
 
 Namespace AccountingInfo

@@ -3,7 +3,7 @@ Imports CALNENIX.API.Base.OrderInfo
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.Common
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports System.Text
 Imports System.ComponentModel
 Imports System.Collections.Specialized

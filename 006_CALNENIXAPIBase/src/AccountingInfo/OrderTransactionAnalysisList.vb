@@ -1,6 +1,6 @@
 Option Explicit On 
 
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 
 Imports System.Data

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports Personify.DataServices.Common.SObjects
+Imports Milerel.DataServices.Common.SObjects
 Imports CALNENIX.Common
 Imports CALNENIX.CommunicationLayer.Classes
 Imports CALNENIX.Enumerations

@@ -2,7 +2,7 @@ Imports System.Runtime.Serialization
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Base.Core
 Imports CALNENIX.API.Generated.AdvertisingInfo
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace AdvertisingInfo
 

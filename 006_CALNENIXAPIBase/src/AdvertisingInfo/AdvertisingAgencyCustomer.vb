@@ -7,7 +7,7 @@ Imports CALNENIX.API.CustomerInfo
 Imports CALNENIX.Common
 Imports CALNENIX.Common.Utilities
 Imports CALNENIX.Common.Functions
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces
 Namespace AdvertisingInfo

@@ -1,11 +1,11 @@
 Imports CALNENIX.API.Core
 Imports CALNENIX.Common
 Imports CALNENIX.API.Core.Validation
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports System.Text
 Imports CALNENIX.Shared.SysTools
 Imports CALNENIX.Shared
-Imports Personify.ApplicationServices.Object_Model_Library.Shared_Code
+Imports Milerel.ApplicationServices.Object_Model_Library.Shared_Code
 Imports CALNENIX.API.TranscriptInfo
 Imports CALNENIX.API.ApplicationInfo
 Imports System.IO

@@ -1,7 +1,7 @@
 Imports CALNENIX.API.ApplicationInfo
 Imports CALNENIX.Enumerations
 Imports System.Runtime.Serialization
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.Generated

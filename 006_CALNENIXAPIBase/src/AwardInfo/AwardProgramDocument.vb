@@ -11,8 +11,8 @@ Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.Core.Validation.Issues
 Imports CALNENIX.API.Core.Validation.Responses
 Imports CALNENIX.SqlObjects
-Imports Personify.DataServices.AL.ActivityLibrary
-Imports Personify.DataServices.BL.BusinessLibrary
+Imports Milerel.DataServices.AL.ActivityLibrary
+Imports Milerel.DataServices.BL.BusinessLibrary
 
 
 Namespace AwardInfo

@@ -3,7 +3,7 @@ Imports System
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Base.Interfaces
 Imports CALNENIX.API.AwardInfo
-Imports Personify.DataServices.BL.BusinessLibrary
+Imports Milerel.DataServices.BL.BusinessLibrary
 
 
 Namespace AwardInfo

@@ -9,7 +9,7 @@ Imports CALNENIX.API.Core.Extensions
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.Core.Validation.Issues
 Imports CALNENIX.API.Core.Validation.Responses
-Imports Personify.DataServices.BL.BusinessLibrary
+Imports Milerel.DataServices.BL.BusinessLibrary
 
 Namespace AwardInfo
 ''' <summary>

@@ -2,8 +2,8 @@ Option Explicit On
 Imports System
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Base.Interfaces
-Imports Personify.DataServices.AL.ActivityLibrary
-Imports Personify.DataServices.BL.BusinessLibrary
+Imports Milerel.DataServices.AL.ActivityLibrary
+Imports Milerel.DataServices.BL.BusinessLibrary
 Imports System.Text
 Imports System.Linq
 Imports CALNENIX.API.AwardInfo

@@ -1,4 +1,4 @@
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.Shared.Extensions
 Imports CALNENIX.Common
 Imports CALNENIX.API.Core

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.FundRaisingInfo
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.CustomerInfo
 Imports CALNENIX.SqlObjects
 

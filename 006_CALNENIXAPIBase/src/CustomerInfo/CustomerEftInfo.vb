@@ -1,6 +1,6 @@
 Imports System.CodeDom
 Imports System.Runtime.Serialization
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Base.CreditCardInfo
 Imports CALNENIX.API.Base.OrderInfo
 Imports CALNENIX.API.Core

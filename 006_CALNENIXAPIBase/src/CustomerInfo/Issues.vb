@@ -1,5 +1,5 @@
 Imports System.Web.UI.WebControls
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.Core.ValidationIssues

@@ -1,10 +1,10 @@
 Imports CALNENIX.API.Core
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.DataAccess
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.Common.ConversionFunctions
 Imports CALNENIX.Extensions
-Imports Personify.DataObjects.DBAccess
+Imports Milerel.DataObjects.DBAccess
 Imports System.Data.SqlClient
 Imports System.Security.Permissions
 Imports CALNENIX.Common

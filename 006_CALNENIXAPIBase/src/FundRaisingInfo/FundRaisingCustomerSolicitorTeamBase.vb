@@ -4,7 +4,7 @@ Imports CALNENIX.API.Interfaces
 Imports CALNENIX.API.Generated
 Imports CALNENIX.API.Generated.FundRaisingInfo
 Imports SF = SFBulkAPIConnector
-Imports PD = Personify.DataServices.Common
+Imports PD = Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 Imports CALNENIX.Common
 Imports CALNENIX.Interfaces

@@ -5,7 +5,7 @@ Imports CALNENIX.API.Generated
 Imports CALNENIX.API.Generated.FundRaisingInfo
 Imports CALNENIX.API.FundRaisingInfo
 Imports SF = SFBulkAPIConnector
-Imports PD = Personify.DataServices.Common
+Imports PD = Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 Imports System.Text
 Imports CALNENIX.Common

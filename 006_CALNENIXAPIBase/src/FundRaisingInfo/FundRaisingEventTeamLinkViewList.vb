@@ -3,7 +3,7 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.API.FundRaisingInfo
 Imports CALNENIX.ThirdPartyInterfaces
 Imports System.Collections.Specialized
-Imports Personify.DataServices.Common.Enums
+Imports Milerel.DataServices.Common.Enums
 
 Namespace FundRaisingInfo
     <Serializable()> _

@@ -1,5 +1,5 @@
 Imports System.Runtime.Serialization
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Base.OrderInfo
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.CustomerInfo

@@ -1235,7 +1235,7 @@ Namespace MarketingInfo
             For intX = 0 To pstrPhoneFormat.Length - 1
                 If String.Equals(pstrPhoneFormat.Chars(intX), "#") Then
                     If pNumber.Length > (intStartwith + intNumChars) Then
-                        While Not CALNENIX.Common.Utilities.IsNumeric(pNumber.Substring(intStartwith + intNumChars, 1))
+                        While Not CALNENIX.Common.Functions.IsNumeric(pNumber.Substring(intStartwith + intNumChars, 1))
                             If pNumber.Length < (intStartwith + intNumChars + 1) Then
                                 Exit While
                             End If

@@ -1,4 +1,4 @@
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.Common
 
@@ -188,9 +188,9 @@ Public Class MeetingBadgeConfigMaster
             .Append(" , MODDATE = ")
             ' The cleared rows are stamped with the server time and the current user's ID in upper
             ' case.
-            .Append(CALNENIX.Common.Functions.QuoteString((CALNENIX.Common.Functions.InvariantDateFormat(Personify.DataServices.Common.App.ServerDateTime))))
+            .Append(CALNENIX.Common.Functions.QuoteString((CALNENIX.Common.Functions.InvariantDateFormat([Global].App.ServerDateTime))))
             .Append(" , MODOPER = ")
-            .Append(CALNENIX.Common.Functions.QuoteString(Personify.DataServices.Common.Personas(OrganizationId, OrganizationUnitId).UserId.ToUpper))
+            .Append(CALNENIX.Common.Functions.QuoteString([Global].Personas(OrganizationId, OrganizationUnitId).UserId.ToUpper))
             .Append(" WHERE MTG_BADGE_CONFIG_MASTER_ID <> ")
             .Append(MyBase.MeetingBadgeConfigMasterId)
             .Append(" AND ORG_ID = ")

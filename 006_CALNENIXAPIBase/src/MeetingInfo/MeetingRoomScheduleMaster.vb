@@ -1,4 +1,4 @@
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports System.ComponentModel
 Imports System.Collections
 Imports System.Collections.Specialized

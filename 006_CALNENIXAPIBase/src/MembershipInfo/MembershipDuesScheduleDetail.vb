@@ -5,7 +5,7 @@ Imports System.Runtime.Serialization
 Imports CALNENIX.API.Core
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.MembershipInfo
 

@@ -6,7 +6,7 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.Enumerations
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.MembershipInfo
 
 Namespace MembershipInfo

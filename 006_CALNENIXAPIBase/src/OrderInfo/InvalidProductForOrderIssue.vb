@@ -6,8 +6,8 @@ Imports CALNENIX.Common
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.OrderInfo 
 Imports CALNENIX.Enumerations.OrderInfo
-Imports Personify.DataServices.Common
-Imports Personify.ApplicationFramework
+Imports Milerel.DataServices.Common
+Imports Milerel.ApplicationFramework
 Imports CALNENIX.Entities.OrderInfo
 
 Namespace OrderInfo

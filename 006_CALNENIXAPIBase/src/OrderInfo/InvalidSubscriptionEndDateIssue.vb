@@ -5,8 +5,8 @@ Imports CALNENIX.Enumerations
 Imports CALNENIX.API.OrderInfo 
 Imports CALNENIX.API.InventoryInfo
 Imports CALNENIX.Enumerations.OrderInfo
-Imports Personify.DataServices.Common
-Imports Personify.ApplicationFramework
+Imports Milerel.DataServices.Common
+Imports Milerel.ApplicationFramework
 Imports CALNENIX.Entities.OrderInfo
 
 Namespace OrderInfo

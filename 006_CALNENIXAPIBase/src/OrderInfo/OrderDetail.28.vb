@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Xml.Serialization
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.Generated

@@ -6,7 +6,7 @@ Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.Common.Domain
 Imports CALNENIX.Common.Utilities
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.DataObjects.Generated
 Imports CALNENIX.Shared.Utilities
 Imports CALNENIX.Shared.Security

@@ -7,9 +7,9 @@ Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.FundRaisingInfo
 Imports CALNENIX.API.MembershipInfo
 Imports CALNENIX.Enumerations
-Imports Personify.ApplicationServices.FinancialServices
-Imports Personify.DataServices.Common.BusinessObjects
-Imports Personify.DataServices.Common
+Imports Milerel.ApplicationServices.FinancialServices
+Imports Milerel.DataServices.Common.BusinessObjects
+Imports Milerel.DataServices.Common
 Imports CALNENIX.Common
 Imports CALNENIX.CommunicationLayer
 Imports CALNENIX.Enumerations.FundRaisingInfo

@@ -298,7 +298,7 @@ Namespace OrderInfo
             'it is reloaded
             If CustomerId.Length <> [Global].App.ApplicationRuntimeParameters.CustomerIDLength Then
                 CustomerId = CustomerId.PadLeft([Global].App.ApplicationRuntimeParameters.CustomerIDLength, "0"c)
-                If Utilities.IsNumeric(CustomerId) AndAlso CInt(CustomerId) = 0 Then
+                If Functions.IsNumeric(CustomerId) AndAlso CInt(CustomerId) = 0 Then
                     CustomerId = ""
                 End If
             End If

@@ -1,6 +1,6 @@
 Imports System.Text
 Imports System.Web
-Imports Personify.DataServices.Common.OrderRelatedTypes
+Imports Milerel.DataServices.Common.OrderRelatedTypes
 Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation

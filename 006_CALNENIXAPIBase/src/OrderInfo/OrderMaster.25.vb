@@ -4,7 +4,7 @@ Imports CALNENIX.API.CustomerInfo
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.Common
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Base.FundRaisingInfo
 Imports CALNENIX.Enumerations.OrderInfo
 

@@ -31,7 +31,7 @@ Imports CALNENIX.API.Questionnaire
 Imports CALNENIX.API.AddressCleanse
 Imports CALNENIX.API.Base.EmployeeInfo
 Imports CALNENIX.API.WebIntegrationInfo
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace OrderInfo
 

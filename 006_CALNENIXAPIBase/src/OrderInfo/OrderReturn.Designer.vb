@@ -1,7 +1,7 @@
 Imports CALNENIX.Common
 Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.Core
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.API.GeneralLedgerInfo
 Imports CALNENIX.API.ServiceInfo.CustomerManagementService

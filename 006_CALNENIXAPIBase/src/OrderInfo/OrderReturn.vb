@@ -3,7 +3,7 @@
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
 Imports System.Text
-Imports Personify.DataServices.Common.BusinessObject
+Imports Milerel.DataServices.Common.BusinessObject
 Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.GeneralLedgerInfo

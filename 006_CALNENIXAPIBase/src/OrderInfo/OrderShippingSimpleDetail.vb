@@ -7,10 +7,10 @@ Imports CALNENIX.Common
 Imports CALNENIX.Enumerations
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.GeneralLedgerInfo
-Imports Personify.ApplicationFramework
+Imports Milerel.ApplicationFramework
 Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.Enumerations.OrderInfo
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace OrderInfo
     'user added region "Custom Properties"

@@ -8,8 +8,8 @@ Imports System.data.sqlClient
 Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.API.UserInfo
-Imports Personify.DataServices.Common
-Imports Personify.DataServices
+Imports Milerel.DataServices.Common
+Imports Milerel.DataServices
 Imports CALNENIX.API.OrganizationInfo
 Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.GeneralLedgerInfo

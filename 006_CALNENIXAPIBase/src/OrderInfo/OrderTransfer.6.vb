@@ -15,7 +15,7 @@ Imports CALNENIX.API.ApplicationInfo
 Imports CALNENIX.API.MarketingInfo
 Imports CALNENIX.API.Base.MarketingInfo
 Imports CALNENIX.API.OrderInfo
-Imports Personify.DataServices
+Imports Milerel.DataServices
 Imports CALNENIX.API.SubscriptionInfo
 Imports CALNENIX.API.Base.SubscriptionInfo
 

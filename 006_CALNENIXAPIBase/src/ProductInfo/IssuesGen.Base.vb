@@ -7,7 +7,7 @@ Imports System.Data.SqlClient
 #End If
 Imports System.ComponentModel
 
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace ProductInfo
 

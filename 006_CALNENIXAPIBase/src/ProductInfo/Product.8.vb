@@ -1,5 +1,5 @@
 Imports System.Text
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.ApplicationInfo
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation

@@ -1,5 +1,5 @@
 Imports System.Runtime.Serialization
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.Common
 Imports CALNENIX.SqlObjects

@@ -2,7 +2,7 @@ Imports System.Collections.Specialized
 Imports CALNENIX.Common
 Imports CALNENIX.API.Generated
 Imports CALNENIX.Enumerations.ProductInfo.ProductInfoEnumerations
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.Core.Validation

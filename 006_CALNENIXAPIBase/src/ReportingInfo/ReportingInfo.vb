@@ -1,6 +1,6 @@
 Imports System.Runtime.Serialization
 Imports System.Text
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.ValidationIssues
 Imports CALNENIX.API.Generated.ReportingInfo

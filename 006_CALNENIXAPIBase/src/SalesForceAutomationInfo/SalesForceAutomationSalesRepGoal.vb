@@ -3,7 +3,7 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.API.Base.SubscriptionInfo
 Imports CALNENIX.API.SubscriptionInfo
 Imports CALNENIX.API.CoreInfo
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.SalesForceAutomationInfo
 Imports CALNENIX.API.ApplicationInfo
 Imports CALNENIX.Enumerations

@@ -1,5 +1,5 @@
 Option Strict Off
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.TranscriptInfo
 Imports CALNENIX.Enumerations

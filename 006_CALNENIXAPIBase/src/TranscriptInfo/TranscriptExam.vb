@@ -4,7 +4,7 @@ Imports CALNENIX.API.Generated
 Imports CALNENIX.Enumerations
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.Common
-Imports Personify.ApplicationServices
+Imports Milerel.ApplicationServices
 
 Namespace TranscriptInfo
 

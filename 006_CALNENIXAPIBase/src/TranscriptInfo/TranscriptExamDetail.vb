@@ -6,7 +6,7 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.API.Generated
 Imports CALNENIX.API.Core.Validation
 
-Imports Personify.ApplicationServices
+Imports Milerel.ApplicationServices
 
 Namespace TranscriptInfo
 

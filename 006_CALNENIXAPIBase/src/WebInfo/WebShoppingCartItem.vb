@@ -11,7 +11,7 @@ Imports CALNENIX.API.WebInfo
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.API.DigitalContentDeliveryInfo
 Imports CALNENIX.SqlObjects
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.API.Interfaces.ProductInfo
 Imports CALNENIX.API.Base.TransactionManagement
 Imports CALNENIX.API.Interfaces

@@ -1,6 +1,6 @@
 Imports CALNENIX.Server.BusinessMessages.BroadcastingServices
 Imports CALNENIX.Messaging
-Imports Personify
+Imports Milerel
 Imports CALNENIX.Server.BusinessMessages.PublishingServices
 Imports CALNENIX.Common
 Imports CALNENIX.Enumerations.Configuration

@@ -1,6 +1,6 @@
 Imports CALNENIX.Server.BusinessMessages.PublishingServices
 Imports CALNENIX.Messaging
-Imports Personify
+Imports Milerel
 Imports System.IO
 Imports CALNENIX.Common
 Imports CALNENIX.Enumerations.Configuration

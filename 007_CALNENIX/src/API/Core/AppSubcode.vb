@@ -2,7 +2,7 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.CommunicationLayer.Contracts
 Imports CALNENIX.Interfaces
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace API.Core
 ''' -----------------------------------------------------------------------------

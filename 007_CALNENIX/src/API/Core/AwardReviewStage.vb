@@ -3,7 +3,7 @@ Imports CALNENIX.CommunicationLayer.Contracts
 Imports CALNENIX.Interfaces
 Imports CALNENIX.Common
 Imports System.Text
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace API.Core
 ''' -----------------------------------------------------------------------------

@@ -3018,7 +3018,7 @@ SetSel:
 						' Numbers are zero-padded to 13 digits and dates are written as
 						' yyyyMMddhhmm digits, so comparing the keys as strings follows numeric
 						' and date order. For example, 42 becomes "0000000000042".
-						If Utilities.IsNumeric(Item) Then
+						If Functions.IsNumeric(Item) Then
 							sb.AppendFormat("{0:0############}", Item)
 						ElseIf Functions.IsDate(Item.ToString()) Then
 							'date add 0 for padding. for e.g., 3rd date and 12 date

@@ -2,9 +2,9 @@ Imports System.ComponentModel
 Imports System.Collections.ObjectModel
 Imports System.Configuration
 Imports System.Reflection
-Imports Personify.DataServices.Common
-Imports Personify.DataServices.Common.Interfaces
-Imports Personify.DataServices.Common.ServiceInfoDefinition
+Imports Milerel.DataServices.Common
+Imports Milerel.DataServices.Common.Interfaces
+Imports Milerel.DataServices.Common.ServiceInfoDefinition
 Imports CALNENIX.Enumerations
 
 Namespace API.Core
@@ -20,7 +20,7 @@ Namespace API.Core
         ''' matches, fixed pairs of customer address entities give set names. Any other pair falls
         ''' back to the entity's own Name.
         ''' </summary>
-        Protected Shared Function GetDataServicesAssociation(ByVal TheEntity As Personify.DataServices.Common.ServiceInfoDefinition.Entity, ByVal PrincipalName As String, ByVal DependentName As String, ByVal DataModelNameSpace As String) As String
+        Protected Shared Function GetDataServicesAssociation(ByVal TheEntity As Milerel.DataServices.Common.ServiceInfoDefinition.Entity, ByVal PrincipalName As String, ByVal DependentName As String, ByVal DataModelNameSpace As String) As String
 
             'Find the first association that has a mappath to the principal 
             Dim Association = TheEntity.AssociationRefs([Global].ServiceInformation(DataModelNameSpace)).Where(Function(assoc) assoc.MapPath.Split(".", StringSplitOptions.None)(0).ToLower = PrincipalName.ToLower AndAlso assoc.MapPath.Split(".", StringSplitOptions.None)(1).ToLower = DependentName.ToLower).FirstOrDefault
@@ -62,7 +62,7 @@ Namespace API.Core
         End Function
 
         'WHen the names dont match
-        Protected Shared Function TranslateEntityObjectNametoAPIName(ByVal TheEntity As Personify.DataServices.Common.ServiceInfoDefinition.Entity, ByVal AssociatedEntityName As String, ByVal DataModelNameSpace As String) As String
+        Protected Shared Function TranslateEntityObjectNametoAPIName(ByVal TheEntity As Milerel.DataServices.Common.ServiceInfoDefinition.Entity, ByVal AssociatedEntityName As String, ByVal DataModelNameSpace As String) As String
             ' Contains matches the name followed by a dot anywhere in the MapPath, and the first
             ' match wins. With no match, the name is returned unchanged.
             Dim Association = TheEntity.AssociationRefs([Global].ServiceInformation(DataModelNameSpace)).Where(Function(assoc) assoc.MapPath.ToLower.Contains(AssociatedEntityName.ToLower & ".")).FirstOrDefault
@@ -78,7 +78,7 @@ Namespace API.Core
             Return AssociationName
         End Function
 
-        Protected Shared Function GetBOFromDataCache(ByVal OrgId As String, ByVal OrgUnitID As String, ByVal TheNameSpaceEnum As CALNENIX.Enumerations.NamespaceEnum, ByVal SearchParams As PersonifyApiParams,
+        Protected Shared Function GetBOFromDataCache(ByVal OrgId As String, ByVal OrgUnitID As String, ByVal TheNameSpaceEnum As CALNENIX.Enumerations.NamespaceEnum, ByVal SearchParams As MilerelApiParams,
                                                      ByVal TheEntity As ServiceInfoDefinition.Entity
                                                      ) As IBusinessObjectCollection
 
@@ -110,7 +110,7 @@ Namespace API.Core
         End Function
 
 
-        Protected Shared Function GetBOForDataServices(ByVal SearchParams As PersonifyApiParams, ByVal TheEntity As Entity) As DataServicesBOReturnType
+        Protected Shared Function GetBOForDataServices(ByVal SearchParams As MilerelApiParams, ByVal TheEntity As Entity) As DataServicesBOReturnType
             Dim OrgId As String = GetDataServicesOrgID()
             Dim OrgUnitID As String = GetDataServicesOrgUnitID()
             Dim NeedsToBeLoaded As Boolean
@@ -154,7 +154,7 @@ Namespace API.Core
 
         End Function
 
-        Protected Shared Function GetBOForDataServices(ByVal SearchParams As PersonifyApiParams) As DataServicesBOReturnType
+        Protected Shared Function GetBOForDataServices(ByVal SearchParams As MilerelApiParams) As DataServicesBOReturnType
             'The SearchParams.ResultTableName value is passed in from the Client. If an entity name is different than the BO name, then the Client passes the BO name.
             'Entity names are unique to the namespace. BO names are unique to Org_Unit. This implies that we always need to pass the entity name in the searchparams.resulttablename
             'property. If a BO base class has an entityname different from its BO name, then that entity is being passed from the BO itself.
@@ -184,13 +184,13 @@ Namespace API.Core
             Return ReturnType
         End Function
 
-        Public Shared Function CreateNewDataServicesEntity(ByVal EntityName As String, ByVal DataModelNameSpace As String) As PersonifyAPIIntegration.CreateEntityReturnType
+        Public Shared Function CreateNewDataServicesEntity(ByVal EntityName As String, ByVal DataModelNameSpace As String) As MilerelAPIIntegration.CreateEntityReturnType
             ' The entity name is replaced with the resolved type name before the instance is
             ' created.
-            EntityName = Personify.DataServices.Common.Helpers.ReflectionHelper.GetBusinessEntityTypeName(EntityName, DataModelNameSpace)
+            EntityName = Milerel.DataServices.Common.Helpers.ReflectionHelper.GetBusinessEntityTypeName(EntityName, DataModelNameSpace)
 
             Dim zNewlyCreatedEntity As BusinessEntity = Nothing
-            Dim TheCurrentSchema = Personify.DataServices.Common.Helpers.ReflectionHelper.GetModelAssembly(DataModelNameSpace)
+            Dim TheCurrentSchema = Milerel.DataServices.Common.Helpers.ReflectionHelper.GetModelAssembly(DataModelNameSpace)
 
             If TheCurrentSchema IsNot Nothing Then
                 zNewlyCreatedEntity = TheCurrentSchema.CreateInstance(EntityName)
@@ -201,12 +201,12 @@ Namespace API.Core
             Else
                 ' This is reached both when no model assembly is found and when the assembly
                 ' creates no instance.
-                Throw New Personify.DataServices.Common.Exceptions.InvalidEntityException(EntityName, DataModelNameSpace)
+                Throw New Milerel.DataServices.Common.Exceptions.InvalidEntityException(EntityName, DataModelNameSpace)
             End If
 
         End Function
 
-        Public Shared Function CreateNewDataServicesEntity(ByVal TheEntity As BusinessEntity, ByVal DataModelNameSpace As String) As PersonifyAPIIntegration.CreateEntityReturnType
+        Public Shared Function CreateNewDataServicesEntity(ByVal TheEntity As BusinessEntity, ByVal DataModelNameSpace As String) As MilerelAPIIntegration.CreateEntityReturnType
             Dim TheBOCollection As IBusinessObjectCollection = Nothing
             Dim TheNewBOA As IBusinessObject = Nothing
             Dim EntityName As String = TheEntity.GetType.Name
@@ -294,17 +294,17 @@ Namespace API.Core
 
             End If
 
-            Dim ReturnValue As New PersonifyAPIIntegration.CreateEntityReturnType(ReturnEntity, TheBOCollection, TheCurrentEntityGuid)
+            Dim ReturnValue As New MilerelAPIIntegration.CreateEntityReturnType(ReturnEntity, TheBOCollection, TheCurrentEntityGuid)
             Return ReturnValue
 
         End Function
 
         Public Shared Function GetDataServicesOrgID() As String
-            Return Personify.DataServices.Common.Helpers.Utils.CurrentOrgIdOfAuthnUser
+            Return Milerel.DataServices.Common.Helpers.Utils.CurrentOrgIdOfAuthnUser
         End Function
 
         Public Shared Function GetDataServicesOrgUnitID() As String
-            Return Personify.DataServices.Common.Helpers.Utils.CurrentOrgUnitIdOfAuthnUser
+            Return Milerel.DataServices.Common.Helpers.Utils.CurrentOrgUnitIdOfAuthnUser
         End Function
 
         Protected Shared Sub OnQueryLimitWarning(ByVal sender As Object,
@@ -318,7 +318,7 @@ Namespace API.Core
             ' A record count equal to the limit is allowed; only a count strictly greater than the
             ' limit throws.
             If e.Records > e.Limit Then
-                Throw New Personify.DataServices.Common.Exceptions.QueryErrorLimitExceededException(e.Limit)
+                Throw New Milerel.DataServices.Common.Exceptions.QueryErrorLimitExceededException(e.Limit)
             End If
         End Sub
 
@@ -326,7 +326,7 @@ Namespace API.Core
         '1. Take care of mapping table names to entity names.
         '2. Enumerations
         '3. Query Operators
-        Protected Shared Function PopulateSearchObjectParameters(ByVal TheBOC As IBusinessObjectCollection, ByVal TheSearchObject As ISearchObject, ByVal SearchParams As PersonifyApiParams) As System.Collections.Specialized.NameValueCollection
+        Protected Shared Function PopulateSearchObjectParameters(ByVal TheBOC As IBusinessObjectCollection, ByVal TheSearchObject As ISearchObject, ByVal SearchParams As MilerelApiParams) As System.Collections.Specialized.NameValueCollection
             'set the filter
             'after setting the filter, subscribe to the error and alert if too high object, and cancel.
             Dim filter As SearchProperty
@@ -440,7 +440,7 @@ Namespace API.Core
 
         End Function
 
-        Public Shared Function Fill(ByVal SearchParams As PersonifyApiParams) As PersonifyAPIIntegration.APIReturnCollection
+        Public Shared Function Fill(ByVal SearchParams As MilerelApiParams) As MilerelAPIIntegration.APIReturnCollection
 
             Dim MaxRecordsToFetch As Int32
 
@@ -558,14 +558,14 @@ Namespace API.Core
                         theentityGuid = System.Guid.NewGuid.ToString("N")
                     End If
 
-                    Dim rtn As PersonifyAPIIntegration.APIReturnCollection = BuildDataServicesReturnArray(TheBOC, SearchParams, theentityGuid)
+                    Dim rtn As MilerelAPIIntegration.APIReturnCollection = BuildDataServicesReturnArray(TheBOC, SearchParams, theentityGuid)
 
                     Return rtn
 
                 Else
                     theentityGuid = String.Empty
 
-                    Dim rtn As PersonifyAPIIntegration.APIReturnCollection = BuildDataServicesReturnArray(TheBOC, SearchParams, theentityGuid)
+                    Dim rtn As MilerelAPIIntegration.APIReturnCollection = BuildDataServicesReturnArray(TheBOC, SearchParams, theentityGuid)
 
                     Return rtn
                 End If
@@ -623,7 +623,7 @@ Namespace API.Core
 
         End Function
 
-        Public Shared Function UpdateBOCData(ByVal EntityToSave As BusinessEntity, ByVal BOC As IBusinessObjectCollection, ByVal DataModelNameSpace As String, ByVal UserId As String) As PersonifyAPIIntegration.SaveEntityReturnType
+        Public Shared Function UpdateBOCData(ByVal EntityToSave As BusinessEntity, ByVal BOC As IBusinessObjectCollection, ByVal DataModelNameSpace As String, ByVal UserId As String) As MilerelAPIIntegration.SaveEntityReturnType
             ' UpdateBOCData passes False for CommitChangesToDB, while the public Save overloads
             ' pass True. An empty UserId leaves AddModOperatorAlias untouched.
             Return Save(EntityToSave, BOC,
@@ -631,28 +631,28 @@ Namespace API.Core
         End Function
 
         Public Shared Function UpdateBOCData(ByVal EntityToSave As BusinessEntity,
-                                             ByVal BOC As IBusinessObjectCollection, ByVal DataModelNameSpace As String) As PersonifyAPIIntegration.SaveEntityReturnType
+                                             ByVal BOC As IBusinessObjectCollection, ByVal DataModelNameSpace As String) As MilerelAPIIntegration.SaveEntityReturnType
 
             Return Save(EntityToSave, BOC, DataModelNameSpace, String.Empty, False)
 
         End Function
 
         Public Shared Function Save(ByVal EntityToSave As BusinessEntity,
-                                    ByVal BOC As IBusinessObjectCollection, ByVal DataModelNameSpace As String, ByVal UserId As String) As PersonifyAPIIntegration.SaveEntityReturnType
+                                    ByVal BOC As IBusinessObjectCollection, ByVal DataModelNameSpace As String, ByVal UserId As String) As MilerelAPIIntegration.SaveEntityReturnType
             Return Save(EntityToSave, BOC, DataModelNameSpace, UserId, True)
 
         End Function
 
         Public Shared Function Save(ByVal EntityToSave As BusinessEntity,
                                     ByVal BOC As IBusinessObjectCollection, ByVal DataModelNameSpace As String) _
-                                    As PersonifyAPIIntegration.SaveEntityReturnType
+                                    As MilerelAPIIntegration.SaveEntityReturnType
 
             Return Save(EntityToSave, BOC, DataModelNameSpace, String.Empty, True)
         End Function
 
         Protected Shared Function Save(ByVal EntityToSave As BusinessEntity,
                                        ByVal BOC As IBusinessObjectCollection, ByVal DataModelNameSpace As String, ByVal UserId As String, ByVal CommitChangesToDB As Boolean) _
-                                       As PersonifyAPIIntegration.SaveEntityReturnType
+                                       As MilerelAPIIntegration.SaveEntityReturnType
 
             Dim TheBOA As IBusinessObject = Nothing
 
@@ -665,7 +665,7 @@ Namespace API.Core
 
             'We are not here to read only
             If EntityToSave Is Nothing Then
-                Throw New Personify.DataServices.Common.Exceptions.InvalidEntityForSaveOperationException("The value for parameter EntityToSave was not passed or is null.")
+                Throw New Milerel.DataServices.Common.Exceptions.InvalidEntityForSaveOperationException("The value for parameter EntityToSave was not passed or is null.")
             End If
 
             'We will accept any type implementing BusinessEntity or IrsEntity. At this stage,
@@ -676,17 +676,17 @@ Namespace API.Core
             ' entity, cached entity. A cached entity that is also non-transactional is reported as
             ' non-transactional.
             If TheDataSource Is Nothing Then
-                Throw New Personify.DataServices.Common.Exceptions.InvalidEntityException(EntityToSave.GetType.Name)
+                Throw New Milerel.DataServices.Common.Exceptions.InvalidEntityException(EntityToSave.GetType.Name)
             Else
                 'Can you save a read only object?. The answer is no. Be on the same side unless itis necessitated by business needs.
                 If TheDataSource.EntityType <> ServiceInfoDefinition.EntityTypeEnum.TransactionalEntity Then
-                    Throw New Personify.DataServices.Common.Exceptions.InvalidEntityForSaveOperationException(String.Format("Entity named {0} is not a read/write entity.", TheDataSource.Name))
+                    Throw New Milerel.DataServices.Common.Exceptions.InvalidEntityForSaveOperationException(String.Format("Entity named {0} is not a read/write entity.", TheDataSource.Name))
 
                 End If
 
                 'Can a cached OM entity object be saved?
                 If TheDataSource.FetchFromCache = True Then
-                    Throw New Personify.DataServices.Common.Exceptions.InvalidEntityForSaveOperationException(String.Format("Entity named {0} is a cached entity object. Cached entity objects cannot be saved. " &
+                    Throw New Milerel.DataServices.Common.Exceptions.InvalidEntityForSaveOperationException(String.Format("Entity named {0} is a cached entity object. Cached entity objects cannot be saved. " &
                                                                                                "Please use a read/write entity instead.", TheDataSource.Name))
                 End If
 

@@ -10,11 +10,11 @@ Imports CALNENIX.Client.Implementation
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Enumerations
 Imports CALNENIX.Interfaces
-Imports Personify.ApplicationFramework
-Imports Personify.DataServices.Common.ServiceInfoDefinition
-Imports Personify.DataServices.Common
-Imports Personify.DataServices.Common.Exceptions
-Imports Personify.DataServices.Common.Interfaces
+Imports Milerel.ApplicationFramework
+Imports Milerel.DataServices.Common.ServiceInfoDefinition
+Imports Milerel.DataServices.Common
+Imports Milerel.DataServices.Common.Exceptions
+Imports Milerel.DataServices.Common.Interfaces
 
 Namespace API.Core
     <Serializable(), ListBindable(True), Bindable(True)>
@@ -35,13 +35,13 @@ Namespace API.Core
         ''' from value propagation passes straight out.
         ''' </summary>
         Protected Shared Function Save(
-                EntityToSave As Personify.DataServices.Common.Interfaces.BusinessEntity,
+                EntityToSave As Milerel.DataServices.Common.Interfaces.BusinessEntity,
                 ByVal BOC As IBusinessObjectCollection,
                 BOItem As IBusinessObject,
-                ByVal TheEntity As Personify.DataServices.Common.ServiceInfoDefinition.Entity,
+                ByVal TheEntity As Milerel.DataServices.Common.ServiceInfoDefinition.Entity,
                 ByVal DataModelNameSpace As String,
                 IsDeleteOperation As Boolean,
-                ByVal CommitChangesToDB As Boolean) As Personify.DataServices.Common.PersonifyAPIIntegration.SaveEntityReturnType
+                ByVal CommitChangesToDB As Boolean) As Milerel.DataServices.Common.MilerelAPIIntegration.SaveEntityReturnType
 
 #Region "Initializations"
             Dim EmptyMessage As String
@@ -110,7 +110,7 @@ Namespace API.Core
                                     ' part of their type name.
                                     Dim parts2() As String = TheIssue.GetType().Name.Split(".")
                                     Dim IssueName As String = parts2(parts2.Length - 1)
-                                    Dim pp As Personify.DataServices.Common.ServiceInfoDefinition.ValidationIssue
+                                    Dim pp As Milerel.DataServices.Common.ServiceInfoDefinition.ValidationIssue
 
                                     'First check at Entity Level
                                     pp = TheEntity.ValidationIssues.Where(Function(i) i.Name = IssueName).FirstOrDefault()
@@ -132,7 +132,7 @@ Namespace API.Core
                                         For Each TheGlobalIssue As IIssue In BOC.ValidationIssues
                                             parts2 = TheGlobalIssue.GetType().Name.Split(".")
                                             IssueName = parts2(parts2.Length - 1)
-                                            Dim pp2 As Personify.DataServices.Common.ServiceInfoDefinition.ValidationIssue
+                                            Dim pp2 As Milerel.DataServices.Common.ServiceInfoDefinition.ValidationIssue
                                             ' Service-level definitions are looked up under
                                             ' DataModelNameSpace. Issues with no definition at
                                             ' either level get no response.
@@ -191,7 +191,7 @@ Namespace API.Core
             End If
 
             'Return the new entity
-            Return New Personify.DataServices.Common.PersonifyAPIIntegration.SaveEntityReturnType(EntityToSave, BOC, hasValidationIssues, hasError, EmptyMessage, ValidationIssueListMessage.ToString(), ErrorMessage, ResponseListMessage.ToString(), docValidationIssues)
+            Return New Milerel.DataServices.Common.MilerelAPIIntegration.SaveEntityReturnType(EntityToSave, BOC, hasValidationIssues, hasError, EmptyMessage, ValidationIssueListMessage.ToString(), ErrorMessage, ResponseListMessage.ToString(), docValidationIssues)
 
         End Function
 
@@ -199,10 +199,10 @@ Namespace API.Core
         ''' Removes the matching business object from BOC and commits through Save as a delete.
         ''' Values are not copied onto the object, and the change goes straight to the database.
         ''' </summary>
-        Public Shared Function Delete(EntityToDelete As Personify.DataServices.Common.Interfaces.BusinessEntity,
+        Public Shared Function Delete(EntityToDelete As Milerel.DataServices.Common.Interfaces.BusinessEntity,
                                           ByVal BOC As IBusinessObjectCollection,
                                           ByVal DataModelNameSpace As String) _
-                                      As Personify.DataServices.Common.PersonifyAPIIntegration.SaveEntityReturnType
+                                      As Milerel.DataServices.Common.MilerelAPIIntegration.SaveEntityReturnType
             Dim TheBO As IBusinessObject = Nothing
 
 
@@ -283,7 +283,7 @@ Namespace API.Core
         ''' are skipped, so a BO null never clears an entity value, and read-only entity properties
         ''' are left alone.
         ''' </summary>
-        Protected Shared Function PropogateValuesToEntityFromBO(EntityToReturn As Personify.DataServices.Common.Interfaces.BusinessEntity, BOItem As IBusinessObject, ByVal DataModelNameSpace As String) As Personify.DataServices.Common.Interfaces.BusinessEntity
+        Protected Shared Function PropogateValuesToEntityFromBO(EntityToReturn As Milerel.DataServices.Common.Interfaces.BusinessEntity, BOItem As IBusinessObject, ByVal DataModelNameSpace As String) As Milerel.DataServices.Common.Interfaces.BusinessEntity
 
             Dim NewVal As Object
             Dim PropOnBO As String
@@ -331,7 +331,7 @@ Namespace API.Core
         ''' properties except primary key and update-read-only columns, and there an empty value is
         ''' written too.
         ''' </summary>
-        Protected Shared Sub PropogateValuesFromEntityToBO([EntityToSave] As Personify.DataServices.Common.Interfaces.BusinessEntity,
+        Protected Shared Sub PropogateValuesFromEntityToBO([EntityToSave] As Milerel.DataServices.Common.Interfaces.BusinessEntity,
                                                            ByVal BOItem As IBusinessObject, ByVal TheEntity As Entity)
             Dim PropOnBO As String
             Dim NewVal As Object
@@ -382,7 +382,7 @@ Namespace API.Core
         ''' Nothing, DBNull and the empty string count as no value. A whitespace-only string counts
         ''' as a value.
         ''' </summary>
-        Protected Shared Function PropertyHasAValue(TheProperty As Personify.DataServices.Common.ServiceInfoDefinition.Property, Value As Object) As Boolean
+        Protected Shared Function PropertyHasAValue(TheProperty As Milerel.DataServices.Common.ServiceInfoDefinition.Property, Value As Object) As Boolean
             Dim HasAValue As Boolean = If(
                 Value IsNot Nothing AndAlso 'Null is a VALUE on a SaveDataExecutionRequest, and it unsets the field in the BO as well
                 Value IsNot DBNull.Value AndAlso

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Xml.Serialization
 Imports System.Xml.Schema
-Imports Personify.DataServices.Common.Interfaces.ServiceInfoDefinition
+Imports Milerel.DataServices.Common.Interfaces.ServiceInfoDefinition
 Imports CALNENIX.API.Core.Validation
 Imports System.Runtime.Serialization
 Imports CALNENIX.Enumerations
@@ -9,7 +9,7 @@ Imports CALNENIX.Enumerations.Configuration
 Imports CALNENIX.Enumerations.BusinessObjects
 Imports CALNENIX.API.Core.BusinessObjectResults
 Imports CALNENIX.Configuration
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace API.Core
 <Serializable()> _

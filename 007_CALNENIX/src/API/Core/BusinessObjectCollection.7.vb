@@ -39,7 +39,7 @@ Namespace API.Core
             Return ("Business Object Collection")
         End Function
         Function GetItemProperties(ByVal listAccessors() As System.ComponentModel.PropertyDescriptor) As System.ComponentModel.PropertyDescriptorCollection Implements System.ComponentModel.ITypedList.GetItemProperties
-            Return TypeDescriptor.GetProperties(GetType(Personify.DataServices.Common.ServiceInfoDefinition.Property))
+            Return TypeDescriptor.GetProperties(GetType(Milerel.DataServices.Common.ServiceInfoDefinition.Property))
         End Function
 #End Region
     End Class

@@ -7,7 +7,7 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces
 Imports CALNENIX.Common
 Imports CALNENIX.Exceptions
-Imports TL = Personify.DataServices.Common
+Imports TL = Milerel.DataServices.Common
 
 
 Namespace API.Core

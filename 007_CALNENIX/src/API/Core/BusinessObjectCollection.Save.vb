@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports CALNENIX.Common
-Imports TL = Personify.DataServices.Common
+Imports TL = Milerel.DataServices.Common
 
 Namespace API.Core
 

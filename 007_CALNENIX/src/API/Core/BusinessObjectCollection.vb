@@ -7,8 +7,8 @@ Imports System.Runtime.Serialization
 Imports System.Text
 Imports System.Xml
 Imports System.Xml.Serialization
-Imports Personify.Logging
-Imports Personify.DataServices.Common
+Imports Milerel.Logging
+Imports Milerel.DataServices.Common
 
 Imports CALNENIX.API.Core.Metadata
 Imports CALNENIX.CommunicationLayer

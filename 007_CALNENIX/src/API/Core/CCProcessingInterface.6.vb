@@ -1,4 +1,4 @@
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 Imports CALNENIX.ThirdPartyInterfaces.PaymentHandlerInterface
 Imports CALNENIX.ThirdPartyInterfaces.PaymentHandlerInterface.Enumerations
 Imports CALNENIX.Server.UniversalPaymentHandler.Messages

@@ -5,7 +5,7 @@ Imports CALNENIX.Services
 Imports T4 = CALNENIX.Types
 Imports CALNENIX.Enumerations
 
-Imports Personify.Logging
+Imports Milerel.Logging
 Imports System.Net
 #End Region
 

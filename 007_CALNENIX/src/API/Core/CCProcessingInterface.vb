@@ -1,5 +1,5 @@
-Imports Personify.DataServices.Common
-Imports Personify.Core
+Imports Milerel.DataServices.Common
+Imports Milerel.Core
 Imports System.Text.RegularExpressions
 Imports CALNENIX.CommunicationLayer
 Imports CALNENIX.CommunicationLayer.Messages

@@ -23,7 +23,7 @@ Namespace API.Core
         ''' This is a CodeConverter, while CustomerClassCode is an ICode, so the two status-like
         ''' values are read differently.
         ''' </summary>
-        ReadOnly Property CustomerStatusCode() As Converter.CodeConverter
+        ReadOnly Property CustomerStatusCode() As CodeConverter
         ReadOnly Property ApplicationImagesURL As String
         ReadOnly Property IsNickNameSameAsFirstName As Boolean
         ReadOnly Property LabelName As String

@@ -4,8 +4,8 @@ Imports CALNENIX.SqlObjects
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Common
 Imports CALNENIX.Client.Implementation
-Imports Personify.DataServices.Common
-Imports Personify.Logging
+Imports Milerel.DataServices.Common
+Imports Milerel.Logging
 Imports System.ComponentModel
 
 

@@ -2,7 +2,7 @@ Imports Microsoft.VisualBasic
 Imports System
 Imports System.ComponentModel
 
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace API.Core
 

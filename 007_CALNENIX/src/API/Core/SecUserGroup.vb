@@ -1,7 +1,7 @@
 Imports CALNENIX.Common
 Imports CALNENIX.Enumerations
 Imports CALNENIX.SqlObjects
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Namespace API.Core
 

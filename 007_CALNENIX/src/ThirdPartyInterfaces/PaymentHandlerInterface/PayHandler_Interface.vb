@@ -7,7 +7,7 @@ Imports CALNENIX.Client.Implementation.Shared
 Imports CALNENIX.CommunicationLayer
 Imports CALNENIX.ThirdPartyInterfaces.PaymentHandlerInterface
 Imports CALNENIX.Server.UniversalPaymentHandler.Messages
-Imports Personify.DataServices.Common
+Imports Milerel.DataServices.Common
 
 Imports CALNENIX.Server.UniversalPaymentHandler.CommonPayHandler
 

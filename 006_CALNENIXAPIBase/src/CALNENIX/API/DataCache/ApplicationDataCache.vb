@@ -12,11 +12,11 @@ Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.API.CustomerInfo
 Imports CALNENIX.API.WebInfo
 Imports CALNENIX.SqlObjects
-Imports Personify.DataServices.Common
-Imports Personify.DataServices.Common.Interfaces
+Imports Milerel.DataServices.Common
+Imports Milerel.DataServices.Common.Interfaces
 Imports CALNENIX.API.Base.ProductInfo
-Imports Personify.DataServices.Common.PersonifyAPIIntegration
-Imports DiscountDTO = Personify.DataServices.Common.PersonifyAPIIntegration.Discount
+Imports Milerel.DataServices.Common.MilerelAPIIntegration
+Imports DiscountDTO = Milerel.DataServices.Common.MilerelAPIIntegration.Discount
 Imports System.Web.Script.Serialization
 Imports CALNENIX.Shared
 Imports CALNENIX.Common.Logger
@@ -1202,7 +1202,7 @@ GoToNextExchangeRate:
         ''' <remarks>
         ''' Date: 16 June 2014
         ''' </remarks>
-        Public Function GetProductPricingInfoFromCacheForEntities(apiParams As PersonifyApiParams, filter As String) As PersonifyAPIIntegration.APIReturnCollection Implements IApplicationDataCache.GetProductPricingInfoFromCacheForEntities
+        Public Function GetProductPricingInfoFromCacheForEntities(apiParams As MilerelApiParams, filter As String) As MilerelAPIIntegration.APIReturnCollection Implements IApplicationDataCache.GetProductPricingInfoFromCacheForEntities
 
             ' The product view schema is enforced before any product row is read; every product
             ' entry point here does this first.
@@ -1215,7 +1215,7 @@ GoToNextExchangeRate:
             ' Conversions use the currency of the data services organization as their base.
             Dim applicationDefaultCurrencyCode As String = Me.ApplicationOrganization(Core.BusinessObjectCollection.GetDataServicesOrgID()).CurrencyCodeString
             Dim productAttributes As Data.DataRow
-            Dim currencyFilterItem As PersonifyApiFilterParam = apiParams.Filters.FirstOrDefault(Function(f) f.ColumnName = "CurrencyCodeString")
+            Dim currencyFilterItem As MilerelApiFilterParam = apiParams.Filters.FirstOrDefault(Function(f) f.ColumnName = "CurrencyCodeString")
 
             Dim currencyCode As String
             Dim formattedPrice As String
@@ -1314,7 +1314,7 @@ GoToNextExchangeRate:
         ''' <remarks>
         ''' Date: 16 June 2014
         ''' </remarks>
-        Public Function GetProductPriceCacheForEntities(apiParams As PersonifyApiParams, OrgId As String, OrgUnitId As String) As PersonifyAPIIntegration.APIReturnCollection Implements IApplicationDataCache.GetProductPriceCacheForEntities
+        Public Function GetProductPriceCacheForEntities(apiParams As MilerelApiParams, OrgId As String, OrgUnitId As String) As MilerelAPIIntegration.APIReturnCollection Implements IApplicationDataCache.GetProductPriceCacheForEntities
 
             If Not CacheLoader.IsProductViewSchemaEnforced Then
                 CacheLoader.EnforceProductViewSchema(GetType(ICalmedorWebProductViewList))
@@ -1330,9 +1330,9 @@ GoToNextExchangeRate:
 
             Dim applicationDefaultCurrency As String
             Dim productCacheKeys As New List(Of String)()
-            Dim returnCollection As PersonifyAPIIntegration.APIReturnCollection
+            Dim returnCollection As MilerelAPIIntegration.APIReturnCollection
 
-            For Each filterParam As PersonifyApiFilterParam In apiParams.Filters
+            For Each filterParam As MilerelApiFilterParam In apiParams.Filters
                 Select Case filterParam.ColumnName
                     Case "ProductId"
                         productIds.Add(filterParam.Value)
@@ -1385,7 +1385,7 @@ GoToNextExchangeRate:
             Dim listRateStructureKey = String.Join(",", {listRs})
             Dim memberRateStructureKey = String.Join(",", {memberRs})
 
-            returnCollection = New PersonifyAPIIntegration.APIReturnCollection()
+            returnCollection = New MilerelAPIIntegration.APIReturnCollection()
             For Each productId As String In productIdsArray
                 ' For product 1001 in USD with filters MEMBER then LIST, the keys are
                 ' "1001|MEMBER,LIST|USD", "1001|LIST|USD" and "1001|MEMBER|USD". These match the
@@ -1407,80 +1407,80 @@ GoToNextExchangeRate:
                     CalculateProductYourPrice(productId, {memberRs}, requestedCurrencyToApply, applicationDefaultCurrency, priceMemberKey)
                 End If
 
-                Dim responseCollection As PersonifyAPIIntegration.APIReturnValues = New PersonifyAPIIntegration.APIReturnValues()
-                responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ProductId", productId))
+                Dim responseCollection As MilerelAPIIntegration.APIReturnValues = New MilerelAPIIntegration.APIReturnValues()
+                responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ProductId", productId))
                 Dim hasData As Boolean = False
 
                 If CacheLoader.ProductPriceCache.ContainsKey(productCacheKey) AndAlso CacheLoader.ProductPriceCache(productCacheKey) IsNot Nothing Then
                     hasData = True
                     Dim yourPriceObject = CacheLoader.ProductPriceCache(productCacheKey)
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourPrice", yourPriceObject.Price))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourPriceInBaseCurrency", yourPriceObject.PriceInBaseCurrency))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourComparisonPrice", yourPriceObject.ComparisonPrice))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourRateStructure", yourPriceObject.RateStructure))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourRateCode", yourPriceObject.RateCode))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourRateCodeDescr", yourPriceObject.RateCodeDescr))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourCurrencyCode", yourPriceObject.CurrencyCode))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourCurrencySymbol", Currency(yourPriceObject.CurrencyCode).CurrencySymbol))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourPkRateStructures", cacheKeysAsString))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourPrice", yourPriceObject.Price))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourPriceInBaseCurrency", yourPriceObject.PriceInBaseCurrency))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourComparisonPrice", yourPriceObject.ComparisonPrice))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourRateStructure", yourPriceObject.RateStructure))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourRateCode", yourPriceObject.RateCode))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourRateCodeDescr", yourPriceObject.RateCodeDescr))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourCurrencyCode", yourPriceObject.CurrencyCode))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourCurrencySymbol", Currency(yourPriceObject.CurrencyCode).CurrencySymbol))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourPkRateStructures", cacheKeysAsString))
                 Else
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourPrice", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourPriceInBaseCurrency", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourComparisonPrice", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourRateStructure", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourRateCode", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourRateCodeDescr", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourCurrencyCode", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourCurrencySymbol", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("YourPkRateStructures", cacheKeysAsString))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourPrice", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourPriceInBaseCurrency", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourComparisonPrice", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourRateStructure", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourRateCode", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourRateCodeDescr", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourCurrencyCode", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourCurrencySymbol", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("YourPkRateStructures", cacheKeysAsString))
                 End If
 
                 If CacheLoader.ProductPriceCache.ContainsKey(priceListKey) AndAlso CacheLoader.ProductPriceCache(priceListKey) IsNot Nothing Then
                     hasData = True
                     Dim yourPriceObject = CacheLoader.ProductPriceCache(priceListKey)
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListPrice", yourPriceObject.Price))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListPriceInBaseCurrency", yourPriceObject.PriceInBaseCurrency))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListComparisonPrice", yourPriceObject.ComparisonPrice))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListRateStructure", yourPriceObject.RateStructure))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListRateCode", yourPriceObject.RateCode))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListRateCodeDescr", yourPriceObject.RateCodeDescr))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListCurrencyCode", yourPriceObject.CurrencyCode))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListCurrencySymbol", Currency(yourPriceObject.CurrencyCode).CurrencySymbol))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListPkRateStructures", listRateStructureKey))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListPrice", yourPriceObject.Price))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListPriceInBaseCurrency", yourPriceObject.PriceInBaseCurrency))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListComparisonPrice", yourPriceObject.ComparisonPrice))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListRateStructure", yourPriceObject.RateStructure))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListRateCode", yourPriceObject.RateCode))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListRateCodeDescr", yourPriceObject.RateCodeDescr))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListCurrencyCode", yourPriceObject.CurrencyCode))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListCurrencySymbol", Currency(yourPriceObject.CurrencyCode).CurrencySymbol))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListPkRateStructures", listRateStructureKey))
                 Else
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListPrice", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListPriceInBaseCurrency", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListComparisonPrice", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListRateStructure", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListRateCode", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListRateCodeDescr", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListCurrencyCode", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListCurrencySymbol", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("ListPkRateStructures", listRateStructureKey))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListPrice", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListPriceInBaseCurrency", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListComparisonPrice", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListRateStructure", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListRateCode", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListRateCodeDescr", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListCurrencyCode", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListCurrencySymbol", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("ListPkRateStructures", listRateStructureKey))
                 End If
 
                 If CacheLoader.ProductPriceCache.ContainsKey(priceMemberKey) AndAlso CacheLoader.ProductPriceCache(priceMemberKey) IsNot Nothing Then
                     hasData = True
                     Dim yourPriceObject = CacheLoader.ProductPriceCache(priceMemberKey)
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemPrice", yourPriceObject.Price))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemPriceInBaseCurrency", yourPriceObject.PriceInBaseCurrency))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemComparisonPrice", yourPriceObject.ComparisonPrice))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemRateStructure", yourPriceObject.RateStructure))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemRateCode", yourPriceObject.RateCode))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemRateCodeDescr", yourPriceObject.RateCodeDescr))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemCurrencyCode", yourPriceObject.CurrencyCode))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemCurrencySymbol", Currency(yourPriceObject.CurrencyCode).CurrencySymbol))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemPkRateStructures", memberRateStructureKey))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemPrice", yourPriceObject.Price))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemPriceInBaseCurrency", yourPriceObject.PriceInBaseCurrency))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemComparisonPrice", yourPriceObject.ComparisonPrice))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemRateStructure", yourPriceObject.RateStructure))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemRateCode", yourPriceObject.RateCode))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemRateCodeDescr", yourPriceObject.RateCodeDescr))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemCurrencyCode", yourPriceObject.CurrencyCode))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemCurrencySymbol", Currency(yourPriceObject.CurrencyCode).CurrencySymbol))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemPkRateStructures", memberRateStructureKey))
                 Else
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemPrice", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemPriceInBaseCurrency", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemComparisonPrice", 0))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemRateStructure", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemRateCode", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemRateCodeDescr", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemCurrencyCode", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemCurrencySymbol", String.Empty))
-                    responseCollection.Add(New PersonifyAPIIntegration.APIReturnValue("MemPkRateStructures", memberRateStructureKey))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemPrice", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemPriceInBaseCurrency", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemComparisonPrice", 0))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemRateStructure", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemRateCode", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemRateCodeDescr", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemCurrencyCode", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemCurrencySymbol", String.Empty))
+                    responseCollection.Add(New MilerelAPIIntegration.APIReturnValue("MemPkRateStructures", memberRateStructureKey))
                 End If
 
                 ' A product is left out when none of the three groups has a price. Otherwise, each
@@ -1494,7 +1494,7 @@ GoToNextExchangeRate:
 
         End Function
 
-        Public ReadOnly Property GetProductIconsFromCache(productId As String, Optional ForceFill As Boolean = False) As PersonifyAPIIntegration.APIReturnCollection Implements IApplicationDataCache.GetProductIconsFromCache
+        Public ReadOnly Property GetProductIconsFromCache(productId As String, Optional ForceFill As Boolean = False) As MilerelAPIIntegration.APIReturnCollection Implements IApplicationDataCache.GetProductIconsFromCache
             Get
                 If Not CacheLoader.IsProductViewSchemaEnforced Then
                     CacheLoader.EnforceProductViewSchema(GetType(ICalmedorWebProductViewList))
@@ -1504,7 +1504,7 @@ GoToNextExchangeRate:
             End Get
         End Property
 
-        Public ReadOnly Property GetProductComponentsFromCache(productId As String, Optional ForceFill As Boolean = False) As PersonifyAPIIntegration.APIReturnCollection Implements IApplicationDataCache.GetProductComponentsFromCache
+        Public ReadOnly Property GetProductComponentsFromCache(productId As String, Optional ForceFill As Boolean = False) As MilerelAPIIntegration.APIReturnCollection Implements IApplicationDataCache.GetProductComponentsFromCache
             Get
                 If Not CacheLoader.IsProductViewSchemaEnforced Then
                     CacheLoader.EnforceProductViewSchema(GetType(ICalmedorWebProductViewList))

@@ -13,7 +13,7 @@ Namespace API.Core.Validation
 
         Private _SelectedIndex As Integer = -1
         Private _DefaultIndex As Integer = -1
-        Private Shared _logger As Personify.Logging.Logger = Personify.Logging.LogManager.GetLogger("Personify.ValidationIssues")
+        Private Shared _logger As Milerel.Logging.Logger = Milerel.Logging.LogManager.GetLogger("Personify.ValidationIssues")
 
 
         Public Property SelectedResponse() As IssueResponse

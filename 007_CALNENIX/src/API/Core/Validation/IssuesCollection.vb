@@ -10,7 +10,7 @@ Namespace API.Core.Validation
 
 #Region "Fields"
 
-    Private Shared _logger As Personify.Logging.Logger = Personify.Logging.LogManager.GetLogger("Personify.ValidationIssues")
+    Private Shared _logger As Milerel.Logging.Logger = Milerel.Logging.LogManager.GetLogger("Personify.ValidationIssues")
     ''' <summary>
     ''' Holds keys in the same order as List, sorted so BinarySearch works. It stays Nothing until
     ''' the first IndexOf call creates it.
