@@ -1808,11 +1808,11 @@ Public Class VeriSign
                 ' Check amounts go through Single with no currency, so the SDK default currency
                 ' applies. Single keeps about seven significant digits, so amounts stay exact to
                 ' the cent only up to 99,999.99.
-                Inv.Amt = New Currency(CSng(Me.TransactionAmount))
+                Inv.Amt = New PayPal.Payments.DataObjects.Currency(CSng(Me.TransactionAmount))
             Else
                 ' Card amounts use the merchant currency from configuration. TransactionCurrency
                 ' is read only for the recurring optional amount.
-                Inv.Amt = New Currency(Me.TransactionAmount, Me.MerchantCurrency)
+                Inv.Amt = New PayPal.Payments.DataObjects.Currency(Me.TransactionAmount, Me.MerchantCurrency)
             End If
 
             Inv.PoNum = Me.CalnenixOrderNoReference
@@ -1921,7 +1921,7 @@ Public Class VeriSign
                 ' An amount is sent only for "S". The default "A" from OptinalTransaction sends
                 ' none.
                 If Me.OptinalTransaction = "S" Then
-                    RecInfo.OptionalTrxAmt = New Currency(Me.OptinalTransactionAmount, Me.TransactionCurrency)
+                    RecInfo.OptionalTrxAmt = New PayPal.Payments.DataObjects.Currency(Me.OptinalTransactionAmount, Me.TransactionCurrency)
                 End If
 
             End If
@@ -2102,7 +2102,7 @@ Public Class VeriSign
         Dim Inv As New Invoice
         ' The capture amount is converted through Single in the same way as the authorization
         ' amount, so the two match.
-        Inv.Amt = New Currency(CSng(Me.TransactionAmount))
+        Inv.Amt = New PayPal.Payments.DataObjects.Currency(CSng(Me.TransactionAmount))
         Dim eCheck As New CheckPayment("")
         Dim cCheck As New CheckTender(eCheck)
 

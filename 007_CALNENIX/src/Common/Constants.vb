@@ -14,6 +14,60 @@ Partial Public Module Common
     End Sub
 
     ''' <summary>
+    ''' Display names (captions) of common properties, for DisplayName attributes.
+    ''' </summary>
+    Public NotInheritable Class FieldNames
+      Public Const ActivityDate As String = "Date"
+      Public Const AppealActivityCodeId As String = "Appeal Activity"
+      Public Const AppealId As String = "Appeal"
+      Public Const CampaignId As String = "Campaign"
+      Public Const Comments As String = "Comments"
+      Public Const CustomerActivityId As String = "Customer Activity Id"
+      Public Const Description As String = "Description"
+      Public Const Fund As String = "Fund"
+      Public Const FundRaisingAppealActivityId As String = "Appeal Activity Id"
+      Public Const KeyCode As String = "Key"
+      Public Const LastFirstName As String = "Last First Name"
+      Public Const ListCode As String = "List Code"
+      Public Const MarketCode As String = "Market Code"
+      Public Const MasterCustomerId As String = "Master Customer Id"
+      Public Const OrganizationId As String = "Organization Id"
+      Public Const OrganizationUnitId As String = "Organization Unit Id"
+      Public Const SubCustomerId As String = "Sub Customer Id"
+
+      Private Sub New()
+      End Sub
+    End Class
+
+    ''' <summary>
+    ''' Descriptions of common properties, for Description attributes.
+    ''' </summary>
+    Public NotInheritable Class FriendlyDescriptions
+      Public Const ActivityDate As String = "Activity Date"
+      Public Const AppealActivityCodeId As String = "Appeal Activity"
+      Public Const AppealId As String = ""
+      Public Const CampaignId As String = ""
+      Public Const Comments As String = "Comments"
+      Public Const CustomerActivityId As String = "Customer Activity Id"
+      Public Const CustomerHouseholdId As String = "Customer Household Id"
+      Public Const CustomerHouseholdMemberId As String = "Customer Household Member Id"
+      Public Const Description As String = "Description"
+      Public Const FundId As String = ""
+      Public Const FundRaisingAppealActivityId As String = "Fund Raising Appeal Activity Id"
+      Public Const KeyCode As String = "Key"
+      Public Const LastFirstName As String = "Last First Name"
+      Public Const ListCode As String = ""
+      Public Const MarketCode As String = ""
+      Public Const MasterCustomerId As String = "Master Customer Id"
+      Public Const OrganizationId As String = "Organization Id"
+      Public Const OrganizationUnitId As String = "Organization Unit Id"
+      Public Const SubCustomerId As String = "Sub Customer Id"
+
+      Private Sub New()
+      End Sub
+    End Class
+
+    ''' <summary>
     ''' Code types (APP_CODE.TYPE) named by GetCodeValue.
     ''' </summary>
     Public NotInheritable Class Codes
