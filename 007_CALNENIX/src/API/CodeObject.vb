@@ -10,7 +10,7 @@ Namespace Core
     ''' where the codes come from.
     ''' </summary>
     <Serializable(), Bindable(True), ListBindableAttribute(True), TypeConverter(GetType(CodeConverter))> Public Class TopicCode
-        Inherits b
+        Inherits Code
 
 #Region"Fields"
         Dim _AbstractCallCode As String = String.Empty
@@ -121,7 +121,7 @@ Namespace Core
     ''' </summary>
     <Serializable(), Bindable(True), TypeConverter(GetType(CodeConverter))>
     <ListBindableAttribute(True)> Public Class KeywordCode
-        Inherits b
+        Inherits Code
 
 #Region"Fields"
         Dim _AbstractCallCode As String = String.Empty
@@ -215,7 +215,7 @@ Namespace Core
     ''' Drop-down list of subcodes for one answer code. The codes are always read from APP_SUBCODE.
     ''' </summary>
     <Serializable(), Bindable(True), ListBindableAttribute(True), TypeConverter(GetType(CodeConverter))> Public Class AnswerSubcode
-        Inherits b
+        Inherits Code
 
 #Region "properties"
         Dim _Subsystem As String = String.Empty

@@ -4,7 +4,7 @@ Imports System.Reflection
 Namespace API.Core
     <Serializable, ListBindable(True), Bindable(True)> _
     Public Class APIPropertyList
-        Inherits CodeBase
+        Inherits Code
 
 #Region "Constructors"
 

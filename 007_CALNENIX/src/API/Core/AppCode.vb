@@ -11,7 +11,7 @@ Namespace API.Core
         Bindable(True), _
         TypeConverter(GetType(CodeConverter))> _
     Public Class AppCode
-        Inherits CodeBase
+        Inherits Code
         Implements IAppCode
 
 

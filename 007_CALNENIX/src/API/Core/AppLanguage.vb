@@ -5,7 +5,7 @@ Imports CALNENIX.SqlObjects
 Namespace API.Core
     <Serializable(), Bindable(True), ListBindable(True)> _
 Public Class AppLanguage
-        Inherits CodeBase
+        Inherits Code
 
 #Region "Constuctors"
         Public Sub New(ByVal oBusinessContext As BusinessContext)

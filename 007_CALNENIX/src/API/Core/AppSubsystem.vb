@@ -12,7 +12,7 @@ Namespace API.Core
 ''' -----------------------------------------------------------------------------
 <Serializable(), ComponentModel.Bindable(True), ComponentModel.ListBindable(True)> _
 Public Class AppSubsystem
-	Inherits CodeBase
+	Inherits Code
 
 #Region "Constructors"
 

@@ -7,7 +7,7 @@ Namespace API.Core
     ''' </summary>
     <Serializable(), Bindable(True), ListBindable(True), TypeConverter(GetType(CodeConverter))> _
     Public Class AppealList
-        Inherits CodeBase
+        Inherits Code
 
         Private Const C_TABLE_NAME As String = "FND_APPEAL"
         Private Const C_TABLE_ALIAS As String = "FND_APPEAL"

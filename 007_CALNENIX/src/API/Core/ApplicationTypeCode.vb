@@ -6,7 +6,7 @@ Namespace API.Core
    ListBindable(True), _
    Bindable(True)> _
     Public Class ApplicationTypeCode
-        Inherits CodeBase
+        Inherits Code
 
 #Region " Constructors "
 

@@ -11,7 +11,7 @@ Namespace API.Core
 
 	<Serializable(), ComponentModel.Bindable(True), ComponentModel.ListBindable(True)> _
 	Public Class AuthorizedOrganizationUnits
-		Inherits CodeBase
+		Inherits Code
 
 #Region "Constructors"
 

@@ -6,7 +6,7 @@ Namespace API.Core
 ''' </summary>
 <Serializable(), ComponentModel.ListBindable(True), ComponentModel.Bindable(True)> _
 Public Class AvailableCurrencyCode
-    Inherits CodeReadOnly
+    Inherits Code
 
 #Region "Constructors"
     Public Sub New(ByVal oBusinessContext As BusinessContext)

@@ -12,7 +12,7 @@ Namespace API.Core
     ''' </summary>
     <Serializable(), ComponentModel.TypeConverterAttribute(GetType(CodeConverter)), ComponentModel.Bindable(True), ComponentModel.ListBindable(True)>
     Public Class AwardNomineeRecognitionLevel
-        Inherits CodeBase
+        Inherits Code
 
 #Region " Constructors "
         Public Sub New(ByVal oBusinessContext As BusinessContext)

@@ -13,7 +13,7 @@ Namespace API.Core
 ''' -----------------------------------------------------------------------------
 	<Serializable(), ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True), ComponentModel.TypeConverter(GetType(CodeConverter))> _
 	Public Class AwardReviewStage
-		Inherits CodeBase
+		Inherits Code
 
 #Region "Constructors"
 

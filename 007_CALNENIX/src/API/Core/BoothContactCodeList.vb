@@ -9,7 +9,7 @@ Namespace API.Core
     ''' </summary>
     <Serializable(), ComponentModel.Bindable(True), ComponentModel.ListBindable(True), ComponentModel.TypeConverterAttribute(GetType(CodeConverter))> _
     Public Class BoothContactCodeList
-        Inherits CodeBase
+        Inherits Code
 
         Public Sub New(ByVal oBusinessContext As BusinessContext)
             MyBase.New(oBusinessContext)

@@ -668,9 +668,9 @@ Namespace API.Core
 					If TypeOf Value Is ICode Then
 						Return Value
 					Else
-						' Code values are wrapped in a CodeBase. Null becomes an empty code.
-						If Value Is Nothing OrElse Value Is DBNull.Value Then Return New CodeBase("")
-						Return New CodeBase(Value.ToString)
+						' Code values are wrapped in a Code. Null becomes an empty code.
+						If Value Is Nothing OrElse Value Is DBNull.Value Then Return New Code("")
+						Return New Code(Value.ToString)
 					End If
 				Case Else
 					Return Value
@@ -830,9 +830,9 @@ Namespace API.Core
 			Return True
 		End Function
 
-		Private Function CodeSetter(ByVal oProperty As ICodePropertyInfo, ByVal Value As CodeBase) As Boolean
+		Private Function CodeSetter(ByVal oProperty As ICodePropertyInfo, ByVal Value As Code) As Boolean
 			Dim oCode As ICode = GetCodeInfo(oProperty)
-			Dim oOldCode_Object As CodeBase = CType(oCode, CodeBase)
+			Dim oOldCode_Object As Code = CType(oCode, Code)
 			Dim oOldCode As String = ""
 			If Not oOldCode_Object Is Nothing Then
 				If Not oOldCode_Object.Code Is Nothing Then
@@ -852,7 +852,7 @@ Namespace API.Core
 					oCode.Code = Value.Code
 					Me.PropagateColumnValue(oProperty.Name, oOldCode, Value.Code)
 				Else
-					CType(oCode, CodeBase).SetCodeInternal(Value.Code)
+					CType(oCode, Code).SetCodeInternal(Value.Code)
 				End If
 				' Changing a code clears every AppSubcode column whose parameter names this
 				' column, so a subcode cannot stay paired with a parent code it no longer belongs
@@ -1819,7 +1819,7 @@ SetSel:
 				If oProperty.PropertyType = PropertyTypeEnum.ValueProperty Then
 					PropSet = ValueSetter(CType(oProperty, IValuePropertyInfo), Value)
 				Else
-					PropSet = CodeSetter(CType(oProperty, ICodePropertyInfo), CType(Value, CodeBase))
+					PropSet = CodeSetter(CType(oProperty, ICodePropertyInfo), CType(Value, Code))
 				End If
 
 				If PropSet Then

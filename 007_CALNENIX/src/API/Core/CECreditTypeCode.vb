@@ -5,7 +5,7 @@ Imports CALNENIX.DataAccess
 Namespace API.Core
 
     <Serializable, Bindable(True), ListBindable(True)> Public Class CECreditTypeCode
-        Inherits CodeBase
+        Inherits Code
 
         Public Sub New(ByVal oBusinessContext As BusinessContext)
             MyBase.New(oBusinessContext)

@@ -5,7 +5,7 @@ Namespace API.Core
 ''' </summary>
 <Serializable(), ComponentModel.Bindable(True), ComponentModel.ListBindable(True), ComponentModel.TypeConverter(GetType(CodeConverter))> _
 Public Class CallTopicCode
-    Inherits CodeReadOnly
+    Inherits Code
 
 #Region "Constructors"
     Public Sub New(ByVal oBusinessContext As BusinessContext)

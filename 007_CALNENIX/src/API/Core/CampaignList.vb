@@ -13,7 +13,7 @@ Namespace API.Core
     <ComponentModel.Bindable(True)> _
 <ComponentModel.ListBindable(True)> _
     Public Class CampaignList
-        Inherits CodeBase
+        Inherits Code
 
 #Region " Constants "
         Private Const C_TABLE_NAME As String = "FND_CAMPAIGN"

@@ -12,7 +12,7 @@ Namespace API.Core
     <ComponentModel.Bindable(True)> _
 <ComponentModel.ListBindable(True)> _
     Public Class CertificationCode
-        Inherits CodeBase
+        Inherits Code
 
 #Region " Constants "
         Private Const C_TABLE_NAME As String = "CRT_CERTIFICATION"

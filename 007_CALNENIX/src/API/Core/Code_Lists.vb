@@ -21,7 +21,7 @@ Namespace API.Core
 '****************************************************************************************************
 <System.Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True), System.ComponentModel.TypeConverterAttribute(GetType(CodeConverter))>  _
 Public Class DisplayControlLookup
-    Inherits CodeLookup
+    Inherits Code
 
 #Region " Constructors "
 
@@ -154,7 +154,7 @@ End Class
 '****************************************************************************************************
 <System.Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True), System.ComponentModel.TypeConverterAttribute(GetType(CodeConverter))>  _
 Public Class EventCodeLookUp
-    Inherits CodeLookup
+    Inherits Code
 
 #Region " Constructors "
 
@@ -274,7 +274,7 @@ End Class
 '****************************************************************************************************
 <System.Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True), System.ComponentModel.TypeConverterAttribute(GetType(CodeConverter))>  _
 Public Class EventDetailMapTypeLookUp
-    Inherits CodeLookup
+    Inherits Code
 #Region " Constructors "
     ''' <summary>
     ''' This lists map type codes used in the product map for one event detail and one map category.
@@ -392,7 +392,7 @@ End Class
 '****************************************************************************************************
 <System.Serializable(), System.ComponentModel.TypeConverterAttribute(GetType(CodeConverter)), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)>  _
 Public Class EventDetailMapCategoriesLookUp
-    Inherits CodeLookup
+    Inherits Code
 
 #Region " Constructors "
 
@@ -501,7 +501,7 @@ End Class
 '****************************************************************************************************
 <System.Serializable(), System.ComponentModel.ListBindable(True), System.ComponentModel.Bindable(True)>  _
 Public Class FacilityRoomLookup
-    Inherits CodeLookup
+    Inherits Code
 #Region " Constructors "
     ''' <summary>
     ''' With only a context and no parameters added here, the room query runs without customer
@@ -647,7 +647,7 @@ End Class
 '****************************************************************************************************
 <System.Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)>  _
 Public Class FacilityRoomConfigurationLookup
-    Inherits CodeLookup
+    Inherits Code
 
 #Region " Constructors "
 

@@ -8,7 +8,7 @@ Namespace API.Core
 ''' COMPANY_SIZE, keyed by CODE and shown by DESCR.
 ''' </summary>
 <Serializable, System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)> _
-Public Class CompanySizeCode : Inherits CodeClass
+Public Class CompanySizeCode : Inherits Code
 
 
 #Region "Private Constants"

@@ -8,7 +8,7 @@ Namespace API.Core
 ''' </summary>
 <Serializable(), ComponentModel.ListBindable(True), ComponentModel.Bindable(True)> _
 Public Class CustomerAddressTypeLookup
-    Inherits CodeReadOnly
+    Inherits Code
     ''' <summary>
     ''' Set only by the CustomerType constructor. Nothing or an empty string means no OPTION_2
     ''' filter is applied.

@@ -4,7 +4,7 @@ Namespace API.Core
 <Bindable(True)> _
 <Serializable()> _
 Public Class CustomerReciprocalCode
-    Inherits CodeTableBase
+    Inherits Code
 
     Public Sub New(ByVal oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)

@@ -5,7 +5,7 @@ Namespace API.Core
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class CustomerRelationshipTypeList
-    Inherits CodeTableBase
+    Inherits Code
 
     Public Sub New(ByVal oBusinessContext As BusinessContext)
 

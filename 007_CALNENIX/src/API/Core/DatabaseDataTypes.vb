@@ -5,7 +5,7 @@ Namespace API.Core
 <Bindable(True)> _
 <Serializable()> _
 Public Class DatabaseDataTypes
-    Inherits CodeTableBase
+    Inherits Code
 
     Public Sub New(ByVal oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)

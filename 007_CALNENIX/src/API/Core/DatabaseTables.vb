@@ -5,7 +5,7 @@ Namespace API.Core
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class DatabaseTables
-    Inherits CodeTableBase
+    Inherits Code
 
     '* defines the name of the table from which the collection will be populated
     Private Const C_TABLE_NAME As String = "[Information_Schema].[Tables]"

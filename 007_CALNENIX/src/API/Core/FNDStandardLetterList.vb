@@ -12,7 +12,7 @@ Namespace API.Core
     ListBindable(True), _
     TypeConverter(GetType(CodeConverter))> _
     Public Class FNDStandardLetterList
-        Inherits CodeBase
+        Inherits Code
 
         Private Const C_TABLE_NAME As String = "APP_STANDARD_LETTER"
         Private Const C_VALUE_MEMBER_NAME As String = "LETTER_ID"

@@ -12,6 +12,7 @@ Namespace API.Core
 
 #Region " Properties "
 
+        Property Code() As String
         Property Description() As String
         ReadOnly Property List() As CodeList
         Property ValidateCode() As Boolean
@@ -25,6 +26,10 @@ Namespace API.Core
         ReadOnly Property CanPrefetch As Boolean
         Property BusinessObject As IBusinessObject
         ReadOnly Property BusinessContext As BusinessContext
+        ''' <summary>
+        ''' The code cache key of this code's list.
+        ''' </summary>
+        ReadOnly Property HashKey As String
 #End Region
 
 #Region " Methods "

@@ -8,7 +8,7 @@ Namespace API.Core
 ''' keyed by CODE and shown by DESCR.
 ''' </summary>
 <Serializable, System.ComponentModel.ListBindable(True), System.ComponentModel.Bindable(True)> _
-Public Class IndustryCode : Inherits CodeClass
+Public Class IndustryCode : Inherits Code
 
 
 #Region "Private Constants"

@@ -8,7 +8,7 @@ Namespace API.Core
 ''' JOB_FUNCTION, keyed by CODE and shown by DESCR.
 ''' </summary>
 <Serializable, System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)> _
-Public Class JobFunctionCode : Inherits CodeClass
+Public Class JobFunctionCode : Inherits Code
 
 
 #Region "Private Constants"

@@ -16,7 +16,7 @@ Namespace API.Core
     <ListBindable(True)> _
     <TypeConverterAttribute(GetType(CodeConverter))> _
     Public Class MasterCustomerColumnList
-        Inherits CodeType
+        Inherits Code
 
         Public Sub New(oBusinessContext As BusinessContext)
             MyBase.New(oBusinessContext)

@@ -13,7 +13,7 @@ Namespace API.Core
 <Bindable(True)>
 <ListBindable(True)>
 Public Class MatchFunctionList
-    Inherits CodeType
+    Inherits Code
 
     Private Const C_TABLE_NAME As String = "SEC_APPLICATION"
     Private Const C_TABLE_ALIAS As String = "SEC_APPLICATION"

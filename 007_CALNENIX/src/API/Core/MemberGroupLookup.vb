@@ -12,7 +12,7 @@ Namespace API.Core
 <Bindable(True)>
 <ListBindable(True)>
 Public Class MemberGroupLookup
-    Inherits CodeType
+    Inherits Code
 
     Private Const C_TABLE_NAME As String = "MBR_Group"
     Private Const C_TABLE_ALIAS As String = "MBR_Group"

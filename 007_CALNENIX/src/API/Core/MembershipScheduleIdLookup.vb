@@ -12,7 +12,7 @@ Namespace API.Core
 <Bindable(True)>
 <ListBindable(True)>
 Public Class MembershipScheduleIdLookup
-    Inherits CodeType
+    Inherits Code
 
     Private Const C_TABLE_NAME As String = "MBR_DUES_SCHEDULE"
     Private Const C_TABLE_ALIAS As String = "MBR_DUES_SCHEDULE"

@@ -12,7 +12,7 @@ Namespace API.Core
 <TypeConverterAttribute(GetType(CodeConverter))>
 <ListBindable(True)>
 Public Class MerchantIdList
-    Inherits CodeType
+    Inherits Code
 
     Private Const C_TABLE_NAME As String = "APP_INTERFACE_PARAMETER_MASTER"
     Private Const C_TABLE_ALIAS As String = "APP_INTERFACE_PARAMETER_MASTER"

@@ -12,7 +12,7 @@ Namespace API.Core
 <Bindable(True)>
 <ListBindable(True)>
 Public Class MetaViewColumnList
-    Inherits CodeType
+    Inherits Code
 
     Private Const C_TABLE_NAME As String = "APP_Meta_View_Column"
     Private Const C_TABLE_ALIAS As String = "APP_Meta_View_Column"

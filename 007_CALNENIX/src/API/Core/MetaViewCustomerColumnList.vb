@@ -18,7 +18,7 @@ Namespace API.Core
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class MetaViewCustomerColumnList
-    Inherits CodeBase
+    Inherits Code
 
     Private Const C_TABLE_NAME As String = "APP_Meta_View_Column"
     Private Const C_TABLE_ALIAS As String = "APP_Meta_View_Column"

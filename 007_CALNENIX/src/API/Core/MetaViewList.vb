@@ -15,7 +15,7 @@ Namespace API.Core
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class MetaViewList
-    Inherits CodeBase
+    Inherits Code
 
     Private Const C_TABLE_NAME As String = "APP_META_VIEW"
     Private Const C_TABLE_ALIAS As String = "APP_META_VIEW"

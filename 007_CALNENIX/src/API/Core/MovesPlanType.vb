@@ -19,7 +19,7 @@ Namespace API.Core
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class MovesPlanType
-    Inherits CodeBase
+    Inherits Code
 
     Public Sub New(ByVal oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)

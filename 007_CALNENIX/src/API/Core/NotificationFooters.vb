@@ -15,7 +15,7 @@ Namespace API.Core
 <ListBindable(True)> _
 <TypeConverter(GetType(CodeConverter))> _
 Public Class NotificationFooters
-    Inherits CodeBase
+    Inherits Code
 
     Private Const C_TABLE_NAME As String = "NTS_NOTIFICATION_FOOTER"
     Private Const C_TABLE_ALIAS As String = "NTS_NOTIFICATION_FOOTER"

@@ -12,7 +12,7 @@ Namespace API.Core
 ''' and the description.
 ''' </summary>
 Public Class Cleanup_Procedures
-    Inherits CodeBase
+    Inherits Code
 
     Public Sub New(ByVal oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)
@@ -75,7 +75,7 @@ End Class
 ''' description.
 ''' </summary>
 Public Class Notification_Procedures
-    Inherits CodeBase
+    Inherits Code
 
     Public Sub New(ByVal oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)
@@ -135,7 +135,7 @@ End Class
 ''' description.
 ''' </summary>
 Public Class Notification_PostProcess_Procedures
-    Inherits CodeBase
+    Inherits Code
 
     Public Sub New(ByVal oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)

@@ -17,7 +17,7 @@ Namespace API.Core
 <ListBindable(True)> _
 <TypeConverter(GetType(CodeConverter))> _
 Public Class OrganizationLookup
-    Inherits CodeBase
+    Inherits Code
 
     Private Const C_TABLE1_NAME As String = "APP_Organization"
     Private Const C_TABLE2_NAME As String = "PSM_Group_Member"

@@ -15,7 +15,7 @@ Namespace API.Core
 <ListBindable(True)> _
 <TypeConverter(GetType(CodeConverter))> _
 Public Class OrganizationUnitAllLookup
-    Inherits CodeBase
+    Inherits Code
 
     Private Const C_TABLE1_NAME As String = "APP_Org_Unit"
 

@@ -18,7 +18,7 @@ Namespace API.Core
       Dim appContext As CALNENIX.Common.ApplicationContext
       Dim context As New PersonifyClientContext
       Dim authProxy As ClientSideAuthenticationProxy
-      Dim dataContext As PersonifyDataContext
+      Dim dataContext As MilerelDataContext
       ' The same seat object goes out in the request and is then updated from the response.
       Dim seatInfo As CALNENIX.Security.Network.SeatInformation = seatInformationProvider.GetSeatInformation()
 
@@ -30,7 +30,7 @@ Namespace API.Core
       context.MessageProcessor = authProxy
       context.NetworkAccessTokenStorage = authProxy
       CType(context.Contexts, IDictionary(Of String, Object))("DataSet_Installation") = installationData
-      dataContext = New PersonifyDataContext(applicationName)
+      dataContext = New MilerelDataContext(applicationName)
       CType(context.Contexts, IDictionary(Of String, Object))("PersonifyDataContext") = dataContext
 
       Dim request As New CALNENIX.Server.ResourceStorage.Authentication.UserOptionsRequest

@@ -7,7 +7,7 @@ Namespace API.Core
   ''' Nothing.
   ''' </summary>
   <Serializable> _
-  Public Class PersonifyDataContext
+  Public Class MilerelDataContext
 
     Private val_ApplicationName As ApplicationName
     Private val_ApplicationRuntimeParameters As ApplicationRuntimeParameters

@@ -12,7 +12,7 @@ Namespace API.Core
 <ListBindable(True)> _
 <TypeConverter(GetType(CodeConverter))> _
 Public Class OrganizationUnitLookup
-    Inherits BaseCodeList
+    Inherits Code
     Private Const C_TABLE1_NAME As String = "APP_Org_Unit"
     Private Const C_TABLE1_ALIAS As String = "APP_Org_Unit"
     Private Const C_TABLE2_NAME As String = "APP_Organization"
@@ -110,7 +110,7 @@ End Class
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class PersonaLookup
-    Inherits BaseCodeList
+    Inherits Code
     Private Const C_TABLE1_NAME As String = "PSM_PERSONA"
     Private Const C_TABLE1_ALIAS As String = "PSM_PERSONA"
     Private Const C_VALUE_MEMBER_NAME As String = "PERSONA_CODE"
@@ -176,7 +176,7 @@ End Class
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class BasePersonaLookup
-    Inherits BaseCodeList
+    Inherits Code
     Private Const C_TABLE1_NAME As String = "PSM_PERSONA_BASE"
     Private Const C_TABLE1_ALIAS As String = "PSM_PERSONA_BASE"
     Private Const C_VALUE_MEMBER_NAME As String = "PERSONA_CODE"
@@ -215,7 +215,7 @@ End Class
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class PersonaBODashboardLookup
-    Inherits BaseCodeList
+    Inherits Code
     Public Sub New(ByVal oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)
     End Sub
@@ -260,7 +260,7 @@ End Class
 <ListBindable(True)> _
 <Bindable(True)> _
 Public Class BODashboardLookup
-    Inherits BaseCodeList
+    Inherits Code
     Public Sub New(ByVal oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)
     End Sub
@@ -315,7 +315,7 @@ End Class
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class PostalCode
-    Inherits BaseCodeList
+    Inherits Code
     Private Const C_TABLE_NAME As String = "APP_Postal_Code"
     Private Const C_TABLE_ALIAS As String = "APP_Postal_Code"
     Private Const C_VALUE_MEMBER_NAME As String = "Postal_Code"
@@ -396,7 +396,7 @@ End Class
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class PrizeOptionLookup
-    Inherits BaseCodeList
+    Inherits Code
     Private Const C_TABLE_NAME As String = "FND_PRIZE_OPTION"
     Private Const C_TABLE_ALIAS As String = "FND_PRIZE_OPTION"
     Private Const C_VALUE_MEMBER_NAME As String = "OPTION_CODE"
@@ -607,7 +607,7 @@ End Class
 <Bindable(True)> _
 <ListBindable(True)> _
 Public Class ProductRateStructure
-    Inherits BaseCodeList
+    Inherits Code
 
     Private _IsForUI As Boolean = False
 

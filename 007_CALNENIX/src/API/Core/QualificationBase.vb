@@ -9,7 +9,7 @@ Namespace API.Core
 ''' </summary>
 <Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)>
 Public Class QualificationMethodCode
-    Inherits CALNENIX.API.Core.CodeLookupBase
+    Inherits CALNENIX.API.Core.Code
 
 #Region " Class Constants "
 
@@ -94,7 +94,7 @@ End Class
 ''' </summary>
 <Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)>
 Public Class JobTitleCode
-    Inherits CALNENIX.API.Core.CodeLookupBase
+    Inherits CALNENIX.API.Core.Code
 
 #Region " Class Constants "
 
@@ -164,7 +164,7 @@ End Class
 ''' </summary>
 <Serializable(), System.ComponentModel.ListBindable(True), System.ComponentModel.Bindable(True)>
 Public Class QualificationSection
-  Inherits CALNENIX.API.Core.CodeLookupBase
+  Inherits CALNENIX.API.Core.Code
 
 #Region " Class Constants "
 
@@ -236,7 +236,7 @@ End Class
 ''' </summary>
 <Serializable(), System.ComponentModel.ListBindable(True), System.ComponentModel.Bindable(True)>
 Public Class QualificationSectionCode
-  Inherits CALNENIX.API.Core.CodeLookupBase
+  Inherits CALNENIX.API.Core.Code
 
 #Region " Class Constants "
 
@@ -314,7 +314,7 @@ End Class
 ''' </summary>
 <Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)>
 Public Class QualificationSectionSubCode
-    Inherits CALNENIX.API.Core.CodeLookupBase
+    Inherits CALNENIX.API.Core.Code
 
     ' Define table name.
     Private Const C_TABLE_NAME As String = "APP_SUBCODE"
@@ -385,7 +385,7 @@ End Class
 <Serializable(), System.ComponentModel.ListBindable(True), System.ComponentModel.Bindable(True),
      System.ComponentModel.TypeConverter(GetType(CodeConverter))>
 Public Class TaxCategoryCodeLookup
-    Inherits CALNENIX.API.Core.CodeLookupBase
+    Inherits CALNENIX.API.Core.Code
 
 #Region " Class Constants "
 
@@ -465,7 +465,7 @@ End Class
 ''' </summary>
 <Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)>
 Public Class TranscriptProgram
-  Inherits CALNENIX.API.Core.CodeLookupBase
+  Inherits CALNENIX.API.Core.Code
 
 #Region " Class Interface "
 
@@ -513,7 +513,7 @@ End Class
 ''' </summary>
 <Serializable(), System.ComponentModel.ListBindable(True), System.ComponentModel.Bindable(True)>
 Public Class ExamCode
-  Inherits CALNENIX.API.Core.CodeLookupBase
+  Inherits CALNENIX.API.Core.Code
 
 #Region " Class Interface "
 
@@ -558,7 +558,7 @@ End Class
 ''' </summary>
 <Serializable(), System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)>
 Public Class CourseCode
-  Inherits CALNENIX.API.Core.CodeLookupBase
+  Inherits CALNENIX.API.Core.Code
 
 #Region " Class Interface "
 
@@ -603,7 +603,7 @@ End Class
 ''' </summary>
 <Serializable(), System.ComponentModel.ListBindable(True), System.ComponentModel.Bindable(True)>
 Public Class TestCode
-  Inherits CALNENIX.API.Core.CodeLookupBase
+  Inherits CALNENIX.API.Core.Code
 
 #Region " Class Interface "
 

@@ -8,7 +8,7 @@ Namespace API.Core
 ''' QUALIFICATION_SOURCE, keyed by CODE and shown by DESCR.
 ''' </summary>
 <Serializable, System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)> _
-Public Class QualificationSourceCode : Inherits CodeClass
+Public Class QualificationSourceCode : Inherits Code
 
 
 #Region "Private Constants"

@@ -14,7 +14,7 @@ Namespace API.Core
 <Bindable(True)>
 <ListBindable(True)>
 Public Class QueryCategoryCodeLookup
-    Inherits CodeType
+    Inherits Code
 
     Public Sub New(oBusinessContext As BusinessContext)
         MyBase.New(oBusinessContext)

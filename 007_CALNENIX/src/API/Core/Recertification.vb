@@ -11,7 +11,7 @@ Namespace API.Core
     ''' </summary>
     <Serializable(), ComponentModel.Bindable(True), ComponentModel.ListBindable(True), ComponentModel.TypeConverterAttribute(GetType(CodeConverter))> _
     Public Class Recertification
-        Inherits CodeBase
+        Inherits Code
 
 #Region " Constructors "
         Public Sub New(ByVal oBusinessContext As BusinessContext)

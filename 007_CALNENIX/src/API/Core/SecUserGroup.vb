@@ -9,7 +9,7 @@ Namespace API.Core
 ''' Pick list of user groups from PSM_GROUP, keyed by GROUP_ID and shown by GROUP_NAME.
 ''' </summary>
 <Serializable, System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)> _
-Public Class SecUserGroup : Inherits CodeClass
+Public Class SecUserGroup : Inherits Code
 
 #Region "Constructors"
   Public Sub New(ByVal oBusinessContext As BusinessContext)

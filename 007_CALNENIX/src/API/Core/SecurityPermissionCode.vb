@@ -9,7 +9,7 @@ Namespace API.Core
 ''' PERMISSION_DESCR, limited through PSM_APPLICATION.
 ''' </summary>
 <Serializable, System.ComponentModel.ListBindable(True), System.ComponentModel.Bindable(True)> _
-Public Class SecurityPermissionCode : Inherits CodeClass
+Public Class SecurityPermissionCode : Inherits Code
 
 #Region "Constructors"
   Public Sub New(ByVal oBusinessContext As BusinessContext)

@@ -9,7 +9,7 @@ Namespace API.Core
 ''' and shown by DESCR.
 ''' </summary>
 <Serializable, System.ComponentModel.Bindable( True), System.ComponentModel.ListBindable(True)> _
-Public Class SicCode : Inherits CodeClass
+Public Class SicCode : Inherits Code
 
 
     Private Const C_TABLE_NAME As String = "APP_CODE"

@@ -7,7 +7,7 @@ Namespace API.Core
 ''' Defaults to USA when no country code is given.
 ''' </summary>
 <Serializable, System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)> _
-Public Class StateCode : Inherits CodeClass
+Public Class StateCode : Inherits Code
 
 
 #Region "Private Variables"

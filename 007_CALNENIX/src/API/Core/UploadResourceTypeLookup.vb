@@ -5,7 +5,7 @@ Namespace API.Core
 
     <Serializable, Bindable(True), ListBindable(True)> _
     <TypeConverter(GetType(CodeConverter))> Public Class UploadResourceTypeLookup
-        Inherits CodeBase
+        Inherits Code
         Public Sub New(oBusinessContext As BusinessContext)
             MyBase.New(oBusinessContext)
 

@@ -14,7 +14,7 @@ Namespace API.Core
 ''' -----------------------------------------------------------------------------
 <Serializable(), ComponentModel.TypeConverter(GetType(CALNENIX.API.Core.CodeConverter)), ComponentModel.Bindable(True), ComponentModel.ListBindable(True)> _
 Public Class WebEnabledAwardPrograms
-	Inherits CodeBase
+	Inherits Code
 
 #Region "Constructors"
 
