@@ -1,4 +1,4 @@
-Imports App = CALNENIX.API.Core.ApplicationFactory
+Imports App = CALNENIX.API.Core.ApplicationFacade
 Imports CALNENIX.API.Core
 Imports System.Data
 Imports System.ComponentModel
