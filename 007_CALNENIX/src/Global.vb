@@ -15,7 +15,7 @@ Public NotInheritable Class [Global]
 #Region "Static class variables"
   Private Shared _ServiceInformation As Milerel.DataServices.Common.ServiceInfoDefinition.ServiceInformation
   Private Shared _applicationFacade As New ApplicationFacade
-  Private Shared _interfaceParameters As ApplicationInterfaceParameters
+  Private Shared _interfaceParameters As API.ApplicationInfo.IApplicationInterfaceParameters
   Private Shared _syncRoot As Object
   Private Shared _milerelDataContext As New MilerelDataContext(Enumerations.ApplicationName.CRM)
   Private Shared _instanceId As Long
@@ -141,11 +141,11 @@ Public NotInheritable Class [Global]
   ''' <summary>
   ''' ApplicationInterfaceParameters
   ''' </summary>
-  Public Shared ReadOnly Property InterfaceParameters() As ApplicationInterfaceParameters
+  Public Shared ReadOnly Property InterfaceParameters() As API.ApplicationInfo.IApplicationInterfaceParameters
     Get
       SyncLock SyncRoot
         If _interfaceParameters Is Nothing Then
-          _interfaceParameters = New ApplicationInterfaceParameters()
+          _interfaceParameters = CType(GetCollection("STARTUP", "STARTUP", GetType(API.ApplicationInfo.IApplicationInterfaceParameters)), API.ApplicationInfo.IApplicationInterfaceParameters)
         End If
 
         Return _interfaceParameters

@@ -90,7 +90,7 @@ Namespace ApplicationInfo
 
 
       ' Get the server info parameters
-      Dim aip As New CALNENIX.API.Core.ApplicationInterfaceParameters
+      Dim aip As New ApplicationInterfaceParameters
       Dim userName As String = aip.GetParamDetailValue("SSO", "SSO", "SSO USERNAME")
       Dim password As String = aip.GetParamDetailValue("SSO", "SSO", "SSO PASSWORD")
       Dim imsURL As String = aip.GetParamDetailValue("SSO", "SSO", "IMS WEB SERVICE URL")

@@ -393,7 +393,7 @@ Namespace CustomerInfo
             Dim imsLoginManager As IMSLoginManager
             Dim decryptPassword As String
             Dim sIMSRoleIDs As String = String.Empty
-            Dim oParams As ApplicationInterfaceParameters = New ApplicationInterfaceParameters()
+            Dim oParams As ApplicationInfo.ApplicationInterfaceParameters = New ApplicationInfo.ApplicationInterfaceParameters()
             Dim strSSOUserName As String = oParams.GetParamDetailValue("SSO", "SSO", "SSO USERNAME")
             Dim strSSOPassword As String = oParams.GetParamDetailValue("SSO", "SSO", "SSO PASSWORD")
             Dim imsWebServiceSetVal As String = oParams.GetParamDetailValue("SSO", "SSO", "IMS WEB SERVICE URL")

@@ -647,7 +647,7 @@ Public Class ApplicationRuntimeParameters
     ''' ApplicationInterfaceParameters is created on each call, so this can be rerun on its own.
     ''' </summary>
     Public Sub RefreshApplicationInterfaceParameters()
-        Dim _IFParam As New ApplicationInterfaceParameters()
+        Dim _IFParam As API.ApplicationInfo.IApplicationInterfaceParameters = CType([Global].GetCollection("STARTUP", "STARTUP", GetType(API.ApplicationInfo.IApplicationInterfaceParameters)), API.ApplicationInfo.IApplicationInterfaceParameters)
         ' OrElse stops at the first empty detail, so the remaining details are not read once one
         ' is missing.
         If String.IsNullOrEmpty(_IFParam.GetParamDetailValue("SSO", "SSO", "SSO USERNAME")) OrElse String.IsNullOrEmpty(_IFParam.GetParamDetailValue("SSO", "SSO", "SSO PASSWORD")) OrElse String.IsNullOrEmpty(_IFParam.GetParamDetailValue("SSO", "SSO", "IMS WEB SERVICE URL")) Then

@@ -28,7 +28,7 @@ Public Class IMSRoles
         If Not [Global].App.CodeCache.Contains(Me.HashKey) Then
             Dim oCodeList As New CodeList
 
-            Dim oAppParams As New ApplicationInterfaceParameters()
+            Dim oAppParams As API.ApplicationInfo.IApplicationInterfaceParameters = CType([Global].GetCollection("STARTUP", "STARTUP", GetType(API.ApplicationInfo.IApplicationInterfaceParameters)), API.ApplicationInfo.IApplicationInterfaceParameters)
 
             Dim IMSInterfaceName As String = "SSO"
             Dim IMSCodeName As String = "SSO"
