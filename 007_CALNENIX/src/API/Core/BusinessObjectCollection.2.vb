@@ -22,7 +22,6 @@ Imports Milerel.DataServices.Common.ServiceInfoDefinition
 
 Namespace API.Core
 #Region "Class Definition"
-  <Serializable(), ListBindable(True), Bindable(True)>
   Partial Public MustInherit Class BusinessObjectCollection
     Inherits BindingList(Of IBusinessObject)
     Implements IBusinessObjectCollection, ITypedList, IXmlSerializable, ISerializable
@@ -62,7 +61,7 @@ Namespace API.Core
 
 #Region "BusinessObjectCollection - Private Methods"
 
-    Protected Sub OnRemove(ByVal bo As IBusinessObject)
+    Protected Overloads Sub OnRemove(ByVal bo As IBusinessObject)
       'Delete the record, get it out of the dataset, and set up and expectation to 
       'update to the database at a later point in time
       bo.RemoveAll()   'Remove any issues for this object
@@ -103,7 +102,7 @@ Namespace API.Core
     End Sub
 
 
-    Public Function GetDuplicateObject() As IBusinessObject
+    Public Function GetDuplicateObject() As IBusinessObject Implements IBusinessObjectCollection.GetDuplicateObject
       For Each Obj As IBusinessObject In Me
         If FindAll("UniqueKey", Obj.UniqueKey).Length > 1 Then
           Return FindAll("UniqueKey", Obj.UniqueKey)(0)
@@ -132,7 +131,7 @@ Namespace API.Core
 #End Region
 
 #Region "IsDirty Property"
-  Public Overridable ReadOnly Property IsDirty() As Boolean
+  Public Overridable ReadOnly Property IsDirty() As Boolean Implements IBusinessObjectCollection.IsDirty
 
     Get
       Dim _isNewObject As Boolean = False
@@ -261,7 +260,7 @@ Namespace API.Core
 #End Region
 
 #Region "Dataset Property"
-    Protected Friend ReadOnly Property Dataset() As DataSet
+    Protected Friend ReadOnly Property Dataset() As DataSet Implements IBusinessObjectCollection.Dataset
         Get
             Return _Dataset
         End Get
@@ -270,7 +269,7 @@ Namespace API.Core
 
 #Region "Table Property"
 
-    Protected Friend ReadOnly Property Table() As DataTable
+    Protected Friend ReadOnly Property Table() As DataTable Implements IBusinessObjectCollection.Table
         Get
             If _Table Is Nothing Then
                 ' Reads the _Schema field rather than the Schema property, so Schema must have
@@ -363,7 +362,7 @@ Namespace API.Core
 
 #Region "ItemType Property"
 
-    Public ReadOnly Property ItemType() As System.Type
+    Public ReadOnly Property ItemType() As System.Type Implements IBusinessObjectCollection.ItemType
         Get
             Return _ItemType
         End Get
@@ -372,7 +371,7 @@ Namespace API.Core
 
 #Region "DatabaseWhereClause Property"
 
-    Public ReadOnly Property DatabaseWhereClause() As String
+    Public ReadOnly Property DatabaseWhereClause() As String Implements IBusinessObjectCollection.DatabaseWhereClause
         Get
             Return _DatabaseWhereClause
         End Get

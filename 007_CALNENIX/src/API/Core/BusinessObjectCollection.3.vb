@@ -8,7 +8,6 @@ Imports Personify.DataServices.Common.ServiceInfoDefinition
 Imports CALNENIX.Enumerations
 
 Namespace API.Core
-    <Serializable, ListBindable(True), Bindable(True)>
     Partial Public MustInherit Class BusinessObjectCollection
         Inherits BindingList(Of IBusinessObject)
         Implements IBusinessObjectCollection, ITypedList, System.Xml.Serialization.IXmlSerializable, System.Runtime.Serialization.ISerializable

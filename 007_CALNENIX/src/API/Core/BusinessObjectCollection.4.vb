@@ -17,7 +17,6 @@ Imports Personify.DataServices.Common.Exceptions
 Imports Personify.DataServices.Common.Interfaces
 
 Namespace API.Core
-    <Serializable(), ListBindable(True), Bindable(True)>
     Partial Public MustInherit Class BusinessObjectCollection
         Inherits BindingList(Of IBusinessObject)
         Implements IBusinessObjectCollection, ITypedList, System.Xml.Serialization.IXmlSerializable, System.Runtime.Serialization.ISerializable
@@ -709,7 +708,7 @@ Namespace API.Core
         ''' </summary>
         ''' <param name="ItemKey">The Key for the entry that you are existence checking</param>
         ''' <returns>Boolean if the entry exists</returns>
-        Public Overridable Function Append(ItemKey As ObjectKey) As Boolean
+        Public Overridable Function Append(ItemKey As ObjectKey) As Boolean Implements IBusinessObjectCollection.Append
             ' Existence is checked by the key's string form against the loaded items.
             Dim index As Integer = IndexOfKey(ItemKey.ToString())
             If index >= 0 Then

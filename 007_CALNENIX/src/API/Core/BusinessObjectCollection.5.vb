@@ -11,8 +11,6 @@ Namespace API.Core
     ''' <summary>
     ''' BusinessObjectCollection serves as the base class for all the CALNENIX collections.
     ''' </summary>
-    <Serializable()> _
-    <ListBindable(True), Bindable(True)> _
     Partial Public MustInherit Class BusinessObjectCollection
         Inherits BindingList(Of IBusinessObject)
         Implements IBusinessObjectCollection, ITypedList, IXmlSerializable, ISerializable
@@ -48,7 +46,7 @@ Namespace API.Core
         ''' <summary>
         ''' Resets the collection, or a single item identified by its key
         ''' </summary>
-        Public Sub ResetCollection(Optional ByVal KeyToReset As ObjectKey = Nothing)
+        Public Sub ResetCollection(Optional ByVal KeyToReset As ObjectKey = Nothing) Implements IBusinessObjectCollection.ResetCollection
 
             ' Deletes cached before the reset are discarded, so a later Save does not send them.
             If Me._DeletedObjectTable IsNot Nothing Then
@@ -677,7 +675,7 @@ Namespace API.Core
         ''' </summary>
         ''' <param name="Id">BO's unique ID number to find.</param>
         ''' <returns>BO's index if the BO was found, else -1.</returns>
-        Public Function IndexOfUniqueId(ByVal Id As Integer) As Integer
+        Public Function IndexOfUniqueId(ByVal Id As Integer) As Integer Implements IBusinessObjectCollection.IndexOfUniqueId
             ' Linear search that returns the first item with this id.
             For iIdx As Integer = 0 To Me.Items.Count - 1
                 If Me.Items(iIdx).ObjectUniqueId = Id Then

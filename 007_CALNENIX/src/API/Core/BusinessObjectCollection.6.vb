@@ -12,9 +12,6 @@ Imports CALNENIX.Configuration
 Imports Personify.DataServices.Common
 
 Namespace API.Core
-<Serializable()> _
-<ListBindable(True)> _
-<Bindable(True)> _
 Partial Public MustInherit Class BusinessObjectCollection
     Inherits BindingList(Of IBusinessObject)
     Implements IBusinessObjectCollection
@@ -260,7 +257,7 @@ Partial Public MustInherit Class BusinessObjectCollection
     ''' Capture the original query response from the server and reapply to local collection
     ''' </summary>
     ''' <param name="originalBOC">The collection holding the original responses</param>
-    Public Sub RehydrateValidationIssues(originalBOC As IBusinessObjectCollection)
+    Public Sub RehydrateValidationIssues(originalBOC As IBusinessObjectCollection) Implements IBusinessObjectCollection.RehydrateValidationIssues
         ' Validate runs first so ValidationIssues reflects the current data before responses are
         ' matched to it.
         Validate()
@@ -368,7 +365,7 @@ Partial Public MustInherit Class BusinessObjectCollection
     ''' Import the items that were added into the a new collection locally
     ''' </summary>
     ''' <param name="originalBOC">The BOC to compare to the local BOC</param>
-    Public Sub ImportItemsForAdding(originalBOC As IBusinessObjectCollection)
+    Public Sub ImportItemsForAdding(originalBOC As IBusinessObjectCollection) Implements IBusinessObjectCollection.ImportItemsForAdding
         'Use a filtered column list, by sequence number, that represents what will be added locally
         'from the request.
 
@@ -420,7 +417,7 @@ Partial Public MustInherit Class BusinessObjectCollection
     ''' </summary>
     ''' <param name="originalBOC">The rehydration request</param>
     ''' <remarks>This is performed client-side only, after the rehydration request has completed remotely</remarks>
-    Public Sub ImportItemsForUpdating(originalBOC As IBusinessObjectCollection)
+    Public Sub ImportItemsForUpdating(originalBOC As IBusinessObjectCollection) Implements IBusinessObjectCollection.ImportItemsForUpdating
         '1. Gather the primary keys for the objects to be updated as indicated in the request.
 
         Dim lstObjectKeys As New List(Of IObjectKey)
@@ -481,7 +478,7 @@ Partial Public MustInherit Class BusinessObjectCollection
     ''' Rehydrate items that were removed from the original collection
     ''' </summary>
     ''' <param name="originalBOC">The rehydration request</param>
-    Public Sub ImportItemsForDeletion(originalBOC As IBusinessObjectCollection)
+    Public Sub ImportItemsForDeletion(originalBOC As IBusinessObjectCollection) Implements IBusinessObjectCollection.ImportItemsForDeletion
         '1. Gather the primary keys for the objects to be removed as indicated in the request.
         '2. Discard all items in the local collection in preparation for rehydration
         '3. Iterate changes in the remote collection. 
@@ -593,7 +590,7 @@ Partial Public MustInherit Class BusinessObjectCollection
         Me.Clear()
     End Sub
 
-    Public Overloads ReadOnly Property Count() As Integer
+    Public Overloads ReadOnly Property Count() As Integer Implements IBusinessObjectCollection.Count
         Get
             Return MyBase.Count
         End Get
@@ -658,7 +655,7 @@ Partial Public MustInherit Class BusinessObjectCollection
 
     Protected Shadows _WebUserId As String
 
-    Public Property AddModOperatorAlias As String
+    Public Property AddModOperatorAlias As String Implements IBusinessObjectCollection.AddModOperatorAlias
         Get
             ' Collections under a parent take the alias of the root object's container, so one
             ' alias applies to the whole object tree.

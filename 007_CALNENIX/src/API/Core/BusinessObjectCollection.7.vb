@@ -4,14 +4,21 @@ Namespace API.Core
 
 #Region " Interface "
 
-    Public Interface IBusinessObjectCollection
+    Partial Public Interface IBusinessObjectCollection
         Inherits IList(Of IBusinessObject)
+
+        ''' <summary>
+        ''' Both list bases declare Clear and IsReadOnly; declaring them here keeps calls through
+        ''' this interface unambiguous.
+        ''' </summary>
+        Shadows Sub Clear()
+        Shadows ReadOnly Property IsReadOnly() As Boolean
 
     End Interface
 
 #End Region
 
-    <Serializable, ListBindable(True), Bindable(True)> Partial Public MustInherit Class BusinessObjectCollection
+    Partial Public MustInherit Class BusinessObjectCollection
         Inherits BindingList(Of IBusinessObject)
         Implements IBusinessObjectCollection, ITypedList, System.Xml.Serialization.IXmlSerializable, System.Runtime.Serialization.ISerializable
 
@@ -34,13 +41,16 @@ Namespace API.Core
         End Sub
 #End Region
 
-#Region "ITypedList"
-        Function GetListName(ByVal listAccessors() As System.ComponentModel.PropertyDescriptor) As String Implements System.ComponentModel.ITypedList.GetListName
-            Return ("Business Object Collection")
-        End Function
-        Function GetItemProperties(ByVal listAccessors() As System.ComponentModel.PropertyDescriptor) As System.ComponentModel.PropertyDescriptorCollection Implements System.ComponentModel.ITypedList.GetItemProperties
-            Return TypeDescriptor.GetProperties(GetType(Personify.DataServices.Common.ServiceInfoDefinition.Property))
-        End Function
+#Region "IBusinessObjectCollection"
+        Private Sub ClearList() Implements IBusinessObjectCollection.Clear
+            Me.Clear()
+        End Sub
+
+        Private ReadOnly Property IsListReadOnly() As Boolean Implements IBusinessObjectCollection.IsReadOnly
+            Get
+                Return CType(Me, IList).IsReadOnly
+            End Get
+        End Property
 #End Region
     End Class
 

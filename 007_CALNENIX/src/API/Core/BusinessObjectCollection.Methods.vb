@@ -17,9 +17,6 @@ Namespace API.Core
     ''' </summary>
     ''' <remarks>
     ''' </remarks>
-    <Serializable(), _
-    ListBindable(True), _
-    Bindable(True)> _
     Partial Public MustInherit Class BusinessObjectCollection
         Inherits BindingList(Of IBusinessObject)
         Implements IBusinessObjectCollection, ITypedList, IXmlSerializable, ISerializable
@@ -269,7 +266,7 @@ Namespace API.Core
         ''' Now call the UI to populate itself from this collection.
         ''' </summary>
         ''' <remarks></remarks>
-        Public Sub FillList(ByRef oRows() As DataRow, Optional Append As Boolean = False)
+        Public Sub FillList(ByRef oRows() As DataRow, Optional Append As Boolean = False) Implements IBusinessObjectCollection.FillList
             Dim oBusinessObjectList As Hashtable
             Dim oPreviousValue As Boolean
             Dim arrArgs(1) As Object
@@ -865,7 +862,7 @@ Namespace API.Core
         End Sub
 
 
-        Protected Friend Overridable Sub OnInsertComplete(ByVal value As IBusinessObject)
+        Protected Friend Overridable Overloads Sub OnInsertComplete(ByVal value As IBusinessObject)
             Dim oDataRow As DataRow
             Dim oDataTable As DataTable
             Dim idx As Integer
@@ -909,7 +906,7 @@ Namespace API.Core
         ''' Removes all of the business objects from the list.
         ''' </summary>
         ''' <remarks></remarks>
-        Public Sub RemoveAll()
+        Public Sub RemoveAll() Implements IBusinessObjectCollection.RemoveAll
             Dim iDelta As Integer
 
             iDelta = Me.Count()

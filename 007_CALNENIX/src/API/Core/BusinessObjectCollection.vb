@@ -217,10 +217,10 @@ Namespace API.Core
 
 #Region "Paging Scoped Criteria"
 
-        Public Property RowsPerPage As Integer
-        Public Property PageNumber As Integer
+        Public Property RowsPerPage As Integer Implements IBusinessObjectCollection.RowsPerPage
+        Public Property PageNumber As Integer Implements IBusinessObjectCollection.PageNumber
 
-        Public ReadOnly Property UsePagination As Boolean
+        Public ReadOnly Property UsePagination As Boolean Implements IBusinessObjectCollection.UsePagination
             Get
                 ' True only when RowsPerPage is above 0 and PageNumber is 0 or more. For example,
                 ' 25 and 0 gives True, while the -1 defaults set by the constructors give False.
@@ -303,7 +303,7 @@ Namespace API.Core
         ''' A child collection reports its parent container's state, so a whole object graph is
         ''' treated as serializing together.
         ''' </summary>
-        Public ReadOnly Property Serializing As Boolean
+        Public ReadOnly Property Serializing As Boolean Implements IBusinessObjectCollection.Serializing
             Get
                 If ParentObject IsNot Nothing Then
                     Serializing = ParentObject.Container.Serializing
@@ -317,7 +317,7 @@ Namespace API.Core
         ''' Child collections share the top-level container's list. Only a top-level collection
         ''' creates its own, and it does so lazily.
         ''' </summary>
-        Public ReadOnly Property ObjectChildrenRelationships As List(Of String)
+        Public ReadOnly Property ObjectChildrenRelationships As List(Of String) Implements IBusinessObjectCollection.ObjectChildrenRelationships
             Get
                 If ParentObject IsNot Nothing Then
                     ObjectChildrenRelationships = ParentObject.Container.ObjectChildrenRelationships
@@ -330,7 +330,7 @@ Namespace API.Core
             End Get
         End Property
 
-        Public ReadOnly Property ObjectChildrenUniqueIDs As List(Of String)
+        Public ReadOnly Property ObjectChildrenUniqueIDs As List(Of String) Implements IBusinessObjectCollection.ObjectChildrenUniqueIDs
             Get
                 If ParentObject IsNot Nothing Then
                     ObjectChildrenUniqueIDs = ParentObject.Container.ObjectChildrenUniqueIDs
@@ -358,7 +358,7 @@ Namespace API.Core
 
 #End Region
 
-        Public ReadOnly Property SearchObject As ISearchObject
+        Public ReadOnly Property SearchObject As ISearchObject Implements IBusinessObjectCollection.SearchObject
             Get
                 If _SearchObject Is Nothing Then
                     _SearchObject = New SearchObject(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
@@ -368,7 +368,7 @@ Namespace API.Core
             End Get
         End Property
 
-        Default Public Overloads ReadOnly Property Item(index As Int32) As IBusinessObject
+        Default Public Overloads ReadOnly Property Item(index As Int32) As IBusinessObject Implements IBusinessObjectCollection.Item
             Get
                 Return MyBase.Item(index)
             End Get
@@ -378,7 +378,7 @@ Namespace API.Core
         ''' Returns -1 when the table has no Adddate column. Ties keep the earlier index, and an
         ''' empty collection also gives 0.
         ''' </summary>
-        Public ReadOnly Property GetMostRecentItemIndex As Integer
+        Public ReadOnly Property GetMostRecentItemIndex As Integer Implements IBusinessObjectCollection.GetMostRecentItemIndex
             Get
                 If Table.Columns.Contains("Adddate") = False Then
                     Return -1
@@ -411,7 +411,7 @@ Namespace API.Core
 
 #Region "Public Properties"
 
-        Public Property SchemaSyncronizedWithDatabase As Boolean
+        Public Property SchemaSyncronizedWithDatabase As Boolean Implements IBusinessObjectCollection.SchemaSyncronizedWithDatabase
             Get
                 ' Reports True whenever the collection holds items, whatever the stored flag says.
                 ' False needs both an unset flag and no items.
@@ -427,7 +427,7 @@ Namespace API.Core
             End Set
         End Property
 
-        Public Property EnableIncrementalDataLoad As Boolean
+        Public Property EnableIncrementalDataLoad As Boolean Implements IBusinessObjectCollection.EnableIncrementalDataLoad
             Get
                 Return _EnableIncrementalDataLoad
             End Get
@@ -436,7 +436,7 @@ Namespace API.Core
             End Set
         End Property
 
-        Public Property IncrementalLoadEntireCollection As Boolean
+        Public Property IncrementalLoadEntireCollection As Boolean Implements IBusinessObjectCollection.IncrementalLoadEntireCollection
             Get
                 Return _IncrementalLoadEntireCollection
             End Get
@@ -445,7 +445,7 @@ Namespace API.Core
             End Set
         End Property
 
-        Public ReadOnly Property BusinessContext As BusinessContext
+        Public ReadOnly Property BusinessContext As BusinessContext Implements IBusinessObjectCollection.BusinessContext
             Get
                 Return _BusinessContext
             End Get
@@ -756,7 +756,7 @@ Namespace API.Core
         ''' Setting this reads the prefetch file at once. The value names the collection element to
         ''' read.
         ''' </summary>
-        Public WriteOnly Property PrefetchRequestsElementName As String
+        Public WriteOnly Property PrefetchRequestsElementName As String Implements IBusinessObjectCollection.PrefetchRequestsElementName
             Set(value As String)
 
                 LoadPrefetchRequests(value)
@@ -841,7 +841,7 @@ Namespace API.Core
         ''' <summary>
         ''' A Nothing array is ignored. Each name gets a FillControlItem marked for prefetch.
         ''' </summary>
-        Public Sub AddPrefetchProperties(PropertyNames As String())
+        Public Sub AddPrefetchProperties(PropertyNames As String()) Implements IBusinessObjectCollection.AddPrefetchProperties
 
             If PropertyNames Is Nothing = False Then
                 Dim s As String

@@ -12,7 +12,7 @@ Namespace API.Core
     ' ''' <summary>
     ' ''' Collection of business objects
     ' ''' </summary>
-    <ListBindable(True), Bindable(True)> Public Interface IBusinessObjectCollection
+    <ListBindable(True), Bindable(True)> Partial Public Interface IBusinessObjectCollection
         Inherits IBindingList, IDisposable
 
 
@@ -26,6 +26,11 @@ Namespace API.Core
         ReadOnly Property Dataset() As DataSet
 
         ReadOnly Property Filter() As IFilter
+
+        ''' <summary>
+        ''' The filtered view of this collection when one with a filter exists, else the collection.
+        ''' </summary>
+        ReadOnly Property FilteredCollection() As IBusinessObjectCollection
 
         ReadOnly Property SortProperties() As ISortPropertyInfoCollection
 
@@ -426,6 +431,12 @@ Namespace API.Core
         ''' <param name="Index">Index of item to remove</param>
         ''' <remarks></remarks>
         Sub RemoveAt(ByVal Index As Int32)
+        Sub Remove(ByVal Item As IBusinessObject)
+        ''' <summary>
+        ''' Tells bound controls that one item changed, or without an index that the whole list did.
+        ''' </summary>
+        Sub RaiseListChanged(ByVal index As Integer)
+        Sub RaiseListChanged()
 
         ''' <summary>
         ''' Restore system deletes back to undeleted
