@@ -1535,7 +1535,7 @@ TryNewKey:
 		''' </summary>
 		''' <returns>Value to return back to calling context</returns>
 		''' <remarks>Overloaded. Value Property</remarks>
-		Protected Function Getter(ByVal oProperty As IPropertyInfo) As Object
+		Protected Overloads Function Getter(ByVal oProperty As IPropertyInfo) As Object
 			Return Me.Getter(oProperty, False)
 		End Function
 
@@ -1546,7 +1546,7 @@ TryNewKey:
 		''' <returns>Value to return back to calling context</returns>
 		''' <remarks>Overloaded. Value Property</remarks>
 		''' 
-		Protected Function Getter(ByVal oProperty As IPropertyInfo, ByVal GetStringValue As Boolean) As Object
+		Protected Overloads Function Getter(ByVal oProperty As IPropertyInfo, ByVal GetStringValue As Boolean) As Object
 			If Me.SourceRow.RowState <> DataRowState.Added Then
 				If oProperty.IsValueType Then
 					'Trigger incremental data load

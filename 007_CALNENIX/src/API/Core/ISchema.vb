@@ -104,6 +104,10 @@ Namespace API.Core
         ReadOnly Property UniqueProperties() As IPropertyInfoList
         ReadOnly Property CodeProperties() As IPropertyInfoList
         ''' <summary>
+        ''' Names of the properties whose column a code property's list is filtered by.
+        ''' </summary>
+        ReadOnly Property RelatedCodeProperties() As Specialized.StringCollection
+        ''' <summary>
         ''' UniqueProperties is a flat list. UniqueConstraints keeps one list per database
         ''' constraint, so a two-column unique constraint appears here as a single entry holding two
         ''' properties.
@@ -211,6 +215,8 @@ Namespace API.Core
         ''' This takes the schema's Name, not its TableName; the two can differ.
         ''' </summary>
         Function Contains(ByVal Name As String) As Boolean
+        Default ReadOnly Property Item(ByVal Index As Integer) As ISchema
+        Default ReadOnly Property Item(ByVal Name As String) As ISchema
 
 #End Region
 

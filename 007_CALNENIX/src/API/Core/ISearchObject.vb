@@ -253,6 +253,11 @@ Public Interface ISearchObject
     '******************************************************************************
     Property ApplyDefaultMaxQuerySizePlusOneToErrorLimit() As Boolean
 
+    ''' <summary>
+    ''' Whether the search parameters are built the legacy way; see SearchPropertyCollection.
+    ''' </summary>
+    Property IsLegacyMode() As Boolean
+
 #End Region
 
 End Interface

@@ -122,6 +122,10 @@ Public Interface ISearchProperty
     '** 
     '********************************************************************************
     Property RenderAs() As SearchParameterRenderAsEnum
+    ''' <summary>
+    ''' How this entry joins the one before it: AND, OR, or a group marker.
+    ''' </summary>
+    Property ExpressionOperator() As ExpressionOperatorEnum
 
 
 #End Region
@@ -137,6 +141,10 @@ Public Interface ISearchProperty
     '**
     '**************************************************************************
     ReadOnly Property AutoAdded() As Boolean
+    ''' <summary>
+    ''' True for the markers that open or close a group rather than name a property.
+    ''' </summary>
+    ReadOnly Property IsGroupOperand() As Boolean
 
 #End Region
 
@@ -146,6 +154,10 @@ Public Interface ISearchProperty
     Property Required() As Boolean
 
     Property Heading() As String
+    ''' <summary>
+    ''' The SQL text of ExpressionOperator: AND, OR, ( or ).
+    ''' </summary>
+    Function GetExpressionOperatorString() As String
 
 #End Region
 End Interface

@@ -49,7 +49,7 @@ Namespace API.Core
 #Region "Public Properties"
 
 
-		Public Property DatabaseObjectType As DatabaseObjectTypeEnum
+		Public Property DatabaseObjectType As DatabaseObjectTypeEnum Implements ISchema.DatabaseObjectType
 			Get
 				Return _DatabaseObjectType
 			End Get
@@ -81,7 +81,7 @@ Namespace API.Core
 		End Property
 
 
-		Public Function GetPriorityBasedColumnList(priority As DatabasePropertyLoadPriority) As ArrayList
+		Public Function GetPriorityBasedColumnList(priority As DatabasePropertyLoadPriority) As ArrayList Implements ISchema.GetPriorityBasedColumnList
 			' Keeps one cache per priority. Any priority other than High or Normal shares the
 			' third cache.
 			Select Case priority
@@ -382,7 +382,7 @@ Namespace API.Core
 		''' The column name is the key here, so two properties mapped to the same column make Add
 		''' throw.
 		''' </summary>
-		Function GetColumnToPropertyMap() As Hashtable
+		Function GetColumnToPropertyMap() As Hashtable Implements ISchema.GetColumnToPropertyMap
 			Dim Map As New Hashtable
 			For Each Property_Info As IPropertyInfo In List
 				Select Case Property_Info.PropertyType
@@ -405,7 +405,7 @@ Namespace API.Core
 		''' <summary>
 		''' Builds one column per ValueProperties entry. AllowDBNull is the inverse of IsRequired.
 		''' </summary>
-		Public Function CreateTable() As DataTable
+		Public Function CreateTable() As DataTable Implements ISchema.CreateTable
 			Dim Table As New DataTable
 			Dim Column As DataColumn
 			Dim KeyColumns As ArrayList

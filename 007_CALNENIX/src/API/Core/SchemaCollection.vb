@@ -38,7 +38,7 @@ Namespace API.Core
 			End Get
 		End Property
 
-		Public Function Contains(ByVal Name As String) As Boolean
+		Public Function Contains(ByVal Name As String) As Boolean Implements ISchemaCollection.Contains
 			Return _ixName.Contains(Name.ToLower)
 		End Function
 

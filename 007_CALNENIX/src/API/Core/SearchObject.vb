@@ -21,8 +21,8 @@ Public Class SearchObject
     Private _IgnoreCount As Boolean
     Private _IgnoreSegmentation As Boolean
 
-    Public Event QueryLimitError(ByVal sender As ISearchObject, ByVal e As QueryLimitErrorEventArgs) Implements ISearchObject.QueryLimitError
-    Public Event QueryLimitWarning(ByVal sender As ISearchObject, ByVal e As QueryLimitWarningEventArgs) Implements ISearchObject.QueryLimitWarning
+    Public Event QueryLimitError(ByVal sender As Object, ByVal e As QueryLimitErrorEventArgs) Implements ISearchObject.QueryLimitError
+    Public Event QueryLimitWarning(ByVal sender As Object, ByVal e As QueryLimitWarningEventArgs) Implements ISearchObject.QueryLimitWarning
 
     Dim _EnforceLimits As Boolean
     Dim _WarningLimit As Integer

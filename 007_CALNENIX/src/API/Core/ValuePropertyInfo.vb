@@ -52,7 +52,7 @@ Public MustInherit Class ValuePropertyInfo
 
     Public Const C_MAX_PROPERTY_SEQUENCE_NUMBER As Integer = 1024
 
-    Public Property PropertySequenceNumber() As Integer
+    Public Property PropertySequenceNumber() As Integer Implements IValuePropertyInfo.PropertySequenceNumber
         Get
             ' An unset or non-positive number reads as 1024, the highest value, so unnumbered
             ' properties come last in ascending order.
@@ -151,7 +151,7 @@ Public MustInherit Class ValuePropertyInfo
     End Property
 
 
-    Public Overridable Function FormattedValue(ByVal Value As Object) As String
+    Public Overridable Function FormattedValue(ByVal Value As Object) As String Implements IValuePropertyInfo.FormattedValue
         ' Nothing or DBNull formats as "".
         If Value Is Nothing OrElse Value Is DBNull.Value Then
             Return ""

@@ -102,6 +102,9 @@ Public Interface IIssuesCollection
     '**************************************************************************
     Property TriggerValidationIssueEvent() As Boolean
 
+    Default ReadOnly Property Item(ByVal Key As String) As IIssue
+    Default ReadOnly Property Item(ByVal Index As Integer) As IIssue
+
 #End Region
 
 #Region " Custom Methods "

@@ -76,7 +76,7 @@ Namespace API.Core.Validation
 
         End Sub
 
-        Public Property ParentGuid() As String
+        Public Property ParentGuid() As String Implements IIssue.ParentGuid
             Get
                 If _ParentGuid Is Nothing Then Return String.Empty
                 Return _ParentGuid
@@ -86,7 +86,7 @@ Namespace API.Core.Validation
             End Set
         End Property
 
-        Public ReadOnly Property AdditionalKey() As String
+        Public ReadOnly Property AdditionalKey() As String Implements IIssue.AdditionalKey
             Get
                 If _AdditionalKey Is Nothing Then Return String.Empty
                 Return _AdditionalKey

@@ -1,5 +1,5 @@
 Namespace API.Core.Validation
-    Public Class IssueResponse
+    Partial Public Class IssueResponse
         ''' <summary>
         ''' IsResponded starts False. Response, Message and Sid start as Nothing until set.
         ''' </summary>

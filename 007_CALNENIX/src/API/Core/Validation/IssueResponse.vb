@@ -6,7 +6,7 @@ Namespace API.Core.Validation
     ''' Description travel with it.
     ''' </summary>
     <Serializable()> _
-    Public Class IssueResponse
+    Partial Public Class IssueResponse
 
         Private _Value As String
         Private _Reference As Object

@@ -71,7 +71,7 @@ Namespace API.Core.Validation
             End Get
         End Property
 
-        Public Property TriggerValidationIssueEvent() As Boolean
+        Public Property TriggerValidationIssueEvent() As Boolean Implements IIssuesCollection.TriggerValidationIssueEvent
             Get
                 Return _TriggerValidationIssueEvent
             End Get
