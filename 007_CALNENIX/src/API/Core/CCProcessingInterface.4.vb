@@ -2,6 +2,7 @@ Imports System.Text
 Imports System.Net.Mail
 Imports CALNENIX.CommunicationLayer
 Imports System.Text.RegularExpressions
+Imports BusObj = CALNENIX.API.Core
 
 Namespace API.Core
 Partial Public Class CCProcessingInterface

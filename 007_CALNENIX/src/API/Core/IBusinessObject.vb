@@ -178,10 +178,10 @@ Namespace API.Core
         ''' </summary>
         ''' <param name="APIPropertyInfo">APIPropertyInfo</param>
         ''' <param name="Value">Object for the update.</param>
-        ''' <param name="CopyRule">Default value is PropagateChanges.MakeDuplicate, which will set duplicate to False.</param>
+        ''' <param name="CopyRule">Default value is CopyAlways, which always writes the value.</param>
         ''' <remarks></remarks>
         Sub SetPropertyValue(ByVal APIPropertyInfo As PropertyInfo, ByVal Value As Object, _
-         Optional ByVal CopyRule As ValuePropogationFlags = ValuePropogationFlags.MakeDuplicate)
+         Optional ByVal CopyRule As ValuePropogationFlags = ValuePropogationFlags.CopyAlways)
 
         Sub TriggerAfterSaveEvent(ByVal [Saved] As Boolean)
 

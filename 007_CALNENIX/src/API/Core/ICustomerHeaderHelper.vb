@@ -20,10 +20,9 @@ Namespace API.Core
         ReadOnly Property JobTitleForHeader As String
         ReadOnly Property ImageId As Long
         ''' <summary>
-        ''' This is a CodeConverter, while CustomerClassCode is an ICode, so the two status-like
-        ''' values are read differently.
+        ''' This is the Code class, while CustomerClassCode is an ICode.
         ''' </summary>
-        ReadOnly Property CustomerStatusCode() As Converter.CodeConverter
+        ReadOnly Property CustomerStatusCode() As Code
         ReadOnly Property ApplicationImagesURL As String
         ReadOnly Property IsNickNameSameAsFirstName As Boolean
         ReadOnly Property LabelName As String

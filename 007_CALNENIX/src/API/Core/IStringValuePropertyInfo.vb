@@ -56,7 +56,7 @@ Namespace API.Core
         '**************************************************************************
         Sub ApplyStringPadding(ByRef Value As String, _
                                ByVal MaxLength As Integer, _
-                               Optional ByVal Direction As StringPaddingDirectionEnum = StringPaddingDirectionEnum.Left, _
+                               Optional ByVal Direction As StringPaddingDirectionEnum = StringPaddingDirectionEnum.LeftPadded, _
                                Optional ByVal PadChar As String = "0", _
                                Optional ByVal Prefix As String = "")
 
