@@ -207,8 +207,8 @@ Partial Public Class ARReceipt
 
         ' Rates are taken at the open financial batch's date for this organisation and unit, or at
         ' today's server date when there is none.
-        If Global.FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
-            dtRateDate = Global.FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
+        If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+            dtRateDate = [Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
         Else
             dtRateDate = Global.App.ServerDateTime.Date
         End If
@@ -386,7 +386,7 @@ Partial Public Class ARReceipt
                                 If (Not MatchCreditCardType AndAlso StringsEqual(oCard.ReceiptTypeCodeString, oDetail.ReceiptTypeCodeString)) _
                                     OrElse (MatchCreditCardType AndAlso StringsEqual(oCard.ReceiptTypeInfo.CreditCardTypeCodeString, oDetail.ReceiptTypeInfo.CreditCardTypeCodeString)) Then
 
-                                    strValidPeriod = Global.InterfaceParameters.GetParamValue(oProfile.PaymentHandlerString, "CREDIT_CARD_PROFILE_VALID_PERIOD")
+                                    strValidPeriod = [Global].InterfaceParameters.GetParamValue(oProfile.PaymentHandlerString, "CREDIT_CARD_PROFILE_VALID_PERIOD")
                                     ' With ALWAYS, profile age and card expiry are not checked. A
                                     ' non-numeric period falls back to 1 day, and a stale or
                                     ' expired profile skips the rest of this profile's batch
@@ -462,18 +462,18 @@ Partial Public Class ARReceipt
         If BatchDetailInfo IsNot Nothing AndAlso Not String.IsNullOrEmpty(BatchDetailInfo.PaymentHandlerString) _
             AndAlso Not String.IsNullOrEmpty(BatchDetailInfo.MerchantId) Then
 
-            Dim strPreValidate As String = Global.InterfaceParameters.GetParamDetailValue(BatchDetailInfo.PaymentHandlerString, BatchDetailInfo.MerchantId, "PRE VALIDATE CREDIT CARD")
+            Dim strPreValidate As String = [Global].InterfaceParameters.GetParamDetailValue(BatchDetailInfo.PaymentHandlerString, BatchDetailInfo.MerchantId, "PRE VALIDATE CREDIT CARD")
             ' Pre-validation runs only when the merchant setting is "Y", and then only if CVV or
             ' AVS checking is turned on (IGNORE_ value "N"). A missing handler or merchant gives
             ' False.
             If Not String.IsNullOrEmpty(strPreValidate) AndAlso strPreValidate = "Y" Then
                 Dim strIgnoreAvs As String
-                Dim strIgnoreCvv As String = Global.InterfaceParameters.GetParamDetailValue(BatchDetailInfo.PaymentHandlerString, BatchDetailInfo.MerchantId, "IGNORE_CVV")
+                Dim strIgnoreCvv As String = [Global].InterfaceParameters.GetParamDetailValue(BatchDetailInfo.PaymentHandlerString, BatchDetailInfo.MerchantId, "IGNORE_CVV")
                 If Not String.IsNullOrEmpty(strIgnoreCvv) AndAlso strIgnoreCvv = "N" Then
                     Return True
                 End If
 
-                strIgnoreAvs = Global.InterfaceParameters.GetParamDetailValue(BatchDetailInfo.PaymentHandlerString, BatchDetailInfo.MerchantId, "IGNORE_AVS")
+                strIgnoreAvs = [Global].InterfaceParameters.GetParamDetailValue(BatchDetailInfo.PaymentHandlerString, BatchDetailInfo.MerchantId, "IGNORE_AVS")
                 If Not String.IsNullOrEmpty(strIgnoreAvs) AndAlso strIgnoreAvs = "N" Then
                     Return True
                 End If

@@ -130,7 +130,7 @@ Namespace AccountingInfo
                         End If
 
                         .TransactionDate = TransactionDate
-                        .Application = Global.GlobalPlaceholder.Fetch("PaymentApplication").ToUpper
+                        .Application = [Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper
                         .OrganizationId = arTrans.OrganizationId
                         .OrganizationUnitId = arTrans.OrganizationUnitId
                         .InvoiceNumber = arTrans.InvoiceNumber

@@ -170,7 +170,7 @@ Public Class ReceiptDetail
                 CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).ActualDepositAmount += Format(Common.Currency.Round(AmountDiff, CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).CurrencyCode), "#,###0.00")
                 CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).BaseDepositAmount += Format(Common.Currency.Round((AmountDiff / CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).Xrate), CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).CurrencyCode), "#,###0.00")
                 CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).UnappliedAmount -= Format(Common.Currency.Round(AmountDiff, CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).CurrencyCode), "#,###0.00")
-            ElseIf Global.GlobalPlaceholder.Fetch("PaymentApplication") = "FAR010" Then
+            ElseIf [Global].GlobalPlaceholder.Fetch("PaymentApplication") = "FAR010" Then
                 CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).UnappliedAmount -= Format(Common.Currency.Round(AmountDiff, CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).CurrencyCode), "#,###0.00")
                 CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).PaymentAmount = CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).UnappliedAmount
             End If

@@ -94,12 +94,12 @@ Public Class ApplicationGdprMasterConsentOptInOptOut
       ' of the server time.
       If IsNewObjectFlag AndAlso Not OptValueOriginally Then
         If value Then
-          Me.OptInDate = Global.ServerDateTime.Date
+          Me.OptInDate = [Global].ServerDateTime.Date
         End If
       End If
       ' The opt-out date is stamped on any change from on to off, new or existing.
       If OptValueOriginally AndAlso Not value Then
-        Me.OptOutDate = Global.ServerDateTime.Date
+        Me.OptOutDate = [Global].ServerDateTime.Date
       End If
     End Set
   End Property
@@ -133,7 +133,7 @@ Public Class ApplicationGdprMasterConsentOptInOptOut
         Dim GdprActivity = CustomerAPICollection1.AddNew()
         GdprActivity.OrganizationId() = BusinessContext.OrgId
         GdprActivity.OrganizationUnitId() = BusinessContext.OrgUnitId
-        GdprActivity.ActivityDate() = Global.ServerDateTime
+        GdprActivity.ActivityDate() = [Global].ServerDateTime
         GdprActivity.Subsystem.Code = "MRM"
         GdprActivity.MasterCustomerId = Me.MasterCustomerId
         GdprActivity.SubCustomerId = Me.SubCustomerId
@@ -143,7 +143,7 @@ Public Class ApplicationGdprMasterConsentOptInOptOut
 
         GdprActivity.ActivityCodeString = "GDPR_ANONYMIZE"
 
-        GdprActivity.ActivityText = String.Format("{0}{1}Consent Category: {2} {3}Dated: {4}", strActivityTextConsentOptOut, Environment.NewLine, Me.DataCategory.Description, Environment.NewLine, Global.ServerDateTime)
+        GdprActivity.ActivityText = String.Format("{0}{1}Consent Category: {2} {3}Dated: {4}", strActivityTextConsentOptOut, Environment.NewLine, Me.DataCategory.Description, Environment.NewLine, [Global].ServerDateTime)
         ' The activity commands join the same request set, so they are saved together with the
         ' consent change.
         commands.Add(CustomerAPICollection1.GetCommands)

@@ -755,7 +755,7 @@ Namespace ApplicationInfo
                 End If
             End If
             ' When several batches match, the first one is registered.
-            Global.FinancialBatches.Add(BusinessContext.OrgId, BusinessContext.OrgUnitId, ecommerceBatches(0).Batch, ecommerceBatches(0).BatchTypeCodeString, ecommerceBatches(0).BatchDate)
+            [Global].FinancialBatches.Add(BusinessContext.OrgId, BusinessContext.OrgUnitId, ecommerceBatches(0).Batch, ecommerceBatches(0).BatchTypeCodeString, ecommerceBatches(0).BatchDate)
             Return ecommerceBatches
         End Function
 

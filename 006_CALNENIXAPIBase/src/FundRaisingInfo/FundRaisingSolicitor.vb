@@ -620,7 +620,7 @@ Namespace FundRaisingInfo
                 ' still assigned. An empty Prospects collection returns False before this loop.
                 If oTeam.EndDate <> Nothing Then
                     ' exclude teams which ended before today
-                    If oTeam.EndDate >= Global.ServerDateTime.Date Then Return True
+                    If oTeam.EndDate >= [Global].ServerDateTime.Date Then Return True
                 Else
                     Return True
                 End If
@@ -901,7 +901,7 @@ Namespace FundRaisingInfo
                     For Each oSolicitor As CALNENIX.API.FundRaisingInfo.IFundRaisingSolicitor In oReassignedSolicitors
                         ' A record is open when it has no end date, or an end date after the
                         ' current server date and time.
-                        If oSolicitor.EndDate = Nothing OrElse oSolicitor.EndDate > Global.ServerDateTime Then
+                        If oSolicitor.EndDate = Nothing OrElse oSolicitor.EndDate > [Global].ServerDateTime Then
                             'they are present and not ended, use that one as the 'reassignedto'
                             SetReassignedSolicitor(oSolicitor)
                             Exit Sub

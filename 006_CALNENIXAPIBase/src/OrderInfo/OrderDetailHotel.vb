@@ -62,10 +62,10 @@ Namespace OrderInfo
             Dim url As New System.Text.StringBuilder
             ' Only the exact value PRODUCTION selects production URLs. Any other value, including
             ' empty, uses the test host.
-            If Global.InterfaceParameters.GetParamValue("PASSKEY", "HOST_SERVER_TYPE") = "PRODUCTION" Then
-                url.Append(Global.InterfaceParameters.GetParamValue("PASSKEY", "PRODUCTION_HOST_URL"))
+            If [Global].InterfaceParameters.GetParamValue("PASSKEY", "HOST_SERVER_TYPE") = "PRODUCTION" Then
+                url.Append([Global].InterfaceParameters.GetParamValue("PASSKEY", "PRODUCTION_HOST_URL"))
             Else
-                url.Append(Global.InterfaceParameters.GetParamValue("PASSKEY", "TEST_HOST_URL"))
+                url.Append([Global].InterfaceParameters.GetParamValue("PASSKEY", "TEST_HOST_URL"))
             End If
 
             ' A configured base URL may already carry a query string, so parameters are joined
@@ -77,9 +77,9 @@ Namespace OrderInfo
             End If
 
             url.Append("PartnerID=")
-            url.Append(Global.InterfaceParameters.GetParamValue("PASSKEY", "PARTNER_ID"))
+            url.Append([Global].InterfaceParameters.GetParamValue("PASSKEY", "PARTNER_ID"))
             url.Append("&Version=")
-            url.Append(Global.InterfaceParameters.GetParamValue("PASSKEY", "VERSION"))
+            url.Append([Global].InterfaceParameters.GetParamValue("PASSKEY", "VERSION"))
             url.Append("&Mode=S&OP=GetForRedirectResWeb&Destination=2")
             url.Append("&LastName=")
             url.Append(Me.LastName)
@@ -91,10 +91,10 @@ Namespace OrderInfo
 
         Private Function GetReservationURL() As String
             Dim url As New System.Text.StringBuilder
-            If Global.InterfaceParameters.GetParamValue("PASSKEY", "HOST_SERVER_TYPE") = "PRODUCTION" Then
-                url.Append(Global.InterfaceParameters.GetParamValue("PASSKEY", "PRODUCTION_RESERVATION_URL"))
+            If [Global].InterfaceParameters.GetParamValue("PASSKEY", "HOST_SERVER_TYPE") = "PRODUCTION" Then
+                url.Append([Global].InterfaceParameters.GetParamValue("PASSKEY", "PRODUCTION_RESERVATION_URL"))
             Else
-                url.Append(Global.InterfaceParameters.GetParamValue("PASSKEY", "TEST_RESERVATION_URL"))
+                url.Append([Global].InterfaceParameters.GetParamValue("PASSKEY", "TEST_RESERVATION_URL"))
             End If
 
             If url.ToString.Contains("?") Then

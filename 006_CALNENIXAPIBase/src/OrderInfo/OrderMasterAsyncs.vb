@@ -568,7 +568,7 @@ Namespace OrderInfo
                     oTransaction.OrderNumber = oOrderDetail.OrderNumber
                     oTransaction.OrderLineNumber = oOrderDetail.OrderLineNumber
                     oTransaction.TransactionTypeCode = oTransaction.TransactionTypeCode.List("1").ToCodeObject()
-                    oTransaction.Application = Global.GlobalPlaceholder.Fetch("PaymentApplication")
+                    oTransaction.Application = [Global].GlobalPlaceholder.Fetch("PaymentApplication")
                     ' The financial batch date is used when a batch exists for the org and unit;
                     ' otherwise today's server date.
                     If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
@@ -858,7 +858,7 @@ Namespace OrderInfo
                 _UAR_Order_Number = .OrderNumber
                 .OrderLineNumber = 0
                 .TransactionTypeCode = .TransactionTypeCode.List("1").ToCodeObject()
-                .Application = Global.GlobalPlaceholder.Fetch("PaymentApplication").ToUpper
+                .Application = [Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper
                 If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
                     .TransactionDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                 Else
@@ -910,7 +910,7 @@ Namespace OrderInfo
 
         Private Function ExecutePledgePayment(ByVal oRequestSet As DataAccess.RequestSet) As Boolean
             Dim ds As DataSet = Nothing
-            Dim result = Global.SaveData(oRequestSet)
+            Dim result = [Global].SaveData(oRequestSet)
             ds = result.Unpack()
             ' Success requires a first row whose "Success" column converts to True.
             If Not ds Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 AndAlso
@@ -970,7 +970,7 @@ Namespace OrderInfo
                 .Append(comma)
                 .Append(CALNENIX.Common.Functions.QuoteString(pCurrencyCode))
                 .Append(comma)
-                .Append(CALNENIX.Common.Functions.QuoteString(Global.GlobalPlaceholder.Fetch("PaymentApplication").ToUpper))
+                .Append(CALNENIX.Common.Functions.QuoteString([Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper))
                 .Append(comma)
                 .Append(0.ToString())
             End With

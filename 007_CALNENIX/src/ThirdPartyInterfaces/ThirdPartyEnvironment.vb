@@ -67,13 +67,13 @@ Namespace ThirdPartyInterfaces
 
         Private Sub Initialize(ByVal OrgId As String, ByVal OrgUnitId As String)
             'Parameters
-            _Paramaters = Global.InterfaceParameters.GetParamValues("BUSINESSOBJECTS")
+            _Paramaters = [Global].InterfaceParameters.GetParamValues("BUSINESSOBJECTS")
             ' Hashtable.Add throws ArgumentException if the configured parameters already hold any
             ' of these keys.
             _Paramaters.Add("ORGID", OrgId)
             _Paramaters.Add("ORGUNITID", OrgUnitId)
             _Paramaters.Add("TIMSSUSER", Global.App.Context.UserId)
-            _Paramaters.Add("PASSWORD", Global.Personas(OrgId, OrgUnitId).UserData)
+            _Paramaters.Add("PASSWORD", [Global].Personas(OrgId, OrgUnitId).UserData)
             _Paramaters.Add("TIMSSCONNECTION", Me.ReportType.ToString)
             'Check remoting environment
             _IsValidRemotingEnvironment = ValidateRemotingEnvironment()

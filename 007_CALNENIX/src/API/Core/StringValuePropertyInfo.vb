@@ -215,7 +215,7 @@ PROPER_CASE:
                                    ByVal MaxLength As Integer, _
                                    Optional ByVal Direction As StringPaddingDirectionEnum = StringPaddingDirectionEnum.LeftPadded, _
                                    Optional ByVal PadChar As String = "0", _
-                                   Optional ByVal Prefix As String = "")
+                                   Optional ByVal Prefix As String = "") Implements IStringValuePropertyInfo.ApplyStringPadding
         If Value.Length = MaxLength Then
             Exit Sub
         End If

@@ -27,7 +27,7 @@ Public Class RecurringBilling
 
             '' Validate the payment handler for the permissions
             If oRequestMessage.PaymentHandler.Length > 0 Then
-                oRequestMessage.htPaymentHandler = Global.InterfaceParameters.GetParamValues(oRequestMessage.PaymentHandler)
+                oRequestMessage.htPaymentHandler = [Global].InterfaceParameters.GetParamValues(oRequestMessage.PaymentHandler)
             Else
                 ostatus = "Error: Invalid payment handler"
                 Return ostatus
@@ -35,7 +35,7 @@ Public Class RecurringBilling
 
             '' Validate the Merchant Id
             If oRequestMessage.MerchantID.Length > 0 Then
-                oRequestMessage.htMerchant = Global.InterfaceParameters.GetParamDetailValues(oRequestMessage.PaymentHandler, oRequestMessage.MerchantID)
+                oRequestMessage.htMerchant = [Global].InterfaceParameters.GetParamDetailValues(oRequestMessage.PaymentHandler, oRequestMessage.MerchantID)
             Else
                 ostatus = "Error: Receipt type used is not associated with any merchant logon"
                 Return ostatus
