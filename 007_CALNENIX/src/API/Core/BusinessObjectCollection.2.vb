@@ -47,7 +47,7 @@ Namespace API.Core
     ''' it is serialized with the collection.
     ''' </summary>
     Private _DeletedObjectTable As Hashtable = Hashtable.Synchronized(New Hashtable)
-    <NonSerialized()> Private _ItemType As System.Type
+    <NonSerialized()> Protected _ItemType As System.Type
     <NonSerialized()> Private _DatabaseWhereClause As String = ""
     <NonSerialized()> Private _PendingCommands As RequestSet
     ''' <summary>
