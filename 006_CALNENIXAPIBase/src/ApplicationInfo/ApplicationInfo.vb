@@ -551,7 +551,7 @@ Namespace ApplicationInfo
         ''' </summary>
         Private Function DoProductOptionsExist(ByVal OptionCode As String) As Boolean
             Dim oSql As New System.Text.StringBuilder()
-            Dim oResultSet As CALNENIX.DataAccess.PersonifyResultSet
+            Dim oResultSet As CALNENIX.DataAccess.MilerelResultSet
             Dim oPersonifyData As DataSet
             ' Single quotes are doubled so a code such as O'NEIL stays one SQL string literal.
             Dim sSafeOptionCode As String = If(OptionCode, String.Empty).Replace("'", "''")

@@ -261,7 +261,7 @@ Namespace MembershipInfo
       Dim SearchParamCount As Integer = 0
       If Not Me.SearchParameterList Is Nothing Then
         If Me.SearchSpName.Length > 0 Then
-          Dim rs As DataAccess.PersonifyResultSet
+          Dim rs As DataAccess.MilerelResultSet
           strSQL = New StringBuilder
           Dim SQL1 As New StringBuilder
           SQL1.Clear()
@@ -270,7 +270,7 @@ Namespace MembershipInfo
             .Append(QuoteString(Me.SearchSpName))
             .Append(" AND ROUTINE_TYPE = 'PROCEDURE' ")
           End With
-          rs = CType(App.GetData(New CALNENIX.DataAccess.SimpleRequest("MBR_DIR_SETUP_SEARCH", SQL1.ToString())), DataAccess.PersonifyResultSet)
+          rs = CType(App.GetData(New CALNENIX.DataAccess.SimpleRequest("MBR_DIR_SETUP_SEARCH", SQL1.ToString())), DataAccess.MilerelResultSet)
           dsSearchDefinition = rs.Unpack
           ' The row count is enough to tell whether the procedure exists. Rows(0)(0) > 0 is
           ' compared late-bound on the returned value.
@@ -358,7 +358,7 @@ Namespace MembershipInfo
       iDSectSortOrder = 0
       If Not Me.DetailSectionParameterList Is Nothing Then
         If Me.DetailSpName.Length > 0 Then
-          Dim rs As DataAccess.PersonifyResultSet
+          Dim rs As DataAccess.MilerelResultSet
           Dim strSQL1 As New StringBuilder
           strSQL1.Clear()
           With strSQL1
@@ -366,7 +366,7 @@ Namespace MembershipInfo
             .Append(QuoteString(Me.DetailSpName))
             .Append(" AND ROUTINE_TYPE = 'PROCEDURE' ")
           End With
-          rs = CType(App.GetData(New CALNENIX.DataAccess.SimpleRequest("MBR_DIR_SETUP_SEARCH", strSQL1.ToString())), DataAccess.PersonifyResultSet)
+          rs = CType(App.GetData(New CALNENIX.DataAccess.SimpleRequest("MBR_DIR_SETUP_SEARCH", strSQL1.ToString())), DataAccess.MilerelResultSet)
           dsSearchDefinition = rs.Unpack
           If dsSearchDefinition.Tables.Count > 0 AndAlso dsSearchDefinition.Tables(0).Rows.Count > 0 AndAlso dsSearchDefinition.Tables(0).Rows(0)(0) > 0 Then
             'To make sure that the selected procedure name is a valid detail procedure 

@@ -59,7 +59,7 @@ Namespace MembershipInfo
                         .Append(" SELECT DETAIL_SP_NAME FROM MBR_DIR_SETUP WHERE MBR_DIR_SETUP_ID = ")
                         .Append(Functions.QuoteString(Me.MembershipDirSetupId))
                     End With
-                    Dim ors As PersonifyResultSet = [Global].App.GetData(New SimpleRequest("MBR_DIR_SETUP", sb.ToString))
+                    Dim ors As MilerelResultSet = [Global].App.GetData(New SimpleRequest("MBR_DIR_SETUP", sb.ToString))
                     ods = ors.Unpack
                     ' No table or no row leaves the name empty instead of failing.
                     If Not (ods.Tables.Count > 0 AndAlso ods.Tables(0).Rows.Count > 0) Then

@@ -21,7 +21,7 @@ Namespace DataAccess
             If (metadataTableName Is Nothing) Then
                 _DiscardMetadata = False
             Else
-                _DiscardMetadata = Not (SqlObjects.DataSetMetadataContainer.GetMetadata(metadataTableName) Is Nothing)
+                _DiscardMetadata = Not (API.Core.DataSetMetadataContainer.GetMetadata(metadataTableName) Is Nothing)
             End If
         End Sub
 

@@ -199,6 +199,8 @@ Namespace DataAccess
 	<Serializable()> Public Class InsertRequest
 		Inherits BaseRequest
 
+		Private _Columns As NameValueCollection
+
 #Region " Constructor "
 
 		Public Sub New()
@@ -406,6 +408,8 @@ Namespace DataAccess
 	<Serializable()> Public Class RowCountRequest
 		Inherits BaseRequest
 
+		Private _SelectRequest As SelectRequest
+
 #Region " Constructor "
 		Public Sub New(Optional ByVal metadataTableName As String = Nothing)
 			MyBase.New(metadataTableName)
@@ -451,6 +455,12 @@ Namespace DataAccess
 #Region " SelectRequest Class "
 	<Serializable()> Public Class SelectRequest
 		Inherits BaseRequest
+
+		Private _Columns As NameValueCollection
+		Private _FromClause As NameValueCollection
+		Private _WhereClause As StringCollection
+		Private _OrderByClause As StringCollection
+		Private _GroupByClause As StringCollection
 
 #Region " Constructor "
 		Public Sub New()
@@ -650,6 +660,8 @@ Namespace DataAccess
 	<Serializable()> Public Class SimpleRequest
 		Inherits BaseRequest
 
+		Private _SQL As String
+
 #Region " Constructor "
 		Public Sub New(Optional ByVal metadataTableName As String = Nothing)
 			MyBase.New(metadataTableName)
@@ -729,6 +741,9 @@ Namespace DataAccess
 
 	<Serializable()> Public Class UpdateRequest
 		Inherits BaseRequest
+
+		Private _Columns As NameValueCollection
+		Private _WhereClause As StringCollection
 
 #Region " Constructor "
 		Public Sub New()
@@ -874,6 +889,8 @@ Namespace DataAccess
 
 	<Serializable()> Public Class VersionCheckRequest
 		Inherits BaseRequest
+
+		Private _UpdateRequest As UpdateRequest
 
 #Region " Constructor "
 		Public Sub New(Optional ByVal metadataTableName As String = Nothing)

@@ -576,7 +576,7 @@ Namespace API.Core
             Else
                 _Filter.Reset()
             End If
-            Dim PK As CALNENIX.Interfaces.IPropertyInfoList = _Schema.PrimaryKey
+            Dim PK As IPropertyInfoList = _Schema.PrimaryKey
             For KeyPartCounter As Integer = 0 To PK.Count - 1
                 If KeyPartCounter < (UniqueKey.KeyParts.Length) Then
                     _Filter.Add(PK.Item(KeyPartCounter).Name, UniqueKey.KeyParts(KeyPartCounter))
@@ -672,7 +672,7 @@ Namespace API.Core
                 Dim keys As IPropertyInfoList = SourceCollection.Schema.PrimaryKey
                 Dim key As ObjectKey = New ObjectKey(keys.Count)
                 For j As Integer = 0 To SourceCollection.Schema.PrimaryKey.Count - 1
-                    key.KeyParts(j) = SourceCollection.Item(i).SourceRow(CType(keys.Item(j), CALNENIX.Interfaces.IValuePropertyInfo).ColumnName)
+                    key.KeyParts(j) = SourceCollection.Item(i).SourceRow(CType(keys.Item(j), IValuePropertyInfo).ColumnName)
                 Next
                 KeyArray(i) = key
             Next

@@ -19,7 +19,7 @@ Namespace API.Core
 ''' </remarks>
 <Serializable(), TypeConverter(GetType(CodeConverter)), ListBindable(True), Bindable(True)>
 Public Class Code
-    Implements CALNENIX.Interfaces.ICode, IComparable
+    Implements ICode, IComparable
 
     ''' <summary>
     ''' Stores the reference to the DataRow where the value is stored.
@@ -202,7 +202,7 @@ Public Class Code
                 End If
             End If
 
-            If String.Compare(CType(oPropInfo.GetValue(Me._BusinessObject, Nothing), Interfaces.ICode).Code, Value, True) <> 0 Then
+            If String.Compare(CType(oPropInfo.GetValue(Me._BusinessObject, Nothing), ICode).Code, Value, True) <> 0 Then
                 oPropInfo.SetValue(Me._BusinessObject, New Code(Value), Nothing)
             End If
         End Set
@@ -651,8 +651,8 @@ Public Class Code
     Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return 1
         Dim c As New CaseInsensitiveComparer
-        If TypeOf obj Is Interfaces.ICode Then
-            Return c.Compare(Me.Code, CType(obj, Interfaces.ICode).Code)
+        If TypeOf obj Is ICode Then
+            Return c.Compare(Me.Code, CType(obj, ICode).Code)
         Else
             Try
                 Return c.Compare(Me.Code, obj.ToString)

@@ -582,9 +582,9 @@ Public Class SearchObject
     ''' </summary>
     ''' <param name="CallTypeCode">Specific Sensitive Activity Code</param>
     Private Function GetActivityFilter(Optional ByVal CallTypeCode As String = "") As StringBuilder
-        Dim CallTopics As Interfaces.Parameters.CallTopicCode
+        Dim CallTopics As CallTopicCode
         Dim ActivityFilter As StringBuilder = New StringBuilder
-        CallTopics = New Interfaces.Parameters.CallTopicCode(CType(Me.BusinessContext, BusinessContext))
+        CallTopics = New CallTopicCode(CType(Me.BusinessContext, BusinessContext))
         For i As Integer = 0 To CallTopics.List.Count - 1
             If String.IsNullOrEmpty(CallTypeCode) OrElse (CallTopics.List.Item(i).Code.ToString() = CallTypeCode) Then
                 If ActivityFilter.Length > 0 Then

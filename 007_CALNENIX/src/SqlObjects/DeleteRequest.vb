@@ -1,0 +1,21 @@
+Namespace SqlObjects
+  ''' <summary>
+  ''' DELETE FROM one table WHERE the parameters match.
+  ''' </summary>
+  <Serializable()>
+  Public Class DeleteRequest
+    Inherits TableRequest
+    Implements IDeleteRequest
+
+    Public Sub New(tableName As String)
+      MyBase.New(tableName)
+      Tables.Add(tableName)
+    End Sub
+
+    Public Overrides ReadOnly Property SQL As String
+      Get
+        Return "DELETE FROM " & Tables(0).TableName & WhereClause()
+      End Get
+    End Property
+  End Class
+End Namespace

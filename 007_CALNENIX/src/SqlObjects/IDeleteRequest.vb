@@ -1,0 +1,5 @@
+Namespace SqlObjects
+  Public Interface IDeleteRequest
+    Inherits ITableRequest
+  End Interface
+End Namespace

@@ -1,0 +1,5 @@
+Namespace SqlObjects
+  Public Interface IInsertRequest
+    Inherits ITableRequest
+  End Interface
+End Namespace

@@ -1,0 +1,11 @@
+Namespace SqlObjects
+  Public Interface ISelectTable
+    Property TableName As String
+    ''' <summary>
+    ''' The name the request's SQL uses for the table; the table name when none is given.
+    ''' </summary>
+    Property [Alias] As String
+    ReadOnly Property ResultColumns As SelectedColumnCollection
+    ReadOnly Property AggregateExpressions As List(Of ISqlExpression)
+  End Interface
+End Namespace

@@ -1,0 +1,10 @@
+Namespace SqlObjects
+  Public Interface IUpdateRequest
+    Inherits ITableRequest
+
+    ''' <summary>
+    ''' The columns set and their values; Parameters hold the WHERE conditions.
+    ''' </summary>
+    ReadOnly Property UpdateParameters As ParameterItemCollection
+  End Interface
+End Namespace
