@@ -1,0 +1,73 @@
+Imports System.Text.RegularExpressions
+
+Namespace Server.DataAccess
+  ''' <summary>
+  ''' Turns the SQL Server dialect the requests are written in into PostgreSQL's, outside string
+  ''' literals: [name] becomes name (or "name" when it is no plain identifier), AS 'alias' becomes
+  ''' AS "alias", WITH (NOLOCK) and dbo. go, ISNULL, LEN and GETDATE() become COALESCE, LENGTH and
+  ''' LOCALTIMESTAMP, INSERT and DELETE get their INTO and FROM, and the TOP n of the first SELECT
+  ''' becomes LIMIT n. + on strings is PostgreSQL's operator text + text that the processors create.
+  ''' </summary>
+  Public NotInheritable Class SqlServerDialect
+    Private Shared ReadOnly Literal As New Regex("'(?:[^']|'')*'")
+    Private Shared ReadOnly Identifier As New Regex("[A-Za-z_][A-Za-z0-9_]*")
+    Private Shared ReadOnly Rules As (Pattern As Regex, Replacement As String)() = {
+      (New Regex("\[([A-Za-z_][A-Za-z0-9_]*)\]"), "$1"),
+      (New Regex("\[([^\]]*)\]"), """$1"""),
+      (New Regex("\s*\bWITH\s*\(\s*NOLOCK\s*\)|\s*\(\s*NOLOCK\s*\)", RegexOptions.IgnoreCase), ""),
+      (New Regex("\bdbo\.", RegexOptions.IgnoreCase), ""),
+      (New Regex("\bISNULL\s*\(", RegexOptions.IgnoreCase), "COALESCE("),
+      (New Regex("\bLEN\s*\(", RegexOptions.IgnoreCase), "LENGTH("),
+      (New Regex("\bGETDATE\s*\(\s*\)", RegexOptions.IgnoreCase), "LOCALTIMESTAMP")}
+    Private Shared ReadOnly StatementRules As (Pattern As Regex, Replacement As String)() = {
+      (New Regex("\bAS\s+'([^']*)'", RegexOptions.IgnoreCase), "AS ""$1"""),
+      (New Regex("^\s*INSERT\s+(?!INTO\b)", RegexOptions.IgnoreCase), "INSERT INTO "),
+      (New Regex("^\s*DELETE\s+(?!FROM\b)", RegexOptions.IgnoreCase), "DELETE FROM ")}
+    Private Shared ReadOnly Top As New Regex("^(\s*SELECT\s+(?:DISTINCT\s+)?)TOP\s*\(?\s*(\d+)\s*\)?\s*", RegexOptions.IgnoreCase)
+
+    Private Sub New()
+    End Sub
+
+    Public Shared Function Adapt(sql As String) As String
+      If String.IsNullOrEmpty(sql) Then Return sql
+      For Each rule In StatementRules
+        sql = rule.Pattern.Replace(sql, rule.Replacement)
+      Next
+      Dim adapted As New Text.StringBuilder
+      Dim position As Integer = 0
+      For Each literalMatch As Match In Literal.Matches(sql)
+        adapted.Append(AdaptCode(sql.Substring(position, literalMatch.Index - position))).Append(literalMatch.Value)
+        position = literalMatch.Index + literalMatch.Length
+      Next
+      sql = adapted.Append(AdaptCode(sql.Substring(position))).ToString()
+      Dim topMatch As Match = Top.Match(sql)
+      If topMatch.Success Then sql = Top.Replace(sql, "$1", 1).TrimEnd().TrimEnd(";"c) & " LIMIT " & topMatch.Groups(2).Value
+      Return sql
+    End Function
+
+    Private Shared Function AdaptCode(code As String) As String
+      For Each rule In Rules
+        code = rule.Pattern.Replace(code, rule.Replacement)
+      Next
+      Return code
+    End Function
+
+    ''' <summary>
+    ''' PostgreSQL folds unquoted names to lower case. A lower-case result column takes the
+    ''' spelling the SQL gives it (MASTER_CUSTOMER_ID for master_customer_id); one the SQL does not
+    ''' spell, as under SELECT *, is upper-cased like the product's tables name their columns.
+    ''' </summary>
+    Public Shared Sub RestoreColumnNames(table As DataTable, sql As String)
+      Dim spellings As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+      For Each word As Match In Identifier.Matches(Literal.Replace(sql, "''"))
+        If Not spellings.ContainsKey(word.Value) Then spellings.Add(word.Value, word.Value)
+      Next
+      For Each column As DataColumn In table.Columns
+        If column.ColumnName = column.ColumnName.ToLowerInvariant() Then
+          Dim spelling As String = Nothing
+          column.ColumnName = If(spellings.TryGetValue(column.ColumnName, spelling), spelling, column.ColumnName.ToUpperInvariant())
+        End If
+      Next
+    End Sub
+  End Class
+End Namespace
