@@ -178,13 +178,13 @@ Namespace DataAccess
 			Get
 				' validating collection
 				If Me._TableName = "" OrElse (Not Me._DeleteAll AndAlso (Me._WhereClause Is Nothing OrElse Me._WhereClause.Count = 0)) Then Return ""
-				Dim Sql As New StringBuilder
+				Dim Statement As New StringBuilder
 
-				Sql.Append("delete from ")
-				Sql.Append(Me._TableName)
-				Sql.Append(Me.WhereClause)
+				Statement.Append("delete from ")
+				Statement.Append(Me._TableName)
+				Statement.Append(Me.WhereClause)
 
-				Return Sql.ToString
+				Return Statement.ToString
 			End Get
 		End Property
 
@@ -292,18 +292,18 @@ Namespace DataAccess
 					End If
 				Next
 
-				Dim Sql As New StringBuilder
-				Sql.Append("insert ")
-				Sql.Append(Me._TableName)
-				Sql.Append("(")
-				Sql.Append(ColNames.ToString)
-				Sql.Append(")")
-				Sql.Append(" VALUES ")
-				Sql.Append("(")
-				Sql.Append(ColValues.ToString)
-				Sql.Append(")")
+				Dim Statement As New StringBuilder
+				Statement.Append("insert ")
+				Statement.Append(Me._TableName)
+				Statement.Append("(")
+				Statement.Append(ColNames.ToString)
+				Statement.Append(")")
+				Statement.Append(" VALUES ")
+				Statement.Append("(")
+				Statement.Append(ColValues.ToString)
+				Statement.Append(")")
 
-				Return Sql.ToString
+				Return Statement.ToString
 			End Get
 		End Property
 
@@ -374,26 +374,26 @@ Namespace DataAccess
 
 		Public Overrides ReadOnly Property SQL As String
 			Get
-				Dim Sql As New StringBuilder
+				Dim Statement As New StringBuilder
 
 				If Me._TableName = "" OrElse Me._ColumnName = "" OrElse Me._UserId = "" Then Return ""
-				Sql.Append("Begin")
-				Sql.Append(Common.Functions.NewLine)
-				Sql.Append("  declare @NextId numeric(18,0)")
-				Sql.Append(Common.Functions.NewLine)
-				Sql.Append("  exec GetNextId ")
-				Sql.Append("'")
-				Sql.Append(Me._TableName.Replace("'", "''"))
-				Sql.Append("','")
-				Sql.Append(Me._ColumnName.Replace("'", "''"))
-				Sql.Append("','")
-				Sql.Append(Me._UserId.Replace("'", "''"))
-				Sql.Append("', @NextId OUTPUT")
-				Sql.Append(Common.Functions.NewLine)
-				Sql.Append("  select 'NextId'=@NextId")
-				Sql.Append(Common.Functions.NewLine)
-				Sql.Append("End")
-				Return Sql.ToString
+				Statement.Append("Begin")
+				Statement.Append(Common.Functions.NewLine)
+				Statement.Append("  declare @NextId numeric(18,0)")
+				Statement.Append(Common.Functions.NewLine)
+				Statement.Append("  exec GetNextId ")
+				Statement.Append("'")
+				Statement.Append(Me._TableName.Replace("'", "''"))
+				Statement.Append("','")
+				Statement.Append(Me._ColumnName.Replace("'", "''"))
+				Statement.Append("','")
+				Statement.Append(Me._UserId.Replace("'", "''"))
+				Statement.Append("', @NextId OUTPUT")
+				Statement.Append(Common.Functions.NewLine)
+				Statement.Append("  select 'NextId'=@NextId")
+				Statement.Append(Common.Functions.NewLine)
+				Statement.Append("End")
+				Return Statement.ToString
 			End Get
 		End Property
 
@@ -435,14 +435,14 @@ Namespace DataAccess
 
 		Public Overrides ReadOnly Property SQL As String
 			Get
-				Dim Sql As New StringBuilder
+				Dim Statement As New StringBuilder
 
 				If Me._SelectRequest Is Nothing Then Return ""
-				Sql.Append("select count(*) as 'Count' ")
-				Sql.Append(Me._SelectRequest.FromClause)
-				Sql.Append(Me._SelectRequest.WhereClause)
+				Statement.Append("select count(*) as 'Count' ")
+				Statement.Append(Me._SelectRequest.FromClause)
+				Statement.Append(Me._SelectRequest.WhereClause)
 
-				Return Sql.ToString
+				Return Statement.ToString
 			End Get
 		End Property
 
@@ -638,14 +638,14 @@ Namespace DataAccess
 			Get
 				' validating collection
 				If Me._FromClause Is Nothing OrElse Me._FromClause.Count = 0 Then Return ""
-				Dim Sql As New StringBuilder
+				Dim Statement As New StringBuilder
 				' construct sql statement
-				Sql.Append(Me.SelectClause)
-				Sql.Append(Me.FromClause)
-				Sql.Append(Me.WhereClause)
-				Sql.Append(Me.GroupByClause)
-				Sql.Append(Me.OrderByClause)
-				Return Sql.ToString
+				Statement.Append(Me.SelectClause)
+				Statement.Append(Me.FromClause)
+				Statement.Append(Me.WhereClause)
+				Statement.Append(Me.GroupByClause)
+				Statement.Append(Me.OrderByClause)
+				Return Statement.ToString
 			End Get
 		End Property
 
@@ -856,25 +856,25 @@ Namespace DataAccess
 			Get
 				' validating collection
 				If Me._TableName = "" OrElse Me._Columns.Count = 0 Then Return ""
-				Dim Sql As New StringBuilder
+				Dim Statement As New StringBuilder
 
-				Sql.Append("update ")
-				Sql.Append(Me._TableName)
-				Sql.Append(" set ")
+				Statement.Append("update ")
+				Statement.Append(Me._TableName)
+				Statement.Append(" set ")
 				For i As Integer = 0 To Me._Columns.Count - 1
-					Sql.Append(Me._Columns.Keys(i))
-					Sql.Append("=")
-					Sql.Append(Me._Columns(i))
+					Statement.Append(Me._Columns.Keys(i))
+					Statement.Append("=")
+					Statement.Append(Me._Columns(i))
 					If i < Me._Columns.Count - 1 Then
-						Sql.Append(", ")
+						Statement.Append(", ")
 					End If
 				Next
 
 				If Not (Me._WhereClause Is Nothing OrElse Me._WhereClause.Count = 0) Then
-					Sql.Append(Me.WhereClause)
+					Statement.Append(Me.WhereClause)
 				End If
 
-				Return Sql.ToString
+				Return Statement.ToString
 
 			End Get
 		End Property
@@ -924,22 +924,22 @@ Namespace DataAccess
 
 		Public Overrides ReadOnly Property SQL As String
 			Get
-				Dim Sql As New StringBuilder
+				Dim Statement As New StringBuilder
 
 				If Me._UpdateRequest Is Nothing OrElse Me.ConcurrencyId < 0 Then Return ""
-				Sql.Append("select count(*) ")
-				Sql.Append("from " & Me._UpdateRequest.TableName)
+				Statement.Append("select count(*) ")
+				Statement.Append("from " & Me._UpdateRequest.TableName)
 
 				Dim strWhereClause As String = Me._UpdateRequest.WhereClause
 				If strWhereClause = "" Then
-					Sql.Append(" where concurrency_id = ")
-					Sql.Append(Me.ConcurrencyId)
+					Statement.Append(" where concurrency_id = ")
+					Statement.Append(Me.ConcurrencyId)
 				Else
-					Sql.Append(strWhereClause)
-					Sql.Append(" and concurrency_id =")
-					Sql.Append(Me.ConcurrencyId)
+					Statement.Append(strWhereClause)
+					Statement.Append(" and concurrency_id =")
+					Statement.Append(Me.ConcurrencyId)
 				End If
-				Return Sql.ToString
+				Return Statement.ToString
 
 			End Get
 		End Property

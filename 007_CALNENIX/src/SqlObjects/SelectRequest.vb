@@ -33,17 +33,17 @@ Namespace SqlObjects
         Dim aggregates As List(Of ISqlExpression) = Tables.SelectMany(Function(t) t.AggregateExpressions).ToList()
         items.AddRange(aggregates.Concat(SelectExpressions).Select(Function(e) ItemSql(e)))
 
-        Dim sql As New StringBuilder("SELECT ")
-        If Distinct Then sql.Append("DISTINCT ")
-        If MaxRows > 0 Then sql.Append("TOP " & MaxRows & " ")
-        sql.Append(If(items.Count = 0, "*", String.Join(", ", items)))
-        sql.Append(FromClause())
-        sql.Append(WhereClause())
-        If aggregates.Count > 0 AndAlso plain.Count > 0 Then sql.Append(" GROUP BY " & String.Join(", ", plain))
+        Dim text As New StringBuilder("SELECT ")
+        If Distinct Then text.Append("DISTINCT ")
+        If MaxRows > 0 Then text.Append("TOP " & MaxRows & " ")
+        text.Append(If(items.Count = 0, "*", String.Join(", ", items)))
+        text.Append(FromClause())
+        text.Append(WhereClause())
+        If aggregates.Count > 0 AndAlso plain.Count > 0 Then text.Append(" GROUP BY " & String.Join(", ", plain))
         If OrderByColumns.Count > 0 Then
-          sql.Append(" ORDER BY " & String.Join(", ", OrderByColumns.Select(Function(o) ColumnSql(o.TableName, o.ColumnName) & If(o.Ascending, "", " DESC"))))
+          text.Append(" ORDER BY " & String.Join(", ", OrderByColumns.Select(Function(o) ColumnSql(o.TableName, o.ColumnName) & If(o.Ascending, "", " DESC"))))
         End If
-        Return sql.ToString()
+        Return text.ToString()
       End Get
     End Property
 

@@ -148,8 +148,7 @@ Namespace Server.DataAccess
     End Function
 
     Protected Shared Function IsQuery(sql As String) As Boolean
-      Dim start As String = sql.TrimStart().Split({" "c, vbTab, vbCr, vbLf, "("c}, 2)(0).ToUpperInvariant()
-      Return start = "SELECT" OrElse start = "WITH"
+      Return Text.RegularExpressions.Regex.IsMatch(sql, "^\s*(SELECT|WITH)\b", Text.RegularExpressions.RegexOptions.IgnoreCase)
     End Function
   End Class
 End Namespace
