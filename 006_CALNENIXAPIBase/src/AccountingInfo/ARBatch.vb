@@ -13,6 +13,7 @@ Imports System.Text
 Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.PersonaSecurityInfo
 Imports CALNENIX.API.ApplicationInfo
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 #If Not CALNENIX_API_Core Then
 

@@ -11,6 +11,7 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.Enumerations
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.Interfaces
+Imports UpdateRequest = CALNENIX.DataAccess.UpdateRequest
 
 
 Namespace AdvertisingInfo

@@ -18,6 +18,7 @@ Imports CALNENIX.API.ApplicationInfo
 Imports CALNENIX.Server.BusinessMessages.FileUploadDownload
 Imports System.Security.Cryptography
 Imports System.Text.RegularExpressions
+Imports RowCountRequest = CALNENIX.SqlObjects.RowCountRequest
 
 
 Namespace CustomerInfo

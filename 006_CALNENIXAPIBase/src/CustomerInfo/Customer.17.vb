@@ -10,6 +10,7 @@ Imports OrganizationInfo = CALNENIX.API.Base.OrganizationInfo
 Imports CALNENIX.Interfaces
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.Objects
+Imports UpdateRequest = CALNENIX.DataAccess.UpdateRequest
 Namespace CustomerInfo
   Partial Public Class Customer
     Inherits CALNENIX.API.Generated.CustomerInfo.Customer

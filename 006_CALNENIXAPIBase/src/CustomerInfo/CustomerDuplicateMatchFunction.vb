@@ -6,6 +6,7 @@ Imports CALNENIX.Common
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces
 Imports CALNENIX.SqlObjects
+Imports UpdateRequest = CALNENIX.DataAccess.UpdateRequest
 
 Namespace CustomerInfo
 ''' <summary>

@@ -9,6 +9,7 @@ Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.Core.ValidationIssues
 Imports CALNENIX.API.CustomerInfo.Helpers
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 
 Namespace CustomerInfo

@@ -10,6 +10,7 @@ Imports CALNENIX.DataAccess
 Imports System.Text
 Imports CALNENIX.Interfaces
 Imports CALNENIX.SqlObjects.Constants
+Imports RowCountRequest = CALNENIX.SqlObjects.RowCountRequest
 
 Namespace CustomerInfo
 

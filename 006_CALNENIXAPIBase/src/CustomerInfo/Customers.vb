@@ -9,6 +9,8 @@ Imports CALNENIX.Client.Implementation
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.Common
 Imports System.Runtime.Serialization
+Imports DeleteRequest = CALNENIX.SqlObjects.DeleteRequest
+Imports SelectRequest = CALNENIX.DataAccess.SelectRequest
 
 Namespace CustomerInfo
     <Serializable()> Partial Public Class Customers : Inherits CALNENIX.API.Generated.CustomerInfo.Customers

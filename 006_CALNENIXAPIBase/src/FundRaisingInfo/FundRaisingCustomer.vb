@@ -11,6 +11,7 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.Enumerations
 Imports CALNENIX.Interfaces
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace FundRaisingInfo
 

@@ -12,6 +12,8 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces
 Imports CALNENIX.Enumerations
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
+Imports UpdateRequest = CALNENIX.DataAccess.UpdateRequest
 
 
 Namespace FundRaisingInfo

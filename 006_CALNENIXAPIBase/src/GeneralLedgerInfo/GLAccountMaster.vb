@@ -9,6 +9,7 @@ Imports CALNENIX.Enumerations
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.Interfaces
+Imports RowCountRequest = CALNENIX.SqlObjects.RowCountRequest
 
 Namespace GeneralLedgerInfo
 

@@ -14,6 +14,7 @@ Imports System.Text
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.ApplicationInfo
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace InventoriedProductInfo
 

@@ -10,6 +10,7 @@ Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.LockBoxInfo
 Imports CALNENIX.API.OrderInfo
+Imports UpdateRequest = CALNENIX.DataAccess.UpdateRequest
 
 Namespace LockBoxInfo
 

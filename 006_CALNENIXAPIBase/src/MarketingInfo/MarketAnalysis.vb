@@ -5,6 +5,7 @@ Imports CALNENIX.API.Interfaces
 Imports CALNENIX.Common.Functions
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
+Imports RowCountRequest = CALNENIX.SqlObjects.RowCountRequest
 
 Namespace MarketingInfo
 ''' <summary>

@@ -23,6 +23,8 @@ Imports CALNENIX.API.CustomerInfo
 Imports System.Data
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.Base.OrderInfo
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
+Imports UpdateRequest = CALNENIX.DataAccess.UpdateRequest
 
 Namespace MeetingInfo
     ''' <summary>

@@ -8,6 +8,7 @@ Imports CALNENIX.SqlObjects
 Imports CALNENIX.Enumerations
 Imports Personify.DataServices.Common
 Imports CALNENIX.API.MembershipInfo
+Imports RowCountRequest = CALNENIX.SqlObjects.RowCountRequest
 
 Namespace MembershipInfo
 

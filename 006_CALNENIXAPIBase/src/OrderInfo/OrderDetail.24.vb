@@ -15,6 +15,7 @@ Imports CALNENIX.ThirdPartyInterfaces
 Imports CALNENIX.DataAccess
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.Common
+Imports RowCountRequest = CALNENIX.SqlObjects.RowCountRequest
 
 Namespace OrderInfo
     Partial Public Class OrderDetail

@@ -5,6 +5,7 @@ Imports CALNENIX.Common
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Enumerations
 Imports CALNENIX.SqlObjects
+Imports RowCountRequest = CALNENIX.SqlObjects.RowCountRequest
 
 Namespace OrderInfo
     Partial Public Class OrderDetail

@@ -19,6 +19,7 @@ Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.FundRaisingInfo
 Imports CALNENIX.API.Base.InventoriedProductInfo
 Imports CALNENIX.API.OrderInfo
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace OrderInfo
   Partial Public Class OrderDetail

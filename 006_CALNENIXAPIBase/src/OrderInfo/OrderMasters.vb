@@ -18,6 +18,7 @@ Imports System.Runtime.Serialization
 Imports System.Runtime.InteropServices
 Imports System.Collections.ObjectModel
 Imports CALNENIX.API.Base.Core.Validation
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace OrderInfo
     <Serializable>

@@ -7,6 +7,7 @@ Imports CALNENIX.Common
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace OrderInfo
 <Serializable()>

@@ -20,6 +20,8 @@ Imports CALNENIX.Server.BusinessMessages.SecurityManagement
 Imports CALNENIX.Security
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.API.Base.PublicOptionInfo
+Imports DeleteRequest = CALNENIX.SqlObjects.DeleteRequest
+Imports UpdateRequest = CALNENIX.SqlObjects.UpdateRequest
 
 #End Region
 

@@ -16,6 +16,7 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.API.Interfaces
 Imports CALNENIX.API.ProductInfo.ProductImage
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.DataAccess.SelectRequest
 Namespace SubscriptionInfo
     <Serializable()> Public Class SubscriptionIssue
         Inherits Global.CALNENIX.API.Generated.SubscriptionInfo.SubscriptionIssue

@@ -25,6 +25,8 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.Common
 Imports CALNENIX.Common.Functions
 Imports CALNENIX.Enumerations
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
+Imports UpdateRequest = CALNENIX.DataAccess.UpdateRequest
 Namespace WebInfo
 ''' <summary>
 ''' A cart line that loads its product details lazily from the cart's product view, adds linked

@@ -8,6 +8,7 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces
 Imports CALNENIX.Client.Implementation
 Imports CALNENIX.IdentityString
+Imports UpdateRequest = CALNENIX.SqlObjects.UpdateRequest
 
 Namespace Global.CALNENIX.API
 <Serializable>

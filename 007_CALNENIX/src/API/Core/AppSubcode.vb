@@ -3,6 +3,7 @@ Imports CALNENIX.SqlObjects
 Imports CALNENIX.CommunicationLayer.Contracts
 Imports CALNENIX.Interfaces
 Imports Personify.DataServices.Common
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace API.Core
 ''' -----------------------------------------------------------------------------

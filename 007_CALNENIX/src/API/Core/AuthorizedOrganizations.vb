@@ -2,6 +2,7 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
 Imports CALNENIX.CommunicationLayer.Contracts
 Imports CALNENIX.Interfaces
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace API.Core
 	''' -----------------------------------------------------------------------------

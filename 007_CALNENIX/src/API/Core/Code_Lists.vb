@@ -2,6 +2,7 @@ Imports System.Text
 Imports CALNENIX.API.Core.ApplicationContract
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace API.Core
 '****************************************************************************************************

@@ -1,6 +1,7 @@
 Imports System.ComponentModel
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 Namespace API.Core
 	''' <summary>
 	''' Company pick list keyed by company number, showing the company name.

@@ -2,6 +2,7 @@ Imports CALNENIX.Client.Implementation
 Imports CALNENIX.Common
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace API.Core
 	''' <summary>

@@ -3,6 +3,7 @@ Imports System
 Imports System.ComponentModel
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 namespace API.Core
     <Serializable(), TypeConverter(GetType(CodeConverter)), Bindable(True), ComponentModel.ListBindable(True)> _
     Public Class FndRecognitionStructure

@@ -6,6 +6,7 @@ Imports CALNENIX.Client.Implementation
 Imports Personify.DataServices.Common
 Imports Personify.Logging
 Imports System.ComponentModel
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 
 Namespace API.Core

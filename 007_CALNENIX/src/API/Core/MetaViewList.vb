@@ -5,6 +5,7 @@ Imports CALNENIX.SQLObjects
 Imports System.ComponentModel
 
 Imports CALNENIX.Client.Implementation
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace API.Core
 

@@ -3,6 +3,7 @@ Imports CALNENIX.DataAccess
 Imports CALNENIX.Common
 Imports CALNENIX.SQLObjects
 Imports System.ComponentModel
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace API.Core
 

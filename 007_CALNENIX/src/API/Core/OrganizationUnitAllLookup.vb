@@ -4,6 +4,7 @@ Imports CALNENIX.Common
 Imports System.ComponentModel
 
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace API.Core
 

@@ -1,6 +1,7 @@
 Imports CALNENIX.Common
 Imports CALNENIX.DataAccess
 Imports CALNENIX.SqlObjects
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 Namespace API.Core
 ''' <summary>
