@@ -77,8 +77,8 @@ Public Class QualificationMethodCode
       ' OPTION_1 parameter value. The second item filters the same column under the name
       ' OPTION_12, so the two items keep distinct parameter names. With no OPTION_1 parameter,
       ' strOption1 stays "" and the second filter is sent with an empty value.
-      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_1", "ALL", ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.OR_OPERATOR, True))
-      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_12", strOption1, ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.AND_OPERATOR, False, True))
+      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_1", "ALL", ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.AND_OPERATOR, True))
+      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_12", strOption1, ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.OR_OPERATOR, False, True))
 
     End With
 
@@ -147,8 +147,8 @@ Public Class JobTitleCode
       .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "ACTIVE_FLAG", "ACTIVE_FLAG", "Y", ParameterDirection.Input, QueryOperatorType.EQ))
       .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "SUBSYSTEM", "SUBSYSTEM", "SUB", ParameterDirection.Input, QueryOperatorType.EQ))
       .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "TYPE", "TYPE", "JOB_TITLE", ParameterDirection.Input, QueryOperatorType.EQ))
-      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_1", "ALL", ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.OR_OPERATOR, True))
-      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_12", strOption1, ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.AND_OPERATOR, False, True))
+      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_1", "ALL", ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.AND_OPERATOR, True))
+      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_12", strOption1, ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.OR_OPERATOR, False, True))
 
     End With
 
@@ -216,8 +216,8 @@ Public Class QualificationSection
       .Parameters.Add(New ParameterItem(C_TABLE_NAME, "ACTIVE_FLAG", "ACTIVE_FLAG", "Y", ParameterDirection.Input, QueryOperatorType.EQ))
       .Parameters.Add(New ParameterItem(C_TABLE_NAME, "SUBSYSTEM", "SUBSYSTEM", "SUB", ParameterDirection.Input, QueryOperatorType.EQ))
       .Parameters.Add(New ParameterItem(C_TABLE_NAME, "OPTION_2", "OPTION_2", "QUALIFICATION", ParameterDirection.Input, QueryOperatorType.EQ))
-      .Parameters.Add(New ParameterItem(C_TABLE_NAME, "OPTION_1", "OPTION_1", "ALL", ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.OR_OPERATOR, True))
-      .Parameters.Add(New ParameterItem(C_TABLE_NAME, "OPTION_1", "OPTION_12", strOption1, ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.AND_OPERATOR, False, True))
+      .Parameters.Add(New ParameterItem(C_TABLE_NAME, "OPTION_1", "OPTION_1", "ALL", ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.AND_OPERATOR, True))
+      .Parameters.Add(New ParameterItem(C_TABLE_NAME, "OPTION_1", "OPTION_12", strOption1, ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.OR_OPERATOR, False, True))
 
     End With
 
@@ -297,8 +297,8 @@ Public Class QualificationSectionCode
       .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "ACTIVE_FLAG", "ACTIVE_FLAG", "Y", ParameterDirection.Input, QueryOperatorType.EQ))
       .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "SUBSYSTEM", "SUBSYSTEM", "SUB", ParameterDirection.Input, QueryOperatorType.EQ))
       .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "TYPE", "TYPE", strSection, ParameterDirection.Input, QueryOperatorType.EQ))
-      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_1", "ALL", ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.OR_OPERATOR, True))
-      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_12", strOption1, ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.AND_OPERATOR, False, True))
+      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_1", "ALL", ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.AND_OPERATOR, True))
+      .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, "OPTION_1", "OPTION_12", strOption1, ParameterDirection.Input, QueryOperatorType.EQ, ConjunctionType.OR_OPERATOR, False, True))
 
     End With
 
