@@ -252,7 +252,7 @@ Namespace OrderInfo
         ''' </summary>
         Private Function IsPostalCodeValidForState(ByVal ZipCode As String) As Boolean
             Dim bValid As Boolean = True
-            Dim oQueryRequest As SqlObjects.IQueryRequest
+            Dim oQueryRequest As SqlObjects.IBaseRequest
             Dim oQueryResult As SqlObjects.IQueryResult
 
             oQueryRequest = New SqlObjects.ExistsRequest("APP_POSTAL_CODE")

@@ -328,7 +328,7 @@ Namespace OrderInfo
         Private Function IsShippingRecordExist(ByVal pCountry As String, ByVal pShipVia As String) As Boolean
 
             Dim blnRecordExists As Boolean = False
-            Dim oQueryRequest As SqlObjects.IQueryRequest
+            Dim oQueryRequest As SqlObjects.IBaseRequest
             Dim oQueryResult As SqlObjects.IQueryResult
 
             ' Matching is scoped to the current organization and unit. A query that does not

@@ -4,17 +4,16 @@ Namespace SqlObjects
   ''' </summary>
   <Serializable()>
   Public Class DeleteRequest
-    Inherits TableRequest
+    Inherits ChangeRequest
     Implements IDeleteRequest
 
     Public Sub New(tableName As String)
       MyBase.New(tableName)
-      Tables.Add(tableName)
     End Sub
 
     Public Overrides ReadOnly Property SQL As String
       Get
-        Return "DELETE FROM " & Tables(0).TableName & WhereClause()
+        Return "DELETE FROM " & TableName & WhereClause()
       End Get
     End Property
   End Class

@@ -4,7 +4,7 @@ Namespace SqlObjects
   ''' </summary>
   <Serializable()>
   Public Class ExistsRequest
-    Inherits TableRequest
+    Inherits SelectRequest
 
     Public Sub New(name As String)
       MyBase.New(name)

@@ -1,5 +1,5 @@
 Namespace SqlObjects
   Public Interface IDeleteRequest
-    Inherits ITableRequest
+    Inherits ISelectRequest
   End Interface
 End Namespace

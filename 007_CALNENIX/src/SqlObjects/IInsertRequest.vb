@@ -1,5 +1,5 @@
 Namespace SqlObjects
   Public Interface IInsertRequest
-    Inherits ITableRequest
+    Inherits ISelectRequest
   End Interface
 End Namespace

@@ -1,6 +1,6 @@
 Namespace SqlObjects
   Public Interface IUpdateRequest
-    Inherits ITableRequest
+    Inherits ISelectRequest
 
     ''' <summary>
     ''' The columns set and their values; Parameters hold the WHERE conditions.

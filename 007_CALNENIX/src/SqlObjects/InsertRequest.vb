@@ -4,18 +4,17 @@ Namespace SqlObjects
   ''' </summary>
   <Serializable()>
   Public Class InsertRequest
-    Inherits TableRequest
+    Inherits ChangeRequest
     Implements IInsertRequest
 
     Public Sub New(tableName As String)
       MyBase.New(tableName)
-      Tables.Add(tableName)
     End Sub
 
     Public Overrides ReadOnly Property SQL As String
       Get
         Dim items As List(Of ParameterItem) = Parameters.Cast(Of ParameterItem)().ToList()
-        Return "INSERT INTO " & Tables(0).TableName & " (" & String.Join(", ", items.Select(Function(p) p.ColumnName)) &
+        Return "INSERT INTO " & TableName & " (" & String.Join(", ", items.Select(Function(p) p.ColumnName)) &
                ") VALUES (" & String.Join(", ", items.Select(Function(p) p.ConstructParameterExpression().ToSql())) & ")"
       End Get
     End Property

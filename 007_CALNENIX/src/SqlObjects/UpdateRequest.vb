@@ -5,12 +5,11 @@ Namespace SqlObjects
   ''' </summary>
   <Serializable()>
   Public Class UpdateRequest
-    Inherits TableRequest
+    Inherits ChangeRequest
     Implements IUpdateRequest
 
     Public Sub New(tableName As String)
       MyBase.New(tableName)
-      Tables.Add(tableName)
     End Sub
 
     Public ReadOnly Property UpdateParameters As New ParameterItemCollection Implements IUpdateRequest.UpdateParameters
@@ -18,7 +17,7 @@ Namespace SqlObjects
     Public Overrides ReadOnly Property SQL As String
       Get
         Dim assignments = UpdateParameters.Cast(Of ParameterItem)().Select(Function(p) p.ColumnName & " = " & p.ConstructParameterExpression().ToSql())
-        Return "UPDATE " & Tables(0).TableName & " SET " & String.Join(", ", assignments) & WhereClause()
+        Return "UPDATE " & TableName & " SET " & String.Join(", ", assignments) & WhereClause()
       End Get
     End Property
 
