@@ -16,50 +16,6 @@ Namespace SqlObjects
       Me.Name = name
     End Sub
 
-    Public ReadOnly Property SelectExpressions As New List(Of ISqlExpression) Implements ISelectRequest.SelectExpressions
-    Public ReadOnly Property OrderByColumns As New OrderByColumnCollection Implements ISelectRequest.OrderByColumns
-    Public Property Distinct As Boolean Implements ISelectRequest.Distinct
-    Public Property MaxRows As Integer Implements ISelectRequest.MaxRows
-
-    Public Overridable ReadOnly Property SQL As String Implements IBaseRequest.SQL
-      Get
-        Dim columns As New List(Of ISelectedColumn)
-        Dim items As New List(Of String)
-        For Each table As ISelectTable In Tables
-          If table.ResultColumns.SelectAllColumns Then items.Add(table.Alias & ".*")
-          columns.AddRange(table.ResultColumns)
-        Next
-        Dim plain As List(Of String) = columns.OrderBy(Function(c) If(c.Ordinal < 0, Integer.MaxValue, c.Ordinal)).Select(Function(c) c.ToSql()).ToList()
-        Dim aliased As List(Of String) = columns.OrderBy(Function(c) If(c.Ordinal < 0, Integer.MaxValue, c.Ordinal)).Select(Function(c) ItemSql(c)).ToList()
-        items.AddRange(aliased)
-        Dim aggregates As List(Of ISqlExpression) = Tables.SelectMany(Function(t) t.AggregateExpressions).ToList()
-        items.AddRange(aggregates.Concat(SelectExpressions).Select(Function(e) ItemSql(e)))
-
-        Dim text As New StringBuilder("SELECT ")
-        If Distinct Then text.Append("DISTINCT ")
-        If MaxRows > 0 Then text.Append("TOP " & MaxRows & " ")
-        text.Append(If(items.Count = 0, "*", String.Join(", ", items)))
-        text.Append(FromClause())
-        text.Append(WhereClause())
-        If aggregates.Count > 0 AndAlso plain.Count > 0 Then text.Append(" GROUP BY " & String.Join(", ", plain))
-        If OrderByColumns.Count > 0 Then
-          text.Append(" ORDER BY " & String.Join(", ", OrderByColumns.Select(Function(o) ColumnSql(o.TableName, o.ColumnName) & If(o.Ascending, "", " DESC"))))
-        End If
-        Return text.ToString()
-      End Get
-    End Property
-
-    ''' <summary>
-    ''' An item of the select list, named by its alias when it has one.
-    ''' </summary>
-    Private Shared Function ItemSql(expression As ISqlExpression) As String
-      Dim column As ISelectedColumn = TryCast(expression, ISelectedColumn)
-      If String.IsNullOrEmpty(expression.Alias) OrElse (column IsNot Nothing AndAlso String.Equals(column.ColumnName, expression.Alias, StringComparison.OrdinalIgnoreCase)) Then
-        Return expression.ToSql()
-      End If
-      Return expression.ToSql() & " AS [" & expression.Alias & "]"
-    End Function
-
     Private ReadOnly _Parameters As New ParameterItemCollection
 
     Public Property Name As String Implements IBaseRequest.Name
@@ -81,6 +37,49 @@ Namespace SqlObjects
         Return _Parameters
       End Get
     End Property
+
+    Public ReadOnly Property SelectExpressions As New List(Of ISqlExpression) Implements ISelectRequest.SelectExpressions
+    Public ReadOnly Property OrderByColumns As New OrderByColumnCollection Implements ISelectRequest.OrderByColumns
+    Public Property Distinct As Boolean Implements ISelectRequest.Distinct
+    Public Property MaxRows As Integer Implements ISelectRequest.MaxRows
+
+    Public Overridable ReadOnly Property SQL As String Implements IBaseRequest.SQL
+      Get
+        Dim columns As New List(Of ISelectedColumn)
+        Dim items As New List(Of String)
+        For Each table As ISelectTable In Tables
+          If table.ResultColumns.SelectAllColumns Then items.Add(table.Alias & ".*")
+          columns.AddRange(table.ResultColumns)
+        Next
+        columns = columns.OrderBy(Function(c) If(c.Ordinal < 0, Integer.MaxValue, c.Ordinal)).ToList()
+        items.AddRange(columns.Select(Function(c) ItemSql(c)))
+        Dim aggregates As List(Of ISqlExpression) = Tables.SelectMany(Function(t) t.AggregateExpressions).ToList()
+        items.AddRange(aggregates.Concat(SelectExpressions).Select(Function(e) ItemSql(e)))
+
+        Dim text As New StringBuilder("SELECT ")
+        If Distinct Then text.Append("DISTINCT ")
+        If MaxRows > 0 Then text.Append("TOP " & MaxRows & " ")
+        text.Append(If(items.Count = 0, "*", String.Join(", ", items)))
+        text.Append(FromClause())
+        text.Append(WhereClause())
+        If aggregates.Count > 0 AndAlso columns.Count > 0 Then text.Append(" GROUP BY " & String.Join(", ", columns.Select(Function(c) c.ToSql())))
+        If OrderByColumns.Count > 0 Then
+          text.Append(" ORDER BY " & String.Join(", ", OrderByColumns.Select(Function(o) ColumnSql(o.TableName, o.ColumnName) & If(o.Ascending, "", " DESC"))))
+        End If
+        Return text.ToString()
+      End Get
+    End Property
+
+    ''' <summary>
+    ''' An item of the select list, named by its alias when it has one.
+    ''' </summary>
+    Private Shared Function ItemSql(expression As ISqlExpression) As String
+      Dim column As ISelectedColumn = TryCast(expression, ISelectedColumn)
+      If String.IsNullOrEmpty(expression.Alias) OrElse (column IsNot Nothing AndAlso String.Equals(column.ColumnName, expression.Alias, StringComparison.OrdinalIgnoreCase)) Then
+        Return expression.ToSql()
+      End If
+      Return expression.ToSql() & " AS [" & expression.Alias & "]"
+    End Function
 
     Public Overridable Function GetParameterValues() As Dictionary(Of String, Object) Implements IBaseRequest.GetParameterValues
       Dim values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
