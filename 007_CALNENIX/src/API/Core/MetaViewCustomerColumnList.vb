@@ -6,6 +6,7 @@ Imports CALNENIX.Client.Implementation
 Imports Milerel.DataServices.Common
 Imports Milerel.Logging
 Imports System.ComponentModel
+Imports SelectRequest = CALNENIX.SqlObjects.SelectRequest
 
 
 Namespace API.Core

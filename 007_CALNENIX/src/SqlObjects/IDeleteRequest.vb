@@ -1,0 +1,5 @@
+Namespace SqlObjects
+  Public Interface IDeleteRequest
+    Inherits ISelectRequest
+  End Interface
+End Namespace

@@ -1,0 +1,5 @@
+Namespace SqlObjects
+  Public Interface IInsertRequest
+    Inherits ISelectRequest
+  End Interface
+End Namespace
