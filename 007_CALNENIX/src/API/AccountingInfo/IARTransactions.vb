@@ -1,0 +1,8 @@
+Namespace API.AccountingInfo
+  ''' <summary>
+  ''' The members that the ARTransactions classes implement.
+  ''' </summary>
+  Public Interface IARTransactions
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+  End Interface
+End Namespace

@@ -1,0 +1,12 @@
+Namespace API.CreditCardInfo
+  ''' <summary>
+  ''' The members that the CreditCardReqAnswers classes implement.
+  ''' </summary>
+  Public Interface ICreditCardReqAnswers
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Function Add(ByVal Item As CALNENIX.API.CreditCardInfo.ICreditCardReqAnswer) As Integer
+    Overloads Function AddNew() As CALNENIX.API.CreditCardInfo.ICreditCardReqAnswer
+    Function CreateNew() As CALNENIX.API.CreditCardInfo.ICreditCardReqAnswer
+    Overloads Sub Remove(ByVal Item As CALNENIX.API.CreditCardInfo.ICreditCardReqAnswer)
+  End Interface
+End Namespace

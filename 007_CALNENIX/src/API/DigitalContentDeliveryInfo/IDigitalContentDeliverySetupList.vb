@@ -1,0 +1,8 @@
+Namespace API.DigitalContentDeliveryInfo
+  ''' <summary>
+  ''' The members that the DigitalContentDeliverySetupList classes implement.
+  ''' </summary>
+  Public Interface IDigitalContentDeliverySetupList
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+  End Interface
+End Namespace

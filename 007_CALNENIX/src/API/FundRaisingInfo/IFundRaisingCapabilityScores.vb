@@ -1,0 +1,8 @@
+Namespace API.FundRaisingInfo
+  ''' <summary>
+  ''' The members that the FundRaisingCapabilityScores classes implement.
+  ''' </summary>
+  Public Interface IFundRaisingCapabilityScores
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+  End Interface
+End Namespace

@@ -1,0 +1,10 @@
+Namespace API.FundRaisingInfo
+  ''' <summary>
+  ''' The members that the FundRaisingEventBudgetDetails classes implement.
+  ''' </summary>
+  Public Interface IFundRaisingEventBudgetDetails
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Function Add(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetDetail) As Integer
+    Overloads Sub Remove(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetDetail)
+  End Interface
+End Namespace

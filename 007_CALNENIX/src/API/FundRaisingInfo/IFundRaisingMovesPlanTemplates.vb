@@ -1,0 +1,8 @@
+Namespace API.FundRaisingInfo
+  ''' <summary>
+  ''' The members that the FundRaisingMovesPlanTemplates classes implement.
+  ''' </summary>
+  Public Interface IFundRaisingMovesPlanTemplates
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+  End Interface
+End Namespace

@@ -1,0 +1,12 @@
+Namespace API.FundRaisingInfo
+  ''' <summary>
+  ''' The members that the FundRaisingProcurements classes implement.
+  ''' </summary>
+  Public Interface IFundRaisingProcurements
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Function Add(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement) As Integer
+    Function CreateNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement
+    Overloads Sub Remove(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement)
+    Sub ProcessApproval(ByVal ProcessOption As String, ByVal ProcurementIdArray As ArrayList)
+  End Interface
+End Namespace

@@ -1,0 +1,9 @@
+Namespace API.GeneralLedgerInfo
+  ''' <summary>
+  ''' The members that the GLAccountDetails classes implement.
+  ''' </summary>
+  Public Interface IGLAccountDetails
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Function AddNew() As CALNENIX.API.GeneralLedgerInfo.IGLAccountDetail
+  End Interface
+End Namespace

@@ -1,0 +1,9 @@
+Namespace API.MarketingInfo
+  ''' <summary>
+  ''' The members that the MarketingMailMasters classes implement.
+  ''' </summary>
+  Public Interface IMarketingMailMasters
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Function Add(Item As CALNENIX.API.MarketingInfo.IMarketingMailMaster) As Integer
+  End Interface
+End Namespace

@@ -1,0 +1,11 @@
+Namespace API.MeetingInfo
+  ''' <summary>
+  ''' The members that the MeetingRoomScheduleMasters classes implement.
+  ''' </summary>
+  Public Interface IMeetingRoomScheduleMasters
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Property RoomReservationDescriptionList() As Hashtable
+    Property ProductInfoList() As DataTable
+    Function ValidateRoomConflicts() As Boolean
+  End Interface
+End Namespace

@@ -1,0 +1,12 @@
+Namespace API.PersonaSecurityInfo
+  ''' <summary>
+  ''' The members that the PersonaSecurityApplicationPermission classes implement.
+  ''' </summary>
+  Public Interface IPersonaSecurityApplicationPermission
+    Inherits CALNENIX.API.Core.IBusinessObject
+    ReadOnly Property ApplicationInfo() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplication
+    ReadOnly Property ApplicationDescription() As String
+    ReadOnly Property GroupName() As String
+    ReadOnly Property IsObjectStateAdded() As Boolean
+  End Interface
+End Namespace

@@ -1,0 +1,8 @@
+Namespace API.PersonaSecurityInfo
+  ''' <summary>
+  ''' The members that the PersonaSecurityOrganizationMembers classes implement.
+  ''' </summary>
+  Public Interface IPersonaSecurityOrganizationMembers
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+  End Interface
+End Namespace

@@ -1,0 +1,9 @@
+Namespace API.ProductInfo
+  ''' <summary>
+  ''' The members that the ProductRelation classes implement.
+  ''' </summary>
+  Public Interface IProductRelation
+    Inherits CALNENIX.API.Core.IBusinessObject
+    Function AddRelatedProductText(ByVal RelatedText As String) As CALNENIX.API.ProductInfo.IProductText
+  End Interface
+End Namespace

@@ -1,0 +1,8 @@
+Namespace API.ReportingInfo
+  ''' <summary>
+  ''' The members that the ReportingUserParameters classes implement.
+  ''' </summary>
+  Public Interface IReportingUserParameters
+    Inherits CALNENIX.API.Core.IBusinessObjectCollection
+  End Interface
+End Namespace

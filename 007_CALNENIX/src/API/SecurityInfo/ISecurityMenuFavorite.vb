@@ -1,0 +1,18 @@
+Namespace API.SecurityInfo
+  ''' <summary>
+  ''' The members that the SecurityMenuFavorite classes implement.
+  ''' </summary>
+  Public Interface ISecurityMenuFavorite
+    Inherits CALNENIX.API.Core.IBusinessObject
+    Property UserId() As String
+    Property MenuItem() As String
+    Property DisplaySeqn() As Integer
+    Property Application() As String
+    Property IconFile() As String
+    ReadOnly Property AddedBy() As String
+    ReadOnly Property AddedOn() As Date
+    ReadOnly Property ChangedBy() As String
+    ReadOnly Property ChangedOn() As Date
+    ReadOnly Property ConcurrencyId() As Long
+  End Interface
+End Namespace

@@ -1,0 +1,19 @@
+Namespace API.SubscriptionInfo
+  ''' <summary>
+  ''' The members that the SubscriptionAuditStatsDetail classes implement.
+  ''' </summary>
+  Public Interface ISubscriptionAuditStatsDetail
+    Inherits CALNENIX.API.Core.IBusinessObject
+    Property SubAuditStatsDetailId() As Long
+    Property SubAuditStatsId() As Long
+    Property StatementDate() As Date
+    Property Paragraph() As String
+    Property Detail1() As String
+    Property Detail2() As String
+    ReadOnly Property AddedBy() As String
+    ReadOnly Property AddedOn() As Date
+    ReadOnly Property ChangedBy() As String
+    ReadOnly Property ChangedOn() As Date
+    ReadOnly Property ConcurrencyId() As Long
+  End Interface
+End Namespace

@@ -1,0 +1,8 @@
+Namespace API.SubscriptionInfo
+  ''' <summary>
+  ''' The members that the SubscriptionQualDetail classes implement.
+  ''' </summary>
+  Public Interface ISubscriptionQualDetail
+    Inherits CALNENIX.API.Core.IBusinessObject
+  End Interface
+End Namespace

@@ -1,0 +1,39 @@
+Namespace API.WebInfo
+  ''' <summary>
+  ''' The members that the WebCustomerCommitteeInfoView classes implement.
+  ''' </summary>
+  Public Interface IWebCustomerCommitteeInfoView
+    Inherits CALNENIX.API.Core.IBusinessObject
+    ReadOnly Property MasterCustomerId() As String
+    ReadOnly Property SubCustomerId() As Integer
+    ReadOnly Property OrganizationId() As String
+    ReadOnly Property OrganizationUnitId() As String
+    ReadOnly Property LabelName() As String
+    ReadOnly Property SearchName() As String
+    ReadOnly Property PrimaryPhone() As String
+    ReadOnly Property PrimaryFax() As String
+    ReadOnly Property PrimaryEmailAddress() As String
+    ReadOnly Property AllowEmailFlag() As Boolean
+    ReadOnly Property PublishPrimaryEmailFlag() As Boolean
+    ReadOnly Property CommitteeMemberId() As Long
+    ReadOnly Property CommitteeMasterCustomer() As String
+    ReadOnly Property CommitteeSubCustomer() As Integer
+    ReadOnly Property PositionCode() As CALNENIX.API.Core.ICode
+    ReadOnly Property BeginDate() As DateTime
+    ReadOnly Property EndDate() As DateTime
+    ReadOnly Property VotingStatusCode() As CALNENIX.API.Core.ICode
+    ReadOnly Property PositionSubcode() As CALNENIX.API.Core.ICode
+    ReadOnly Property Comments() As String
+    ReadOnly Property Address1() As String
+    ReadOnly Property Address2() As String
+    ReadOnly Property Address3() As String
+    ReadOnly Property Address4() As String
+    ReadOnly Property City() As String
+    ReadOnly Property State() As String
+    ReadOnly Property PostalCode() As String
+    ReadOnly Property FormattedAddress() As String
+    ReadOnly Property CompanyName() As String
+    ReadOnly Property JobTitle() As String
+    ReadOnly Property ParticipationStatusCode() As CALNENIX.API.Core.ICode
+  End Interface
+End Namespace

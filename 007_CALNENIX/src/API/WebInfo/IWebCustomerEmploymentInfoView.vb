@@ -1,0 +1,45 @@
+Namespace API.WebInfo
+  ''' <summary>
+  ''' The members that the WebCustomerEmploymentInfoView classes implement.
+  ''' </summary>
+  Public Interface IWebCustomerEmploymentInfoView
+    Inherits CALNENIX.API.Core.IBusinessObject
+    ReadOnly Property MasterCustomerId() As String
+    ReadOnly Property SubCustomerId() As Integer
+    ReadOnly Property OrganizationId() As String
+    ReadOnly Property OrganizationUnitId() As String
+    ReadOnly Property LabelName() As String
+    ReadOnly Property SearchName() As String
+    ReadOnly Property PrimaryPhone() As String
+    ReadOnly Property PrimaryFax() As String
+    ReadOnly Property PrimaryEmailAddress() As String
+    ReadOnly Property AllowEmailFlag() As Boolean
+    ReadOnly Property PublishPrimaryEmailFlag() As Boolean
+    ReadOnly Property CustomerRelationshipId() As Long
+    ReadOnly Property RelationshipType() As String
+    ReadOnly Property RelationshipCode() As CALNENIX.API.Core.ICode
+    ReadOnly Property RelationshipCodeString() As String
+    ReadOnly Property ReciprocalCode() As CALNENIX.API.Core.ICode
+    ReadOnly Property ReciprocalCodeString() As String
+    ReadOnly Property ReciprocalId() As Long
+    ReadOnly Property RelatedMasterCustomerId() As String
+    ReadOnly Property RelatedSubCustomerId() As Integer
+    ReadOnly Property BeginDate() As Date
+    ReadOnly Property EndDate() As Date
+    ReadOnly Property PrimaryEmployerFlag() As Boolean
+    ReadOnly Property JobFunctionCode() As CALNENIX.API.Core.ICode
+    ReadOnly Property JobFunctionCodeString() As String
+    ReadOnly Property SupervisorName() As String
+    ReadOnly Property Address1() As String
+    ReadOnly Property Address2() As String
+    ReadOnly Property Address3() As String
+    ReadOnly Property Address4() As String
+    ReadOnly Property City() As String
+    ReadOnly Property State() As String
+    ReadOnly Property PostalCode() As String
+    ReadOnly Property FormattedAddress() As String
+    ReadOnly Property CompanyName() As String
+    ReadOnly Property JobTitle() As String
+    ReadOnly Property FullTimeFlag() As Boolean
+  End Interface
+End Namespace
