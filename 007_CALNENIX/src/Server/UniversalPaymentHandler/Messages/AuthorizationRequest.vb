@@ -9,5 +9,9 @@ Namespace Server.UniversalPaymentHandler.Messages
     Public Sub New()
       MyBase.New("PRE-SALE")
     End Sub
+
+    Public Property PaypalToken As String = String.Empty
+    Public Property PaypalPayorId As String = String.Empty
+    Public Property PaypalTransactionId As String = String.Empty
   End Class
 End Namespace

@@ -9,5 +9,7 @@ Namespace Server.UniversalPaymentHandler.Messages
     Public Sub New()
       MyBase.New("CUSTOMER-PROFILE")
     End Sub
+
+    Public Property OriginalTransactionReference As String = String.Empty
   End Class
 End Namespace

@@ -1,8 +1,8 @@
 Namespace Server.UniversalPaymentHandler.Messages
   ''' <summary>
   ''' The fields every payment request carries to the payment server: the handler and merchant
-  ''' settings, the customer, the card or PayPal payment, the amount and the references. Each
-  ''' request type fixes its TransactionType, which decides the extra fields the server reads.
+  ''' settings, the customer, the card, the amount and the references. Each request type fixes
+  ''' its TransactionType, which decides the extra fields the server reads.
   ''' </summary>
   <Serializable()>
   Public MustInherit Class PaymentRequest
@@ -47,16 +47,12 @@ Namespace Server.UniversalPaymentHandler.Messages
     Public Property CreditCardCVV As String = String.Empty
     Public Property CardType As String = String.Empty
     Public Property IsPaypalSelected As Boolean
-    Public Property PaypalToken As String = String.Empty
-    Public Property PaypalPayorId As String = String.Empty
-    Public Property PaypalTransactionId As String = String.Empty
     Public Property TransactionCurrency As String = String.Empty
     Public Property TransactionAmount As Decimal
     Public Property TokenizeSale As Boolean
 
     ' References
     Public Property OriginalRequestToken As String = String.Empty
-    Public Property OriginalTransactionReference As String = String.Empty
     Public Property CalnenixReferenceCode As String = String.Empty
     Public Property CalnenixCustomerIDReference As String = String.Empty
     Public Property CalnenixOrderNoReference As String = String.Empty

@@ -18,5 +18,6 @@ Namespace Server.UniversalPaymentHandler.Messages
     Public Property Term As Integer
     Public Property OptinalTransaction As String = String.Empty
     Public Property OptinalTransactionAmount As Decimal
+    Public Property OriginalTransactionReference As String = String.Empty
   End Class
 End Namespace
