@@ -11,7 +11,7 @@ Namespace CyberSource.Clients
   ''' Runs the one service the request asks for. Reason codes: 100 accepted; 102 rejected for a
   ''' field not valid (card number, expiry or reference; listed in invalidField); 204 rejected for
   ''' an amount over the limit. Gateway errors come as a SoapBodyException with fault code
-  ''' Client; an unreachable gateway as a WebException.
+  ''' Client.
   ''' </summary>
   Public NotInheritable Class SoapClient
     Private Sub New()
@@ -25,11 +25,6 @@ Namespace CyberSource.Clients
         transaction.CardNumber = request.card.accountNumber
         transaction.ExpiryMonth = request.card.expirationMonth
         transaction.ExpiryYear = request.card.expirationYear
-        transaction.Cvv = request.card.cvNumber
-      End If
-      If request.billTo IsNot Nothing Then
-        transaction.Street = request.billTo.street1
-        transaction.PostalCode = request.billTo.postalCode
       End If
 
       Dim profile As String = request.recurringSubscriptionInfo?.subscriptionID
@@ -76,11 +71,11 @@ Namespace CyberSource.Clients
           End If
       End Select
 
-      Dim time As String = answer.Time.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture)
+      Dim time As String = Now.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture)
       Dim total As String = transaction.Amount.ToString("0.00", CultureInfo.InvariantCulture)
       Select Case transaction.Operation
         Case "AUTHORIZE"
-          reply.ccAuthReply = New CCAuthReply With {.reasonCode = reply.reasonCode, .authorizationCode = answer.AuthCode, .avsCode = answer.AvsResult, .cvCode = answer.CvvResult,
+          reply.ccAuthReply = New CCAuthReply With {.reasonCode = reply.reasonCode, .authorizationCode = answer.AuthCode,
             .authorizedDateTime = time, .reconciliationID = answer.Reference, .processorResponse = answer.Reason, .amount = total}
         Case "CAPTURE"
           reply.ccCaptureReply = New CCCaptureReply With {.reasonCode = reply.reasonCode, .requestDateTime = time, .reconciliationID = answer.Reference, .amount = total}

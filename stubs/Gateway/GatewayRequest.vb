@@ -5,19 +5,15 @@ Namespace CALNENIX.Stubs
   ''' A transaction for the stand-in gateway. Operation is AUTHORIZE, CAPTURE, SALE, CREDIT, VOID,
   ''' INQUIRY, PROFILE, RECURRING or ECHECK; Amount is in major units (12.34).
   ''' </summary>
-  <Serializable()>
   Public Class GatewayRequest
     Public Property Operation As String
     Public Property Merchant As String
     Public Property CardNumber As String
     Public Property ExpiryMonth As String
     Public Property ExpiryYear As String
-    Public Property Cvv As String
     Public Property Amount As Decimal
     ''' <summary>An earlier transaction, token or profile this one refers to.</summary>
     Public Property Reference As String
-    Public Property Street As String
-    Public Property PostalCode As String
     Public Property BankAccount As String
   End Class
 End Namespace

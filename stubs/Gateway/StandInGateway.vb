@@ -1,70 +1,53 @@
 ' Stand-in for the payment gateways' servers (Vantiv/Litle, CyberSource, Payflow): a local,
 ' in-process gateway that the SDK stand-ins send every transaction to.
-Imports System.Net
-
 Namespace CALNENIX.Stubs
   ''' <summary>
-  ''' The local stand-in gateway. It answers only when the setting CALNENIX_PAYMENT_GATEWAY (an
-  ''' environment variable) names this machine: localhost, a loopback address or the machine name,
-  ''' alone or as the host of a URL. Otherwise Send throws a WebException (ConnectFailure), as an
-  ''' unreachable gateway would.
-  ''' It decides from the input, in this order:
+  ''' The local stand-in gateway. It decides from the input, in this order:
   ''' error when no merchant is given, the amount is negative or zero where money moves (CAPTURE,
   ''' SALE, CREDIT, RECURRING, ECHECK), the operation is unknown, or neither card, reference nor
   ''' bank account is given; declined when the reference is unknown, the card number fails the
   ''' Luhn check, the expiry is missing, invalid or past, or the amount is over AmountLimit
   ''' (10,000.00); approved otherwise.
-  ''' Every answer carries a newly generated reference. Approved transactions are kept (for this
-  ''' process) so that later captures, voids, credits, inquiries and token or profile charges can
-  ''' name them by reference; such a transaction without card data uses the card of the one it
-  ''' names.
+  ''' Every answer carries a new reference. The references of approved transactions are kept (for
+  ''' this process) so that later captures, voids, credits, inquiries and token or profile charges
+  ''' can name them.
   ''' </summary>
   Public NotInheritable Class StandInGateway
-    Public Const SettingName As String = "CALNENIX_PAYMENT_GATEWAY"
     Public Const AmountLimit As Decimal = 10000D
 
     Private Shared ReadOnly Operations As String() = {"AUTHORIZE", "CAPTURE", "SALE", "CREDIT", "VOID", "INQUIRY", "PROFILE", "RECURRING", "ECHECK"}
     Private Shared ReadOnly MoneyOperations As String() = {"CAPTURE", "SALE", "CREDIT", "RECURRING", "ECHECK"}
-    Private Shared ReadOnly Approved As New Dictionary(Of String, GatewayRequest)
-    Private Shared ReadOnly Generator As New Random()
+    Private Shared ReadOnly Approved As New HashSet(Of String)
     Private Shared _lastReference As Long = DateTime.UtcNow.Ticks Mod 100000000000L
 
     Private Sub New()
     End Sub
 
     Public Shared Function Send(request As GatewayRequest) As GatewayReply
-      Dim setting As String = Environment.GetEnvironmentVariable(SettingName)
-      If Not IsThisMachine(setting) Then
-        Throw New WebException("No payment gateway answers at '" & setting & "'. Set " & SettingName & " to this machine (e.g. localhost).", WebExceptionStatus.ConnectFailure)
-      End If
-      Dim reply As New GatewayReply With {.Time = Now}
+      Dim reply As New GatewayReply
       SyncLock Approved
         _lastReference += 1
-        reply.Reference = CStr(_lastReference * 10 + Generator.Next(10))
+        reply.Reference = CStr(_lastReference)
         Decide(request, reply)
-        If reply.Outcome = GatewayOutcome.Approved Then Approved(reply.Reference) = request
+        If reply.Outcome = GatewayOutcome.Approved Then
+          reply.AuthCode = (_lastReference Mod 1000000).ToString("000000")
+          Approved.Add(reply.Reference)
+        End If
       End SyncLock
       Return reply
     End Function
 
     Private Shared Sub Decide(request As GatewayRequest, reply As GatewayReply)
-      Dim original As GatewayRequest = Nothing
-      If Not String.IsNullOrEmpty(request.Reference) AndAlso Approved.TryGetValue(request.Reference, original) AndAlso String.IsNullOrEmpty(request.CardNumber) Then
-        request.CardNumber = original.CardNumber
-        request.ExpiryMonth = original.ExpiryMonth
-        request.ExpiryYear = original.ExpiryYear
-        request.BankAccount = original.BankAccount
-      End If
-
+      Dim known As Boolean = Not String.IsNullOrEmpty(request.Reference) AndAlso Approved.Contains(request.Reference)
       If String.IsNullOrEmpty(request.Merchant) Then
         Answer(reply, GatewayOutcome.Error, "MERCHANT", "No merchant is given.")
       ElseIf request.Amount < 0 OrElse (request.Amount = 0 AndAlso Array.IndexOf(MoneyOperations, request.Operation) >= 0) Then
         Answer(reply, GatewayOutcome.Error, "AMOUNT", "The amount must be positive.")
       ElseIf Array.IndexOf(Operations, request.Operation) < 0 Then
         Answer(reply, GatewayOutcome.Error, "OPERATION", "No known transaction is requested.")
-      ElseIf Not String.IsNullOrEmpty(request.Reference) AndAlso original Is Nothing Then
+      ElseIf Not String.IsNullOrEmpty(request.Reference) AndAlso Not known Then
         Answer(reply, GatewayOutcome.Declined, "REFERENCE", "Reference " & request.Reference & " is unknown.")
-      ElseIf String.IsNullOrEmpty(request.CardNumber) AndAlso String.IsNullOrEmpty(request.BankAccount) AndAlso original Is Nothing Then
+      ElseIf String.IsNullOrEmpty(request.CardNumber) AndAlso String.IsNullOrEmpty(request.BankAccount) AndAlso Not known Then
         Answer(reply, GatewayOutcome.Error, "PAYMENT", "Neither a card, a bank account nor a reference is given.")
       ElseIf Not String.IsNullOrEmpty(request.CardNumber) AndAlso Not PassesLuhn(request.CardNumber) Then
         Answer(reply, GatewayOutcome.Declined, "CARD-NUMBER", "The card number is not valid.")
@@ -74,16 +57,6 @@ Namespace CALNENIX.Stubs
         Answer(reply, GatewayOutcome.Declined, "LIMIT", "The amount is over the limit of " & AmountLimit.ToString("N2") & ".")
       Else
         Answer(reply, GatewayOutcome.Approved, "APPROVED", "Approved")
-        reply.AuthCode = Generator.Next(100000, 1000000).ToString()
-      End If
-
-      If String.IsNullOrEmpty(request.Street) Then
-        reply.AvsResult = If(String.IsNullOrEmpty(request.PostalCode), "U", "Z")
-      Else
-        reply.AvsResult = If(String.IsNullOrEmpty(request.PostalCode), "A", "Y")
-      End If
-      If Not String.IsNullOrEmpty(request.Cvv) Then
-        reply.CvvResult = If(request.Cvv.Length >= 3 AndAlso request.Cvv.Length <= 4 AndAlso request.Cvv.All(AddressOf Char.IsDigit), "M", "N")
       End If
     End Sub
 
@@ -111,16 +84,6 @@ Namespace CALNENIX.Stubs
       If Not Integer.TryParse(month, m) OrElse Not Integer.TryParse(year, y) OrElse m < 1 OrElse m > 12 Then Return False
       If year.Length <= 2 Then y += 2000
       Return New Date(y, m, 1) >= New Date(Today.Year, Today.Month, 1)
-    End Function
-
-    Private Shared Function IsThisMachine(setting As String) As Boolean
-      If String.IsNullOrEmpty(setting) Then Return False
-      Dim host As String = setting.Trim()
-      Dim uri As Uri = Nothing
-      If host.Contains("://") AndAlso Uri.TryCreate(host, UriKind.Absolute, uri) Then host = uri.Host
-      Dim address As IPAddress = Nothing
-      If IPAddress.TryParse(host.Trim("["c, "]"c), address) Then Return IPAddress.IsLoopback(address)
-      Return String.Equals(host, "localhost", StringComparison.OrdinalIgnoreCase) OrElse String.Equals(host, Environment.MachineName, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(host, Dns.GetHostName(), StringComparison.OrdinalIgnoreCase)
     End Function
   End Class
 End Namespace

@@ -1,11 +1,10 @@
 ' Stand-in for the JetPay payment handler (CALNENIX.Server.PaymentHandler.JetPay), which is not
-' supplied: it answers every transaction with an error that the gateway is not available.
+' supplied: it cannot be created, so the payment server answers every JetPay transaction with an
+' error that the gateway is not available.
 Namespace CALNENIX.Server.PaymentHandler
   Public Class JetPay
-    Inherits CALNENIX.Stubs.UnavailableGatewayHandler
-
     Public Sub New(htPaymentHandler As Hashtable, htMerchant As Hashtable)
-      MyBase.New("JetPay")
+      Throw New NotSupportedException("The JetPay payment gateway is not available.")
     End Sub
   End Class
 End Namespace

@@ -27,14 +27,11 @@ Namespace Litle.Sdk
       Dim request As GatewayRequest = NewRequest("AUTHORIZE", auth)
       If auth.token IsNot Nothing Then request.Reference = auth.token.litleToken
       Dim reply As GatewayReply = StandInGateway.Send(request)
-      Dim response As New authorizationResponse With {.authCode = reply.AuthCode,
-        .fraudResult = New fraudResult With {.avsResult = reply.AvsResult, .cardValidationResult = reply.CvvResult}}
-      Return Answer(reply, request, response)
+      Return Answer(reply, New authorizationResponse With {.authCode = reply.AuthCode})
     End Function
 
     Public Function Credit(cred As credit) As creditResponse
-      Dim request As GatewayRequest = NewRequest("CREDIT", cred)
-      Return Answer(StandInGateway.Send(request), request, New creditResponse())
+      Return Answer(StandInGateway.Send(NewRequest("CREDIT", cred)), New creditResponse())
     End Function
 
     Public Function EcheckSale(sale As echeckSale) As echeckSalesResponse
@@ -42,12 +39,12 @@ Namespace Litle.Sdk
       If sale.echeck IsNot Nothing AndAlso Not String.IsNullOrEmpty(sale.echeck.routingNum) AndAlso Not String.IsNullOrEmpty(sale.echeck.accNum) Then
         request.BankAccount = sale.echeck.routingNum & "/" & sale.echeck.accNum
       End If
-      Return Answer(StandInGateway.Send(request), request, New echeckSalesResponse())
+      Return Answer(StandInGateway.Send(request), New echeckSalesResponse())
     End Function
 
     Public Function AuthReversal(reversal As authReversal) As authReversalResponse
       Dim request As New GatewayRequest With {.Operation = "VOID", .Merchant = MerchantId(), .Reference = CStr(reversal.litleTxnId)}
-      Return Answer(StandInGateway.Send(request), request, New authReversalResponse())
+      Return Answer(StandInGateway.Send(request), New authReversalResponse())
     End Function
 
     Private Function MerchantId() As String
@@ -61,10 +58,6 @@ Namespace Litle.Sdk
     ''' </summary>
     Private Function NewRequest(operation As String, transaction As transactionRequest) As GatewayRequest
       Dim request As New GatewayRequest With {.Operation = operation, .Merchant = MerchantId(), .Amount = transaction.amount / 100D}
-      If transaction.billToAddress IsNot Nothing Then
-        request.Street = transaction.billToAddress.addressLine1
-        request.PostalCode = transaction.billToAddress.zip
-      End If
       Dim card As cardType = transaction.card
       If card IsNot Nothing Then
         Dim track As Match = Regex.Match(If(card.track, ""), "(\d{12,19})(?:=|\^[^^]*\^)(\d\d)(\d\d)")
@@ -79,20 +72,19 @@ Namespace Litle.Sdk
             request.ExpiryYear = card.expDate.Substring(2, 2)
           End If
         End If
-        request.Cvv = card.cardValidationNum
       End If
       Return request
     End Function
 
     ''' <summary>
-    ''' Fills the response from the gateway's answer. An approved card transaction also returns a
-    ''' token (the transaction id) that later transactions can charge.
+    ''' Fills the response from the gateway's answer. An approved transaction also returns a token
+    ''' (the transaction id) that later transactions can charge.
     ''' </summary>
-    Private Function Answer(Of T As transactionResponse)(reply As GatewayReply, request As GatewayRequest, response As T) As T
+    Private Function Answer(Of T As transactionResponse)(reply As GatewayReply, response As T) As T
       response.response = Codes(reply.Reason)
       response.message = reply.Message
       response.litleTxnId = CLng(reply.Reference)
-      If reply.Outcome = GatewayOutcome.Approved AndAlso Not String.IsNullOrEmpty(request.CardNumber) Then
+      If reply.Outcome = GatewayOutcome.Approved Then
         response.tokenResponse = New tokenResponseType With {.litleToken = reply.Reference}
       End If
       Return response

@@ -5,10 +5,8 @@ Namespace PayPal.Payments.DataObjects
   Public Class Currency
     Public Sub New(value As Decimal, Optional currencyCode As String = "USD")
       Me.Value = value
-      Me.CurrencyCode = currencyCode
     End Sub
 
     Public ReadOnly Property Value As Decimal
-    Public ReadOnly Property CurrencyCode As String
   End Class
 End Namespace

@@ -5,14 +5,9 @@ Namespace PayPal.Payments.DataObjects
   Public Class UserInfo
     Public Sub New(user As String, vendor As String, partner As String, password As String)
       Me.User = user
-      Me.Vendor = vendor
-      Me.Partner = partner
-      Me.Password = password
     End Sub
 
+    ''' <summary>The merchant logon; the stand-in gateway needs no other credential.</summary>
     Public ReadOnly Property User As String
-    Public ReadOnly Property Vendor As String
-    Public ReadOnly Property Partner As String
-    Public ReadOnly Property Password As String
   End Class
 End Namespace

@@ -2,7 +2,6 @@
 ' members the VeriSign handler uses; written from that handler. SubmitTransaction sends the
 ' transaction to the local stand-in gateway (CALNENIX.Stubs.StandInGateway) and answers in the
 ' SDK's terms.
-Imports System.Net
 Imports CALNENIX.Stubs
 Imports PayPal.Payments.DataObjects
 
@@ -10,8 +9,8 @@ Namespace PayPal.Payments.Transactions
   ''' <summary>
   ''' A transaction to submit. Results: 0 approved; 101 card number not valid, 102 card expired or
   ''' expiry not valid, 103 over the amount limit, 104 unknown reference (declines); 201 no
-  ''' merchant, 202 amount not positive, 203 unknown transaction, 204 no payment method (errors);
-  ''' -1 gateway not reached. VeriSignError.xml beside the program describes each result.
+  ''' merchant, 202 amount not positive, 203 unknown transaction, 204 no payment method (errors).
+  ''' VeriSignError.xml beside the program describes each result.
   ''' </summary>
   Public Class BaseTransaction
     Private Shared ReadOnly Results As New Dictionary(Of String, Integer) From {
@@ -42,13 +41,7 @@ Namespace PayPal.Payments.Transactions
 
     Public Function SubmitTransaction() As Response
       Dim request As New GatewayRequest With {.Operation = _operation, .Merchant = _user?.User, .Reference = _reference}
-      If _invoice IsNot Nothing Then
-        If _invoice.Amt IsNot Nothing Then request.Amount = _invoice.Amt.Value
-        If _invoice.BillTo IsNot Nothing Then
-          request.Street = _invoice.BillTo.BillToStreet
-          request.PostalCode = _invoice.BillTo.BillToZip
-        End If
-      End If
+      If _invoice?.Amt IsNot Nothing Then request.Amount = _invoice.Amt.Value
       Dim card As CreditCard = TryCast(_tender?.Payment, CreditCard)
       Dim check As CheckPayment = TryCast(_tender?.Payment, CheckPayment)
       If card IsNot Nothing Then
@@ -57,27 +50,16 @@ Namespace PayPal.Payments.Transactions
           request.ExpiryMonth = card.ExpDate.Substring(0, 2)
           request.ExpiryYear = card.ExpDate.Substring(2, 2)
         End If
-        request.Cvv = card.Cvv2
       ElseIf check IsNot Nothing Then
         If request.Operation = "AUTHORIZE" Then request.Operation = "ECHECK"
-        If Not String.IsNullOrEmpty(check.Micr) Then request.BankAccount = check.Micr
+        request.BankAccount = check.Micr
       End If
 
+      Dim answer As GatewayReply = StandInGateway.Send(request)
       Dim response As New Response()
-      Dim answer As GatewayReply
-      Try
-        answer = StandInGateway.Send(request)
-      Catch ex As WebException
-        response.TransactionResponse = New TransactionResponse With {.Result = -1, .RespMsg = "Failed to connect to host"}
-        response.TransactionContext.AddError(ex.Message)
-        Return response
-      End Try
-
       Dim approved As Boolean = answer.Outcome = GatewayOutcome.Approved
       response.TransactionResponse = New TransactionResponse With {.Result = Results(answer.Reason), .Pnref = answer.Reference,
-        .RespMsg = If(approved, "Approved", answer.Message), .AuthCode = answer.AuthCode, .HostCode = answer.Reason, .Duplicate = "0",
-        .AVSAddr = If(answer.AvsResult = "Y" OrElse answer.AvsResult = "A", "Y", "N"), .AVSZip = If(answer.AvsResult = "Y" OrElse answer.AvsResult = "Z", "Y", "N"),
-        .IAVS = "N", .CVV2Match = If(answer.CvvResult = "M", "Y", If(answer.CvvResult = "N", "N", Nothing))}
+        .RespMsg = answer.Message, .AuthCode = answer.AuthCode, .HostCode = answer.Reason}
       response.ExtendDataList.Add(New ExtendData("HOSTRESP", answer.Message))
       If _operation = "RECURRING" Then
         response.RecurringResponse = New RecurringResponse With {.ProfileId = If(approved, "RP" & answer.Reference, Nothing), .RPRef = answer.Reference,
