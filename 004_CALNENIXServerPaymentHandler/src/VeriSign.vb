@@ -5,7 +5,6 @@ Imports PayPal.Payments.Transactions
 Imports PayPal.Payments.Common
 Imports PayPal.Payments.Common.Utility
 Imports PayPal.Payments.DataObjects
-Imports Currency = PayPal.Payments.DataObjects.Currency
 Imports System.Data
 Imports System.Globalization
 Imports CALNENIX.Common
