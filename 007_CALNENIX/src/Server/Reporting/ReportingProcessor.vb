@@ -54,14 +54,14 @@ Namespace Server.Reporting
             End If
           Case "ImportCrystalReportParametersRequest"
             response.dsReportParameter = Table("Report_Parameter", {"Parameter_Name", "Parameter_Type", "Default_Value"},
-              If(Describe(server, req.ReportName, Nothing).GetValues("Parameter"), New String() {}).Select(Function(p) New Object() {"?" & p, "STRING", ""}))
+              If(Describe(server, req.ReportName, Nothing).GetValues("Parameter"), New String() {}).Select(Function(p) New Object() {"?" & p, "STRING", ""})).DataSet
           Case "GetReportsListRequest"
             Dim kind As String = If(req.ReportType = "CrystalReport", "rpt", If(req.ReportType = "Webi", "sql", CStr(req.ReportType).ToLowerInvariant()))
             Dim found As NameValueCollection = FormPost.Send(server & "/reports", New NameValueCollection From {{"kind", kind}})
-            response.dsReport = Table("Reports", {"id", "Name", "Path"}, Rows(found, "DocumentId", "Document", "Path"))
+            response.dsReport = Table("Reports", {"id", "Name", "Path"}, Rows(found, "DocumentId", "Document", "Path")).DataSet
             response.ErrorLog = ""
           Case "GetListOfWebiFoldersRequest"
-            response.FolderListing = Table("Folders", {"FOLDER_ID", "FOLDER_NAME"}, Rows(FormPost.Send(server & "/list", New NameValueCollection), "FolderId", "Folder"))
+            response.FolderListing = Table("Folders", {"FOLDER_ID", "FOLDER_NAME"}, Rows(FormPost.Send(server & "/list", New NameValueCollection), "FolderId", "Folder")).DataSet
           Case "GetAllFolderandWEBIListRequest"
             Dim listing As NameValueCollection = FormPost.Send(server & "/list", New NameValueCollection From {{"folderId", CStr(req.FolderId)}})
             Dim entries As DataTable = Table("Entries", {"ID", "NAME", "TYPE"}, Rows(listing, "FolderId", "Folder").Select(Function(r) New Object() {r(0), r(1), "Folder"}))
@@ -99,7 +99,7 @@ Namespace Server.Reporting
           Case "CreateNewEnvironmentRequest"
             FormPost.Send(server & "/environment", New NameValueCollection From {{"folder", req.OrgId & "_" & req.OrgUnitId}})
           Case "GetAllAvailableGroupsRequest"
-            response.GroupsListing = Table("Groups", {"GROUP_NAME"}, Rows(FormPost.Send(server & "/groups", New NameValueCollection), "Group"))
+            response.GroupsListing = Table("Groups", {"GROUP_NAME"}, Rows(FormPost.Send(server & "/groups", New NameValueCollection), "Group")).DataSet
           Case "LogoffBOERequest", "ReleaseTokenRequest"
             ' This server opens no sessions and issues no tokens, so there is nothing to end.
           Case Else
@@ -107,6 +107,11 @@ Namespace Server.Reporting
         End Select
       Catch ex As Net.WebException
         response.Status = ex.Message
+        If ex.Response IsNot Nothing Then
+          Using reader As New IO.StreamReader(ex.Response.GetResponseStream())
+            response.Status = reader.ReadToEnd()
+          End Using
+        End If
       End Try
       Return CType(response, Messaging.IMessage)
     End Function

@@ -1,0 +1,6 @@
+Namespace Server.Reporting.Messages
+  <Serializable()>
+  Public Class SyncGroupUsersResponse
+    Inherits ReportingResponse
+  End Class
+End Namespace
