@@ -12,6 +12,8 @@ End Interface
 ''' </summary>
 Public Interface ISortPropertyInfoCollection
     Inherits System.Collections.ICollection
+    Default ReadOnly Property Item(ByVal Name As String) As ISortPropertyInfo
+    Default ReadOnly Property Item(ByVal Index As Integer) As ISortPropertyInfo
     Function Add(ByVal Item As ISortPropertyInfo) As Integer
     Function Add(ByVal PropertyName As String) As Integer
     Function Add(ByVal PropertyName As String, ByVal Direction As Enumerations.SortDirection) As Integer

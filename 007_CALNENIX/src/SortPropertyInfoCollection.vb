@@ -6,7 +6,7 @@ Public Class SortPropertyInfoCollection
     Inherits CollectionBase
     Implements ISortPropertyInfoCollection
 
-    Default Public ReadOnly Property Item(ByVal Name As String) As ISortPropertyInfo
+    Default Public ReadOnly Property Item(ByVal Name As String) As ISortPropertyInfo Implements ISortPropertyInfoCollection.Item
         Get
             ' An unknown name gives IndexOf -1, which the index overload turns into Nothing rather
             ' than an exception.
@@ -14,7 +14,7 @@ Public Class SortPropertyInfoCollection
         End Get
     End Property
 
-    Default Public ReadOnly Property Item(ByVal Index As Integer) As ISortPropertyInfo
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As ISortPropertyInfo Implements ISortPropertyInfoCollection.Item
         Get
             ' An out-of-range index returns Nothing instead of throwing.
             If Index >= 0 AndAlso Index < Me.InnerList.Count Then

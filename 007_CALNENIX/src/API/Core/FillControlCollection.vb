@@ -16,7 +16,7 @@ Public Class FillControlCollection
   End Sub
 
   Default Public Overloads ReadOnly Property Item( _
-            ByVal Index As Integer) As IFillControlItem
+            ByVal Index As Integer) As IFillControlItem Implements IFillControlCollection.Item
     Get
       If Index >= 0 AndAlso Index < MyBase.List.Count Then
         Return DirectCast(MyBase.List(Index), IFillControlItem)
@@ -27,7 +27,7 @@ Public Class FillControlCollection
   End Property
 
   Default Public Overloads ReadOnly Property Item( _
-            ByVal PropertyPath As String) As IFillControlItem
+            ByVal PropertyPath As String) As IFillControlItem Implements IFillControlCollection.Item
     Get
       Dim index As Integer = IndexOf(PropertyPath)
       If index < 0 Then

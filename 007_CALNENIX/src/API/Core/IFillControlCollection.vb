@@ -8,6 +8,8 @@ Namespace API.Core
 #Region " Properties"
 
         ReadOnly Property Schema() As ISchema
+        Default ReadOnly Property Item(ByVal Index As Integer) As IFillControlItem
+        Default ReadOnly Property Item(ByVal PropertyPath As String) As IFillControlItem
 
 #End Region
 

@@ -11,6 +11,9 @@ Public Interface IPropertyInfoList
     ''' Column returns IValuePropertyInfo, while Add and Remove work with IPropertyInfo.
     ''' </summary>
     ReadOnly Property Column(ByVal ColumnName As String) As IValuePropertyInfo
+    Default ReadOnly Property Item(ByVal Index As Integer) As IPropertyInfo
+    Default ReadOnly Property Item(ByVal Name As String) As IPropertyInfo
+    Property Schema() As ISchema
 
     ''' <summary>
     ''' ItemIndex is overloaded by name and by item. Remove is likewise overloaded.

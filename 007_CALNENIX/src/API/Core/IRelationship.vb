@@ -18,6 +18,7 @@ Public Interface IRelationship
     Property AutoDelete() As Boolean
     Property SchemaResolved() As Boolean
     Property RelationshipType() As RelationshipTypeEnum
+    Property PropertyInfo() As ListPropertyInfo
 #Region " Method Definitions "
     Function Add(ByVal Item As IRelationshipPair) As Integer
     Sub Remove(ByVal Item As IRelationshipPair)

@@ -114,6 +114,10 @@ Namespace API.Core
         ''' </summary>
         ReadOnly Property UniqueConstraints() As IPropertyInfoListCollection
         ReadOnly Property AutoNumberedProperties() As IPropertyInfoList
+        ''' <summary>
+        ''' The property of this schema with the given name (or column name), as Item gives it.
+        ''' </summary>
+        ReadOnly Property PropertyInfo(ByVal Name As String) As IPropertyInfo
 
 #End Region
 

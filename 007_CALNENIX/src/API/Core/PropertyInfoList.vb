@@ -30,7 +30,7 @@ Namespace API.Core
             Return MyBase.List.Add(Item)
         End Function
 
-        Default Public ReadOnly Property Item(ByVal Index As Integer) As IPropertyInfo
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As IPropertyInfo Implements IPropertyInfoList.Item
             Get
                 ' An index out of range, including -1 from a failed name lookup, returns Nothing
                 ' instead of throwing.
@@ -42,7 +42,7 @@ Namespace API.Core
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(ByVal Name As String) As IPropertyInfo
+        Default Public ReadOnly Property Item(ByVal Name As String) As IPropertyInfo Implements IPropertyInfoList.Item
             Get
                 ' Property names are tried before column names.
                 Return Item(ItemIndex(Name))
@@ -212,7 +212,7 @@ Namespace API.Core
 
         End Sub
 
-        Public Property Schema() As ISchema
+        Public Property Schema() As ISchema Implements IPropertyInfoList.Schema
             Get
                 Return _Schema
             End Get

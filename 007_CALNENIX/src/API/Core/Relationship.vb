@@ -70,7 +70,7 @@ Public Class Relationship
     ''' Reference back to the List Property that refers to this.
     ''' In the source schema.
     ''' </summary>
-    Friend Property PropertyInfo() As ListPropertyInfo
+    Friend Property PropertyInfo() As ListPropertyInfo Implements IRelationship.PropertyInfo
         Get
             Return _PropertyInfo
         End Get

@@ -556,6 +556,12 @@ Namespace API.Core
 		End Function
 #End Region
 
+		Public ReadOnly Property PropertyInfo(ByVal Name As String) As IPropertyInfo Implements ISchema.PropertyInfo
+			Get
+				Return MyBase.Item(Name)
+			End Get
+		End Property
+
 		Public Property UsePrimarySearchGroup As Boolean Implements ISchema.UsePrimarySearchGroup
 			Get
 				Return _UsePrimarySearchGroup
