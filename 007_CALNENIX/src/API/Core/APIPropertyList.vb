@@ -56,7 +56,7 @@ Namespace API.Core
                     Return Nothing
                 End If
 
-                Dim propinfo As PropertyInfo
+                Dim propinfo As System.Reflection.PropertyInfo
                 For Each propinfo In CType(t, Type).GetProperties()
                     If propinfo.CanRead AndAlso propinfo.CanWrite Then
                         proplist.Add(propinfo.Name, propinfo.Name)

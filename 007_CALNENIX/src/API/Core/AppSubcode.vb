@@ -154,7 +154,7 @@ Public Class AppSubcode
 								If Not oRow.IsNull("subcode") Then oList.Add(oRow("subcode"), oRow("DESCR"))
 
 								'withdraw permission where the user lacks the code's access point
-								If (Not oRow.IsNull("AccessPoint_Code") AndAlso Not (Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(oRow("AccessPoint_Code")))) Then
+								If (Not oRow.IsNull("AccessPoint_Code") AndAlso Not ([Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(oRow("AccessPoint_Code")))) Then
 
 									CType(oList(i), CodeEntry).HasPermission = False
 								End If
@@ -177,7 +177,7 @@ Public Class AppSubcode
 								' Lacking the parent code's access point withdraws permission from
 								' every entry already in the list. This only has an effect if the
 								' subcode result was processed first.
-								If (Not oResult.DataSet.Tables("DefaultCode").Rows.Item(0).IsNull("AccessPoint_Code") AndAlso Not (Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(oResult.DataSet.Tables("DefaultCode").Rows.Item(0)("AccessPoint_Code")))) Then
+								If (Not oResult.DataSet.Tables("DefaultCode").Rows.Item(0).IsNull("AccessPoint_Code") AndAlso Not ([Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(oResult.DataSet.Tables("DefaultCode").Rows.Item(0)("AccessPoint_Code")))) Then
 
 									For j = 0 To oList.Count - 1
 										CType(oList(j), CodeEntry).HasPermission = False

@@ -94,12 +94,12 @@ Namespace API.Core
 					.Tables("APP_ORG_UNIT").ResultColumns.Add("ORG_UNIT_NAME")
 
 					'if not a superuser, list only the units the user is a member of
-					If Not Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).IsSuperUser Then
+					If Not [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).IsSuperUser Then
 						.Tables.Add("PSM_ORGUNIT_MEMBER")
 						oTableJoin = New TableJoin("AppTypeJoin", "PSM_ORGUNIT_MEMBER", "APP_ORG_UNIT")
 						oTableJoin.ColumnJoins.Add("ORG_UNIT_ID", "ORG_UNIT_ID")
 						.TableJoins.Add(oTableJoin)
-						.Parameters.Add(New ParameterItem("PSM_ORGUNIT_MEMBER", "USER_ID", "USER_ID", Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).UserId, ParameterDirection.Input))
+						.Parameters.Add(New ParameterItem("PSM_ORGUNIT_MEMBER", "USER_ID", "USER_ID", [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).UserId, ParameterDirection.Input))
 					End If
 
 					'here filter with org_id selected

@@ -68,7 +68,7 @@ Namespace API.Core
 					.Tables("APP_ORGANIZATION").ResultColumns.Add("ORG_NAME")
 
 					'if not a superuser, list only the organizations the user is a member of
-					If Not Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).IsSuperUser Then
+					If Not [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).IsSuperUser Then
 						.Tables.Add("PSM_ORGUNIT_MEMBER")
 						' The join on ORG_ID keeps only organizations that have a
 						' PSM_ORGUNIT_MEMBER row. The USER_ID filter then limits those rows to the
@@ -76,7 +76,7 @@ Namespace API.Core
 						oTableJoin = New TableJoin("AppTypeJoin", "PSM_ORGUNIT_MEMBER", "APP_ORGANIZATION")
 						oTableJoin.ColumnJoins.Add("ORG_ID", "ORG_ID")
 						.TableJoins.Add(oTableJoin)
-						.Parameters.Add(New ParameterItem("PSM_ORGUNIT_MEMBER", "USER_ID", "USER_ID", Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).UserId, ParameterDirection.Input))
+						.Parameters.Add(New ParameterItem("PSM_ORGUNIT_MEMBER", "USER_ID", "USER_ID", [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).UserId, ParameterDirection.Input))
 					End If
 
 					' Entries are sorted by ORG_ID, not by name.

@@ -238,7 +238,7 @@ Namespace API.Core
                 TheNewBOA = TheBOCollection.AddNew
                 Dim TheAssociatedPropertyName As String()
                 Dim ConvertedPropertyName As String
-                Dim ExistingProperty As PropertyInfo
+                Dim ExistingProperty As System.Reflection.PropertyInfo
 
                 If TheNewBOA IsNot Nothing Then
                     'For each property in the DS model.
@@ -700,7 +700,7 @@ Namespace API.Core
                         Dim PrimaryKeysList As New System.Collections.Specialized.ListDictionary
                         For Each AssociatedEntityProperty In TheDataSource.PrimaryKeys
                             'Property name could be either AssociatedEntityProperty.Name or AssociatedEntityProperty.APIObjectName
-                            Dim EntityProperty As PropertyInfo = EntityToSave.GetType.GetProperty(AssociatedEntityProperty.Name)
+                            Dim EntityProperty As System.Reflection.PropertyInfo = EntityToSave.GetType.GetProperty(AssociatedEntityProperty.Name)
                             PrimaryKeysList.Add(AssociatedEntityProperty.Name, EntityProperty.GetValue(EntityToSave, Nothing))
                         Next
 

@@ -121,8 +121,8 @@ Namespace API.Core
                 Dim RequestType As String = .GetPropertyValue("ReqTypeCode")
                 Dim PaymentHandlerCode As String = .GetPropertyValue("PaymentHandler")
 
-                .SetPropertyValue("ReqStatusCode", "COMPLETE")
-                .SetPropertyValue("ReqStatusDate", App.ServerDateTime)
+                .SetPropertyValue(.Schema("ReqStatusCode"), "COMPLETE")
+                .SetPropertyValue(.Schema("ReqStatusDate"), App.ServerDateTime)
 
                 'Adding any additional responses to the Logmessage
                 AddAdditionalResponse(response, creditCardReqAnswer, PaymentHandlerCode, RequestType)
@@ -144,51 +144,51 @@ Namespace API.Core
                     ElseIf Not String.IsNullOrEmpty(response.AuthorizationLog) Then
                         logMessage = logMessage & response.AuthorizationLog
                     End If
-                    .SetPropertyValue("LogMessage", logMessage)
-                    .SetPropertyValue("RequestToken", response.RequestToken)
-                    .SetPropertyValue("ResponseCode", response.ResponseCode)
-                    .SetPropertyValue("ResponseMessage", response.ResponseMessage)
-                    .SetPropertyValue("ProcessorResponseCode", response.ProcessorResponseCode)
+                    .SetPropertyValue(.Schema("LogMessage"), logMessage)
+                    .SetPropertyValue(.Schema("RequestToken"), response.RequestToken)
+                    .SetPropertyValue(.Schema("ResponseCode"), response.ResponseCode)
+                    .SetPropertyValue(.Schema("ResponseMessage"), response.ResponseMessage)
+                    .SetPropertyValue(.Schema("ProcessorResponseCode"), response.ProcessorResponseCode)
                     If String.IsNullOrEmpty(response.ProcessorResponseMessage) AndAlso Not String.IsNullOrEmpty(response.ProcessorReconciliationID) Then
                         'This happens sometimes in TEST, so though we are not sure in the production
                         'we want to capture this information.
-                        .SetPropertyValue("ProcessorResponseMessage", "Reconciliation Id: " & response.ProcessorReconciliationID)
+                        .SetPropertyValue(.Schema("ProcessorResponseMessage"), "Reconciliation Id: " & response.ProcessorReconciliationID)
                     Else
-                        .SetPropertyValue("ProcessorResponseMessage", response.ProcessorResponseMessage)
+                        .SetPropertyValue(.Schema("ProcessorResponseMessage"), response.ProcessorResponseMessage)
                     End If
 
                     If Not String.IsNullOrEmpty(response.TransactionStatus) AndAlso response.TransactionStatus = "SUCCESS" Then
-                        .SetPropertyValue("ApprovedFlag", "Y")
+                        .SetPropertyValue(.Schema("ApprovedFlag"), "Y")
                     Else
-                        .SetPropertyValue("ErrorCode", response.ResponseCode)
-                        .SetPropertyValue("RejectReason", response.ResponseMessage)
+                        .SetPropertyValue(.Schema("ErrorCode"), response.ResponseCode)
+                        .SetPropertyValue(.Schema("RejectReason"), response.ResponseMessage)
                     End If
-                    .SetPropertyValue("AuthReference", response.TransactionReference)
-                    .SetPropertyValue("CCAuthorization", response.AuthorizationCode)
+                    .SetPropertyValue(.Schema("AuthReference"), response.TransactionReference)
+                    .SetPropertyValue(.Schema("CCAuthorization"), response.AuthorizationCode)
 
                     If response.AuthorizationTime > Date.MinValue Then
-                        .SetPropertyValue("AnswerTimestamp", response.AuthorizationTime)
+                        .SetPropertyValue(.Schema("AnswerTimestamp"), response.AuthorizationTime)
                     Else
-                        .SetPropertyValue("AnswerTimestamp", App.ServerDateTime)
+                        .SetPropertyValue(.Schema("AnswerTimestamp"), App.ServerDateTime)
                     End If
 
-                    .SetPropertyValue("AVSResult", response.AVSResponseCode)
-                    .SetPropertyValue("CvvResult", response.CVVResponseCode)
-                    .SetPropertyValue("ZipResult", response.ZIPResponseCode)
+                    .SetPropertyValue(.Schema("AVSResult"), response.AVSResponseCode)
+                    .SetPropertyValue(.Schema("CvvResult"), response.CVVResponseCode)
+                    .SetPropertyValue(.Schema("ZipResult"), response.ZIPResponseCode)
                 Else
-                    .SetPropertyValue("RejectReason", status)
-                    .SetPropertyValue("AnswerTimestamp", App.ServerDateTime)
+                    .SetPropertyValue(.Schema("RejectReason"), status)
+                    .SetPropertyValue(.Schema("AnswerTimestamp"), App.ServerDateTime)
                 End If
 
                 'Updating credit card auth expiration date for pre-auths
                 'Populating credit card profile id if the request was for a new profile
                 If RequestType = "PRE-AUTH" Then
-                    .SetPropertyValue("DeferredCCAuthExpDate", App.ServerDateTime.AddDays(AuthorizationHoldPeriod(.GetPropertyValue("PaymentHandler"), .GetPropertyValue("MerchantId"))))
+                    .SetPropertyValue(.Schema("DeferredCCAuthExpDate"), App.ServerDateTime.AddDays(AuthorizationHoldPeriod(.GetPropertyValue("PaymentHandler"), .GetPropertyValue("MerchantId"))))
                     If App.ApplicationRuntimeParameters.AllowMultipleCreditCardProfiles Then
-                        .SetPropertyValue("CustomerCreditCardProfileId", NextNumber("CUS_CREDIT_CARD_PROFILE", "CUS_CREDIT_CARD_PROFILE_ID"))
+                        .SetPropertyValue(.Schema("CustomerCreditCardProfileId"), NextNumber("CUS_CREDIT_CARD_PROFILE", "CUS_CREDIT_CARD_PROFILE_ID"))
                     End If
                 ElseIf RequestType = "NEW-CUSTOMER-PROFILE" AndAlso .GetPropertyValue("ApprovedFlag") AndAlso .GetPropertyValue("CustomerCreditCardProfileId") = 0 Then
-                    .SetPropertyValue("CustomerCreditCardProfileId", NextNumber("CUS_CREDIT_CARD_PROFILE", "CUS_CREDIT_CARD_PROFILE_ID"))
+                    .SetPropertyValue(.Schema("CustomerCreditCardProfileId"), NextNumber("CUS_CREDIT_CARD_PROFILE", "CUS_CREDIT_CARD_PROFILE_ID"))
 
                 End If
             End With

@@ -69,7 +69,7 @@ Public Class CallTopicCode
                                 ' Rows with a null Code are skipped. A null AccessPoint_Code means
                                 ' the topic needs no permission.
                                 If Not ResultRow.IsNull("Code") Then
-                                    If ResultRow.IsNull("AccessPoint_Code") OrElse Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CType(ResultRow("AccessPoint_Code"), String)) Then
+                                    If ResultRow.IsNull("AccessPoint_Code") OrElse [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CType(ResultRow("AccessPoint_Code"), String)) Then
                                         oCodeList.Add(ResultRow("Code"), ResultRow("Descr"))
                                     End If
                                 End If

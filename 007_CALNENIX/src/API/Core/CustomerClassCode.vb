@@ -123,7 +123,7 @@ Public Class CustomerClassCode
                             For Each ResultRow As DataRow In ResultTable.Rows
                                 If Not ResultRow.IsNull("Code") Then
                                     oCodeList.Add(ResultRow("Code"), ResultRow("Descr"))
-                                    If Not ResultRow.IsNull("AccessPoint_Code") AndAlso Not Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CType(ResultRow("AccessPoint_Code"), String)) Then
+                                    If Not ResultRow.IsNull("AccessPoint_Code") AndAlso Not [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CType(ResultRow("AccessPoint_Code"), String)) Then
                                         ' Count is the position of the entry just added, which
                                         ' relies on Add appending at the end. Rows with a null
                                         ' Code are neither added nor counted, so the index stays
@@ -248,7 +248,7 @@ Public Class CustomerClassCodeIndv
         ' throws, so a null Code or Descr aborts the fill before anything is cached.
         For Each oRow In CodeResultSet.Unpack().Tables(0).Rows
             oCodeList.Add(CType(oRow(Code), String), CType(oRow(Descr), String))
-            If Not oRow.IsNull("AccessPoint_Code") AndAlso Not Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CType(oRow("AccessPoint_Code"), String)) Then
+            If Not oRow.IsNull("AccessPoint_Code") AndAlso Not [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CType(oRow("AccessPoint_Code"), String)) Then
                 ' i is the position of the row just added, since every row is added.
                 CType(oCodeList(i), CodeEntry).HasPermission = False
             End If
@@ -328,7 +328,7 @@ Public Class CustomerClassCodeCompany
             oCodeList.Add(CType(oRow(Code), String), CType(oRow(Descr), String))
             ' Entries without permission stay selectable by index but are flagged. i tracks the
             ' entry just added.
-            If Not oRow.IsNull("AccessPoint_Code") AndAlso Not Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CType(oRow("AccessPoint_Code"), String)) Then
+            If Not oRow.IsNull("AccessPoint_Code") AndAlso Not [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CType(oRow("AccessPoint_Code"), String)) Then
                 CType(oCodeList(i), CodeEntry).HasPermission = False
             End If
             

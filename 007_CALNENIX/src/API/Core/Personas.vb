@@ -8,7 +8,7 @@ Public Class Personas
 
     End Sub
 
-    Default Public ReadOnly Property items(ByVal OrgId As String, ByVal OrgUnitId As String) As PersonaSecurityModel
+    Default Public ReadOnly Property Item(ByVal OrgId As String, ByVal OrgUnitId As String) As PersonaSecurityModel
         Get
             For Each p As PersonaSecurityModel In Me
                 ' Both IDs match ignoring case.

@@ -60,7 +60,7 @@ Namespace API.Core
         Private Function GetPropertyValue(ByVal value As T, ByVal [property] As String) As Object
             ' The property is looked up by name on the item's actual type, so derived types that
             ' expose the same name also work.
-            Dim propertyInfo As PropertyInfo = value.[GetType]().GetProperty([property])
+            Dim propertyInfo As System.Reflection.PropertyInfo = value.[GetType]().GetProperty([property])
             Return propertyInfo.GetValue(value, Nothing)
         End Function
     End Class

@@ -88,7 +88,7 @@ Namespace API.Core
       Dim key As String = String.Format("{0}_{1}", oType.FullName, propertyName)
 
       If Not PropertyInfos.ContainsKey(key) Then
-        Dim pi As PropertyInfo
+        Dim pi As System.Reflection.PropertyInfo
         SyncLock _PILock
           If Not PropertyInfos.ContainsKey(key) Then
             ' GetProperty gives Nothing when no public property matches, and that Nothing is
@@ -100,7 +100,7 @@ Namespace API.Core
         End SyncLock
       End If
 
-      Return CType(PropertyInfos(key), PropertyInfo)
+      Return CType(PropertyInfos(key), System.Reflection.PropertyInfo)
 
     End Function
 
