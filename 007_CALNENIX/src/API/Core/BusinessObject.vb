@@ -2795,7 +2795,7 @@ SetSel:
 
 		Private _HashKeyList As ArrayList
 
-		Protected ReadOnly Property HashKeyList() As ArrayList
+		Protected ReadOnly Property HashKeyList() As ArrayList Implements IBusinessObject.HashKeyList
 			Get
 				Return _HashKeyList
 			End Get

@@ -466,7 +466,7 @@ Public Class Code
                 index = 0
                 [Global].App.CodeCache.Store(Me.HashKey, l)
             Catch ex As Exception
-                Throw New CALNENIX.Exceptions.CalnenixException(CType("Code.Fill: " + tableName + " " + ex.Message, Int32))
+                Throw New CALNENIX.Exceptions.CalnenixException("Code.Fill: " + tableName + " " + ex.Message)
             End Try
         Else
             [Global].App.CodeCache.Store(Me.HashKey, New CodeList)
@@ -518,7 +518,7 @@ Public Class Code
                 End If
                 [Global].App.CodeCache.Store(Me.HashKey, l)
             Catch ex As Exception
-                Throw New CALNENIX.Exceptions.CalnenixException(CType("Code.Fill: " + tableName + " " + codeName + ", " + descName + " " + ex.Message, Int32))
+                Throw New CALNENIX.Exceptions.CalnenixException("Code.Fill: " + tableName + " " + codeName + ", " + descName + " " + ex.Message)
             Finally
                 ' Clearing the result's data runs on success and on failure alike.
                 If Not result Is Nothing Then
@@ -580,7 +580,7 @@ Public Class Code
                 index = 0
                 [Global].App.CodeCache.Store(Me.HashKey, l)
             Catch ex As Exception
-                Throw New CALNENIX.Exceptions.CalnenixException(CType("Code.Fill: " + tableName + " " + codeName + ", " + descName + " " + ex.Message, Int32))
+                Throw New CALNENIX.Exceptions.CalnenixException("Code.Fill: " + tableName + " " + codeName + ", " + descName + " " + ex.Message)
             End Try
         Else
             [Global].App.CodeCache.Store(Me.HashKey, New CodeList)

@@ -186,5 +186,14 @@ Public Class CommitteePositionCode
         oRequestSet.Add(rs(3))
         Return oRequestSet
     End Function
+
+    ''' <summary>
+    ''' The names of the code parameters FillList reads, as the committee member schema adds them.
+    ''' </summary>
+    Private NotInheritable Class CodeParamName
+        Public Const MasterCustomerId As String = "MasterCustomerId"
+        Public Const SubCustomerId As String = "SubCustomerId"
+        Public Const BeginDate As String = "BeginDate"
+    End Class
 End Class
 End Namespace

@@ -228,6 +228,10 @@ Namespace API.Core
         ''' Collection of Code Requests that will be sent to server to prefetch code data
         ''' </summary>
         ReadOnly Property ApplicationCodeRequests() As QueryRequestCollection
+        ''' <summary>
+        ''' The hash keys given to AddCodeRequest, in the order of their requests.
+        ''' </summary>
+        ReadOnly Property HashKeyList() As ArrayList
 
 #End Region
 
