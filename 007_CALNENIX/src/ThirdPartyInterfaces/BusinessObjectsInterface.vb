@@ -3,7 +3,6 @@ Imports System.IO
 Imports System.Text
 Imports System.Net
 Imports CALNENIX.Common
-Imports Belikov.GenuineChannels
 
 Namespace ThirdPartyInterfaces
 
@@ -533,8 +532,8 @@ Namespace ThirdPartyInterfaces
                                                  Optional ByVal DownloadFlag As String = "N", Optional ByVal BOJobId As Integer = 0) As String
             Dim Request As New GeneratePreviewReportURLRequest()
             Dim Response As GeneratePreviewReportURLResponse
-            Dim objSaveFileDialog As New SaveFileDialog
-            Dim ReportResult As DialogResult
+            Dim objSaveFileDialog As New Windows.Forms.SaveFileDialog
+            Dim ReportResult As Windows.Forms.DialogResult
             Dim statusMsg As String = ""
             Dim localication As String = ""
             Dim PdfUrlForEmailFax As String
@@ -559,7 +558,7 @@ Namespace ThirdPartyInterfaces
                         FileType = "lg"
                     End If
                     localication = System.IO.Path.GetTempPath() & ReportFileName & "_" & TrsjobId & "." & FileType
-                    If My.Computer.FileSystem.FileExists(localication) Then
+                    If File.Exists(localication) Then
                         outReportURL = localication
                         If DownloadFlag = "N" Then
                             Return STR_SUCCESS
@@ -628,7 +627,7 @@ Namespace ThirdPartyInterfaces
                                 End If
                             End With
                             If ReportResult = Windows.Forms.DialogResult.Yes Or ReportResult = Windows.Forms.DialogResult.OK Then
-                                My.Computer.FileSystem.CopyFile(localication, objSaveFileDialog.FileName, True)
+                                File.Copy(localication, objSaveFileDialog.FileName, True)
                             Else
                                 Return "Download has been cancelled by the user !"
                             End If
@@ -656,7 +655,7 @@ Namespace ThirdPartyInterfaces
                 req.UserAgent = "ASP.NET Application"
                 Using httpResponse = DirectCast(req.GetResponse(), HttpWebResponse)
                     Using str = New FileStream(FileName, FileMode.Create)
-                        GenuineUtility.CopyStreamToStream(httpResponse.GetResponseStream(), str)
+                        httpResponse.GetResponseStream().CopyTo(str)
                     End Using
 
                 End Using

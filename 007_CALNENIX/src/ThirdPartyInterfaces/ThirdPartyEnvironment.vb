@@ -145,7 +145,7 @@ Namespace ThirdPartyInterfaces
             Try
                 ' A failed ping and an exception both count as unreachable, so a host that blocks
                 ' ping is reported unreachable.
-                Result = My.Computer.Network.Ping(Me.Server)
+                Result = New System.Net.NetworkInformation.Ping().Send(Me.Server, 500).Status = System.Net.NetworkInformation.IPStatus.Success
 
             Catch ex As Exception
                 Result = False
