@@ -589,7 +589,7 @@ Namespace API.Core
         ' Batches the caller with up to 100 other items not yet loaded at this priority (x starts
         ' at 0), so one request fills at most 101 rows.
         For Each bo As BusinessObject In Items
-          If bo IsNot caller AndAlso x < 100 AndAlso Not bo(priority) Then
+          If bo IsNot caller AndAlso x < 100 AndAlso Not bo.IsIncrementalLevelFilled(priority) Then
             strSql.AppendLine(" OR ")
             strSql.Append("(")
             strSql.Append(bo.ObjectSqlKey.WhereClause(False))
@@ -634,7 +634,7 @@ Namespace API.Core
       Dim TheEntity As Entity
 
 
-      TheEntity = (From c In ServiceInformation(DataModelNameSpace).Entities
+      TheEntity = (From c In [Global].ServiceInformation(DataModelNameSpace).Entities
                               Where c.Name.ToLower = EntityName.ToLower).FirstOrDefault
 
       If TheEntity Is Nothing Then Throw New InvalidEntityException(EntityName)

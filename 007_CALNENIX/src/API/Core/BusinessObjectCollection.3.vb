@@ -22,7 +22,7 @@ Namespace API.Core
         Protected Shared Function GetDataServicesAssociation(ByVal TheEntity As Milerel.DataServices.Common.ServiceInfoDefinition.Entity, ByVal PrincipalName As String, ByVal DependentName As String, ByVal DataModelNameSpace As String) As String
 
             'Find the first association that has a mappath to the principal 
-            Dim Association = TheEntity.AssociationRefs([Global].ServiceInformation(DataModelNameSpace)).Where(Function(assoc) assoc.MapPath.Split(".", StringSplitOptions.None)(0).ToLower = PrincipalName.ToLower AndAlso assoc.MapPath.Split(".", StringSplitOptions.None)(1).ToLower = DependentName.ToLower).FirstOrDefault
+            Dim Association = TheEntity.AssociationRefs([Global].ServiceInformation(DataModelNameSpace)).Where(Function(assoc) assoc.MapPath.Split("."c)(0).ToLower = PrincipalName.ToLower AndAlso assoc.MapPath.Split("."c)(1).ToLower = DependentName.ToLower).FirstOrDefault
 
             Dim AssociationName As String
 
@@ -164,7 +164,7 @@ Namespace API.Core
             'Same as how we look for the entity name in the case of the associated entities, we need to look for both a filter that is a transient property AND the transient property has the same
             'object name as another entity that is part of the MapPath of a property of this object. The condition may be too restrictive, in which case it will be more correct to say that if we find
             'a filter item that matches with a transient property, then pick that as the object to be processed.
-            Dim ResultColumn = SearchParams.Filters.Where(Function(collpropinfo) IsTransientProperty(collpropinfo.ColumnName, GetCollection(GetDataServicesOrgID(),
+            Dim ResultColumn = SearchParams.Filters.Where(Function(collpropinfo) IsTransientProperty(collpropinfo.ColumnName, [Global].GetCollection(GetDataServicesOrgID(),
                                                                                                                                            GetDataServicesOrgUnitID(),
                                                                                                                                            [Enum].Parse(GetType(CALNENIX.Enumerations.NamespaceEnum),
                                                                                                                                                         GetDataServicesEntity(SearchParams.ResultTableName,

@@ -114,7 +114,7 @@ Namespace API.Core
                                     'First check at Entity Level
                                     pp = TheEntity.ValidationIssues.Where(Function(i) i.Name = IssueName).FirstOrDefault()
                                     If pp IsNot Nothing Then
-                                        For Each Resp As IssueResponse In TheIssue.Responses
+                                        For Each Resp As Validation.IssueResponse In TheIssue.Responses
                                             ' Response values and default responses are compared
                                             ' case-insensitively. The first match becomes the
                                             ' selected response, and an issue left without one has
@@ -137,7 +137,7 @@ Namespace API.Core
                                             ' either level get no response.
                                             pp2 = [Global].ServiceInformation(DataModelNameSpace).ValidationIssues.Where(Function(i) i.Name = IssueName).FirstOrDefault()
                                             If pp2 IsNot Nothing Then
-                                                For Each Resp As IssueResponse In TheIssue.Responses
+                                                For Each Resp As Validation.IssueResponse In TheIssue.Responses
                                                     If Not (String.IsNullOrEmpty(Resp.Value)) AndAlso Not String.IsNullOrEmpty(pp2.DefaultResponse) AndAlso Resp.Value.ToLower() = pp2.DefaultResponse.ToLower() Then
                                                         TheIssue.Responses.SelectedResponse = Resp
                                                         Exit For

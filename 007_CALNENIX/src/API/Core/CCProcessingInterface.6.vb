@@ -104,7 +104,7 @@ Partial Public Class CCProcessingInterface
                                                             ByVal CCReference As String) As Long
         Dim coll As IBusinessObjectCollection
 
-        coll = GetCollection(OrgId, OrgUnitId, NamespaceEnum.CreditCards, "CustomerCreditCardProfiles")
+        coll = GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.CreditCards, "CustomerCreditCardProfiles")
 
         coll.Filter.Add("MasterCustomerId", MasterCustomerId)
         coll.Filter.Add("SubCustomerId", CStr(SubCustomerId))
@@ -118,7 +118,7 @@ Partial Public Class CCProcessingInterface
         ' When several profiles match, only the first is used. A return of 0 means no profile was
         ' found.
         If coll.Count > 0 Then
-            Return CLng(coll(0).CustomerCreditCardProfileId)
+            Return CLng(coll(0).GetPropertyValue("CustomerCreditCardProfileId"))
         End If
         Return 0
     End Function

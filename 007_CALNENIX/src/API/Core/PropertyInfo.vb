@@ -75,7 +75,7 @@ Namespace API.Core
             Get
                 ' The raw text is stored and translated on every read, so a value set here may
                 ' read back as a different string.
-                Return Translate(_Caption)
+                Return Translator.Translate(_Caption)
             End Get
             Set(ByVal Value As String)
                 _Caption = Value
@@ -85,7 +85,7 @@ Namespace API.Core
         Public Property Description() As String Implements IPropertyInfo.Description
             Get
                 ' Translated on read, like Caption.
-                Return Translate(_Description)
+                Return Translator.Translate(_Description)
             End Get
             Set(ByVal Value As String)
                 _Description = Value

@@ -10,6 +10,13 @@ Namespace API.Core.Validation
             MyBase.New(Nothing, System.Guid.NewGuid.ToString("N"), IssueSeverityEnum.Error, Nothing, False, "Another object already exists with the same key.")
         End Sub
 
+        ''' <summary>
+        ''' The issue of one business object, keyed by it, so Assert can raise and clear it.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Error, Nothing, False, "Another object already exists with the same key.")
+        End Sub
+
         Public ReadOnly Property PropertyName() As String
             Get
                 Return _PropertyName
