@@ -2001,6 +2001,13 @@ SetSel:
 
 		End Function
 
+		''' <summary>
+		''' Utilities.StringsEqual, for the business rules that call it through Me.
+		''' </summary>
+		Protected Shared Function StringsEqual(ByVal Value1 As String, ByVal Value2 As String, Optional ByVal IgnoreCase As Boolean = False) As Boolean
+			Return CALNENIX.Common.Utilities.StringsEqual(Value1, Value2, IgnoreCase)
+		End Function
+
 #End Region
 
 

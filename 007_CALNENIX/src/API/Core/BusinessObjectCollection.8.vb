@@ -11,9 +11,12 @@ Namespace API.Core
         Protected MustOverride Sub InitializeClass()
 
         ''' <summary>
-        ''' Each collection adds its schema (table, columns, relationships) to Schemas.
+        ''' Each collection adds its schema (table, columns, relationships) to Schemas. The base adds
+        ''' none: a collection that calls it first, as DigitalContentDeliverySendLogs does, still
+        ''' registers the only schema under its list interface's name.
         ''' </summary>
-        Protected MustOverride Sub InitializeSchema()
+        Protected Overridable Sub InitializeSchema()
+        End Sub
 
         Protected _ListInterface As Type
         Protected _ListType As Type
