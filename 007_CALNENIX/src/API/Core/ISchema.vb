@@ -118,6 +118,10 @@ Namespace API.Core
         ''' The property of this schema with the given name (or column name), as Item gives it.
         ''' </summary>
         ReadOnly Property PropertyInfo(ByVal Name As String) As IPropertyInfo
+        ''' <summary>
+        ''' The schema's own property list, to which the generated schemas add their properties.
+        ''' </summary>
+        ReadOnly Property PropertyInfoList() As IPropertyInfoList
 
 #End Region
 

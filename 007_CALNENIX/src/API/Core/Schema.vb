@@ -562,6 +562,12 @@ Namespace API.Core
 			End Get
 		End Property
 
+		Private ReadOnly Property OwnPropertyInfoList() As IPropertyInfoList Implements ISchema.PropertyInfoList
+			Get
+				Return Me
+			End Get
+		End Property
+
 		Public Property UsePrimarySearchGroup As Boolean Implements ISchema.UsePrimarySearchGroup
 			Get
 				Return _UsePrimarySearchGroup
