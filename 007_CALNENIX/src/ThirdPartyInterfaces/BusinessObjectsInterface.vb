@@ -533,8 +533,8 @@ Namespace ThirdPartyInterfaces
                                                  Optional ByVal DownloadFlag As String = "N", Optional ByVal BOJobId As Integer = 0) As String
             Dim Request As New GeneratePreviewReportURLRequest()
             Dim Response As GeneratePreviewReportURLResponse
-            Dim objSaveFileDialog As New SaveFileDialog
-            Dim ReportResult As DialogResult
+            Dim objSaveFileDialog As New Windows.Forms.SaveFileDialog
+            Dim ReportResult As Windows.Forms.DialogResult
             Dim statusMsg As String = ""
             Dim localication As String = ""
             Dim PdfUrlForEmailFax As String

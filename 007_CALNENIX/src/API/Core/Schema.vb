@@ -556,6 +556,18 @@ Namespace API.Core
 		End Function
 #End Region
 
+		Public ReadOnly Property PropertyInfo(ByVal Name As String) As IPropertyInfo Implements ISchema.PropertyInfo
+			Get
+				Return MyBase.Item(Name)
+			End Get
+		End Property
+
+		Private ReadOnly Property OwnPropertyInfoList() As IPropertyInfoList Implements ISchema.PropertyInfoList
+			Get
+				Return Me
+			End Get
+		End Property
+
 		Public Property UsePrimarySearchGroup As Boolean Implements ISchema.UsePrimarySearchGroup
 			Get
 				Return _UsePrimarySearchGroup
