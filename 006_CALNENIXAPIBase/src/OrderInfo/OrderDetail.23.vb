@@ -581,7 +581,7 @@ Namespace OrderInfo
             Dim sRegExistsIssueKey As String = String.Empty
 
             ' Added writable condition check to avoid exception from orderMaster
-            If Not Me.OrderMaster.IsCustomerValid(CustomerRole.Ship, Me) Then
+            If Not Me.OrderMaster.IsCustomerValid(OrderCustomer.Ship, Me) Then
                 Return False
             End If
 

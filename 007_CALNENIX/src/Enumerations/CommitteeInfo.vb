@@ -1,0 +1,8 @@
+Namespace Enumerations.CommitteeInfo
+  ''' <summary>
+  ''' Status of a committee nomination.
+  ''' </summary>
+  Public Enum CommitteeNominationStatus
+    None
+  End Enum
+End Namespace

@@ -1,0 +1,251 @@
+Namespace Enumerations.OrderInfo
+  ''' <summary>
+  ''' How an order line is cancelled and what is refunded.
+  ''' </summary>
+  Public Enum RefundCancelMode
+    None
+    ByLine
+    Cancel
+    CancelAll
+    CancelNoRefund
+    CancelOnly
+    CancelWithNoRefund
+    CancelWithRefund
+    CashRefund
+    CheckRefund
+    CreateAlwaysReverseManualRefundsWithoutFinancialAdjustments
+    CreditRefund
+    Delay
+    NoRefund
+    PartialRefund
+    ProformaCancel
+    RecognizeRevenue
+    Refund
+    ReverseServices
+  End Enum
+
+  ''' <summary>
+  ''' Currency in which an order shows its amounts.
+  ''' </summary>
+  Public Enum CurrencyToDisplay
+    Actual = 0
+    Base = 1
+    ReceiptCurrency = 2
+    OrderCurrency = Actual
+    Transaction = Actual
+    BaseCurrency = Base
+    BaseValue = Base
+  End Enum
+
+  ''' <summary>
+  ''' Customer role on an order: bill-to, ship-to, detail ship-to, agency.
+  ''' </summary>
+  Public Enum OrderCustomer
+    None = 0
+    Bill = 1
+    Ship = 2
+    DetailShipTo = 3
+    Agency = 4
+    Master = 5
+    Serviced = 6
+    AgencyCustomer = Agency
+    BillCustomer = Bill
+    BillTo = Bill
+    MasterShipTo = Ship
+    OrderDetailShipCustomer = DetailShipTo
+    ShipCustomer = Ship
+    ShipTo = Ship
+  End Enum
+
+  ''' <summary>
+  ''' Kind of order line being added; SetDetailKeys receives it as DetailLineTypeAdded.
+  ''' </summary>
+  Public Enum AddType
+    Products = 0
+    SubProducts = 1
+    Component = 2
+    Extension = 3
+    ParentLine = 4
+    MasterBilling = 5
+    SubProduct = SubProducts
+  End Enum
+
+  ''' <summary>
+  ''' Kind of line passed to OrderDetail.SetDetailKeys, numbered as AddType.
+  ''' </summary>
+  Public Enum DetailLineTypeAdded
+    MasterProduct = 0
+    SelectedProduct = 1
+    IncludedProduct = 2
+  End Enum
+
+  ''' <summary>
+  ''' How a base price and an invoice price are derived from each other.
+  ''' </summary>
+  Public Enum PriceCalculationRule
+    NoRule
+    BaseFromInvoice
+    Divide
+    InvoiceFromBase
+    Multiply
+  End Enum
+
+  ''' <summary>
+  ''' Where duplicated advertising insertions are placed.
+  ''' </summary>
+  Public Enum DuplicateInsertionOrderCreationOption
+    AddToCurrentOrder
+    NewOrderForAllInsertions
+    NewOrderForEachInsertion
+  End Enum
+
+  ''' <summary>
+  ''' Reason a coupon cannot be applied.
+  ''' </summary>
+  Public Enum InvalidCouponIssueType
+    CouponAlreadyUsed
+    CouponCodeInvalid
+    CouponExpired
+    CouponInactive
+    CouponIsNotValidForNonMember
+    CouponLimitForQuantityExceeds
+    CouponOutOfTimeRange
+    CouponValidForMembersOnly
+    CustomerNotOwningCoupon
+    EarnedCustomerSpecificCouponCannotBeApplied
+    InvalidCouponRuleType
+    InvalidCouponType
+    InvalidParentProductEntered
+    InvalidProductCodeEntered
+    InvalidSubSystem
+  End Enum
+
+  ''' <summary>
+  ''' Reason an order line cannot be deleted.
+  ''' </summary>
+  Public Enum InvalidDeleteIssue
+    NoIssue
+    AlreadyCancelled
+    AlreadyInvoiced
+    AlreadyPaid
+    CAC_Line
+    CACLinkedNA
+    CancelledOrderProducts
+    DefaultIssue
+    ExistingTransactions
+    FinancialTransactionExist
+    FixedPackageLine
+    FixedPkgComponentOLI
+    ForceShipped
+    InvalidFinancialTransaction
+    PaymentExists
+    ProductAlreadyShipped
+  End Enum
+
+  ''' <summary>
+  ''' Reason a product cannot be ordered.
+  ''' </summary>
+  Public Enum InvalidProductIssueType
+    AdvertisingContractRequired
+    AllBoothsBooked
+    CertificationNotDefined
+    ComponentNotAllowed
+    ComponentNotAvailable
+    ContractIsRequired
+    DiscontinuedOutOfStockProduct
+    DiscontinuedProduct
+    EnforceBoothBoolean
+    IncompleteSetup
+    InvalidAdvertisingMedia
+    InvalidComponentProduct
+    InValidForCustomersProduct
+    InValidMediaProduct
+    InvalidProduct
+    InventoryNotAvailable
+    MemberOnlyProduct
+    MissingData
+    NoBoothAvailable
+    NoBoothsDefined
+    NoDefaultRate
+    NotActiveProduct
+    NotActiveStatusProduct
+    NotAllowedForOrderProduct
+    NotAvailableToOrders
+    NotMasterProduct
+    NotSameAsLockedCurrency
+    NotValidatedProduct
+    OrderCurrencyLocked
+    ParentProductCannotOrder
+    PaymentReceivedCurrencyLocked
+    ProductCancelled
+    ProductDiscontinued
+    ProductNoRevenueDistributionAssigned
+    ProductNotActive
+    ProductNotAvailable
+    ProductNotAvailableOnOrderDate
+    ProductNotFound
+    ProductNotValid
+    RateCodeNotCompatible
+    ReceiptAlreadyRecordedCurrencyNotMatch
+    RestrictedSaleQuantityReached
+    RevenueDistributionNotAvailable
+    SubproductOnlyProduct
+  End Enum
+
+  ''' <summary>
+  ''' Reason the quantity of an order line cannot be changed.
+  ''' </summary>
+  Public Enum InvalidQuantityChangeIssue
+    ActiveInventoryOrder
+    AlreadyInvoiced
+    AlreadyShipped
+    AssociateMembers
+    Cancelled
+    CapacityAlreadyFilled
+    EmailCancelled
+    GeneralQuantityChangeNotValid
+    IncrezedQuantity
+    InvoiceHold
+    MoreCapacityOnWaitListOnly
+    PackingSlipProcess
+    PaymentReceived
+    PreShipped
+    PreventQuantityChange_DueToAdvertisingRestrictedSaleExceeded
+    PreventQuantityChange_DueToCACMembershipExistance
+    PreventQuantityChange_ForCancelledDetails
+    PreventQuantityChange_ForPaidDetails
+    PreventQuantityChange_ForTermPackages
+    PreventQuantityChange_ForWaitlistedAttendee
+    PreventQuantityChange_INVDetailAllocated
+    PreventQuantityChange_INVDetailCloseOutProcessed
+    PreventQuantityChange_INVDetailPicked
+    PreventQuantityChange_INVDetailSaved
+    PreventQuantityChange_MeetingCapacityFilled
+    PreventQuantityChange_WhenCrmthInvOrMtgProductPresent
+    PreventQuantityChange_WhenLineIsFundraisingProgram
+    PreventQuantityChange_WhenSubordinateFulfillmentDetailsPresent
+    ProductOnlyLine
+    QuantityAvailableLessThanRequested
+    Returned
+    SomeComponentsAlreadyShipped
+  End Enum
+
+  ''' <summary>
+  ''' Capacity problem found when registering for a meeting.
+  ''' </summary>
+  Public Enum MeetingRegistrationIssueType
+    CapacityFilled
+    CapacityFilledPerforma
+    CapacityWillBeExceeded
+    IsWaitlisted
+    MaximumLimitWillBeExceeded
+    MaxRegistrationsReached
+    MaxTicketsPossible
+    MeetingCapacityFilled
+    QuantityOverflow
+    RegistrationsWillEqualCapacity
+    SeatsNotAvailable
+    ShouldWaitlisted
+    WaitListing
+  End Enum
+End Namespace

@@ -1,0 +1,12 @@
+Namespace Enumerations
+  ''' <summary>
+  ''' Sort order of a property.
+  ''' </summary>
+  Public Enum SortDirection
+    Ascending = 0
+    Descending = 1
+    ASC
+    AscendingOrder = Ascending
+    DESC
+  End Enum
+End Namespace

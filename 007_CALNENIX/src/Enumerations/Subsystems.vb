@@ -1,0 +1,14 @@
+Namespace Enumerations
+  ''' <summary>
+  ''' Product subsystem; the member name is the subsystem code.
+  ''' </summary>
+  Public Enum Subsystems
+    INV
+    MISC
+    [SUB]
+    MBR
+    MTG
+    XBT
+    TRN
+  End Enum
+End Namespace
