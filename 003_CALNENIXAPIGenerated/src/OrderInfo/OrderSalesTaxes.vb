@@ -70,7 +70,7 @@ Public Class OrderSalesTaxes
 		End Get
 	End Property
 
-	Public Overridable Overloads Sub Fill(OrderSalesTaxId As Long) Implements CALNENIX.API.Interfaces.IList.Fill
+	Public Overridable Overloads Sub Fill(OrderSalesTaxId As Long) Implements CALNENIX.API.OrderInfo.IOrderSalesTaxes.Fill
 		' Clearing the filter first keeps earlier criteria from narrowing the load. The fill then
 		' matches on the single rate identifier only.
 		Me.Filter.Reset()

@@ -4,6 +4,7 @@ Namespace SqlObjects
   ''' the server's messages.
   ''' </summary>
   Public Interface IQueryResult
+    Inherits IDisposable
     ReadOnly Property Success As Boolean
     ReadOnly Property DataSet As DataSet
     ReadOnly Property ValidationMessages As List(Of String)

@@ -7,5 +7,6 @@ Namespace SqlObjects
     Property [Alias] As String
     ReadOnly Property ResultColumns As SelectedColumnCollection
     ReadOnly Property AggregateExpressions As List(Of ISqlExpression)
+    ReadOnly Property OrderByColumns As OrderByColumnCollection
   End Interface
 End Namespace

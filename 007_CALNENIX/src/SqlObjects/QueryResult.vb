@@ -29,5 +29,9 @@ Namespace SqlObjects
     Public Function Unpack() As DataSet Implements IQueryResult.Unpack
       Return DataSet
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      DataSet.Dispose()
+    End Sub
   End Class
 End Namespace

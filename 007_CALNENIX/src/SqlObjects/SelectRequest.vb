@@ -63,8 +63,9 @@ Namespace SqlObjects
         text.Append(FromClause())
         text.Append(WhereClause())
         If aggregates.Count > 0 AndAlso columns.Count > 0 Then text.Append(" GROUP BY " & String.Join(", ", columns.Select(Function(c) c.ToSql())))
-        If OrderByColumns.Count > 0 Then
-          text.Append(" ORDER BY " & String.Join(", ", OrderByColumns.Select(Function(o) ColumnSql(o.TableName, o.ColumnName) & If(o.Ascending, "", " DESC"))))
+        Dim orderBy As List(Of OrderByColumn) = OrderByColumns.Concat(Tables.SelectMany(Function(t) t.OrderByColumns)).ToList()
+        If orderBy.Count > 0 Then
+          text.Append(" ORDER BY " & String.Join(", ", orderBy.Select(Function(o) ColumnSql(o.TableName, o.ColumnName) & If(o.Ascending, "", " DESC"))))
         End If
         Return text.ToString()
       End Get

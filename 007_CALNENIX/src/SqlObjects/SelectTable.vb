@@ -27,5 +27,6 @@ Namespace SqlObjects
 
     Public ReadOnly Property ResultColumns As SelectedColumnCollection Implements ISelectTable.ResultColumns
     Public ReadOnly Property AggregateExpressions As New List(Of ISqlExpression) Implements ISelectTable.AggregateExpressions
+    Public ReadOnly Property OrderByColumns As New OrderByColumnCollection Implements ISelectTable.OrderByColumns
   End Class
 End Namespace

@@ -6,6 +6,7 @@ Namespace SqlObjects
   <Serializable()>
   Public Class SelectedColumnCollection
     Inherits List(Of ISelectedColumn)
+    Implements IResultColumns
 
     Private ReadOnly _Table As ISelectTable
 
@@ -15,7 +16,7 @@ Namespace SqlObjects
 
     Public Property SelectAllColumns As Boolean
 
-    Public Overloads Function Add(columnName As String, Optional [alias] As String = Nothing) As ISelectedColumn
+    Public Overloads Function Add(columnName As String, Optional [alias] As String = Nothing) As ISelectedColumn Implements IResultColumns.Add
       Return Add(columnName, [alias], -1)
     End Function
 

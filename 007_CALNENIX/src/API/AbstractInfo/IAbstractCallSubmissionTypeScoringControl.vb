@@ -3,7 +3,7 @@ Namespace API.AbstractInfo
   ''' The members that the AbstractCallSubmissionTypeScoringControl classes implement.
   ''' </summary>
   Public Interface IAbstractCallSubmissionTypeScoringControl
-    Inherits CALNENIX.API.Core.IBusinessObject, CALNENIX.API.Interfaces.IMetadata
+    Inherits CALNENIX.API.Core.IBusinessObject, CALNENIX.API.Core.IMetadata
     Property AbstractCallSubmissionTypeScoringControlId() As Long
     Property OrganizationId() As String
     Property OrganizationUnitId() As String

@@ -10,5 +10,10 @@ Namespace API.ApplicationInfo
     Overloads Function AddNew() As CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameter
     Function CreateNew() As CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameter
     Overloads Sub Remove([Item] As CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameter)
+    Function GetParamValue(InterfaceName As String, ParameterName As String) As String
+    Function GetParamValues(InterfaceName As String) As Hashtable
+    Function GetParamDetailValue(InterfaceName As String, InterfaceExt As String, ParameterName As String) As String
+    Function GetParamDetailValues(InterfaceName As String, InterfaceExt As String) As Hashtable
+    Function GetInterfaceParamDetailValues(InterfaceName As String, ParameterName As String) As Hashtable
   End Interface
 End Namespace

@@ -1,3 +1,5 @@
+Imports CALNENIX.Enumerations.Configuration
+
 Namespace Server.BusinessMessages.PublishingServices
   ''' <summary>
   ''' Publishes a screen file to the server.

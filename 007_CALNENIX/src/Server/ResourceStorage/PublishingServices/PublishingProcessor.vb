@@ -1,5 +1,6 @@
 Imports System.Security.Cryptography
 Imports CALNENIX.Server.BusinessMessages.PublishingServices
+Imports CALNENIX.Enumerations.Configuration
 
 Namespace Server.ResourceStorage.PublishingServices
   ''' <summary>

@@ -1,4 +1,4 @@
-Namespace API.Interfaces
+Namespace API.Core
   ''' <summary>
   ''' Members that AbstractCallSubmissionTypeScoringControl implements under this name; IAbstractCallSubmissionTypeScoringControl inherits it.
   ''' </summary>
