@@ -1305,7 +1305,7 @@ Partial Public Class Customers
 			.Description = "This code property displays the Original Customer Address Type Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
 			.Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
-			.Parameters.Add(New CodeParameter("Type", "ORIGINAL_CUSTOMER_ADDRESS_TYPE", False))
+			.Parameters.Add(New CodeParameter("Type", "ADDRESS_TYPE", False))
 		End With
 		objSchema.Add(objOriginalCustomerAddressTypeCode)
 #End Region
@@ -1338,7 +1338,7 @@ Partial Public Class Customers
 			.Description = "Segment Rule Code"
 			.AccessModifier = AccessModifiers.ReadWrite
 			.Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
-			.Parameters.Add(New CodeParameter("Type", "segment_rule_code", False))
+			.Parameters.Add(New CodeParameter("Type", "SEGMENT_RULE", False))
 		End With
 		objSchema.Add(objSegmentRuleCode)
 #End Region
@@ -1857,7 +1857,7 @@ Partial Public Class Customers
 			.ColumnName = "CURRENCY_CODE"
 			.IsValueType = True
 			.PropertyType = PropertyTypeEnum.AppCodeType
-			.Type = GetType(AvailableCurrencyCode)
+			.Type = GetType(CurrencyCode)
 			.Caption = "Currency"
 			.Description = "Currency Code"
 			.AccessModifier = AccessModifiers.ReadWrite

@@ -186,7 +186,7 @@ Partial Public Class OrderDetails
 			.Caption = "Product Type Code"
 			.Description = "This code property displays the Product Type code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "Subsystem", True))
 			.Parameters.Add(New CodeParameter("Type", "PRODUCT_TYPE", False))
 		End With
 		objSchema.Add(objProductTypeCode)
@@ -390,7 +390,7 @@ Partial Public Class OrderDetails
 			.Description = "This code property displays the Line Status Code."
 			.IsRequired = True
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "Subsystem", True))
 			.Parameters.Add(New CodeParameter("Type", "LINE_STATUS", False))
 		End With
 		objSchema.Add(objLineStatusCode)
@@ -511,7 +511,7 @@ Partial Public Class OrderDetails
 			.Description = "This code property displays the Ship Address Type Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
 			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "SHIP_ADDRESS_TYPE", False))
+			.Parameters.Add(New CodeParameter("Type", "ADDRESS_TYPE", False))
 		End With
 		objSchema.Add(objShipAddressTypeCode)
 #End Region
@@ -542,8 +542,8 @@ Partial Public Class OrderDetails
 			.Caption = "Fulfill Status Code"
 			.Description = "This code property displays the Fulfill Status code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "fulfill_status_code", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "Subsystem", True))
+			.Parameters.Add(New CodeParameter("Type", "FULFILL_STATUS", False))
 		End With
 		objSchema.Add(objFulfillStatusCode)
 #End Region
@@ -802,7 +802,7 @@ Partial Public Class OrderDetails
 			.Caption = "Ship-Via"
 			.Description = "This code property displays the Ship Via code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "INV", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
 			.Parameters.Add(New CodeParameter("Type", "SHIP_VIA", False))
 		End With
 		objSchema.Add(objShipViaCode)
@@ -1524,7 +1524,7 @@ Partial Public Class OrderDetails
 			.Description = "This code property displays the Original Ship Address Type Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
 			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "ORIGINAL_SHIP_ADDRESS_TYPE", False))
+			.Parameters.Add(New CodeParameter("Type", "ADDRESS_TYPE", False))
 		End With
 		objSchema.Add(objOriginalShipAddressTypeCode)
 #End Region
@@ -1728,7 +1728,7 @@ Partial Public Class OrderDetails
 			.Caption = "Line Type Code"
 			.Description = "This code property displays the Line Type code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "Subsystem", True))
 			.Parameters.Add(New CodeParameter("Type", "LINE_TYPE", False))
 		End With
 		objSchema.Add(objLineTypeCode)
@@ -2316,7 +2316,7 @@ Partial Public Class OrderDetails
 			.Caption = "Rate Structure"
 			.Description = "This code property displays the Rate Structure."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "Subsystem", True))
 			.Parameters.Add(New CodeParameter("Type", "RATE_STRUCTURE", False))
 		End With
 		objSchema.Add(objRateStructure)
@@ -2333,7 +2333,7 @@ Partial Public Class OrderDetails
 			.Caption = "Rate Code"
 			.Description = "This code property displays the Rate Code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "Subsystem", True))
 			.Parameters.Add(New CodeParameter("Type", "RATE", False))
 		End With
 		objSchema.Add(objRateCode)
@@ -3510,6 +3510,25 @@ Partial Public Class OrderDetails
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstShipCustomer)
+#End Region
+
+#Region " ShipAddress List Property Definition "
+		Dim lstShipAddress As New ListPropertyInfo
+		With lstShipAddress
+			.Name = "ShipAddress"
+			.Type = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddress)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Ship Address"
+			.Description = "This list property displays the ship address."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddresses)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("ShipAddressId", "CustomerAddressId", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstShipAddress)
 #End Region
 
 #Region " CertificationDetails List Property Definition "

@@ -186,7 +186,7 @@ Partial Public Class OrderMasters
 			.Description = "This code property displays the Bill Address Type Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
 			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "BILL_ADDRESS_TYPE", False))
+			.Parameters.Add(New CodeParameter("Type", "ADDRESS_TYPE", False))
 		End With
 		objSchema.Add(objBillAddressTypeCode)
 #End Region
@@ -202,8 +202,8 @@ Partial Public Class OrderMasters
 			.Caption = "Bill Customer Class Code"
 			.Description = "This code property displays the Bill Customer Class Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "BILL_CUSTOMER_CLASS", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
+			.Parameters.Add(New CodeParameter("Type", "CUSTOMER_CLASS", False))
 		End With
 		objSchema.Add(objBillCustomerClassCode)
 #End Region
@@ -219,8 +219,8 @@ Partial Public Class OrderMasters
 			.Caption = "Bill Customer Status Code"
 			.Description = "This code property displays the Bill Customer Status Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "BILL_CUSTOMER_STATUS", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
+			.Parameters.Add(New CodeParameter("Type", "CUSTOMER_STATUS", False))
 		End With
 		objSchema.Add(objBillCustomerStatusCode)
 #End Region
@@ -288,7 +288,7 @@ Partial Public Class OrderMasters
 			.Description = "This code property displays the Ship Address Type Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
 			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "SHIP_ADDRESS_TYPE", False))
+			.Parameters.Add(New CodeParameter("Type", "ADDRESS_TYPE", False))
 		End With
 		objSchema.Add(objShipAddressTypeCode)
 #End Region
@@ -304,8 +304,8 @@ Partial Public Class OrderMasters
 			.Caption = "Ship Customer Class Code"
 			.Description = "This code property displays the Ship Customer Class Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "SHIP_CUSTOMER_CLASS", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
+			.Parameters.Add(New CodeParameter("Type", "CUSTOMER_CLASS", False))
 		End With
 		objSchema.Add(objShipCustomerClassCode)
 #End Region
@@ -321,8 +321,8 @@ Partial Public Class OrderMasters
 			.Caption = "Ship Customer Status Code"
 			.Description = "This code property displays the Ship Customer Status Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "SHIP_CUSTOMER_STATUS", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
+			.Parameters.Add(New CodeParameter("Type", "CUSTOMER_STATUS", False))
 		End With
 		objSchema.Add(objShipCustomerStatusCode)
 #End Region
@@ -654,7 +654,7 @@ Partial Public Class OrderMasters
 			.Description = "This code property displays the Original Bill Address Type Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
 			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "ORIGINAL_BILL_ADDRESS_TYPE", False))
+			.Parameters.Add(New CodeParameter("Type", "ADDRESS_TYPE", False))
 		End With
 		objSchema.Add(objOriginalBillAddressTypeCode)
 #End Region
@@ -861,12 +861,10 @@ Partial Public Class OrderMasters
 			.ColumnName = "CURRENCY_CODE"
 			.IsValueType = True
 			.PropertyType = PropertyTypeEnum.AppCodeType
-			.Type = GetType(AppCode)
+			.Type = GetType(CurrencyCode)
 			.Caption = "Currency Code"
 			.Description = "This code property displays the Currency Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "CURRENCY", False))
 		End With
 		objSchema.Add(objCurrencyCode)
 #End Region
@@ -1335,6 +1333,44 @@ Partial Public Class OrderMasters
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstListCodeInfo)
+#End Region
+
+#Region " ShipAddressInfo List Property Definition "
+		Dim lstShipAddressInfo As New ListPropertyInfo
+		With lstShipAddressInfo
+			.Name = "ShipAddressInfo"
+			.Type = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddress)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Ship Address Info"
+			.Description = "This list property displays the ship address info."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddresses)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("ShipAddressId", "CustomerAddressId", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstShipAddressInfo)
+#End Region
+
+#Region " BillAddressInfo List Property Definition "
+		Dim lstBillAddressInfo As New ListPropertyInfo
+		With lstBillAddressInfo
+			.Name = "BillAddressInfo"
+			.Type = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddress)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Bill Address Info"
+			.Description = "This list property displays the bill address info."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddresses)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("BillAddressId", "CustomerAddressId", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstBillAddressInfo)
 #End Region
 
 #Region " OrderDistributionSummaryInfo List Property Definition "

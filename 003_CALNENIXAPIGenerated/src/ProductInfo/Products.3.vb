@@ -170,7 +170,7 @@ Partial Public Class Products
 			.Caption = "Product Type Code"
 			.Description = "This code property displays the Product Type code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "Subsystem", True))
 			.Parameters.Add(New CodeParameter("Type", "PRODUCT_TYPE", False))
 		End With
 		objSchema.Add(objProductTypeCode)
@@ -222,7 +222,7 @@ Partial Public Class Products
 			.Caption = "Product Class Code"
 			.Description = "This code property displays the Product Class code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "Subsystem", True))
 			.Parameters.Add(New CodeParameter("Type", "PRODUCT_CLASS", False))
 		End With
 		objSchema.Add(objProductClassCode)
@@ -701,7 +701,7 @@ Partial Public Class Products
 			.Caption = "Package Selection Type Code"
 			.Description = "Package Selection Type Code"
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "PCK", False))
 			.Parameters.Add(New CodeParameter("Type", "PACKAGE_SELECTION_TYPE", False))
 		End With
 		objSchema.Add(objPackageSelectionTypeCode)
@@ -735,8 +735,8 @@ Partial Public Class Products
 			.Caption = "Segment Rule Code"
 			.Description = "Segment Rule Code"
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "ORD", False))
-			.Parameters.Add(New CodeParameter("Type", "segment_rule_code", False))
+			.Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
+			.Parameters.Add(New CodeParameter("Type", "SEGMENT_RULE", False))
 		End With
 		objSchema.Add(objSegmentRuleCode)
 #End Region
