@@ -1268,12 +1268,10 @@ Partial Public Class Customers
 			.ColumnName = "TRANSCRIPT_COUNTRY_CODE"
 			.IsValueType = True
 			.PropertyType = PropertyTypeEnum.AppCodeType
-			.Type = GetType(AppCode)
+			.Type = GetType(CountryCode)
 			.Caption = "Transcript Country Code"
 			.Description = "This code property displays the Transcript Country Code code."
 			.AccessModifier = AccessModifiers.ReadWrite
-			.Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
-			.Parameters.Add(New CodeParameter("Type", "TRANSCRIPT_COUNTRY", False))
 		End With
 		objSchema.Add(objTranscriptCountryCode)
 #End Region
