@@ -1765,7 +1765,7 @@ Public Class Vantiv
                                 ByRef Description As String) As Boolean
         Try
             Dim dsResults As New DataSet
-            dsResults.ReadXml(AppDomain.CurrentDomain.BaseDirectory & "VantivResponse.xml")
+            dsResults.ReadXml(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "VantivResponse.xml"))
             ' Single quotes are doubled so the code stays one literal inside the
             ' DataTable.Select filter; a'b is searched as 'a''b'.
             Dim foundRows() As DataRow = dsResults.Tables(0).Select("ResponseCode='" & Replace(ResponseCode, "'", "''") & "'")

@@ -1933,7 +1933,7 @@ Public Class VeriSign
     'Gets Error Message from XML File
     Private Sub GetMessage(ByRef errCode As String, ByRef ErrMsg As String, ByRef ErrAction As String)
         Dim Dset As New DataSet
-        Dset.ReadXml(System.AppDomain.CurrentDomain.BaseDirectory + "VeriSignError.xml")
+        Dset.ReadXml(IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, "VeriSignError.xml"))
         Dim dRow As DataRow
         ErrAction = ""
         For Each dRow In Dset.Tables(0).Select("ErrorCode='" + errCode + "'")

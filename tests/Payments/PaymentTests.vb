@@ -1,0 +1,124 @@
+Imports Xunit
+Imports CALNENIX.Common
+Imports CALNENIX.Messaging.Delivery
+Imports CALNENIX.Server.UniversalPaymentHandler
+Imports CALNENIX.Server.UniversalPaymentHandler.Messages
+
+Namespace Payments
+  ''' <summary>
+  ''' Payments as the program sends them: 005's SetupStrategy registers the processors, and each
+  ''' request goes through the process's delivery strategy to the gateway handler it names.
+  ''' </summary>
+  Public Class PaymentTests
+    Private Const GoodCard As String = "4111111111111111"
+    Private Const BadCard As String = "4111111111111112"
+
+    Public Sub New()
+      Call New SetupStrategy().SetUp()
+    End Sub
+
+    Private Shared Function Send(request As PaymentRequest) As Response
+      Return CType(GlobalMessageDeliveryStrategyContainer.MessageProcessor.ProcessSync(request), Response)
+    End Function
+
+    ''' <summary>
+    ''' A request with the handler and merchant settings (APP014) of all three gateways, the
+    ''' cardholder, 25.00 USD and, when a number is given, that card (encrypted, as stored).
+    ''' </summary>
+    Private Shared Function Request(Of T As {PaymentRequest, New})(handler As String, Optional card As String = Nothing) As T
+      Dim r As New T With {.PaymentHandler = handler, .MerchantLogon = "calnenix", .TransactionAmount = 25D, .TransactionCurrency = "USD",
+        .CustomerFirstName = "Ada", .CustomerLastName = "Lovelace", .CustomerStreetLine1 = "1 Main St", .CustomerCity = "Boston",
+        .CustomerState = "MA", .CustomerPostalCode = "02110", .CustomerCountry = "USA", .CalnenixReferenceCode = "R1", .CalnenixOrderNoReference = "1001"}
+      r.htPaymentHandler = New Hashtable From {{"HOST URL", "https://gateway.test"}, {"HOST PORT", "443"}, {"TRANSACTION TIMEOUT", "60"}}
+      r.htMerchant = New Hashtable From {{"MERCHANT ID", "calnenix"}, {"XML USER NAME", "calnenix"}, {"XML PASSWORD", Encryption.Encrypt("secret")},
+        {"VENDOR", "calnenix"}, {"PARTNER", "PayPal"}, {"MERCHANT PASSWORD", Encryption.Encrypt("secret")}, {"CURRENCY", "USD"}}
+      If card IsNot Nothing Then
+        r.CreditCardNumber = Encryption.Encrypt(card)
+        r.CreditCardCVV = Encryption.Encrypt("123")
+        r.CreditCardExpMonth = "12"
+        r.CreditCardExpYear = CStr(Today.Year + 2)
+      End If
+      Return r
+    End Function
+
+    <Theory>
+    <InlineData("VANTIV")>
+    <InlineData("CYBERSOURCE")>
+    <InlineData("VERISIGN")>
+    Public Sub AuthorizationApprovesAGoodCardAndDeclinesABadOne(handler As String)
+      Dim approved As Response = Send(Request(Of AuthorizationRequest)(handler, GoodCard))
+      Assert.True(approved.TransactionStatus = "SUCCESS", approved.AuthorizationLog)
+      Assert.False(String.IsNullOrEmpty(approved.AuthorizationCode))
+      Assert.False(String.IsNullOrEmpty(approved.TransactionReference))
+
+      Dim declined As Response = Send(Request(Of AuthorizationRequest)(handler, BadCard))
+      Assert.Equal("FAILED", declined.TransactionStatus)
+      ' ResponseMessage is the reject reason the job records; CyberSource's handler gives it in the log only.
+      If handler <> "CYBERSOURCE" Then Assert.False(String.IsNullOrEmpty(declined.ResponseMessage), declined.AuthorizationLog)
+    End Sub
+
+    ''' <summary>
+    ''' The payment server refuses what the request type needs but lacks, without reaching the
+    ''' gateway: card and amount for an authorization, the authorization reference for a settlement.
+    ''' </summary>
+    <Fact>
+    Public Sub MissingRequiredFieldsAreListedAndNothingIsSent()
+      Dim auth As AuthorizationRequest = Request(Of AuthorizationRequest)("VERISIGN")
+      auth.TransactionAmount = 0
+      Dim refused As Response = Send(auth)
+      Assert.Equal("FAILED", refused.TransactionStatus)
+      Assert.Contains("Missing credit card number", refused.AuthorizationLog)
+      Assert.Contains("Missing credit card expiration year", refused.AuthorizationLog)
+      Assert.Contains("Missing transaction amount", refused.AuthorizationLog)
+      Assert.Null(refused.TransactionReference)
+
+      refused = Send(Request(Of SettlementRequest)("CYBERSOURCE"))
+      Assert.Equal("FAILED", refused.TransactionStatus)
+      Assert.Contains("Missing authorization reference code to conduct the settlement", refused.AuthorizationLog)
+    End Sub
+
+    ''' <summary>
+    ''' A handler name other than the built-in ones is loaded by convention from
+    ''' CALNENIX.Server.PaymentHandler.&lt;name&gt;.dll; a name with no such assembly is an error.
+    ''' </summary>
+    <Fact>
+    Public Sub OtherHandlerNamesAreLoadedByAssemblyName()
+      Dim approved As Response = Send(Request(Of AuthorizationRequest)("Vantiv", GoodCard))
+      Assert.True(approved.TransactionStatus = "SUCCESS", approved.AuthorizationLog)
+
+      Dim unknown As Response = Send(Request(Of AuthorizationRequest)("NOSUCHGATEWAY", GoodCard))
+      Assert.Equal("ERROR", unknown.TransactionStatus)
+      Assert.StartsWith("Error: Check the assembly name", unknown.ResponseMessage)
+    End Sub
+
+    ''' <summary>
+    ''' An approved authorization is settled, the settlement credited and another authorization
+    ''' voided, each by the reference the earlier response gave. (Vantiv's handler settles
+    ''' nothing online and reports no status for a void.)
+    ''' </summary>
+    <Theory>
+    <InlineData("CYBERSOURCE")>
+    <InlineData("VERISIGN")>
+    Public Sub SettlementCreditAndVoidFollowAnApprovedAuthorization(handler As String)
+      Dim auth As Response = Send(Request(Of AuthorizationRequest)(handler, GoodCard))
+      Dim settle As SettlementRequest = Request(Of SettlementRequest)(handler)
+      settle.AuthReference = auth.TransactionReference
+      settle.OriginalRequestToken = auth.RequestToken
+      Dim settled As Response = Send(settle)
+      Assert.True(settled.TransactionStatus = "SUCCESS", settled.AuthorizationLog)
+
+      Dim credit As CreditRequest = Request(Of CreditRequest)(handler)
+      credit.CaptureReference = settled.TransactionReference
+      credit.OriginalRequestToken = settled.RequestToken
+      Dim credited As Response = Send(credit)
+      Assert.True(credited.TransactionStatus = "SUCCESS", credited.AuthorizationLog)
+
+      auth = Send(Request(Of AuthorizationRequest)(handler, GoodCard))
+      Dim void As VoidAuthorizationRequest = Request(Of VoidAuthorizationRequest)(handler)
+      void.AuthReference = auth.TransactionReference
+      void.OriginalRequestToken = auth.RequestToken
+      Dim voided As Response = Send(void)
+      Assert.True(voided.TransactionStatus = "SUCCESS", voided.AuthorizationLog)
+    End Sub
+  End Class
+End Namespace
