@@ -1,10 +1,10 @@
 Namespace Enumerations
   ''' <summary>
-  ''' Side on which a string property value is padded to its length.
+  ''' Side on which a string property value is padded to its length; None (0) pads nothing.
   ''' </summary>
   Public Enum StringPaddingDirectionEnum
-    Left = 0
-    Right = 1
+    Left = 1
+    Right = 2
     Add_Zeros = Left
     [Char] = Left
     D_Right = Right
@@ -28,7 +28,7 @@ Namespace Enumerations
     LeftPadWithZeros = Left
     LeftSide = Left
     LeftToRight = Left
-    None = Left
+    None = 0
     On_Left = Left
     pad_before = Left
     Pad_Left = Left

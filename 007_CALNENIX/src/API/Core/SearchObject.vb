@@ -1097,13 +1097,13 @@ nextName:
                 Else
                     builder.Append(String.Format(" LIKE '%{0}%'", Replace(nextValue, "'", "''")))
                 End If
-            Case QueryOperatorEnum.StartsWith
+            Case QueryOperatorEnum.EndsWith
                 If propertyInfo.Unicode Then
                     builder.Append(String.Format(" LIKE N'%{0}'", Replace(nextValue, "'", "''")))
                 Else
                     builder.Append(String.Format(" LIKE '%{0}'", Replace(nextValue, "'", "''")))
                 End If
-            Case QueryOperatorEnum.EndsWith
+            Case QueryOperatorEnum.StartsWith
                 If propertyInfo.Unicode Then
                     builder.Append(String.Format(" LIKE N'{0}%'", Replace(nextValue, "'", "''")))
                 Else

@@ -155,7 +155,7 @@ Public Class StringValuePropertyInfo
 
         End If
 
-        Obj.ValidationIssues.Assert(IsValid, New API.Core.Validation.InvalidPropertyValue(Obj, Me, _ColumnName))
+        Obj.ValidationIssues.Assert(Not IsValid, New API.Core.Validation.InvalidPropertyValue(Obj, Me, _ColumnName))
     End Sub
 
 

@@ -1,0 +1,58 @@
+Imports Xunit
+Imports CALNENIX.API.Core
+
+Namespace Core
+  ''' <summary>
+  ''' Code lists as the code classes use them: a list looked up by code or description, and a Code
+  ''' on a row that reads its code, default and description through the list its FillList caches.
+  ''' </summary>
+  Public Class CodeListTests
+    ''' <summary>
+    ''' A code class whose FillList caches a fixed list where the core's classes cache the rows of
+    ''' their table.
+    ''' </summary>
+    Private Class StatusCode
+      Inherits Code
+
+      Public Sub New(row As DataRow, columnName As String)
+        MyBase.New(row, columnName)
+      End Sub
+
+      Protected Overrides Sub FillList()
+        Dim list As New CodeList With {.DefaultCode = "A"}
+        list.Add("A", "Active")
+        list.Add("I", "Inactive")
+        [Global].App.CodeCache.Store(HashKey, list)
+      End Sub
+    End Class
+
+    <Fact>
+    Public Sub ListFindsEntriesByCodeOrDescriptionIgnoringCase()
+      Dim list As New CodeList
+      list.Add("USA", "United States")
+      list.Add("CAN", "Canada")
+      list.Add("usa", "united states")
+      Assert.Equal(2, list.Count)
+      Assert.Equal("CAN", list.GetCode("canada"))
+      Assert.Equal("Canada", list.GetDescription("can"))
+      Assert.Equal("", list.GetCode("MEX"))
+      Assert.Equal("CAN", Assert.Single(list.GetMatchingCodes("ca")).Code)
+    End Sub
+
+    <Fact>
+    Public Sub CodeOnARowReadsItsDefaultAndDescriptionFromTheList()
+      Dim table As New DataTable("CUSTOMER")
+      table.Columns.Add("STATUS", GetType(String))
+      Dim row As DataRow = table.NewRow()
+      Dim status As New StatusCode(row, "STATUS")
+      Assert.Equal("A", status.Code)
+      Assert.Equal("Active", status.Description)
+
+      row("STATUS") = "I"
+      Assert.Equal("Inactive", status.ToString())
+      row("STATUS") = "X"
+      Assert.Equal("X", status.Description)
+      Assert.True(status.IsValid("I"))
+    End Sub
+  End Class
+End Namespace

@@ -1,0 +1,61 @@
+Imports Xunit
+Imports CALNENIX.API.Core
+Imports CALNENIX.Enumerations
+
+Namespace Core
+  ''' <summary>
+  ''' The WHERE text a collection's Filter builds from its schema. A collection's Fill sends it to
+  ''' the database and, when the filter is cacheable, selects its cached rows with the same text.
+  ''' </summary>
+  Public Class FilterTests
+    ''' <summary>
+    ''' CUSTOMER as a generated InitializeSchema builds it: key MASTER_CUSTOMER_ID, SUB_CUSTOMER_ID.
+    ''' </summary>
+    Private Shared Function CustomerSchema() As Schema
+      Dim schema As New Schema With {.Name = "ICustomers", .TableName = "CUSTOMER", .DatabaseObjectType = DatabaseObjectTypeEnum.Table}
+      schema.Add(New StringValuePropertyInfo With {.Name = "MasterCustomerId", .ColumnName = "MASTER_CUSTOMER_ID", .Type = GetType(String),
+        .PropertyType = PropertyTypeEnum.DataProperty, .IsValueType = True, .MaxLength = 8, .KeyPosition = 1})
+      schema.Add(New LongValuePropertyInfo With {.Name = "SubCustomerId", .ColumnName = "SUB_CUSTOMER_ID", .Type = GetType(Long),
+        .PropertyType = PropertyTypeEnum.DataProperty, .IsValueType = True, .KeyPosition = 2})
+      schema.Add(New StringValuePropertyInfo With {.Name = "LastName", .ColumnName = "LAST_NAME", .Type = GetType(String),
+        .PropertyType = PropertyTypeEnum.DataProperty, .IsValueType = True, .MaxLength = 30})
+      Return schema
+    End Function
+
+    <Fact>
+    Public Sub WhereClauseQuotesEachValueByItsTypeAndSelectsTheCachedRows()
+      Dim filter As New Filter(CustomerSchema())
+      filter.Add("MasterCustomerId", "000123")
+      filter.Add("LastName", "O'Brien")
+      filter.Add("SubCustomerId", QueryOperatorEnum.GreaterThan, "0")
+      filter.Add("NoSuchProperty", "x")
+
+      Assert.Equal("MASTER_CUSTOMER_ID='000123' and LAST_NAME='O''Brien' and SUB_CUSTOMER_ID>0", filter.WhereClause())
+      Assert.True(filter.IsCacheable())
+      Dim cached As DataTable = filter.Schema.CreateTable()
+      cached.Rows.Add("000123", 0, "O'Brien")
+      cached.Rows.Add("000123", 1, "O'Brien")
+      cached.Rows.Add("000124", 1, "O'Brien")
+      Dim found As DataRow() = cached.Select(filter.WhereClause())
+      Assert.Equal(1L, CLng(Assert.Single(found)("SUB_CUSTOMER_ID")))
+    End Sub
+
+    <Fact>
+    Public Sub PatternOperatorsPutTheWildcardOnTheOpenEnd()
+      Dim schema As Schema = CustomerSchema()
+      Dim lastName As IValuePropertyInfo = schema.Column("LAST_NAME")
+      Dim filter As New Filter(schema)
+      filter.Add("LastName", QueryOperatorEnum.BeginsWith, "Mc")
+      filter.Add("LastName", QueryOperatorEnum.EndsWith, "son")
+      filter.Add("SubCustomerId", QueryOperatorEnum.In, "1,2")
+      Assert.Equal("LAST_NAME Like 'Mc%' and LAST_NAME Like '%son' and SUB_CUSTOMER_ID In (1,2)", filter.WhereClause())
+      Assert.False(filter.IsCacheable())
+
+      DataAccessTests.Connect()
+      Dim search As New SearchObject("CALNENIX", "CALNENIX")
+      Assert.Equal("CUSTOMER.LAST_NAME LIKE 'Mc%'", search.GetWhereExpression(New SearchProperty("LastName", QueryOperatorEnum.StartsWith, "Mc") With {.PropertyInfo = lastName}))
+      Assert.Equal("CUSTOMER.LAST_NAME LIKE '%son'", search.GetWhereExpression(New SearchProperty("LastName", QueryOperatorEnum.EndsWith, "son") With {.PropertyInfo = lastName}))
+      Assert.Equal("CUSTOMER.LAST_NAME in ('A','O''B')", search.GetWhereExpression(New SearchProperty("LastName", QueryOperatorEnum.ListEquals, "(A, O'B)") With {.PropertyInfo = lastName}))
+    End Sub
+  End Class
+End Namespace
