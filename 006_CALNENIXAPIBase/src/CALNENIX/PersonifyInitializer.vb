@@ -88,7 +88,7 @@ Public Class PersonifyInitializer
         Dim myRes As CALNENIX.Server.ResourceStorage.Ping.PingRequestResponse
         myRes = CType([Global].App.CurrentDeliveryStrategy, ISynchronousMessageProcessor).ProcessSync(myPing)
 
-        Dim appParams As API.ApplicationInfo.IApplicationParameters = CType([Global].GetCollection("STARTUP", "STARTUP", Enumerations.NamespaceEnum.ApplicationCommon, "ApplicationParameters"), API.ApplicationInfo.IApplicationParameters)
+        Dim appParams As API.ApplicationInfo.IApplicationParameters = CType([Global].GetCollection("STARTUP", "STARTUP", Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationParameters"), API.ApplicationInfo.IApplicationParameters)
         appParams.Fill(True)
         Return appParams.Count > 0
 

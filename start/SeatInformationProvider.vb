@@ -1,0 +1,17 @@
+''' <summary>
+''' The start's sign-in: always gives the one seat it was made with, so the updates the initializer
+''' makes to it (instance id, login) stay with the seat.
+''' </summary>
+Public Class SeatInformationProvider
+  Implements Client.Implementation.Security.Authentication.ISeatInformationProvider
+
+  Private ReadOnly _Seat As Security.Network.SeatInformation
+
+  Public Sub New(seat As Security.Network.SeatInformation)
+    _Seat = seat
+  End Sub
+
+  Public Function GetSeatInformation() As Security.Network.SeatInformation Implements Client.Implementation.Security.Authentication.ISeatInformationProvider.GetSeatInformation
+    Return _Seat
+  End Function
+End Class
