@@ -55,7 +55,7 @@ Namespace API.Core
     ''' </summary>
     Private _MaximumRows As Integer = 20
 
-    Private _Name As String
+    Private _Name As String = String.Empty
 
 #End Region
 
