@@ -1,4 +1,5 @@
 Imports System.ComponentModel
+Imports System.ComponentModel.DataAnnotations
 Imports System.Runtime.Serialization
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Interfaces

@@ -791,7 +791,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [CurrencyCodeList]() As ICodeList Implements AccountingInfo.IARReceipt.CurrencyCodeList
         Get
             Return _CurrencyCodeList
@@ -808,7 +808,7 @@ Public Class ARReceipt
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [ReceiptTypeCodeList]() As ICodeList Implements AccountingInfo.IARReceipt.ReceiptTypeCodeList
         Get
             Return _ReceiptTypeCodeList
@@ -822,70 +822,70 @@ Public Class ARReceipt
     ''' Like the other read-only flags and lists backed by Friend fields, this is False until
     ''' assembly code sets the field.
     ''' </summary>
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [IsCreditCardReceipt]() As Boolean Implements AccountingInfo.IARReceipt.IsCreditCardReceipt
         Get
             Return _IsCreditCardReceipt
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [ReceiptDetails]() As Core.IReceiptDetails Implements AccountingInfo.IARReceipt.ReceiptDetails
         Get
             Return _ReceiptDetails
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [IsReceiptEditable]() As Boolean Implements AccountingInfo.IARReceipt.IsReceiptEditable
         Get
             Return _IsReceiptEditable
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [ReceiptOrderlineInfo]() As AccountingInfo.IAROrderlineSummaryViewList Implements AccountingInfo.IARReceipt.ReceiptOrderlineInfo
         Get
             Return Getter("ReceiptOrderlineInfo")
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [ReceiptReversals]() As Core.IReceiptReversals Implements AccountingInfo.IARReceipt.ReceiptReversals
         Get
             Return _ReceiptReversals
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [IsReversible]() As Boolean Implements AccountingInfo.IARReceipt.IsReversible
         Get
             Return _IsReversible
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [IsChargeBack]() As Boolean Implements AccountingInfo.IARReceipt.IsChargeBack
         Get
             Return _IsChargeBack
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [IsPreSettled]() As Boolean Implements AccountingInfo.IARReceipt.IsPreSettled
         Get
             Return _IsPreSettled
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [IsRefundProcessed]() As Boolean Implements AccountingInfo.IARReceipt.IsRefundProcessed
         Get
             Return _IsRefundProcessed
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromSalesAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromSalesAmt
         Get
             Return _XferFromSalesAmt
@@ -895,7 +895,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromThisReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromThisReceiptAmt
         Get
             Return _XferFromThisReceiptAmt
@@ -905,7 +905,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromOtherReceiptsAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOtherReceiptsAmt
         Get
             Return _XferFromOtherReceiptsAmt
@@ -915,7 +915,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromOrderBalanceAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOrderBalanceAmt
         Get
             Return _XferFromOrderBalanceAmt
@@ -925,7 +925,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromAvailForTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromAvailForTransferAmt
         Get
             Return _XferFromAvailForTransferAmt
@@ -935,7 +935,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromTransferAmt
         Get
             Return _XferFromTransferAmt
@@ -945,7 +945,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromBalanceAfterXferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromBalanceAfterXferAmt
         Get
             Return _XferFromBalanceAfterXferAmt
@@ -955,7 +955,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferTransferModeList]() As ICodeList Implements AccountingInfo.IARReceipt.XferTransferModeList
         Get
             Return _XferTransferModeList
@@ -965,7 +965,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferOrderNumberList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderNumberList
         Get
             Return _XferOrderNumberList
@@ -975,7 +975,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferReceiptNumberList]() As ICodeList Implements AccountingInfo.IARReceipt.XferReceiptNumberList
         Get
             Return _XferReceiptNumberList
@@ -985,7 +985,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferOrderLineNumberFromList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderLineNumberFromList
         Get
             Return _XferOrderLineNumberFromList
@@ -995,7 +995,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferOrderLineNumberToList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderLineNumberToList
         Get
             Return _XferOrderLineNumberToList
@@ -1005,7 +1005,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToSalesAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToSalesAmt
         Get
             Return _XferToSalesAmt
@@ -1015,7 +1015,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToReceiptAmt
         Get
             Return _XferToReceiptAmt
@@ -1025,7 +1025,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToOrderBalanceAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToOrderBalanceAmt
         Get
             Return _XferToOrderBalanceAmt
@@ -1035,7 +1035,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToTransferAmt
         Get
             Return _XferToTransferAmt
@@ -1045,7 +1045,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToBalanceAfterTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToBalanceAfterTransferAmt
         Get
             Return _XferToBalanceAfterTransferAmt
@@ -1055,7 +1055,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferOrderNumberFrom]() As String Implements AccountingInfo.IARReceipt.XferOrderNumberFrom
         Get
             Return _XferOrderNumberFrom
@@ -1065,7 +1065,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferOrderLineNumberFrom]() As Integer Implements AccountingInfo.IARReceipt.XferOrderLineNumberFrom
         Get
             Return _XferOrderLineNumberFrom
@@ -1075,7 +1075,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferOrderNumberTo]() As String Implements AccountingInfo.IARReceipt.XferOrderNumberTo
         Get
             Return _XferOrderNumberTo
@@ -1085,7 +1085,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferOrderLineNumberTo]() As Integer Implements AccountingInfo.IARReceipt.XferOrderLineNumberTo
         Get
             Return _XferOrderLineNumberTo
@@ -1095,7 +1095,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferPopulateFromOrder]() As Boolean Implements AccountingInfo.IARReceipt.XferPopulateFromOrder
         Get
             Return _XferPopulateFromOrder
@@ -1105,7 +1105,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferPopulateToOrder]() As Boolean Implements AccountingInfo.IARReceipt.XferPopulateToOrder
         Get
             Return _XferPopulateToOrder
@@ -1115,7 +1115,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferTransferMode]() As String Implements AccountingInfo.IARReceipt.XferTransferMode
         Get
             Return _XferTransferMode
@@ -1125,7 +1125,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromShipToName]() As String Implements AccountingInfo.IARReceipt.XferFromShipToName
         Get
             Return _XferFromShipToName
@@ -1135,7 +1135,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromBillToName]() As String Implements AccountingInfo.IARReceipt.XferFromBillToName
         Get
             Return _XferFromBillToName
@@ -1145,7 +1145,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromProductDesc]() As String Implements AccountingInfo.IARReceipt.XferFromProductDesc
         Get
             Return _XferFromProductDesc
@@ -1155,7 +1155,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToProductDesc]() As String Implements AccountingInfo.IARReceipt.XferToProductDesc
         Get
             Return _XferToProductDesc
@@ -1165,7 +1165,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToBillToName]() As String Implements AccountingInfo.IARReceipt.XferToBillToName
         Get
             Return _XferToBillToName
@@ -1175,7 +1175,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToShipToName]() As String Implements AccountingInfo.IARReceipt.XferToShipToName
         Get
             Return _XferToShipToName
@@ -1185,7 +1185,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToBillMasterCustomerId]() As String Implements AccountingInfo.IARReceipt.XferToBillMasterCustomerId
         Get
             Return _XferToBillMasterCustomerId
@@ -1195,7 +1195,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToBillSubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.XferToBillSubCustomerId
         Get
             Return _XferToBillSubCustomerId
@@ -1205,7 +1205,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToShipMasterCustomerId]() As String Implements AccountingInfo.IARReceipt.XferToShipMasterCustomerId
         Get
             Return _XferToShipMasterCustomerId
@@ -1215,7 +1215,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToShipSubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.XferToShipSubCustomerId
         Get
             Return _XferToShipSubCustomerId
@@ -1225,7 +1225,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [PaymentAmount]() As Decimal Implements AccountingInfo.IARReceipt.PaymentAmount
         Get
             Return _PaymentAmount
@@ -1239,7 +1239,7 @@ Public Class ARReceipt
     ''' Kept only in a field, separate from CCReference, which goes through Setter. This class does
     ''' not keep the two in step.
     ''' </summary>
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [CCReferenceDecrypted]() As String Implements AccountingInfo.IARReceipt.CCReferenceDecrypted
         Get
             Return _CCReferenceDecrypted
@@ -1253,7 +1253,7 @@ Public Class ARReceipt
     ''' Read and written by name like the stored fields, unlike CCReferenceDecrypted and Cvv2Number,
     ''' which are fields only.
     ''' </summary>
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [PartialCCAccountNumber]() As String Implements AccountingInfo.IARReceipt.PartialCCAccountNumber
         Get
             Return Getter("PartialCCAccountNumber")
@@ -1266,7 +1266,7 @@ Public Class ARReceipt
     ''' <summary>
     ''' Held in a field only; this class never passes it to Setter.
     ''' </summary>
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [Cvv2Number]() As String Implements AccountingInfo.IARReceipt.Cvv2Number
         Get
             Return _Cvv2Number
@@ -1276,7 +1276,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [CCManualAuthorizationCode]() As String Implements AccountingInfo.IARReceipt.CCManualAuthorizationCode
         Get
             Return _CCManualAuthorizationCode
@@ -1286,7 +1286,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToDeferredAmountNotCollected]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredAmountNotCollected
         Get
             Return _XferToDeferredAmountNotCollected
@@ -1303,28 +1303,28 @@ Public Class ARReceipt
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [ReceiptTypeInfo]() As AccountingInfo.IARReceiptType Implements AccountingInfo.IARReceipt.ReceiptTypeInfo
         Get
             Return Getter("ReceiptTypeInfo")
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [BatchDetailInfo]() As AccountingInfo.IARBatchDetail Implements AccountingInfo.IARReceipt.BatchDetailInfo
         Get
             Return Getter("BatchDetailInfo")
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [CreditCardReqAnswers]() As CreditCardInfo.ICreditCardReqAnswers Implements AccountingInfo.IARReceipt.CreditCardReqAnswers
         Get
             Return Getter("CreditCardReqAnswers")
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [IPAddress]() As String Implements AccountingInfo.IARReceipt.IPAddress
         Get
             Return _IPAddress
@@ -1344,7 +1344,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [PayorCanMakeThisCreditCardOfRecord]() As Boolean Implements AccountingInfo.IARReceipt.PayorCanMakeThisCreditCardOfRecord
         Get
             Return _PayorCanMakeThisCreditCardOfRecord
@@ -1407,7 +1407,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [FederalTaxId]() As String Implements AccountingInfo.IARReceipt.FederalTaxId
         Get
             Return _FederalTaxId
@@ -1417,7 +1417,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [DriversLicenseNumber]() As String Implements AccountingInfo.IARReceipt.DriversLicenseNumber
         Get
             Return _DriversLicenseNumber
@@ -1427,7 +1427,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [DriversLicenseStateCode]() As String Implements AccountingInfo.IARReceipt.DriversLicenseStateCode
         Get
             Return _DriversLicenseStateCode
@@ -1437,7 +1437,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [BirthDate]() As Date Implements AccountingInfo.IARReceipt.BirthDate
         Get
             Return _BirthDate
@@ -1447,14 +1447,14 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [IsEcheckReceipt]() As Boolean Implements AccountingInfo.IARReceipt.IsEcheckReceipt
         Get
             Return _IsEcheckReceipt
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToOrderCurrencyCode]() As String Implements AccountingInfo.IARReceipt.XferToOrderCurrencyCode
         Get
             Return _XferToOrderCurrencyCode
@@ -1464,7 +1464,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToOrderXrate]() As Decimal Implements AccountingInfo.IARReceipt.XferToOrderXrate
         Get
             Return _XferToOrderXrate
@@ -1474,7 +1474,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToOrderXrateDate]() As Date Implements AccountingInfo.IARReceipt.XferToOrderXrateDate
         Get
             Return _XferToOrderXrateDate
@@ -1484,7 +1484,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromOrderXrateDate]() As Date Implements AccountingInfo.IARReceipt.XferFromOrderXrateDate
         Get
             Return _XferFromOrderXrateDate
@@ -1494,7 +1494,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromOrderXrate]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOrderXrate
         Get
             Return _XferFromOrderXrate
@@ -1504,7 +1504,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromOrderCurrencyCode]() As String Implements AccountingInfo.IARReceipt.XferFromOrderCurrencyCode
         Get
             Return _XferFromOrderCurrencyCode
@@ -1514,7 +1514,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferAmountInReceiptCurrency]() As Decimal Implements AccountingInfo.IARReceipt.XferAmountInReceiptCurrency
         Get
             Return _XferAmountInReceiptCurrency
@@ -1524,7 +1524,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [PersonalIdentifier]() As String Implements AccountingInfo.IARReceipt.PersonalIdentifier
         Get
             Return _PersonalIdentifier
@@ -1537,7 +1537,7 @@ Public Class ARReceipt
     ''' <summary>
     ''' Read-only list, Nothing until assembly code assigns _PersonalIdentifierList.
     ''' </summary>
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [PersonalIdentifierList]() As ICodeList Implements AccountingInfo.IARReceipt.PersonalIdentifierList
         Get
             Return _PersonalIdentifierList
@@ -1557,7 +1557,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [SessionID]() As String Implements AccountingInfo.IARReceipt.SessionID
         Get
             Return _SessionID
@@ -1577,7 +1577,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [ReceiptChargedbackFlag]() As Boolean Implements AccountingInfo.IARReceipt.ReceiptChargedbackFlag
         Get
             Return _ReceiptChargedbackFlag
@@ -1585,7 +1585,7 @@ Public Class ARReceipt
     End Property
 
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromDeferredCCAmount]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCAmount
         Get
             Return _XferFromDeferredCCAmount
@@ -1595,7 +1595,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromOtherReceiptsDeferredCCAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOtherReceiptsDeferredCCAmt
         Get
             Return _XferFromOtherReceiptsDeferredCCAmt
@@ -1605,7 +1605,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromDeferredCCAvailForTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCAvailForTransferAmt
         Get
             Return _XferFromDeferredCCAvailForTransferAmt
@@ -1615,7 +1615,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferFromDeferredCCTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCTransferAmt
         Get
             Return _XferFromDeferredCCTransferAmt
@@ -1625,7 +1625,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToDeferredCCReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredCCReceiptAmt
         Get
             Return _XferToDeferredCCReceiptAmt
@@ -1635,7 +1635,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable Property [XferToDeferredCCTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredCCTransferAmt
         Get
             Return _XferToDeferredCCTransferAmt
@@ -1645,7 +1645,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [ReceiptTypeDescription]() As String Implements AccountingInfo.IARReceipt.ReceiptTypeDescription
         Get
             Return _ReceiptTypeDescription
@@ -1659,7 +1659,7 @@ Public Class ARReceipt
         End Get
     End Property
 
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [CanViewPayorChangeHistory]() As Boolean Implements AccountingInfo.IARReceipt.CanViewPayorChangeHistory
         Get
             Return _CanViewPayorChangeHistory
@@ -1698,7 +1698,7 @@ Public Class ARReceipt
     ''' <summary>
     ''' Read-only and Nothing until assembly code assigns _VantivCheckTypeList.
     ''' </summary>
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [VantivCheckTypeList]() As ICodeList Implements AccountingInfo.IARReceipt.VantivCheckTypeList
         Get
             Return _VantivCheckTypeList
@@ -1748,7 +1748,7 @@ Public Class ARReceipt
     ''' TotalDepositTax and TotalDeferredTax implement no IARReceipt member. Code that holds only
     ''' the interface cannot reach them, yet they are still named in PropertyDescriptors.
     ''' </summary>
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [TotalDepositTax]() As Decimal
         Get
             Return Getter("TotalDepositTax")
@@ -1758,7 +1758,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [TotalDeferredTax]() As Decimal
         Get
             Return Getter("TotalDeferredTax")
@@ -1771,7 +1771,7 @@ Public Class ARReceipt
     ''' The Implements clause spells the member name in different case, and VB matches it
     ''' case-insensitively.
     ''' </summary>
-    <BindableAttribute>
+    <BindableAttribute(True)>
     Public Overridable ReadOnly Property [IsPayPalReceipt]() As Boolean Implements AccountingInfo.IARReceipt.isPayPalReceipt
         Get
             Return _IsPayPalReceipt
@@ -1807,7 +1807,7 @@ Public Class ARReceipt
     ''' IArReceipt and IARReceipt are the same interface, because VB matches identifiers
     ''' case-insensitively. The same applies to PayPalToken matching PaypalToken.
     ''' </summary>
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [PaypalPayorId]() As String Implements AccountingInfo.IArReceipt.PaypalPayorId
         Get
             Return _PaypalPayorId
@@ -1817,7 +1817,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [PaypalToken]() As String Implements AccountingInfo.IArReceipt.PayPalToken
         Get
             Return _PaypalToken
@@ -1826,7 +1826,7 @@ Public Class ARReceipt
             _PaypalToken = Value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [AutoRenewToCCFlag] As Boolean Implements AccountingInfo.IARReceipt.AutoRenewToCCFlag
         Get
             Return Me._AutoRenewToCCFlag
@@ -1836,7 +1836,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [OrderNumberAndLinesForAutoRenew] As List(Of Tuple(Of String, Integer)) Implements AccountingInfo.IARReceipt.OrderNumberAndLinesForAutoRenew
         Get
             Return Me._OrderNumberAndLinesForAutoRenew
@@ -1847,7 +1847,7 @@ Public Class ARReceipt
             Me._OrderNumberAndLinesForAutoRenew = value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [ShowCreditCardActivitiesGroup] As Boolean Implements AccountingInfo.IARReceipt.ShowCreditCardActivitiesGroup
         Get
             Return Me._ShowCreditCardActivitiesGroup
@@ -1856,7 +1856,7 @@ Public Class ARReceipt
             Me._ShowCreditCardActivitiesGroup = value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [ShowAuthorizeCreditCardTask] As Boolean Implements AccountingInfo.IARReceipt.ShowAuthorizeCreditCardTask
         Get
             Return Me._ShowAuthorizeCreditCardTask
@@ -1865,7 +1865,7 @@ Public Class ARReceipt
             Me._ShowAuthorizeCreditCardTask = value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [POSTrackData] As String Implements AccountingInfo.IARReceipt.POSTrackData
         Get
             Return Me._POSTrackData
@@ -1874,7 +1874,7 @@ Public Class ARReceipt
             Me._POSTrackData = value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [POSCapability] As String Implements AccountingInfo.IARReceipt.POSCapability
         Get
             Return Me._POSCapability
@@ -1883,7 +1883,7 @@ Public Class ARReceipt
             Me._POSCapability = value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [POSEntryMode] As String Implements AccountingInfo.IARReceipt.POSEntryMode
         Get
             Return Me._POSEntryMode
@@ -1892,7 +1892,7 @@ Public Class ARReceipt
             Me._POSEntryMode = value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [POSCardholderID] As String Implements AccountingInfo.IARReceipt.POSCardholderID
         Get
             Return Me._POSCardholderID
@@ -1901,7 +1901,7 @@ Public Class ARReceipt
             Me._POSCardholderID = value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [POSTerminalID] As String Implements AccountingInfo.IARReceipt.POSTerminalID
         Get
             Return Me._POSTerminalID
@@ -1911,7 +1911,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [POSIsKiosk] As Boolean Implements AccountingInfo.IARReceipt.POSIsKiosk
         Get
             Return Me._POSIsKiosk
@@ -1920,7 +1920,7 @@ Public Class ARReceipt
             Me._POSIsKiosk = value
         End Set
     End Property
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [AddCCToOrderLine] As Boolean Implements AccountingInfo.IARReceipt.AddCCToOrderLine
         Get
             Return Me._AddCCToOrderLine

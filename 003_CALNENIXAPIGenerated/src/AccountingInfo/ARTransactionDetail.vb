@@ -160,7 +160,7 @@ Public Class ARTransactionDetail
     ''' binding hint names the list that supplies its choices.
     ''' </summary>
     <ParenthesizePropertyName(True), DisplayNameAttribute("Intercompany GL Currency")> _
-    <BindingHintAttribute(BindingHint.Hint("{ ""targetListName"" : ""IntercompanyGLCurrencyList""}"))> _
+    <BindingHintAttribute("{ ""targetListName"" : ""IntercompanyGLCurrencyList""}")> _
     Public Property IntercompanyGLCurrencyString() As String
         Get
             ' The extra argument makes Getter return the code's text, which feeds the bound
@@ -208,7 +208,7 @@ Public Class ARTransactionDetail
     ''' intercompany one.
     ''' </summary>
     <ParenthesizePropertyName(True), DisplayNameAttribute("Consolidated GL Currency")> _
-    <BindingHintAttribute(BindingHint.Hint("{ ""targetListName"" : ""ConsolidatedGLCurrencyList""}"))> _
+    <BindingHintAttribute("{ ""targetListName"" : ""ConsolidatedGLCurrencyList""}")> _
     Public Property ConsolidatedGLCurrencyString() As String
         Get
             Return CType(Getter("ConsolidatedGLCurrency", True), String)

@@ -8,7 +8,6 @@ Imports CALNENIX.API.Interfaces
 
 Namespace CustomerInfo
 ''' <summary>A collection of CustomerDemographic objects.</summary>
-<Serializable()> _
 <ListBindable(True)> _
 <Bindable(True)> _
 <Description("A collection of CustomerDemographic objects.")> _

@@ -1,6 +1,7 @@
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.FundRaisingInfo
 Imports System.ComponentModel
+Imports System.ComponentModel.DataAnnotations
 Imports System.Runtime.Serialization
 Imports Microsoft.VisualBasic
 Imports System.Collections.Generic

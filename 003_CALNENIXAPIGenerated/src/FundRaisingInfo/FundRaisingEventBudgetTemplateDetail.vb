@@ -1,5 +1,6 @@
 Imports System.Runtime.Serialization
 Imports System.ComponentModel
+Imports System.ComponentModel.DataAnnotations
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.FinancialInfo
 Imports CALNENIX.API.FundRaisingInfo

@@ -6,6 +6,7 @@ Imports CALNENIX.API.FundRaisingInfo
 Imports CALNENIX.Enumerations
 Imports CALNENIX.API.Interfaces
 Imports System.ComponentModel
+Imports CALNENIX.API.Attributes
 Namespace FundRaisingInfo
 
     ''' <summary>

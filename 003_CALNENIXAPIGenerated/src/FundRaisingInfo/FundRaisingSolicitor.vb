@@ -114,7 +114,7 @@ Namespace FundRaisingInfo
 #Region "Properties"
 
 		'Property: OrganizationId
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable Property OrganizationId() As String Implements IFundRaisingSolicitor.OrganizationId
 			Get
 				Return Getter("OrganizationId")
@@ -125,7 +125,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: OrganizationUnitId
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable Property OrganizationUnitId() As String Implements IFundRaisingSolicitor.OrganizationUnitId
 			Get
 				Return Getter("OrganizationUnitId")
@@ -136,7 +136,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: SolicitorMasterCustomer
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable Property SolicitorMasterCustomer() As String Implements IFundRaisingSolicitor.SolicitorMasterCustomer
 			Get
 				Return Getter("SolicitorMasterCustomer")
@@ -147,7 +147,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: SolicitorSubCustomer
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable Property SolicitorSubCustomer() As Integer Implements IFundRaisingSolicitor.SolicitorSubCustomer
 			Get
 				' Returns Getter's value typed as Integer; a row value that cannot convert to
@@ -160,7 +160,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: BeginDate
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable Property BeginDate() As Date Implements IFundRaisingSolicitor.BeginDate
 			Get
 				Return Getter("BeginDate")
@@ -171,7 +171,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: EndDate
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable Property EndDate() As Date Implements IFundRaisingSolicitor.EndDate
 			Get
 				Return Getter("EndDate")
@@ -182,7 +182,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ActiveFlag
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			Property ActiveFlag() As Boolean Implements IFundRaisingSolicitor.ActiveFlag
@@ -195,7 +195,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: Comments
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			Property Comments() As String Implements IFundRaisingSolicitor.Comments
@@ -208,7 +208,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: AddedBy
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property AddedBy() As String Implements IFundRaisingSolicitor.AddedBy
 			Get
 				Return Getter("AddedBy")
@@ -216,7 +216,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: AddedOn
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property AddedOn() As Date Implements IFundRaisingSolicitor.AddedOn
 			Get
 				Return Getter("AddedOn")
@@ -224,7 +224,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ChangedBy
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property ChangedBy() As String Implements IFundRaisingSolicitor.ChangedBy
 			Get
 				Return Getter("ChangedBy")
@@ -232,7 +232,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ChangedOn
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property ChangedOn() As Date Implements IFundRaisingSolicitor.ChangedOn
 			Get
 				Return Getter("ChangedOn")
@@ -240,7 +240,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ConcurrencyId
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property ConcurrencyId() As Long Implements IFundRaisingSolicitor.ConcurrencyId
 			Get
 				' Read-only here; callers cannot change this value through the object.
@@ -249,7 +249,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: Goals
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _
@@ -262,7 +262,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: FundRaisingCustomerSolicitorTeams
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property FundRaisingCustomerSolicitorTeams() As IFundRaisingCustomerSolicitorTeams Implements IFundRaisingSolicitor.FundRaisingCustomerSolicitorTeams
 			Get
 				' This property, Teams and Prospects all return
@@ -275,7 +275,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: SolicitorSoftCredits
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property SolicitorSoftCredits() As Decimal Implements IFundRaisingSolicitor.SolicitorSoftCredits
 			Get
 				Return _SolicitorSoftCredits
@@ -283,7 +283,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: SolicitorCustomer
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _
@@ -296,7 +296,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: FundRaisingCredits
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _
@@ -309,7 +309,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: Teams
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property Teams() As IFundRaisingCustomerSolicitorTeams Implements IFundRaisingSolicitor.Teams
 			Get
 				Return _
@@ -319,7 +319,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: Prospects
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property Prospects() As IFundRaisingCustomerSolicitorTeams Implements IFundRaisingSolicitor.Prospects
 			Get
 				' Holds the same collection type as Teams; only the "Prospects" key tells the two
@@ -331,7 +331,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: NumberOfAssignedProspects
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property NumberOfAssignedProspects() As Long Implements IFundRaisingSolicitor.NumberOfAssignedProspects
 			Get
 				Return _NumberOfAssignedProspects
@@ -339,7 +339,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: NumberOfActiveSolicitationPlans
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property NumberOfActiveSolicitationPlans() As Long Implements IFundRaisingSolicitor.NumberOfActiveSolicitationPlans
 			Get
 				Return _NumberOfActiveSolicitationPlans
@@ -347,7 +347,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: NumberOfPlanActivitiesThisMonth
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property NumberOfPlanActivitiesThisMonth() As Long Implements IFundRaisingSolicitor.NumberOfPlanActivitiesThisMonth
 			Get
 				Return _NumberOfPlanActivitiesThisMonth
@@ -355,7 +355,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: RawPipelineValue
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property RawPipelineValue() As Decimal Implements IFundRaisingSolicitor.RawPipelineValue
 			Get
 				Return _RawPipelineValue
@@ -363,7 +363,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: WeightedPipelineValue
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property WeightedPipelineValue() As Decimal Implements IFundRaisingSolicitor.WeightedPipelineValue
 			Get
 				Return _WeightedPipelineValue
@@ -371,7 +371,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ProspectPlans
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _
@@ -384,7 +384,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: TotalDonationsLinkedToSolicitor
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property TotalDonationsLinkedToSolicitor() As Decimal Implements IFundRaisingSolicitor.TotalDonationsLinkedToSolicitor
 			Get
 				Return _TotalDonationsLinkedToSolicitor
@@ -392,7 +392,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: TotalDonationsYTDLinkedToSolicitor
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _
@@ -403,7 +403,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: SolicitorTotalDonations
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property SolicitorTotalDonations() As Decimal Implements IFundRaisingSolicitor.SolicitorTotalDonations
 			Get
 				Return _SolicitorTotalDonations
@@ -411,7 +411,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: SolicitorTotalDonationsYTD
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property SolicitorTotalDonationsYTD() As Decimal Implements IFundRaisingSolicitor.SolicitorTotalDonationsYTD
 			Get
 				Return _SolicitorTotalDonationsYTD
@@ -419,7 +419,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: NumberOfTasks
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property NumberOfTasks() As Integer Implements IFundRaisingSolicitor.NumberOfTasks
 			Get
 				Return _NumberOfTasks
@@ -427,7 +427,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ProspectInfo
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _
@@ -440,7 +440,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ProspectMasterID
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			Property ProspectMasterID() As String Implements IFundRaisingSolicitor.ProspectMasterID
@@ -455,7 +455,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ProspectSubId
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable Property ProspectSubId() As Integer Implements IFundRaisingSolicitor.ProspectSubId
 			Get
 				Return _ProspectSubId
@@ -467,7 +467,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: MovePlans
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _
@@ -480,7 +480,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: FundRaisingCustomer
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			Property FundRaisingCustomer() As IFundRaisingCustomer Implements IFundRaisingSolicitor.FundRaisingCustomer
@@ -495,7 +495,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ReassignedToSolicitor
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _
@@ -506,7 +506,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ReassignedToSolicitorMasterCustomer
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			Property ReassignedToSolicitorMasterCustomer() As String Implements IFundRaisingSolicitor.ReassignedToSolicitorMasterCustomer
@@ -521,7 +521,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: ReassignedToSolicitorSubCustomer
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable Property ReassignedToSolicitorSubCustomer() As Integer Implements IFundRaisingSolicitor.ReassignedToSolicitorSubCustomer
 			Get
 				Return _ReassignedToSolicitorSubCustomer
@@ -532,7 +532,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: TotalInkindDonationsLinkedToSolicitor
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property TotalInkindDonationsLinkedToSolicitor() As Decimal Implements IFundRaisingSolicitor.TotalInkindDonationsLinkedToSolicitor
 			Get
 				Return _TotalInkindDonationsLinkedToSolicitor
@@ -540,7 +540,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: TotalMemoDonationsLinkedToSolicitor
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property TotalMemoDonationsLinkedToSolicitor() As Decimal Implements IFundRaisingSolicitor.TotalMemoDonationsLinkedToSolicitor
 			Get
 				Return _TotalMemoDonationsLinkedToSolicitor
@@ -548,7 +548,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: TotalAssetDonationsLinkedToSolicitor
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property TotalAssetDonationsLinkedToSolicitor() As Decimal Implements IFundRaisingSolicitor.TotalAssetDonationsLinkedToSolicitor
 			Get
 				Return _TotalAssetDonationsLinkedToSolicitor
@@ -556,7 +556,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: TotalStockDonationsLinkedToSolicitor
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public Overridable ReadOnly Property TotalStockDonationsLinkedToSolicitor() As Decimal Implements IFundRaisingSolicitor.TotalStockDonationsLinkedToSolicitor
 			Get
 				Return _TotalStockDonationsLinkedToSolicitor
@@ -564,7 +564,7 @@ Namespace FundRaisingInfo
 		End Property
 
 		'Property: TotalPlannedGivingDonationsLinkedToSolicitor
-		<BindableAttribute(True, BindingDirection.BothWays)> _
+		<BindableAttribute(True, BindingDirection.TwoWay)> _
 		Public _
 		Overridable _
 			ReadOnly _

@@ -1,7 +1,5 @@
 Namespace SubscriptionInfo
 
-<Serializable(), _
- System.ComponentModel.Description("A collection of Subscription Audit History objects")> _
 Partial Public Class SubscriptionAuditHistories
     Inherits API.Core.BusinessObjectCollection
     Implements API.SubscriptionInfo.ISubscriptionAuditHistories
