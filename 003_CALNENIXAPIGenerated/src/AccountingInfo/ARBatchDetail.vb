@@ -259,7 +259,7 @@ Namespace AccountingInfo
         ''' <summary>
         ''' Gets the receipts for the batch.
         ''' </summary>
-		<CoreReverseJoin("Receipts", GetType(CALNENIX.API.AccountingInfo.ARReceipts))> Public Overridable ReadOnly Property Receipts() As CALNENIX.API.AccountingInfo.IARReceipts Implements CALNENIX.API.AccountingInfo.IARBatchDetail.Receipts
+		<CoreReverseJoin("Receipts", GetType(CALNENIX.API.Generated.AccountingInfo.ARReceipts))> Public Overridable ReadOnly Property Receipts() As CALNENIX.API.AccountingInfo.IARReceipts Implements CALNENIX.API.AccountingInfo.IARBatchDetail.Receipts
             Get
                 ' This is a reverse join to ARReceipts. BatchReceipts joins the same type under a
                 ' different name, so the two are separate properties.
@@ -326,7 +326,7 @@ Namespace AccountingInfo
 		''' <summary>
 		''' This is a reverse join to the owning ARBatch and has no setter.
 		''' </summary>
-		<CoreReverseJoin("BatchInfo", GetType(CALNENIX.API.AccountingInfo.ARBatch))> Public Overridable ReadOnly Property BatchInfo() As CALNENIX.API.AccountingInfo.IARBatch Implements CALNENIX.API.AccountingInfo.IARBatchDetail.BatchInfo
+		<CoreReverseJoin("BatchInfo", GetType(CALNENIX.API.Generated.AccountingInfo.ARBatch))> Public Overridable ReadOnly Property BatchInfo() As CALNENIX.API.AccountingInfo.IARBatch Implements CALNENIX.API.AccountingInfo.IARBatchDetail.BatchInfo
             Get
                 Return Getter("BatchInfo")
             End Get
@@ -412,7 +412,7 @@ Namespace AccountingInfo
         ''' <summary>
         ''' Batch Receipts
         ''' </summary>
-		<CoreReverseJoin("BatchReceipts", GetType(CALNENIX.API.AccountingInfo.ARReceipts))> Public Overridable ReadOnly Property BatchReceipts() As CALNENIX.API.AccountingInfo.IARReceipts Implements CALNENIX.API.AccountingInfo.IARBatchDetail.BatchReceipts
+		<CoreReverseJoin("BatchReceipts", GetType(CALNENIX.API.Generated.AccountingInfo.ARReceipts))> Public Overridable ReadOnly Property BatchReceipts() As CALNENIX.API.AccountingInfo.IARReceipts Implements CALNENIX.API.AccountingInfo.IARBatchDetail.BatchReceipts
             Get
                 ' This joins ARReceipts under the name BatchReceipts, separate from Receipts.
                 Return Getter("BatchReceipts")
@@ -422,7 +422,7 @@ Namespace AccountingInfo
         ''' <summary>
         ''' AR Receipt Type Info
         ''' </summary>
-		<CoreReverseJoin("ReceiptTypeInfo", GetType(CALNENIX.API.AccountingInfo.ARReceiptType))> Public Overridable ReadOnly Property ReceiptTypeInfo() As CALNENIX.API.AccountingInfo.IARReceiptType Implements CALNENIX.API.AccountingInfo.IARBatchDetail.ReceiptTypeInfo
+		<CoreReverseJoin("ReceiptTypeInfo", GetType(CALNENIX.API.Generated.AccountingInfo.ARReceiptType))> Public Overridable ReadOnly Property ReceiptTypeInfo() As CALNENIX.API.AccountingInfo.IARReceiptType Implements CALNENIX.API.AccountingInfo.IARBatchDetail.ReceiptTypeInfo
             Get
                 ' This is a reverse join to the ARReceiptType for this line. It is read-only here.
                 Return Getter("ReceiptTypeInfo")
@@ -432,7 +432,7 @@ Namespace AccountingInfo
         ''' <summary>
         ''' GL Cash Account
         ''' </summary>
-		<CoreReverseJoin("GLCashAccountInfo", GetType(CALNENIX.API.GeneralLedgerInfo.GLCashAccount))> Public Overridable ReadOnly Property GLCashAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLCashAccount Implements CALNENIX.API.AccountingInfo.IARBatchDetail.GLCashAccountInfo
+		<CoreReverseJoin("GLCashAccountInfo", GetType(CALNENIX.API.Generated.GeneralLedgerInfo.GLCashAccount))> Public Overridable ReadOnly Property GLCashAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLCashAccount Implements CALNENIX.API.AccountingInfo.IARBatchDetail.GLCashAccountInfo
             Get
                 ' This is a reverse join to the GL cash account. It is read-only here.
                 Return Getter("GLCashAccountInfo")

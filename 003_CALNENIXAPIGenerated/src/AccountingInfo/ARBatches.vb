@@ -72,12 +72,12 @@ Namespace AccountingInfo
 
             ' The collection belongs to the Accounting namespace of the API.
             MyBase.CALNENIXNamespace = NamespaceEnum.Accounting
-            MyBase._ListInterface = GetType(AccountingInfo.IARBatches)
+            MyBase._ListInterface = GetType(API.AccountingInfo.IARBatches)
             ' _ListInterface is assigned on the line above because this lookup reads it; swapping
             ' the two lines would resolve the list type from a Nothing interface. The concrete
             ' list class comes from App's interface-to-type mapping, not from this file.
             MyBase._ListType = App.GetAPITypeForInterface(MyBase._ListInterface)
-            MyBase._ItemInterface = GetType(AccountingInfo.IARBatch)
+            MyBase._ItemInterface = GetType(API.AccountingInfo.IARBatch)
             ' Same order rule as the list type: _ItemInterface must be set before it is resolved.
             ' PropertyDescriptors below uses the same mapping for IARBatch, so both places
             ' describe the same item class.
@@ -90,13 +90,13 @@ Namespace AccountingInfo
 
 #Region " Public Interface - Partial "
 
-        Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As AccountingInfo.IARBatch Implements IARBatches.Item
+        Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.AccountingInfo.IARBatch Implements IARBatches.Item
             Get
                 ' Both bounds are checked: an out-of-range index returns Nothing rather than
                 ' throwing, so callers must test the result. With 3 items, indexes 0 to 2 return a
                 ' batch, and 3 or -1 return Nothing.
                 If nIndex >= 0 And nIndex < Items.Count Then
-                    Return CType(MyBase.Item(nIndex), AccountingInfo.IARBatch)
+                    Return CType(MyBase.Item(nIndex), API.AccountingInfo.IARBatch)
                 End If
 
                 Return Nothing
@@ -130,10 +130,10 @@ Namespace AccountingInfo
             Return (Count - 1)
         End Function
 
-        Public Shadows Function AddNew() As AccountingInfo.IARBatch Implements CALNENIX.API.AccountingInfo.IARBatches.AddNew
+        Public Shadows Function AddNew() As API.AccountingInfo.IARBatch Implements CALNENIX.API.AccountingInfo.IARBatches.AddNew
             ' DirectCast requires the object from the base AddNew to implement IARBatch; any other
             ' type throws InvalidCastException rather than returning Nothing.
-            Return DirectCast(MyBase.AddNew, AccountingInfo.IARBatch)
+            Return DirectCast(MyBase.AddNew, API.AccountingInfo.IARBatch)
         End Function
 
         ''' <summary>
@@ -141,10 +141,10 @@ Namespace AccountingInfo
         ''' returning, so the caller receives an object already marked new. DirectCast throws if the
         ''' created object does not implement IARBatch.
         ''' </summary>
-        Public Shadows Function CreateNew() As AccountingInfo.IARBatch Implements CALNENIX.API.AccountingInfo.IARBatches.CreateNew
+        Public Shadows Function CreateNew() As API.AccountingInfo.IARBatch Implements CALNENIX.API.AccountingInfo.IARBatches.CreateNew
             Dim newObject As IBusinessObject = MyBase.BaseCreateNew()
             newObject.IsNewObjectFlag = True
-            Return DirectCast(newObject, AccountingInfo.IARBatch)
+            Return DirectCast(newObject, API.AccountingInfo.IARBatch)
         End Function
 
         Public Shadows Sub Remove(ByVal Item As IARBatch) Implements CALNENIX.API.AccountingInfo.IARBatches.Remove
@@ -152,7 +152,7 @@ Namespace AccountingInfo
         End Sub
 
 
-        Public Overridable Function CurrentOpenBatch() As AccountingInfo.IARBatch Implements CALNENIX.API.AccountingInfo.IARBatches.CurrentOpenBatch
+        Public Overridable Function CurrentOpenBatch() As API.AccountingInfo.IARBatch Implements CALNENIX.API.AccountingInfo.IARBatches.CurrentOpenBatch
             Throw New NotImplementedException(" CurrentOpenBatch is not implemeted in the generated layer.  Please use the base layer method.")
         End Function
 
@@ -680,12 +680,12 @@ Namespace AccountingInfo
             DetailsListPropertyInfo = New ListPropertyInfo()
             With DetailsListPropertyInfo
                 .Name = "Details"
-                .Type = GetType(AccountingInfo.IARBatchDetails)
+                .Type = GetType(API.AccountingInfo.IARBatchDetails)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = ""
                 .Description = "This list property populates all Batch Details for a given Batch."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(AccountingInfo.IARBatchDetails)
+                .Relationship.TargetCollectionInterface = GetType(API.AccountingInfo.IARBatchDetails)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("OrganizationId",
@@ -709,12 +709,12 @@ Namespace AccountingInfo
             LockBoxHoldingMastersListPropertyInfo = New ListPropertyInfo()
             With LockBoxHoldingMastersListPropertyInfo
                 .Name = "LockBoxHoldingMasters"
-                .Type = GetType(LockBoxInfo.ILockBoxHoldingMasters)
+                .Type = GetType(API.LockBoxInfo.ILockBoxHoldingMasters)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = ""
                 .Description = "This list property populates all Lock Box Holding Masters created within this Batch."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(LockBoxInfo.ILockBoxHoldingMasters)
+                .Relationship.TargetCollectionInterface = GetType(API.LockBoxInfo.ILockBoxHoldingMasters)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("OrganizationId",
@@ -737,12 +737,12 @@ Namespace AccountingInfo
             BatchOrdersListPropertyInfo = New ListPropertyInfo()
             With BatchOrdersListPropertyInfo
                 .Name = "BatchOrders"
-                .Type = GetType(OrderInfo.IOrderMasters)
+                .Type = GetType(API.OrderInfo.IOrderMasters)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Batch Orders"
                 .Description = "This list property populates all orders created within this Batch."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderMasters)
+                .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderMasters)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("OrganizationId",
@@ -763,12 +763,12 @@ Namespace AccountingInfo
             BatchOrderLinesListPropertyInfo = New ListPropertyInfo()
             With BatchOrderLinesListPropertyInfo
                 .Name = "BatchOrderLines"
-                .Type = GetType(OrderInfo.IOrderDetails)
+                .Type = GetType(API.OrderInfo.IOrderDetails)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Batch Order Lines"
                 .Description = "This list property displays the order details within the batch."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderDetails)
+                .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderDetails)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("OrganizationId",
@@ -789,12 +789,12 @@ Namespace AccountingInfo
             BatchTransactionsListPropertyInfo = New ListPropertyInfo()
             With BatchTransactionsListPropertyInfo
                 .Name = "BatchTransactions"
-                .Type = GetType(AccountingInfo.IARTransactions)
+                .Type = GetType(API.AccountingInfo.IARTransactions)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Batch Transactions"
                 .Description = "This list property populates all Transactions created within this Batch."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(AccountingInfo.IARTransactions)
+                .Relationship.TargetCollectionInterface = GetType(API.AccountingInfo.IARTransactions)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("OrganizationId",
@@ -815,12 +815,12 @@ Namespace AccountingInfo
             BatchReceiptsListPropertyInfo = New ListPropertyInfo()
             With BatchReceiptsListPropertyInfo
                 .Name = "BatchReceipts"
-                .Type = GetType(AccountingInfo.IARReceipts)
+                .Type = GetType(API.AccountingInfo.IARReceipts)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Batch Receipts"
                 .Description = "This list property populates all receipts created within this Batch."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(AccountingInfo.IARReceipts)
+                .Relationship.TargetCollectionInterface = GetType(API.AccountingInfo.IARReceipts)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("OrganizationId",
@@ -841,12 +841,12 @@ Namespace AccountingInfo
             BatchReceiptsWithPayorInfoListPropertyInfo = New ListPropertyInfo()
             With BatchReceiptsWithPayorInfoListPropertyInfo
                 .Name = "BatchReceiptsWithPayorInfo"
-                .Type = GetType(AccountingInfo.IARBatchReceiptViewList)
+                .Type = GetType(API.AccountingInfo.IARBatchReceiptViewList)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Receipt Info WIth Payor"
                 .Description = "This list property populates all receipts created within this Batch along with Payor information."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(AccountingInfo.IARBatchReceiptViewList)
+                .Relationship.TargetCollectionInterface = GetType(API.AccountingInfo.IARBatchReceiptViewList)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 ' This list is matched on Batch alone, with no OrganizationId or
@@ -864,12 +864,12 @@ Namespace AccountingInfo
             BatchTransactionWithBillShipInfoListPropertyInfo = New ListPropertyInfo()
             With BatchTransactionWithBillShipInfoListPropertyInfo
                 .Name = "BatchTransactionWithBillShipInfo"
-                .Type = GetType(AccountingInfo.IARTransactionBillShipInfoViewList)
+                .Type = GetType(API.AccountingInfo.IARTransactionBillShipInfoViewList)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Batch Transaction With Bill and Ship Info"
                 .Description = "This list property populates all transactions created within this Batch along with the Bill and Ship customer information."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(AccountingInfo.IARTransactionBillShipInfoViewList)
+                .Relationship.TargetCollectionInterface = GetType(API.AccountingInfo.IARTransactionBillShipInfoViewList)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 ' Unlike the other view lists, this one pairs all three key properties, Batch
@@ -892,12 +892,12 @@ Namespace AccountingInfo
             BatchOrderLinesWithBillShipInfoListPropertyInfo = New ListPropertyInfo()
             With BatchOrderLinesWithBillShipInfoListPropertyInfo
                 .Name = "BatchOrderLinesWithBillShipInfo"
-                .Type = GetType(OrderInfo.IOrderDetailInfoViewList)
+                .Type = GetType(API.OrderInfo.IOrderDetailInfoViewList)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Batch Order Lines With Bill Ship Info"
                 .Description = "This list property populates all order details created within this Batch along with Bill and Ship Customer Information."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderDetailInfoViewList)
+                .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderDetailInfoViewList)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("Batch",
@@ -912,12 +912,12 @@ Namespace AccountingInfo
             OrderMasterAsyncsListPropertyInfo = New ListPropertyInfo()
             With OrderMasterAsyncsListPropertyInfo
                 .Name = "OrderMasterAsyncs"
-                .Type = GetType(OrderInfo.IOrderMasterAsyncs)
+                .Type = GetType(API.OrderInfo.IOrderMasterAsyncs)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Order Master Async"
                 .Description = ""
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderMasterAsyncs)
+                .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderMasterAsyncs)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("OrganizationId",
@@ -938,12 +938,12 @@ Namespace AccountingInfo
             OrderMasterAsyncDetailsViewListListPropertyInfo = New ListPropertyInfo()
             With OrderMasterAsyncDetailsViewListListPropertyInfo
                 .Name = "OrderMasterAsyncDetailsViewList"
-                .Type = GetType(OrderInfo.IOrderMasterAsyncDetailsViewList)
+                .Type = GetType(API.OrderInfo.IOrderMasterAsyncDetailsViewList)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "OrderMasterAsyncDetailsViewList"
                 .Description = ""
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderMasterAsyncDetailsViewList)
+                .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderMasterAsyncDetailsViewList)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New Core.RelationshipPair("Batch",
@@ -1354,7 +1354,7 @@ Namespace AccountingInfo
             Dim info As System.Reflection.MethodInfo
             Dim objectType As Type
 
-            objectType = Global.App.GetAPITypeForInterface(GetType(AccountingInfo.IARBatch))
+            objectType = Global.App.GetAPITypeForInterface(GetType(API.AccountingInfo.IARBatch))
             info = objectType.GetMethod("PropertyDescriptors", _
                 System.Reflection.BindingFlags.Static Or _
                 System.Reflection.BindingFlags.Public Or _

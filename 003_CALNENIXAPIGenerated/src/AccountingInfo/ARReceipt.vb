@@ -16,7 +16,7 @@ Namespace AccountingInfo
 <Serializable(), Description("AR Receipt")>
 Public Class ARReceipt
     Inherits BusinessObject
-    Implements AccountingInfo.IARReceipt
+    Implements API.AccountingInfo.IARReceipt
 
     ''' <summary>
     ''' Working values. None of these go through Setter, so assigning one never changes a field read
@@ -201,7 +201,7 @@ Public Class ARReceipt
 
 #Region "Persistent Properties"
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptNumber]() As Long Implements AccountingInfo.IARReceipt.ReceiptNumber
+    Public Overridable Property [ReceiptNumber]() As Long Implements API.AccountingInfo.IARReceipt.ReceiptNumber
         Get
             ' The string key, not the property name, decides which stored field is read, so a
             ' renamed property must keep its key. With Option Strict Off, Getter's result is
@@ -217,7 +217,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [OrganizationId]() As String Implements AccountingInfo.IARReceipt.OrganizationId
+    Public Overridable Property [OrganizationId]() As String Implements API.AccountingInfo.IARReceipt.OrganizationId
         Get
             Return Getter("OrganizationId")
         End Get
@@ -227,7 +227,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [OrganizationUnitId]() As String Implements AccountingInfo.IARReceipt.OrganizationUnitId
+    Public Overridable Property [OrganizationUnitId]() As String Implements API.AccountingInfo.IARReceipt.OrganizationUnitId
         Get
             Return Getter("OrganizationUnitId")
         End Get
@@ -237,7 +237,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [Batch]() As String Implements AccountingInfo.IARReceipt.Batch
+    Public Overridable Property [Batch]() As String Implements API.AccountingInfo.IARReceipt.Batch
         Get
             Return Getter("Batch")
         End Get
@@ -247,7 +247,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptTypeCode]() As ICode Implements AccountingInfo.IARReceipt.ReceiptTypeCode
+    Public Overridable Property [ReceiptTypeCode]() As ICode Implements API.AccountingInfo.IARReceipt.ReceiptTypeCode
         Get
             Return Getter("ReceiptTypeCode")
         End Get
@@ -277,7 +277,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CurrencyCode]() As String Implements AccountingInfo.IARReceipt.CurrencyCode
+    Public Overridable Property [CurrencyCode]() As String Implements API.AccountingInfo.IARReceipt.CurrencyCode
         Get
             Return Getter("CurrencyCode")
         End Get
@@ -287,7 +287,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [Application]() As String Implements AccountingInfo.IARReceipt.Application
+    Public Overridable Property [Application]() As String Implements API.AccountingInfo.IARReceipt.Application
         Get
             Return Getter("Application")
         End Get
@@ -297,7 +297,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [MasterCustomerId]() As String Implements AccountingInfo.IARReceipt.MasterCustomerId
+    Public Overridable Property [MasterCustomerId]() As String Implements API.AccountingInfo.IARReceipt.MasterCustomerId
         Get
             Return Getter("MasterCustomerId")
         End Get
@@ -307,7 +307,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [SubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.SubCustomerId
+    Public Overridable Property [SubCustomerId]() As Integer Implements API.AccountingInfo.IARReceipt.SubCustomerId
         Get
             Return Getter("SubCustomerId")
         End Get
@@ -317,7 +317,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BillMasterCustomerId]() As String Implements AccountingInfo.IARReceipt.BillMasterCustomerId
+    Public Overridable Property [BillMasterCustomerId]() As String Implements API.AccountingInfo.IARReceipt.BillMasterCustomerId
         Get
             Return Getter("BillMasterCustomerId")
         End Get
@@ -327,7 +327,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BillSubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.BillSubCustomerId
+    Public Overridable Property [BillSubCustomerId]() As Integer Implements API.AccountingInfo.IARReceipt.BillSubCustomerId
         Get
             Return Getter("BillSubCustomerId")
         End Get
@@ -337,7 +337,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptDate]() As Date Implements AccountingInfo.IARReceipt.ReceiptDate
+    Public Overridable Property [ReceiptDate]() As Date Implements API.AccountingInfo.IARReceipt.ReceiptDate
         Get
             Return Getter("ReceiptDate")
         End Get
@@ -347,7 +347,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptStatusCode]() As ICode Implements AccountingInfo.IARReceipt.ReceiptStatusCode
+    Public Overridable Property [ReceiptStatusCode]() As ICode Implements API.AccountingInfo.IARReceipt.ReceiptStatusCode
         Get
             Return Getter("ReceiptStatusCode")
         End Get
@@ -375,7 +375,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptStatusDate]() As Date Implements AccountingInfo.IARReceipt.ReceiptStatusDate
+    Public Overridable Property [ReceiptStatusDate]() As Date Implements API.AccountingInfo.IARReceipt.ReceiptStatusDate
         Get
             Return Getter("ReceiptStatusDate")
         End Get
@@ -385,7 +385,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PostedFlag]() As Boolean Implements AccountingInfo.IARReceipt.PostedFlag
+    Public Overridable Property [PostedFlag]() As Boolean Implements API.AccountingInfo.IARReceipt.PostedFlag
         Get
             Return Getter("PostedFlag")
         End Get
@@ -395,7 +395,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BaseAmount]() As Decimal Implements AccountingInfo.IARReceipt.BaseAmount
+    Public Overridable Property [BaseAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.BaseAmount
         Get
             Return Getter("BaseAmount")
         End Get
@@ -405,7 +405,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ActualAmount]() As Decimal Implements AccountingInfo.IARReceipt.ActualAmount
+    Public Overridable Property [ActualAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.ActualAmount
         Get
             Return Getter("ActualAmount")
         End Get
@@ -415,7 +415,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [Xrate]() As Decimal Implements AccountingInfo.IARReceipt.Xrate
+    Public Overridable Property [Xrate]() As Decimal Implements API.AccountingInfo.IARReceipt.Xrate
         Get
             Return Getter("Xrate")
         End Get
@@ -425,7 +425,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XrateDate]() As Date Implements AccountingInfo.IARReceipt.XrateDate
+    Public Overridable Property [XrateDate]() As Date Implements API.AccountingInfo.IARReceipt.XrateDate
         Get
             Return Getter("XrateDate")
         End Get
@@ -435,7 +435,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptReference]() As String Implements AccountingInfo.IARReceipt.ReceiptReference
+    Public Overridable Property [ReceiptReference]() As String Implements API.AccountingInfo.IARReceipt.ReceiptReference
         Get
             Return Getter("ReceiptReference")
         End Get
@@ -445,7 +445,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [POReference]() As String Implements AccountingInfo.IARReceipt.POReference
+    Public Overridable Property [POReference]() As String Implements API.AccountingInfo.IARReceipt.POReference
         Get
             Return Getter("POReference")
         End Get
@@ -455,7 +455,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CheckReference]() As String Implements AccountingInfo.IARReceipt.CheckReference
+    Public Overridable Property [CheckReference]() As String Implements API.AccountingInfo.IARReceipt.CheckReference
         Get
             Return Getter("CheckReference")
         End Get
@@ -465,7 +465,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCReference]() As String Implements AccountingInfo.IARReceipt.CCReference
+    Public Overridable Property [CCReference]() As String Implements API.AccountingInfo.IARReceipt.CCReference
         Get
             Return Getter("CCReference")
         End Get
@@ -475,7 +475,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCExpirationDate]() As Date Implements AccountingInfo.IARReceipt.CCExpirationDate
+    Public Overridable Property [CCExpirationDate]() As Date Implements API.AccountingInfo.IARReceipt.CCExpirationDate
         Get
             Return Getter("CCExpirationDate")
         End Get
@@ -485,7 +485,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCName]() As String Implements AccountingInfo.IARReceipt.CCName
+    Public Overridable Property [CCName]() As String Implements API.AccountingInfo.IARReceipt.CCName
         Get
             Return Getter("CCName")
         End Get
@@ -495,7 +495,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCAddress1]() As String Implements AccountingInfo.IARReceipt.CCAddress1
+    Public Overridable Property [CCAddress1]() As String Implements API.AccountingInfo.IARReceipt.CCAddress1
         Get
             Return Getter("CCAddress1")
         End Get
@@ -505,7 +505,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCCity]() As String Implements AccountingInfo.IARReceipt.CCCity
+    Public Overridable Property [CCCity]() As String Implements API.AccountingInfo.IARReceipt.CCCity
         Get
             Return Getter("CCCity")
         End Get
@@ -515,7 +515,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCState]() As String Implements AccountingInfo.IARReceipt.CCState
+    Public Overridable Property [CCState]() As String Implements API.AccountingInfo.IARReceipt.CCState
         Get
             Return Getter("CCState")
         End Get
@@ -525,7 +525,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCPostalCode]() As String Implements AccountingInfo.IARReceipt.CCPostalCode
+    Public Overridable Property [CCPostalCode]() As String Implements API.AccountingInfo.IARReceipt.CCPostalCode
         Get
             Return Getter("CCPostalCode")
         End Get
@@ -535,7 +535,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCCountryCode]() As String Implements AccountingInfo.IARReceipt.CCCountryCode
+    Public Overridable Property [CCCountryCode]() As String Implements API.AccountingInfo.IARReceipt.CCCountryCode
         Get
             Return Getter("CCCountryCode")
         End Get
@@ -545,7 +545,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCAuthorization]() As String Implements AccountingInfo.IARReceipt.CCAuthorization
+    Public Overridable Property [CCAuthorization]() As String Implements API.AccountingInfo.IARReceipt.CCAuthorization
         Get
             Return Getter("CCAuthorization")
         End Get
@@ -555,7 +555,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCManualAuthFlag]() As Boolean Implements AccountingInfo.IARReceipt.CCManualAuthFlag
+    Public Overridable Property [CCManualAuthFlag]() As Boolean Implements API.AccountingInfo.IARReceipt.CCManualAuthFlag
         Get
             Return Getter("CCManualAuthFlag")
         End Get
@@ -565,7 +565,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCRejectReason]() As String Implements AccountingInfo.IARReceipt.CCRejectReason
+    Public Overridable Property [CCRejectReason]() As String Implements API.AccountingInfo.IARReceipt.CCRejectReason
         Get
             Return Getter("CCRejectReason")
         End Get
@@ -575,7 +575,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCBatch]() As String Implements AccountingInfo.IARReceipt.CCBatch
+    Public Overridable Property [CCBatch]() As String Implements API.AccountingInfo.IARReceipt.CCBatch
         Get
             Return Getter("CCBatch")
         End Get
@@ -585,7 +585,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCIssuerNumber]() As Integer Implements AccountingInfo.IARReceipt.CCIssuerNumber
+    Public Overridable Property [CCIssuerNumber]() As Integer Implements API.AccountingInfo.IARReceipt.CCIssuerNumber
         Get
             Return Getter("CCIssuerNumber")
         End Get
@@ -595,7 +595,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCStartDate]() As Date Implements AccountingInfo.IARReceipt.CCStartDate
+    Public Overridable Property [CCStartDate]() As Date Implements API.AccountingInfo.IARReceipt.CCStartDate
         Get
             Return Getter("CCStartDate")
         End Get
@@ -605,7 +605,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCSettlementNumber]() As String Implements AccountingInfo.IARReceipt.CCSettlementNumber
+    Public Overridable Property [CCSettlementNumber]() As String Implements API.AccountingInfo.IARReceipt.CCSettlementNumber
         Get
             Return Getter("CCSettlementNumber")
         End Get
@@ -615,7 +615,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCTransactionId]() As String Implements AccountingInfo.IARReceipt.CCTransactionId
+    Public Overridable Property [CCTransactionId]() As String Implements API.AccountingInfo.IARReceipt.CCTransactionId
         Get
             Return Getter("CCTransactionId")
         End Get
@@ -625,7 +625,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [Comments]() As String Implements AccountingInfo.IARReceipt.Comments
+    Public Overridable Property [Comments]() As String Implements API.AccountingInfo.IARReceipt.Comments
         Get
             Return Getter("Comments")
         End Get
@@ -639,35 +639,35 @@ Public Class ARReceipt
     ''' assign them.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [AddedBy]() As String Implements AccountingInfo.IARReceipt.AddedBy
+    Public Overridable ReadOnly Property [AddedBy]() As String Implements API.AccountingInfo.IARReceipt.AddedBy
         Get
             Return Getter("AddedBy")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [AddedOn]() As Date Implements AccountingInfo.IARReceipt.AddedOn
+    Public Overridable ReadOnly Property [AddedOn]() As Date Implements API.AccountingInfo.IARReceipt.AddedOn
         Get
             Return Getter("AddedOn")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ChangedBy]() As String Implements AccountingInfo.IARReceipt.ChangedBy
+    Public Overridable ReadOnly Property [ChangedBy]() As String Implements API.AccountingInfo.IARReceipt.ChangedBy
         Get
             Return Getter("ChangedBy")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ChangedOn]() As Date Implements AccountingInfo.IARReceipt.ChangedOn
+    Public Overridable ReadOnly Property [ChangedOn]() As Date Implements API.AccountingInfo.IARReceipt.ChangedOn
         Get
             Return Getter("ChangedOn")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ConcurrencyId]() As Long Implements AccountingInfo.IARReceipt.ConcurrencyId
+    Public Overridable ReadOnly Property [ConcurrencyId]() As Long Implements API.AccountingInfo.IARReceipt.ConcurrencyId
         Get
             Return Getter("ConcurrencyId")
         End Get
@@ -677,14 +677,14 @@ Public Class ARReceipt
 
 #Region "Reference Properties"
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [CreditCardLevel2Info]() As CreditCardInfo.ICreditCardLevel2Info Implements AccountingInfo.IARReceipt.CreditCardLevel2Info
+    Public Overridable ReadOnly Property [CreditCardLevel2Info]() As API.CreditCardInfo.ICreditCardLevel2Info Implements API.AccountingInfo.IARReceipt.CreditCardLevel2Info
         Get
             Return Getter("CreditCardLevel2Info")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [Transactions]() As AccountingInfo.IARTransactions Implements AccountingInfo.IARReceipt.Transactions
+    Public Overridable ReadOnly Property [Transactions]() As API.AccountingInfo.IARTransactions Implements API.AccountingInfo.IARReceipt.Transactions
         Get
             Return Getter("Transactions")
         End Get
@@ -694,7 +694,7 @@ Public Class ARReceipt
     ''' are stored values despite the region they sit in.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [DeferredCCAuthExpDate]() As Date Implements AccountingInfo.IARReceipt.DeferredCCAuthExpDate
+    Public Overridable Property [DeferredCCAuthExpDate]() As Date Implements API.AccountingInfo.IARReceipt.DeferredCCAuthExpDate
         Get
             Return Getter("DeferredCCAuthExpDate")
         End Get
@@ -704,7 +704,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CreditCardFlag]() As Boolean Implements AccountingInfo.IARReceipt.CreditCardFlag
+    Public Overridable Property [CreditCardFlag]() As Boolean Implements API.AccountingInfo.IARReceipt.CreditCardFlag
         Get
             Return Getter("CreditCardFlag")
         End Get
@@ -714,7 +714,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BaseDeferredAmount]() As Decimal Implements AccountingInfo.IARReceipt.BaseDeferredAmount
+    Public Overridable Property [BaseDeferredAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.BaseDeferredAmount
         Get
             Return Getter("BaseDeferredAmount")
         End Get
@@ -724,7 +724,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ActualDeferredAmount]() As Decimal Implements AccountingInfo.IARReceipt.ActualDeferredAmount
+    Public Overridable Property [ActualDeferredAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.ActualDeferredAmount
         Get
             Return Getter("ActualDeferredAmount")
         End Get
@@ -734,7 +734,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BaseDepositAmount]() As Decimal Implements AccountingInfo.IARReceipt.BaseDepositAmount
+    Public Overridable Property [BaseDepositAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.BaseDepositAmount
         Get
             Return Getter("BaseDepositAmount")
         End Get
@@ -744,7 +744,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ActualDepositAmount]() As Decimal Implements AccountingInfo.IARReceipt.ActualDepositAmount
+    Public Overridable Property [ActualDepositAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.ActualDepositAmount
         Get
             Return Getter("ActualDepositAmount")
         End Get
@@ -754,14 +754,14 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [BillToCustomer]() As CustomerInfo.ICustomer Implements AccountingInfo.IARReceipt.BillToCustomer
+    Public Overridable ReadOnly Property [BillToCustomer]() As API.CustomerInfo.ICustomer Implements API.AccountingInfo.IARReceipt.BillToCustomer
         Get
             Return Getter("BillToCustomer")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [PayorCustomer]() As CustomerInfo.ICustomer Implements AccountingInfo.IARReceipt.PayorCustomer
+    Public Overridable ReadOnly Property [PayorCustomer]() As API.CustomerInfo.ICustomer Implements API.AccountingInfo.IARReceipt.PayorCustomer
         Get
             Return Getter("PayorCustomer")
         End Get
@@ -772,7 +772,7 @@ Public Class ARReceipt
     ''' directly, and starts at zero.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [OrderBalanceAmount]() As Decimal Implements AccountingInfo.IARReceipt.OrderBalanceAmount
+    Public Overridable ReadOnly Property [OrderBalanceAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.OrderBalanceAmount
         Get
             Return _OrderBalanceAmount
         End Get
@@ -782,7 +782,7 @@ Public Class ARReceipt
     ''' Any Decimal is accepted here, including negative values.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [UnappliedAmount]() As Decimal Implements AccountingInfo.IARReceipt.UnappliedAmount
+    Public Overridable Property [UnappliedAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.UnappliedAmount
         Get
             Return _UnappliedAmount
         End Get
@@ -791,8 +791,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [CurrencyCodeList]() As ICodeList Implements AccountingInfo.IARReceipt.CurrencyCodeList
+    <BindableAttribute(True)>
+    Public Overridable Property [CurrencyCodeList]() As ICodeList Implements API.AccountingInfo.IARReceipt.CurrencyCodeList
         Get
             Return _CurrencyCodeList
         End Get
@@ -802,14 +802,14 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [BatchInfo]() As AccountingInfo.IARBatch Implements AccountingInfo.IARReceipt.BatchInfo
+    Public Overridable ReadOnly Property [BatchInfo]() As API.AccountingInfo.IARBatch Implements API.AccountingInfo.IARReceipt.BatchInfo
         Get
             Return Getter("BatchInfo")
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [ReceiptTypeCodeList]() As ICodeList Implements AccountingInfo.IARReceipt.ReceiptTypeCodeList
+    <BindableAttribute(True)>
+    Public Overridable Property [ReceiptTypeCodeList]() As ICodeList Implements API.AccountingInfo.IARReceipt.ReceiptTypeCodeList
         Get
             Return _ReceiptTypeCodeList
         End Get
@@ -822,71 +822,71 @@ Public Class ARReceipt
     ''' Like the other read-only flags and lists backed by Friend fields, this is False until
     ''' assembly code sets the field.
     ''' </summary>
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [IsCreditCardReceipt]() As Boolean Implements AccountingInfo.IARReceipt.IsCreditCardReceipt
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [IsCreditCardReceipt]() As Boolean Implements API.AccountingInfo.IARReceipt.IsCreditCardReceipt
         Get
             Return _IsCreditCardReceipt
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [ReceiptDetails]() As Core.IReceiptDetails Implements AccountingInfo.IARReceipt.ReceiptDetails
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [ReceiptDetails]() As Core.IReceiptDetails Implements API.AccountingInfo.IARReceipt.ReceiptDetails
         Get
             Return _ReceiptDetails
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [IsReceiptEditable]() As Boolean Implements AccountingInfo.IARReceipt.IsReceiptEditable
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [IsReceiptEditable]() As Boolean Implements API.AccountingInfo.IARReceipt.IsReceiptEditable
         Get
             Return _IsReceiptEditable
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [ReceiptOrderlineInfo]() As AccountingInfo.IAROrderlineSummaryViewList Implements AccountingInfo.IARReceipt.ReceiptOrderlineInfo
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [ReceiptOrderlineInfo]() As API.AccountingInfo.IAROrderlineSummaryViewList Implements API.AccountingInfo.IARReceipt.ReceiptOrderlineInfo
         Get
             Return Getter("ReceiptOrderlineInfo")
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [ReceiptReversals]() As Core.IReceiptReversals Implements AccountingInfo.IARReceipt.ReceiptReversals
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [ReceiptReversals]() As Core.IReceiptReversals Implements API.AccountingInfo.IARReceipt.ReceiptReversals
         Get
             Return _ReceiptReversals
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [IsReversible]() As Boolean Implements AccountingInfo.IARReceipt.IsReversible
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [IsReversible]() As Boolean Implements API.AccountingInfo.IARReceipt.IsReversible
         Get
             Return _IsReversible
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [IsChargeBack]() As Boolean Implements AccountingInfo.IARReceipt.IsChargeBack
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [IsChargeBack]() As Boolean Implements API.AccountingInfo.IARReceipt.IsChargeBack
         Get
             Return _IsChargeBack
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [IsPreSettled]() As Boolean Implements AccountingInfo.IARReceipt.IsPreSettled
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [IsPreSettled]() As Boolean Implements API.AccountingInfo.IARReceipt.IsPreSettled
         Get
             Return _IsPreSettled
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [IsRefundProcessed]() As Boolean Implements AccountingInfo.IARReceipt.IsRefundProcessed
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [IsRefundProcessed]() As Boolean Implements API.AccountingInfo.IARReceipt.IsRefundProcessed
         Get
             Return _IsRefundProcessed
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromSalesAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromSalesAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromSalesAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromSalesAmt
         Get
             Return _XferFromSalesAmt
         End Get
@@ -895,8 +895,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromThisReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromThisReceiptAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromThisReceiptAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromThisReceiptAmt
         Get
             Return _XferFromThisReceiptAmt
         End Get
@@ -905,8 +905,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromOtherReceiptsAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOtherReceiptsAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromOtherReceiptsAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromOtherReceiptsAmt
         Get
             Return _XferFromOtherReceiptsAmt
         End Get
@@ -915,8 +915,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromOrderBalanceAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOrderBalanceAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromOrderBalanceAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromOrderBalanceAmt
         Get
             Return _XferFromOrderBalanceAmt
         End Get
@@ -925,8 +925,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromAvailForTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromAvailForTransferAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromAvailForTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromAvailForTransferAmt
         Get
             Return _XferFromAvailForTransferAmt
         End Get
@@ -935,8 +935,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromTransferAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromTransferAmt
         Get
             Return _XferFromTransferAmt
         End Get
@@ -945,8 +945,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromBalanceAfterXferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromBalanceAfterXferAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromBalanceAfterXferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromBalanceAfterXferAmt
         Get
             Return _XferFromBalanceAfterXferAmt
         End Get
@@ -955,8 +955,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferTransferModeList]() As ICodeList Implements AccountingInfo.IARReceipt.XferTransferModeList
+    <BindableAttribute(True)>
+    Public Overridable Property [XferTransferModeList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferTransferModeList
         Get
             Return _XferTransferModeList
         End Get
@@ -965,8 +965,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferOrderNumberList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderNumberList
+    <BindableAttribute(True)>
+    Public Overridable Property [XferOrderNumberList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferOrderNumberList
         Get
             Return _XferOrderNumberList
         End Get
@@ -975,8 +975,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferReceiptNumberList]() As ICodeList Implements AccountingInfo.IARReceipt.XferReceiptNumberList
+    <BindableAttribute(True)>
+    Public Overridable Property [XferReceiptNumberList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferReceiptNumberList
         Get
             Return _XferReceiptNumberList
         End Get
@@ -985,8 +985,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferOrderLineNumberFromList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderLineNumberFromList
+    <BindableAttribute(True)>
+    Public Overridable Property [XferOrderLineNumberFromList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferOrderLineNumberFromList
         Get
             Return _XferOrderLineNumberFromList
         End Get
@@ -995,8 +995,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferOrderLineNumberToList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderLineNumberToList
+    <BindableAttribute(True)>
+    Public Overridable Property [XferOrderLineNumberToList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferOrderLineNumberToList
         Get
             Return _XferOrderLineNumberToList
         End Get
@@ -1005,8 +1005,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToSalesAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToSalesAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToSalesAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToSalesAmt
         Get
             Return _XferToSalesAmt
         End Get
@@ -1015,8 +1015,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToReceiptAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToReceiptAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToReceiptAmt
         Get
             Return _XferToReceiptAmt
         End Get
@@ -1025,8 +1025,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToOrderBalanceAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToOrderBalanceAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToOrderBalanceAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToOrderBalanceAmt
         Get
             Return _XferToOrderBalanceAmt
         End Get
@@ -1035,8 +1035,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToTransferAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToTransferAmt
         Get
             Return _XferToTransferAmt
         End Get
@@ -1045,8 +1045,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToBalanceAfterTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToBalanceAfterTransferAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToBalanceAfterTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToBalanceAfterTransferAmt
         Get
             Return _XferToBalanceAfterTransferAmt
         End Get
@@ -1055,8 +1055,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferOrderNumberFrom]() As String Implements AccountingInfo.IARReceipt.XferOrderNumberFrom
+    <BindableAttribute(True)>
+    Public Overridable Property [XferOrderNumberFrom]() As String Implements API.AccountingInfo.IARReceipt.XferOrderNumberFrom
         Get
             Return _XferOrderNumberFrom
         End Get
@@ -1065,8 +1065,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferOrderLineNumberFrom]() As Integer Implements AccountingInfo.IARReceipt.XferOrderLineNumberFrom
+    <BindableAttribute(True)>
+    Public Overridable Property [XferOrderLineNumberFrom]() As Integer Implements API.AccountingInfo.IARReceipt.XferOrderLineNumberFrom
         Get
             Return _XferOrderLineNumberFrom
         End Get
@@ -1075,8 +1075,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferOrderNumberTo]() As String Implements AccountingInfo.IARReceipt.XferOrderNumberTo
+    <BindableAttribute(True)>
+    Public Overridable Property [XferOrderNumberTo]() As String Implements API.AccountingInfo.IARReceipt.XferOrderNumberTo
         Get
             Return _XferOrderNumberTo
         End Get
@@ -1085,8 +1085,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferOrderLineNumberTo]() As Integer Implements AccountingInfo.IARReceipt.XferOrderLineNumberTo
+    <BindableAttribute(True)>
+    Public Overridable Property [XferOrderLineNumberTo]() As Integer Implements API.AccountingInfo.IARReceipt.XferOrderLineNumberTo
         Get
             Return _XferOrderLineNumberTo
         End Get
@@ -1095,8 +1095,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferPopulateFromOrder]() As Boolean Implements AccountingInfo.IARReceipt.XferPopulateFromOrder
+    <BindableAttribute(True)>
+    Public Overridable Property [XferPopulateFromOrder]() As Boolean Implements API.AccountingInfo.IARReceipt.XferPopulateFromOrder
         Get
             Return _XferPopulateFromOrder
         End Get
@@ -1105,8 +1105,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferPopulateToOrder]() As Boolean Implements AccountingInfo.IARReceipt.XferPopulateToOrder
+    <BindableAttribute(True)>
+    Public Overridable Property [XferPopulateToOrder]() As Boolean Implements API.AccountingInfo.IARReceipt.XferPopulateToOrder
         Get
             Return _XferPopulateToOrder
         End Get
@@ -1115,8 +1115,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferTransferMode]() As String Implements AccountingInfo.IARReceipt.XferTransferMode
+    <BindableAttribute(True)>
+    Public Overridable Property [XferTransferMode]() As String Implements API.AccountingInfo.IARReceipt.XferTransferMode
         Get
             Return _XferTransferMode
         End Get
@@ -1125,8 +1125,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromShipToName]() As String Implements AccountingInfo.IARReceipt.XferFromShipToName
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromShipToName]() As String Implements API.AccountingInfo.IARReceipt.XferFromShipToName
         Get
             Return _XferFromShipToName
         End Get
@@ -1135,8 +1135,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromBillToName]() As String Implements AccountingInfo.IARReceipt.XferFromBillToName
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromBillToName]() As String Implements API.AccountingInfo.IARReceipt.XferFromBillToName
         Get
             Return _XferFromBillToName
         End Get
@@ -1145,8 +1145,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromProductDesc]() As String Implements AccountingInfo.IARReceipt.XferFromProductDesc
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromProductDesc]() As String Implements API.AccountingInfo.IARReceipt.XferFromProductDesc
         Get
             Return _XferFromProductDesc
         End Get
@@ -1155,8 +1155,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToProductDesc]() As String Implements AccountingInfo.IARReceipt.XferToProductDesc
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToProductDesc]() As String Implements API.AccountingInfo.IARReceipt.XferToProductDesc
         Get
             Return _XferToProductDesc
         End Get
@@ -1165,8 +1165,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToBillToName]() As String Implements AccountingInfo.IARReceipt.XferToBillToName
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToBillToName]() As String Implements API.AccountingInfo.IARReceipt.XferToBillToName
         Get
             Return _XferToBillToName
         End Get
@@ -1175,8 +1175,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToShipToName]() As String Implements AccountingInfo.IARReceipt.XferToShipToName
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToShipToName]() As String Implements API.AccountingInfo.IARReceipt.XferToShipToName
         Get
             Return _XferToShipToName
         End Get
@@ -1185,8 +1185,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToBillMasterCustomerId]() As String Implements AccountingInfo.IARReceipt.XferToBillMasterCustomerId
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToBillMasterCustomerId]() As String Implements API.AccountingInfo.IARReceipt.XferToBillMasterCustomerId
         Get
             Return _XferToBillMasterCustomerId
         End Get
@@ -1195,8 +1195,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToBillSubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.XferToBillSubCustomerId
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToBillSubCustomerId]() As Integer Implements API.AccountingInfo.IARReceipt.XferToBillSubCustomerId
         Get
             Return _XferToBillSubCustomerId
         End Get
@@ -1205,8 +1205,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToShipMasterCustomerId]() As String Implements AccountingInfo.IARReceipt.XferToShipMasterCustomerId
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToShipMasterCustomerId]() As String Implements API.AccountingInfo.IARReceipt.XferToShipMasterCustomerId
         Get
             Return _XferToShipMasterCustomerId
         End Get
@@ -1215,8 +1215,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToShipSubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.XferToShipSubCustomerId
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToShipSubCustomerId]() As Integer Implements API.AccountingInfo.IARReceipt.XferToShipSubCustomerId
         Get
             Return _XferToShipSubCustomerId
         End Get
@@ -1225,8 +1225,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [PaymentAmount]() As Decimal Implements AccountingInfo.IARReceipt.PaymentAmount
+    <BindableAttribute(True)>
+    Public Overridable Property [PaymentAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.PaymentAmount
         Get
             Return _PaymentAmount
         End Get
@@ -1239,8 +1239,8 @@ Public Class ARReceipt
     ''' Kept only in a field, separate from CCReference, which goes through Setter. This class does
     ''' not keep the two in step.
     ''' </summary>
-    <BindableAttribute>
-    Public Overridable Property [CCReferenceDecrypted]() As String Implements AccountingInfo.IARReceipt.CCReferenceDecrypted
+    <BindableAttribute(True)>
+    Public Overridable Property [CCReferenceDecrypted]() As String Implements API.AccountingInfo.IARReceipt.CCReferenceDecrypted
         Get
             Return _CCReferenceDecrypted
         End Get
@@ -1253,8 +1253,8 @@ Public Class ARReceipt
     ''' Read and written by name like the stored fields, unlike CCReferenceDecrypted and Cvv2Number,
     ''' which are fields only.
     ''' </summary>
-    <BindableAttribute>
-    Public Overridable Property [PartialCCAccountNumber]() As String Implements AccountingInfo.IARReceipt.PartialCCAccountNumber
+    <BindableAttribute(True)>
+    Public Overridable Property [PartialCCAccountNumber]() As String Implements API.AccountingInfo.IARReceipt.PartialCCAccountNumber
         Get
             Return Getter("PartialCCAccountNumber")
         End Get
@@ -1266,8 +1266,8 @@ Public Class ARReceipt
     ''' <summary>
     ''' Held in a field only; this class never passes it to Setter.
     ''' </summary>
-    <BindableAttribute>
-    Public Overridable Property [Cvv2Number]() As String Implements AccountingInfo.IARReceipt.Cvv2Number
+    <BindableAttribute(True)>
+    Public Overridable Property [Cvv2Number]() As String Implements API.AccountingInfo.IARReceipt.Cvv2Number
         Get
             Return _Cvv2Number
         End Get
@@ -1276,8 +1276,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [CCManualAuthorizationCode]() As String Implements AccountingInfo.IARReceipt.CCManualAuthorizationCode
+    <BindableAttribute(True)>
+    Public Overridable Property [CCManualAuthorizationCode]() As String Implements API.AccountingInfo.IARReceipt.CCManualAuthorizationCode
         Get
             Return _CCManualAuthorizationCode
         End Get
@@ -1286,8 +1286,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToDeferredAmountNotCollected]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredAmountNotCollected
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToDeferredAmountNotCollected]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToDeferredAmountNotCollected
         Get
             Return _XferToDeferredAmountNotCollected
         End Get
@@ -1297,35 +1297,35 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsReceiptAlreadyTransferred]() As Boolean Implements AccountingInfo.IARReceipt.IsReceiptAlreadyTransferred
+    Public Overridable ReadOnly Property [IsReceiptAlreadyTransferred]() As Boolean Implements API.AccountingInfo.IARReceipt.IsReceiptAlreadyTransferred
         Get
             Return _IsReceiptAlreadyTransferred
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [ReceiptTypeInfo]() As AccountingInfo.IARReceiptType Implements AccountingInfo.IARReceipt.ReceiptTypeInfo
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [ReceiptTypeInfo]() As API.AccountingInfo.IARReceiptType Implements API.AccountingInfo.IARReceipt.ReceiptTypeInfo
         Get
             Return Getter("ReceiptTypeInfo")
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [BatchDetailInfo]() As AccountingInfo.IARBatchDetail Implements AccountingInfo.IARReceipt.BatchDetailInfo
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [BatchDetailInfo]() As API.AccountingInfo.IARBatchDetail Implements API.AccountingInfo.IARReceipt.BatchDetailInfo
         Get
             Return Getter("BatchDetailInfo")
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [CreditCardReqAnswers]() As CreditCardInfo.ICreditCardReqAnswers Implements AccountingInfo.IARReceipt.CreditCardReqAnswers
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [CreditCardReqAnswers]() As API.CreditCardInfo.ICreditCardReqAnswers Implements API.AccountingInfo.IARReceipt.CreditCardReqAnswers
         Get
             Return Getter("CreditCardReqAnswers")
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [IPAddress]() As String Implements AccountingInfo.IARReceipt.IPAddress
+    <BindableAttribute(True)>
+    Public Overridable Property [IPAddress]() As String Implements API.AccountingInfo.IARReceipt.IPAddress
         Get
             Return _IPAddress
         End Get
@@ -1335,7 +1335,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PayorHasCreditCardOfRecord]() As Boolean Implements AccountingInfo.IARReceipt.PayorHasCreditCardOfRecord
+    Public Overridable Property [PayorHasCreditCardOfRecord]() As Boolean Implements API.AccountingInfo.IARReceipt.PayorHasCreditCardOfRecord
         Get
             Return _PayorHasCreditCardOfRecord
         End Get
@@ -1344,8 +1344,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [PayorCanMakeThisCreditCardOfRecord]() As Boolean Implements AccountingInfo.IARReceipt.PayorCanMakeThisCreditCardOfRecord
+    <BindableAttribute(True)>
+    Public Overridable Property [PayorCanMakeThisCreditCardOfRecord]() As Boolean Implements API.AccountingInfo.IARReceipt.PayorCanMakeThisCreditCardOfRecord
         Get
             Return _PayorCanMakeThisCreditCardOfRecord
         End Get
@@ -1359,7 +1359,7 @@ Public Class ARReceipt
     ''' values and BirthDate below are fields only.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [BankAccountNumber]() As String Implements AccountingInfo.IARReceipt.BankAccountNumber
+    Public Overridable Property [BankAccountNumber]() As String Implements API.AccountingInfo.IARReceipt.BankAccountNumber
         Get
             Return Getter("BankAccountNumber")
         End Get
@@ -1369,7 +1369,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BankRoutingNumber]() As String Implements AccountingInfo.IARReceipt.BankRoutingNumber
+    Public Overridable Property [BankRoutingNumber]() As String Implements API.AccountingInfo.IARReceipt.BankRoutingNumber
         Get
             Return Getter("BankRoutingNumber")
         End Get
@@ -1379,7 +1379,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CheckTypeCode]() As Core.ICode Implements AccountingInfo.IARReceipt.CheckTypeCode
+    Public Overridable Property [CheckTypeCode]() As Core.ICode Implements API.AccountingInfo.IARReceipt.CheckTypeCode
         Get
             Return Getter("CheckTypeCode")
         End Get
@@ -1407,8 +1407,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable Property [FederalTaxId]() As String Implements AccountingInfo.IARReceipt.FederalTaxId
+    <BindableAttribute(True)>
+    Public Overridable Property [FederalTaxId]() As String Implements API.AccountingInfo.IARReceipt.FederalTaxId
         Get
             Return _FederalTaxId
         End Get
@@ -1417,8 +1417,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable Property [DriversLicenseNumber]() As String Implements AccountingInfo.IARReceipt.DriversLicenseNumber
+    <BindableAttribute(True)>
+    Public Overridable Property [DriversLicenseNumber]() As String Implements API.AccountingInfo.IARReceipt.DriversLicenseNumber
         Get
             Return _DriversLicenseNumber
         End Get
@@ -1427,8 +1427,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable Property [DriversLicenseStateCode]() As String Implements AccountingInfo.IARReceipt.DriversLicenseStateCode
+    <BindableAttribute(True)>
+    Public Overridable Property [DriversLicenseStateCode]() As String Implements API.AccountingInfo.IARReceipt.DriversLicenseStateCode
         Get
             Return _DriversLicenseStateCode
         End Get
@@ -1437,8 +1437,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable Property [BirthDate]() As Date Implements AccountingInfo.IARReceipt.BirthDate
+    <BindableAttribute(True)>
+    Public Overridable Property [BirthDate]() As Date Implements API.AccountingInfo.IARReceipt.BirthDate
         Get
             Return _BirthDate
         End Get
@@ -1447,15 +1447,15 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable ReadOnly Property [IsEcheckReceipt]() As Boolean Implements AccountingInfo.IARReceipt.IsEcheckReceipt
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [IsEcheckReceipt]() As Boolean Implements API.AccountingInfo.IARReceipt.IsEcheckReceipt
         Get
             Return _IsEcheckReceipt
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToOrderCurrencyCode]() As String Implements AccountingInfo.IARReceipt.XferToOrderCurrencyCode
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToOrderCurrencyCode]() As String Implements API.AccountingInfo.IARReceipt.XferToOrderCurrencyCode
         Get
             Return _XferToOrderCurrencyCode
         End Get
@@ -1464,8 +1464,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToOrderXrate]() As Decimal Implements AccountingInfo.IARReceipt.XferToOrderXrate
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToOrderXrate]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToOrderXrate
         Get
             Return _XferToOrderXrate
         End Get
@@ -1474,8 +1474,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToOrderXrateDate]() As Date Implements AccountingInfo.IARReceipt.XferToOrderXrateDate
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToOrderXrateDate]() As Date Implements API.AccountingInfo.IARReceipt.XferToOrderXrateDate
         Get
             Return _XferToOrderXrateDate
         End Get
@@ -1484,8 +1484,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromOrderXrateDate]() As Date Implements AccountingInfo.IARReceipt.XferFromOrderXrateDate
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromOrderXrateDate]() As Date Implements API.AccountingInfo.IARReceipt.XferFromOrderXrateDate
         Get
             Return _XferFromOrderXrateDate
         End Get
@@ -1494,8 +1494,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromOrderXrate]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOrderXrate
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromOrderXrate]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromOrderXrate
         Get
             Return _XferFromOrderXrate
         End Get
@@ -1504,8 +1504,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromOrderCurrencyCode]() As String Implements AccountingInfo.IARReceipt.XferFromOrderCurrencyCode
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromOrderCurrencyCode]() As String Implements API.AccountingInfo.IARReceipt.XferFromOrderCurrencyCode
         Get
             Return _XferFromOrderCurrencyCode
         End Get
@@ -1514,8 +1514,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferAmountInReceiptCurrency]() As Decimal Implements AccountingInfo.IARReceipt.XferAmountInReceiptCurrency
+    <BindableAttribute(True)>
+    Public Overridable Property [XferAmountInReceiptCurrency]() As Decimal Implements API.AccountingInfo.IARReceipt.XferAmountInReceiptCurrency
         Get
             Return _XferAmountInReceiptCurrency
         End Get
@@ -1524,8 +1524,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [PersonalIdentifier]() As String Implements AccountingInfo.IARReceipt.PersonalIdentifier
+    <BindableAttribute(True)>
+    Public Overridable Property [PersonalIdentifier]() As String Implements API.AccountingInfo.IARReceipt.PersonalIdentifier
         Get
             Return _PersonalIdentifier
         End Get
@@ -1537,8 +1537,8 @@ Public Class ARReceipt
     ''' <summary>
     ''' Read-only list, Nothing until assembly code assigns _PersonalIdentifierList.
     ''' </summary>
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [PersonalIdentifierList]() As ICodeList Implements AccountingInfo.IARReceipt.PersonalIdentifierList
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [PersonalIdentifierList]() As ICodeList Implements API.AccountingInfo.IARReceipt.PersonalIdentifierList
         Get
             Return _PersonalIdentifierList
         End Get
@@ -1548,7 +1548,7 @@ Public Class ARReceipt
     ''' field-backed working values.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [OriginalReceiptNumber]() As Long Implements AccountingInfo.IARReceipt.OriginalReceiptNumber
+    Public Overridable Property [OriginalReceiptNumber]() As Long Implements API.AccountingInfo.IARReceipt.OriginalReceiptNumber
         Get
             Return Getter("OriginalReceiptNumber")
         End Get
@@ -1557,8 +1557,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [SessionID]() As String Implements AccountingInfo.IARReceipt.SessionID
+    <BindableAttribute(True)>
+    Public Overridable Property [SessionID]() As String Implements API.AccountingInfo.IARReceipt.SessionID
         Get
             Return _SessionID
         End Get
@@ -1568,7 +1568,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CustomerCreditCardProfileId]() As Long Implements AccountingInfo.IARReceipt.CustomerCreditCardProfileId
+    Public Overridable Property [CustomerCreditCardProfileId]() As Long Implements API.AccountingInfo.IARReceipt.CustomerCreditCardProfileId
         Get
             Return _CustomerCreditCardProfileId
         End Get
@@ -1577,16 +1577,16 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable ReadOnly Property [ReceiptChargedbackFlag]() As Boolean Implements AccountingInfo.IARReceipt.ReceiptChargedbackFlag
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [ReceiptChargedbackFlag]() As Boolean Implements API.AccountingInfo.IARReceipt.ReceiptChargedbackFlag
         Get
             Return _ReceiptChargedbackFlag
         End Get
     End Property
 
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromDeferredCCAmount]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCAmount
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromDeferredCCAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromDeferredCCAmount
         Get
             Return _XferFromDeferredCCAmount
         End Get
@@ -1595,8 +1595,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromOtherReceiptsDeferredCCAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOtherReceiptsDeferredCCAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromOtherReceiptsDeferredCCAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromOtherReceiptsDeferredCCAmt
         Get
             Return _XferFromOtherReceiptsDeferredCCAmt
         End Get
@@ -1605,8 +1605,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromDeferredCCAvailForTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCAvailForTransferAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromDeferredCCAvailForTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromDeferredCCAvailForTransferAmt
         Get
             Return _XferFromDeferredCCAvailForTransferAmt
         End Get
@@ -1615,8 +1615,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferFromDeferredCCTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCTransferAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferFromDeferredCCTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromDeferredCCTransferAmt
         Get
             Return _XferFromDeferredCCTransferAmt
         End Get
@@ -1625,8 +1625,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToDeferredCCReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredCCReceiptAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToDeferredCCReceiptAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToDeferredCCReceiptAmt
         Get
             Return _XferToDeferredCCReceiptAmt
         End Get
@@ -1635,8 +1635,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute>
-    Public Overridable Property [XferToDeferredCCTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredCCTransferAmt
+    <BindableAttribute(True)>
+    Public Overridable Property [XferToDeferredCCTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToDeferredCCTransferAmt
         Get
             Return _XferToDeferredCCTransferAmt
         End Get
@@ -1645,28 +1645,28 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable ReadOnly Property [ReceiptTypeDescription]() As String Implements AccountingInfo.IARReceipt.ReceiptTypeDescription
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [ReceiptTypeDescription]() As String Implements API.AccountingInfo.IARReceipt.ReceiptTypeDescription
         Get
             Return _ReceiptTypeDescription
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [PayorChangeHistory]() As OrderInfo.IOrderPayorAudits Implements AccountingInfo.IARReceipt.PayorChangeHistory
+    Public Overridable ReadOnly Property [PayorChangeHistory]() As API.OrderInfo.IOrderPayorAudits Implements API.AccountingInfo.IARReceipt.PayorChangeHistory
         Get
             Return Getter("PayorChangeHistory")
         End Get
     End Property
 
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [CanViewPayorChangeHistory]() As Boolean Implements AccountingInfo.IARReceipt.CanViewPayorChangeHistory
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [CanViewPayorChangeHistory]() As Boolean Implements API.AccountingInfo.IARReceipt.CanViewPayorChangeHistory
         Get
             Return _CanViewPayorChangeHistory
         End Get
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property PreviousAuthorizationId() As Long Implements AccountingInfo.IARReceipt.PreviousAuthorizationId
+    Public Overridable Property PreviousAuthorizationId() As Long Implements API.AccountingInfo.IARReceipt.PreviousAuthorizationId
         Get
             Return _PreviousAuthorizationId
         End Get
@@ -1676,7 +1676,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PhoneNumber]() As String Implements AccountingInfo.IARReceipt.PhoneNumber
+    Public Overridable Property [PhoneNumber]() As String Implements API.AccountingInfo.IARReceipt.PhoneNumber
         Get
             Return _PhoneNumber
         End Get
@@ -1686,7 +1686,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [EmailAddress]() As String Implements AccountingInfo.IARReceipt.EmailAddress
+    Public Overridable Property [EmailAddress]() As String Implements API.AccountingInfo.IARReceipt.EmailAddress
         Get
             Return _EmailAddress
         End Get
@@ -1698,14 +1698,14 @@ Public Class ARReceipt
     ''' <summary>
     ''' Read-only and Nothing until assembly code assigns _VantivCheckTypeList.
     ''' </summary>
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [VantivCheckTypeList]() As ICodeList Implements AccountingInfo.IARReceipt.VantivCheckTypeList
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [VantivCheckTypeList]() As ICodeList Implements API.AccountingInfo.IARReceipt.VantivCheckTypeList
         Get
             Return _VantivCheckTypeList
         End Get
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [CCBillingDescription]() As String Implements AccountingInfo.IARReceipt.CCBillingDescription
+    Public Overridable Property [CCBillingDescription]() As String Implements API.AccountingInfo.IARReceipt.CCBillingDescription
         Get
             Return Getter("CCBillingDescription")
         End Get
@@ -1715,7 +1715,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCPhoneBillingDescription]() As String Implements AccountingInfo.IARReceipt.CCPhoneBillingDescription
+    Public Overridable Property [CCPhoneBillingDescription]() As String Implements API.AccountingInfo.IARReceipt.CCPhoneBillingDescription
         Get
             Return Getter("CCPhoneBillingDescription")
         End Get
@@ -1725,7 +1725,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCURLBillingDescription]() As String Implements AccountingInfo.IARReceipt.CCURLBillingDescription
+    Public Overridable Property [CCURLBillingDescription]() As String Implements API.AccountingInfo.IARReceipt.CCURLBillingDescription
         Get
             Return Getter("CCURLBillingDescription")
         End Get
@@ -1735,7 +1735,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCCityBillingDescription]() As String Implements AccountingInfo.IARReceipt.CCCityBillingDescription
+    Public Overridable Property [CCCityBillingDescription]() As String Implements API.AccountingInfo.IARReceipt.CCCityBillingDescription
         Get
             Return Getter("CCCityBillingDescription")
         End Get
@@ -1748,7 +1748,7 @@ Public Class ARReceipt
     ''' TotalDepositTax and TotalDeferredTax implement no IARReceipt member. Code that holds only
     ''' the interface cannot reach them, yet they are still named in PropertyDescriptors.
     ''' </summary>
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [TotalDepositTax]() As Decimal
         Get
             Return Getter("TotalDepositTax")
@@ -1758,7 +1758,7 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
+    <BindableAttribute(True)>
     Public Overridable Property [TotalDeferredTax]() As Decimal
         Get
             Return Getter("TotalDeferredTax")
@@ -1771,14 +1771,14 @@ Public Class ARReceipt
     ''' The Implements clause spells the member name in different case, and VB matches it
     ''' case-insensitively.
     ''' </summary>
-    <BindableAttribute>
-    Public Overridable ReadOnly Property [IsPayPalReceipt]() As Boolean Implements AccountingInfo.IARReceipt.isPayPalReceipt
+    <BindableAttribute(True)>
+    Public Overridable ReadOnly Property [IsPayPalReceipt]() As Boolean Implements API.AccountingInfo.IARReceipt.isPayPalReceipt
         Get
             Return _IsPayPalReceipt
         End Get
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [PaypalTransactionId]() As String Implements AccountingInfo.IARReceipt.PaypalTransactionId
+    Public Overridable Property [PaypalTransactionId]() As String Implements API.AccountingInfo.IARReceipt.PaypalTransactionId
         Get
             Return Getter("PaypalTransactionId")
         End Get
@@ -1794,7 +1794,7 @@ Public Class ARReceipt
     ''' Stored value, read and written by name. It is named last in PropertyDescriptors.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [AuthorizationRecyclingEndDate]() As Date Implements AccountingInfo.IARReceipt.AuthorizationRecyclingEndDate
+    Public Overridable Property [AuthorizationRecyclingEndDate]() As Date Implements API.AccountingInfo.IARReceipt.AuthorizationRecyclingEndDate
         Get
             Return Getter("AuthorizationRecyclingEndDate")
         End Get
@@ -1807,8 +1807,8 @@ Public Class ARReceipt
     ''' IArReceipt and IARReceipt are the same interface, because VB matches identifiers
     ''' case-insensitively. The same applies to PayPalToken matching PaypalToken.
     ''' </summary>
-    <BindableAttribute()>
-    Public Overridable Property [PaypalPayorId]() As String Implements AccountingInfo.IArReceipt.PaypalPayorId
+    <BindableAttribute(True)>
+    Public Overridable Property [PaypalPayorId]() As String Implements API.AccountingInfo.IArReceipt.PaypalPayorId
         Get
             Return _PaypalPayorId
         End Get
@@ -1817,8 +1817,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable Property [PaypalToken]() As String Implements AccountingInfo.IArReceipt.PayPalToken
+    <BindableAttribute(True)>
+    Public Overridable Property [PaypalToken]() As String Implements API.AccountingInfo.IArReceipt.PayPalToken
         Get
             Return _PaypalToken
         End Get
@@ -1826,8 +1826,8 @@ Public Class ARReceipt
             _PaypalToken = Value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [AutoRenewToCCFlag] As Boolean Implements AccountingInfo.IARReceipt.AutoRenewToCCFlag
+    <BindableAttribute(True)>
+    Public Overridable Property [AutoRenewToCCFlag] As Boolean Implements API.AccountingInfo.IARReceipt.AutoRenewToCCFlag
         Get
             Return Me._AutoRenewToCCFlag
         End Get
@@ -1836,8 +1836,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable Property [OrderNumberAndLinesForAutoRenew] As List(Of Tuple(Of String, Integer)) Implements AccountingInfo.IARReceipt.OrderNumberAndLinesForAutoRenew
+    <BindableAttribute(True)>
+    Public Overridable Property [OrderNumberAndLinesForAutoRenew] As List(Of Tuple(Of String, Integer)) Implements API.AccountingInfo.IARReceipt.OrderNumberAndLinesForAutoRenew
         Get
             Return Me._OrderNumberAndLinesForAutoRenew
         End Get
@@ -1847,8 +1847,8 @@ Public Class ARReceipt
             Me._OrderNumberAndLinesForAutoRenew = value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [ShowCreditCardActivitiesGroup] As Boolean Implements AccountingInfo.IARReceipt.ShowCreditCardActivitiesGroup
+    <BindableAttribute(True)>
+    Public Overridable Property [ShowCreditCardActivitiesGroup] As Boolean Implements API.AccountingInfo.IARReceipt.ShowCreditCardActivitiesGroup
         Get
             Return Me._ShowCreditCardActivitiesGroup
         End Get
@@ -1856,8 +1856,8 @@ Public Class ARReceipt
             Me._ShowCreditCardActivitiesGroup = value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [ShowAuthorizeCreditCardTask] As Boolean Implements AccountingInfo.IARReceipt.ShowAuthorizeCreditCardTask
+    <BindableAttribute(True)>
+    Public Overridable Property [ShowAuthorizeCreditCardTask] As Boolean Implements API.AccountingInfo.IARReceipt.ShowAuthorizeCreditCardTask
         Get
             Return Me._ShowAuthorizeCreditCardTask
         End Get
@@ -1865,8 +1865,8 @@ Public Class ARReceipt
             Me._ShowAuthorizeCreditCardTask = value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [POSTrackData] As String Implements AccountingInfo.IARReceipt.POSTrackData
+    <BindableAttribute(True)>
+    Public Overridable Property [POSTrackData] As String Implements API.AccountingInfo.IARReceipt.POSTrackData
         Get
             Return Me._POSTrackData
         End Get
@@ -1874,8 +1874,8 @@ Public Class ARReceipt
             Me._POSTrackData = value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [POSCapability] As String Implements AccountingInfo.IARReceipt.POSCapability
+    <BindableAttribute(True)>
+    Public Overridable Property [POSCapability] As String Implements API.AccountingInfo.IARReceipt.POSCapability
         Get
             Return Me._POSCapability
         End Get
@@ -1883,8 +1883,8 @@ Public Class ARReceipt
             Me._POSCapability = value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [POSEntryMode] As String Implements AccountingInfo.IARReceipt.POSEntryMode
+    <BindableAttribute(True)>
+    Public Overridable Property [POSEntryMode] As String Implements API.AccountingInfo.IARReceipt.POSEntryMode
         Get
             Return Me._POSEntryMode
         End Get
@@ -1892,8 +1892,8 @@ Public Class ARReceipt
             Me._POSEntryMode = value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [POSCardholderID] As String Implements AccountingInfo.IARReceipt.POSCardholderID
+    <BindableAttribute(True)>
+    Public Overridable Property [POSCardholderID] As String Implements API.AccountingInfo.IARReceipt.POSCardholderID
         Get
             Return Me._POSCardholderID
         End Get
@@ -1901,8 +1901,8 @@ Public Class ARReceipt
             Me._POSCardholderID = value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [POSTerminalID] As String Implements AccountingInfo.IARReceipt.POSTerminalID
+    <BindableAttribute(True)>
+    Public Overridable Property [POSTerminalID] As String Implements API.AccountingInfo.IARReceipt.POSTerminalID
         Get
             Return Me._POSTerminalID
         End Get
@@ -1911,8 +1911,8 @@ Public Class ARReceipt
         End Set
     End Property
 
-    <BindableAttribute()>
-    Public Overridable Property [POSIsKiosk] As Boolean Implements AccountingInfo.IARReceipt.POSIsKiosk
+    <BindableAttribute(True)>
+    Public Overridable Property [POSIsKiosk] As Boolean Implements API.AccountingInfo.IARReceipt.POSIsKiosk
         Get
             Return Me._POSIsKiosk
         End Get
@@ -1920,8 +1920,8 @@ Public Class ARReceipt
             Me._POSIsKiosk = value
         End Set
     End Property
-    <BindableAttribute()>
-    Public Overridable Property [AddCCToOrderLine] As Boolean Implements AccountingInfo.IARReceipt.AddCCToOrderLine
+    <BindableAttribute(True)>
+    Public Overridable Property [AddCCToOrderLine] As Boolean Implements API.AccountingInfo.IARReceipt.AddCCToOrderLine
         Get
             Return Me._AddCCToOrderLine
         End Get
@@ -1937,7 +1937,7 @@ Public Class ARReceipt
     ''' <param name="OrderLineNumber">The Order Line Number ot add</param>
     ''' <returns>True if successode, false if not.  Checj the Validation Catagories if failure</returns>
     ''' <remarks></remarks>
-    Public Overridable Function AddOrderLineToPayWithReceipt(OrderNumber As String, OrderLineNumber As Integer) As Boolean Implements AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
+    Public Overridable Function AddOrderLineToPayWithReceipt(OrderNumber As String, OrderLineNumber As Integer) As Boolean Implements API.AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
         ' Every business method from here down only throws NotImplementedException. A derived
         ' class must override it, and calling it on an ARReceipt that has not been overridden
         ' fails at runtime.
@@ -1950,7 +1950,7 @@ Public Class ARReceipt
     ''' <param name="FromOrderNumber">The Order Number to change the WriteOff from</param>
     ''' <param name="ToOrderNumber">The Order Number to change the payor to</param>
     ''' <returns>True if succesfull, Valiate the Validation collection if not</returns>
-    Public Overridable Function CreateReceiptTransferOrderToOrder(FromOrderNumber As String, ToOrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferOrderToOrder
+    Public Overridable Function CreateReceiptTransferOrderToOrder(FromOrderNumber As String, ToOrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferOrderToOrder
         Throw New NotImplementedException(" CreateReceiptTransferOrderToOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -1963,7 +1963,7 @@ Public Class ARReceipt
     ''' <param name="ToOrderNumber">The Order Number to change the payor to</param>
     ''' <returns>True if succesfull, Valiate the Validation collection if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateReceiptTransferChangePayor(PayorMasterCustomer As String, PayorSubCustomer As Integer, FromOrderNumber As String, ToOrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferChangePayor
+    Public Overridable Function CreateReceiptTransferChangePayor(PayorMasterCustomer As String, PayorSubCustomer As Integer, FromOrderNumber As String, ToOrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferChangePayor
         Throw New NotImplementedException(" CreateReceiptTransferChangePayor is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -1977,7 +1977,7 @@ Public Class ARReceipt
     ''' <param name="Amount">Optional amount to transfer, if supplied the transfer code will use it as the amount across</param>
     ''' <returns>True if successfull, validation catagoroes if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateReceiptTransferLineLevel(FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer, Optional Amount As Decimal = 0) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferLineLevel
+    Public Overridable Function CreateReceiptTransferLineLevel(FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer, Optional Amount As Decimal = 0) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferLineLevel
         ' As with every VB optional parameter, the default Amount of 0 is compiled into each call
         ' site. Changing it means rebuilding the callers.
         Throw New NotImplementedException(" CreateReceiptTransferLineLevel is not implemeted in the generated layer.  Please use the base layer method.")
@@ -1990,7 +1990,7 @@ Public Class ARReceipt
     ''' <param name="Comments">Used as the comments for the transactions</param>
     ''' <returns>An empty string if succesful, the error info if failed</returns>
     ''' <remarks></remarks>
-    Public Overridable Function ReverseReceiptAndSave(TransactionDate As Date, Comments As String) As String Implements AccountingInfo.IARReceipt.ReverseReceiptAndSave
+    Public Overridable Function ReverseReceiptAndSave(TransactionDate As Date, Comments As String) As String Implements API.AccountingInfo.IARReceipt.ReverseReceiptAndSave
         Throw New NotImplementedException(" ReverseReceiptAndSave is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2005,7 +2005,7 @@ Public Class ARReceipt
     ''' <param name="Amount">Optional amount to transfer, if supplied the transfer code will use it as the amount across</param>
     ''' <returns>True if successfull, validation catagoroes if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateReceiptTransferLineLevel(FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer, UseAdjustmentBatch As Boolean, Optional Amount As Decimal = 0) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferLineLevel
+    Public Overridable Function CreateReceiptTransferLineLevel(FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer, UseAdjustmentBatch As Boolean, Optional Amount As Decimal = 0) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferLineLevel
         ' Overload with UseAdjustmentBatch. Both overloads implement the same interface member
         ' name, so each keeps its own Implements clause matching its signature.
         Throw New NotImplementedException(" CreateReceiptTransferLineLevel is not implemeted in the generated layer.  Please use the base layer method.")
@@ -2015,11 +2015,11 @@ Public Class ARReceipt
     ''' Returns the credit card of record (as per the ARReceipt.PayorCustomer.CreditCardOfRecord method)
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable Function RetrieveCreditCardOfRecord() As String Implements AccountingInfo.IARReceipt.RetrieveCreditCardOfRecord
+    Public Overridable Function RetrieveCreditCardOfRecord() As String Implements API.AccountingInfo.IARReceipt.RetrieveCreditCardOfRecord
         Throw New NotImplementedException(" RetrieveCreditCardOfRecord is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Sub DefaultReceiptTypeIfCreditCardExists() Implements AccountingInfo.IARReceipt.DefaultReceiptTypeIfCreditCardExists
+    Public Overridable Sub DefaultReceiptTypeIfCreditCardExists() Implements API.AccountingInfo.IARReceipt.DefaultReceiptTypeIfCreditCardExists
         Throw New NotImplementedException(" DefaultReceiptTypeIfCreditCardExists is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
@@ -2028,7 +2028,7 @@ Public Class ARReceipt
     ''' </summary>
     ''' <param name="OrderNumber">Order Number of Open Order to add</param>
     ''' <returns>True if successfull, else validate the Validations</returns>
-    Public Overridable Function ShowOpenOrder(OrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrder
+    Public Overridable Function ShowOpenOrder(OrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrder
         Throw New NotImplementedException(" ShowOpenOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
     ''' <summary>
@@ -2039,14 +2039,14 @@ Public Class ARReceipt
     ''' <param name="OrderLineNumber">Optonaly an orderLine number</param>
     ''' <param name="ProcessOverPayment">Optionally, proces over payment after applying cash</param>
     ''' <returns>Amounted applied</returns>
-    Public Overridable Function ApplyCash(Amount As Decimal, Optional OrderNumber As String = Nothing, Optional OrderLineNumber As Integer = 0, Optional ProcessOverPayment As Boolean = False) As Decimal Implements AccountingInfo.IARReceipt.ApplyCash
+    Public Overridable Function ApplyCash(Amount As Decimal, Optional OrderNumber As String = Nothing, Optional OrderLineNumber As Integer = 0, Optional ProcessOverPayment As Boolean = False) As Decimal Implements API.AccountingInfo.IARReceipt.ApplyCash
         Throw New NotImplementedException(" ApplyCash is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
     ''' <summary>
     ''' Adds All open orders for the Master Customer Id/ Sub Customer Id combination in thereceipt move the OrderPayorInfo Tab
     ''' </summary>
-    Public Overridable Function ShowOpenOrders() As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrders
+    Public Overridable Function ShowOpenOrders() As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrders
         Throw New NotImplementedException(" ShowOpenOrders is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
     ''' <summary>
@@ -2055,21 +2055,21 @@ Public Class ARReceipt
     ''' <param name="InvoiceNumber">The invoice number of the order to transfer funds from</param>
     ''' <returns>True if successfull, validation catagories if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function ShowOpenOrderByInvoice(InvoiceNumber As String) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrderByInvoice
+    Public Overridable Function ShowOpenOrderByInvoice(InvoiceNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrderByInvoice
         Throw New NotImplementedException(" ShowOpenOrderByInvoice is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
     ''' <summary>
     ''' Populates the receipiet for for the order balance + return material processing.
     ''' </summary>
-    Public Overridable Function CreateRapidReceiptForOrder(OrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.CreateRapidReceiptForOrder
+    Public Overridable Function CreateRapidReceiptForOrder(OrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.CreateRapidReceiptForOrder
         Throw New NotImplementedException(" CreateRapidReceiptForOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
     ''' <summary>
     ''' Populates  the receipient for the invoice balance.
     ''' </summary>
-    Public Overridable Function CreateRapidReceiptForInvoice(InvoiceNumber As String) As Boolean Implements AccountingInfo.IARReceipt.CreateRapidReceiptForInvoice
+    Public Overridable Function CreateRapidReceiptForInvoice(InvoiceNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.CreateRapidReceiptForInvoice
         Throw New NotImplementedException(" CreateRapidReceiptForInvoice is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2084,7 +2084,7 @@ Public Class ARReceipt
     ''' <param name="ToOrderLineNumber">The Order line Number to change the payor to</param>
     ''' <returns>True if succesfull, Valiate the Validation collection if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateLineReceiptTransferChangePayor(PayorMasterCustomer As String, PayorSubCustomer As Integer, FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer) As Boolean Implements AccountingInfo.IARReceipt.CreateLineReceiptTransferChangePayor
+    Public Overridable Function CreateLineReceiptTransferChangePayor(PayorMasterCustomer As String, PayorSubCustomer As Integer, FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer) As Boolean Implements API.AccountingInfo.IARReceipt.CreateLineReceiptTransferChangePayor
         Throw New NotImplementedException(" CreateLineReceiptTransferChangePayor is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2095,7 +2095,7 @@ Public Class ARReceipt
     ''' <param name="FromOrderLineNumber">The order line to transfer funds from</param>
     ''' <returns>True if successfull, validation catagoroes if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateReceiptTransferUnappliedReceipt(FromOrderNumber As String, Optional FromOrderLineNumber As Integer = 0) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferUnappliedReceipt
+    Public Overridable Function CreateReceiptTransferUnappliedReceipt(FromOrderNumber As String, Optional FromOrderLineNumber As Integer = 0) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferUnappliedReceipt
         Throw New NotImplementedException(" CreateReceiptTransferUnappliedReceipt is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2104,14 +2104,14 @@ Public Class ARReceipt
     ''' </summary>
     ''' <returns>True when authorization succeeded, else false.</returns>
     ''' <remarks></remarks>
-    Public Overridable Function AuthorizeCreditCard(addAuthorizationOrRejectionValidationIssue As Boolean) As Boolean Implements AccountingInfo.IARReceipt.AuthorizeCreditCard
+    Public Overridable Function AuthorizeCreditCard(addAuthorizationOrRejectionValidationIssue As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.AuthorizeCreditCard
         Throw New NotImplementedException(" AuthorizeCreditCard is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
     ''' <summary>
     ''' Saves the rceipts CCReference payor's CreditCardReference after encrypting it
     ''' </summary>
-    Public Overridable Function SaveCreditCardOfRecord() As String Implements AccountingInfo.IARReceipt.SaveCreditCardOfRecord
+    Public Overridable Function SaveCreditCardOfRecord() As String Implements API.AccountingInfo.IARReceipt.SaveCreditCardOfRecord
         Throw New NotImplementedException(" SaveCreditCardOfRecord is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2125,51 +2125,51 @@ Public Class ARReceipt
     ''' this value should be set to false as these transactions will no lnger be editted so tehre is no point
     ''' in adding the addition information.</param>
     ''' <remarks></remarks>
-    Public Overridable Function AuthorizeCreditCardAndSave(addAuthorizationOrRejectionValidationIssue As Boolean) As Boolean Implements AccountingInfo.IARReceipt.AuthorizeCreditCardAndSave
+    Public Overridable Function AuthorizeCreditCardAndSave(addAuthorizationOrRejectionValidationIssue As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.AuthorizeCreditCardAndSave
         Throw New NotImplementedException(" AuthorizeCreditCardAndSave is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function PreValidateCreditCardReceipt() As String Implements AccountingInfo.IARReceipt.PreValidateCreditCardReceipt
+    Public Overridable Function PreValidateCreditCardReceipt() As String Implements API.AccountingInfo.IARReceipt.PreValidateCreditCardReceipt
         Throw New NotImplementedException(" PreValidateCreditCardReceipt is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function IsReversalDateValid(ReversalDate As Date) As Boolean Implements AccountingInfo.IArReceipt.IsReversalDateValid
+    Public Overridable Function IsReversalDateValid(ReversalDate As Date) As Boolean Implements API.AccountingInfo.IArReceipt.IsReversalDateValid
         Throw New NotImplementedException(" IsReversalDateValid is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function IsTransferDateValid() As Boolean Implements AccountingInfo.IARReceipt.IsTransferDateValid
+    Public Overridable Function IsTransferDateValid() As Boolean Implements API.AccountingInfo.IARReceipt.IsTransferDateValid
         Throw New NotImplementedException(" IsTransferDateValid is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOrder(OrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.ShowOrder
+    Public Overridable Function ShowOrder(OrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOrder
         Throw New NotImplementedException(" ShowOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function InitializeReceiptDetails() As Boolean Implements AccountingInfo.IARReceipt.InitializeReceiptDetails
+    Public Overridable Function InitializeReceiptDetails() As Boolean Implements API.AccountingInfo.IARReceipt.InitializeReceiptDetails
         Throw New NotImplementedException(" InitializeReceiptDetails is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function AuthorizeCreditCard() As Boolean Implements AccountingInfo.IARReceipt.AuthorizeCreditCard
+    Public Overridable Function AuthorizeCreditCard() As Boolean Implements API.AccountingInfo.IARReceipt.AuthorizeCreditCard
         Throw New NotImplementedException(" AuthorizeCreditCard is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function AuthorizeCreditCardAndSave() As Boolean Implements AccountingInfo.IARReceipt.AuthorizeCreditCardAndSave
+    Public Overridable Function AuthorizeCreditCardAndSave() As Boolean Implements API.AccountingInfo.IARReceipt.AuthorizeCreditCardAndSave
         Throw New NotImplementedException(" AuthorizeCreditCardAndSave is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function InitializeFarTxns() As Boolean Implements AccountingInfo.IARReceipt.InitializeFarTxns
+    Public Overridable Function InitializeFarTxns() As Boolean Implements API.AccountingInfo.IARReceipt.InitializeFarTxns
         Throw New NotImplementedException(" InitializeFarTxns is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Sub DefaultReceiptCurrencyCode(CurrencyCode As String) Implements AccountingInfo.IARReceipt.DefaultReceiptCurrencyCode
+    Public Overridable Sub DefaultReceiptCurrencyCode(CurrencyCode As String) Implements API.AccountingInfo.IARReceipt.DefaultReceiptCurrencyCode
         Throw New NotImplementedException(" DefaultReceiptCurrencyCode is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
-    Public Overridable Function PreValidateCreditAndAuthorize() As Boolean Implements AccountingInfo.IARReceipt.PreValidateCreditAndAuthorize
+    Public Overridable Function PreValidateCreditAndAuthorize() As Boolean Implements API.AccountingInfo.IARReceipt.PreValidateCreditAndAuthorize
         Throw New NotImplementedException(" PreValidateCreditAndAuthorize is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOpenOrder(OrderMaster As OrderInfo.IOrderMaster, RefreshTxns As Boolean) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrder
+    Public Overridable Function ShowOpenOrder(OrderMaster As API.OrderInfo.IOrderMaster, RefreshTxns As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrder
         Throw New NotImplementedException(" ShowOpenOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2177,35 +2177,35 @@ Public Class ARReceipt
     ''' Three overloads of AddOrderLineToPayWithReceipt take a number and line, a detail object, or
     ''' an array of tuples. All three implement the one interface name.
     ''' </summary>
-    Public Overridable Function AddOrderLineToPayWithReceipt(oDetail As OrderInfo.IOrderDetail) As Boolean Implements AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
+    Public Overridable Function AddOrderLineToPayWithReceipt(oDetail As API.OrderInfo.IOrderDetail) As Boolean Implements API.AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
         Throw New NotImplementedException(" AddOrderLineToPayWithReceipt is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function AddOrderLineToPayWithReceipt(OrderNumberAndLines() As Tuple(Of String, Integer)) As Boolean Implements AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
+    Public Overridable Function AddOrderLineToPayWithReceipt(OrderNumberAndLines() As Tuple(Of String, Integer)) As Boolean Implements API.AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
         Throw New NotImplementedException(" AddOrderLineToPayWithReceipt is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOpenOrder(OrderNumber As String, ShowZeroDollorLines As Boolean) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrder
+    Public Overridable Function ShowOpenOrder(OrderNumber As String, ShowZeroDollorLines As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrder
         Throw New NotImplementedException(" ShowOpenOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOpenOrder(OrderMaster As OrderInfo.IOrderMaster, RefreshTxns As Boolean, ShowZeroDollorLines As Boolean) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrder
+    Public Overridable Function ShowOpenOrder(OrderMaster As API.OrderInfo.IOrderMaster, RefreshTxns As Boolean, ShowZeroDollorLines As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrder
         Throw New NotImplementedException(" ShowOpenOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOpenOrders(ShowZeroDollorOrderLines As Boolean) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrders
+    Public Overridable Function ShowOpenOrders(ShowZeroDollorOrderLines As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrders
         Throw New NotImplementedException(" ShowOpenOrders is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Sub RemoveUnpaidRows() Implements AccountingInfo.IARReceipt.RemoveUnpaidRows
+    Public Overridable Sub RemoveUnpaidRows() Implements API.AccountingInfo.IARReceipt.RemoveUnpaidRows
         Throw New NotImplementedException(" RemoveUnpaidRows is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
-    Public Overridable Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long) As String Implements AccountingInfo.IArReceipt.RetrieveCreditCardOfRecord
+    Public Overridable Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long) As String Implements API.AccountingInfo.IArReceipt.RetrieveCreditCardOfRecord
         Throw New NotImplementedException(" RetrieveCreditCardOfRecord is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function GetSavedCreditCards() As CustomerInfo.ICustomerOrderBatchDetailCreditCardViewList Implements AccountingInfo.IArReceipt.GetSavedCreditCards
+    Public Overridable Function GetSavedCreditCards() As API.CustomerInfo.ICustomerOrderBatchDetailCreditCardViewList Implements API.AccountingInfo.IArReceipt.GetSavedCreditCards
         Throw New NotImplementedException(" GetSavedCreditCards is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2213,15 +2213,15 @@ Public Class ARReceipt
     ''' Third overload of RetrieveCreditCardOfRecord. The parameter list alone tells the overloads
     ''' apart.
     ''' </summary>
-    Public Overridable Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long, ReceiptTypeCode As String, ForceReceiptTypeChange As Boolean) As String Implements AccountingInfo.IArReceipt.RetrieveCreditCardOfRecord
+    Public Overridable Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long, ReceiptTypeCode As String, ForceReceiptTypeChange As Boolean) As String Implements API.AccountingInfo.IArReceipt.RetrieveCreditCardOfRecord
         Throw New NotImplementedException(" RetrieveCreditCardOfRecord is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Sub FillCCBillingDescription() Implements AccountingInfo.IARReceipt.FillCCBillingDescription
+    Public Overridable Sub FillCCBillingDescription() Implements API.AccountingInfo.IARReceipt.FillCCBillingDescription
         Throw New NotImplementedException(" FillCCBillingDescription is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
-    Public Overridable Function GetCardNumberFromTrackData(TrackData As String) As String Implements AccountingInfo.IARReceipt.GetCardNumberFromTrackData
+    Public Overridable Function GetCardNumberFromTrackData(TrackData As String) As String Implements API.AccountingInfo.IARReceipt.GetCardNumberFromTrackData
         Throw New NotImplementedException(" GetCardNumberFromTrackData is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2309,7 +2309,7 @@ Public Class ARReceipt
         propertyAttributes(0) = New BindableAttribute(True)
         ' Descriptors are looked up on the type that GetAPITypeForInterface gives for IARReceipt,
         ' not on GetType(ARReceipt). The attribute array is passed along as the filter.
-        properties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(AccountingInfo.IARReceipt)), propertyAttributes)
+        properties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(API.AccountingInfo.IARReceipt)), propertyAttributes)
         ' PropertyDescriptorCollection.Sort(String()) returns a new collection. The properties
         ' named above come first, in the order listed, and any others come after them in the
         ' default alphabetical order. A property left off the list still appears, just after these

@@ -107,7 +107,7 @@ End Sub
 ''' </summary>
 ''' <param name="nIndex">Integer</param>
 ''' <page>CALNENIX.API.AccountingInfo.ARReceipts; CALNENIX.API.AccountingInfo.ARReceipt</page>
-Public ReadOnly Property Item(ByVal nIndex As [Integer]) As IARReceipt Implements IARReceipts.Item
+Public ReadOnly Property Item(ByVal nIndex As Integer) As IARReceipt Implements IARReceipts.Item
 	Get
 		' An index outside 0 to Count-1 returns Nothing instead of throwing, so callers must check
 		' the result for Nothing.
@@ -141,7 +141,7 @@ End Sub
 ''' <param name="Item">CALNENIX.API.AccountingInfo.ARReceipt The item to be added.</param>
 ''' <returns>Int32 - the index of the new member. Use this value with this collections Item property to access the new member.</returns>
 ''' <page>CALNENIX.API.AccountingInfo.ARReceipts; CALNENIX.API.AccountingInfo.ARReceipt; CALNENIX.API.AccountingInfo.ARReceipts.Add</page>
-Public Shadows Function	Add(ByVal Item As IARReceipt) As [Integer] Implements IARReceipts.Add
+Public Shadows Function	Add(ByVal Item As IARReceipt) As Integer Implements IARReceipts.Add
 	MyBase.Add(Item)
 	' The returned index assumes the base Add appends at the end. With 3 items, the new one lands
 	' at index 3 and Count - 1 = 4 - 1 = 3.

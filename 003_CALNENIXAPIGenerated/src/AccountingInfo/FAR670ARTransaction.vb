@@ -1,4 +1,3 @@
-Imports App = CALNENIX.API
 Imports Gen = CALNENIX.API.Generated
 Imports Com = CALNENIX.API.Core
 Imports System.ComponentModel
@@ -13,7 +12,7 @@ Namespace AccountingInfo
 <Serializable(), DescriptionAttribute("FAR670 AR Transaction")> _
 Public Class FAR670ARTransaction
     Inherits Com.BusinessObject
-    Implements App.AccountingInfo.IFAR670ARTransaction
+    Implements API.AccountingInfo.IFAR670ARTransaction
 
     Public Sub New()
         MyBase.New()
@@ -50,7 +49,7 @@ Public Class FAR670ARTransaction
     ''' appear in PropertyDescriptors, so a rename must change the property, both string keys and
     ''' the name list together.
     ''' </summary>
-    Public Overridable Property ARTransactionNumber As Long Implements App.AccountingInfo.IFAR670ARTransaction.ARTransactionNumber
+    Public Overridable Property ARTransactionNumber As Long Implements API.AccountingInfo.IFAR670ARTransaction.ARTransactionNumber
         Get
             Return Getter(Of Long)("ARTransactionNumber")
         End Get
@@ -59,7 +58,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property OrderNumber As String Implements App.AccountingInfo.IFAR670ARTransaction.OrderNumber
+    Public Overridable Property OrderNumber As String Implements API.AccountingInfo.IFAR670ARTransaction.OrderNumber
         Get
             Return Getter(Of String)("OrderNumber")
         End Get
@@ -68,7 +67,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property OrderLineNumber As Decimal Implements App.AccountingInfo.IFAR670ARTransaction.OrderLineNumber
+    Public Overridable Property OrderLineNumber As Decimal Implements API.AccountingInfo.IFAR670ARTransaction.OrderLineNumber
         Get
             Return Getter(Of Decimal)("OrderLineNumber")
         End Get
@@ -77,7 +76,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property ReportingJobId As Long Implements App.AccountingInfo.IFAR670ARTransaction.ReportingJobId
+    Public Overridable Property ReportingJobId As Long Implements API.AccountingInfo.IFAR670ARTransaction.ReportingJobId
         Get
             Return Getter(Of Long)("ReportingJobId")
         End Get
@@ -86,7 +85,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property ProductId As Long Implements App.AccountingInfo.IFAR670ARTransaction.ProductId
+    Public Overridable Property ProductId As Long Implements API.AccountingInfo.IFAR670ARTransaction.ProductId
         Get
             Return Getter(Of Long)("ProductId")
         End Get
@@ -95,7 +94,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property Subsystem As String Implements App.AccountingInfo.IFAR670ARTransaction.Subsystem
+    Public Overridable Property Subsystem As String Implements API.AccountingInfo.IFAR670ARTransaction.Subsystem
         Get
             Return Getter(Of String)("Subsystem")
         End Get
@@ -104,7 +103,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property Batch As String Implements App.AccountingInfo.IFAR670ARTransaction.Batch
+    Public Overridable Property Batch As String Implements API.AccountingInfo.IFAR670ARTransaction.Batch
         Get
             Return Getter(Of String)("Batch")
         End Get
@@ -113,7 +112,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property Application As String Implements App.AccountingInfo.IFAR670ARTransaction.Application
+    Public Overridable Property Application As String Implements API.AccountingInfo.IFAR670ARTransaction.Application
         Get
             Return Getter(Of String)("Application")
         End Get
@@ -122,7 +121,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property OrganizationId As String Implements App.AccountingInfo.IFAR670ARTransaction.OrganizationId
+    Public Overridable Property OrganizationId As String Implements API.AccountingInfo.IFAR670ARTransaction.OrganizationId
         Get
             Return Getter(Of String)("OrganizationId")
         End Get
@@ -131,7 +130,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property OrganizationUnitId As String Implements App.AccountingInfo.IFAR670ARTransaction.OrganizationUnitId
+    Public Overridable Property OrganizationUnitId As String Implements API.AccountingInfo.IFAR670ARTransaction.OrganizationUnitId
         Get
             Return Getter(Of String)("OrganizationUnitId")
         End Get
@@ -140,7 +139,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property InvoiceNumber As String Implements App.AccountingInfo.IFAR670ARTransaction.InvoiceNumber
+    Public Overridable Property InvoiceNumber As String Implements API.AccountingInfo.IFAR670ARTransaction.InvoiceNumber
         Get
             Return Getter(Of String)("InvoiceNumber")
         End Get
@@ -149,7 +148,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property InvoiceDate As Date Implements App.AccountingInfo.IFAR670ARTransaction.InvoiceDate
+    Public Overridable Property InvoiceDate As Date Implements API.AccountingInfo.IFAR670ARTransaction.InvoiceDate
         Get
             Return Getter(Of Date)("InvoiceDate")
         End Get
@@ -158,7 +157,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property BillMasterCustomerId As String Implements App.AccountingInfo.IFAR670ARTransaction.BillMasterCustomerId
+    Public Overridable Property BillMasterCustomerId As String Implements API.AccountingInfo.IFAR670ARTransaction.BillMasterCustomerId
         Get
             Return Getter(Of String)("BillMasterCustomerId")
         End Get
@@ -171,7 +170,7 @@ Public Class FAR670ARTransaction
     ''' The bill-to customer is a String master id paired with an Integer sub id. The ship-to pair
     ''' below uses the same types.
     ''' </summary>
-    Public Overridable Property BillSubCustomerId As Integer Implements App.AccountingInfo.IFAR670ARTransaction.BillSubCustomerId
+    Public Overridable Property BillSubCustomerId As Integer Implements API.AccountingInfo.IFAR670ARTransaction.BillSubCustomerId
         Get
             Return Getter(Of Integer)("BillSubCustomerId")
         End Get
@@ -180,7 +179,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property ShipMasterCustomerId As String Implements App.AccountingInfo.IFAR670ARTransaction.ShipMasterCustomerId
+    Public Overridable Property ShipMasterCustomerId As String Implements API.AccountingInfo.IFAR670ARTransaction.ShipMasterCustomerId
         Get
             Return Getter(Of String)("ShipMasterCustomerId")
         End Get
@@ -189,7 +188,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property ShipSubCustomerId As Integer Implements App.AccountingInfo.IFAR670ARTransaction.ShipSubCustomerId
+    Public Overridable Property ShipSubCustomerId As Integer Implements API.AccountingInfo.IFAR670ARTransaction.ShipSubCustomerId
         Get
             Return Getter(Of Integer)("ShipSubCustomerId")
         End Get
@@ -198,7 +197,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property ReceiptNumber As Long Implements App.AccountingInfo.IFAR670ARTransaction.ReceiptNumber
+    Public Overridable Property ReceiptNumber As Long Implements API.AccountingInfo.IFAR670ARTransaction.ReceiptNumber
         Get
             Return Getter(Of Long)("ReceiptNumber")
         End Get
@@ -207,7 +206,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property VoucherNumber As Long Implements App.AccountingInfo.IFAR670ARTransaction.VoucherNumber
+    Public Overridable Property VoucherNumber As Long Implements API.AccountingInfo.IFAR670ARTransaction.VoucherNumber
         Get
             Return Getter(Of Long)("VoucherNumber")
         End Get
@@ -216,7 +215,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property TransactionDate As Date Implements App.AccountingInfo.IFAR670ARTransaction.TransactionDate
+    Public Overridable Property TransactionDate As Date Implements API.AccountingInfo.IFAR670ARTransaction.TransactionDate
         Get
             Return Getter(Of Date)("TransactionDate")
         End Get
@@ -225,7 +224,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property TransactionTypeCode As Com.ICode Implements App.AccountingInfo.IFAR670ARTransaction.TransactionTypeCode
+    Public Overridable Property TransactionTypeCode As Com.ICode Implements API.AccountingInfo.IFAR670ARTransaction.TransactionTypeCode
         Get
             Return Getter(Of Com.ICode)("TransactionTypeCode")
         End Get
@@ -253,7 +252,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property ActualCurrencyCode As String Implements App.AccountingInfo.IFAR670ARTransaction.ActualCurrencyCode
+    Public Overridable Property ActualCurrencyCode As String Implements API.AccountingInfo.IFAR670ARTransaction.ActualCurrencyCode
         Get
             Return Getter(Of String)("ActualCurrencyCode")
         End Get
@@ -262,7 +261,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property ActualAmount As Decimal Implements App.AccountingInfo.IFAR670ARTransaction.ActualAmount
+    Public Overridable Property ActualAmount As Decimal Implements API.AccountingInfo.IFAR670ARTransaction.ActualAmount
         Get
             Return Getter(Of Decimal)("ActualAmount")
         End Get
@@ -271,7 +270,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property BaseAmount As Decimal Implements App.AccountingInfo.IFAR670ARTransaction.BaseAmount
+    Public Overridable Property BaseAmount As Decimal Implements API.AccountingInfo.IFAR670ARTransaction.BaseAmount
         Get
             Return Getter(Of Decimal)("BaseAmount")
         End Get
@@ -284,7 +283,7 @@ Public Class FAR670ARTransaction
     ''' ActualAmount, BaseAmount and ExchangeRate are stored independently. Setting one never
     ''' recalculates the others, so callers keep them consistent.
     ''' </summary>
-    Public Overridable Property ExchangeRate As Decimal Implements App.AccountingInfo.IFAR670ARTransaction.ExchangeRate
+    Public Overridable Property ExchangeRate As Decimal Implements API.AccountingInfo.IFAR670ARTransaction.ExchangeRate
         Get
             Return Getter(Of Decimal)("ExchangeRate")
         End Get
@@ -293,7 +292,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property ExchangeRateDate As Date Implements App.AccountingInfo.IFAR670ARTransaction.ExchangeRateDate
+    Public Overridable Property ExchangeRateDate As Date Implements API.AccountingInfo.IFAR670ARTransaction.ExchangeRateDate
         Get
             Return Getter(Of Date)("ExchangeRateDate")
         End Get
@@ -302,7 +301,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property Comments As String Implements App.AccountingInfo.IFAR670ARTransaction.Comments
+    Public Overridable Property Comments As String Implements API.AccountingInfo.IFAR670ARTransaction.Comments
         Get
             Return Getter(Of String)("Comments")
         End Get
@@ -311,7 +310,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property PostedFlag As Boolean Implements App.AccountingInfo.IFAR670ARTransaction.PostedFlag
+    Public Overridable Property PostedFlag As Boolean Implements API.AccountingInfo.IFAR670ARTransaction.PostedFlag
         Get
             Return Getter(Of Boolean)("PostedFlag")
         End Get
@@ -320,7 +319,7 @@ Public Class FAR670ARTransaction
         End Set
     End Property
 
-    Public Overridable Property GLTransactionNumber As Long Implements App.AccountingInfo.IFAR670ARTransaction.GLTransactionNumber
+    Public Overridable Property GLTransactionNumber As Long Implements API.AccountingInfo.IFAR670ARTransaction.GLTransactionNumber
         Get
             Return Getter(Of Long)("GLTransactionNumber")
         End Get
@@ -333,25 +332,25 @@ Public Class FAR670ARTransaction
     ''' The audit fields and ConcurrencyId have no setter here. Their values reach the object only
     ''' through the base class, for example from the DataRow given to the constructor.
     ''' </summary>
-    Public Overridable ReadOnly Property AddedBy As String Implements App.AccountingInfo.IFAR670ARTransaction.AddedBy
+    Public Overridable ReadOnly Property AddedBy As String Implements API.AccountingInfo.IFAR670ARTransaction.AddedBy
         Get
             Return Getter(Of String)("AddedBy")
         End Get
     End Property
 
-    Public Overridable ReadOnly Property AddedOn As Date Implements App.AccountingInfo.IFAR670ARTransaction.AddedOn
+    Public Overridable ReadOnly Property AddedOn As Date Implements API.AccountingInfo.IFAR670ARTransaction.AddedOn
         Get
             Return Getter(Of Date)("AddedOn")
         End Get
     End Property
 
-    Public Overridable ReadOnly Property ChangedBy As String Implements App.AccountingInfo.IFAR670ARTransaction.ChangedBy
+    Public Overridable ReadOnly Property ChangedBy As String Implements API.AccountingInfo.IFAR670ARTransaction.ChangedBy
         Get
             Return Getter(Of String)("ChangedBy")
         End Get
     End Property
 
-    Public Overridable ReadOnly Property ChangedOn As Date Implements App.AccountingInfo.IFAR670ARTransaction.ChangedOn
+    Public Overridable ReadOnly Property ChangedOn As Date Implements API.AccountingInfo.IFAR670ARTransaction.ChangedOn
         Get
             Return Getter(Of Date)("ChangedOn")
         End Get
@@ -360,7 +359,7 @@ Public Class FAR670ARTransaction
     ''' <summary>
     ''' Exposed read-only so callers cannot change the value the base class holds for this row.
     ''' </summary>
-    Public Overridable ReadOnly Property ConcurrencyId As Long Implements App.AccountingInfo.IFAR670ARTransaction.ConcurrencyId
+    Public Overridable ReadOnly Property ConcurrencyId As Long Implements API.AccountingInfo.IFAR670ARTransaction.ConcurrencyId
         Get
             Return Getter(Of Long)("ConcurrencyId")
         End Get
@@ -415,7 +414,7 @@ Public Class FAR670ARTransaction
         ' Sort(PropertyNames) puts the named properties first, in array order, and sorts any
         ' others alphabetically after them. The properties come from the API type mapped to the
         ' interface, not from GetType of this class.
-        Return App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(App.AccountingInfo.IFAR670ARTransaction)), Filter).Sort(PropertyNames)
+        Return App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(API.AccountingInfo.IFAR670ARTransaction)), Filter).Sort(PropertyNames)
 
     End Function
 

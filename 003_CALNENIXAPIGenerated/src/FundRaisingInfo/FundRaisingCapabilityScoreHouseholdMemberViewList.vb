@@ -1,4 +1,3 @@
-Imports App = CALNENIX.API.Core.ApplicationAPI
 Imports TIMSSAPI = CALNENIX.API.Core
 Imports System.Collections.Generic
 Imports System.Collections.ObjectModel

@@ -73,7 +73,7 @@ Namespace FundRaisingInfo
             Return Count - 1
         End Function
 
-        Public Overloads Function AddNew() As IFundRaisingEventBudgetTemplate Implements IBindingListView(Of IFundRaisingEventBudgetTemplate).AddNew
+        Public Overloads Function AddNew() As IFundRaisingEventBudgetTemplate Implements IFundRaisingEventBudgetTemplates.AddNew
             Return DirectCast(MyBase.AddNew, IFundRaisingEventBudgetTemplate)
         End Function
 

@@ -316,16 +316,16 @@ Namespace FundRaisingInfo
         End Property
 
         <Bindable(True)>
-        Public Overridable ReadOnly Property LocationCustomer() As CustomerInfo.ICustomer Implements IFundRaisingEventMaster.LocationCustomer
+        Public Overridable ReadOnly Property LocationCustomer() As API.CustomerInfo.ICustomer Implements IFundRaisingEventMaster.LocationCustomer
             Get
-                Return Getter(Of CustomerInfo.ICustomer)("LocationCustomer")
+                Return Getter(Of API.CustomerInfo.ICustomer)("LocationCustomer")
             End Get
         End Property
 
         <Bindable(True)>
-        Public Overridable ReadOnly Property ChapterCustomerInfo() As CustomerInfo.ICustomer Implements IFundRaisingEventMaster.ChapterCustomerInfo
+        Public Overridable ReadOnly Property ChapterCustomerInfo() As API.CustomerInfo.ICustomer Implements IFundRaisingEventMaster.ChapterCustomerInfo
             Get
-                Return Getter(Of CustomerInfo.ICustomer)("ChapterCustomerInfo")
+                Return Getter(Of API.CustomerInfo.ICustomer)("ChapterCustomerInfo")
             End Get
         End Property
 

@@ -76,7 +76,7 @@ Public Class FundRaisingProspectMovesPlanStages
         AddNew = CType(MyBase.AddNew(), API.FundRaisingInfo.IFundRaisingProspectMovesPlanStage)
     End Function
 
-    Public Function CreateNew() As API.FundRaisingInfo.IFundRaisingProspectMovesPlanStage Implements Core.IBusinessObjectCollection.CreateNew
+    Public Function CreateNew() As API.FundRaisingInfo.IFundRaisingProspectMovesPlanStage Implements API.FundRaisingInfo.IFundRaisingProspectMovesPlanStages.CreateNew
         CreateNew = CType(BaseCreateNew(), API.FundRaisingInfo.IFundRaisingProspectMovesPlanStage)
         ' Marks the created item as new. AddNew does not set this flag here.
         CreateNew.IsNewObjectFlag = True

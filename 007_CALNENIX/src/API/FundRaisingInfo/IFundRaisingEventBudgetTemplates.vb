@@ -6,6 +6,7 @@ Namespace API.FundRaisingInfo
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
     Overloads Sub Fill(FundRaisingEventBudgetTemplateId As Long)
     Overloads Function Add(Item As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplate) As Int32
+    Overloads Function AddNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplate
     Function CreateNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplate
     Overloads Sub Remove(Item As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplate)
   End Interface

@@ -8,6 +8,7 @@ Namespace API.FundRaisingInfo
     Overloads Sub Fill(ByVal FundRaisingProspectMovesPlanStageId As Decimal)
     Overloads Function Add(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlanStage) As Integer
     Overloads Function AddNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlanStage
+    Function CreateNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlanStage
     Overloads Sub Remove(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlanStage)
   End Interface
 End Namespace
