@@ -771,7 +771,7 @@ Namespace AccountingInfo
 			' filter. Every public property of this class carries that mark, so the filter drops
 			' none of them here.
 			attributesarray(0) = New BindableAttribute(True)
-			Dim pdc As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IARBatch)), attributesarray)
+			Dim pdc As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IARBatch)), attributesarray)
 			' Sort places the listed names first, in this order. The remaining properties, such as
 			' the totals, flags and child lists, follow in the collection's default order.
 			Return pdc.Sort(PropertiesToSort)

@@ -60,7 +60,7 @@ Namespace AccountingInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ReceiptNumber As Long, ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ReceiptNumber As Long, ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal)
             ' Clearing the filter first keeps criteria from an earlier Fill from being combined
             ' with these. Without it, repeated calls would narrow the result further each time.
             Filter.Reset()

@@ -108,7 +108,7 @@ Namespace AccountingInfo
         '*  RETURNS: Nothing
         '*
         '***************************************************************************************
-        Overridable Sub Fill(ByVal ReceiptNumber As Long, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Batch As String)
+        Overridable Overloads Sub Fill(ByVal ReceiptNumber As Long, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Batch As String)
 
             ' Reset clears any earlier criteria first. Without it, a second Fill on the same list
             ' would combine the old batch, receipt and organization filters with the new ones.

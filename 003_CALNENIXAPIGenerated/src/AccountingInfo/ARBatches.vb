@@ -117,7 +117,7 @@ Namespace AccountingInfo
             Filter.Add("OrganizationUnitId", OrganizationUnitId)
             Filter.Add("Batch", Batch)
 
-            Fill()
+            MyBase.Fill()
 
         End Sub
 

@@ -88,7 +88,7 @@ Namespace AccountingInfo
     ''' given to the id property in InitializeSchema; renaming one without the other breaks the
     ''' lookup.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal EcheckReqAnswerId As Long)
+    Public Overridable Overloads Sub Fill(ByVal EcheckReqAnswerId As Long)
       Filter.Reset()
       ' The id goes in as text, e.g. 42 becomes "42".
       Filter.Add("EcheckReqAnswerId", CStr(EcheckReqAnswerId))

@@ -2309,7 +2309,7 @@ Public Class ARReceipt
         propertyAttributes(0) = New BindableAttribute(True)
         ' Descriptors are looked up on the type that GetAPITypeForInterface gives for IARReceipt,
         ' not on GetType(ARReceipt). The attribute array is passed along as the filter.
-        properties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(API.AccountingInfo.IARReceipt)), propertyAttributes)
+        properties = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(API.AccountingInfo.IARReceipt)), propertyAttributes)
         ' PropertyDescriptorCollection.Sort(String()) returns a new collection. The properties
         ' named above come first, in the order listed, and any others come after them in the
         ' default alphabetical order. A property left off the list still appears, just after these

@@ -92,7 +92,7 @@ End Property
 ''' </summary>
 ''' <param name="OrderNumber">OrderNumber parameter</param>
 
-Overridable Sub Fill(OrderNumber As String)
+Overridable Overloads Sub Fill(OrderNumber As String)
 	' Reset first so criteria from an earlier Fill do not combine with the new order number.
 	Filter.Reset()
 	Filter.Add("OrderNumber", OrderNumber)

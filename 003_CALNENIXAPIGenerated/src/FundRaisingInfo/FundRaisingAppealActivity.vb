@@ -380,7 +380,7 @@ Namespace FundRaisingInfo
       Dim AllProperties As PropertyDescriptorCollection
       ' Properties are read from the API type registered for the interface. Because this is a
       ' Shared function, it has no instance to ask.
-      AllProperties = TypeCache.GetProperties( _
+      AllProperties = App.TypeCache.GetProperties( _
         GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingAppealActivity)), Attributes _
        )
 

@@ -135,7 +135,7 @@ Namespace FundRaisingInfo
             Me.Filter.Add("OrganizationUnitId", OrganizationUnitId)
             Me.Filter.Add("Appeal", Appeal)
             ' Runs the load with only the three key values just set.
-            Fill()
+            MyBase.Fill()
 
         End Sub
 

@@ -90,7 +90,7 @@ Namespace FundRaisingInfo
 
 #Region " Fill "
 
-        Overridable Sub Fill(ByVal FundRaisingAuctionItemId As Long, _
+        Overridable Overloads Sub Fill(ByVal FundRaisingAuctionItemId As Long, _
                 ByVal FundRaisingProcurementDetailId As Long)
             ' Conditions left over from an earlier fill would otherwise narrow this query. Reset
             ' first so only the two key values below apply.

@@ -85,7 +85,7 @@ Namespace FundRaisingInfo
         ''' <summary>
         ''' Fill collection of sub objects by filter
         ''' </summary>
-        Public Overridable Sub Fill(ByVal FundRaisingCustomerCapabilityScoreId As Long)
+        Public Overridable Overloads Sub Fill(ByVal FundRaisingCustomerCapabilityScoreId As Long)
             ' Clears earlier criteria so that only this score id filters the load. A previous
             ' Fill's filter is never combined with this one.
             Filter.Reset()

@@ -101,7 +101,7 @@ Namespace FundRaisingInfo
       Filter.Reset()
       Filter.Add("FundRaisingCreditId", CStr(FundRaisingCreditId))
       ' Loads the list using only the single FundRaisingCreditId criterion set above.
-      Fill()
+      MyBase.Fill()
     End Sub
 
     ''' <summary>

@@ -168,7 +168,7 @@ Namespace FundRaisingInfo
 			Schema.Name = Me._ListInterface.FullName
 			Schema.ItemCaption = "Fund Raising Customer Funding Interest"
 			Schema.TableName = "FND_CUSTOMER_FUNDING_INTEREST"
-			Schema.DatabaseObjectType = DatabaseObjectTypeEnum.DBTable
+			Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
 			' This is the only key column (KeyPosition 1). It is auto-numbered and limited to 0
 			' through 999999999.

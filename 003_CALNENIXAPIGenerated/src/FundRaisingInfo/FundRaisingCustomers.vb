@@ -85,7 +85,7 @@ Namespace FundRaisingInfo
         ''' The four arguments feed the same fields that the schema marks as key positions 1 to 4:
         ''' OrganizationId, OrganizationUnitId, MasterCustomerId and SubCustomerId.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer)
             ' The filter is reset before the keys are added, so criteria left from an earlier fill
             ' on this collection are not combined with these.
             Filter.Reset()

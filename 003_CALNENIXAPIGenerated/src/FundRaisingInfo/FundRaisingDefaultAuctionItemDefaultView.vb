@@ -255,7 +255,7 @@ Namespace FundRaisingInfo
 
       ' Descriptors are resolved from the type found for the interface, not from GetType(Me), so
       ' the result is the same for derived classes.
-      Dim Props As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IFundRaisingDefaultAuctionItemDefaultView)), Attributes)
+      Dim Props As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IFundRaisingDefaultAuctionItemDefaultView)), Attributes)
       ' Sort places the listed names first in array order, and any other returned descriptors
       ' follow alphabetically. MapCategoryCodeString and MapTypeCodeString are not listed, so if
       ' returned they land after ConcurrencyId.

@@ -265,7 +265,7 @@ Namespace FundRaisingInfo
             ' then sorted. Sort puts the listed names first, in list order. Any property not
             ' listed, such as EventBudgetDetails or CanAddExpense if it is returned, follows in
             ' alphabetical order.
-            Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(IFundRaisingEventBudget)), Attrib).Sort(SortOrder)
+            Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IFundRaisingEventBudget)), Attrib).Sort(SortOrder)
         End Function
 
 #End Region 'Property Descriptors

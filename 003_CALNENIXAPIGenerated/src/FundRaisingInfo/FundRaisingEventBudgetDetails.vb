@@ -112,7 +112,7 @@ Public Class FundRaisingEventBudgetDetails
         ' set before filling.
         Filter.Add("Account", Account)
 
-        Fill()
+        MyBase.Fill()
 
     End Sub
 
@@ -187,8 +187,7 @@ Public Class FundRaisingEventBudgetDetails
         nSchema.Name = _ListInterface.FullName
         nSchema.ItemCaption = "Fund Raising Event Budget Detail"
         nSchema.TableName = "FND_EVENT_BUDGET_DETAIL"
-        ' The table is reached through stored procedures rather than direct table access.
-        nSchema.DatabaseObjectType = DatabaseObjectTypeEnum.StoredProc
+        nSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         nBudgetDetailId = New LongValuePropertyInfo
         With nBudgetDetailId

@@ -59,7 +59,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("FundRaisingEventBudgetDetailId")
           End Get
           Set(value As Long)
-              SetProperty("FundRaisingEventBudgetDetailId", value)
+              Setter("FundRaisingEventBudgetDetailId", value)
           End Set
       End Property
 
@@ -69,7 +69,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("FundRaisingEventBudgetExpenseId")
           End Get
           Set(value As Long)
-              SetProperty("FundRaisingEventBudgetExpenseId", value)
+              Setter("FundRaisingEventBudgetExpenseId", value)
           End Set
       End Property
 
@@ -79,7 +79,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("ExpenseDate")
           End Get
           Set(value As Date)
-              SetProperty("ExpenseDate", value)
+              Setter("ExpenseDate", value)
           End Set
       End Property
 
@@ -91,7 +91,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("ExpenseClassCode")
           End Get
           Set(value As API.Core.ICode)
-              SetProperty("ExpenseClassCode", value)
+              Setter("ExpenseClassCode", value)
           End Set
       End Property
 
@@ -99,7 +99,7 @@ Namespace FundRaisingInfo
           Get
               ' Uses the same "ExpenseClassCode" key as the typed property, so this string view
               ' and ExpenseClassCode read and write one stored value.
-              Return GetPropertyValue("ExpenseClassCode", True)
+              Return Getter("ExpenseClassCode", True)
           End Get
           Set(value As String)
               ' The lookup goes through the list of the code object the property already holds, so
@@ -117,7 +117,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("Amount")
           End Get
           Set(value As Decimal)
-              SetProperty("Amount", value)
+              Setter("Amount", value)
           End Set
       End Property
 
@@ -127,7 +127,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("VendorMasterCustomerId")
           End Get
           Set(value As String)
-              SetProperty("VendorMasterCustomerId", value)
+              Setter("VendorMasterCustomerId", value)
           End Set
       End Property
 
@@ -137,7 +137,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("VendorSubCustomerId")
           End Get
           Set(value As Integer)
-              SetProperty("VendorSubCustomerId", value)
+              Setter("VendorSubCustomerId", value)
           End Set
       End Property
 
@@ -147,7 +147,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("VendorName")
           End Get
           Set(value As String)
-              SetProperty("VendorName", value)
+              Setter("VendorName", value)
           End Set
       End Property
 
@@ -157,7 +157,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("ExpenseReference")
           End Get
           Set(value As String)
-              SetProperty("ExpenseReference", value)
+              Setter("ExpenseReference", value)
           End Set
       End Property
 
@@ -167,7 +167,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("ExpenseContract")
           End Get
           Set(value As String)
-              SetProperty("ExpenseContract", value)
+              Setter("ExpenseContract", value)
           End Set
       End Property
 
@@ -209,7 +209,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("Comments")
           End Get
           Set(value As String)
-              SetProperty("Comments", value)
+              Setter("Comments", value)
           End Set
       End Property
 
@@ -249,7 +249,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("Account")
           End Get
           Set(value As String)
-              SetProperty("Account", value)
+              Setter("Account", value)
           End Set
       End Property
 
@@ -259,7 +259,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("OrganizationId")
           End Get
           Set(value As String)
-              SetProperty("OrganizationId", value)
+              Setter("OrganizationId", value)
           End Set
       End Property
 
@@ -269,7 +269,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("OrganizationUnitId")
           End Get
           Set(value As String)
-              SetProperty("OrganizationUnitId", value)
+              Setter("OrganizationUnitId", value)
           End Set
       End Property
 
@@ -279,7 +279,7 @@ Namespace FundRaisingInfo
               Return GetPropertyValue("CompanyNumber")
           End Get
           Set(value As String)
-              SetProperty("CompanyNumber", value)
+              Setter("CompanyNumber", value)
           End Set
       End Property
 

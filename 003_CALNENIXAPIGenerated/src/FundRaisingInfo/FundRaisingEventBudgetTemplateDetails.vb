@@ -48,9 +48,9 @@ Public Class FundRaisingEventBudgetTemplateDetails
         _ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplateDetails)
         ' The concrete list and item types are looked up from their interfaces. The interface
         ' fields must be set before these lookups.
-        _ListType = CALNENIX.API.Global.App.GetAPITypeForInterface(_ListInterface)
+        _ListType = CALNENIX.Global.App.GetAPITypeForInterface(_ListInterface)
         _ItemInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplateDetail)
-        _ItemType = CALNENIX.API.Global.App.GetAPITypeForInterface(_ItemInterface)
+        _ItemType = CALNENIX.Global.App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
     Default Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplateDetail Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplateDetails.Item
@@ -65,7 +65,7 @@ Public Class FundRaisingEventBudgetTemplateDetails
         End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal FundRaisingEventBudgetTemplateDetailId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplateDetails.Fill
+    Public Overridable Overloads Sub Fill(ByVal FundRaisingEventBudgetTemplateDetailId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplateDetails.Fill
         ' The filter is cleared first so only the identifier limits the load. Without the reset,
         ' conditions left from an earlier fill would still apply.
         Filter.Reset()
@@ -108,7 +108,7 @@ Public Class FundRaisingEventBudgetTemplateDetails
         Dim lpi As ListPropertyInfo
         s = New CALNENIX.API.Core.Schema()
 
-        s.Name = Me.ListInterface.FullName
+        s.Name = Me._ListInterface.FullName
         s.ItemCaption = "Fund Raising Event Budget Template Detail"
         s.TableName = "FND_EVENT_BUDGET_TEMPLATE_DETAIL"
         s.DatabaseObjectType = DatabaseObjectTypeEnum.Table
@@ -378,7 +378,7 @@ Public Class FundRaisingEventBudgetTemplateDetails
     End Sub
 
     Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
-        Dim x As Type = CALNENIX.API.Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplateDetail))
+        Dim x As Type = CALNENIX.Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetTemplateDetail))
         ' FlattenHierarchy lets a public static PropertyDescriptors inherited by the item type be
         ' found.
         Dim m As MethodInfo = x.GetMethod("PropertyDescriptors", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.FlattenHierarchy)

@@ -78,7 +78,7 @@ Namespace FundRaisingInfo
       End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal FundRaisingEventCommitteeId As Long)
+    Public Overridable Overloads Sub Fill(ByVal FundRaisingEventCommitteeId As Long)
       ' Clears earlier filter conditions, so a previous Fill cannot combine with this key and
       ' narrow the result.
       Filter.Reset()

@@ -167,7 +167,7 @@ Namespace FundRaisingInfo
             c.ItemCaption = "Fund Raising Event Company Forecast View"
             c.TableName = "FND_EVENT_COMPANY_FORECAST_VW"
             ' Declared as a read-only view.
-            c.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.ReadOnlyView
+            c.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.View
 
 #Region " > Property Definitions "
             'Property Declarations. 

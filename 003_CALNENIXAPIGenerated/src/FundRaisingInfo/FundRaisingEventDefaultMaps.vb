@@ -6,6 +6,7 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.API.Interfaces
 
 Imports CALNENIX.API.FundRaisingInfo
+Imports CALNENIX.Enumerations
 
 Namespace FundRaisingInfo
 
@@ -94,7 +95,7 @@ Namespace FundRaisingInfo
             ' becomes "42".
             Filter.Add("FundRaisingEventDefaultMapId", CStr(FundRaisingEventDefaultMapId))
 
-            Fill()
+            MyBase.Fill()
 
         End Sub
 

@@ -81,7 +81,7 @@ Public Class FundRaisingEventForecasts
 
 #Region " Fill "
 
-  Public Overridable Sub Fill(FundRaisingEventForecastingId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventForecasts.Fill
+  Public Overridable Overloads Sub Fill(FundRaisingEventForecastingId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventForecasts.Fill
     ' Reset clears earlier criteria first. Without it, a second Fill would combine the old filter
     ' with the new id.
     Filter.Reset()

@@ -217,7 +217,7 @@ Namespace FundRaisingInfo
 			' Only properties marked Bindable(True) are returned.
 			attr(0) = New ComponentModel.BindableAttribute(True)
 
-			PropertyDescriptors = App.TypeCache.GetProperties(CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventProgressReport)), attr)
+			PropertyDescriptors = App.TypeCache.GetProperties(CALNENIX.API.Core.ApplicationFacade.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventProgressReport)), attr)
 
 			' Sort returns a new ordered collection. The unsorted one held in PropertyDescriptors
 			' is not returned.

@@ -86,7 +86,7 @@ Namespace FundRaisingInfo
 		''' Loads the reports matching one FundRaisingEventProgressReportId, which is the key
 		''' column.
 		''' </summary>
-		Public Overridable Sub Fill(FundRaisingEventProgressReportId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventProgressReports.Fill
+		Public Overridable Overloads Sub Fill(FundRaisingEventProgressReportId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventProgressReports.Fill
 
 			' The reset drops any earlier criteria, so only this id restricts the load.
 			Me.Filter.Reset()
@@ -447,7 +447,7 @@ Namespace FundRaisingInfo
 		''' </summary>
 		Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 
-			Dim itemType As Type = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventProgressReport))
+			Dim itemType As Type = CALNENIX.API.Core.ApplicationFacade.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventProgressReport))
 			Dim staticMethod As Reflection.MethodInfo = _
 				itemType.GetMethod("PropertyDescriptors", _
 												   Reflection.BindingFlags.Static _

@@ -1011,7 +1011,7 @@ Namespace FundRaisingInfo
             ' Sort returns a new, reordered collection and leaves the lookup result as it was. The
             ' type is resolved from the IFundRaisingEventRegistrant interface rather than from
             ' this class directly.
-            Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(IFundRaisingEventRegistrant)), Attr).Sort(Props)
+            Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IFundRaisingEventRegistrant)), Attr).Sort(Props)
 
         End Function
 #End Region

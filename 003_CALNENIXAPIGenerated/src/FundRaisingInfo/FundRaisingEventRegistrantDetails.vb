@@ -87,7 +87,7 @@ Namespace FundRaisingInfo
 
 # Region "Filling Methods"
 
-    Public Overridable Sub Fill(ByVal FundRaisingEventRegistrantDetailId As Long)
+    Public Overridable Overloads Sub Fill(ByVal FundRaisingEventRegistrantDetailId As Long)
 
       ' Reset first so that criteria left from an earlier fill cannot narrow this one to other
       ' rows.

@@ -169,7 +169,7 @@ Namespace FundRaisingInfo
 
             Dim pdc As System.ComponentModel.PropertyDescriptorCollection
             ' Only properties carrying Bindable(True) are returned.
-            pdc = CALNENIX.API.Core.App.TypeCache.GetProperties(CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventRegistrantEmailNotification)), Attributes)
+            pdc = CALNENIX.API.Core.ApplicationFacade.TypeCache.GetProperties(CALNENIX.API.Core.ApplicationFacade.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventRegistrantEmailNotification)), Attributes)
 
             ' The names listed come first in this order. Any property not listed follows in the
             ' collection's default sort, which is usually alphabetical.

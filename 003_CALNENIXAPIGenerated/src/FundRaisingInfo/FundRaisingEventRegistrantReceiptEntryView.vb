@@ -293,7 +293,7 @@ Public Class FundRaisingEventRegistrantReceiptEntryViewList
 	End Property
 
 
-	Public Overridable Sub Fill(ByVal FundRaisingEventRegistrantId As Long)
+	Public Overridable Overloads Sub Fill(ByVal FundRaisingEventRegistrantId As Long)
 		' Clearing the filter first stops criteria from an earlier Fill from narrowing this load;
 		' only the registrant id is applied.
 		Filter.Reset()

@@ -61,7 +61,7 @@ Public Class FundRaisingEventTaskActvities
     ''' <summary>
     ''' Fill the collection with data.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal FundRaisingEventTaskActivityId As Long)
+    Public Overridable Overloads Sub Fill(ByVal FundRaisingEventTaskActivityId As Long)
         ' The filter is reset first so earlier criteria do not combine with this id. The id is
         ' passed as text, so 42 becomes "42".
         Me.Filter.Reset()

@@ -112,7 +112,7 @@ Public Class FundRaisingEventTasksViewList
     obSchema.Name = Me._ListInterface.FullName
     obSchema.ItemCaption = "Fund Raising Event Tasks View"
     obSchema.TableName = "FND_EVENT_TASKS_VW"
-    obSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Tables
+    obSchema.DatabaseObjectType = DatabaseObjectTypeEnum.View
 
     Dim lPropertyInfo As New CALNENIX.API.Core.LongValuePropertyInfo
     With lPropertyInfo

@@ -94,7 +94,7 @@ Public Class FundRaisingEventTeamLinkHistoryViewList
 
 #Region " Object Data Access "
 
-  Public Overridable Sub Fill( _
+  Public Overridable Overloads Sub Fill( _
      ByVal FundRaisingEventDetailId As Long, _
      ByVal FundRaisingEventTeamId As Long)
 

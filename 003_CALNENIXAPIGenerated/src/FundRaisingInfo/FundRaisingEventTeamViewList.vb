@@ -73,7 +73,7 @@ Namespace FundRaisingInfo
             ' columns of the view: detail id at position 1, team id at position 2.
             Filter.Add ("FundRaisingEventTeamId", FundRaisingEventTeamId)
             Filter.Add ("FundRaisingEventDetailId", FundRaisingEventDetailId)
-            Fill()
+            MyBase.Fill()
         End Sub
 
         Public Overloads Function Add( ByVal Item as IFundRaisingEventTeamView ) As Integer Implements IFundRaisingEventTeamViewList.Add

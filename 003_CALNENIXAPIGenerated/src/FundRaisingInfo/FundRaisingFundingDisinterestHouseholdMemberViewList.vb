@@ -77,7 +77,7 @@ Namespace FundRaisingInfo
         ''' the parameterless Fill runs, the filter holds only this
         ''' FundRaisingCustomerDisinterestId.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal FundRaisingCustomerDisinterestId As Long)
+        Public Overridable Overloads Sub Fill(ByVal FundRaisingCustomerDisinterestId As Long)
 
             Me.Filter.Reset()
             Me.Filter.Add("FundRaisingCustomerDisinterestId", FundRaisingCustomerDisinterestId)
@@ -134,7 +134,7 @@ Namespace FundRaisingInfo
             Schema.ItemCaption = "Fund Raising Funding Disinterest Household Member View"
             Schema.TableName = "FND_FUNDING_DISINTEREST_HH_MEMBER_VW"
             Schema.UsePrimarySearchGroup = "False"
-            Schema.DatabaseObjectType = DatabaseObjectTypeEnum.TableOrView
+            Schema.DatabaseObjectType = DatabaseObjectTypeEnum.View
             Dim pInfo As LongValuePropertyInfo
 
             ' CustomerHouseholdMemberId

@@ -130,7 +130,7 @@ Namespace FundRaisingInfo
         ''' May be overloaded to allow for additional criteria
         ''' </remarks>
         ''' -----------------------------------------------------------------------------------------------------------
-        Overridable Sub Fill(ByVal FundRaisingCustomerGoalId As Long)
+        Overridable Overloads Sub Fill(ByVal FundRaisingCustomerGoalId As Long)
 
             ' The filter is cleared first so that criteria left over from an earlier Fill do not
             ' combine with the new goal id and narrow the result.
@@ -237,7 +237,7 @@ Namespace FundRaisingInfo
             oSchema.TableName = "FND_GOAL_HH_MEMBER_VW"
             ' CBool("False") evaluates to False, so no primary search group is used.
             oSchema.UsePrimarySearchGroup = CBool("False")
-            oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.TableOrView
+            oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.View
             Dim pi As LongValuePropertyInfo
             Dim ipi As IntegerValuePropertyInfo
             Dim si As StringValuePropertyInfo

@@ -149,7 +149,7 @@ Public Class FundRaisingHouseholdRecognitions
         Schema.TableName = "FND_HH_RECOGNITION"
         ' This setting is the string "False" and not a Boolean.
         Schema.UsePrimarySearchGroup = "False"
-        Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Usertable
+        Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         ' Let's add the properties that define this object 
         objLongPropertyInfo = New LongValuePropertyInfo

@@ -114,7 +114,7 @@ Namespace FundRaisingInfo
     ''' <param name="OrganizationUnitId">Organization Unit Id</param>
     ''' <param name="PlanId">Plan Id</param>
     ''' ----------------------------------------------------------------------------------------
-    Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal PlanId As String) Implements IFundRaisingPlannedGivingHouseholdMemberViewList.Fill
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal PlanId As String) Implements IFundRaisingPlannedGivingHouseholdMemberViewList.Fill
       ' Reset comes first so that only the three criteria added below are in Filter when Fill
       ' runs.
       Filter.Reset()

@@ -87,7 +87,7 @@ Public Class FundRaisingPlannedGivings
     ''' come first; otherwise criteria left over from an earlier fill would be combined with these
     ''' three. The parameterless Fill runs last so it sees the complete filter.
     ''' </summary>
-    Public Overridable Sub Fill(OrganizationId As String, OrganizationUnitId As String, PlanId As String)
+    Public Overridable Overloads Sub Fill(OrganizationId As String, OrganizationUnitId As String, PlanId As String)
         Filter.Reset()
         Filter.Add("OrganizationId", OrganizationId)
         Filter.Add("OrganizationUnitId", OrganizationUnitId)

@@ -76,7 +76,7 @@ Namespace FundRaisingInfo
                 Return Nothing
             End Get
         End Property
-        Public Overridable Sub Fill(ByVal FundRaisingProcurementContactId As Long)
+        Public Overridable Overloads Sub Fill(ByVal FundRaisingProcurementContactId As Long)
             ' Reset clears any earlier criteria, so the load matches only this contact id and no
             ' leftover filter from a previous Fill.
             Filter.Reset()

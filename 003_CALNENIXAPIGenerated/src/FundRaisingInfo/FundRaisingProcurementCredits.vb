@@ -71,7 +71,7 @@ Namespace FundRaisingInfo
       End Get
     End Property
 
-   Public Overridable Sub Fill(FundRaisingProcurementId As Long, MasterCustomerId As String, SubCustomerId As Integer) 
+   Public Overridable Overloads Sub Fill(FundRaisingProcurementId As Long, MasterCustomerId As String, SubCustomerId As Integer) 
       ' Reset clears earlier filter values so they do not combine with the new ones. The three
       ' values added next cover every column given a KeyPosition (1 to 3).
       Me.Filter.Reset()

@@ -74,7 +74,7 @@ Namespace FundRaisingInfo
         ''' Reset comes first so conditions from an earlier Fill do not combine with the new id. The
         ''' id is passed as text, so 42 becomes "42".
         ''' </summary>
-        Public Overridable Sub Fill(FundRaisingProcurementLocationId As Long)
+        Public Overridable Overloads Sub Fill(FundRaisingProcurementLocationId As Long)
             Filter.Reset()
             Filter.Add("FundRaisingProcurementLocationId", CStr(FundRaisingProcurementLocationId))
             Fill()

@@ -247,7 +247,7 @@ Public Class FundRaisingProduct
         ' described rather than this class. The names give the display order, for example
         ' ProductId first and TributeDonationContactAcknowledgementLetterId last. ProductInfo,
         ' MatchingGiftProductInfo and the String variants are not listed.
-        Return CALNENIX.API.Core.App.TypeCache.GetProperties(CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProduct)), attrArray).Sort( _
+        Return CALNENIX.API.Core.ApplicationFacade.TypeCache.GetProperties(CALNENIX.API.Core.ApplicationFacade.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProduct)), attrArray).Sort( _
             New String() {"ProductId", _
                           "MatchingGiftProductId", _
                           "AllowRecurringGiftFlag", _

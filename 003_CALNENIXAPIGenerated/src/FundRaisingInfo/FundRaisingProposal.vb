@@ -408,7 +408,7 @@ Namespace FundRaisingInfo
       ' The type comes from the one registered for the interface, not from
       ' GetType(FundRaisingProposal). A registered subclass therefore contributes its own
       ' properties, and only properties carrying BindableAttribute(True) are included.
-      props = TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProposal)), attrs)
+      props = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProposal)), attrs)
 
       Return props.Sort(sortedList)
 

@@ -53,9 +53,9 @@ Public Class FundRaisingProposalHouseholdMemberViewList
         Me._ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProposalHouseholdMemberViewList)
         ' The list and item types are resolved from their interfaces, so registered types take the
         ' place of the generated ones.
-        Me._ListType = CALNENIX.API.Core.App.GetAPITypeForInterface(Me._ListInterface)
+        Me._ListType = CALNENIX.API.Core.ApplicationFacade.GetAPITypeForInterface(Me._ListInterface)
         Me._ItemInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProposalHouseholdMemberView)
-        Me._ItemType = CALNENIX.API.Core.App.GetAPITypeForInterface(Me._ItemInterface)
+        Me._ItemType = CALNENIX.API.Core.ApplicationFacade.GetAPITypeForInterface(Me._ItemInterface)
     End Sub
 
     '-----------------------------------------------------------------------------------------
@@ -348,7 +348,7 @@ Public Class FundRaisingProposalHouseholdMemberViewList
 
     '-----------------------------------------------------------------------------------------
     Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
-        Dim Type As Type = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProposalHouseholdMemberView))
+        Dim Type As Type = CALNENIX.API.Core.ApplicationFacade.GetAPITypeForInterface(GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProposalHouseholdMemberView))
         ' FlattenHierarchy also finds a public shared PropertyDescriptors inherited from a base
         ' class of the item type.
         Dim Method As System.Reflection.MethodInfo = Type.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.FlattenHierarchy)

@@ -131,7 +131,7 @@ Namespace FundRaisingInfo
 		''' property has been added.
 		''' </summary>
 		Protected Overrides Sub InitializeSchema()
-			Dim oSchema As ISchema, oProp As IBusinessObjectPropertyInfo, op2 As ObjectValuePropertyInfo, sp As StringValuePropertyInfo, lp As ListPropertyInfo, cp As CodePropertyInfo, ip As IntegerValuePropertyInfo
+			Dim oSchema As ISchema, oProp As IPropertyInfo, op2 As ObjectValuePropertyInfo, sp As StringValuePropertyInfo, lp As ListPropertyInfo, cp As CodePropertyInfo, ip As IntegerValuePropertyInfo
 
 			oSchema = New Schema
 			oSchema.Name = _ListInterface.FullName

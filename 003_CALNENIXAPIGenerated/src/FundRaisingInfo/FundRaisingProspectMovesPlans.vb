@@ -82,7 +82,7 @@ Namespace FundRaisingInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(ByVal FundRaisingProspectMovesPlanId As Long)
+        Public Overridable Overloads Sub Fill(ByVal FundRaisingProspectMovesPlanId As Long)
             ' Clear every earlier criterion first, so the fill matches on this id alone. Without
             ' the reset, filters set before the call would narrow the query as well.
             Filter.Reset()

@@ -115,7 +115,7 @@ Public Class FundRaisingSolicitorTeamHouseholdMemberViewList
         si.TableName = "FND_SOLICITOR_TEAM_HH_MEMBER_VW"
         ' CBool("False") evaluates to False.
         si.UsePrimarySearchGroup = CBool("False")
-        si.DatabaseObjectType = DatabaseObjectTypeEnum.RootView
+        si.DatabaseObjectType = DatabaseObjectTypeEnum.View
 
         sp = New LongValuePropertyInfo()
         With CType(sp, LongValuePropertyInfo)

@@ -147,7 +147,7 @@ Namespace FundRaisingInfo
             tmpSchema.ItemCaption = "Fundraising Solicitor"
             ' This table name ties every property with a ColumnName to FND_SOLICITOR.
             tmpSchema.TableName = "FND_SOLICITOR"
-            tmpSchema.DatabaseObjectType = DatabaseObjectTypeEnum.DatabaseTable
+            tmpSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
             '*** Contained Object Metadata
 

@@ -78,7 +78,7 @@ Namespace FundRaisingInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(ByVal RegistrantId As Long, ByVal OrderNumber As String, ByVal OrderLineNumber As Integer)
+        Public Overridable Overloads Sub Fill(ByVal RegistrantId As Long, ByVal OrderNumber As String, ByVal OrderLineNumber As Integer)
 
             ' The filter is cleared first so that criteria from an earlier Fill do not narrow this
             ' query. The three values set next are the key columns at KeyPosition 1 to 3 in the
