@@ -16,7 +16,7 @@ Namespace AccountingInfo
 <Serializable(), Description("AR Receipt")>
 Public Class ARReceipt
     Inherits BusinessObject
-    Implements AccountingInfo.IARReceipt
+    Implements API.AccountingInfo.IARReceipt
 
     ''' <summary>
     ''' Working values. None of these go through Setter, so assigning one never changes a field read
@@ -201,7 +201,7 @@ Public Class ARReceipt
 
 #Region "Persistent Properties"
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptNumber]() As Long Implements AccountingInfo.IARReceipt.ReceiptNumber
+    Public Overridable Property [ReceiptNumber]() As Long Implements API.AccountingInfo.IARReceipt.ReceiptNumber
         Get
             ' The string key, not the property name, decides which stored field is read, so a
             ' renamed property must keep its key. With Option Strict Off, Getter's result is
@@ -217,7 +217,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [OrganizationId]() As String Implements AccountingInfo.IARReceipt.OrganizationId
+    Public Overridable Property [OrganizationId]() As String Implements API.AccountingInfo.IARReceipt.OrganizationId
         Get
             Return Getter("OrganizationId")
         End Get
@@ -227,7 +227,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [OrganizationUnitId]() As String Implements AccountingInfo.IARReceipt.OrganizationUnitId
+    Public Overridable Property [OrganizationUnitId]() As String Implements API.AccountingInfo.IARReceipt.OrganizationUnitId
         Get
             Return Getter("OrganizationUnitId")
         End Get
@@ -237,7 +237,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [Batch]() As String Implements AccountingInfo.IARReceipt.Batch
+    Public Overridable Property [Batch]() As String Implements API.AccountingInfo.IARReceipt.Batch
         Get
             Return Getter("Batch")
         End Get
@@ -247,7 +247,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptTypeCode]() As ICode Implements AccountingInfo.IARReceipt.ReceiptTypeCode
+    Public Overridable Property [ReceiptTypeCode]() As ICode Implements API.AccountingInfo.IARReceipt.ReceiptTypeCode
         Get
             Return Getter("ReceiptTypeCode")
         End Get
@@ -277,7 +277,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CurrencyCode]() As String Implements AccountingInfo.IARReceipt.CurrencyCode
+    Public Overridable Property [CurrencyCode]() As String Implements API.AccountingInfo.IARReceipt.CurrencyCode
         Get
             Return Getter("CurrencyCode")
         End Get
@@ -287,7 +287,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [Application]() As String Implements AccountingInfo.IARReceipt.Application
+    Public Overridable Property [Application]() As String Implements API.AccountingInfo.IARReceipt.Application
         Get
             Return Getter("Application")
         End Get
@@ -297,7 +297,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [MasterCustomerId]() As String Implements AccountingInfo.IARReceipt.MasterCustomerId
+    Public Overridable Property [MasterCustomerId]() As String Implements API.AccountingInfo.IARReceipt.MasterCustomerId
         Get
             Return Getter("MasterCustomerId")
         End Get
@@ -307,7 +307,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [SubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.SubCustomerId
+    Public Overridable Property [SubCustomerId]() As Integer Implements API.AccountingInfo.IARReceipt.SubCustomerId
         Get
             Return Getter("SubCustomerId")
         End Get
@@ -317,7 +317,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BillMasterCustomerId]() As String Implements AccountingInfo.IARReceipt.BillMasterCustomerId
+    Public Overridable Property [BillMasterCustomerId]() As String Implements API.AccountingInfo.IARReceipt.BillMasterCustomerId
         Get
             Return Getter("BillMasterCustomerId")
         End Get
@@ -327,7 +327,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BillSubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.BillSubCustomerId
+    Public Overridable Property [BillSubCustomerId]() As Integer Implements API.AccountingInfo.IARReceipt.BillSubCustomerId
         Get
             Return Getter("BillSubCustomerId")
         End Get
@@ -337,7 +337,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptDate]() As Date Implements AccountingInfo.IARReceipt.ReceiptDate
+    Public Overridable Property [ReceiptDate]() As Date Implements API.AccountingInfo.IARReceipt.ReceiptDate
         Get
             Return Getter("ReceiptDate")
         End Get
@@ -347,7 +347,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptStatusCode]() As ICode Implements AccountingInfo.IARReceipt.ReceiptStatusCode
+    Public Overridable Property [ReceiptStatusCode]() As ICode Implements API.AccountingInfo.IARReceipt.ReceiptStatusCode
         Get
             Return Getter("ReceiptStatusCode")
         End Get
@@ -375,7 +375,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptStatusDate]() As Date Implements AccountingInfo.IARReceipt.ReceiptStatusDate
+    Public Overridable Property [ReceiptStatusDate]() As Date Implements API.AccountingInfo.IARReceipt.ReceiptStatusDate
         Get
             Return Getter("ReceiptStatusDate")
         End Get
@@ -385,7 +385,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PostedFlag]() As Boolean Implements AccountingInfo.IARReceipt.PostedFlag
+    Public Overridable Property [PostedFlag]() As Boolean Implements API.AccountingInfo.IARReceipt.PostedFlag
         Get
             Return Getter("PostedFlag")
         End Get
@@ -395,7 +395,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BaseAmount]() As Decimal Implements AccountingInfo.IARReceipt.BaseAmount
+    Public Overridable Property [BaseAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.BaseAmount
         Get
             Return Getter("BaseAmount")
         End Get
@@ -405,7 +405,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ActualAmount]() As Decimal Implements AccountingInfo.IARReceipt.ActualAmount
+    Public Overridable Property [ActualAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.ActualAmount
         Get
             Return Getter("ActualAmount")
         End Get
@@ -415,7 +415,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [Xrate]() As Decimal Implements AccountingInfo.IARReceipt.Xrate
+    Public Overridable Property [Xrate]() As Decimal Implements API.AccountingInfo.IARReceipt.Xrate
         Get
             Return Getter("Xrate")
         End Get
@@ -425,7 +425,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XrateDate]() As Date Implements AccountingInfo.IARReceipt.XrateDate
+    Public Overridable Property [XrateDate]() As Date Implements API.AccountingInfo.IARReceipt.XrateDate
         Get
             Return Getter("XrateDate")
         End Get
@@ -435,7 +435,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptReference]() As String Implements AccountingInfo.IARReceipt.ReceiptReference
+    Public Overridable Property [ReceiptReference]() As String Implements API.AccountingInfo.IARReceipt.ReceiptReference
         Get
             Return Getter("ReceiptReference")
         End Get
@@ -445,7 +445,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [POReference]() As String Implements AccountingInfo.IARReceipt.POReference
+    Public Overridable Property [POReference]() As String Implements API.AccountingInfo.IARReceipt.POReference
         Get
             Return Getter("POReference")
         End Get
@@ -455,7 +455,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CheckReference]() As String Implements AccountingInfo.IARReceipt.CheckReference
+    Public Overridable Property [CheckReference]() As String Implements API.AccountingInfo.IARReceipt.CheckReference
         Get
             Return Getter("CheckReference")
         End Get
@@ -465,7 +465,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCReference]() As String Implements AccountingInfo.IARReceipt.CCReference
+    Public Overridable Property [CCReference]() As String Implements API.AccountingInfo.IARReceipt.CCReference
         Get
             Return Getter("CCReference")
         End Get
@@ -475,7 +475,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCExpirationDate]() As Date Implements AccountingInfo.IARReceipt.CCExpirationDate
+    Public Overridable Property [CCExpirationDate]() As Date Implements API.AccountingInfo.IARReceipt.CCExpirationDate
         Get
             Return Getter("CCExpirationDate")
         End Get
@@ -485,7 +485,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCName]() As String Implements AccountingInfo.IARReceipt.CCName
+    Public Overridable Property [CCName]() As String Implements API.AccountingInfo.IARReceipt.CCName
         Get
             Return Getter("CCName")
         End Get
@@ -495,7 +495,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCAddress1]() As String Implements AccountingInfo.IARReceipt.CCAddress1
+    Public Overridable Property [CCAddress1]() As String Implements API.AccountingInfo.IARReceipt.CCAddress1
         Get
             Return Getter("CCAddress1")
         End Get
@@ -505,7 +505,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCCity]() As String Implements AccountingInfo.IARReceipt.CCCity
+    Public Overridable Property [CCCity]() As String Implements API.AccountingInfo.IARReceipt.CCCity
         Get
             Return Getter("CCCity")
         End Get
@@ -515,7 +515,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCState]() As String Implements AccountingInfo.IARReceipt.CCState
+    Public Overridable Property [CCState]() As String Implements API.AccountingInfo.IARReceipt.CCState
         Get
             Return Getter("CCState")
         End Get
@@ -525,7 +525,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCPostalCode]() As String Implements AccountingInfo.IARReceipt.CCPostalCode
+    Public Overridable Property [CCPostalCode]() As String Implements API.AccountingInfo.IARReceipt.CCPostalCode
         Get
             Return Getter("CCPostalCode")
         End Get
@@ -535,7 +535,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCCountryCode]() As String Implements AccountingInfo.IARReceipt.CCCountryCode
+    Public Overridable Property [CCCountryCode]() As String Implements API.AccountingInfo.IARReceipt.CCCountryCode
         Get
             Return Getter("CCCountryCode")
         End Get
@@ -545,7 +545,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCAuthorization]() As String Implements AccountingInfo.IARReceipt.CCAuthorization
+    Public Overridable Property [CCAuthorization]() As String Implements API.AccountingInfo.IARReceipt.CCAuthorization
         Get
             Return Getter("CCAuthorization")
         End Get
@@ -555,7 +555,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCManualAuthFlag]() As Boolean Implements AccountingInfo.IARReceipt.CCManualAuthFlag
+    Public Overridable Property [CCManualAuthFlag]() As Boolean Implements API.AccountingInfo.IARReceipt.CCManualAuthFlag
         Get
             Return Getter("CCManualAuthFlag")
         End Get
@@ -565,7 +565,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCRejectReason]() As String Implements AccountingInfo.IARReceipt.CCRejectReason
+    Public Overridable Property [CCRejectReason]() As String Implements API.AccountingInfo.IARReceipt.CCRejectReason
         Get
             Return Getter("CCRejectReason")
         End Get
@@ -575,7 +575,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCBatch]() As String Implements AccountingInfo.IARReceipt.CCBatch
+    Public Overridable Property [CCBatch]() As String Implements API.AccountingInfo.IARReceipt.CCBatch
         Get
             Return Getter("CCBatch")
         End Get
@@ -585,7 +585,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCIssuerNumber]() As Integer Implements AccountingInfo.IARReceipt.CCIssuerNumber
+    Public Overridable Property [CCIssuerNumber]() As Integer Implements API.AccountingInfo.IARReceipt.CCIssuerNumber
         Get
             Return Getter("CCIssuerNumber")
         End Get
@@ -595,7 +595,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCStartDate]() As Date Implements AccountingInfo.IARReceipt.CCStartDate
+    Public Overridable Property [CCStartDate]() As Date Implements API.AccountingInfo.IARReceipt.CCStartDate
         Get
             Return Getter("CCStartDate")
         End Get
@@ -605,7 +605,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCSettlementNumber]() As String Implements AccountingInfo.IARReceipt.CCSettlementNumber
+    Public Overridable Property [CCSettlementNumber]() As String Implements API.AccountingInfo.IARReceipt.CCSettlementNumber
         Get
             Return Getter("CCSettlementNumber")
         End Get
@@ -615,7 +615,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCTransactionId]() As String Implements AccountingInfo.IARReceipt.CCTransactionId
+    Public Overridable Property [CCTransactionId]() As String Implements API.AccountingInfo.IARReceipt.CCTransactionId
         Get
             Return Getter("CCTransactionId")
         End Get
@@ -625,7 +625,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [Comments]() As String Implements AccountingInfo.IARReceipt.Comments
+    Public Overridable Property [Comments]() As String Implements API.AccountingInfo.IARReceipt.Comments
         Get
             Return Getter("Comments")
         End Get
@@ -639,35 +639,35 @@ Public Class ARReceipt
     ''' assign them.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [AddedBy]() As String Implements AccountingInfo.IARReceipt.AddedBy
+    Public Overridable ReadOnly Property [AddedBy]() As String Implements API.AccountingInfo.IARReceipt.AddedBy
         Get
             Return Getter("AddedBy")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [AddedOn]() As Date Implements AccountingInfo.IARReceipt.AddedOn
+    Public Overridable ReadOnly Property [AddedOn]() As Date Implements API.AccountingInfo.IARReceipt.AddedOn
         Get
             Return Getter("AddedOn")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ChangedBy]() As String Implements AccountingInfo.IARReceipt.ChangedBy
+    Public Overridable ReadOnly Property [ChangedBy]() As String Implements API.AccountingInfo.IARReceipt.ChangedBy
         Get
             Return Getter("ChangedBy")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ChangedOn]() As Date Implements AccountingInfo.IARReceipt.ChangedOn
+    Public Overridable ReadOnly Property [ChangedOn]() As Date Implements API.AccountingInfo.IARReceipt.ChangedOn
         Get
             Return Getter("ChangedOn")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ConcurrencyId]() As Long Implements AccountingInfo.IARReceipt.ConcurrencyId
+    Public Overridable ReadOnly Property [ConcurrencyId]() As Long Implements API.AccountingInfo.IARReceipt.ConcurrencyId
         Get
             Return Getter("ConcurrencyId")
         End Get
@@ -677,14 +677,14 @@ Public Class ARReceipt
 
 #Region "Reference Properties"
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [CreditCardLevel2Info]() As CreditCardInfo.ICreditCardLevel2Info Implements AccountingInfo.IARReceipt.CreditCardLevel2Info
+    Public Overridable ReadOnly Property [CreditCardLevel2Info]() As API.CreditCardInfo.ICreditCardLevel2Info Implements API.AccountingInfo.IARReceipt.CreditCardLevel2Info
         Get
             Return Getter("CreditCardLevel2Info")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [Transactions]() As AccountingInfo.IARTransactions Implements AccountingInfo.IARReceipt.Transactions
+    Public Overridable ReadOnly Property [Transactions]() As API.AccountingInfo.IARTransactions Implements API.AccountingInfo.IARReceipt.Transactions
         Get
             Return Getter("Transactions")
         End Get
@@ -694,7 +694,7 @@ Public Class ARReceipt
     ''' are stored values despite the region they sit in.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [DeferredCCAuthExpDate]() As Date Implements AccountingInfo.IARReceipt.DeferredCCAuthExpDate
+    Public Overridable Property [DeferredCCAuthExpDate]() As Date Implements API.AccountingInfo.IARReceipt.DeferredCCAuthExpDate
         Get
             Return Getter("DeferredCCAuthExpDate")
         End Get
@@ -704,7 +704,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CreditCardFlag]() As Boolean Implements AccountingInfo.IARReceipt.CreditCardFlag
+    Public Overridable Property [CreditCardFlag]() As Boolean Implements API.AccountingInfo.IARReceipt.CreditCardFlag
         Get
             Return Getter("CreditCardFlag")
         End Get
@@ -714,7 +714,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BaseDeferredAmount]() As Decimal Implements AccountingInfo.IARReceipt.BaseDeferredAmount
+    Public Overridable Property [BaseDeferredAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.BaseDeferredAmount
         Get
             Return Getter("BaseDeferredAmount")
         End Get
@@ -724,7 +724,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ActualDeferredAmount]() As Decimal Implements AccountingInfo.IARReceipt.ActualDeferredAmount
+    Public Overridable Property [ActualDeferredAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.ActualDeferredAmount
         Get
             Return Getter("ActualDeferredAmount")
         End Get
@@ -734,7 +734,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BaseDepositAmount]() As Decimal Implements AccountingInfo.IARReceipt.BaseDepositAmount
+    Public Overridable Property [BaseDepositAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.BaseDepositAmount
         Get
             Return Getter("BaseDepositAmount")
         End Get
@@ -744,7 +744,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ActualDepositAmount]() As Decimal Implements AccountingInfo.IARReceipt.ActualDepositAmount
+    Public Overridable Property [ActualDepositAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.ActualDepositAmount
         Get
             Return Getter("ActualDepositAmount")
         End Get
@@ -754,14 +754,14 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [BillToCustomer]() As CustomerInfo.ICustomer Implements AccountingInfo.IARReceipt.BillToCustomer
+    Public Overridable ReadOnly Property [BillToCustomer]() As API.CustomerInfo.ICustomer Implements API.AccountingInfo.IARReceipt.BillToCustomer
         Get
             Return Getter("BillToCustomer")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [PayorCustomer]() As CustomerInfo.ICustomer Implements AccountingInfo.IARReceipt.PayorCustomer
+    Public Overridable ReadOnly Property [PayorCustomer]() As API.CustomerInfo.ICustomer Implements API.AccountingInfo.IARReceipt.PayorCustomer
         Get
             Return Getter("PayorCustomer")
         End Get
@@ -772,7 +772,7 @@ Public Class ARReceipt
     ''' directly, and starts at zero.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [OrderBalanceAmount]() As Decimal Implements AccountingInfo.IARReceipt.OrderBalanceAmount
+    Public Overridable ReadOnly Property [OrderBalanceAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.OrderBalanceAmount
         Get
             Return _OrderBalanceAmount
         End Get
@@ -782,7 +782,7 @@ Public Class ARReceipt
     ''' Any Decimal is accepted here, including negative values.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [UnappliedAmount]() As Decimal Implements AccountingInfo.IARReceipt.UnappliedAmount
+    Public Overridable Property [UnappliedAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.UnappliedAmount
         Get
             Return _UnappliedAmount
         End Get
@@ -792,7 +792,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CurrencyCodeList]() As ICodeList Implements AccountingInfo.IARReceipt.CurrencyCodeList
+    Public Overridable Property [CurrencyCodeList]() As ICodeList Implements API.AccountingInfo.IARReceipt.CurrencyCodeList
         Get
             Return _CurrencyCodeList
         End Get
@@ -802,14 +802,14 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [BatchInfo]() As AccountingInfo.IARBatch Implements AccountingInfo.IARReceipt.BatchInfo
+    Public Overridable ReadOnly Property [BatchInfo]() As API.AccountingInfo.IARBatch Implements API.AccountingInfo.IARReceipt.BatchInfo
         Get
             Return Getter("BatchInfo")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [ReceiptTypeCodeList]() As ICodeList Implements AccountingInfo.IARReceipt.ReceiptTypeCodeList
+    Public Overridable Property [ReceiptTypeCodeList]() As ICodeList Implements API.AccountingInfo.IARReceipt.ReceiptTypeCodeList
         Get
             Return _ReceiptTypeCodeList
         End Get
@@ -823,70 +823,70 @@ Public Class ARReceipt
     ''' assembly code sets the field.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsCreditCardReceipt]() As Boolean Implements AccountingInfo.IARReceipt.IsCreditCardReceipt
+    Public Overridable ReadOnly Property [IsCreditCardReceipt]() As Boolean Implements API.AccountingInfo.IARReceipt.IsCreditCardReceipt
         Get
             Return _IsCreditCardReceipt
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ReceiptDetails]() As Core.IReceiptDetails Implements AccountingInfo.IARReceipt.ReceiptDetails
+    Public Overridable ReadOnly Property [ReceiptDetails]() As Core.IReceiptDetails Implements API.AccountingInfo.IARReceipt.ReceiptDetails
         Get
             Return _ReceiptDetails
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsReceiptEditable]() As Boolean Implements AccountingInfo.IARReceipt.IsReceiptEditable
+    Public Overridable ReadOnly Property [IsReceiptEditable]() As Boolean Implements API.AccountingInfo.IARReceipt.IsReceiptEditable
         Get
             Return _IsReceiptEditable
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ReceiptOrderlineInfo]() As AccountingInfo.IAROrderlineSummaryViewList Implements AccountingInfo.IARReceipt.ReceiptOrderlineInfo
+    Public Overridable ReadOnly Property [ReceiptOrderlineInfo]() As API.AccountingInfo.IAROrderlineSummaryViewList Implements API.AccountingInfo.IARReceipt.ReceiptOrderlineInfo
         Get
             Return Getter("ReceiptOrderlineInfo")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ReceiptReversals]() As Core.IReceiptReversals Implements AccountingInfo.IARReceipt.ReceiptReversals
+    Public Overridable ReadOnly Property [ReceiptReversals]() As Core.IReceiptReversals Implements API.AccountingInfo.IARReceipt.ReceiptReversals
         Get
             Return _ReceiptReversals
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsReversible]() As Boolean Implements AccountingInfo.IARReceipt.IsReversible
+    Public Overridable ReadOnly Property [IsReversible]() As Boolean Implements API.AccountingInfo.IARReceipt.IsReversible
         Get
             Return _IsReversible
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsChargeBack]() As Boolean Implements AccountingInfo.IARReceipt.IsChargeBack
+    Public Overridable ReadOnly Property [IsChargeBack]() As Boolean Implements API.AccountingInfo.IARReceipt.IsChargeBack
         Get
             Return _IsChargeBack
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsPreSettled]() As Boolean Implements AccountingInfo.IARReceipt.IsPreSettled
+    Public Overridable ReadOnly Property [IsPreSettled]() As Boolean Implements API.AccountingInfo.IARReceipt.IsPreSettled
         Get
             Return _IsPreSettled
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsRefundProcessed]() As Boolean Implements AccountingInfo.IARReceipt.IsRefundProcessed
+    Public Overridable ReadOnly Property [IsRefundProcessed]() As Boolean Implements API.AccountingInfo.IARReceipt.IsRefundProcessed
         Get
             Return _IsRefundProcessed
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromSalesAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromSalesAmt
+    Public Overridable Property [XferFromSalesAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromSalesAmt
         Get
             Return _XferFromSalesAmt
         End Get
@@ -896,7 +896,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromThisReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromThisReceiptAmt
+    Public Overridable Property [XferFromThisReceiptAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromThisReceiptAmt
         Get
             Return _XferFromThisReceiptAmt
         End Get
@@ -906,7 +906,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromOtherReceiptsAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOtherReceiptsAmt
+    Public Overridable Property [XferFromOtherReceiptsAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromOtherReceiptsAmt
         Get
             Return _XferFromOtherReceiptsAmt
         End Get
@@ -916,7 +916,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromOrderBalanceAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOrderBalanceAmt
+    Public Overridable Property [XferFromOrderBalanceAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromOrderBalanceAmt
         Get
             Return _XferFromOrderBalanceAmt
         End Get
@@ -926,7 +926,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromAvailForTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromAvailForTransferAmt
+    Public Overridable Property [XferFromAvailForTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromAvailForTransferAmt
         Get
             Return _XferFromAvailForTransferAmt
         End Get
@@ -936,7 +936,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromTransferAmt
+    Public Overridable Property [XferFromTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromTransferAmt
         Get
             Return _XferFromTransferAmt
         End Get
@@ -946,7 +946,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromBalanceAfterXferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromBalanceAfterXferAmt
+    Public Overridable Property [XferFromBalanceAfterXferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromBalanceAfterXferAmt
         Get
             Return _XferFromBalanceAfterXferAmt
         End Get
@@ -956,7 +956,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferTransferModeList]() As ICodeList Implements AccountingInfo.IARReceipt.XferTransferModeList
+    Public Overridable Property [XferTransferModeList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferTransferModeList
         Get
             Return _XferTransferModeList
         End Get
@@ -966,7 +966,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferOrderNumberList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderNumberList
+    Public Overridable Property [XferOrderNumberList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferOrderNumberList
         Get
             Return _XferOrderNumberList
         End Get
@@ -976,7 +976,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferReceiptNumberList]() As ICodeList Implements AccountingInfo.IARReceipt.XferReceiptNumberList
+    Public Overridable Property [XferReceiptNumberList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferReceiptNumberList
         Get
             Return _XferReceiptNumberList
         End Get
@@ -986,7 +986,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferOrderLineNumberFromList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderLineNumberFromList
+    Public Overridable Property [XferOrderLineNumberFromList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferOrderLineNumberFromList
         Get
             Return _XferOrderLineNumberFromList
         End Get
@@ -996,7 +996,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferOrderLineNumberToList]() As ICodeList Implements AccountingInfo.IARReceipt.XferOrderLineNumberToList
+    Public Overridable Property [XferOrderLineNumberToList]() As ICodeList Implements API.AccountingInfo.IARReceipt.XferOrderLineNumberToList
         Get
             Return _XferOrderLineNumberToList
         End Get
@@ -1006,7 +1006,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToSalesAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToSalesAmt
+    Public Overridable Property [XferToSalesAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToSalesAmt
         Get
             Return _XferToSalesAmt
         End Get
@@ -1016,7 +1016,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToReceiptAmt
+    Public Overridable Property [XferToReceiptAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToReceiptAmt
         Get
             Return _XferToReceiptAmt
         End Get
@@ -1026,7 +1026,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToOrderBalanceAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToOrderBalanceAmt
+    Public Overridable Property [XferToOrderBalanceAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToOrderBalanceAmt
         Get
             Return _XferToOrderBalanceAmt
         End Get
@@ -1036,7 +1036,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToTransferAmt
+    Public Overridable Property [XferToTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToTransferAmt
         Get
             Return _XferToTransferAmt
         End Get
@@ -1046,7 +1046,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToBalanceAfterTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToBalanceAfterTransferAmt
+    Public Overridable Property [XferToBalanceAfterTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToBalanceAfterTransferAmt
         Get
             Return _XferToBalanceAfterTransferAmt
         End Get
@@ -1056,7 +1056,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferOrderNumberFrom]() As String Implements AccountingInfo.IARReceipt.XferOrderNumberFrom
+    Public Overridable Property [XferOrderNumberFrom]() As String Implements API.AccountingInfo.IARReceipt.XferOrderNumberFrom
         Get
             Return _XferOrderNumberFrom
         End Get
@@ -1066,7 +1066,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferOrderLineNumberFrom]() As Integer Implements AccountingInfo.IARReceipt.XferOrderLineNumberFrom
+    Public Overridable Property [XferOrderLineNumberFrom]() As Integer Implements API.AccountingInfo.IARReceipt.XferOrderLineNumberFrom
         Get
             Return _XferOrderLineNumberFrom
         End Get
@@ -1076,7 +1076,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferOrderNumberTo]() As String Implements AccountingInfo.IARReceipt.XferOrderNumberTo
+    Public Overridable Property [XferOrderNumberTo]() As String Implements API.AccountingInfo.IARReceipt.XferOrderNumberTo
         Get
             Return _XferOrderNumberTo
         End Get
@@ -1086,7 +1086,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferOrderLineNumberTo]() As Integer Implements AccountingInfo.IARReceipt.XferOrderLineNumberTo
+    Public Overridable Property [XferOrderLineNumberTo]() As Integer Implements API.AccountingInfo.IARReceipt.XferOrderLineNumberTo
         Get
             Return _XferOrderLineNumberTo
         End Get
@@ -1096,7 +1096,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferPopulateFromOrder]() As Boolean Implements AccountingInfo.IARReceipt.XferPopulateFromOrder
+    Public Overridable Property [XferPopulateFromOrder]() As Boolean Implements API.AccountingInfo.IARReceipt.XferPopulateFromOrder
         Get
             Return _XferPopulateFromOrder
         End Get
@@ -1106,7 +1106,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferPopulateToOrder]() As Boolean Implements AccountingInfo.IARReceipt.XferPopulateToOrder
+    Public Overridable Property [XferPopulateToOrder]() As Boolean Implements API.AccountingInfo.IARReceipt.XferPopulateToOrder
         Get
             Return _XferPopulateToOrder
         End Get
@@ -1116,7 +1116,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferTransferMode]() As String Implements AccountingInfo.IARReceipt.XferTransferMode
+    Public Overridable Property [XferTransferMode]() As String Implements API.AccountingInfo.IARReceipt.XferTransferMode
         Get
             Return _XferTransferMode
         End Get
@@ -1126,7 +1126,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromShipToName]() As String Implements AccountingInfo.IARReceipt.XferFromShipToName
+    Public Overridable Property [XferFromShipToName]() As String Implements API.AccountingInfo.IARReceipt.XferFromShipToName
         Get
             Return _XferFromShipToName
         End Get
@@ -1136,7 +1136,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromBillToName]() As String Implements AccountingInfo.IARReceipt.XferFromBillToName
+    Public Overridable Property [XferFromBillToName]() As String Implements API.AccountingInfo.IARReceipt.XferFromBillToName
         Get
             Return _XferFromBillToName
         End Get
@@ -1146,7 +1146,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromProductDesc]() As String Implements AccountingInfo.IARReceipt.XferFromProductDesc
+    Public Overridable Property [XferFromProductDesc]() As String Implements API.AccountingInfo.IARReceipt.XferFromProductDesc
         Get
             Return _XferFromProductDesc
         End Get
@@ -1156,7 +1156,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToProductDesc]() As String Implements AccountingInfo.IARReceipt.XferToProductDesc
+    Public Overridable Property [XferToProductDesc]() As String Implements API.AccountingInfo.IARReceipt.XferToProductDesc
         Get
             Return _XferToProductDesc
         End Get
@@ -1166,7 +1166,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToBillToName]() As String Implements AccountingInfo.IARReceipt.XferToBillToName
+    Public Overridable Property [XferToBillToName]() As String Implements API.AccountingInfo.IARReceipt.XferToBillToName
         Get
             Return _XferToBillToName
         End Get
@@ -1176,7 +1176,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToShipToName]() As String Implements AccountingInfo.IARReceipt.XferToShipToName
+    Public Overridable Property [XferToShipToName]() As String Implements API.AccountingInfo.IARReceipt.XferToShipToName
         Get
             Return _XferToShipToName
         End Get
@@ -1186,7 +1186,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToBillMasterCustomerId]() As String Implements AccountingInfo.IARReceipt.XferToBillMasterCustomerId
+    Public Overridable Property [XferToBillMasterCustomerId]() As String Implements API.AccountingInfo.IARReceipt.XferToBillMasterCustomerId
         Get
             Return _XferToBillMasterCustomerId
         End Get
@@ -1196,7 +1196,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToBillSubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.XferToBillSubCustomerId
+    Public Overridable Property [XferToBillSubCustomerId]() As Integer Implements API.AccountingInfo.IARReceipt.XferToBillSubCustomerId
         Get
             Return _XferToBillSubCustomerId
         End Get
@@ -1206,7 +1206,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToShipMasterCustomerId]() As String Implements AccountingInfo.IARReceipt.XferToShipMasterCustomerId
+    Public Overridable Property [XferToShipMasterCustomerId]() As String Implements API.AccountingInfo.IARReceipt.XferToShipMasterCustomerId
         Get
             Return _XferToShipMasterCustomerId
         End Get
@@ -1216,7 +1216,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToShipSubCustomerId]() As Integer Implements AccountingInfo.IARReceipt.XferToShipSubCustomerId
+    Public Overridable Property [XferToShipSubCustomerId]() As Integer Implements API.AccountingInfo.IARReceipt.XferToShipSubCustomerId
         Get
             Return _XferToShipSubCustomerId
         End Get
@@ -1226,7 +1226,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PaymentAmount]() As Decimal Implements AccountingInfo.IARReceipt.PaymentAmount
+    Public Overridable Property [PaymentAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.PaymentAmount
         Get
             Return _PaymentAmount
         End Get
@@ -1240,7 +1240,7 @@ Public Class ARReceipt
     ''' not keep the two in step.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [CCReferenceDecrypted]() As String Implements AccountingInfo.IARReceipt.CCReferenceDecrypted
+    Public Overridable Property [CCReferenceDecrypted]() As String Implements API.AccountingInfo.IARReceipt.CCReferenceDecrypted
         Get
             Return _CCReferenceDecrypted
         End Get
@@ -1254,7 +1254,7 @@ Public Class ARReceipt
     ''' which are fields only.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [PartialCCAccountNumber]() As String Implements AccountingInfo.IARReceipt.PartialCCAccountNumber
+    Public Overridable Property [PartialCCAccountNumber]() As String Implements API.AccountingInfo.IARReceipt.PartialCCAccountNumber
         Get
             Return Getter("PartialCCAccountNumber")
         End Get
@@ -1267,7 +1267,7 @@ Public Class ARReceipt
     ''' Held in a field only; this class never passes it to Setter.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [Cvv2Number]() As String Implements AccountingInfo.IARReceipt.Cvv2Number
+    Public Overridable Property [Cvv2Number]() As String Implements API.AccountingInfo.IARReceipt.Cvv2Number
         Get
             Return _Cvv2Number
         End Get
@@ -1277,7 +1277,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCManualAuthorizationCode]() As String Implements AccountingInfo.IARReceipt.CCManualAuthorizationCode
+    Public Overridable Property [CCManualAuthorizationCode]() As String Implements API.AccountingInfo.IARReceipt.CCManualAuthorizationCode
         Get
             Return _CCManualAuthorizationCode
         End Get
@@ -1287,7 +1287,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToDeferredAmountNotCollected]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredAmountNotCollected
+    Public Overridable Property [XferToDeferredAmountNotCollected]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToDeferredAmountNotCollected
         Get
             Return _XferToDeferredAmountNotCollected
         End Get
@@ -1297,35 +1297,35 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsReceiptAlreadyTransferred]() As Boolean Implements AccountingInfo.IARReceipt.IsReceiptAlreadyTransferred
+    Public Overridable ReadOnly Property [IsReceiptAlreadyTransferred]() As Boolean Implements API.AccountingInfo.IARReceipt.IsReceiptAlreadyTransferred
         Get
             Return _IsReceiptAlreadyTransferred
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ReceiptTypeInfo]() As AccountingInfo.IARReceiptType Implements AccountingInfo.IARReceipt.ReceiptTypeInfo
+    Public Overridable ReadOnly Property [ReceiptTypeInfo]() As API.AccountingInfo.IARReceiptType Implements API.AccountingInfo.IARReceipt.ReceiptTypeInfo
         Get
             Return Getter("ReceiptTypeInfo")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [BatchDetailInfo]() As AccountingInfo.IARBatchDetail Implements AccountingInfo.IARReceipt.BatchDetailInfo
+    Public Overridable ReadOnly Property [BatchDetailInfo]() As API.AccountingInfo.IARBatchDetail Implements API.AccountingInfo.IARReceipt.BatchDetailInfo
         Get
             Return Getter("BatchDetailInfo")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [CreditCardReqAnswers]() As CreditCardInfo.ICreditCardReqAnswers Implements AccountingInfo.IARReceipt.CreditCardReqAnswers
+    Public Overridable ReadOnly Property [CreditCardReqAnswers]() As API.CreditCardInfo.ICreditCardReqAnswers Implements API.AccountingInfo.IARReceipt.CreditCardReqAnswers
         Get
             Return Getter("CreditCardReqAnswers")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [IPAddress]() As String Implements AccountingInfo.IARReceipt.IPAddress
+    Public Overridable Property [IPAddress]() As String Implements API.AccountingInfo.IARReceipt.IPAddress
         Get
             Return _IPAddress
         End Get
@@ -1335,7 +1335,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PayorHasCreditCardOfRecord]() As Boolean Implements AccountingInfo.IARReceipt.PayorHasCreditCardOfRecord
+    Public Overridable Property [PayorHasCreditCardOfRecord]() As Boolean Implements API.AccountingInfo.IARReceipt.PayorHasCreditCardOfRecord
         Get
             Return _PayorHasCreditCardOfRecord
         End Get
@@ -1345,7 +1345,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PayorCanMakeThisCreditCardOfRecord]() As Boolean Implements AccountingInfo.IARReceipt.PayorCanMakeThisCreditCardOfRecord
+    Public Overridable Property [PayorCanMakeThisCreditCardOfRecord]() As Boolean Implements API.AccountingInfo.IARReceipt.PayorCanMakeThisCreditCardOfRecord
         Get
             Return _PayorCanMakeThisCreditCardOfRecord
         End Get
@@ -1359,7 +1359,7 @@ Public Class ARReceipt
     ''' values and BirthDate below are fields only.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [BankAccountNumber]() As String Implements AccountingInfo.IARReceipt.BankAccountNumber
+    Public Overridable Property [BankAccountNumber]() As String Implements API.AccountingInfo.IARReceipt.BankAccountNumber
         Get
             Return Getter("BankAccountNumber")
         End Get
@@ -1369,7 +1369,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BankRoutingNumber]() As String Implements AccountingInfo.IARReceipt.BankRoutingNumber
+    Public Overridable Property [BankRoutingNumber]() As String Implements API.AccountingInfo.IARReceipt.BankRoutingNumber
         Get
             Return Getter("BankRoutingNumber")
         End Get
@@ -1379,7 +1379,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CheckTypeCode]() As Core.ICode Implements AccountingInfo.IARReceipt.CheckTypeCode
+    Public Overridable Property [CheckTypeCode]() As Core.ICode Implements API.AccountingInfo.IARReceipt.CheckTypeCode
         Get
             Return Getter("CheckTypeCode")
         End Get
@@ -1408,7 +1408,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [FederalTaxId]() As String Implements AccountingInfo.IARReceipt.FederalTaxId
+    Public Overridable Property [FederalTaxId]() As String Implements API.AccountingInfo.IARReceipt.FederalTaxId
         Get
             Return _FederalTaxId
         End Get
@@ -1418,7 +1418,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [DriversLicenseNumber]() As String Implements AccountingInfo.IARReceipt.DriversLicenseNumber
+    Public Overridable Property [DriversLicenseNumber]() As String Implements API.AccountingInfo.IARReceipt.DriversLicenseNumber
         Get
             Return _DriversLicenseNumber
         End Get
@@ -1428,7 +1428,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [DriversLicenseStateCode]() As String Implements AccountingInfo.IARReceipt.DriversLicenseStateCode
+    Public Overridable Property [DriversLicenseStateCode]() As String Implements API.AccountingInfo.IARReceipt.DriversLicenseStateCode
         Get
             Return _DriversLicenseStateCode
         End Get
@@ -1438,7 +1438,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [BirthDate]() As Date Implements AccountingInfo.IARReceipt.BirthDate
+    Public Overridable Property [BirthDate]() As Date Implements API.AccountingInfo.IARReceipt.BirthDate
         Get
             Return _BirthDate
         End Get
@@ -1448,14 +1448,14 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsEcheckReceipt]() As Boolean Implements AccountingInfo.IARReceipt.IsEcheckReceipt
+    Public Overridable ReadOnly Property [IsEcheckReceipt]() As Boolean Implements API.AccountingInfo.IARReceipt.IsEcheckReceipt
         Get
             Return _IsEcheckReceipt
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToOrderCurrencyCode]() As String Implements AccountingInfo.IARReceipt.XferToOrderCurrencyCode
+    Public Overridable Property [XferToOrderCurrencyCode]() As String Implements API.AccountingInfo.IARReceipt.XferToOrderCurrencyCode
         Get
             Return _XferToOrderCurrencyCode
         End Get
@@ -1465,7 +1465,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToOrderXrate]() As Decimal Implements AccountingInfo.IARReceipt.XferToOrderXrate
+    Public Overridable Property [XferToOrderXrate]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToOrderXrate
         Get
             Return _XferToOrderXrate
         End Get
@@ -1475,7 +1475,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToOrderXrateDate]() As Date Implements AccountingInfo.IARReceipt.XferToOrderXrateDate
+    Public Overridable Property [XferToOrderXrateDate]() As Date Implements API.AccountingInfo.IARReceipt.XferToOrderXrateDate
         Get
             Return _XferToOrderXrateDate
         End Get
@@ -1485,7 +1485,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromOrderXrateDate]() As Date Implements AccountingInfo.IARReceipt.XferFromOrderXrateDate
+    Public Overridable Property [XferFromOrderXrateDate]() As Date Implements API.AccountingInfo.IARReceipt.XferFromOrderXrateDate
         Get
             Return _XferFromOrderXrateDate
         End Get
@@ -1495,7 +1495,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromOrderXrate]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOrderXrate
+    Public Overridable Property [XferFromOrderXrate]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromOrderXrate
         Get
             Return _XferFromOrderXrate
         End Get
@@ -1505,7 +1505,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromOrderCurrencyCode]() As String Implements AccountingInfo.IARReceipt.XferFromOrderCurrencyCode
+    Public Overridable Property [XferFromOrderCurrencyCode]() As String Implements API.AccountingInfo.IARReceipt.XferFromOrderCurrencyCode
         Get
             Return _XferFromOrderCurrencyCode
         End Get
@@ -1515,7 +1515,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferAmountInReceiptCurrency]() As Decimal Implements AccountingInfo.IARReceipt.XferAmountInReceiptCurrency
+    Public Overridable Property [XferAmountInReceiptCurrency]() As Decimal Implements API.AccountingInfo.IARReceipt.XferAmountInReceiptCurrency
         Get
             Return _XferAmountInReceiptCurrency
         End Get
@@ -1525,7 +1525,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PersonalIdentifier]() As String Implements AccountingInfo.IARReceipt.PersonalIdentifier
+    Public Overridable Property [PersonalIdentifier]() As String Implements API.AccountingInfo.IARReceipt.PersonalIdentifier
         Get
             Return _PersonalIdentifier
         End Get
@@ -1538,7 +1538,7 @@ Public Class ARReceipt
     ''' Read-only list, Nothing until assembly code assigns _PersonalIdentifierList.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [PersonalIdentifierList]() As ICodeList Implements AccountingInfo.IARReceipt.PersonalIdentifierList
+    Public Overridable ReadOnly Property [PersonalIdentifierList]() As ICodeList Implements API.AccountingInfo.IARReceipt.PersonalIdentifierList
         Get
             Return _PersonalIdentifierList
         End Get
@@ -1548,7 +1548,7 @@ Public Class ARReceipt
     ''' field-backed working values.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [OriginalReceiptNumber]() As Long Implements AccountingInfo.IARReceipt.OriginalReceiptNumber
+    Public Overridable Property [OriginalReceiptNumber]() As Long Implements API.AccountingInfo.IARReceipt.OriginalReceiptNumber
         Get
             Return Getter("OriginalReceiptNumber")
         End Get
@@ -1558,7 +1558,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [SessionID]() As String Implements AccountingInfo.IARReceipt.SessionID
+    Public Overridable Property [SessionID]() As String Implements API.AccountingInfo.IARReceipt.SessionID
         Get
             Return _SessionID
         End Get
@@ -1568,7 +1568,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CustomerCreditCardProfileId]() As Long Implements AccountingInfo.IARReceipt.CustomerCreditCardProfileId
+    Public Overridable Property [CustomerCreditCardProfileId]() As Long Implements API.AccountingInfo.IARReceipt.CustomerCreditCardProfileId
         Get
             Return _CustomerCreditCardProfileId
         End Get
@@ -1578,7 +1578,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ReceiptChargedbackFlag]() As Boolean Implements AccountingInfo.IARReceipt.ReceiptChargedbackFlag
+    Public Overridable ReadOnly Property [ReceiptChargedbackFlag]() As Boolean Implements API.AccountingInfo.IARReceipt.ReceiptChargedbackFlag
         Get
             Return _ReceiptChargedbackFlag
         End Get
@@ -1586,7 +1586,7 @@ Public Class ARReceipt
 
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromDeferredCCAmount]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCAmount
+    Public Overridable Property [XferFromDeferredCCAmount]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromDeferredCCAmount
         Get
             Return _XferFromDeferredCCAmount
         End Get
@@ -1596,7 +1596,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromOtherReceiptsDeferredCCAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromOtherReceiptsDeferredCCAmt
+    Public Overridable Property [XferFromOtherReceiptsDeferredCCAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromOtherReceiptsDeferredCCAmt
         Get
             Return _XferFromOtherReceiptsDeferredCCAmt
         End Get
@@ -1606,7 +1606,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromDeferredCCAvailForTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCAvailForTransferAmt
+    Public Overridable Property [XferFromDeferredCCAvailForTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromDeferredCCAvailForTransferAmt
         Get
             Return _XferFromDeferredCCAvailForTransferAmt
         End Get
@@ -1616,7 +1616,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferFromDeferredCCTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferFromDeferredCCTransferAmt
+    Public Overridable Property [XferFromDeferredCCTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferFromDeferredCCTransferAmt
         Get
             Return _XferFromDeferredCCTransferAmt
         End Get
@@ -1626,7 +1626,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToDeferredCCReceiptAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredCCReceiptAmt
+    Public Overridable Property [XferToDeferredCCReceiptAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToDeferredCCReceiptAmt
         Get
             Return _XferToDeferredCCReceiptAmt
         End Get
@@ -1636,7 +1636,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [XferToDeferredCCTransferAmt]() As Decimal Implements AccountingInfo.IARReceipt.XferToDeferredCCTransferAmt
+    Public Overridable Property [XferToDeferredCCTransferAmt]() As Decimal Implements API.AccountingInfo.IARReceipt.XferToDeferredCCTransferAmt
         Get
             Return _XferToDeferredCCTransferAmt
         End Get
@@ -1646,27 +1646,27 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [ReceiptTypeDescription]() As String Implements AccountingInfo.IARReceipt.ReceiptTypeDescription
+    Public Overridable ReadOnly Property [ReceiptTypeDescription]() As String Implements API.AccountingInfo.IARReceipt.ReceiptTypeDescription
         Get
             Return _ReceiptTypeDescription
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [PayorChangeHistory]() As OrderInfo.IOrderPayorAudits Implements AccountingInfo.IARReceipt.PayorChangeHistory
+    Public Overridable ReadOnly Property [PayorChangeHistory]() As API.OrderInfo.IOrderPayorAudits Implements API.AccountingInfo.IARReceipt.PayorChangeHistory
         Get
             Return Getter("PayorChangeHistory")
         End Get
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [CanViewPayorChangeHistory]() As Boolean Implements AccountingInfo.IARReceipt.CanViewPayorChangeHistory
+    Public Overridable ReadOnly Property [CanViewPayorChangeHistory]() As Boolean Implements API.AccountingInfo.IARReceipt.CanViewPayorChangeHistory
         Get
             Return _CanViewPayorChangeHistory
         End Get
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property PreviousAuthorizationId() As Long Implements AccountingInfo.IARReceipt.PreviousAuthorizationId
+    Public Overridable Property PreviousAuthorizationId() As Long Implements API.AccountingInfo.IARReceipt.PreviousAuthorizationId
         Get
             Return _PreviousAuthorizationId
         End Get
@@ -1676,7 +1676,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PhoneNumber]() As String Implements AccountingInfo.IARReceipt.PhoneNumber
+    Public Overridable Property [PhoneNumber]() As String Implements API.AccountingInfo.IARReceipt.PhoneNumber
         Get
             Return _PhoneNumber
         End Get
@@ -1686,7 +1686,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [EmailAddress]() As String Implements AccountingInfo.IARReceipt.EmailAddress
+    Public Overridable Property [EmailAddress]() As String Implements API.AccountingInfo.IARReceipt.EmailAddress
         Get
             Return _EmailAddress
         End Get
@@ -1699,13 +1699,13 @@ Public Class ARReceipt
     ''' Read-only and Nothing until assembly code assigns _VantivCheckTypeList.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [VantivCheckTypeList]() As ICodeList Implements AccountingInfo.IARReceipt.VantivCheckTypeList
+    Public Overridable ReadOnly Property [VantivCheckTypeList]() As ICodeList Implements API.AccountingInfo.IARReceipt.VantivCheckTypeList
         Get
             Return _VantivCheckTypeList
         End Get
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [CCBillingDescription]() As String Implements AccountingInfo.IARReceipt.CCBillingDescription
+    Public Overridable Property [CCBillingDescription]() As String Implements API.AccountingInfo.IARReceipt.CCBillingDescription
         Get
             Return Getter("CCBillingDescription")
         End Get
@@ -1715,7 +1715,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCPhoneBillingDescription]() As String Implements AccountingInfo.IARReceipt.CCPhoneBillingDescription
+    Public Overridable Property [CCPhoneBillingDescription]() As String Implements API.AccountingInfo.IARReceipt.CCPhoneBillingDescription
         Get
             Return Getter("CCPhoneBillingDescription")
         End Get
@@ -1725,7 +1725,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCURLBillingDescription]() As String Implements AccountingInfo.IARReceipt.CCURLBillingDescription
+    Public Overridable Property [CCURLBillingDescription]() As String Implements API.AccountingInfo.IARReceipt.CCURLBillingDescription
         Get
             Return Getter("CCURLBillingDescription")
         End Get
@@ -1735,7 +1735,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [CCCityBillingDescription]() As String Implements AccountingInfo.IARReceipt.CCCityBillingDescription
+    Public Overridable Property [CCCityBillingDescription]() As String Implements API.AccountingInfo.IARReceipt.CCCityBillingDescription
         Get
             Return Getter("CCCityBillingDescription")
         End Get
@@ -1772,13 +1772,13 @@ Public Class ARReceipt
     ''' case-insensitively.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable ReadOnly Property [IsPayPalReceipt]() As Boolean Implements AccountingInfo.IARReceipt.isPayPalReceipt
+    Public Overridable ReadOnly Property [IsPayPalReceipt]() As Boolean Implements API.AccountingInfo.IARReceipt.isPayPalReceipt
         Get
             Return _IsPayPalReceipt
         End Get
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [PaypalTransactionId]() As String Implements AccountingInfo.IARReceipt.PaypalTransactionId
+    Public Overridable Property [PaypalTransactionId]() As String Implements API.AccountingInfo.IARReceipt.PaypalTransactionId
         Get
             Return Getter("PaypalTransactionId")
         End Get
@@ -1794,7 +1794,7 @@ Public Class ARReceipt
     ''' Stored value, read and written by name. It is named last in PropertyDescriptors.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [AuthorizationRecyclingEndDate]() As Date Implements AccountingInfo.IARReceipt.AuthorizationRecyclingEndDate
+    Public Overridable Property [AuthorizationRecyclingEndDate]() As Date Implements API.AccountingInfo.IARReceipt.AuthorizationRecyclingEndDate
         Get
             Return Getter("AuthorizationRecyclingEndDate")
         End Get
@@ -1808,7 +1808,7 @@ Public Class ARReceipt
     ''' case-insensitively. The same applies to PayPalToken matching PaypalToken.
     ''' </summary>
     <BindableAttribute(True)>
-    Public Overridable Property [PaypalPayorId]() As String Implements AccountingInfo.IArReceipt.PaypalPayorId
+    Public Overridable Property [PaypalPayorId]() As String Implements API.AccountingInfo.IArReceipt.PaypalPayorId
         Get
             Return _PaypalPayorId
         End Get
@@ -1818,7 +1818,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [PaypalToken]() As String Implements AccountingInfo.IArReceipt.PayPalToken
+    Public Overridable Property [PaypalToken]() As String Implements API.AccountingInfo.IArReceipt.PayPalToken
         Get
             Return _PaypalToken
         End Get
@@ -1827,7 +1827,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [AutoRenewToCCFlag] As Boolean Implements AccountingInfo.IARReceipt.AutoRenewToCCFlag
+    Public Overridable Property [AutoRenewToCCFlag] As Boolean Implements API.AccountingInfo.IARReceipt.AutoRenewToCCFlag
         Get
             Return Me._AutoRenewToCCFlag
         End Get
@@ -1837,7 +1837,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [OrderNumberAndLinesForAutoRenew] As List(Of Tuple(Of String, Integer)) Implements AccountingInfo.IARReceipt.OrderNumberAndLinesForAutoRenew
+    Public Overridable Property [OrderNumberAndLinesForAutoRenew] As List(Of Tuple(Of String, Integer)) Implements API.AccountingInfo.IARReceipt.OrderNumberAndLinesForAutoRenew
         Get
             Return Me._OrderNumberAndLinesForAutoRenew
         End Get
@@ -1848,7 +1848,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [ShowCreditCardActivitiesGroup] As Boolean Implements AccountingInfo.IARReceipt.ShowCreditCardActivitiesGroup
+    Public Overridable Property [ShowCreditCardActivitiesGroup] As Boolean Implements API.AccountingInfo.IARReceipt.ShowCreditCardActivitiesGroup
         Get
             Return Me._ShowCreditCardActivitiesGroup
         End Get
@@ -1857,7 +1857,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [ShowAuthorizeCreditCardTask] As Boolean Implements AccountingInfo.IARReceipt.ShowAuthorizeCreditCardTask
+    Public Overridable Property [ShowAuthorizeCreditCardTask] As Boolean Implements API.AccountingInfo.IARReceipt.ShowAuthorizeCreditCardTask
         Get
             Return Me._ShowAuthorizeCreditCardTask
         End Get
@@ -1866,7 +1866,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [POSTrackData] As String Implements AccountingInfo.IARReceipt.POSTrackData
+    Public Overridable Property [POSTrackData] As String Implements API.AccountingInfo.IARReceipt.POSTrackData
         Get
             Return Me._POSTrackData
         End Get
@@ -1875,7 +1875,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [POSCapability] As String Implements AccountingInfo.IARReceipt.POSCapability
+    Public Overridable Property [POSCapability] As String Implements API.AccountingInfo.IARReceipt.POSCapability
         Get
             Return Me._POSCapability
         End Get
@@ -1884,7 +1884,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [POSEntryMode] As String Implements AccountingInfo.IARReceipt.POSEntryMode
+    Public Overridable Property [POSEntryMode] As String Implements API.AccountingInfo.IARReceipt.POSEntryMode
         Get
             Return Me._POSEntryMode
         End Get
@@ -1893,7 +1893,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [POSCardholderID] As String Implements AccountingInfo.IARReceipt.POSCardholderID
+    Public Overridable Property [POSCardholderID] As String Implements API.AccountingInfo.IARReceipt.POSCardholderID
         Get
             Return Me._POSCardholderID
         End Get
@@ -1902,7 +1902,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [POSTerminalID] As String Implements AccountingInfo.IARReceipt.POSTerminalID
+    Public Overridable Property [POSTerminalID] As String Implements API.AccountingInfo.IARReceipt.POSTerminalID
         Get
             Return Me._POSTerminalID
         End Get
@@ -1912,7 +1912,7 @@ Public Class ARReceipt
     End Property
 
     <BindableAttribute(True)>
-    Public Overridable Property [POSIsKiosk] As Boolean Implements AccountingInfo.IARReceipt.POSIsKiosk
+    Public Overridable Property [POSIsKiosk] As Boolean Implements API.AccountingInfo.IARReceipt.POSIsKiosk
         Get
             Return Me._POSIsKiosk
         End Get
@@ -1921,7 +1921,7 @@ Public Class ARReceipt
         End Set
     End Property
     <BindableAttribute(True)>
-    Public Overridable Property [AddCCToOrderLine] As Boolean Implements AccountingInfo.IARReceipt.AddCCToOrderLine
+    Public Overridable Property [AddCCToOrderLine] As Boolean Implements API.AccountingInfo.IARReceipt.AddCCToOrderLine
         Get
             Return Me._AddCCToOrderLine
         End Get
@@ -1937,7 +1937,7 @@ Public Class ARReceipt
     ''' <param name="OrderLineNumber">The Order Line Number ot add</param>
     ''' <returns>True if successode, false if not.  Checj the Validation Catagories if failure</returns>
     ''' <remarks></remarks>
-    Public Overridable Function AddOrderLineToPayWithReceipt(OrderNumber As String, OrderLineNumber As Integer) As Boolean Implements AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
+    Public Overridable Function AddOrderLineToPayWithReceipt(OrderNumber As String, OrderLineNumber As Integer) As Boolean Implements API.AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
         ' Every business method from here down only throws NotImplementedException. A derived
         ' class must override it, and calling it on an ARReceipt that has not been overridden
         ' fails at runtime.
@@ -1950,7 +1950,7 @@ Public Class ARReceipt
     ''' <param name="FromOrderNumber">The Order Number to change the WriteOff from</param>
     ''' <param name="ToOrderNumber">The Order Number to change the payor to</param>
     ''' <returns>True if succesfull, Valiate the Validation collection if not</returns>
-    Public Overridable Function CreateReceiptTransferOrderToOrder(FromOrderNumber As String, ToOrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferOrderToOrder
+    Public Overridable Function CreateReceiptTransferOrderToOrder(FromOrderNumber As String, ToOrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferOrderToOrder
         Throw New NotImplementedException(" CreateReceiptTransferOrderToOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -1963,7 +1963,7 @@ Public Class ARReceipt
     ''' <param name="ToOrderNumber">The Order Number to change the payor to</param>
     ''' <returns>True if succesfull, Valiate the Validation collection if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateReceiptTransferChangePayor(PayorMasterCustomer As String, PayorSubCustomer As Integer, FromOrderNumber As String, ToOrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferChangePayor
+    Public Overridable Function CreateReceiptTransferChangePayor(PayorMasterCustomer As String, PayorSubCustomer As Integer, FromOrderNumber As String, ToOrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferChangePayor
         Throw New NotImplementedException(" CreateReceiptTransferChangePayor is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -1977,7 +1977,7 @@ Public Class ARReceipt
     ''' <param name="Amount">Optional amount to transfer, if supplied the transfer code will use it as the amount across</param>
     ''' <returns>True if successfull, validation catagoroes if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateReceiptTransferLineLevel(FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer, Optional Amount As Decimal = 0) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferLineLevel
+    Public Overridable Function CreateReceiptTransferLineLevel(FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer, Optional Amount As Decimal = 0) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferLineLevel
         ' As with every VB optional parameter, the default Amount of 0 is compiled into each call
         ' site. Changing it means rebuilding the callers.
         Throw New NotImplementedException(" CreateReceiptTransferLineLevel is not implemeted in the generated layer.  Please use the base layer method.")
@@ -1990,7 +1990,7 @@ Public Class ARReceipt
     ''' <param name="Comments">Used as the comments for the transactions</param>
     ''' <returns>An empty string if succesful, the error info if failed</returns>
     ''' <remarks></remarks>
-    Public Overridable Function ReverseReceiptAndSave(TransactionDate As Date, Comments As String) As String Implements AccountingInfo.IARReceipt.ReverseReceiptAndSave
+    Public Overridable Function ReverseReceiptAndSave(TransactionDate As Date, Comments As String) As String Implements API.AccountingInfo.IARReceipt.ReverseReceiptAndSave
         Throw New NotImplementedException(" ReverseReceiptAndSave is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2005,7 +2005,7 @@ Public Class ARReceipt
     ''' <param name="Amount">Optional amount to transfer, if supplied the transfer code will use it as the amount across</param>
     ''' <returns>True if successfull, validation catagoroes if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateReceiptTransferLineLevel(FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer, UseAdjustmentBatch As Boolean, Optional Amount As Decimal = 0) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferLineLevel
+    Public Overridable Function CreateReceiptTransferLineLevel(FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer, UseAdjustmentBatch As Boolean, Optional Amount As Decimal = 0) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferLineLevel
         ' Overload with UseAdjustmentBatch. Both overloads implement the same interface member
         ' name, so each keeps its own Implements clause matching its signature.
         Throw New NotImplementedException(" CreateReceiptTransferLineLevel is not implemeted in the generated layer.  Please use the base layer method.")
@@ -2015,11 +2015,11 @@ Public Class ARReceipt
     ''' Returns the credit card of record (as per the ARReceipt.PayorCustomer.CreditCardOfRecord method)
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable Function RetrieveCreditCardOfRecord() As String Implements AccountingInfo.IARReceipt.RetrieveCreditCardOfRecord
+    Public Overridable Function RetrieveCreditCardOfRecord() As String Implements API.AccountingInfo.IARReceipt.RetrieveCreditCardOfRecord
         Throw New NotImplementedException(" RetrieveCreditCardOfRecord is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Sub DefaultReceiptTypeIfCreditCardExists() Implements AccountingInfo.IARReceipt.DefaultReceiptTypeIfCreditCardExists
+    Public Overridable Sub DefaultReceiptTypeIfCreditCardExists() Implements API.AccountingInfo.IARReceipt.DefaultReceiptTypeIfCreditCardExists
         Throw New NotImplementedException(" DefaultReceiptTypeIfCreditCardExists is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
@@ -2028,7 +2028,7 @@ Public Class ARReceipt
     ''' </summary>
     ''' <param name="OrderNumber">Order Number of Open Order to add</param>
     ''' <returns>True if successfull, else validate the Validations</returns>
-    Public Overridable Function ShowOpenOrder(OrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrder
+    Public Overridable Function ShowOpenOrder(OrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrder
         Throw New NotImplementedException(" ShowOpenOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
     ''' <summary>
@@ -2039,14 +2039,14 @@ Public Class ARReceipt
     ''' <param name="OrderLineNumber">Optonaly an orderLine number</param>
     ''' <param name="ProcessOverPayment">Optionally, proces over payment after applying cash</param>
     ''' <returns>Amounted applied</returns>
-    Public Overridable Function ApplyCash(Amount As Decimal, Optional OrderNumber As String = Nothing, Optional OrderLineNumber As Integer = 0, Optional ProcessOverPayment As Boolean = False) As Decimal Implements AccountingInfo.IARReceipt.ApplyCash
+    Public Overridable Function ApplyCash(Amount As Decimal, Optional OrderNumber As String = Nothing, Optional OrderLineNumber As Integer = 0, Optional ProcessOverPayment As Boolean = False) As Decimal Implements API.AccountingInfo.IARReceipt.ApplyCash
         Throw New NotImplementedException(" ApplyCash is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
     ''' <summary>
     ''' Adds All open orders for the Master Customer Id/ Sub Customer Id combination in thereceipt move the OrderPayorInfo Tab
     ''' </summary>
-    Public Overridable Function ShowOpenOrders() As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrders
+    Public Overridable Function ShowOpenOrders() As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrders
         Throw New NotImplementedException(" ShowOpenOrders is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
     ''' <summary>
@@ -2055,21 +2055,21 @@ Public Class ARReceipt
     ''' <param name="InvoiceNumber">The invoice number of the order to transfer funds from</param>
     ''' <returns>True if successfull, validation catagories if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function ShowOpenOrderByInvoice(InvoiceNumber As String) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrderByInvoice
+    Public Overridable Function ShowOpenOrderByInvoice(InvoiceNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrderByInvoice
         Throw New NotImplementedException(" ShowOpenOrderByInvoice is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
     ''' <summary>
     ''' Populates the receipiet for for the order balance + return material processing.
     ''' </summary>
-    Public Overridable Function CreateRapidReceiptForOrder(OrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.CreateRapidReceiptForOrder
+    Public Overridable Function CreateRapidReceiptForOrder(OrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.CreateRapidReceiptForOrder
         Throw New NotImplementedException(" CreateRapidReceiptForOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
     ''' <summary>
     ''' Populates  the receipient for the invoice balance.
     ''' </summary>
-    Public Overridable Function CreateRapidReceiptForInvoice(InvoiceNumber As String) As Boolean Implements AccountingInfo.IARReceipt.CreateRapidReceiptForInvoice
+    Public Overridable Function CreateRapidReceiptForInvoice(InvoiceNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.CreateRapidReceiptForInvoice
         Throw New NotImplementedException(" CreateRapidReceiptForInvoice is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2084,7 +2084,7 @@ Public Class ARReceipt
     ''' <param name="ToOrderLineNumber">The Order line Number to change the payor to</param>
     ''' <returns>True if succesfull, Valiate the Validation collection if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateLineReceiptTransferChangePayor(PayorMasterCustomer As String, PayorSubCustomer As Integer, FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer) As Boolean Implements AccountingInfo.IARReceipt.CreateLineReceiptTransferChangePayor
+    Public Overridable Function CreateLineReceiptTransferChangePayor(PayorMasterCustomer As String, PayorSubCustomer As Integer, FromOrderNumber As String, FromOrderLineNumber As Integer, ToOrderNumber As String, ToOrderLineNumber As Integer) As Boolean Implements API.AccountingInfo.IARReceipt.CreateLineReceiptTransferChangePayor
         Throw New NotImplementedException(" CreateLineReceiptTransferChangePayor is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2095,7 +2095,7 @@ Public Class ARReceipt
     ''' <param name="FromOrderLineNumber">The order line to transfer funds from</param>
     ''' <returns>True if successfull, validation catagoroes if not</returns>
     ''' <remarks></remarks>
-    Public Overridable Function CreateReceiptTransferUnappliedReceipt(FromOrderNumber As String, Optional FromOrderLineNumber As Integer = 0) As Boolean Implements AccountingInfo.IARReceipt.CreateReceiptTransferUnappliedReceipt
+    Public Overridable Function CreateReceiptTransferUnappliedReceipt(FromOrderNumber As String, Optional FromOrderLineNumber As Integer = 0) As Boolean Implements API.AccountingInfo.IARReceipt.CreateReceiptTransferUnappliedReceipt
         Throw New NotImplementedException(" CreateReceiptTransferUnappliedReceipt is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2104,14 +2104,14 @@ Public Class ARReceipt
     ''' </summary>
     ''' <returns>True when authorization succeeded, else false.</returns>
     ''' <remarks></remarks>
-    Public Overridable Function AuthorizeCreditCard(addAuthorizationOrRejectionValidationIssue As Boolean) As Boolean Implements AccountingInfo.IARReceipt.AuthorizeCreditCard
+    Public Overridable Function AuthorizeCreditCard(addAuthorizationOrRejectionValidationIssue As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.AuthorizeCreditCard
         Throw New NotImplementedException(" AuthorizeCreditCard is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
     ''' <summary>
     ''' Saves the rceipts CCReference payor's CreditCardReference after encrypting it
     ''' </summary>
-    Public Overridable Function SaveCreditCardOfRecord() As String Implements AccountingInfo.IARReceipt.SaveCreditCardOfRecord
+    Public Overridable Function SaveCreditCardOfRecord() As String Implements API.AccountingInfo.IARReceipt.SaveCreditCardOfRecord
         Throw New NotImplementedException(" SaveCreditCardOfRecord is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2125,51 +2125,51 @@ Public Class ARReceipt
     ''' this value should be set to false as these transactions will no lnger be editted so tehre is no point
     ''' in adding the addition information.</param>
     ''' <remarks></remarks>
-    Public Overridable Function AuthorizeCreditCardAndSave(addAuthorizationOrRejectionValidationIssue As Boolean) As Boolean Implements AccountingInfo.IARReceipt.AuthorizeCreditCardAndSave
+    Public Overridable Function AuthorizeCreditCardAndSave(addAuthorizationOrRejectionValidationIssue As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.AuthorizeCreditCardAndSave
         Throw New NotImplementedException(" AuthorizeCreditCardAndSave is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function PreValidateCreditCardReceipt() As String Implements AccountingInfo.IARReceipt.PreValidateCreditCardReceipt
+    Public Overridable Function PreValidateCreditCardReceipt() As String Implements API.AccountingInfo.IARReceipt.PreValidateCreditCardReceipt
         Throw New NotImplementedException(" PreValidateCreditCardReceipt is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function IsReversalDateValid(ReversalDate As Date) As Boolean Implements AccountingInfo.IArReceipt.IsReversalDateValid
+    Public Overridable Function IsReversalDateValid(ReversalDate As Date) As Boolean Implements API.AccountingInfo.IArReceipt.IsReversalDateValid
         Throw New NotImplementedException(" IsReversalDateValid is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function IsTransferDateValid() As Boolean Implements AccountingInfo.IARReceipt.IsTransferDateValid
+    Public Overridable Function IsTransferDateValid() As Boolean Implements API.AccountingInfo.IARReceipt.IsTransferDateValid
         Throw New NotImplementedException(" IsTransferDateValid is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOrder(OrderNumber As String) As Boolean Implements AccountingInfo.IARReceipt.ShowOrder
+    Public Overridable Function ShowOrder(OrderNumber As String) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOrder
         Throw New NotImplementedException(" ShowOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function InitializeReceiptDetails() As Boolean Implements AccountingInfo.IARReceipt.InitializeReceiptDetails
+    Public Overridable Function InitializeReceiptDetails() As Boolean Implements API.AccountingInfo.IARReceipt.InitializeReceiptDetails
         Throw New NotImplementedException(" InitializeReceiptDetails is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function AuthorizeCreditCard() As Boolean Implements AccountingInfo.IARReceipt.AuthorizeCreditCard
+    Public Overridable Function AuthorizeCreditCard() As Boolean Implements API.AccountingInfo.IARReceipt.AuthorizeCreditCard
         Throw New NotImplementedException(" AuthorizeCreditCard is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function AuthorizeCreditCardAndSave() As Boolean Implements AccountingInfo.IARReceipt.AuthorizeCreditCardAndSave
+    Public Overridable Function AuthorizeCreditCardAndSave() As Boolean Implements API.AccountingInfo.IARReceipt.AuthorizeCreditCardAndSave
         Throw New NotImplementedException(" AuthorizeCreditCardAndSave is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function InitializeFarTxns() As Boolean Implements AccountingInfo.IARReceipt.InitializeFarTxns
+    Public Overridable Function InitializeFarTxns() As Boolean Implements API.AccountingInfo.IARReceipt.InitializeFarTxns
         Throw New NotImplementedException(" InitializeFarTxns is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Sub DefaultReceiptCurrencyCode(CurrencyCode As String) Implements AccountingInfo.IARReceipt.DefaultReceiptCurrencyCode
+    Public Overridable Sub DefaultReceiptCurrencyCode(CurrencyCode As String) Implements API.AccountingInfo.IARReceipt.DefaultReceiptCurrencyCode
         Throw New NotImplementedException(" DefaultReceiptCurrencyCode is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
-    Public Overridable Function PreValidateCreditAndAuthorize() As Boolean Implements AccountingInfo.IARReceipt.PreValidateCreditAndAuthorize
+    Public Overridable Function PreValidateCreditAndAuthorize() As Boolean Implements API.AccountingInfo.IARReceipt.PreValidateCreditAndAuthorize
         Throw New NotImplementedException(" PreValidateCreditAndAuthorize is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOpenOrder(OrderMaster As OrderInfo.IOrderMaster, RefreshTxns As Boolean) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrder
+    Public Overridable Function ShowOpenOrder(OrderMaster As API.OrderInfo.IOrderMaster, RefreshTxns As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrder
         Throw New NotImplementedException(" ShowOpenOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2177,35 +2177,35 @@ Public Class ARReceipt
     ''' Three overloads of AddOrderLineToPayWithReceipt take a number and line, a detail object, or
     ''' an array of tuples. All three implement the one interface name.
     ''' </summary>
-    Public Overridable Function AddOrderLineToPayWithReceipt(oDetail As OrderInfo.IOrderDetail) As Boolean Implements AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
+    Public Overridable Function AddOrderLineToPayWithReceipt(oDetail As API.OrderInfo.IOrderDetail) As Boolean Implements API.AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
         Throw New NotImplementedException(" AddOrderLineToPayWithReceipt is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function AddOrderLineToPayWithReceipt(OrderNumberAndLines() As Tuple(Of String, Integer)) As Boolean Implements AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
+    Public Overridable Function AddOrderLineToPayWithReceipt(OrderNumberAndLines() As Tuple(Of String, Integer)) As Boolean Implements API.AccountingInfo.IARReceipt.AddOrderLineToPayWithReceipt
         Throw New NotImplementedException(" AddOrderLineToPayWithReceipt is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOpenOrder(OrderNumber As String, ShowZeroDollorLines As Boolean) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrder
+    Public Overridable Function ShowOpenOrder(OrderNumber As String, ShowZeroDollorLines As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrder
         Throw New NotImplementedException(" ShowOpenOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOpenOrder(OrderMaster As OrderInfo.IOrderMaster, RefreshTxns As Boolean, ShowZeroDollorLines As Boolean) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrder
+    Public Overridable Function ShowOpenOrder(OrderMaster As API.OrderInfo.IOrderMaster, RefreshTxns As Boolean, ShowZeroDollorLines As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrder
         Throw New NotImplementedException(" ShowOpenOrder is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function ShowOpenOrders(ShowZeroDollorOrderLines As Boolean) As Boolean Implements AccountingInfo.IARReceipt.ShowOpenOrders
+    Public Overridable Function ShowOpenOrders(ShowZeroDollorOrderLines As Boolean) As Boolean Implements API.AccountingInfo.IARReceipt.ShowOpenOrders
         Throw New NotImplementedException(" ShowOpenOrders is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Sub RemoveUnpaidRows() Implements AccountingInfo.IARReceipt.RemoveUnpaidRows
+    Public Overridable Sub RemoveUnpaidRows() Implements API.AccountingInfo.IARReceipt.RemoveUnpaidRows
         Throw New NotImplementedException(" RemoveUnpaidRows is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
-    Public Overridable Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long) As String Implements AccountingInfo.IArReceipt.RetrieveCreditCardOfRecord
+    Public Overridable Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long) As String Implements API.AccountingInfo.IArReceipt.RetrieveCreditCardOfRecord
         Throw New NotImplementedException(" RetrieveCreditCardOfRecord is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function GetSavedCreditCards() As CustomerInfo.ICustomerOrderBatchDetailCreditCardViewList Implements AccountingInfo.IArReceipt.GetSavedCreditCards
+    Public Overridable Function GetSavedCreditCards() As API.CustomerInfo.ICustomerOrderBatchDetailCreditCardViewList Implements API.AccountingInfo.IArReceipt.GetSavedCreditCards
         Throw New NotImplementedException(" GetSavedCreditCards is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2213,15 +2213,15 @@ Public Class ARReceipt
     ''' Third overload of RetrieveCreditCardOfRecord. The parameter list alone tells the overloads
     ''' apart.
     ''' </summary>
-    Public Overridable Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long, ReceiptTypeCode As String, ForceReceiptTypeChange As Boolean) As String Implements AccountingInfo.IArReceipt.RetrieveCreditCardOfRecord
+    Public Overridable Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long, ReceiptTypeCode As String, ForceReceiptTypeChange As Boolean) As String Implements API.AccountingInfo.IArReceipt.RetrieveCreditCardOfRecord
         Throw New NotImplementedException(" RetrieveCreditCardOfRecord is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Sub FillCCBillingDescription() Implements AccountingInfo.IARReceipt.FillCCBillingDescription
+    Public Overridable Sub FillCCBillingDescription() Implements API.AccountingInfo.IARReceipt.FillCCBillingDescription
         Throw New NotImplementedException(" FillCCBillingDescription is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
-    Public Overridable Function GetCardNumberFromTrackData(TrackData As String) As String Implements AccountingInfo.IARReceipt.GetCardNumberFromTrackData
+    Public Overridable Function GetCardNumberFromTrackData(TrackData As String) As String Implements API.AccountingInfo.IARReceipt.GetCardNumberFromTrackData
         Throw New NotImplementedException(" GetCardNumberFromTrackData is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
@@ -2309,7 +2309,7 @@ Public Class ARReceipt
         propertyAttributes(0) = New BindableAttribute(True)
         ' Descriptors are looked up on the type that GetAPITypeForInterface gives for IARReceipt,
         ' not on GetType(ARReceipt). The attribute array is passed along as the filter.
-        properties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(AccountingInfo.IARReceipt)), propertyAttributes)
+        properties = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(API.AccountingInfo.IARReceipt)), propertyAttributes)
         ' PropertyDescriptorCollection.Sort(String()) returns a new collection. The properties
         ' named above come first, in the order listed, and any others come after them in the
         ' default alphabetical order. A property left off the list still appears, just after these
