@@ -9,7 +9,7 @@ Namespace AbstractInfo
   <Serializable(), System.ComponentModel.Description("A collection of Abstract Submission Author objects"), ListBindable(True), Bindable(True)>
   Public Class AbstractSubmissionAuthors
     Inherits CALNENIX.API.Core.BusinessObjectCollection
-    Implements AbstractInfo.IAbstractSubmissionAuthors
+    Implements API.AbstractInfo.IAbstractSubmissionAuthors
 
 #Region " Collection Class Constructors "
 
@@ -65,13 +65,13 @@ Namespace AbstractInfo
         Me.CALNENIXNamespace = Enumerations.NamespaceEnum.AbstractInfo
 
         'Set the Interface and Class Name for the collection (IMyObjects, MyObjects)
-        Me._ListInterface = GetType (AbstractInfo.IAbstractSubmissionAuthors)
+        Me._ListInterface = GetType (API.AbstractInfo.IAbstractSubmissionAuthors)
         ' The concrete list type comes from App's interface mapping, not from this file. Any class
         ' App maps to IAbstractSubmissionAuthors is used.
         Me._ListType = App.GetAPITypeForInterface(Me._ListInterface)
 
         'Set the Interface and Class Name for a member of the collection (IMyObject, MyObject)
-        Me._ItemInterface = GetType (AbstractInfo.IAbstractSubmissionAuthor)
+        Me._ItemInterface = GetType (API.AbstractInfo.IAbstractSubmissionAuthor)
         ' The item type is resolved the same way, from IAbstractSubmissionAuthor through App.
         Me._ItemType = App.GetAPITypeForInterface(Me._ItemInterface)
 
@@ -84,12 +84,12 @@ Namespace AbstractInfo
       ''' </summary>
       ''' <param name="nIndex">The ordinal index of the item to be returned in this collection.</param>
       ''' <returns>The item in the collection at the specified index.</returns>
-      Public ReadOnly Property Item(ByVal nIndex As Integer) As AbstractInfo.IAbstractSubmissionAuthor
+      Public ReadOnly Property Item(ByVal nIndex As Integer) As API.AbstractInfo.IAbstractSubmissionAuthor
         Get
           ' An out-of-range index returns Nothing instead of throwing, so callers must check the
           ' result.
           If ((nIndex >= 0) And (nIndex < Me.Items.Count)) Then
-            Item = CType(MyBase.Item(nIndex), AbstractInfo.IAbstractSubmissionAuthor)
+            Item = CType(MyBase.Item(nIndex), API.AbstractInfo.IAbstractSubmissionAuthor)
           Else
             Item = Nothing
           End If
@@ -116,7 +116,7 @@ Namespace AbstractInfo
 		''' </summary>
 		''' <param name="Item">The instance of a Abstract Submission Author object to add to this collection.</param>
 		''' <returns>The zero-based integer index that identifies the object within the collection.</returns>
-		Public Function Add(ByVal Item As AbstractInfo.IAbstractSubmissionAuthor) As Integer Implements AbstractInfo.IAbstractSubmissionAuthors.Add
+		Public Function Add(ByVal Item As API.AbstractInfo.IAbstractSubmissionAuthor) As Integer Implements API.AbstractInfo.IAbstractSubmissionAuthors.Add
 			MyBase.Add(CType(Item, Core.IBusinessObject))
 			' Returns the last index after the add. In an empty collection the first added item
 			' yields 0.
@@ -127,16 +127,16 @@ Namespace AbstractInfo
   ''' Adds a new Abstract Submission Author object to the collection.
   ''' </summary>
   ''' <returns>An instance of a <see cref="AbstractInfo.AbstractSubmissionAuthor" />.</returns>
-   Public Shadows Function AddNew() As AbstractInfo.IAbstractSubmissionAuthor Implements AbstractInfo.IAbstractSubmissionAuthors.AddNew
+   Public Shadows Function AddNew() As API.AbstractInfo.IAbstractSubmissionAuthor Implements API.AbstractInfo.IAbstractSubmissionAuthors.AddNew
      ' Shadows hides the base AddNew, so the object comes back typed as the author interface. A
      ' call through a base-class reference still reaches the base AddNew.
-     Return CType(MyBase.AddNew(), AbstractInfo.IAbstractSubmissionAuthor)
+     Return CType(MyBase.AddNew(), API.AbstractInfo.IAbstractSubmissionAuthor)
    End Function
   ''' <summary>
   ''' Creates a new Abstract Submission Author object
   ''' </summary>
   ''' <returns>An instance of a <see cref="AbstractInfo.AbstractSubmissionAuthor" />.</returns>
-   Public Function CreateNew() As AbstractInfo.IAbstractSubmissionAuthor Implements AbstractInfo.IAbstractSubmissionAuthors.CreateNew
+   Public Function CreateNew() As API.AbstractInfo.IAbstractSubmissionAuthor Implements API.AbstractInfo.IAbstractSubmissionAuthors.CreateNew
      Dim AbstractSubmissionAuthorBusinessObject As Core.IBusinessObject = MyBase.BaseCreateNew
      ' The new flag is set here whatever state BaseCreateNew leaves it in.
      AbstractSubmissionAuthorBusinessObject.IsNewObjectFlag = True
@@ -149,7 +149,7 @@ Namespace AbstractInfo
 		''' Removes a specific Abstract Submission Author object from the collection.
 		''' </summary>
 		''' <param name="Item">An instance of a Abstract Submission Author .</param>
-		Overloads Sub Remove(ByVal Item As AbstractInfo.IAbstractSubmissionAuthor) Implements AbstractInfo.IAbstractSubmissionAuthors.Remove
+		Overloads Sub Remove(ByVal Item As API.AbstractInfo.IAbstractSubmissionAuthor) Implements API.AbstractInfo.IAbstractSubmissionAuthors.Remove
 			' The item is cast to IBusinessObject so the base Remove is used. Passing Nothing
 			' hands Nothing to the base.
 			MyBase.Remove(CType(Item, Core.IBusinessObject))
@@ -953,12 +953,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
     Dim objCustomerInfoPropertyInfo As Core.ListPropertyInfo = New Core.ListPropertyInfo
 		With objCustomerInfoPropertyInfo
       .Name = "CustomerInfo"
-      .Type = GetType(CustomerInfo.ICustomer)
+      .Type = GetType(API.CustomerInfo.ICustomer)
 			.PropertyType = Enumerations.PropertyTypeEnum.List
 			.Caption = ""
       .Description = "This list property displays information about the customer."
 			.IsValueType = False
-      .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+      .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
 
       ' MinOccurs 0 allows an author with no customer record, which fits MasterCustomerId not
       ' being required. MaxOccurs 1 allows at most one customer per author.
@@ -976,12 +976,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
         Dim objAbstractSubmissionInfoPropertyInfo As Core.ListPropertyInfo = New Core.ListPropertyInfo
         With objAbstractSubmissionInfoPropertyInfo
             .Name = "AbstractSubmissionInfo"
-            .Type = GetType(AbstractInfo.IAbstractSubmission)
+            .Type = GetType(API.AbstractInfo.IAbstractSubmission)
             .PropertyType = Enumerations.PropertyTypeEnum.List
             .Caption = ""
             .Description = "This list property displays information about the submission type."
             .IsValueType = False
-            .Relationship.TargetCollectionInterface = GetType(AbstractInfo.IAbstractSubmissions)
+            .Relationship.TargetCollectionInterface = GetType(API.AbstractInfo.IAbstractSubmissions)
 
             .Relationship.MinOccurs = 0
             .Relationship.MaxOccurs = 1
@@ -995,12 +995,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
         Dim objCustomerAddressDetailInfoPropertyInfo AS Core.ListPropertyInfo = New Core.ListPropertyInfo
 		With objCustomerAddressDetailInfoPropertyInfo
       .Name = "CustomerAddressDetailInfo"
-      .Type = GetType(CustomerInfo.ICustomerAddressDetail)
+      .Type = GetType(API.CustomerInfo.ICustomerAddressDetail)
 			.PropertyType = Enumerations.PropertyTypeEnum.List
 			.Caption = ""
       .Description = "This list property displays information about the customer's address."
 			.IsValueType = False
-      .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomerAddressDetails)
+      .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomerAddressDetails)
 
       .Relationship.MinOccurs = 0
       .Relationship.MaxOccurs = 1
@@ -1019,12 +1019,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
     Dim objCountryInfoPropertyInfo As Core.ListPropertyInfo = New Core.ListPropertyInfo
 		With objCountryInfoPropertyInfo
       .Name = "CountryInfo"
-      .Type = GetType(ApplicationInfo.IApplicationCountry)
+      .Type = GetType(API.ApplicationInfo.IApplicationCountry)
 			.PropertyType = Enumerations.PropertyTypeEnum.List
 			.Caption = ""
       .Description = "This list property displays information about the customer's country."
 			.IsValueType = False
-      .Relationship.TargetCollectionInterface = GetType(ApplicationInfo.IApplicationCountries)
+      .Relationship.TargetCollectionInterface = GetType(API.ApplicationInfo.IApplicationCountries)
 
       .Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
@@ -1038,12 +1038,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
     Dim objStateInfoPropertyInfo As Core.ListPropertyInfo = New Core.ListPropertyInfo
 		With objStateInfoPropertyInfo
       .Name = "StateInfo"
-      .Type = GetType(ApplicationInfo.IApplicationState)
+      .Type = GetType(API.ApplicationInfo.IApplicationState)
 			.PropertyType = Enumerations.PropertyTypeEnum.List
 			.Caption = ""
       .Description = "This list property displays information about the customer's state."
 			.IsValueType = False
-      .Relationship.TargetCollectionInterface = GetType(ApplicationInfo.IApplicationStates)
+      .Relationship.TargetCollectionInterface = GetType(API.ApplicationInfo.IApplicationStates)
 
       .Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
@@ -1062,12 +1062,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
 		Dim objPostalCodeInfoPropertyInfo As Core.ListPropertyInfo = New Core.ListPropertyInfo
     With objPostalCodeInfoPropertyInfo
       .Name = "PostalCodeInfo"
-      .Type = GetType(ApplicationInfo.IApplicationPostalCodes)
+      .Type = GetType(API.ApplicationInfo.IApplicationPostalCodes)
 			.PropertyType = Enumerations.PropertyTypeEnum.List
 			.Caption = ""
       .Description = "This list property displays information about the customer's zip code."
 			.IsValueType = False
-      .Relationship.TargetCollectionInterface = GetType(ApplicationInfo.IApplicationPostalCodes)
+      .Relationship.TargetCollectionInterface = GetType(API.ApplicationInfo.IApplicationPostalCodes)
 
       .Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 0
@@ -1082,12 +1082,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
     With objCityInfoPropertyInfo
       .Name = "CityInfo"
       ' City information is read from the postal code collection, matched on City alone.
-      .Type = GetType(ApplicationInfo.IApplicationPostalCodes)
+      .Type = GetType(API.ApplicationInfo.IApplicationPostalCodes)
 			.PropertyType = Enumerations.PropertyTypeEnum.List
 			.Caption = ""
       .Description = "This list property displays information about the customer's city."
 			.IsValueType = False
-      .Relationship.TargetCollectionInterface = GetType(ApplicationInfo.IApplicationPostalCodes)
+      .Relationship.TargetCollectionInterface = GetType(API.ApplicationInfo.IApplicationPostalCodes)
 
       .Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 0
@@ -1101,12 +1101,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
         Dim objAbstractSubmissionAuthorDisclosuresPropertyInfo As Core.ListPropertyInfo = New Core.ListPropertyInfo
         With objAbstractSubmissionAuthorDisclosuresPropertyInfo
             .Name = "AbstractSubmissionAuthorDisclosures"
-            .Type = GetType(AbstractInfo.IAbstractSubmissionAuthorDisclosures)
+            .Type = GetType(API.AbstractInfo.IAbstractSubmissionAuthorDisclosures)
             .PropertyType = Enumerations.PropertyTypeEnum.List
             .Caption = ""
             .Description = "This list property displays information about the customer's author disclosure questions."
             .IsValueType = False
-            .Relationship.TargetCollectionInterface = GetType(AbstractInfo.IAbstractSubmissionAuthorDisclosures)
+            .Relationship.TargetCollectionInterface = GetType(API.AbstractInfo.IAbstractSubmissionAuthorDisclosures)
 
             .Relationship.MinOccurs = 0
             .Relationship.MaxOccurs = 0
@@ -1123,12 +1123,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
         Dim objProductRelatedCustomersPropertyInfo As Core.ListPropertyInfo = New Core.ListPropertyInfo
         With objProductRelatedCustomersPropertyInfo
             .Name = "ProductRelatedCustomers"
-            .Type = GetType(ProductInfo.IProductRelatedCustomers)
+            .Type = GetType(API.ProductInfo.IProductRelatedCustomers)
             .PropertyType = Enumerations.PropertyTypeEnum.List
             .Caption = "Product Related Customers"
             .Description = "This list property will return all the Product Related Customers for which the AbstractSubmissionAuthorId is maching with AbstractSubmissionAuthor"
             .IsValueType = False
-            .Relationship.TargetCollectionInterface = GetType(ProductInfo.IProductRelatedCustomers)
+            .Relationship.TargetCollectionInterface = GetType(API.ProductInfo.IProductRelatedCustomers)
 
             .Relationship.MinOccurs = 0
             .Relationship.MaxOccurs = 0
@@ -1145,12 +1145,12 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
         Dim objAuthorCustomerActivitiesPropertyInfo As Core.ListPropertyInfo = New Core.ListPropertyInfo
         With objAuthorCustomerActivitiesPropertyInfo
             .Name = "AuthorCustomerActivities"
-            .Type = GetType(CustomerInfo.ICustomerActivities)
+            .Type = GetType(API.CustomerInfo.ICustomerActivities)
             .PropertyType = Enumerations.PropertyTypeEnum.List
             .Caption = "AuthorCustomerActivities"
             .Description = "This list property will return all the customer activities of Abstract Submission Author"
             .IsValueType = False
-            .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomerActivities)
+            .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomerActivities)
             .Relationship.MinOccurs = 0
             .Relationship.MaxOccurs = 0
             ' Activities are matched on the customer pair plus the submission id, not on
@@ -1204,7 +1204,7 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
         Dim objMethod As System.Reflection.MethodInfo
 
         'Determine the type of the item class from the item interface
-        objType = App.GetAPITypeForInterface(GetType(AbstractInfo.IAbstractSubmissionAuthor))
+        objType = App.GetAPITypeForInterface(GetType(API.AbstractInfo.IAbstractSubmissionAuthor))
 
         'Retrieve a reference to the static PropertyDescriptors() method from the item class
         objMethod = objType.GetMethod("PropertyDescriptors", Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.FlattenHierarchy)

@@ -1155,12 +1155,12 @@ Public Class AbstractSubmissions
         oListProp = New ListPropertyInfo
         With oListProp
             .Name = "ProductInfo"
-            .Type = GetType(ProductInfo.IProduct)
+            .Type = GetType(API.ProductInfo.IProduct)
             .PropertyType = CALNENIX.Enumerations.PropertyTypeEnum.ChildBusinessObject
             .Caption = ""
             .Description = "This list property displays information about the linked product."
             .IsValueType = False
-            .Relationship.TargetCollectionInterface = GetType(ProductInfo.IProducts)
+            .Relationship.TargetCollectionInterface = GetType(API.ProductInfo.IProducts)
             .Relationship.MinOccurs = 0
             .Relationship.MaxOccurs = 1
             .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True))
@@ -1178,12 +1178,12 @@ Public Class AbstractSubmissions
         oListProp = New ListPropertyInfo
         With oListProp
             .Name = "SubscriptionIssueInfo"
-            .Type = GetType(SubscriptionInfo.ISubscriptionIssue)
+            .Type = GetType(API.SubscriptionInfo.ISubscriptionIssue)
             .PropertyType = CALNENIX.Enumerations.PropertyTypeEnum.ChildBusinessObject
             .Caption = ""
             .Description = "This list property displays information about the linked subscription issue."
             .IsValueType = False
-            .Relationship.TargetCollectionInterface = GetType(SubscriptionInfo.ISubscriptionIssues)
+            .Relationship.TargetCollectionInterface = GetType(API.SubscriptionInfo.ISubscriptionIssues)
             .Relationship.MinOccurs = 0
             .Relationship.MaxOccurs = 1
             .Relationship.Add(New RelationshipPair("AcceptedForProductId", "ProductId", True))

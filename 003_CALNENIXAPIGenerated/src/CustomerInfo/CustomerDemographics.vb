@@ -12,7 +12,7 @@ Namespace CustomerInfo
 <ListBindable(True)> _
 <Bindable(True)> _
 <Description("A collection of CustomerDemographic objects.")> _
-Public Class CustomerDemographics
+Partial Public Class CustomerDemographics
   Inherits BusinessObjectCollection
   Implements API.CustomerInfo.ICustomerDemographics
 

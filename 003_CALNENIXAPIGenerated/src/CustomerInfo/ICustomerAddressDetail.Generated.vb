@@ -1,6 +1,7 @@
 Option Strict On
 Option Explicit On
 Option Infer On
+Imports CALNENIX.API.CustomerInfo
 
 Namespace CustomerInfo
 
@@ -13,7 +14,7 @@ Namespace CustomerInfo
   System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)> _
   Public Class CustomerAddressDetails
     Inherits Core.BusinessObjectCollection
-    Implements CustomerInfo.ICustomerAddressDetails
+    Implements API.CustomerInfo.ICustomerAddressDetails
 
 
     Public Sub New()
@@ -48,14 +49,14 @@ Namespace CustomerInfo
       CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
       ' Each interface is assigned before the lookup that uses it on the next line. The concrete
       ' list and item types are resolved at run time rather than named here.
-      _ListInterface = GetType(CustomerInfo.ICustomerAddressDetails)
+      _ListInterface = GetType(API.CustomerInfo.ICustomerAddressDetails)
       _ListType = App.GetAPITypeForInterface(_ListInterface)
-      _ItemInterface = GetType(CustomerInfo.ICustomerAddressDetail)
+      _ItemInterface = GetType(API.CustomerInfo.ICustomerAddressDetail)
       _ItemType = App.GetAPITypeForInterface(_ItemInterface)
 
     End Sub
 
-    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As CustomerInfo.ICustomerAddressDetail _
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As API.CustomerInfo.ICustomerAddressDetail _
      Implements ICustomerAddressDetails.Item
       Get
 
@@ -63,7 +64,7 @@ Namespace CustomerInfo
         ' Callers must check the result. With 3 items, indexes 0 to 2 return items, and 3 or -1
         ' return Nothing.
         If nIndex >= 0 And nIndex < Items.Count Then
-          Return CType(MyBase.Item(nIndex), CustomerInfo.ICustomerAddressDetail)
+          Return CType(MyBase.Item(nIndex), API.CustomerInfo.ICustomerAddressDetail)
         Else
           Return Nothing
         End If
@@ -97,7 +98,7 @@ Namespace CustomerInfo
     ''' interface.
     ''' </summary>
     Public Shadows Function Add( _
-     ByVal Item As CustomerInfo.ICustomerAddressDetail) As Integer Implements ICustomerAddressDetails.Add
+     ByVal Item As API.CustomerInfo.ICustomerAddressDetail) As Integer Implements ICustomerAddressDetails.Add
 
       MyBase.Add(Item)
       ' The index returned assumes MyBase.Add appended the item at the end. With 3 items before
@@ -109,9 +110,9 @@ Namespace CustomerInfo
     ''' <summary>
     ''' Returns the base AddNew result cast to the item interface.
     ''' </summary>
-    Public Shadows Function AddNew() As CustomerInfo.ICustomerAddressDetail Implements ICustomerAddressDetails.AddNew
+    Public Shadows Function AddNew() As API.CustomerInfo.ICustomerAddressDetail Implements ICustomerAddressDetails.AddNew
 
-      Return CType(MyBase.AddNew(), CustomerInfo.ICustomerAddressDetail)
+      Return CType(MyBase.AddNew(), API.CustomerInfo.ICustomerAddressDetail)
 
     End Function
 
@@ -119,12 +120,12 @@ Namespace CustomerInfo
     ''' Unlike AddNew, this goes through BaseCreateNew and marks the object new itself. The object
     ''' is not passed to Add here.
     ''' </summary>
-    Public Function CreateNew() As CustomerInfo.ICustomerAddressDetail Implements ICustomerAddressDetails.CreateNew
+    Public Function CreateNew() As API.CustomerInfo.ICustomerAddressDetail Implements ICustomerAddressDetails.CreateNew
 
       Dim o As Core.IBusinessObject = MyBase.BaseCreateNew()
       ' Set before the object is returned, so the caller never receives it unmarked.
       o.IsNewObjectFlag = True
-      Return CType(o, CustomerInfo.ICustomerAddressDetail)
+      Return CType(o, API.CustomerInfo.ICustomerAddressDetail)
 
     End Function
 
@@ -133,7 +134,7 @@ Namespace CustomerInfo
     ''' interface.
     ''' </summary>
     Public Shadows Sub Remove( _
-     ByVal Item As CustomerInfo.ICustomerAddressDetail) Implements ICustomerAddressDetails.Remove
+     ByVal Item As API.CustomerInfo.ICustomerAddressDetail) Implements ICustomerAddressDetails.Remove
 
       MyBase.Remove(Item)
 
@@ -897,14 +898,14 @@ Namespace CustomerInfo
       With oList
 
         .Name = "Histories"
-        .Type = GetType(CustomerInfo.ICustomerAddressHistories)
+        .Type = GetType(API.CustomerInfo.ICustomerAddressHistories)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = ""
         .Description = "This list property displays any customer histories."
         .IsValueType = False
         ' MaxOccurs is 0 here and in OrderAddressHistories, unlike the 1 used by the single-object
         ' relationships below.
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomerAddressHistories)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomerAddressHistories)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 0
         ' All four key fields are paired with propagation flag All. Histories stay tied to this
@@ -926,12 +927,12 @@ Namespace CustomerInfo
       With oList
 
         .Name = "OrderAddressHistories"
-        .Type = GetType(OrderInfo.IOrderAddressHistories)
+        .Type = GetType(API.OrderInfo.IOrderAddressHistories)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = ""
         .Description = "This list property displays order address histories."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderAddressHistories)
+        .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderAddressHistories)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 0
         .Relationship.Add(New Core.RelationshipPair("MasterCustomerId", "MasterCustomerId", True, Enumerations.ValuePropogationFlags.All))
@@ -951,12 +952,12 @@ Namespace CustomerInfo
         .Name = "Address"
         ' The property type is the single ICustomerAddress, while the target collection is
         ' ICustomerAddresses. MaxOccurs 1 allows at most one match.
-        .Type = GetType(CustomerInfo.ICustomerAddress)
+        .Type = GetType(API.CustomerInfo.ICustomerAddress)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = "Address"
         .Description = "This list property displays the customer address."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomerAddresses)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomerAddresses)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         ' Linked on CustomerAddressId alone; the customer ID fields are not paired here.
@@ -972,12 +973,12 @@ Namespace CustomerInfo
       With oList
 
         .Name = "AttentionCustomer"
-        .Type = GetType(CustomerInfo.ICustomer)
+        .Type = GetType(API.CustomerInfo.ICustomer)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = "Attention Customer"
         .Description = "This list property displays the attention customer name."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         ' Pairs the attention fields with the target's MasterCustomerId and SubCustomerId, so both
@@ -996,12 +997,12 @@ Namespace CustomerInfo
       With oList
 
         .Name = "CustomerInformation"
-        .Type = GetType(CustomerInfo.ICustomer)
+        .Type = GetType(API.CustomerInfo.ICustomer)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = "Customer Information"
         .Description = "This list property displays customer information."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         ' Matches on the record's own customer key, not the attention or company fields.
@@ -1018,12 +1019,12 @@ Namespace CustomerInfo
       With oList
 
         .Name = "CompanyCustomer"
-        .Type = GetType(CustomerInfo.ICustomer)
+        .Type = GetType(API.CustomerInfo.ICustomer)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = "Company Customer"
         .Description = "This list property displays the company customer."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         .Relationship.Add(New Core.RelationshipPair("CompanyMasterCustomer", "MasterCustomerId", True, Enumerations.ValuePropogationFlags.All))
@@ -1166,7 +1167,7 @@ Namespace CustomerInfo
       Dim type As System.Type
       Dim method As System.Reflection.MethodInfo
 
-      type = App.GetAPITypeForInterface(GetType(CustomerInfo.ICustomerAddressDetail))
+      type = App.GetAPITypeForInterface(GetType(API.CustomerInfo.ICustomerAddressDetail))
       ' FlattenHierarchy lets a public Shared PropertyDescriptors declared on a base class of the
       ' concrete type be found. If that type has more than one public Shared overload with this
       ' name, GetMethod throws AmbiguousMatchException rather than returning Nothing.

@@ -138,31 +138,31 @@ Public Class MeetingFacilityRoom
     End Set
   End Property
 
-  Public Overridable ReadOnly Property AddedBy As String Implements IBusinessObject.AddedBy
+  Public Overridable ReadOnly Property AddedBy As String Implements IMeetingFacilityRoom.AddedBy
     Get
       Return CType(Me.Getter("AddedBy"), String)
     End Get
   End Property
 
-  Public Overridable ReadOnly Property AddedOn As Date Implements IBusinessObject.AddedOn
+  Public Overridable ReadOnly Property AddedOn As Date Implements IMeetingFacilityRoom.AddedOn
     Get
       Return CType(Me.Getter("AddedOn"), Date)
     End Get
   End Property
 
-  Public Overridable ReadOnly Property ChangedBy As String Implements IBusinessObject.ChangedBy
+  Public Overridable ReadOnly Property ChangedBy As String Implements IMeetingFacilityRoom.ChangedBy
     Get
       Return CType(Me.Getter("ChangedBy"), String)
     End Get
   End Property
 
-  Public Overridable ReadOnly Property ChangedOn As Date Implements IBusinessObject.ChangedOn
+  Public Overridable ReadOnly Property ChangedOn As Date Implements IMeetingFacilityRoom.ChangedOn
     Get
       Return CType(Me.Getter("ChangedOn"), Date)
     End Get
   End Property
 
-  Public Overridable ReadOnly Property ConcurrencyId As Int64 Implements IBusinessObject.ConcurrencyId
+  Public Overridable ReadOnly Property ConcurrencyId As Int64 Implements IMeetingFacilityRoom.ConcurrencyId
     Get
       Return CType(Me.Getter("ConcurrencyId"), Int64)
     End Get

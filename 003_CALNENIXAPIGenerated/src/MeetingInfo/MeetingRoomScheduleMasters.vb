@@ -71,12 +71,12 @@ Namespace MeetingInfo
             ' The name is set only when empty, so a name already assigned is kept.
             If Me.Name.Length = 0 Then Me.Name = "MeetingRoomScheduleMasters"
             CALNENIXNamespace = NamespaceEnum.MeetingInfo
-            _ListInterface = GetType(MeetingInfo.IMeetingRoomScheduleMasters)
+            _ListInterface = GetType(API.MeetingInfo.IMeetingRoomScheduleMasters)
             ' The list and item types are resolved through Global.App from the interfaces rather
             ' than fixed to this class. Whatever type is registered for each interface is what
             ' ends up in _ListType and _ItemType.
             _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
-            _ItemInterface = GetType(MeetingInfo.IMeetingRoomScheduleMaster)
+            _ItemInterface = GetType(API.MeetingInfo.IMeetingRoomScheduleMaster)
             _ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
         End Sub
 
@@ -866,12 +866,12 @@ Namespace MeetingInfo
             Dim ProductInfo As ListPropertyInfo = New ListPropertyInfo
             With ProductInfo
                 .Name = "ProductInfo"
-                .Type = GetType(ProductInfo.IProduct)
+                .Type = GetType(API.ProductInfo.IProduct)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "ProductInfo"
                 .Description = "This list property displays information about the product."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(ProductInfo.IProducts)
+                .Relationship.TargetCollectionInterface = GetType(API.ProductInfo.IProducts)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 .Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.Default))
@@ -886,12 +886,12 @@ Namespace MeetingInfo
             Dim FacilityInfo As ListPropertyInfo = New ListPropertyInfo
             With FacilityInfo
                 .Name = "FacilityInfo"
-                .Type = GetType(CustomerInfo.ICustomer)
+                .Type = GetType(API.CustomerInfo.ICustomer)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "FacilityInfo"
                 .Description = "This list property displays information about the facility."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+                .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 .Relationship.Add(New RelationshipPair("FacilityMasterCustomer", "MasterCustomerId", True, ValuePropogationFlags.Default))
@@ -905,12 +905,12 @@ Namespace MeetingInfo
             Dim CapacityInfo As ListPropertyInfo = New ListPropertyInfo
             With CapacityInfo
                 .Name = "CapacityInfo"
-                .Type = GetType(MeetingInfo.IMeetingRoomCapacity)
+                .Type = GetType(API.MeetingInfo.IMeetingRoomCapacity)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "CapacityInfo"
                 .Description = "This list property displays information about the capacity."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(MeetingInfo.IMeetingRoomCapacities)
+                .Relationship.TargetCollectionInterface = GetType(API.MeetingInfo.IMeetingRoomCapacities)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 .Relationship.Add(New RelationshipPair("FacilityMasterCustomer", "FacilityMasterCustomer", True, ValuePropogationFlags.Default))
@@ -928,12 +928,12 @@ Namespace MeetingInfo
             Dim CapacityList As ListPropertyInfo = New ListPropertyInfo
             With CapacityList
                 .Name = "CapacityList"
-                .Type = GetType(MeetingInfo.IMeetingRoomCapacities)
+                .Type = GetType(API.MeetingInfo.IMeetingRoomCapacities)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "Capacity List"
                 .Description = "This list property displays the capacity list."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(MeetingInfo.IMeetingRoomCapacities)
+                .Relationship.TargetCollectionInterface = GetType(API.MeetingInfo.IMeetingRoomCapacities)
                 .Relationship.MinOccurs = 0
                 ' MaxOccurs is 0 rather than 1, and there is no ConfigurationCode pair, so this
                 ' list covers the room whatever its configuration.
@@ -949,12 +949,12 @@ Namespace MeetingInfo
             Dim FacilityScheduleDetails As ListPropertyInfo = New ListPropertyInfo
             With FacilityScheduleDetails
                 .Name = "FacilityScheduleDetails"
-                .Type = GetType(MeetingInfo.IMeetingRoomScheduleDetails)
+                .Type = GetType(API.MeetingInfo.IMeetingRoomScheduleDetails)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "Facility Schedule Details"
                 .Description = "This list property displays all the room schedule details for the facility."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(MeetingInfo.IMeetingRoomScheduleDetails)
+                .Relationship.TargetCollectionInterface = GetType(API.MeetingInfo.IMeetingRoomScheduleDetails)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New RelationshipPair("FacilityMasterCustomer", "FacilityMasterCustomer", True, ValuePropogationFlags.Default))
@@ -976,12 +976,12 @@ Namespace MeetingInfo
             Dim Room As ListPropertyInfo = New ListPropertyInfo
             With Room
                 .Name = "Room"
-                .Type = GetType(MeetingInfo.IMeetingFacilityRoom)
+                .Type = GetType(API.MeetingInfo.IMeetingFacilityRoom)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "Room"
                 .Description = "This list property displays the room."
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(MeetingInfo.IMeetingFacilityRooms)
+                .Relationship.TargetCollectionInterface = GetType(API.MeetingInfo.IMeetingFacilityRooms)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 .Relationship.Add(New RelationshipPair("FacilityMasterCustomer", "FacilityMasterCustomer", True, ValuePropogationFlags.Default))
@@ -996,12 +996,12 @@ Namespace MeetingInfo
             Dim MeetingProduct As ListPropertyInfo = New ListPropertyInfo
             With MeetingProduct
                 .Name = "MeetingProduct"
-                .Type = GetType(MeetingInfo.IMeetingProduct)
+                .Type = GetType(API.MeetingInfo.IMeetingProduct)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "MeetingProduct"
                 .Description = "This list property displays the meeting product associated with the room schedule. "
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(MeetingInfo.IMeetingProducts)
+                .Relationship.TargetCollectionInterface = GetType(API.MeetingInfo.IMeetingProducts)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 .Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.Default))
@@ -1012,12 +1012,12 @@ Namespace MeetingInfo
             Dim FoodServices As ListPropertyInfo = New ListPropertyInfo()
             With FoodServices
                 .Name = "FoodServices"
-                .Type = GetType(FacilityInfo.IFacilityRoomScheduleFoods)
+                .Type = GetType(API.FacilityInfo.IFacilityRoomScheduleFoods)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "Facility Room Schedule Food Services"
                 .Description = "This list returns food service linked to a particualr room reservation"
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(FacilityInfo.IFacilityRoomScheduleFoods)
+                .Relationship.TargetCollectionInterface = GetType(API.FacilityInfo.IFacilityRoomScheduleFoods)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New RelationshipPair("MeetingRoomScheduleMasterId", "MeetingRoomScheduleMasterId", True, ValuePropogationFlags.Default))
@@ -1031,12 +1031,12 @@ Namespace MeetingInfo
             Dim Options As ListPropertyInfo = New ListPropertyInfo()
             With Options
                 .Name = "Options"
-                .Type = GetType(FacilityInfo.IFacilityRoomScheduleOptions)
+                .Type = GetType(API.FacilityInfo.IFacilityRoomScheduleOptions)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "Facility Room Schedule Options"
                 .Description = "This list property returns the options set up against a room reservation. "
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(FacilityInfo.IFacilityRoomScheduleOptions)
+                .Relationship.TargetCollectionInterface = GetType(API.FacilityInfo.IFacilityRoomScheduleOptions)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New RelationshipPair("MeetingRoomScheduleMasterId", "MeetingRoomScheduleMasterId", True, ValuePropogationFlags.Default))
@@ -1048,12 +1048,12 @@ Namespace MeetingInfo
             Dim OrderDetailReservation As ListPropertyInfo = New ListPropertyInfo()
             With OrderDetailReservation
                 .Name = "OrderDetailReservation"
-                .Type = GetType(OrderInfo.IOrderDetail)
+                .Type = GetType(API.OrderInfo.IOrderDetail)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "Order Detail"
                 .Description = "This list returns the Order detail of the room reservation"
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderDetails)
+                .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderDetails)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 ' One order line is matched by master ID, order number and line number together,
@@ -1071,12 +1071,12 @@ Namespace MeetingInfo
             Dim BillCustomer As ListPropertyInfo = New ListPropertyInfo()
             With BillCustomer
                 .Name = "BillCustomer"
-                .Type = GetType(CustomerInfo.ICustomer)
+                .Type = GetType(API.CustomerInfo.ICustomer)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "BillCustomer"
                 .Description = "BillCustomer list property"
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+                .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 .Relationship.Add(New RelationshipPair("BillMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.Default))
@@ -1089,12 +1089,12 @@ Namespace MeetingInfo
             Dim ShipCustomer As ListPropertyInfo = New ListPropertyInfo()
             With ShipCustomer
                 .Name = "ShipCustomer"
-                .Type = GetType(CustomerInfo.ICustomer)
+                .Type = GetType(API.CustomerInfo.ICustomer)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "Ship Customer"
                 .Description = "ShipCustomer list property"
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+                .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 .Relationship.Add(New RelationshipPair("ShipMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.Default))
@@ -1107,12 +1107,12 @@ Namespace MeetingInfo
             Dim ContactCustomer As ListPropertyInfo = New ListPropertyInfo()
             With ContactCustomer
                 .Name = "ContactCustomer"
-                .Type = GetType(CustomerInfo.ICustomer)
+                .Type = GetType(API.CustomerInfo.ICustomer)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "ContactCustomer"
                 .Description = ""
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+                .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
 
@@ -1125,12 +1125,12 @@ Namespace MeetingInfo
             Dim MeetingRoomScheduleSearchView As ListPropertyInfo = New ListPropertyInfo()
             With MeetingRoomScheduleSearchView
                 .Name = "MeetingRoomScheduleSearchView"
-                .Type = GetType(MeetingInfo.IMeetingRoomScheduleSearchView)
+                .Type = GetType(API.MeetingInfo.IMeetingRoomScheduleSearchView)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "Meeting Room Schedule Search View"
                 .Description = ""
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(MeetingInfo.IMeetingRoomScheduleSearchViewList)
+                .Relationship.TargetCollectionInterface = GetType(API.MeetingInfo.IMeetingRoomScheduleSearchViewList)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New RelationshipPair("MeetingRoomScheduleMasterId", "MeetingRoomScheduleMasterId", True, ValuePropogationFlags.Default))
@@ -1141,12 +1141,12 @@ Namespace MeetingInfo
             Dim OrderMasters As ListPropertyInfo = New ListPropertyInfo()
             With OrderMasters
                 .Name = "OrderMasters"
-                .Type = GetType(OrderInfo.IOrderMasters)
+                .Type = GetType(API.OrderInfo.IOrderMasters)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "OrderMasters"
                 .Description = "List returns the Order Master linked to this room reservation"
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderMasters)
+                .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderMasters)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 ' The join is on OrderNumber only, so reservations that share an order number see
@@ -1160,12 +1160,12 @@ Namespace MeetingInfo
             Dim OptionOrderDetails As ListPropertyInfo = New ListPropertyInfo()
             With OptionOrderDetails
                 .Name = "OptionOrderDetails"
-                .Type = GetType(OrderInfo.IOrderDetails)
+                .Type = GetType(API.OrderInfo.IOrderDetails)
                 .PropertyType = PropertyTypeEnum.Object
                 .Caption = "OptionOrderDetails"
                 .Description = ""
                 .IsValueType = False
-                .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderDetails)
+                .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderDetails)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 .Relationship.Add(New RelationshipPair("MeetingRoomScheduleMasterId", "MeetingRoomScheduleMasterId", True, ValuePropogationFlags.Default))
@@ -1264,7 +1264,7 @@ Namespace MeetingInfo
             Dim CostInfo As ObjectValuePropertyInfo = New ObjectValuePropertyInfo
             With CostInfo
                 .Name = "CostInfo"
-                .Type = GetType(MeetingInfo.IMeetingRoomCost)
+                .Type = GetType(API.MeetingInfo.IMeetingRoomCost)
                 .PropertyType = PropertyTypeEnum.DataElement
                 .Caption = "Cost Info"
                 .Description = "This transient property displays the cost of the room."
@@ -1280,7 +1280,7 @@ Namespace MeetingInfo
                 .Name = "AllScheduleDetails"
                 ' It has the same type as FacilityScheduleDetails but no join pairs. Its
                 ' description says it also covers sub products.
-                .Type = GetType(MeetingInfo.IMeetingRoomScheduleDetails)
+                .Type = GetType(API.MeetingInfo.IMeetingRoomScheduleDetails)
                 .PropertyType = PropertyTypeEnum.DataElement
                 .Caption = "All Schedule Details"
                 .Description = "This transient property displays the schedule details  for the meeting and all sub products."
@@ -1452,7 +1452,7 @@ Namespace MeetingInfo
             Dim ReservationOrderDetails As ObjectValuePropertyInfo = New ObjectValuePropertyInfo()
             With ReservationOrderDetails
                 .Name = "ReservationOrderDetails"
-                .Type = GetType(OrderInfo.IOrderDetails)
+                .Type = GetType(API.OrderInfo.IOrderDetails)
                 .PropertyType = PropertyTypeEnum.DataElement
                 .Caption = "Reservation Orders"
                 .Description = "This transient property will return all order lines associated with a room reservation."
@@ -1648,7 +1648,7 @@ Namespace MeetingInfo
             ' Descriptors come from the item type resolved for IMeetingRoomScheduleMaster, not
             ' from this collection type. A different type registered for that interface therefore
             ' changes which descriptors callers get.
-            apiType = Global.App.GetAPITypeForInterface(GetType(MeetingInfo.IMeetingRoomScheduleMaster))
+            apiType = Global.App.GetAPITypeForInterface(GetType(API.MeetingInfo.IMeetingRoomScheduleMaster))
 
             ' FlattenHierarchy lets a public Shared PropertyDescriptors declared on a base class
             ' of the item type be found as well. Looking the method up by name alone throws

@@ -1,4 +1,3 @@
-Imports App = CALNENIX.API.Core.ApplicationFacade
 Imports CALNENIX.API.Core
 Imports System.Data
 Imports System.ComponentModel

@@ -220,13 +220,13 @@ Namespace MiscellaneousInfo
 
 #Region "Methods"
 
-    Public Overridable Overloads Function GetTypeDetails(ByVal [Type] As String) As DataSet Implements IBusinessObject.GetTypeDetails
+    Public Overridable Overloads Function GetTypeDetails(ByVal [Type] As String) As DataSet Implements CALNENIX.API.MiscellaneousInfo.IBPAExportView.GetTypeDetails
       ' This always throws. Callers must reach the base layer method instead, or the lookup fails
       ' at run time.
       Throw New NotImplementedException(" " & "GetTypeDetails" & " is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Overloads Function GetCodeDetails(ByVal [Type] As String) As DataSet Implements IBusinessObject.GetCodeDetails
+    Public Overridable Overloads Function GetCodeDetails(ByVal [Type] As String) As DataSet Implements CALNENIX.API.MiscellaneousInfo.IBPAExportView.GetCodeDetails
       ' This always throws, the same as GetTypeDetails.
       Throw New NotImplementedException(" " & "GetCodeDetails" & " is not implemeted in the generated layer.  Please use the base layer method.")
     End Function

@@ -16,41 +16,9 @@ Namespace MiscellaneousInfo
 #End Region 'Private Fields
 
 #Region "Constructors"
-
-		''' <summary>
-		''' Single row of the BPAParagraph12S list.
-		''' </summary>
-		Public Sub New()
-			MyBase.New
-		End Sub 
-
-		Public Sub New(ByVal Name As String, ByVal ParentObject As CALNENIX.API.Core.IBusinessObject)
-			MyBase.New(Name, ParentObject)
-		End Sub 
-
-		''' <summary>
-		''' Deserialization constructor; the stored state goes to the base object.
-		''' </summary>
-		Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-			MyBase.New(info, context)
-		End Sub 
-
 #End Region 'Constructors
 
 #Region "Protected Methods"
-
-		Protected Overrides Sub InitializeClass()
-			' The default name applies only when none was passed to the (Name, ParentObject)
-			' constructor.
-			If Me.Name.Length = 0 Then Me.Name = "BPAParagraph12"
-			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MiscellaneousInfo
-			' Registers the same list and item interfaces as BPAParagraph12S, so an item and its
-			' list resolve to the same concrete types.
-			_ListInterface = GetType(API.MiscellaneousInfo.IBPAParagraph12S)
-			_ListType = App.GetAPITypeForInterface(_ListInterface)
-			_ItemInterface = GetType(API.MiscellaneousInfo.IBPAParagraph12)
-			_ItemType = App.GetAPITypeForInterface(_ItemInterface)
-		End Sub 
 #End Region 'Protected Methods
 
 #Region "Public Methods"

@@ -275,7 +275,7 @@ Namespace MiscellaneousInfo
 		''' <returns></returns>
 		''' <remarks></remarks>
 		<Bindable(True)> _
-		Public Overridable Property JobId As Long Implements IBusinessObject.JobId
+		Public Overridable Property JobId As Long Implements IBPAParagraph3B.JobId
 			Get
 				Return Getter("JobId")
 			End Get
@@ -291,7 +291,7 @@ Namespace MiscellaneousInfo
 		''' <returns></returns>
 		''' <remarks></remarks>
 		<Bindable(True)> _
-		Public Overridable Property RowNumber As Decimal Implements IBusinessObject.RowNumber
+		Public Overridable Property RowNumber As Decimal Implements IBPAParagraph3B.RowNumber
 			Get
 				Return Getter("RowNumber")
 			End Get
@@ -307,7 +307,7 @@ Namespace MiscellaneousInfo
 		''' <returns></returns>
 		''' <remarks></remarks>
 		<Bindable(True)> _
-		Public Overridable ReadOnly Property AddedBy As String Implements IBusinessObject.AddedBy
+		Public Overridable ReadOnly Property AddedBy As String Implements IBPAParagraph3B.AddedBy
 			Get
 				' There is no setter, so the audit fields from here to ConcurrencyId cannot be
 				' assigned through this class.
@@ -322,7 +322,7 @@ Namespace MiscellaneousInfo
 		''' <returns></returns>
 		''' <remarks></remarks>
 		<Bindable(True)> _
-		Public Overridable ReadOnly Property AddedOn As System.DateTime Implements IBusinessObject.AddedOn
+		Public Overridable ReadOnly Property AddedOn As System.DateTime Implements IBPAParagraph3B.AddedOn
 			Get
 				Return Getter("AddedOn")
 			End Get
@@ -335,7 +335,7 @@ Namespace MiscellaneousInfo
 		''' <returns></returns>
 		''' <remarks></remarks>
 		<Bindable(True)> _
-		Public Overridable ReadOnly Property ChangedBy As String Implements IBusinessObject.ChangedBy
+		Public Overridable ReadOnly Property ChangedBy As String Implements IBPAParagraph3B.ChangedBy
 			Get
 				Return Getter("ChangedBy")
 			End Get
@@ -348,7 +348,7 @@ Namespace MiscellaneousInfo
 		''' <returns></returns>
 		''' <remarks></remarks>
 		<Bindable(True)> _
-		Public Overridable ReadOnly Property ChangedOn As System.DateTime Implements IBusinessObject.ChangedOn
+		Public Overridable ReadOnly Property ChangedOn As System.DateTime Implements IBPAParagraph3B.ChangedOn
 			Get
 				Return Getter("ChangedOn")
 			End Get
@@ -361,7 +361,7 @@ Namespace MiscellaneousInfo
 		''' <returns></returns>
 		''' <remarks></remarks>
 		<Bindable(True)> _
-		Public Overridable ReadOnly Property ConcurrencyId As Long Implements IBusinessObject.ConcurrencyId
+		Public Overridable ReadOnly Property ConcurrencyId As Long Implements IBPAParagraph3B.ConcurrencyId
 			Get
 				' ConcurrencyId is read-only here, like the other audit fields.
 				Return Getter("ConcurrencyId")

@@ -795,16 +795,6 @@ Partial Public Class OrderDetail
         End Get
     End Property
 
-    ''' <summary>
-    ''' Unlike the other coded fields, this one is read-only, so no text setter is paired with it
-    ''' alongside.
-    ''' </summary>
-    Public Overridable ReadOnly Property LineTypeCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.LineTypeCode
-        Get
-            Return Getter("LineTypeCode")
-        End Get
-    End Property
-
 #End Region
 
 End Class

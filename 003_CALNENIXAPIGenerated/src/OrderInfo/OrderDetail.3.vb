@@ -930,17 +930,6 @@ Namespace OrderInfo
       End Set
     End Property
 
-    ''' <summary>
-    ''' Unlike the other Display values, this one has no setter, so only code inside the class
-    ''' assigns it.
-    ''' </summary>
-    Public Overridable ReadOnly Property DisplayAdjustment() As Decimal Implements IOrderDetail.DisplayAdjustment
-      Get
-        Return _DisplayAdjustment
-      End Get
-
-    End Property
-
   End Class
 
 End Namespace

@@ -852,11 +852,5 @@ Namespace OrderInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property CanMoveBackToProforma() As Boolean Implements IOrderDetail.CanMoveBackToProforma
-            Get
-                Return _CanMoveBackToProforma
-            End Get
-        End Property
-
     End Class
 End Namespace

@@ -10,7 +10,7 @@ Namespace OrderInfo
   <System.ComponentModel.Bindable(True)> _
   <System.ComponentModel.Description("A collection of OrderDetailCCInfo objects.")> _
   <System.ComponentModel.ListBindable(True)> _
-  Public Class OrderDetailCCInfoList : Inherits BusinessObjectCollection : Implements OrderInfo.IOrderDetailCCInfoList
+  Public Class OrderDetailCCInfoList : Inherits BusinessObjectCollection : Implements API.OrderInfo.IOrderDetailCCInfoList
 
 
 #Region "Constructors"
@@ -47,11 +47,11 @@ Namespace OrderInfo
 
       ' InitializeSchema reads _ListInterface.FullName, so this must be set before the schema is
       ' built.
-      _ListInterface = GetType(OrderInfo.IOrderDetailCCInfoList)
+      _ListInterface = GetType(API.OrderInfo.IOrderDetailCCInfoList)
       ' The concrete list and item types are resolved from the interfaces at run time through App
       ' rather than fixed in this class.
       _ListType = App.GetAPITypeForInterface(_ListInterface)
-      _ItemInterface = GetType(OrderInfo.IOrderDetailCCInfo)
+      _ItemInterface = GetType(API.OrderInfo.IOrderDetailCCInfo)
       _ItemType = App.GetAPITypeForInterface(_ItemInterface)
 
     End Sub
@@ -63,13 +63,13 @@ Namespace OrderInfo
     ''' <summary>
     ''' This typed indexer returns the item cast to IOrderDetailCCInfo.
     ''' </summary>
-    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As OrderInfo.IOrderDetailCCInfo Implements OrderInfo.IOrderDetailCCInfoList.Item
+    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As API.OrderInfo.IOrderDetailCCInfo Implements API.OrderInfo.IOrderDetailCCInfoList.Item
       Get
         ' Any index below zero or at or past Count returns Nothing instead of throwing, so callers
         ' must check for Nothing. With three items, indexes 0 to 2 return records and 3 or -1
         ' return Nothing.
         If nIndex >= 0 And nIndex < Me.Items.Count Then
-          Return CType(MyBase.Item(nIndex), OrderInfo.IOrderDetailCCInfo)
+          Return CType(MyBase.Item(nIndex), API.OrderInfo.IOrderDetailCCInfo)
         End If
         Return Nothing
       End Get
@@ -104,7 +104,7 @@ Namespace OrderInfo
     ''' <summary>
     ''' This adds an existing record and returns the position it is expected to hold.
     ''' </summary>
-    Public Overloads Function Add(ByVal Item As OrderInfo.IOrderDetailCCInfo) As Integer Implements OrderInfo.IOrderDetailCCInfoList.Add
+    Public Overloads Function Add(ByVal Item As API.OrderInfo.IOrderDetailCCInfo) As Integer Implements API.OrderInfo.IOrderDetailCCInfoList.Add
 
       MyBase.Add(Item)
       ' The returned index assumes MyBase.Add put the item at the end. With three items before the
@@ -116,16 +116,16 @@ Namespace OrderInfo
     ''' <summary>
     ''' This creates an item through the base AddNew and returns it typed as IOrderDetailCCInfo.
     ''' </summary>
-    Public Overloads Function AddNew() As OrderInfo.IOrderDetailCCInfo Implements OrderInfo.IOrderDetailCCInfoList.AddNew
+    Public Overloads Function AddNew() As API.OrderInfo.IOrderDetailCCInfo Implements API.OrderInfo.IOrderDetailCCInfoList.AddNew
 
-      Return DirectCast(MyBase.AddNew(), OrderInfo.IOrderDetailCCInfo)
+      Return DirectCast(MyBase.AddNew(), API.OrderInfo.IOrderDetailCCInfo)
 
     End Function
 
     ''' <summary>
     ''' This builds a new record through BaseCreateNew and flags it as new before returning it.
     ''' </summary>
-    Public Function CreateNew() As OrderInfo.IOrderDetailCCInfo Implements OrderInfo.IOrderDetailCCInfoList.CreateNew
+    Public Function CreateNew() As API.OrderInfo.IOrderDetailCCInfo Implements API.OrderInfo.IOrderDetailCCInfoList.CreateNew
 
       Dim Item As IBusinessObject
 
@@ -134,14 +134,14 @@ Namespace OrderInfo
       ' marked as new.
       Item.IsNewObjectFlag = True
 
-      Return CType(Item, OrderInfo.IOrderDetailCCInfo)
+      Return CType(Item, API.OrderInfo.IOrderDetailCCInfo)
 
     End Function
 
     ''' <summary>
     ''' This removes the given record through the base collection.
     ''' </summary>
-    Public Overloads Sub Remove(ByVal Item As OrderInfo.IOrderDetailCCInfo) Implements OrderInfo.IOrderDetailCCInfoList.Remove
+    Public Overloads Sub Remove(ByVal Item As API.OrderInfo.IOrderDetailCCInfo) Implements API.OrderInfo.IOrderDetailCCInfoList.Remove
 
       MyBase.Remove(Item)
 
@@ -363,14 +363,14 @@ Namespace OrderInfo
       ListProperty = New ListPropertyInfo
       With ListProperty
         .Name = "OrderDetail"
-        .Type = GetType(OrderInfo.IOrderDetail)
+        .Type = GetType(API.OrderInfo.IOrderDetail)
         .PropertyType = Enumerations.PropertyTypeEnum.StandardListProperty
         .Caption = "Order Detail"
         .Description = "This list property displays the order detail."
         .IsValueType = False
 
         'Relationship Pairs
-        .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderDetails)
+        .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderDetails)
         ' With zero to one occurrences, a record may have no matching order detail, and it never
         ' has more than one.
         .Relationship.MinOccurs = 0
@@ -387,14 +387,14 @@ Namespace OrderInfo
       ListProperty = New ListPropertyInfo
       With ListProperty
         .Name = "CustomerCreditCardProfile"
-        .Type = GetType(CustomerInfo.ICustomerCreditCardProfile)
+        .Type = GetType(API.CustomerInfo.ICustomerCreditCardProfile)
         .PropertyType = Enumerations.PropertyTypeEnum.StandardListProperty
         .Caption = "Customer Credit Card Profile"
         .Description = "This list property displays the customer credit card profile."
         .IsValueType = False
 
         'Relationship Pairs
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomerCreditCardProfiles)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomerCreditCardProfiles)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         ' The profile is matched only on CustomerCreditCardProfileId, with zero or one match
@@ -567,7 +567,7 @@ Namespace OrderInfo
       ObjectValueProperty = New ObjectValuePropertyInfo
       With ObjectValueProperty
         .Name = "ReceiptTypeInfo"
-        .Type = GetType(AccountingInfo.IARReceiptType)
+        .Type = GetType(API.AccountingInfo.IARReceiptType)
         .PropertyType = Enumerations.PropertyTypeEnum.ValueProperty
         .Caption = "Receipt Type Info"
         .Description = "This transient property displays the Receipt Type Info."

@@ -4,7 +4,7 @@ Imports CALNENIX.API.Interfaces
 Imports CALNENIX.API.Generated.OrderInfo.GeneratedHelpers
 Imports System.Runtime.Serialization
 Imports CALNENIX.Shared
-Imports CALNENIX.API.Core.General
+Imports CALNENIX.API.Core
 
 
 

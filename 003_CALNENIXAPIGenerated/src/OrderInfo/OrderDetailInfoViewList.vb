@@ -21,7 +21,7 @@ Namespace OrderInfo
 Public Class OrderDetailInfoViewList
 
     Inherits BusinessObjectCollection
-    Implements OrderInfo.IOrderDetailInfoViewList
+    Implements API.OrderInfo.IOrderDetailInfoViewList
 
 #Region "  Constructors  "
 
@@ -77,11 +77,11 @@ Public Class OrderDetailInfoViewList
         CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.OrderInfo
 
         ' Default List & Item Interfaces
-        Me._ListInterface = GetType(OrderInfo.IOrderDetailInfoViewList)
+        Me._ListInterface = GetType(API.OrderInfo.IOrderDetailInfoViewList)
         ' The concrete list type is looked up from the interface just assigned, so the interface
         ' has to be set before this lookup.
         Me._ListType = [Global].App.GetAPITypeForInterface(Me._ListInterface)
-        Me._ItemInterface = GetType(OrderInfo.IOrderDetailInfoView)
+        Me._ItemInterface = GetType(API.OrderInfo.IOrderDetailInfoView)
         ' The concrete item type is resolved the same way. AddNew and CreateNew hand back objects
         ' of this type cast to IOrderDetailInfoView.
         Me._ItemType = [Global].App.GetAPITypeForInterface(Me._ItemInterface)
@@ -99,12 +99,12 @@ Public Class OrderDetailInfoViewList
     ' in index/subscript.
     ' </summary>
     ' <param name="index">The list position of a specific order detail info view object</param>
-    Public ReadOnly Property Item(ByVal nIndex As Integer) As OrderInfo.IOrderDetailInfoView Implements OrderInfo.IOrderDetailInfoViewList.Item
+    Public ReadOnly Property Item(ByVal nIndex As Integer) As API.OrderInfo.IOrderDetailInfoView Implements API.OrderInfo.IOrderDetailInfoViewList.Item
         Get
             ' An index outside 0 to Count - 1 returns Nothing rather than raising an error, so
             ' callers must check the result before using it.
             If (nIndex >= 0 And nIndex < Me.Items.Count) Then
-                Return CType(MyBase.Item(nIndex), OrderInfo.IOrderDetailInfoView)
+                Return CType(MyBase.Item(nIndex), API.OrderInfo.IOrderDetailInfoView)
             Else
                 Return Nothing
             End If
@@ -149,7 +149,7 @@ Public Class OrderDetailInfoViewList
     ' This function adds an already instantiated Order Detail Info View object to the collection.
     ' 
     '--------------------------------------------------------------------------------------------------
-    Public Function Add(ByVal Item As OrderInfo.IOrderDetailInfoView) As Integer Implements OrderInfo.IOrderDetailInfoViewList.Add
+    Public Function Add(ByVal Item As API.OrderInfo.IOrderDetailInfoView) As Integer Implements API.OrderInfo.IOrderDetailInfoViewList.Add
         ' The item is added as given. No check for duplicates is made here.
         MyBase.Add(Item)
         ' The returned index assumes the base Add appends to the end of the list, so the new item
@@ -164,10 +164,10 @@ Public Class OrderDetailInfoViewList
     ' This function instantiates a new Order Detail Info View object and adds it to the collection.
     ' 
     '---------------------------------------------------------------------------------------------------
-    Public Function AddNew() As OrderInfo.IOrderDetailInfoView Implements OrderInfo.IOrderDetailInfoViewList.AddNew
+    Public Function AddNew() As API.OrderInfo.IOrderDetailInfoView Implements API.OrderInfo.IOrderDetailInfoViewList.AddNew
         ' The base class creates the item and adds it. The cast works only because _ItemType was
         ' resolved from IOrderDetailInfoView.
-        AddNew = CType(MyBase.AddNew(), OrderInfo.IOrderDetailInfoView)
+        AddNew = CType(MyBase.AddNew(), API.OrderInfo.IOrderDetailInfoView)
     End Function
 
 #End Region
@@ -185,12 +185,12 @@ Public Class OrderDetailInfoViewList
     ' collection.
     ' 
     '--------------------------------------------------------------------------------------
-    Public Shadows Function CreateNew() As OrderInfo.IOrderDetailInfoView Implements OrderInfo.IOrderDetailInfoViewList.CreateNew
+    Public Shadows Function CreateNew() As API.OrderInfo.IOrderDetailInfoView Implements API.OrderInfo.IOrderDetailInfoViewList.CreateNew
         ' Creates an item without adding it to this list.
         Dim o As IBusinessObject = BaseCreateNew()
         ' Marks the object as new, so it is treated as not yet existing in the database.
         o.IsNewObjectFlag = True
-        CreateNew = CType(o, OrderInfo.IOrderDetailInfoView)
+        CreateNew = CType(o, API.OrderInfo.IOrderDetailInfoView)
     End Function
 
 #End Region
@@ -204,7 +204,7 @@ Public Class OrderDetailInfoViewList
     ' Removes the passed in Order Detail Info View object from the collection.
     ' 
     '--------------------------------------------------------------------------------------------------
-    Public Shadows Sub Remove(ByVal Item As OrderInfo.IOrderDetailInfoView) Implements OrderInfo.IOrderDetailInfoViewList.Remove
+    Public Shadows Sub Remove(ByVal Item As API.OrderInfo.IOrderDetailInfoView) Implements API.OrderInfo.IOrderDetailInfoViewList.Remove
         ' Shadows the base Remove so that it accepts only the typed interface.
         MyBase.Remove(Item)
     End Sub
@@ -779,13 +779,13 @@ Public Class OrderDetailInfoViewList
         OrderARTransactionsProperty = New ListPropertyInfo()
         With OrderARTransactionsProperty
             .Name = "OrderARTransactions"
-            .Type = GetType(AccountingInfo.IARTransactions)
+            .Type = GetType(API.AccountingInfo.IARTransactions)
             .PropertyType = PropertyTypeEnum.ObjectList
             .Caption = "Order AR Transactions"
             .Description = "This list property displays the order AR transactions."
             ' This is the only property not marked as a value type, because it holds a collection.
             .IsValueType = False
-            .Relationship.TargetCollectionInterface = GetType(AccountingInfo.IARTransactions)
+            .Relationship.TargetCollectionInterface = GetType(API.AccountingInfo.IARTransactions)
             ' A MinOccurs of 0 allows an order line to have no linked AR transactions.
             .Relationship.MinOccurs = 0
             .Relationship.MaxOccurs = 0
@@ -817,7 +817,7 @@ Public Class OrderDetailInfoViewList
         Dim m As System.Reflection.MethodInfo
 
         '' Get the API type associated with the item interface
-        Dim APIType As System.Type = [Global].App.GetAPITypeForInterface(GetType(OrderInfo.IOrderDetailInfoView))
+        Dim APIType As System.Type = [Global].App.GetAPITypeForInterface(GetType(API.OrderInfo.IOrderDetailInfoView))
         '' Get the shared PropertyDescriptors method of this type
         m = APIType.GetMethod("PropertyDescriptors", Reflection.BindingFlags.FlattenHierarchy Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
         ' When the item type has no such method, the standard reflected properties of the type are

@@ -773,13 +773,13 @@ Namespace OrderInfo
 
             With propBillCustomerInfo
                 .Name = "BillCustomerInfo"
-                .Type = GetType(CustomerInfo.ICustomer)
+                .Type = GetType(API.CustomerInfo.ICustomer)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Bill Customer Info"
                 .Description = "This list property displays the Bill Customer Information."
                 .IsValueType = False
 
-                .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+                .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 ' Customers are keyed on master and sub id together, so both pairs are needed.
@@ -797,13 +797,13 @@ Namespace OrderInfo
 
             With propShipCustomerInfo
                 .Name = "ShipCustomerInfo"
-                .Type = GetType(CustomerInfo.ICustomer)
+                .Type = GetType(API.CustomerInfo.ICustomer)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "ShipCustomerInfo"
                 .Description = "This list property displays the Ship Customer Information."
                 .IsValueType = False
 
-                .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+                .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 ' The ship customer uses the same two-part key as the bill customer, and neither
@@ -821,13 +821,13 @@ Namespace OrderInfo
 
             With propPayorInfo
                 .Name = "PayorInfo"
-                .Type = GetType(CustomerInfo.ICustomer)
+                .Type = GetType(API.CustomerInfo.ICustomer)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Payor Info"
                 .Description = "This list property displays the Payor Information."
                 .IsValueType = False
 
-                .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+                .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 ' Unlike bill and ship, both payor id parts are required. With MinOccurs 0, a
@@ -846,13 +846,13 @@ Namespace OrderInfo
 
             With propCreditCardReqAnswer
                 .Name = "CreditCardReqAnswer"
-                .Type = GetType(CreditCardInfo.ICreditCardReqAnswer)
+                .Type = GetType(API.CreditCardInfo.ICreditCardReqAnswer)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Credit Card Req Answer"
                 .Description = "This list property displays the Credit Card Req Answer information."
                 .IsValueType = False
 
-                .Relationship.TargetCollectionInterface = GetType(CreditCardInfo.ICreditCardReqAnswers)
+                .Relationship.TargetCollectionInterface = GetType(API.CreditCardInfo.ICreditCardReqAnswers)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 ' The card transaction link matches the string CCTransactionId, up to 8000
@@ -870,13 +870,13 @@ Namespace OrderInfo
 
             With propReceiptTypeInfo
                 .Name = "ReceiptTypeInfo"
-                .Type = GetType(AccountingInfo.IARReceiptType)
+                .Type = GetType(API.AccountingInfo.IARReceiptType)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "Receipt Type Info"
                 .Description = "This list property displays the Receipt Type Information."
                 .IsValueType = False
 
-                .Relationship.TargetCollectionInterface = GetType(AccountingInfo.IARReceiptTypes)
+                .Relationship.TargetCollectionInterface = GetType(API.AccountingInfo.IARReceiptTypes)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 ' Receipt types are looked up per organization and unit, so all three pairs are

@@ -73,7 +73,7 @@ Public Class WebOrderBalanceViewList
 	''' to the filter, so a caller cannot leave one out to widen the match. Numeric parts are sent
 	''' as text through CStr, while the two balance amounts are already strings.
 	''' </summary>
-	Public Overridable Overloads Sub Fill(OrderNumber As [String], OrderLineNumber As [Decimal], ProductId As [Long], ShipMasterCustomerId As [String], ShipSubCustomerId As [Int32], BaseBalanceAmount As [String], BaseDeferredAmount As [String])
+	Public Overridable Overloads Sub Fill(OrderNumber As [String], OrderLineNumber As [Decimal], ProductId As Long, ShipMasterCustomerId As [String], ShipSubCustomerId As [Int32], BaseBalanceAmount As [String], BaseDeferredAmount As [String])
 		' Clears any earlier filter first; otherwise conditions from a previous load would stay in
 		' place and narrow this one.
 		Me.Filter.Reset()

@@ -23,5 +23,10 @@ Namespace API.MeetingInfo
     Property EnforceConflictCheckFlag() As Boolean
     Function IsOrderAssociatedWithRoom() As Boolean
     Function IsProductAssociatedWithRoom() As Boolean
+    ReadOnly Property AddedBy() As String
+    ReadOnly Property AddedOn() As Date
+    ReadOnly Property ChangedBy() As String
+    ReadOnly Property ChangedOn() As Date
+    ReadOnly Property ConcurrencyId() As Long
   End Interface
 End Namespace

@@ -26,5 +26,7 @@ Namespace API.MiscellaneousInfo
     ReadOnly Property BPAParagraph93ViewList() As CALNENIX.API.MiscellaneousInfo.IBPAParagraph93ViewList
     ReadOnly Property BPAParagraph94ViewList() As CALNENIX.API.MiscellaneousInfo.IBPAParagraph94ViewList
     ReadOnly Property BPAParagraph3A1ViewList() As CALNENIX.API.MiscellaneousInfo.IBPAParagraph3A1ViewList
+    Function GetTypeDetails(ByVal [Type] As String) As System.Data.DataSet
+    Function GetCodeDetails(ByVal [Type] As String) As System.Data.DataSet
   End Interface
 End Namespace

@@ -17,5 +17,12 @@ Namespace API.MiscellaneousInfo
     Property TotalQualifiedPaid() As Decimal
     Property TotalQualifiedNonPaid() As Decimal
     Property QualificationSource() As String
+    Property JobId() As Long
+    Property RowNumber() As Decimal
+    ReadOnly Property AddedBy() As String
+    ReadOnly Property AddedOn() As DateTime
+    ReadOnly Property ChangedBy() As String
+    ReadOnly Property ChangedOn() As DateTime
+    ReadOnly Property ConcurrencyId() As Long
   End Interface
 End Namespace
