@@ -1727,6 +1727,20 @@ TryNewKey:
 
 		End Function
 
+		''' <summary>
+		''' Gets a property value as T; the name defaults to that of the calling property
+		''' </summary>
+		Protected Friend Overloads Function Getter(Of T)(<System.Runtime.CompilerServices.CallerMemberName()> Optional ByVal PropertyName As String = Nothing, Optional ByVal GetStringValue As Boolean = False) As T
+			Return CType(Me.Getter(PropertyName, GetStringValue), T)
+		End Function
+
+		''' <summary>
+		''' Sets a property value of type T by name
+		''' </summary>
+		Protected Function Setter(Of T)(ByVal PropertyName As String, ByVal Value As T) As Boolean
+			Return Me.Setter(PropertyName, CType(Value, Object))
+		End Function
+
 		Protected Function Setter(ByVal PropertyName As String, ByVal Value As Object) As Boolean
 
 			Dim oProp As IPropertyInfo = CType(Me._Schema.PropertyInfo(PropertyName), IPropertyInfo)
