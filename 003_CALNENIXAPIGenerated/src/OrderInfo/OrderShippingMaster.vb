@@ -45,7 +45,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of String)()
 		End Get
 		Set(ByVal Value As String)
-			Setter(Of String)(Value)
+			Setter(Of String)("OrganizationId", Value)
 		End Set
 	End Property
 
@@ -54,7 +54,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of String)()
 		End Get
 		Set(ByVal Value As String)
-			Setter(Of String)(Value)
+			Setter(Of String)("OrganizationUnitId", Value)
 		End Set
 	End Property
 
@@ -63,7 +63,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of ICode)()
 		End Get
 		Set(ByVal Value As ICode)
-			Setter(Of ICode)(Value)
+			Setter(Of ICode)("ShipViaCode", Value)
 		End Set
 	End Property
 
@@ -85,7 +85,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of ICode)()
 		End Get
 		Set(ByVal Value As ICode)
-			Setter(Of ICode)(Value)
+			Setter(Of ICode)("VATRateCode", Value)
 		End Set
 	End Property
 
@@ -103,7 +103,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of ICode)()
 		End Get
 		Set(ByVal Value As ICode)
-			Setter(Of ICode)(Value)
+			Setter(Of ICode)("VATDeliveryTermCode", Value)
 		End Set
 	End Property
 
@@ -121,7 +121,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of ICode)()
 		End Get
 		Set(ByVal Value As ICode)
-			Setter(Of ICode)(Value)
+			Setter(Of ICode)("VATTransportModeCode", Value)
 		End Set
 	End Property
 
@@ -139,7 +139,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of Boolean)()
 		End Get
 		Set(ByVal Value As Boolean)
-			Setter(Of Boolean)(Value)
+			Setter(Of Boolean)("VATTaxableFlag", Value)
 		End Set
 	End Property
 
@@ -148,7 +148,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of Boolean)()
 		End Get
 		Set(ByVal Value As Boolean)
-			Setter(Of Boolean)(Value)
+			Setter(Of Boolean)("AvailableToWebFlag", Value)
 		End Set
 	End Property
 
@@ -208,7 +208,7 @@ Public Class OrderShippingMaster
 			Return Getter(Of ICode)()
 		End Get
 		Set(ByVal Value As ICode)
-			Setter(Of ICode)(Value)
+			Setter(Of ICode)("CountryCode", Value)
 		End Set
 	End Property
 
@@ -267,7 +267,7 @@ Friend _SimpleDetailsByFlatRate As IOrderShippingSimpleDetails
 			Return Getter(Of Boolean)()
 		End Get
 		Set(ByVal Value As Boolean)
-			Setter(Of Boolean)(Value)
+			Setter(Of Boolean)("InternationalOnly", Value)
 		End Set
 	End Property
 
@@ -276,7 +276,7 @@ Friend _SimpleDetailsByFlatRate As IOrderShippingSimpleDetails
 			Return Getter(Of ICode)()
 		End Get
 		Set(ByVal Value As ICode)
-			Setter(Of ICode)(Value)
+			Setter(Of ICode)("FixedShipFeeZeroLineCode", Value)
 		End Set
 	End Property
 
