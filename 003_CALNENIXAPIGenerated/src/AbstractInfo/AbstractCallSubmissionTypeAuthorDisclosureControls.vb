@@ -67,7 +67,7 @@ Namespace AbstractInfo
 			End Get
 		End Property
 
-        Public Overridable Sub Fill(ByVal AbstractCallSubmissionTypeAuthorDisclosureControlId As Int64) Implements API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControls.Fill
+        Public Overridable Overloads Sub Fill(ByVal AbstractCallSubmissionTypeAuthorDisclosureControlId As Int64) Implements API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControls.Fill
             ' The filter is cleared first so that conditions left from an earlier Fill are not
             ' combined with the id below. Without the reset, a second call could match nothing or
             ' the wrong rows.

@@ -73,7 +73,7 @@ Namespace AbstractInfo
     ''' <summary>
     ''' Fills the collection according to the filter object
     ''' </summary>
-    Public Overridable Sub Fill(AbstractCallSubmissionTypeReviewBoardId As Long, MasterCustomerId As String, SubCustomerId As Integer) Implements IAbstractCallSubmissionTypeReviewBoardMembers.Fill
+    Public Overridable Overloads Sub Fill(AbstractCallSubmissionTypeReviewBoardId As Long, MasterCustomerId As String, SubCustomerId As Integer) Implements IAbstractCallSubmissionTypeReviewBoardMembers.Fill
       ' Resetting first drops conditions left from an earlier Fill on the same collection; without
       ' it the new values would be added to the old ones.
       Filter.Reset()

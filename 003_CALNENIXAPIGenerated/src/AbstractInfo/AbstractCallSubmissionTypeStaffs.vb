@@ -65,7 +65,7 @@ Namespace AbstractInfo
 			End Get
 		End Property
 
-		Public Overridable Sub Fill(ByVal AbstractCallSubmissionTypeStaffId As Long) Implements IAbstractCallSubmissionTypeStaffs.Fill
+		Public Overridable Overloads Sub Fill(ByVal AbstractCallSubmissionTypeStaffId As Long) Implements IAbstractCallSubmissionTypeStaffs.Fill
 			' Reset drops any earlier filter criteria, so the fill matches on the id alone.
 			Me.Filter.Reset()
 			Me.Filter.Add("AbstractCallSubmissionTypeStaffId", AbstractCallSubmissionTypeStaffId)

@@ -73,7 +73,7 @@ Public Class AbstractSubmissionReviewers
 #End Region
 #Region " Methods "
 
-	Public Overridable Sub Fill(ByVal AbstractSubmissionReviewerId As Long)
+	Public Overridable Overloads Sub Fill(ByVal AbstractSubmissionReviewerId As Long)
 
 		' Clearing the filter first leaves the id as the only condition, so conditions from an
 		' earlier Fill do not carry over into this load.

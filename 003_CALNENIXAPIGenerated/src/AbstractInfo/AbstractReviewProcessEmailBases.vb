@@ -86,7 +86,7 @@ Namespace AbstractInfo
 		''' Loads by the single key column. Since KeyPosition 1 is the only key, at most one
 		''' matching row is expected.
 		''' </summary>
-		Public Overridable Sub Fill(ByVal AbstractReviewProcessEmailBaseId As Long)
+		Public Overridable Overloads Sub Fill(ByVal AbstractReviewProcessEmailBaseId As Long)
 			
 			' The filter is reset first so criteria left from an earlier load cannot narrow this
 			' one. The id is passed as text, so 42 becomes "42".

@@ -76,7 +76,7 @@ Namespace AbstractInfo
     ''' narrow this one. The parameterless Fill then loads only the rows for this reviewer
     ''' assignment.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal AbstractSubmissionReviewerId As Long)
+    Public Overridable Overloads Sub Fill(ByVal AbstractSubmissionReviewerId As Long)
       Me.Filter.Reset()
       ' The filter name must match the schema property Name "AbstractSubmissionReviewerId", not
       ' its column name. The key goes in as text, so 12345 becomes "12345".

@@ -74,7 +74,7 @@ Namespace AbstractInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(ByVal AbstractSubmissionFileId As Long) Implements IAbstractSubmissionFiles.Fill
+        Public Overridable Overloads Sub Fill(ByVal AbstractSubmissionFileId As Long) Implements IAbstractSubmissionFiles.Fill
 
             ' The filter is reset first so criteria left from an earlier load cannot narrow this
             ' one to a different or empty set.

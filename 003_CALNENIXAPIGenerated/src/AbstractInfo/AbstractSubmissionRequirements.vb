@@ -73,7 +73,7 @@ Public Class AbstractSubmissionRequirements
 
 #Region " Methods "
 	''' Fills the collection with the data from the database
-	Public Overridable Sub Fill(ByVal AbstractSubmissionRequirementId As Long)
+	Public Overridable Overloads Sub Fill(ByVal AbstractSubmissionRequirementId As Long)
 		' Reset first so that earlier criteria do not narrow this fill. The id is the single key
 		' column, so at most one row matches. The id is passed as text; for example, 42 becomes
 		' "42".

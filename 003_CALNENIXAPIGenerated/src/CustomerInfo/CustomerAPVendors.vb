@@ -90,11 +90,11 @@ Public Class CustomerAPVendors
 
         ' Clears earlier criteria so a repeated Fill selects only by the four values below.
         Filter.Reset()
-        Filter.Add(Of String)("MasterCustomerId", MasterCustomerId)
+        Filter.Add("MasterCustomerId", MasterCustomerId)
         ' The filter takes strings, so the sub ID is passed as text, e.g. 5 becomes "5".
-        Filter.Add(Of String)("SubCustomerId", CStr(SubCustomerId))
-        Filter.Add(Of String)("OrganizationId", OrganizationId)
-        Filter.Add(Of String)("OrganizationUnitId", OrganizationUnitId)
+        Filter.Add("SubCustomerId", CStr(SubCustomerId))
+        Filter.Add("OrganizationId", OrganizationId)
+        Filter.Add("OrganizationUnitId", OrganizationUnitId)
         ' The parameterless Fill loads using the filter just built. These four fields are exactly
         ' key positions 1 to 4.
         Fill        

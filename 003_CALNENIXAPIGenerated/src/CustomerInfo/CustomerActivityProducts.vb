@@ -82,7 +82,7 @@ Public Class CustomerActivityProducts
   ''' <summary>
   ''' Loads the records that match both the given activity and the given product.
   ''' </summary>
-  Public Overridable Sub Fill(ByVal CustomerActivityId As Long,
+  Public Overridable Overloads Sub Fill(ByVal CustomerActivityId As Long,
                               ByVal ProductId As Long)
     ' The filter is cleared first, so criteria from an earlier Fill call do not narrow this load.
     ' Both ids are sent as text, so 42 becomes "42".

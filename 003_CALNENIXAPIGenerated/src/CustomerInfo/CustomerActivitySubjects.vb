@@ -50,7 +50,7 @@ Public Class CustomerActivitySubjects
         End Get
     End Property
 
-    Public Overridable Sub Fill(CustomerActivitySubjectId As Long)
+    Public Overridable Overloads Sub Fill(CustomerActivitySubjectId As Long)
         ' Reset clears any earlier criteria first, so the load matches only this subject id. The
         ' id goes to the filter as text, for example 42 becomes "42".
         Filter.Reset()

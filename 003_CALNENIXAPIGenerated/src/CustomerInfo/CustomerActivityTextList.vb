@@ -47,7 +47,7 @@ Public Class CustomerActivityTextList
         End Get
     End Property
 
-    Public Overridable Sub Fill(CustomerActivityId As Long)
+    Public Overridable Overloads Sub Fill(CustomerActivityId As Long)
         ' Reset clears earlier criteria, so only rows for this activity id are loaded.
         Filter.Reset()
         Filter.Add("CustomerActivityId", CStr(CustomerActivityId))

@@ -82,7 +82,7 @@ Namespace CustomerInfo
 
 #Region "Public Methods"
 
-    Public Overridable Sub Fill(CountryCode As String, FieldName As String)
+    Public Overridable Overloads Sub Fill(CountryCode As String, FieldName As String)
       ' Reset clears any earlier criteria, so a previous Fill's filter does not narrow this load.
       Filter.Reset()
       ' Country code and field name are the two key columns (KeyPosition 1 and 2 in the schema),

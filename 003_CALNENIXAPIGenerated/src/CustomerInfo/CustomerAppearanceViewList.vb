@@ -82,7 +82,7 @@ Namespace CustomerInfo
         ''' <summary>
         ''' Fills the CustomerAppearanceViewCollection
         ''' </summary>
-        Public Overridable Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal ProductId As Long, ByVal TableName As String) Implements CustomerInfoApi.ICustomerAppearanceViewList.Fill
+        Public Overridable Overloads Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal ProductId As Long, ByVal TableName As String) Implements CustomerInfoApi.ICustomerAppearanceViewList.Fill
             ' The filter is cleared first so that criteria from an earlier Fill call do not
             ' combine with the new ones.
             Filter.Reset()

@@ -75,7 +75,7 @@ Implements CALNENIX.API.CustomerInfo.ICustomerAuditDefaults
     ''' InitializeSchema. The filter names must equal the schema property names, so renaming a
     ''' property there means changing it here too.
     ''' </summary>
-    Public Overridable Sub Fill(MasterCustomerId As String, SubCustomerId As Integer, OrganizationId As String, OrganizationUnitId As String)
+    Public Overridable Overloads Sub Fill(MasterCustomerId As String, SubCustomerId As Integer, OrganizationId As String, OrganizationUnitId As String)
 
         ' Clears the criteria left by an earlier Fill. Otherwise they would still apply alongside
         ' the new ones.

@@ -58,7 +58,7 @@ Namespace CustomerInfo
 			End Get
 		End Property
 
-		Public Overridable Sub Fill(CustomerAuditHistoryId As Long) Implements CALNENIX.API.CustomerInfo.ICustomerAuditHistories.Fill
+		Public Overridable Overloads Sub Fill(CustomerAuditHistoryId As Long) Implements CALNENIX.API.CustomerInfo.ICustomerAuditHistories.Fill
 			' Clearing first stops conditions from an earlier Fill from being combined with this
 			' one.
 			Me.Filter.Reset()

@@ -57,7 +57,7 @@ Public Class CustomerBasisHistories
     ''' The filter covers all five key columns (KeyPosition 1 to 5), so a load normally returns at
     ''' most one record.
     ''' </summary>
-    Public Overridable Sub Fill(MasterCustomerId As String, SubCustomerId As Integer, BasisCategoryCode As String, StartDate As Date, OrganizationId As String) Implements CALNENIX.API.CustomerInfo.ICustomerBasisHistories.Fill
+    Public Overridable Overloads Sub Fill(MasterCustomerId As String, SubCustomerId As Integer, BasisCategoryCode As String, StartDate As Date, OrganizationId As String) Implements CALNENIX.API.CustomerInfo.ICustomerBasisHistories.Fill
         ' Earlier filter entries are cleared first so that they cannot narrow this load.
         Me.Filter.Reset()
         Me.Filter.Add("MasterCustomerId", MasterCustomerId)

@@ -85,7 +85,7 @@ Public Class [CustomerChapterHistories]
 #Region " Public Instance Methods"
 
 
-	Public Overridable Sub Fill(ByVal CustomerChapterHistoryId As Long)
+	Public Overridable Overloads Sub Fill(ByVal CustomerChapterHistoryId As Long)
 		' Clears earlier conditions so that only the id condition applies to this fill.
 		Me.Filter.Reset()
 		' The filter takes text, so the Long id is passed as a string; for example, 42 becomes

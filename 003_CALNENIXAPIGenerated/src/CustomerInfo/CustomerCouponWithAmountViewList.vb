@@ -65,7 +65,7 @@ Namespace CustomerInfo
     ''' Reset clears earlier conditions, so repeated calls replace the coupon filter rather than
     ''' stacking several CouponId conditions. Reset must stay before Add.
     ''' </summary>
-    Overridable Sub Fill(CouponId As String) Implements CALNENIX.API.CustomerInfo.ICustomerCouponWithAmountViewList.Fill
+    Overridable Overloads Sub Fill(CouponId As String) Implements CALNENIX.API.CustomerInfo.ICustomerCouponWithAmountViewList.Fill
       Filter.Reset()
       Filter.Add("CouponId", CouponId)
       Fill()

@@ -117,7 +117,7 @@ Namespace CustomerInfo
         ''' Loads the rows for one ship-to customer, organization, org unit and bill-to customer.
         ''' All six arguments are required, and no overload here leaves a part of the key open.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal BillMasterCustomerId As String, ByVal BillSubCustomerId As Integer)
+        Public Overridable Overloads Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal BillMasterCustomerId As String, ByVal BillSubCustomerId As Integer)
             ' Reset comes first so that conditions from an earlier Fill call do not stay in the
             ' filter and narrow the new query.
             Filter.Reset()

@@ -71,7 +71,7 @@ Namespace CustomerInfo
     ''' Reset clears earlier conditions, so repeated calls do not combine. For example, group 42,
     ''' customer "123" and sub 0 filter on "42", "123" and "0". The customer ID is passed unchanged.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal DuplicateCustomerGroupId As Int64, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) Implements ICustomerDuplicateCustomerGroupDetails.Fill
+    Public Overridable Overloads Sub Fill(ByVal DuplicateCustomerGroupId As Int64, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) Implements ICustomerDuplicateCustomerGroupDetails.Fill
       Filter.Reset()
       Filter.Add("DuplicateCustomerGroupId", CStr(DuplicateCustomerGroupId))
       Filter.Add("MasterCustomerId", MasterCustomerId)

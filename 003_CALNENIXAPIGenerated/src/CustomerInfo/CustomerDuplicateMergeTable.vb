@@ -59,7 +59,7 @@ Public Class CustomerDuplicateMergeTables
         ' matching TableName are loaded.
         Filter.Reset
         Filter.Add("TableName", TableName)
-        Fill
+        MyBase.Fill
     End Sub
     Public Shadows Function Add(Item As ICustomerDuplicateMergeTable) As Integer
         MyBase.Add(CType(Item, IBusinessObject))

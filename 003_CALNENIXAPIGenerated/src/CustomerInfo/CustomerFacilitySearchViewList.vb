@@ -78,7 +78,7 @@ Public Class CustomerFacilitySearchViewList
     ''' <summary>
     ''' Loads the rows for one facility, filtered on the two key columns.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal FacilityMasterCustomer As String, _
+    Public Overridable Overloads Sub Fill(ByVal FacilityMasterCustomer As String, _
                                 ByVal FacilitySubCustomer As Integer)
       ' Resets the filter first so conditions from an earlier Fill do not pile up with the new
       ' ones.

@@ -85,7 +85,7 @@ Namespace CustomerInfo
 
 #Region " Fill "
 
-        Public Overridable Sub Fill(ByVal CustomerFundRaisingMatchingGiftPlanId As Long) Implements ICustomerFundRaisingMatchingGiftPlans.Fill
+        Public Overridable Overloads Sub Fill(ByVal CustomerFundRaisingMatchingGiftPlanId As Long) Implements ICustomerFundRaisingMatchingGiftPlans.Fill
             ' Reset comes first so that criteria left over from an earlier fill or search are not
             ' combined with the id. Without it, the load could match nothing.
             Filter.Reset()

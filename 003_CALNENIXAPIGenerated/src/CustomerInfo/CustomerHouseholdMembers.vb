@@ -67,7 +67,7 @@ Public Class CustomerHouseholdMembers
   End Property
   
   
-  Public Overridable Sub Fill(ByVal CustomerHouseholdMemberId As Long)
+  Public Overridable Overloads Sub Fill(ByVal CustomerHouseholdMemberId As Long)
     ' Reset clears earlier criteria first, so the load is narrowed by this id alone.
     Filter.Reset
     Filter.Add("CustomerHouseholdMemberId",CustomerHouseholdMemberId)

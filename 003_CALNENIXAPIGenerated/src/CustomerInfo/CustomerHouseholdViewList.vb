@@ -64,7 +64,7 @@ Public Class CustomerHouseholdViewList
     ''' Replaces any earlier criteria with exactly these two, then loads. SubCustomerId is sent as
     ''' text, so 0 becomes "0".
     ''' </summary>
-    Public Overridable Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) Implements CALNENIX.API.CustomerInfo.ICustomerHouseholdViewList.Fill
+    Public Overridable Overloads Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) Implements CALNENIX.API.CustomerInfo.ICustomerHouseholdViewList.Fill
         Filter.Reset()
 
         Filter.Add("MasterCustomerId", MasterCustomerId)

@@ -67,7 +67,7 @@ Namespace CustomerInfo
         ''' Loads the entries matching all five key values. The filter uses property names, not
         ''' column names, so a renamed property in the schema must be renamed here too.
         ''' </summary>
-        Public Overridable Sub Fill(AppointmentId As Decimal, OrganizationId As String, OrganizationUnitId As String, MasterCustomerId As String, SubCustomerId As Decimal) Implements ICustomerMeetingAgendas.Fill
+        Public Overridable Overloads Sub Fill(AppointmentId As Decimal, OrganizationId As String, OrganizationUnitId As String, MasterCustomerId As String, SubCustomerId As Decimal) Implements ICustomerMeetingAgendas.Fill
             ' Clears earlier criteria first. Without this, a second Fill call would combine the
             ' old keys with the new ones.
             Filter.Reset()

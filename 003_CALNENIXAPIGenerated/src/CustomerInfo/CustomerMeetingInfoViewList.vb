@@ -64,7 +64,7 @@ Namespace CustomerInfo
             End Get
         End Property
 
-        Overridable Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal, ByVal ShipMasterCustomerId As String, ByVal ShipSubCustomerId As Integer, ByVal ProductId As Long)
+        Overridable Overloads Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal, ByVal ShipMasterCustomerId As String, ByVal ShipSubCustomerId As Integer, ByVal ProductId As Long)
             ' Ensure clear filter
             Filter.Reset()
             ' These five filters cover every key column of the schema (key positions 1 to 5), so

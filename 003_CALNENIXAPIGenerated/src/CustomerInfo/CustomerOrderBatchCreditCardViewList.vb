@@ -86,7 +86,7 @@ Public Class CustomerOrderBatchCreditCardViewList
 		Filter.Add("CustomerCreditCardProfileId", CustomerCreditCardProfileId)
 		Filter.Add("ReceiptTypeCode", ReceiptTypeCode)
 		Filter.Add("CurrencyCode", CurrencyCode)
-		Fill()
+		MyBase.Fill()
 	End Sub
 #End Region
 

@@ -73,7 +73,7 @@ Namespace CustomerInfo
         ''' call names at most one row of the view. The call replaces the current list contents by
         ''' running the base Fill with these criteria.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As String,
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String,
                                     ByVal OrganizationUnitId As String,
                                     ByVal MasterCustomerId As String,
                                     ByVal SubCustomerId As Integer,

@@ -57,7 +57,7 @@ Namespace CustomerInfo
             Return Nothing
         End Get
     End Property
-    Public Overridable Sub Fill(ByVal MasterCustomerId As String, _
+    Public Overridable Overloads Sub Fill(ByVal MasterCustomerId As String, _
                                 ByVal SubCustomerId As Integer, _
                                 ByVal DuplicateMasterCustomerId As String, _
                                 ByVal DuplicateSubCustomerId As Integer) Implements ICustomerPotentialOneclickDuplicates.Fill

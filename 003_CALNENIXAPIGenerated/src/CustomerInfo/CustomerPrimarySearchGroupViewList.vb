@@ -63,7 +63,7 @@ Namespace CustomerInfo
 #End Region
 
 #Region " Fill By Methods "
-    Public Overridable Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer)
+    Public Overridable Overloads Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer)
       ' Reset clears criteria from any earlier fill, so the new customer's key replaces them
       ' instead of combining with them.
       Filter.Reset()

@@ -78,7 +78,7 @@ Namespace CustomerInfo
         ''' Fills the list by the view's four key columns. Filter.Reset clears the criteria from any
         ''' earlier call, so repeated fills do not pile up conditions.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal ProductId As Long, ByVal CusrelationCode As String) Implements CALNENIX.API.CustomerInfo.ICustomerProductRelationshipsViewList.Fill
+        Public Overridable Overloads Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal ProductId As Long, ByVal CusrelationCode As String) Implements CALNENIX.API.CustomerInfo.ICustomerProductRelationshipsViewList.Fill
 
             Filter.Reset()
             Filter.Add("ProductId", ProductId)

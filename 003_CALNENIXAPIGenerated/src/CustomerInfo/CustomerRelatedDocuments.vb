@@ -73,7 +73,7 @@ Public Class CustomerRelatedDocuments
         End Get
     End Property
 
-    Public Overridable Sub Fill(CustomerRelatedDocumentId As Long)
+    Public Overridable Overloads Sub Fill(CustomerRelatedDocumentId As Long)
         ' Clears any earlier criteria so that only the document id drives this load.
         Filter.Reset()
         ' The filter takes string values, so the Long id is passed through CStr.

@@ -62,7 +62,7 @@ Namespace CustomerInfo
         ''' The three arguments are the three key columns, RelationshipType, RelationshipCode and
         ''' ReciprocalCode (key positions 1 to 3).
         ''' </summary>
-        Public Overridable Sub Fill(RelationshipType As String, RelationshipCode As String, ReciprocalCode As String) Implements API.CustomerInfo.ICustomerRelationshipCodes.Fill
+        Public Overridable Overloads Sub Fill(RelationshipType As String, RelationshipCode As String, ReciprocalCode As String) Implements API.CustomerInfo.ICustomerRelationshipCodes.Fill
             ' The filter is reset first so that criteria left from an earlier Fill are not
             ' combined with these three.
             Filter.Reset()

@@ -87,7 +87,7 @@ Namespace CustomerInfo
         ''' criteria from a previous Fill would combine with this one. For example, Fill(42) loads
         ''' rows whose key column CUS_RELATIONSHIP_ID is 42.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal CustomerRelationshipId As Long)
+        Public Overridable Overloads Sub Fill(ByVal CustomerRelationshipId As Long)
             Filter.Reset()
             Filter.Add("CustomerRelationshipId", CustomerRelationshipId)
             Fill()

@@ -89,7 +89,7 @@ Public Class CustomerScoreRollupInfoList
     ''' property declared in InitializeSchema. Renaming that property without changing this string
     ''' breaks the lookup.
     ''' </summary>
-    Public Overridable Sub Fill(CustomerScoreRollupInfoId As Integer)
+    Public Overridable Overloads Sub Fill(CustomerScoreRollupInfoId As Integer)
         Filter.Reset()
         Filter.Add("CustomerScoreRollupInfoId", CustomerScoreRollupInfoId)
         ' The parameterless Fill runs with the filter just built, so it must come after both Reset

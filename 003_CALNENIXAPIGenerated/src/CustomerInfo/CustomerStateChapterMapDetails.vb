@@ -76,7 +76,7 @@ Public Class CustomerStateChapterMapDetails
         End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal CountryCode As System.String, ByVal StateCode As System.String, ByVal MappedChapterCode As System.String) Implements ICustomerStateChapterMapDetails.Fill
+    Public Overridable Overloads Sub Fill(ByVal CountryCode As System.String, ByVal StateCode As System.String, ByVal MappedChapterCode As System.String) Implements ICustomerStateChapterMapDetails.Fill
         ' Reset clears earlier criteria, so repeated Fill calls do not stack conditions. The three
         ' values cover the whole key (CountryCode, StateCode, MappedChapterCode).
         Me.Filter.Reset()

@@ -67,7 +67,7 @@ Public Class CustomerStateChapterMaps
     ''' <summary>
     ''' Prefetch items with matching Code
     ''' </summary>
-    Public Overridable Sub Fill(ByVal CountryCode As String, ByVal StateCode As String) Implements CALNENIX.API.CustomerInfo.ICustomerStateChapterMaps.Fill
+    Public Overridable Overloads Sub Fill(ByVal CountryCode As String, ByVal StateCode As String) Implements CALNENIX.API.CustomerInfo.ICustomerStateChapterMaps.Fill
         ' Reset clears any earlier criteria, so only this country and state limit the load that
         ' follows.
         Me.Filter.Reset()

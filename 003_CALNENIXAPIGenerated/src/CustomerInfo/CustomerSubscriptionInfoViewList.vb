@@ -71,7 +71,7 @@ Namespace CustomerInfo
 		''' The five arguments are the five key columns, KeyPosition 1 to 5. The filter names must
 		''' match each property's Name in the schema, not its ColumnName.
 		''' </summary>
-		Public Overridable Sub Fill(OrderNumber As String, OrderLineNumber As Decimal, ShipMasterCustomerId As String, ShipSubCustomerId As Integer, SubProductId As Long)
+		Public Overridable Overloads Sub Fill(OrderNumber As String, OrderLineNumber As Decimal, ShipMasterCustomerId As String, ShipSubCustomerId As Integer, SubProductId As Long)
 			' Reset first so that conditions left by an earlier Fill call do not combine with this
 			' one.
 			Filter.Reset()

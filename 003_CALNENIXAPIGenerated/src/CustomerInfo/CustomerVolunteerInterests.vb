@@ -88,7 +88,7 @@ Namespace CustomerInfo
 		''' <summary>
 		''' Fill the list with the instances of the object that matched the filter parameters. 
 		''' </summary>
-		Public Overridable Sub Fill(MasterCustomerId As String, SubCustomerId As integer, InterestCategoryCode As String, InterestCategorySubcode As String) Implements ICustomerVolunteerInterests.Fill
+		Public Overridable Overloads Sub Fill(MasterCustomerId As String, SubCustomerId As integer, InterestCategoryCode As String, InterestCategorySubcode As String) Implements ICustomerVolunteerInterests.Fill
 			' Clears any earlier conditions so only these four filters apply to the fill.
 			Me.Filter.Reset()
 			Me.Filter.Add("MasterCustomerId", MasterCustomerId)

@@ -75,7 +75,7 @@ Public Class CustomerVolunteerQualifActivities
 	''' Loads the records whose activity ID equals the given value, replacing any filter set
 	''' earlier.
 	''' </summary>
-	Public Overridable Sub Fill(ByVal CustomerVolunteerQualifActivityId As Long)
+	Public Overridable Overloads Sub Fill(ByVal CustomerVolunteerQualifActivityId As Long)
 
 		' Clears any earlier conditions first, so the fill matches on this ID alone. Without the
 		' reset, filters left from a previous fill would be combined with it.

@@ -68,7 +68,7 @@ Public Class MeetingParentProductTracks
   ''' <summary>
   ''' Loads the tracks matching both key properties: ProductId and SessionTrackCode.
   ''' </summary>
-  Public Overridable Sub Fill(ByVal ProductId As Int64, ByVal SessionTrackCode As String) Implements IMeetingParentProductTracks.Fill
+  Public Overridable Overloads Sub Fill(ByVal ProductId As Int64, ByVal SessionTrackCode As String) Implements IMeetingParentProductTracks.Fill
     ' Reset clears earlier criteria so they do not combine with this lookup.
     Me.Filter.Reset()
     ' The filter takes strings, so a ProductId of 42 becomes "42".

@@ -88,7 +88,7 @@ Namespace MeetingInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(ByVal ProductId As Long, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) Implements IMeetingProductLocations.Fill
+        Public Overridable Overloads Sub Fill(ByVal ProductId As Long, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) Implements IMeetingProductLocations.Fill
             ' Reset clears filters left by an earlier Fill, so only these three keys constrain the
             ' load.
             Me.Filter.Reset()

@@ -64,7 +64,7 @@ Namespace MeetingInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(FacilityMasterCustomer As String, FacilitySubCustomer As Integer, FacilityRoomId As String, ConfigurationCode As String) Implements IMeetingRoomCapacities.Fill
+        Public Overridable Overloads Sub Fill(FacilityMasterCustomer As String, FacilitySubCustomer As Integer, FacilityRoomId As String, ConfigurationCode As String) Implements IMeetingRoomCapacities.Fill
             ' Clears earlier criteria so a second Fill does not combine old and new keys. All four
             ' key parts are always applied, so one call selects at most one composite key.
             Filter.Reset()

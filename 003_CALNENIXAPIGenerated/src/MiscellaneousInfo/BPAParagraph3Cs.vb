@@ -91,7 +91,7 @@ Public Class BPAParagraph3Cs
 
     #Region "Public Methods"
     
-    Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String,
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String,
                                 ByVal Publication As String, ByVal StatementDate As System.DateTime,
                                 ByVal IssueSeq As Long, ByVal AddressAnalysisCode As String)
 

@@ -66,7 +66,7 @@ Public Class BPAParagraph8S
         End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal OrganizationId As String,
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String,
                                 ByVal OrganizationUnitId As String,
                                 ByVal Publication As String,
                                 ByVal StatementDate As DateTime,

@@ -105,7 +105,7 @@ Namespace MiscellaneousInfo
         ''' <summary>
         ''' Loads the records that match all five key values.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String _
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String _
     , ByVal Publication As String, ByVal StatementDate As Date, ByVal CirculationClaimYear As String _
         ) Implements IBPAParagraph9S.Fill
             ' Clear the filter first so criteria left from an earlier load cannot narrow this one.

@@ -122,7 +122,7 @@ Namespace MiscellaneousInfo
         Filter.Add("RoomDate", CStr(RoomDate))
         Filter.Add("RoomTypeCode", CStr(RoomTypeCode))
 
-      Fill()
+      MyBase.Fill()
 
     End Sub
 

@@ -77,7 +77,7 @@ Namespace MiscellaneousInfo
 
 #Region " Fill "
 
-    Public Overridable Sub Fill(ByVal OrganizationID As String, ByVal OrganizationUnitID As String, ByVal Subsystem As String, ByVal OutputType As String)
+    Public Overridable Overloads Sub Fill(ByVal OrganizationID As String, ByVal OrganizationUnitID As String, ByVal Subsystem As String, ByVal OutputType As String)
 
       ' Clears earlier conditions so that repeated Fill calls do not add up filters.
       Filter.Reset()

@@ -53,7 +53,7 @@ Namespace MiscellaneousInfo
 		''' Reset clears any earlier conditions so only this MessageID is applied. Adding first and
 		''' resetting after would leave the base Fill unfiltered.
 		''' </summary>
-		Public Overridable Sub Fill(ByVal MessageID As Long) Implements CALNENIX.API.MiscellaneousInfo.IProductInvoiceMessages.Fill
+		Public Overridable Overloads Sub Fill(ByVal MessageID As Long) Implements CALNENIX.API.MiscellaneousInfo.IProductInvoiceMessages.Fill
 			Filter.Reset()
 			Filter.Add("MessageID", CStr(MessageID))
 			Fill()

@@ -70,7 +70,7 @@ Namespace OrderInfo
     ''' Loads records whose five key columns all equal the given values. These are the key positions
     ''' 1 to 5 defined in InitializeSchema.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal OrganizationId As String, _
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, _
                                 ByVal OrganizationUnitId As String, _
                                 ByVal ShipViaCode As String, _
                                 ByVal CountryCode As String, _

@@ -72,7 +72,7 @@ Namespace OrderInfo
     ''' are not combined with these. The two filters use the properties given KeyPosition 1 and 2 in
     ''' the schema below.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal) Implements IOrderAdvertisingARDetailViewList.Fill
+    Public Overridable Overloads Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal) Implements IOrderAdvertisingARDetailViewList.Fill
       Me.Filter.Reset()
       Me.Filter.Add("OrderNumber", OrderNumber)
       ' The decimal line number is passed to the filter as text, so a line number of 3D is sent as

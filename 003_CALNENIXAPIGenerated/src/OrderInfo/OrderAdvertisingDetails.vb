@@ -91,7 +91,7 @@ Public Class OrderAdvertisingDetails
     End Property
 
     ' Description:  Fill the collection based on the values passed in
-    Public Overridable Sub Fill(OrderNumber As String, _
+    Public Overridable Overloads Sub Fill(OrderNumber As String, _
                                 OrderLineNumber As Decimal) Implements CALNENIX.API.OrderInfo.IOrderAdvertisingDetails.Fill
         ' The filter is reset before the new criteria are added. Without this, a second Fill on
         ' the same instance would combine the earlier order's criteria with the new ones.

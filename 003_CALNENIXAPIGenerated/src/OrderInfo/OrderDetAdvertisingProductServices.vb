@@ -79,7 +79,7 @@ Namespace OrderInfo
         ''' The order number, line number and service ID are key positions 1 to 3, so this fill
         ''' selects a single keyed row. The line number is Decimal to match its schema type.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal, ByVal AdvertisingCustomerProductServiceId As Long)
+        Public Overridable Overloads Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal, ByVal AdvertisingCustomerProductServiceId As Long)
 
             ' Clears conditions left from an earlier fill, which would otherwise narrow this
             ' query.

@@ -66,7 +66,7 @@ Namespace OrderInfo
 
     End Property
 
-    Public Overridable Sub Fill(OrderNumber As String, OrderLineNumber As Decimal)
+    Public Overridable Overloads Sub Fill(OrderNumber As String, OrderLineNumber As Decimal)
       ' Reset has to come before the two Adds, or it would clear them and Fill would run without
       ' these key conditions.
       Filter.Reset()
@@ -528,7 +528,7 @@ Namespace OrderInfo
     ''' Filters on the same two key columns as the table collection, so both load the same order
     ''' line.
     ''' </summary>
-    Public Overridable Sub Fill(OrderNumber As String, OrderLineNumber As Decimal)
+    Public Overridable Overloads Sub Fill(OrderNumber As String, OrderLineNumber As Decimal)
       Filter.Reset()
 
       Filter.Add("OrderNumber", OrderNumber)

@@ -81,7 +81,7 @@ Namespace OrderInfo
             Filter.Add("OrderLineNumber", CStr(OrderLineNumber))
             Filter.Add("BadgeSeq", CStr(BadgeSeq))
 
-            Fill()
+            MyBase.Fill()
         End Sub
         Public Function Add(ByVal Item As API.OrderInfo.IOrderDetailBadge) As Integer Implements API.OrderInfo.IOrderDetailBadges.Add
             MyBase.Add(Item)

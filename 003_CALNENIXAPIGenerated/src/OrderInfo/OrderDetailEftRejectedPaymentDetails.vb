@@ -70,7 +70,7 @@ Public Class OrderDetailEftRejectedPaymentDetails
 
 #Region "METHODS"
 
-    Public Overridable Sub Fill(ByVal OrderDetailEftRejectedPymtDetailId As Long)
+    Public Overridable Overloads Sub Fill(ByVal OrderDetailEftRejectedPymtDetailId As Long)
         ' ** This sub was generated to assist in identifying what method is required
         ' ** to fill this business object type.
         ' ** When the required signature was filled out, the required key fields were

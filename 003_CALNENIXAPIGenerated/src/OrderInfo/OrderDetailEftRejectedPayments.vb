@@ -92,7 +92,7 @@ Public Class OrderDetailEftRejectedPayments
 	''' Filter.Reset clears criteria left by earlier calls, so the load matches this one id only.
 	''' Without the reset, older conditions would be combined with it.
 	''' </summary>
-	Public Overridable Sub Fill(OrderDetailEftRejectedPymtId As Long)
+	Public Overridable Overloads Sub Fill(OrderDetailEftRejectedPymtId As Long)
 		Filter.Reset
 	
 		Filter.Add("OrderDetailEftRejectedPymtId", OrderDetailEftRejectedPymtId)

@@ -92,7 +92,7 @@ Namespace OrderInfo
 		''' </summary>
 		''' <param name="OrderDetailSalesRepId">Value for OrderDetailSalesRepId</param>
 		''' <remarks>Added by generator</remarks>
-        Public Overridable Sub Fill(ByVal OrderDetailSalesRepId As Int64) Implements API.OrderInfo.IOrderDetailSalesReps.Fill
+        Public Overridable Overloads Sub Fill(ByVal OrderDetailSalesRepId As Int64) Implements API.OrderInfo.IOrderDetailSalesReps.Fill
 			' Earlier criteria are cleared first, so the load is limited to this one id and never
 			' narrowed by a filter left over from a previous Fill.
 			Filter.Reset()

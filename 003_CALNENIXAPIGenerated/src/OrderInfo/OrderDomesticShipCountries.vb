@@ -78,7 +78,7 @@ Public Class OrderDomesticShipCountries
       ' These three values are the columns the schema marks with KeyPosition 1 to 3, the full key,
       ' so a Fill with all three set is aimed at a single record.
       MyBase.Filter.Add("CountryCode", CountryCode)
-      Me.Fill()
+      MyBase.Fill()
   End Sub
 
   Public Function Add(ByVal Item As API.OrderInfo.IOrderDomesticShipCountry) As Integer

@@ -99,7 +99,7 @@ Partial Public Class OrderExhibitionBoothContacts
     ' which is the only key column in the schema.
     Filter.Reset()
     Filter.Add("OrderExhibitionBoothContactId", OrderExhibitionBoothContactId)
-    Fill()
+    MyBase.Fill()
   End Sub
 
 #End Region

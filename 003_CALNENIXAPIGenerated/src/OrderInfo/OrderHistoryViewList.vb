@@ -82,7 +82,7 @@ Namespace OrderInfo
 			Me.Filter.Add("RecordType", RecordType)
 			' The filter must be complete before this call, because the parameterless Fill loads
 			' with whatever Filter holds at that moment.
-			Fill()
+			MyBase.Fill()
 		End Sub
 
 		' Type-safe Add method (strongly typed)

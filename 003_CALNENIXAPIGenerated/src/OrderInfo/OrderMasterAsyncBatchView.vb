@@ -72,7 +72,7 @@ Namespace OrderInfo
     End Property
 
     ' Filter By Batch
-    Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Batch As String) Implements IOrderMasterAsyncBatchViewList.Fill
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Batch As String) Implements IOrderMasterAsyncBatchViewList.Fill
       ' The filter is cleared first so criteria from an earlier Fill are not kept alongside the
       ' three added below.
       Filter.Reset()

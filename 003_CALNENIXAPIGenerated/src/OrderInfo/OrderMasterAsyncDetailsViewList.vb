@@ -81,7 +81,7 @@ Namespace OrderInfo
 			Filter.Reset()
 			Filter.Add("OrderMasterAsyncId", CStr(OrderMasterAsyncId))
 			Filter.Add("OnsiteOrderLineNo", CStr(OnsiteOrderLineNo))
-			Fill()
+			MyBase.Fill()
 		End Sub
 
 		''' <summary>

@@ -100,7 +100,7 @@ Namespace OrderInfo
     ''' <summary>
     ''' See the IOrderMembershipAssociates interface for details.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) Implements IOrderMembershipAssociates.Fill
+    Public Overridable Overloads Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) Implements IOrderMembershipAssociates.Fill
 
       ' Reset first so that criteria from an earlier Fill on this list do not carry into this
       ' load.

@@ -72,7 +72,7 @@ Public Class OrderPaymentSchedules
     End Property
 
 
-    Public Overridable Sub Fill( _
+    Public Overridable Overloads Sub Fill( _
                     ByVal OrderPaymentScheduleNumber As Long, _
                     ByVal OrderPaymentScheduleSequence As Integer) _
             Implements CALNENIX.API.OrderInfo.IOrderPaymentSchedules.Fill

@@ -70,7 +70,7 @@ Namespace OrderInfo
     Public Overridable Shadows Sub Fill(ByVal OrderPayorAuditId As Long)
       Filter.Reset()
       Filter.Add("OrderPayorAuditId", CType(OrderPayorAuditId, String))
-      Fill()
+      MyBase.Fill()
     End Sub
 
     ''' <summary>

@@ -73,7 +73,7 @@ Namespace OrderInfo
 
 #Region " Fill "
 
-        Public Overridable Sub Fill(ByVal OrderSalesRepCustomerId As Long)
+        Public Overridable Overloads Sub Fill(ByVal OrderSalesRepCustomerId As Long)
             ' Clearing the filter first stops criteria from earlier fills from narrowing this
             ' lookup.
             Filter.Reset()

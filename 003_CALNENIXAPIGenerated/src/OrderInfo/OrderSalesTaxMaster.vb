@@ -53,7 +53,7 @@ Public Class OrderSalesTaxMasters
     End Get
   End Property
 
-  Public Overridable Sub Fill(OrderSalesTaxMasterId As Long)
+  Public Overridable Overloads Sub Fill(OrderSalesTaxMasterId As Long)
     ' Clears any earlier filter so that only this id constrains the load.
     Filter.Reset
     Filter.add("OrderSalesTaxMasterId", CStr(OrderSalesTaxMasterId))

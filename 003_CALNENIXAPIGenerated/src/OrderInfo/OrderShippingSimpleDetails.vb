@@ -148,7 +148,7 @@ Public Class OrderShippingSimpleDetails
         Filter.Add("CountryCode", CountryCode)
 
         ' The parameterless base Fill loads the collection using the criteria set above.
-        Fill()
+        MyBase.Fill()
 
     End Sub
 

@@ -83,7 +83,7 @@ Public Class CalmedorWebMemberDirectoryViewList
         Filter.Add("SubCustomerId", SubCustomerId)
         Filter.Add("MemberGroup", MemberGroup)
         ' Loads through the base Fill using the filter built above.
-        Fill()
+        MyBase.Fill()
     End Sub
 
     Public Function Add(ByVal Item As CALNENIX.API.WebInfo.ICalmedorWebMemberDirectoryView) As Integer Implements CALNENIX.API.WebInfo.ICalmedorWebMemberDirectoryViewList.Add

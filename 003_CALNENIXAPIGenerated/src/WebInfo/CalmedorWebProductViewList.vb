@@ -71,7 +71,7 @@ Partial Public Class CalmedorWebProductViewList
         ' product number, which is passed as text, e.g. 42 becomes "42".
         Filter.Reset()
         Filter.Add("ProductId", CStr(ProductId))
-        Fill()
+        MyBase.Fill()
     End Sub
 
     Public Function Add(ByVal Item As CALNENIX.API.WebInfo.ICalmedorWebProductView) As Integer Implements CALNENIX.API.WebInfo.ICalmedorWebProductViewList.Add

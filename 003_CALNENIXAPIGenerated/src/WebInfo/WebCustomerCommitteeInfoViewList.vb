@@ -102,7 +102,7 @@ Namespace WebInfo
             Me.Filter.Add("SubCustomerId", CStr(SubCustomerId))
             Me.Filter.Add("CommitteeMasterCustomer", CommitteeMasterCustomer)
             Me.Filter.Add("CommitteeSubCustomer", CStr(CommitteeSubCustomer))
-            Me.Fill()
+            MyBase.Fill()
 
         End Sub
 

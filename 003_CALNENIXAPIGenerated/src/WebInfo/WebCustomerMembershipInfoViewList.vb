@@ -166,7 +166,7 @@ Namespace WebInfo
       ' The filter takes text, so the decimal line number is passed as a string.
       Filter.Add("OrderLineNumber", CStr(OrderLineNumber))
       ' The parameterless Fill runs the query with the filter built above.
-      Fill()
+      MyBase.Fill()
 
     End Sub
 

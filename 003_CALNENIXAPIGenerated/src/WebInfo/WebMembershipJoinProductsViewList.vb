@@ -72,7 +72,7 @@ Namespace WebInfo
       ' matches only rows where UNIQUE_ID equals UniqueId.
       Filter.Reset()
       Filter.Add("UniqueId", UniqueId)
-      Call Fill()
+      Call MyBase.Fill()
     End Sub
 
     Public Overloads Function Add(ByVal Item As CALNENIX.API.WebInfo.IWebMembershipJoinProductsView) As Integer Implements CALNENIX.API.WebInfo.IWebMembershipJoinProductsViewList.Add

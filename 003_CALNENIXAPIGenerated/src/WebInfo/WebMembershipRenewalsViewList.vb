@@ -58,7 +58,7 @@ Namespace WebInfo
         ''' Resets the filter first so criteria from an earlier Fill do not pile up. Both key parts
         ''' are always applied, which narrows the result to a single order line.
         ''' </summary>
-        Public Overridable Sub Fill(OrderNumber As String, OrderLineNumber As Decimal)
+        Public Overridable Overloads Sub Fill(OrderNumber As String, OrderLineNumber As Decimal)
             MyBase.Filter.Reset()
             MyBase.Filter.Add("OrderNumber", OrderNumber)
             MyBase.Filter.Add("OrderLineNumber", OrderLineNumber)

@@ -81,7 +81,7 @@ Public Class WebMetadataFields
     ''' <summary>
     ''' Fills the collection with a collection of <see cref="WebMetadataField"/> objects.
     ''' </summary>
-    Public Overridable Sub Fill(WebMetadataTableId as long, WebMetadataObjectName As String)
+    Public Overridable Overloads Sub Fill(WebMetadataTableId as long, WebMetadataObjectName As String)
         ' The filter is cleared first so criteria from an earlier Fill do not narrow this load.
         Filter.Reset
         ' The filter takes strings, so the table id is passed in text form, as in 42 becoming

@@ -63,7 +63,7 @@ Public Class WebShoppingCartItemQuestionnaires
         End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal ApplicationQuestionId As Long, ByVal WebShoppingCartItemId As Long)
+    Public Overridable Overloads Sub Fill(ByVal ApplicationQuestionId As Long, ByVal WebShoppingCartItemId As Long)
       ' Clears earlier criteria first so this load matches only the two keys given, not filters
       ' left by an earlier Fill.
       Filter.Reset()

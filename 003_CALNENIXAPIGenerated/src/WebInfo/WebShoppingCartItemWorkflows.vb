@@ -60,7 +60,7 @@ Public Class WebShoppingCartItemWorkflows
 #End Region
 
 #Region "Public Methods"
-    Public Overridable Sub Fill(ByVal WebShoppingCartItemWorkflowId As Long, ByVal WorkflowId As String, ByVal WorkflowName As String, ByVal WebShoppingCartItemId As Long)
+    Public Overridable Overloads Sub Fill(ByVal WebShoppingCartItemWorkflowId As Long, ByVal WorkflowId As String, ByVal WorkflowName As String, ByVal WebShoppingCartItemId As Long)
         ' Criteria from an earlier fill are cleared first, so only these four apply.
         Filter.Reset()
         ' The Long values go in as text, so 0 becomes the filter value "0" and is not left out.

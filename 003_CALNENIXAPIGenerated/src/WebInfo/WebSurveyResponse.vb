@@ -60,7 +60,7 @@ Namespace WebInfo
 #End Region
 
 #Region "Fill"
-		Public Overridable Sub Fill(ByVal WebSurveyQuestionId As Long, ByVal ResponseId As Integer)
+		Public Overridable Overloads Sub Fill(ByVal WebSurveyQuestionId As Long, ByVal ResponseId As Integer)
 
 			' Resetting first stops conditions left from an earlier load from narrowing this one.
 			' The two conditions match the key columns at positions 1 and 2, so at most one

@@ -84,7 +84,7 @@ Namespace WebInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer)
             ' Reset first so conditions from an earlier Fill or filter do not narrow this load.
             Filter.Reset()
             ' Filter names must match the schema property names exactly. These four are the key
