@@ -52,78 +52,78 @@ Public Class AbstractReviewer
     End Property
     
     ''' <summary>
-    ''' Property values are stored by the base object under a TypeMap key, not in fields. A getter
+    ''' Property values are stored by the base object under the property name, not in fields. A getter
     ''' and its setter must use the same key, or writes will not be read back.
     ''' </summary>
     Public Overridable Property OrganizationId() As System.String Implements IAbstractReviewer.OrganizationId
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.OrganizationId)
+            Return Getter("OrganizationId")
         End Get
         Set
-            SetProperty(TypeMap.AbstractInfo.AbstractReviewer.OrganizationId, value)
+            Setter("OrganizationId", value)
         End Set
     End Property
     
     Public Overridable Property OrganizationUnitId() As System.String Implements IAbstractReviewer.OrganizationUnitId
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.OrganizationUnitId)
+            Return Getter("OrganizationUnitId")
         End Get
         Set
-            SetProperty(TypeMap.AbstractInfo.AbstractReviewer.OrganizationUnitId, value)
+            Setter("OrganizationUnitId", value)
         End Set
     End Property
     
     Public Overridable Property MasterCustomerId() As System.String Implements IAbstractReviewer.MasterCustomerId
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.MasterCustomerId)
+            Return Getter("MasterCustomerId")
         End Get
         Set
-            SetProperty(TypeMap.AbstractInfo.AbstractReviewer.MasterCustomerId, value)
+            Setter("MasterCustomerId", value)
         End Set
     End Property
     
     Public Overridable Property SubCustomerId() As System.Int32 Implements IAbstractReviewer.SubCustomerId
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.SubCustomerId)
+            Return Getter("SubCustomerId")
         End Get
         Set
-            SetProperty(TypeMap.AbstractInfo.AbstractReviewer.SubCustomerId, value)
+            Setter("SubCustomerId", value)
         End Set
     End Property
     
     Public Overridable Property Comments() As System.String Implements IAbstractReviewer.Comments
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.Comments)
+            Return Getter("Comments")
         End Get
         Set
-            SetProperty(TypeMap.AbstractInfo.AbstractReviewer.Comments, value)
+            Setter("Comments", value)
         End Set
     End Property
     
     Public Overridable Property CommitteeMemberId() As System.Int64 Implements IAbstractReviewer.CommitteeMemberId
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.CommitteeMemberId)
+            Return Getter("CommitteeMemberId")
         End Get
         Set
-            SetProperty(TypeMap.AbstractInfo.AbstractReviewer.CommitteeMemberId, value)
+            Setter("CommitteeMemberId", value)
         End Set
     End Property
     
     Public Overridable Property SourceCommitteeMasterCustomer() As System.String Implements IAbstractReviewer.SourceCommitteeMasterCustomer
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.SourceCommitteeMasterCustomer)
+            Return Getter("SourceCommitteeMasterCustomer")
         End Get
         Set
-            SetProperty(TypeMap.AbstractInfo.AbstractReviewer.SourceCommitteeMasterCustomer, value)
+            Setter("SourceCommitteeMasterCustomer", value)
         End Set
     End Property
     
     Public Overridable Property SourceCommitteeSubCustomer() As System.Int32 Implements IAbstractReviewer.SourceCommitteeSubCustomer
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.SourceCommitteeSubCustomer)
+            Return Getter("SourceCommitteeSubCustomer")
         End Get
         Set
-            SetProperty(TypeMap.AbstractInfo.AbstractReviewer.SourceCommitteeSubCustomer, value)
+            Setter("SourceCommitteeSubCustomer", value)
         End Set
     End Property
     
@@ -133,31 +133,31 @@ Public Class AbstractReviewer
     ''' </summary>
     Public Overridable ReadOnly Property AddedOn() As System.DateTime Implements IAbstractReviewer.AddedOn
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.AddedOn)
+            Return Getter("AddedOn")
         End Get
     End Property
     
     Public Overridable ReadOnly Property AddedBy() As System.String Implements IAbstractReviewer.AddedBy
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.AddedBy)
+            Return Getter("AddedBy")
         End Get
     End Property
     
     Public Overridable ReadOnly Property ChangedOn() As System.DateTime Implements IAbstractReviewer.ChangedOn
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.ChangedOn)
+            Return Getter("ChangedOn")
         End Get
     End Property
     
     Public Overridable ReadOnly Property ChangedBy() As System.String Implements IAbstractReviewer.ChangedBy
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.ChangedBy)
+            Return Getter("ChangedBy")
         End Get
     End Property
     
     Public Overridable ReadOnly Property ConcurrencyId() As System.Int64 Implements IAbstractReviewer.ConcurrencyId
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.ConcurrencyId)
+            Return Getter("ConcurrencyId")
         End Get
     End Property
     
@@ -167,43 +167,43 @@ Public Class AbstractReviewer
     ''' </summary>
     Public Overridable ReadOnly Property AbstractReviewerTerms() As IAbstractReviewerTerms Implements IAbstractReviewer.AbstractReviewerTerms
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.AbstractReviewerTerms)
+            Return Getter("AbstractReviewerTerms")
         End Get
     End Property
     
     Public Overridable ReadOnly Property CommitteeMemberInfo() As CALNENIX.API.CommitteeInfo.ICommitteeMember Implements IAbstractReviewer.CommitteeMemberInfo
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.CommitteeMemberInfo)
+            Return Getter("CommitteeMemberInfo")
         End Get
     End Property
     
     Public Overridable ReadOnly Property CommitteeInfo() As CALNENIX.API.CustomerInfo.ICustomer Implements IAbstractReviewer.CommitteeInfo
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.CommitteeInfo)
+            Return Getter("CommitteeInfo")
         End Get
     End Property
     
     Public Overridable ReadOnly Property CustomerInfo() As CALNENIX.API.CustomerInfo.ICustomer Implements IAbstractReviewer.CustomerInfo
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.CustomerInfo)
+            Return Getter("CustomerInfo")
         End Get
     End Property
     
     Public Overridable ReadOnly Property AbstractReviewerExpertiseList() As IAbstractReviewerExpertiseList Implements IAbstractReviewer.AbstractReviewerExpertiseList
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.AbstractReviewerExpertiseList)
+            Return Getter("AbstractReviewerExpertiseList")
         End Get
     End Property
     
     Public Overridable ReadOnly Property AbstractCallSubmissionTypeReviewers() As IAbstractCallSubmissionTypeReviewers Implements IAbstractReviewer.AbstractCallSubmissionTypeReviewers
         Get
-            Return GetProperty(TypeMap.AbstractInfo.AbstractReviewer.AbstractCallSubmissionTypeReviewers)
+            Return Getter("AbstractCallSubmissionTypeReviewers")
         End Get
     End Property
     
     Public Overridable ReadOnly Property MasterSubId() As String Implements IAbstractReviewer.MasterSubId
         Get
-            ' Not backed by GetProperty, so it is absent from the TypeMap store and from the
+            ' Not backed by Getter, so it is absent from the property store and from the
             ' bindable field list.
             Return Me._MasterSubId
         End Get

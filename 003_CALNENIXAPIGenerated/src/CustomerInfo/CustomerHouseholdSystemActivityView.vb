@@ -113,12 +113,12 @@ Public Class CustomerHouseholdSystemActivityView
     End Property
 
     ''' <summary>
-    ''' Reads the same ActivityCode field as the property above, but asks for NameStringValue to get
+    ''' Reads the same ActivityCode field as the property above, but asks for the string value to get
     ''' a string instead of the ICode object.
     ''' </summary>
     Public ReadOnly Property ActivityCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerHouseholdSystemActivityView.ActivityCodeString
         Get
-            Return Getter("ActivityCode", ValueReturnTypes.NameStringValue)
+            Return Getter("ActivityCode", True)
         End Get
     End Property
 
@@ -131,7 +131,7 @@ Public Class CustomerHouseholdSystemActivityView
 
     Public ReadOnly Property ActivitySubcodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerHouseholdSystemActivityView.ActivitySubcodeString
         Get
-            Return Getter("ActivitySubcode", ValueReturnTypes.NameStringValue)
+            Return Getter("ActivitySubcode", True)
         End Get
     End Property
 
@@ -162,7 +162,7 @@ Public Class CustomerHouseholdSystemActivityView
 
     Public ReadOnly Property SubsystemString() As String Implements CALNENIX.API.CustomerInfo.ICustomerHouseholdSystemActivityView.SubsystemString
         Get
-            Return Getter("Subsystem", ValueReturnTypes.NameStringValue)
+            Return Getter("Subsystem", True)
         End Get
     End Property
 

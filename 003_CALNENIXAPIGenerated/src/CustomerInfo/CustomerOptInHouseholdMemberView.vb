@@ -229,7 +229,7 @@ Public Class CustomerOptInHouseholdMemberView
 
         ' This one-element array is the attribute filter passed to TypeCache.GetProperties.
         attributes(0) = New System.ComponentModel.BindableAttribute(True)
-        Dim result As ComponentModel.PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICustomerOptInHouseholdMemberView)), attributes)
+        Dim result As ComponentModel.PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICustomerOptInHouseholdMemberView)), attributes)
         ' Sort(String()) puts the listed names first in array order. Any other descriptors follow
         ' in alphabetical order.
         Return result.Sort(properties)

@@ -5,7 +5,7 @@ Namespace CustomerInfo
 
     ''' <summary>
     ''' Each property reads and writes through the BusinessObject Getter and Setter using a string
-    ''' key, after an audit call under the same name. Renaming a property therefore means renaming
+    ''' key, after a Getter call under the same name. Renaming a property therefore means renaming
     ''' its key in both accessors and its entry in the PropertyDescriptors sort order.
     ''' </summary>
     <Serializable, Description("Customer Volunteer Job Assignment")> _
@@ -15,77 +15,77 @@ Namespace CustomerInfo
 
         Public Overridable Property VolCustomerJobAssignmentId() As Long Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.VolCustomerJobAssignmentId
             Get
-                GetterAuditable("VolCustomerJobAssignmentId")
+                Getter("VolCustomerJobAssignmentId")
                 Return Getter("VolCustomerJobAssignmentId")
             End Get
             Set(ByVal Value As Long)
-                GetterAuditable("VolCustomerJobAssignmentId")
+                Getter("VolCustomerJobAssignmentId")
                 Setter("VolCustomerJobAssignmentId", Value)
             End Set
         End Property
 
         Public Overridable Property OrganizationId() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.OrganizationId
             Get
-                GetterAuditable("OrganizationId")
+                Getter("OrganizationId")
                 Return Getter("OrganizationId")
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("OrganizationId")
+                Getter("OrganizationId")
                 Setter("OrganizationId", Value)
             End Set
         End Property
 
         Public Overridable Property OrganizationUnitId() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.OrganizationUnitId
             Get
-                GetterAuditable("OrganizationUnitId")
+                Getter("OrganizationUnitId")
                 Return Getter("OrganizationUnitId")
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("OrganizationUnitId")
+                Getter("OrganizationUnitId")
                 Setter("OrganizationUnitId", Value)
             End Set
         End Property
 
         Public Overridable Property VolEventId() As Long Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.VolEventId
             Get
-                GetterAuditable("VolEventId")
+                Getter("VolEventId")
                 Return Getter("VolEventId")
             End Get
             Set(ByVal Value As Long)
-                GetterAuditable("VolEventId")
+                Getter("VolEventId")
                 Setter("VolEventId", Value)
             End Set
         End Property
 
         Public Overridable Property MasterCustomerId() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.MasterCustomerId
             Get
-                GetterAuditable("MasterCustomerId")
+                Getter("MasterCustomerId")
                 Return Getter("MasterCustomerId")
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("MasterCustomerId")
+                Getter("MasterCustomerId")
                 Setter("MasterCustomerId", Value)
             End Set
         End Property
 
         Public Overridable Property SubCustomerId() As Integer Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.SubCustomerId
             Get
-                GetterAuditable("SubCustomerId")
+                Getter("SubCustomerId")
                 Return Getter("SubCustomerId")
             End Get
             Set(ByVal Value As Integer)
-                GetterAuditable("SubCustomerId")
+                Getter("SubCustomerId")
                 Setter("SubCustomerId", Value)
             End Set
         End Property
 
         Public Overridable Property AssignmentStatusCode() As ICode Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.AssignmentStatusCode
             Get
-                GetterAuditable("AssignmentStatusCode")
+                Getter("AssignmentStatusCode")
                 Return Getter("AssignmentStatusCode")
             End Get
             Set(ByVal Value As ICode)
-                GetterAuditable("AssignmentStatusCode")
+                Getter("AssignmentStatusCode")
                 Setter("AssignmentStatusCode", Value)
             End Set
         End Property
@@ -96,14 +96,14 @@ Namespace CustomerInfo
         ''' </summary>
         Public Property AssignmentStatusCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.AssignmentStatusCodeString
             Get
-                GetterAuditable("AssignmentStatusCodeString")
+                Getter("AssignmentStatusCodeString")
                 ' The string form is read from the AssignmentStatusCode entry, not from the
                 ' AssignmentStatusCodeString entry the setter writes. What comes back therefore
                 ' follows the code object.
                 Return Getter("AssignmentStatusCode", (True))
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("AssignmentStatusCodeString")
+                Getter("AssignmentStatusCodeString")
                 ' The raw string is stored first. The code object is then replaced by the list
                 ' entry matching Value, which runs AssignmentStatusCode's own setter and audit. An
                 ' empty or Nothing string clears the code to Nothing instead of looking it up.
@@ -124,7 +124,7 @@ Namespace CustomerInfo
         Friend _AssignmentStatusDateString As String = String.Empty
         Public Overridable ReadOnly Property AssignmentStatusDateString() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.AssignmentStatusDateString
             Get
-                GetterAuditable("AssignmentStatusDateString")
+                Getter("AssignmentStatusDateString")
                 Return _AssignmentStatusDateString
             End Get
         End Property
@@ -135,11 +135,11 @@ Namespace CustomerInfo
         ''' </summary>
         Public Overridable Property AssignmentStatusDate() As DateTime Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.AssignmentStatusDate
             Get
-                GetterAuditable("AssignmentStatusDate")
+                Getter("AssignmentStatusDate")
                 Return Getter("AssignmentStatusDate")
             End Get
             Set(ByVal Value As DateTime)
-                GetterAuditable("AssignmentStatusDate")
+                Getter("AssignmentStatusDate")
                 Setter("AssignmentStatusDate", Value)
             End Set
         End Property
@@ -150,57 +150,57 @@ Namespace CustomerInfo
         ''' </summary>
         Public Overridable Property FulfillingJobPercentage() As Decimal Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.FulfillingJobPercentage
             Get
-                GetterAuditable("FulfillingJobPercentage")
+                Getter("FulfillingJobPercentage")
                 Return Getter("FulfillingJobPercentage")
             End Get
             Set(ByVal Value As Decimal)
-                GetterAuditable("FulfillingJobPercentage")
+                Getter("FulfillingJobPercentage")
                 Setter("FulfillingJobPercentage", Value)
             End Set
         End Property
 
         Public Overridable Property JobScheduleId() As Long Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.JobScheduleId
             Get
-                GetterAuditable("JobScheduleId")
+                Getter("JobScheduleId")
                 Return Getter("JobScheduleId")
             End Get
             Set(ByVal Value As Long)
-                GetterAuditable("JobScheduleId")
+                Getter("JobScheduleId")
                 Setter("JobScheduleId", Value)
             End Set
         End Property
 
         Public Overridable Property JobAssignmentComments() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.JobAssignmentComments
             Get
-                GetterAuditable("JobAssignmentComments")
+                Getter("JobAssignmentComments")
                 Return Getter("JobAssignmentComments")
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("JobAssignmentComments")
+                Getter("JobAssignmentComments")
                 Setter("JobAssignmentComments", Value)
             End Set
         End Property
 
         Public Overridable Property AttendanceScoreCode() As ICode Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.AttendanceScoreCode
             Get
-                GetterAuditable("AttendanceScoreCode")
+                Getter("AttendanceScoreCode")
                 Return Getter("AttendanceScoreCode")
             End Get
             Set(ByVal Value As ICode)
-                GetterAuditable("AttendanceScoreCode")
+                Getter("AttendanceScoreCode")
                 Setter("AttendanceScoreCode", Value)
             End Set
         End Property
 
         Public Property AttendanceScoreCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.AttendanceScoreCodeString
             Get
-                GetterAuditable("AttendanceScoreCodeString")
+                Getter("AttendanceScoreCodeString")
                 ' The string is read from the AttendanceScoreCode entry, as with the assignment
                 ' status string.
                 Return Getter("AttendanceScoreCode", (True))
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("AttendanceScoreCodeString")
+                Getter("AttendanceScoreCodeString")
                 ' The string is stored first, then the code is looked up, and an empty or Nothing
                 ' value clears the code. This is the same order as AssignmentStatusCodeString.
                 Setter("AttendanceScoreCodeString", Value)
@@ -214,24 +214,24 @@ Namespace CustomerInfo
 
         Public Overridable Property JobPerformanceScoreCode() As ICode Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.JobPerformanceScoreCode
             Get
-                GetterAuditable("JobPerformanceScoreCode")
+                Getter("JobPerformanceScoreCode")
                 Return Getter("JobPerformanceScoreCode")
             End Get
             Set(ByVal Value As ICode)
-                GetterAuditable("JobPerformanceScoreCode")
+                Getter("JobPerformanceScoreCode")
                 Setter("JobPerformanceScoreCode", Value)
             End Set
         End Property
 
         Public Property JobPerformanceScoreCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.JobPerformanceScoreCodeString
             Get
-                GetterAuditable("JobPerformanceScoreCodeString")
+                Getter("JobPerformanceScoreCodeString")
                 ' The string is read from the JobPerformanceScoreCode entry, so it follows the
                 ' code object.
                 Return Getter("JobPerformanceScoreCode", (True))
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("JobPerformanceScoreCodeString")
+                Getter("JobPerformanceScoreCodeString")
                 ' The string is stored first, then the code is looked up, and an empty or Nothing
                 ' value clears the code to Nothing.
                 Setter("JobPerformanceScoreCodeString", Value)
@@ -245,11 +245,11 @@ Namespace CustomerInfo
 
         Public Overridable Property EvaluationComments() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.EvaluationComments
             Get
-                GetterAuditable("EvaluationComments")
+                Getter("EvaluationComments")
                 Return Getter("EvaluationComments")
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("EvaluationComments")
+                Getter("EvaluationComments")
                 Setter("EvaluationComments", Value)
             End Set
         End Property
@@ -260,35 +260,35 @@ Namespace CustomerInfo
         ''' </summary>
         Public Overridable ReadOnly Property AddedBy() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.AddedBy
             Get
-                GetterAuditable("AddedBy")
+                Getter("AddedBy")
                 Return Getter("AddedBy")
             End Get
         End Property
 
         Public Overridable ReadOnly Property AddedOn() As DateTime Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.AddedOn
             Get
-                GetterAuditable("AddedOn")
+                Getter("AddedOn")
                 Return Getter("AddedOn")
             End Get
         End Property
 
         Public Overridable ReadOnly Property ChangedBy() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.ChangedBy
             Get
-                GetterAuditable("ChangedBy")
+                Getter("ChangedBy")
                 Return Getter("ChangedBy")
             End Get
         End Property
 
         Public Overridable ReadOnly Property ChangedOn() As DateTime Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.ChangedOn
             Get
-                GetterAuditable("ChangedOn")
+                Getter("ChangedOn")
                 Return Getter("ChangedOn")
             End Get
         End Property
 
         Public Overridable ReadOnly Property ConcurrencyId() As Long Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.ConcurrencyId
             Get
-                GetterAuditable("ConcurrencyId")
+                Getter("ConcurrencyId")
                 Return Getter("ConcurrencyId")
             End Get
         End Property
@@ -300,25 +300,25 @@ Namespace CustomerInfo
         ''' </summary>
         Public Overridable ReadOnly Property JobInfo() As CALNENIX.API.VolunteerInfo.IVolunteerEventJob Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.JobInfo
             Get
-                GetterAuditable("JobInfo")
+                Getter("JobInfo")
                 Return Getter("JobInfo")
             End Get
         End Property
 
         Public Overridable Property JobCode() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.JobCode
             Get
-                GetterAuditable("JobCode")
+                Getter("JobCode")
                 Return Getter("JobCode")
             End Get
             Set(ByVal Value As String)
-                GetterAuditable("JobCode")
+                Getter("JobCode")
                 Setter("JobCode", Value)
             End Set
         End Property
 
         Public Overridable ReadOnly Property EventInfo() As CALNENIX.API.VolunteerInfo.IVolunteerEvent Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.EventInfo
             Get
-                GetterAuditable("EventInfo")
+                Getter("EventInfo")
                 Return Getter("EventInfo")
             End Get
         End Property
@@ -329,84 +329,84 @@ Namespace CustomerInfo
         ''' </summary>
         Public Overridable Property MondayFlag() As Boolean Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.MondayFlag
             Get
-                GetterAuditable("MondayFlag")
+                Getter("MondayFlag")
                 Return Getter("MondayFlag")
             End Get
             Set(ByVal Value As Boolean)
-                GetterAuditable("MondayFlag")
+                Getter("MondayFlag")
                 Setter("MondayFlag", Value)
             End Set
         End Property
 
         Public Overridable Property TuesdayFlag() As Boolean Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.TuesdayFlag
             Get
-                GetterAuditable("TuesdayFlag")
+                Getter("TuesdayFlag")
                 Return Getter("TuesdayFlag")
             End Get
             Set(ByVal Value As Boolean)
-                GetterAuditable("TuesdayFlag")
+                Getter("TuesdayFlag")
                 Setter("TuesdayFlag", Value)
             End Set
         End Property
 
         Public Overridable Property WednesdayFlag() As Boolean Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.WednesdayFlag
             Get
-                GetterAuditable("WednesdayFlag")
+                Getter("WednesdayFlag")
                 Return Getter("WednesdayFlag")
             End Get
             Set(ByVal Value As Boolean)
-                GetterAuditable("WednesdayFlag")
+                Getter("WednesdayFlag")
                 Setter("WednesdayFlag", Value)
             End Set
         End Property
 
         Public Overridable Property ThursdayFlag() As Boolean Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.ThursdayFlag
             Get
-                GetterAuditable("ThursdayFlag")
+                Getter("ThursdayFlag")
                 Return Getter("ThursdayFlag")
             End Get
             Set(ByVal Value As Boolean)
-                GetterAuditable("ThursdayFlag")
+                Getter("ThursdayFlag")
                 Setter("ThursdayFlag", Value)
             End Set
         End Property
 
         Public Overridable Property FridayFlag() As Boolean Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.FridayFlag
             Get
-                GetterAuditable("FridayFlag")
+                Getter("FridayFlag")
                 Return Getter("FridayFlag")
             End Get
             Set(ByVal Value As Boolean)
-                GetterAuditable("FridayFlag")
+                Getter("FridayFlag")
                 Setter("FridayFlag", Value)
             End Set
         End Property
 
         Public Overridable Property SaturdayFlag() As Boolean Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.SaturdayFlag
             Get
-                GetterAuditable("SaturdayFlag")
+                Getter("SaturdayFlag")
                 Return Getter("SaturdayFlag")
             End Get
             Set(ByVal Value As Boolean)
-                GetterAuditable("SaturdayFlag")
+                Getter("SaturdayFlag")
                 Setter("SaturdayFlag", Value)
             End Set
         End Property
 
         Public Overridable Property SundayFlag() As Boolean Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.SundayFlag
             Get
-                GetterAuditable("SundayFlag")
+                Getter("SundayFlag")
                 Return Getter("SundayFlag")
             End Get
             Set(ByVal Value As Boolean)
-                GetterAuditable("SundayFlag")
+                Getter("SundayFlag")
                 Setter("SundayFlag", Value)
             End Set
         End Property
 
         Public Overridable ReadOnly Property CustomerInfo() As CALNENIX.API.CustomerInfo.ICustomer Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.CustomerInfo
             Get
-                GetterAuditable("CustomerInfo")
+                Getter("CustomerInfo")
                 Return Getter("CustomerInfo")
             End Get
         End Property
@@ -418,18 +418,18 @@ Namespace CustomerInfo
         Friend _CustomerLabelName As String = String.Empty
         Public Overridable ReadOnly Property CustomerLabelName() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.CustomerLabelName
             Get
-                GetterAuditable("CustomerLabelName")
+                Getter("CustomerLabelName")
                 Return _CustomerLabelName
             End Get
         End Property
 
         Public Overridable Property VolunteerEventJobId() As Long Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.VolunteerEventJobId
             Get
-                GetterAuditable("VolunteerEventJobId")
+                Getter("VolunteerEventJobId")
                 Return Getter("VolunteerEventJobId")
             End Get
             Set(ByVal Value As Long)
-                GetterAuditable("VolunteerEventJobId")
+                Getter("VolunteerEventJobId")
                 Setter("VolunteerEventJobId", Value)
             End Set
         End Property
@@ -440,14 +440,14 @@ Namespace CustomerInfo
         ''' </summary>
         Public Overridable ReadOnly Property EmployerMasterCustomerId() As String Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.EmployerMasterCustomerId
             Get
-                GetterAuditable("EmployerMasterCustomerId")
+                Getter("EmployerMasterCustomerId")
                 Return Getter("EmployerMasterCustomerId")
             End Get
         End Property
 
         Public Overridable ReadOnly Property EmployerSubCustomerId() As Integer Implements CALNENIX.API.CustomerInfo.ICustomerVolunteerJobAssignment.EmployerSubCustomerId
             Get
-                GetterAuditable("EmployerSubCustomerId")
+                Getter("EmployerSubCustomerId")
                 Return Getter("EmployerSubCustomerId")
             End Get
         End Property

@@ -161,7 +161,7 @@ Namespace CustomerInfo
 
       '----- MasterCustomerId -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "MasterCustomerId"
         .ColumnName = "MASTER_CUSTOMER_ID"
@@ -191,7 +191,7 @@ Namespace CustomerInfo
 
       '----- SubCustomerId -----
       oProperty = New Core.IntegerValuePropertyInfo
-      With CType(oProperty, Core.IntegerPropertyInfo)
+      With CType(oProperty, Core.IntegerValuePropertyInfo)
 
         .Name = "SubCustomerId"
         .ColumnName = "SUB_CUSTOMER_ID"
@@ -214,7 +214,7 @@ Namespace CustomerInfo
 
       '----- CustomerAddressId -----
       oProperty = New Core.LongValuePropertyInfo
-      With CType(oProperty, Core.LongPropertyInfo)
+      With CType(oProperty, Core.LongValuePropertyInfo)
 
         .Name = "CustomerAddressId"
         .ColumnName = "CUS_ADDRESS_ID"
@@ -237,7 +237,7 @@ Namespace CustomerInfo
 
       '----- PrioritySeq -----
       oProperty = New Core.IntegerValuePropertyInfo
-      With CType(oProperty, Core.IntegerPropertyInfo)
+      With CType(oProperty, Core.IntegerValuePropertyInfo)
 
         .Name = "PrioritySeq"
         .ColumnName = "PRIORITY_SEQ"
@@ -257,7 +257,7 @@ Namespace CustomerInfo
 
       '----- LabelName -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "LabelName"
         .ColumnName = "LABEL_NAME"
@@ -278,7 +278,7 @@ Namespace CustomerInfo
 
       '----- CompanyName -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "CompanyName"
         .ColumnName = "COMPANY_NAME"
@@ -299,7 +299,7 @@ Namespace CustomerInfo
 
       '----- AttentionLine -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AttentionLine"
         .ColumnName = "ATTENTION_LINE"
@@ -318,7 +318,7 @@ Namespace CustomerInfo
 
       '----- PersonalLine -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "PersonalLine"
         .ColumnName = "PERSONAL_LINE"
@@ -337,7 +337,7 @@ Namespace CustomerInfo
 
       '----- JobTitle -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "JobTitle"
         .ColumnName = "JOB_TITLE"
@@ -355,7 +355,7 @@ Namespace CustomerInfo
 
       '----- MailStop -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "MailStop"
         .ColumnName = "MAIL_STOP"
@@ -373,7 +373,7 @@ Namespace CustomerInfo
 
       '----- FormattedDetail -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "FormattedDetail"
         .ColumnName = "FORMATTED_DETAIL"
@@ -396,7 +396,7 @@ Namespace CustomerInfo
 
       '----- APFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "APFlag"
         .ColumnName = "AP_FLAG"
@@ -415,7 +415,7 @@ Namespace CustomerInfo
 
       '----- ShipToFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "ShipToFlag"
         .ColumnName = "SHIP_TO_FLAG"
@@ -434,7 +434,7 @@ Namespace CustomerInfo
 
       '----- BillToFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "BillToFlag"
         .ColumnName = "BILL_TO_FLAG"
@@ -453,7 +453,7 @@ Namespace CustomerInfo
 
       '----- DirectoryFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "DirectoryFlag"
         .ColumnName = "DIRECTORY_FLAG"
@@ -472,7 +472,7 @@ Namespace CustomerInfo
 
       '----- ConfidentialFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "ConfidentialFlag"
         .ColumnName = "CONFIDENTIAL_FLAG"
@@ -491,7 +491,7 @@ Namespace CustomerInfo
 
       '----- DirectoryPriority -----
       oProperty = New Core.LongValuePropertyInfo
-      With CType(oProperty, Core.LongPropertyInfo)
+      With CType(oProperty, Core.LongValuePropertyInfo)
 
         .Name = "DirectoryPriority"
         .ColumnName = "DIRECTORY_PRIORITY"
@@ -513,7 +513,7 @@ Namespace CustomerInfo
 
       '----- AddressStatusChangeDate -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "AddressStatusChangeDate"
         .ColumnName = "ADDRESS_STATUS_CHANGE_DATE"
@@ -530,7 +530,7 @@ Namespace CustomerInfo
 
       '----- RecurFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "RecurFlag"
         .ColumnName = "RECUR_FLAG"
@@ -549,7 +549,7 @@ Namespace CustomerInfo
 
       '----- SeasonalStartDate -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "SeasonalStartDate"
         .ColumnName = "SEASONAL_START_DATE"
@@ -567,7 +567,7 @@ Namespace CustomerInfo
 
       '----- SeasonalEndDate -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "SeasonalEndDate"
         .ColumnName = "SEASONAL_END_DATE"
@@ -585,7 +585,7 @@ Namespace CustomerInfo
 
       '----- OneTimeUseFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "OneTimeUseFlag"
         .ColumnName = "ONE_TIME_USE_FLAG"
@@ -603,7 +603,7 @@ Namespace CustomerInfo
 
       '----- OneTimeUseOrderNumber -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "OneTimeUseOrderNumber"
         .ColumnName = "ONE_TIME_USE_ORDER_NO"
@@ -625,7 +625,7 @@ Namespace CustomerInfo
 
       '----- AddedBy -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddedBy"
         .ColumnName = "ADDOPER"
@@ -647,7 +647,7 @@ Namespace CustomerInfo
 
       '----- AddedOn -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "AddedOn"
         .ColumnName = "ADDDATE"
@@ -664,7 +664,7 @@ Namespace CustomerInfo
 
       '----- ChangedBy -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "ChangedBy"
         .ColumnName = "MODOPER"
@@ -683,7 +683,7 @@ Namespace CustomerInfo
 
       '----- ChangedOn -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "ChangedOn"
         .ColumnName = "MODDATE"
@@ -700,7 +700,7 @@ Namespace CustomerInfo
 
       '----- ConcurrencyId -----
       oProperty = New Core.LongValuePropertyInfo
-      With CType(oProperty, Core.LongPropertyInfo)
+      With CType(oProperty, Core.LongValuePropertyInfo)
 
         .Name = "ConcurrencyId"
         .ColumnName = "CONCURRENCY_ID"
@@ -721,7 +721,7 @@ Namespace CustomerInfo
 
       '----- AttentionMasterCustomer -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AttentionMasterCustomer"
         .ColumnName = "ATTENTION_MAST_CUST"
@@ -745,7 +745,7 @@ Namespace CustomerInfo
 
       '----- AttentionSubCustomer -----
       oProperty = New Core.IntegerValuePropertyInfo
-      With CType(oProperty, Core.IntegerPropertyInfo)
+      With CType(oProperty, Core.IntegerValuePropertyInfo)
 
         .Name = "AttentionSubCustomer"
         .ColumnName = "ATTENTION_SUB_CUST"
@@ -766,7 +766,7 @@ Namespace CustomerInfo
 
       '----- CompanyMasterCustomer -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "CompanyMasterCustomer"
         .ColumnName = "COMPANY_MAST_CUST"
@@ -789,7 +789,7 @@ Namespace CustomerInfo
 
       '----- CompanySubCustomer -----
       oProperty = New Core.IntegerValuePropertyInfo
-      With CType(oProperty, Core.IntegerPropertyInfo)
+      With CType(oProperty, Core.IntegerValuePropertyInfo)
 
         .Name = "CompanySubCustomer"
         .ColumnName = "COMPANY_SUB_CUST"
@@ -807,7 +807,7 @@ Namespace CustomerInfo
       oSchema.Add(oProperty)
       '----  ManualBadStatusFlag  ----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
         .Name = "ManualBadStatusFlag"
         .ColumnName = "MANUAL_BAD_STATUS_FLAG"
         .Type = GetType(Boolean)
@@ -824,7 +824,7 @@ Namespace CustomerInfo
 
       '----- WebMobileDirectory -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "WebMobileDirectory"
         .ColumnName = "WEB_MOBILE_DIRECTORY_FLAG"
@@ -1037,7 +1037,7 @@ Namespace CustomerInfo
 
       '----- CreateCorporateRelationshipFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         ' No ColumnName is set for this property or those after it. They are described as
         ' transient and are not mapped to a column.
@@ -1055,7 +1055,7 @@ Namespace CustomerInfo
 
       '----- AddressLabel -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddressLabel"
         .Type = GetType(String)
@@ -1071,7 +1071,7 @@ Namespace CustomerInfo
 
       '----- IsAddressLinked -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "IsAddressLinked"
         .Type = GetType(Boolean)
@@ -1086,7 +1086,7 @@ Namespace CustomerInfo
 
       '----- AddressLabelWithHTMLLineBrakes -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddressLabelWithHTMLLineBrakes"
         .Type = GetType(String)
@@ -1101,7 +1101,7 @@ Namespace CustomerInfo
 
       '----- AddressLabelWithoutAddressTypeCode -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddressLabelWithoutAddressTypeCode"
         .Type = GetType(String)
@@ -1116,7 +1116,7 @@ Namespace CustomerInfo
 
       '----- AddressTypeCodeList -----
       oProperty = New Core.ObjectValuePropertyInfo
-      With CType(oProperty, Core.ObjectPropertyInfo)
+      With CType(oProperty, Core.ObjectValuePropertyInfo)
 
         .Name = "AddressTypeCodeList"
         ' Holds an ICodeList object rather than a single code value.
@@ -1132,7 +1132,7 @@ Namespace CustomerInfo
 
       '----- AddressLabelWithoutAddressTypeCodeAndStreet -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddressLabelWithoutAddressTypeCodeAndStreet"
         .Type = GetType(String)
@@ -1147,7 +1147,7 @@ Namespace CustomerInfo
 
       '----- AddressLabelWithAddressID -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
         .Name = "AddressLabelWithAddressID"
         .Type = GetType(String)
         .PropertyType = Enumerations.PropertyTypeEnum.Value

@@ -199,7 +199,7 @@ Namespace MiscellaneousInfo
       propertyNames(9) = "Subsystem"
       ' Only properties marked Bindable(True) are returned.
       attributes(0) = New System.ComponentModel.BindableAttribute(True)
-      Dim Descriptors As System.ComponentModel.PropertyDescriptorCollection = CType(App, BaseApp).TypeCache.GetProperties(CType(App, BaseApp).GetAPITypeForInterface(GetType(IORD660FormatMap)), attributes)
+      Dim Descriptors As System.ComponentModel.PropertyDescriptorCollection = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(IORD660FormatMap)), attributes)
       ' The listed names come first, in this order. Any other returned descriptors follow in the
       ' collection's default order.
       Return Descriptors.Sort(propertyNames)

@@ -53,9 +53,9 @@ Namespace MiscellaneousInfo
       _ListInterface = GetType(IORD660FormatMaps)
       ' The concrete types come from the interfaces through App, so any type App maps to
       ' IORD660FormatMap is what the collection creates.
-      _ListType = CType(App, BaseApp).GetAPITypeForInterface(_ListInterface)
+      _ListType = App.GetAPITypeForInterface(_ListInterface)
       _ItemInterface = GetType(IORD660FormatMap)
-      _ItemType = CType(App, BaseApp).GetAPITypeForInterface(_ItemInterface)
+      _ItemType = App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
 #End Region
@@ -364,7 +364,7 @@ Namespace MiscellaneousInfo
     ''' </summary>
     Public Overloads Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 
-      Dim t As Type = CType(App, BaseApp).GetAPITypeForInterface(GetType(IORD660FormatMap))
+      Dim t As Type = App.GetAPITypeForInterface(GetType(IORD660FormatMap))
 
       ' FlattenHierarchy also finds a public shared PropertyDescriptors method that the mapped
       ' type inherits.

@@ -163,10 +163,10 @@ Public Class TmpFAR670ARTransactionDetail
     <System.ComponentModel.Bindable(True)> _
     Public Overridable Property IntercompanyGLCurrency() As ICode Implements CALNENIX.API.MiscellaneousInfo.ITmpFAR670ARTransactionDetail.IntercompanyGLCurrency
         Get
-            Return CodeGetter("IntercompanyGLCurrency")
+            Return Getter("IntercompanyGLCurrency")
         End Get
         Set(ByVal Value As ICode)
-            CodeSetter("IntercompanyGLCurrency", Value)
+            Setter("IntercompanyGLCurrency", Value)
         End Set
     End Property
 
@@ -176,7 +176,7 @@ Public Class TmpFAR670ARTransactionDetail
     ''' </summary>
     Public Property IntercompanyGLCurrencyString() As String
         Get
-            Return CodeGetter("IntercompanyGLCurrency", True)
+            Return Getter("IntercompanyGLCurrency", True)
         End Get
         Set(ByVal Value As String)
             ' The string is resolved through the code list of the current currency value. The
@@ -211,16 +211,16 @@ Public Class TmpFAR670ARTransactionDetail
     <System.ComponentModel.Bindable(True)> _
     Public Overridable Property ConsolidatedGLCurrency() As ICode Implements CALNENIX.API.MiscellaneousInfo.ITmpFAR670ARTransactionDetail.ConsolidatedGLCurrency
         Get
-            Return CodeGetter("ConsolidatedGLCurrency")
+            Return Getter("ConsolidatedGLCurrency")
         End Get
         Set(ByVal Value As ICode)
-            CodeSetter("ConsolidatedGLCurrency", Value)
+            Setter("ConsolidatedGLCurrency", Value)
         End Set
     End Property
 
     Public Property ConsolidatedGLCurrencyString() As String
         Get
-            Return CodeGetter("ConsolidatedGLCurrency", True)
+            Return Getter("ConsolidatedGLCurrency", True)
         End Get
         Set(ByVal Value As String)
             ' This resolves the same way as IntercompanyGLCurrencyString: a lookup in the current

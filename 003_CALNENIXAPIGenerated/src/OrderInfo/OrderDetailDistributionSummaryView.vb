@@ -1,6 +1,7 @@
 Imports System.Runtime.Serialization
 Imports System.ComponentModel
 
+Imports CALNENIX.Enumerations
 Imports CALNENIX.Enumerations.AccessModifiers
 Imports CALNENIX.Enumerations.StringPaddingDirectionEnum
 Imports CALNENIX.Enumerations.NamespaceEnum

@@ -152,26 +152,7 @@ Public Class OrderDetailEftRejectedPaymentView
 
     Public Overridable ReadOnly Property OrderDetailRejectedPaymentDetails() As API.OrderInfo.IOrderDetailEftRejectedPaymentDetails Implements API.OrderInfo.IOrderDetailEftRejectedPaymentView.OrderDetailRejectedPaymentDetails
         Get
-            Dim el As BusinessObjectCollectionElementBase
-            Dim relation As API.Core.IRelationHop
-    Dim ExistingElement As IBusinessObject
-            ' The relation hop is looked up in the schema on every read. It names the destination
-            ' collection and object used to index the element below.
-            relation = App.Schemas(API.Generated.OrderInfo.SchemaConstants.SchemaName). _
-                RelationshipHops(API.Generated.OrderInfo.SchemaConstants.SchemaConstantsHelper.RelationshipHops_OrderDetailEftRejectedPaymentViewOrderDetailRejectedPaymentDetails)
-            el = Getter("OrderDetailRejectedPaymentDetails")
-            ' When the related element reports NotLoaded, this property returns Nothing instead of
-            ' a details object, so callers must handle Nothing.
-            If el.Status <> GetStatusValue.NotLoaded Then
-                ' The element is indexed first by destination collection, then by destination
-                ' business object. The cast assumes the stored object implements the details
-                ' interface.
-                ExistingElement = el(relation.DestinationCollection) (relation.DestinationBusinessObject)
-                OrderDetailRejectedPaymentDetails = CType(ExistingElement,  _
-                    API.OrderInfo.IOrderDetailEftRejectedPaymentDetails)
-            Else
-                OrderDetailRejectedPaymentDetails = Nothing
-            End If
+            OrderDetailRejectedPaymentDetails = CType(Getter("OrderDetailRejectedPaymentDetails"), API.OrderInfo.IOrderDetailEftRejectedPaymentDetails)
 
 
         End Get

@@ -101,7 +101,7 @@ Namespace WebInfo
                 ' Every field property is read-only and reads by field name. The string passed to
                 ' the getter must match the column name in the row or schema that defined this
                 ' object's structure.
-                Return GetterChar("MasterCustomerId")
+                Return Getter(Of String)("MasterCustomerId")
             End Get
         End Property
         ''' <summary>
@@ -109,9 +109,9 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property SubCustomerId() As Integer Implements IWebCustomerContactView.SubCustomerId
             Get
-                ' This is the only identifier read through GetterNum. It is exposed as Integer
+                ' This is the only identifier read through Getter(Of Integer). It is exposed as Integer
                 ' while MasterCustomerId is a String, so the two together form the customer key.
-                Return GetterNum("SubCustomerId")
+                Return Getter(Of Integer)("SubCustomerId")
             End Get
         End Property
         ''' <summary>
@@ -119,7 +119,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property CustomerOrganizationId() As String Implements IWebCustomerContactView.CustomerOrganizationId
             Get
-                Return GetterChar("CustomerOrganizationId")
+                Return Getter(Of String)("CustomerOrganizationId")
             End Get
         End Property
         ''' <summary>
@@ -127,7 +127,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property CustomerOrganizationUnitId() As String Implements IWebCustomerContactView.CustomerOrganizationUnitId
             Get
-                Return GetterChar("CustomerOrganizationUnitId")
+                Return Getter(Of String)("CustomerOrganizationUnitId")
             End Get
         End Property
         ''' <summary>
@@ -135,7 +135,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property LabelName() As String Implements IWebCustomerContactView.LabelName
             Get
-                Return GetterChar("LabelName")
+                Return Getter(Of String)("LabelName")
             End Get
         End Property
         ''' <summary>
@@ -143,7 +143,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property NamePrefix() As String Implements IWebCustomerContactView.NamePrefix
             Get
-                Return GetterChar("NamePrefix")
+                Return Getter(Of String)("NamePrefix")
             End Get
         End Property
         ''' <summary>
@@ -151,7 +151,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property FirstName() As String Implements IWebCustomerContactView.FirstName
             Get
-                Return GetterChar("FirstName")
+                Return Getter(Of String)("FirstName")
             End Get
         End Property
         ''' <summary>
@@ -159,7 +159,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property MiddleName() As String Implements IWebCustomerContactView.MiddleName
             Get
-                Return GetterChar("MiddleName")
+                Return Getter(Of String)("MiddleName")
             End Get
         End Property
         ''' <summary>
@@ -167,7 +167,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property LastName() As String Implements IWebCustomerContactView.LastName
             Get
-                Return GetterChar("LastName")
+                Return Getter(Of String)("LastName")
             End Get
         End Property
         ''' <summary>
@@ -175,7 +175,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property LastFirstName() As String Implements IWebCustomerContactView.LastFirstName
             Get
-                Return GetterChar("LastFirstName")
+                Return Getter(Of String)("LastFirstName")
             End Get
         End Property
         ''' <summary>
@@ -183,7 +183,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property NameSuffix() As String Implements IWebCustomerContactView.NameSuffix
             Get
-                Return GetterChar("NameSuffix")
+                Return Getter(Of String)("NameSuffix")
             End Get
         End Property
         ''' <summary>
@@ -191,7 +191,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property PrimaryAddress() As String Implements IWebCustomerContactView.PrimaryAddress
             Get
-                Return GetterChar("PrimaryAddress")
+                Return Getter(Of String)("PrimaryAddress")
             End Get
         End Property
         ''' <summary>
@@ -199,7 +199,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property PrimaryAddressId() As String Implements IWebCustomerContactView.PrimaryAddressId
             Get
-                Return GetterChar("PrimaryAddressId")
+                Return Getter(Of String)("PrimaryAddressId")
             End Get
         End Property
         ''' <summary>
@@ -207,7 +207,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property PrimaryPhoneAddress() As String Implements IWebCustomerContactView.PrimaryPhoneAddress
             Get
-                Return GetterChar("PrimaryPhoneAddress")
+                Return Getter(Of String)("PrimaryPhoneAddress")
             End Get
         End Property
         ''' <summary>
@@ -215,7 +215,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property PrimaryPhoneLocation() As String Implements IWebCustomerContactView.PrimaryPhoneLocation
             Get
-                Return GetterChar("PrimaryPhoneLocation")
+                Return Getter(Of String)("PrimaryPhoneLocation")
             End Get
         End Property
         ''' <summary>
@@ -223,7 +223,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property PrimaryFaxAddress() As String Implements IWebCustomerContactView.PrimaryFaxAddress
             Get
-                Return GetterChar("PrimaryFaxAddress")
+                Return Getter(Of String)("PrimaryFaxAddress")
             End Get
         End Property
         ''' <summary>
@@ -231,7 +231,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property PrimaryFaxLocation() As String Implements IWebCustomerContactView.PrimaryFaxLocation
             Get
-                Return GetterChar("PrimaryFaxLocation")
+                Return Getter(Of String)("PrimaryFaxLocation")
             End Get
         End Property
         ''' <summary>
@@ -239,7 +239,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property PrimaryEmailAddress() As String Implements IWebCustomerContactView.PrimaryEmailAddress
             Get
-                Return GetterChar("PrimaryEmailAddress")
+                Return Getter(Of String)("PrimaryEmailAddress")
             End Get
         End Property
         ''' <summary>
@@ -247,7 +247,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property PrimaryEmailLocation() As String Implements IWebCustomerContactView.PrimaryEmailLocation
             Get
-                Return GetterChar("PrimaryEmailLocation")
+                Return Getter(Of String)("PrimaryEmailLocation")
             End Get
         End Property
         ''' <summary>
@@ -255,7 +255,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property UserDefinedField1() As String Implements IWebCustomerContactView.UserDefinedField1
             Get
-                Return GetterChar("UserDefinedField1")
+                Return Getter(Of String)("UserDefinedField1")
             End Get
         End Property
         ''' <summary>
@@ -263,7 +263,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property UserDefinedField2() As String Implements IWebCustomerContactView.UserDefinedField2
             Get
-                Return GetterChar("UserDefinedField2")
+                Return Getter(Of String)("UserDefinedField2")
             End Get
         End Property
         ''' <summary>
@@ -271,7 +271,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property UserDefinedField3() As String Implements IWebCustomerContactView.UserDefinedField3
             Get
-                Return GetterChar("UserDefinedField3")
+                Return Getter(Of String)("UserDefinedField3")
             End Get
         End Property
         ''' <summary>
@@ -279,7 +279,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property UserDefinedField4() As String Implements IWebCustomerContactView.UserDefinedField4
             Get
-                Return GetterChar("UserDefinedField4")
+                Return Getter(Of String)("UserDefinedField4")
             End Get
         End Property
         ''' <summary>
@@ -287,7 +287,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property UserDefinedField5() As String Implements IWebCustomerContactView.UserDefinedField5
             Get
-                Return GetterChar("UserDefinedField5")
+                Return Getter(Of String)("UserDefinedField5")
             End Get
         End Property
         ''' <summary>
@@ -295,7 +295,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overridable ReadOnly Property HasPrimaryPhone() As Boolean Implements IWebCustomerContactView.HasPrimaryPhone
             Get
-                ' Reads the Friend field, not GetterChar or GetterNum. The value therefore
+                ' Reads the Friend field, not Getter. The value therefore
                 ' reflects whatever was last assigned in this assembly, not the underlying data
                 ' row.
                 Return _HasPrimaryPhone
