@@ -33,7 +33,7 @@ Namespace API.Core
 			_ValuePropogationRule = ValuePropogationFlags.DoNothing
 		End Sub
 
-		Public Sub New(ByVal SourcePropertyName As String, ByVal TargetPropertyName As String, ByVal IsJoinKey As Boolean, ByVal ValuePropogationRule As ValuePropogationFlags)
+		Public Sub New(ByVal SourcePropertyName As String, ByVal TargetPropertyName As String, ByVal IsJoinKey As Boolean, Optional ByVal ValuePropogationRule As ValuePropogationFlags = ValuePropogationFlags.DoNothing)
 			_SourcePropertyName = SourcePropertyName
 			_TargetPropertyName = TargetPropertyName
 			_IsJoinKey = IsJoinKey
