@@ -1535,6 +1535,13 @@ TryNewKey:
 		''' </summary>
 		''' <returns>Value to return back to calling context</returns>
 		''' <remarks>Overloaded. Value Property</remarks>
+		''' <summary>
+		''' Gets the value of the property at the given position in the schema
+		''' </summary>
+		Protected Overloads Function Getter(ByVal Index As Integer) As Object
+			Return Me.Getter(Me._Schema.Item(Index))
+		End Function
+
 		Protected Overloads Function Getter(ByVal oProperty As IPropertyInfo) As Object
 			Return Me.Getter(oProperty, False)
 		End Function
@@ -1739,6 +1746,13 @@ TryNewKey:
 		''' </summary>
 		Protected Function Setter(Of T)(ByVal PropertyName As String, ByVal Value As T) As Boolean
 			Return Me.Setter(PropertyName, CType(Value, Object))
+		End Function
+
+		''' <summary>
+		''' Sets the value of the property at the given position in the schema
+		''' </summary>
+		Protected Function Setter(ByVal Index As Integer, ByVal Value As Object) As Boolean
+			Return Me.Setter(Me._Schema.Item(Index), Value)
 		End Function
 
 		Protected Function Setter(ByVal PropertyName As String, ByVal Value As Object) As Boolean
