@@ -163,7 +163,7 @@ Public Class TmpFAR670ARTransactionDetail
     <System.ComponentModel.Bindable(True)> _
     Public Overridable Property IntercompanyGLCurrency() As ICode Implements CALNENIX.API.MiscellaneousInfo.ITmpFAR670ARTransactionDetail.IntercompanyGLCurrency
         Get
-            Return Getter("IntercompanyGLCurrency")
+            Return Getter(Of ICode)("IntercompanyGLCurrency")
         End Get
         Set(ByVal Value As ICode)
             Setter("IntercompanyGLCurrency", Value)
@@ -176,7 +176,7 @@ Public Class TmpFAR670ARTransactionDetail
     ''' </summary>
     Public Property IntercompanyGLCurrencyString() As String
         Get
-            Return Getter("IntercompanyGLCurrency", True)
+            Return Getter(Of String)("IntercompanyGLCurrency", True)
         End Get
         Set(ByVal Value As String)
             ' The string is resolved through the code list of the current currency value. The
@@ -211,7 +211,7 @@ Public Class TmpFAR670ARTransactionDetail
     <System.ComponentModel.Bindable(True)> _
     Public Overridable Property ConsolidatedGLCurrency() As ICode Implements CALNENIX.API.MiscellaneousInfo.ITmpFAR670ARTransactionDetail.ConsolidatedGLCurrency
         Get
-            Return Getter("ConsolidatedGLCurrency")
+            Return Getter(Of ICode)("ConsolidatedGLCurrency")
         End Get
         Set(ByVal Value As ICode)
             Setter("ConsolidatedGLCurrency", Value)
@@ -220,7 +220,7 @@ Public Class TmpFAR670ARTransactionDetail
 
     Public Property ConsolidatedGLCurrencyString() As String
         Get
-            Return Getter("ConsolidatedGLCurrency", True)
+            Return Getter(Of String)("ConsolidatedGLCurrency", True)
         End Get
         Set(ByVal Value As String)
             ' This resolves the same way as IntercompanyGLCurrencyString: a lookup in the current
