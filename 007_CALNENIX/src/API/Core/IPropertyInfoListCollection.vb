@@ -8,10 +8,11 @@ Public Interface IPropertyInfoListCollection
 #Region " Method Specifications "
 
     ''' <summary>
-    ''' Only Add and Remove are declared; items are reached through ICollection enumeration.
+    ''' Add and Remove, and Item by position.
     ''' </summary>
     Function Add(ByVal Item As IPropertyInfoList) As Integer
     Sub Remove(ByVal Item As IPropertyInfoList)
+    Default ReadOnly Property Item(ByVal Index As Integer) As IPropertyInfoList
 
 
 #End Region

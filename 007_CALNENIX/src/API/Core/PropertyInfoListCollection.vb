@@ -14,7 +14,7 @@ Namespace API.Core
         Public Sub New()
         End Sub
 
-        Public ReadOnly Property Item(ByVal Index As Integer) As IPropertyInfoList
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As IPropertyInfoList Implements IPropertyInfoListCollection.Item
             Get
                 ' An index out of range returns Nothing.
                 If Index >= 0 AndAlso Index < List.Count Then
