@@ -314,7 +314,7 @@ Public Class AbstractAuthorSubmissionsView
         _sort(25) = "Title"
         _sort(26) = "SubmissionAverageScore"
         _sort(27) = "AbstractSubmissionAuthorId"
-        Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AbstractInfo.IAbstractAuthorSubmissionsView)), _attributes).Sort(_sort)
+        Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AbstractInfo.IAbstractAuthorSubmissionsView)), _attributes).Sort(_sort)
     End Function
 
 #End Region

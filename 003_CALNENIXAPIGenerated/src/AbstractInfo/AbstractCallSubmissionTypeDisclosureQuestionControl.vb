@@ -353,7 +353,7 @@ Namespace AbstractInfo
       attrs(0) = New BindableAttribute(True)
       ' Only descriptors marked BindableAttribute(True) are kept. The set comes from the type
       ' resolved for the interface, not from GetType(Me).
-      Dim PropertyDescriptorList As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeDisclosureQuestionControl)), attrs)
+      Dim PropertyDescriptorList As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeDisclosureQuestionControl)), attrs)
       ' Each name must match a property name exactly. Sort puts the listed names first in this
       ' order and the rest after them in default order. A renamed property would therefore drop to
       ' the end, not raise an error.

@@ -165,7 +165,7 @@ Namespace AbstractInfo
 			' Only Bindable(True) properties are returned. Sort puts the listed names first in
 			' this order and any others after them alphabetically, so a new bindable property must
 			' be added here to get a fixed position.
-			PropertyDescriptors = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewerEvaluationControl)), New Attribute() {New BindableAttribute(True)}).Sort(New String() {"AbstractCallSubmissionTypeReviewerEvaluationControlId", "OrganizationId", "OrganizationUnitId", "AbstractCallCode", "SubmissionTypeCode", "ReviewerEvaluationCriterionSequence", "ReviewerEvaluationCriterionDescription", "ReviewerEvaluationCriterionCode", "Comments", "AddedOn", "AddedBy", "ChangedOn", "ChangedBy", "ConcurrencyId"})
+			PropertyDescriptors = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewerEvaluationControl)), New Attribute() {New BindableAttribute(True)}).Sort(New String() {"AbstractCallSubmissionTypeReviewerEvaluationControlId", "OrganizationId", "OrganizationUnitId", "AbstractCallCode", "SubmissionTypeCode", "ReviewerEvaluationCriterionSequence", "ReviewerEvaluationCriterionDescription", "ReviewerEvaluationCriterionCode", "Comments", "AddedOn", "AddedBy", "ChangedOn", "ChangedBy", "ConcurrencyId"})
 		End Function
 #End Region
 	End Class

@@ -122,7 +122,7 @@ Namespace AbstractInfo
         Protected Overrides Sub InitializeSchema()
 
             Dim Schema As ISchema = New Schema
-            Dim pi As PropertyInfo
+            Dim pi As Object
 
             Schema.Name = Me._ListInterface.FullName
             Schema.ItemCaption = "Abstract Call Submission Type Text Block Control"

@@ -147,7 +147,7 @@ Public Class AbstractCallSubmissionTypeTopics
         objSchema.Name = _ListInterface.FullName
         objSchema.ItemCaption = "Abstract Call Submission Type Topic"
         objSchema.TableName = "ABS_CALL_SUBMISSION_TYPE_TOPIC"
-        objSchema.DatabaseObjectType = DatabaseObjectTypeEnum.BusinessObjectTable
+        objSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         Dim idInfo As New LongValuePropertyInfo()
         With idInfo

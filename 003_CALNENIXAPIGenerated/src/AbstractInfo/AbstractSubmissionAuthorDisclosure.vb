@@ -401,7 +401,7 @@ Public Class AbstractSubmissionAuthorDisclosure
         }
 
         ' Properties come from the type resolved for the interface, not from this class directly.
-        cols = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IAbstractSubmissionAuthorDisclosure)), attrs)
+        cols = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IAbstractSubmissionAuthorDisclosure)), attrs)
 
         ' Sort returns a new collection and leaves cols unchanged.
         Return cols.Sort(ordered)

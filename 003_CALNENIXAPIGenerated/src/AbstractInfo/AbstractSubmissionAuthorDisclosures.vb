@@ -54,9 +54,9 @@ Public Class AbstractSubmissionAuthorDisclosures
         If Name.Length = 0 Then Name = "AbstractSubmissionAuthorDisclosures"
         CALNENIXNamespace = NamespaceEnum.ABSTRACT_INFO
         _ListInterface = GetType(Global.CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthorDisclosures)
-        _ListType = Global.CALNENIX.API.Core.App.GetAPITypeForInterface(_ListInterface)
+        _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
         _ItemInterface = GetType(Global.CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthorDisclosure)
-        _ItemType = Global.CALNENIX.API.Core.App.GetAPITypeForInterface(_ItemInterface)
+        _ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
 
@@ -647,7 +647,7 @@ Public Class AbstractSubmissionAuthorDisclosures
     Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
         Dim mi As System.Reflection.MethodInfo
 
-        Dim t As Type = Global.CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(Global.CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthorDisclosure))
+        Dim t As Type = Global.App.GetAPITypeForInterface(GetType(Global.CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthorDisclosure))
 
         mi = t.GetMethod("PropertyDescriptors", Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.FlattenHierarchy)
         ' When the item type has no such method, the descriptors come from the type's own public

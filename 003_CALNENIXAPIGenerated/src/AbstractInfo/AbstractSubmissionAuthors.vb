@@ -166,7 +166,7 @@ Protected Overrides Sub InitializeSchema()
     schAbstractSubmissionAuthor.Name = Me._ListInterface.FullName
     schAbstractSubmissionAuthor.ItemCaption = "Abstract Submission Author"
     schAbstractSubmissionAuthor.TableName = "ABS_SUBMISSION_AUTHOR"
-    schAbstractSubmissionAuthor.DatabaseObjectType = Enumerations.DatabaseObjectTypeEnum.Table
+    schAbstractSubmissionAuthor.DatabaseObjectType = DatabaseObjectTypeEnum.Table
   
     Dim objAbstractSubmissionAuthorIdPropertyInfo As Core.LongValuePropertyInfo = New Core.LongValuePropertyInfo
     With objAbstractSubmissionAuthorIdPropertyInfo

@@ -130,7 +130,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "NUMERIC_ID"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_ValueProperty = New LongValuePropertyInfo
       With CType(l_ValueProperty, LongValuePropertyInfo)
@@ -151,7 +151,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "NUMERIC_ID"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_ValueProperty = New LongValuePropertyInfo
       With CType(l_ValueProperty, LongValuePropertyInfo)
@@ -170,7 +170,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "NUMERIC_ID"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_ValueProperty = New StringValuePropertyInfo
       With CType(l_ValueProperty, StringValuePropertyInfo)
@@ -188,7 +188,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "varchar"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       ' No MaxLength is set and the field is not required, so an answer text can be empty or long
       ' (varchar(max)).
@@ -204,7 +204,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "varchar(max)"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       ' Optional, unlike AddedOn, which is required.
       l_ValueProperty = New DateValuePropertyInfo
@@ -219,7 +219,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "datetime"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_ValueProperty = New StringValuePropertyInfo
       With CType(l_ValueProperty, StringValuePropertyInfo)
@@ -234,7 +234,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "COMMENTS_LONG"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_ValueProperty = New DateValuePropertyInfo
       With CType(l_ValueProperty, DateValuePropertyInfo)
@@ -249,7 +249,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "datetime"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_ValueProperty = New StringValuePropertyInfo
       With CType(l_ValueProperty, StringValuePropertyInfo)
@@ -267,7 +267,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "USER_ID"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_ValueProperty = New DateValuePropertyInfo
       With CType(l_ValueProperty, DateValuePropertyInfo)
@@ -281,7 +281,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "datetime"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_ValueProperty = New StringValuePropertyInfo
       With CType(l_ValueProperty, StringValuePropertyInfo)
@@ -297,7 +297,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "USER_ID"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       ' Required and limited to the same 0 to 999999999999 range as the ids.
       l_ValueProperty = New LongValuePropertyInfo
@@ -315,7 +315,7 @@ Namespace AbstractInfo
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "CONCURRENCY_ID"
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       l_CodeProperty = New CodePropertyInfo
       With CType(l_CodeProperty, CodePropertyInfo)
@@ -334,7 +334,7 @@ Namespace AbstractInfo
         .Parameters.Add(New CodeParameter("Type", "DISCLOSURE_ANSWER", False))
         .Parameters.Add(New CodeParameter("Code", "DISCLOSURE_CODE", True))
       End With
-      l_Schema.PropertyInfos.Add(l_CodeProperty)
+      l_Schema.PropertyInfoList.Add(l_CodeProperty)
 
       l_CodeProperty = New CodePropertyInfo
       With CType(l_CodeProperty, CodePropertyInfo)
@@ -352,7 +352,7 @@ Namespace AbstractInfo
         .Parameters.Add(New CodeParameter("Subsystem", "ABS", False))
         .Parameters.Add(New CodeParameter("Type", "DISCLOSURE_ANSWER", False))
       End With
-      l_Schema.PropertyInfos.Add(l_CodeProperty)
+      l_Schema.PropertyInfoList.Add(l_CodeProperty)
 
       ' At most one question control per answer, joined on
       ' AbstractCallSubmissionTypeDisclosureQuestionControlId with the same name on both sides.
@@ -371,7 +371,7 @@ Namespace AbstractInfo
         .Relationship.RelationshipType = RelationshipTypeEnum.OneToOneIdentifying
         .AccessModifier = AccessModifiers.Read
       End With
-      l_Schema.PropertyInfos.Add(l_ListProperty)
+      l_Schema.PropertyInfoList.Add(l_ListProperty)
 
       ' At most one submission per answer, joined on AbstractSubmissionId with the same name on
       ' both sides.
@@ -390,7 +390,7 @@ Namespace AbstractInfo
         .Relationship.RelationshipType = RelationshipTypeEnum.OneToOneIdentifying
         .AccessModifier = AccessModifiers.Read
       End With
-      l_Schema.PropertyInfos.Add(l_ListProperty)
+      l_Schema.PropertyInfoList.Add(l_ListProperty)
 
       ' The only value property with no ColumnName, so it is not mapped to a table column here.
       l_ValueProperty = New StringValuePropertyInfo
@@ -403,7 +403,7 @@ Namespace AbstractInfo
         .IsValueType = True
         .AccessModifier = AccessModifiers.Read
       End With
-      l_Schema.PropertyInfos.Add(l_ValueProperty)
+      l_Schema.PropertyInfoList.Add(l_ValueProperty)
 
       Schemas.Add(l_Schema)
     End Sub

@@ -336,7 +336,7 @@ Public Class AbstractSubmissionReviewerEvaluation: Inherits BusinessObject
         ' Properties come from the type mapped from the interface, not from GetType(Me), so only
         ' members visible on that type can be returned.
         Dim returnCollection As PropertyDescriptorCollection = _
-            TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AbstractInfo.IAbstractSubmissionReviewerEvaluation)), bindableOnly)
+            App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AbstractInfo.IAbstractSubmissionReviewerEvaluation)), bindableOnly)
         ' Sort puts the named properties first, in this order. Bindable properties not named here
         ' follow in the collection's default order. A name that matches no returned property has
         ' no effect, so renaming a property without updating this list moves it out of the fixed

@@ -132,7 +132,7 @@ Namespace AbstractInfo
                 schema.Name = _ListInterface.FullName
                 schema.ItemCaption = "Abstract Submission Reviewer Evaluation"
                 schema.TableName = "ABS_SUBMISSION_REVIEWER_EVALUATION"
-                schema.DatabaseObjectType = DatabaseObjectTypeEnum.BusinessObjectList
+                schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
                     pi6 = New LongValuePropertyInfo()
                     With pi6

@@ -146,7 +146,7 @@ Namespace AbstractInfo
 			S.UsePrimarySearchGroup = CBool("False")
 			S.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
-			With S.PropertyInfoList
+			With S
 				Dim P0 As New Core.LongValuePropertyInfo
 				With P0
 					.Name = "RevisionId"

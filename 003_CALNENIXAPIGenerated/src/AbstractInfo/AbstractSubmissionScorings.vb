@@ -460,7 +460,7 @@ Public Class AbstractSubmissionScorings
 
     Overloads Shared Function PropertyDescriptors() As ComponentModel.PropertyDescriptorCollection
         Dim intfType As Type = GetType(IAbstractSubmissionScoring)
-        Dim objType As Type = CALNENIX.API.App.GetAPITypeForInterface(intfType)
+        Dim objType As Type = Global.App.GetAPITypeForInterface(intfType)
         Dim propDescMethod As Reflection.MethodInfo
         ' This looks for a public static PropertyDescriptors method on the concrete item type,
         ' including inherited ones, so binding uses that item's own descriptors when it has them.

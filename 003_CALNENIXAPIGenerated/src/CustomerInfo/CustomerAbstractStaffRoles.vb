@@ -36,9 +36,9 @@ Namespace CustomerInfo
       Me._ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerAbstractStaffRoles)
       ' The list and item types are looked up from their interfaces through
       ' App.GetAPITypeForInterface rather than named directly.
-      Me._ListType = CALNENIX.API.Core.App.GetAPITypeForInterface(Me._ListInterface)
+      Me._ListType = Global.App.GetAPITypeForInterface(Me._ListInterface)
       Me._ItemInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerAbstractStaffRole)
-      Me._ItemType = CALNENIX.API.Core.App.GetAPITypeForInterface(Me._ItemInterface)
+      Me._ItemType = Global.App.GetAPITypeForInterface(Me._ItemInterface)
     End Sub
 #End Region
 
@@ -504,7 +504,7 @@ Namespace CustomerInfo
     Public Shared Overloads Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
       Dim itemType As System.Type
       Dim mi As System.Reflection.MethodInfo
-      itemType = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerAbstractStaffRole))
+      itemType = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerAbstractStaffRole))
       ' FlattenHierarchy lets a public static PropertyDescriptors that the item type inherits be
       ' found, not only one it declares.
       mi = itemType.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.FlattenHierarchy)

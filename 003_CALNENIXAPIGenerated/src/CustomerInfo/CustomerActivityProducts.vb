@@ -477,7 +477,7 @@ Public Class CustomerActivityProduct
     FilterProperties(4) = "ChangedBy"
     FilterProperties(5) = "ChangedOn"
     FilterProperties(6) = "ConcurrencyId"
-    Return Global.CALNENIX.App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerActivityProduct)), FilterAttributes).Sort(FilterProperties)
+    Return Global.App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerActivityProduct)), FilterAttributes).Sort(FilterProperties)
 
   End Function
 

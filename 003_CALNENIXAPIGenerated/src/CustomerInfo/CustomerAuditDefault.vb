@@ -367,7 +367,7 @@ Public Class CustomerAuditDefault
 				names(23) = "JobFunctionDate"
 				names(24) = "SicCodeDate"
 				ba(0) = New BindableAttribute(True)
-				coll = TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICustomerAuditDefault)), ba)
+				coll = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICustomerAuditDefault)), ba)
 				' The array is passed as the sort order only. A name in it that matches no
 				' property is skipped and adds no entry.
 				Return coll.Sort((names))

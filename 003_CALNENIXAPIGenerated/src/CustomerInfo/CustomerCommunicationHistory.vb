@@ -403,7 +403,7 @@ Public Class CustomerCommunicationHistory
 		' Only properties marked bindable are kept, and they come back in the order of the sort
 		' array rather than declaration order. A name that is missing from the array leaves that
 		' property's position up to the sort call.
-		Return TypeCache.GetProperties(GetApiTypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerCommunicationHistory)), att).sort(sort)
+		Return App.TypeCache.GetProperties(GetApiTypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerCommunicationHistory)), att).sort(sort)
 	End Function
 
 End Class

@@ -761,7 +761,7 @@ Public Class CustomerCurrentMembershipInfo
         ' default order; a listed name with no matching property is ignored. Sort returns a new
         ' collection, so callers get the ordered copy. A new bindable property not added to this
         ' list still shows, but after all listed fields.
-        Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICustomerCurrentMembershipInfo)), New Attribute() {New BindableAttribute(True)}) _
+        Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICustomerCurrentMembershipInfo)), New Attribute() {New BindableAttribute(True)}) _
                .Sort(New String() {"MasterCustomerId", "SubCustomerId", "OrganizationId", _
                                      "OrganizationUnitId", "BillMasterCustomerId", "BillSubCustomerId", _
                                      "LabelName", "BillLabelName", "MemberGroup", "MembershipGroupDescription", _

@@ -86,7 +86,7 @@ Public Class CustomerDemographic
             Return getter("DemographicCode", True)
         End Get
         Set(ByVal Value As String)
-            Dim objWebCode As CALNENIX.API.Core.ICode
+            Dim objWebCode As CALNENIX.API.Core.ICodeEntry
 
             ' DemographicCode must already be set, because its List supplies the lookup by string.
             ' The entry found is converted with ToCodeObject before it is assigned.
@@ -108,7 +108,7 @@ Public Class CustomerDemographic
             Return getter("DemographicSubcode", True)
         End Get
         Set(ByVal Value As String)
-            Dim objWebCode As CALNENIX.API.Core.ICode
+            Dim objWebCode As CALNENIX.API.Core.ICodeEntry
 
             ' Same rule as DemographicCodeString: DemographicSubcode must be set before a string
             ' can be assigned.

@@ -219,7 +219,7 @@ Namespace CustomerInfo
         ''' </summary>
         Public Shared Shadows Function PropertyDescriptors() As PropertyDescriptorCollection
 
-            Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICustomerRelatedDocument)), {New BindableAttribute(True)}).Sort(New String() { _
+            Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICustomerRelatedDocument)), {New BindableAttribute(True)}).Sort(New String() { _
               "CustomerRelatedDocumentId", _
               "MasterCustomerId", _
               "SubCustomerId", _

@@ -133,7 +133,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "NUMERIC_ID"
         End With
-        schema.PropertyInfos.Add(CustomerHouseholdMemberIdProperty)
+        schema.PropertyInfoList.Add(CustomerHouseholdMemberIdProperty)
         
         Dim CustomerHouseholdIdProperty As CALNENIX.API.Core.StringValuePropertyInfo
         CustomerHouseholdIdProperty = New CALNENIX.API.Core.StringValuePropertyInfo
@@ -158,7 +158,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "CUSTOMER_ID"
         End With
-        schema.PropertyInfos.Add(CustomerHouseholdIdProperty)
+        schema.PropertyInfoList.Add(CustomerHouseholdIdProperty)
         
         Dim LastFirstNameProperty As CALNENIX.API.Core.StringValuePropertyInfo
         LastFirstNameProperty = New CALNENIX.API.Core.StringValuePropertyInfo
@@ -174,7 +174,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "FULL_NAME"
         End With
-        schema.PropertyInfos.Add(LastFirstNameProperty)
+        schema.PropertyInfoList.Add(LastFirstNameProperty)
         
         Dim OrganizationIdProperty As CALNENIX.API.Core.StringValuePropertyInfo
         OrganizationIdProperty = New CALNENIX.API.Core.StringValuePropertyInfo
@@ -192,7 +192,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "ORG"
         End With
-        schema.PropertyInfos.Add(OrganizationIdProperty)
+        schema.PropertyInfoList.Add(OrganizationIdProperty)
         
         Dim OrganizationUnitIdProperty As CALNENIX.API.Core.StringValuePropertyInfo
         OrganizationUnitIdProperty = New CALNENIX.API.Core.StringValuePropertyInfo
@@ -210,7 +210,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "ORG"
         End With
-        schema.PropertyInfos.Add(OrganizationUnitIdProperty)
+        schema.PropertyInfoList.Add(OrganizationUnitIdProperty)
         
         Dim MasterCustomerIdProperty As CALNENIX.API.Core.StringValuePropertyInfo
         MasterCustomerIdProperty = New CALNENIX.API.Core.StringValuePropertyInfo
@@ -232,7 +232,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "CUSTOMER_ID"
         End With
-        schema.PropertyInfos.Add(MasterCustomerIdProperty)
+        schema.PropertyInfoList.Add(MasterCustomerIdProperty)
         
         Dim SubCustomerIdProperty As CALNENIX.API.Core.IntegerValuePropertyInfo
         SubCustomerIdProperty = New CALNENIX.API.Core.IntegerValuePropertyInfo
@@ -248,7 +248,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "SUB_SEQUENCE"
         End With
-        schema.PropertyInfos.Add(SubCustomerIdProperty)
+        schema.PropertyInfoList.Add(SubCustomerIdProperty)
         
         Dim DisplayOrderProperty As CALNENIX.API.Core.IntegerValuePropertyInfo
         DisplayOrderProperty = New CALNENIX.API.Core.IntegerValuePropertyInfo
@@ -264,7 +264,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "SORT_ORDER"
         End With
-        schema.PropertyInfos.Add(DisplayOrderProperty)
+        schema.PropertyInfoList.Add(DisplayOrderProperty)
         
         Dim PrimaryFlagProperty As CALNENIX.API.Core.BooleanValuePropertyInfo
         PrimaryFlagProperty = New CALNENIX.API.Core.BooleanValuePropertyInfo
@@ -281,7 +281,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "YES_NO"
         End With
-        schema.PropertyInfos.Add(PrimaryFlagProperty)
+        schema.PropertyInfoList.Add(PrimaryFlagProperty)
         
         Dim BeginDateProperty As CALNENIX.API.Core.DateValuePropertyInfo
         BeginDateProperty = New CALNENIX.API.Core.DateValuePropertyInfo
@@ -297,7 +297,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "date"
         End With
-        schema.PropertyInfos.Add(BeginDateProperty)
+        schema.PropertyInfoList.Add(BeginDateProperty)
         
         Dim EndDateProperty As CALNENIX.API.Core.DateValuePropertyInfo
         EndDateProperty = New CALNENIX.API.Core.DateValuePropertyInfo
@@ -313,7 +313,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "date"
         End With
-        schema.PropertyInfos.Add(EndDateProperty)
+        schema.PropertyInfoList.Add(EndDateProperty)
         
         Dim ActiveFlagProperty As CALNENIX.API.Core.BooleanValuePropertyInfo
         ActiveFlagProperty = New CALNENIX.API.Core.BooleanValuePropertyInfo
@@ -328,7 +328,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "varchar"
         End With
-        schema.PropertyInfos.Add(ActiveFlagProperty)
+        schema.PropertyInfoList.Add(ActiveFlagProperty)
         
         Dim CommentsProperty As CALNENIX.API.Core.StringValuePropertyInfo
         CommentsProperty = New CALNENIX.API.Core.StringValuePropertyInfo
@@ -344,7 +344,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "COMMENTS_MEDIUM"
         End With
-        schema.PropertyInfos.Add(CommentsProperty)
+        schema.PropertyInfoList.Add(CommentsProperty)
         
         Dim CustomerConstituentRoleIdProperty As CALNENIX.API.Core.LongValuePropertyInfo
         CustomerConstituentRoleIdProperty = New CALNENIX.API.Core.LongValuePropertyInfo
@@ -365,7 +365,7 @@ Return Nothing
             .AccessModifier = Global.CALNENIX.Enumerations.AccessModifiers.ReadOnly_
             .TypeRef = "NUMERIC_ID"
         End With
-        schema.PropertyInfos.Add(CustomerConstituentRoleIdProperty)
+        schema.PropertyInfoList.Add(CustomerConstituentRoleIdProperty)
         
         Dim ConstituentRoleCodeProperty As CALNENIX.API.Core.CodePropertyInfo
         ConstituentRoleCodeProperty = New CALNENIX.API.Core.CodePropertyInfo
@@ -383,7 +383,7 @@ Return Nothing
             .Parameters.Add(New CALNENIX.API.Core.CodeParameter("Type", "CONSTITUENT_ROLE", false))
             .Parameters.Add(New CALNENIX.API.Core.CodeParameter("Option_1", "Option_1", false))
         End With
-        schema.PropertyInfos.Add(ConstituentRoleCodeProperty)
+        schema.PropertyInfoList.Add(ConstituentRoleCodeProperty)
         
         Me.Schemas.Add(schema)
     End Sub

@@ -159,8 +159,7 @@ Namespace CustomerInfo
 			schema.Name = _ListInterface.FullName
 			schema.ItemCaption = "Customer Social Score"
 			schema.TableName = "CUS_Social_Score"
-			' The table is reached through stored procedures rather than direct table access.
-			schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.StoredProcedure
+			schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
 
          Dim property_1 As New StringValuePropertyInfo
          With property_1

@@ -110,7 +110,7 @@ Namespace CustomerInfo
       ' All data properties below map to columns of this table. The two transient properties have
       ' no column.
       Schema.TableName = "CUS_VOLUNTEER_JOB_ASSIGNMENT"
-      Schema.DatabaseObjectType = DatabaseObjectTypeEnum.SQLTable
+      Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
       
       ' Define PropertyInfos
       Dim piCustomerVolunteerJobAssignment As Core.LongValuePropertyInfo

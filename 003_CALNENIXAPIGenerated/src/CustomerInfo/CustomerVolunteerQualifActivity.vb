@@ -379,7 +379,7 @@ Public Class CustomerVolunteerQualifActivity
 		' Descriptors are read from the API type resolved for the interface, not from GetType(Me).
 		' The Bindable filter is applied before sorting, so a name in pdl that is not bindable is
 		' simply absent.
-		Dim pds As System.ComponentModel.PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerVolunteerQualifActivity)), att)
+		Dim pds As System.ComponentModel.PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerVolunteerQualifActivity)), att)
 		Return pds.Sort(pdl)
 	End Function
 #End Region

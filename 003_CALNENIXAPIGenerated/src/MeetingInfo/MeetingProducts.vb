@@ -262,7 +262,7 @@ Namespace MeetingInfo
       oSchema.Name = _ListInterface.FullName
       oSchema.ItemCaption = "Meeting Product"
       oSchema.TableName = "MTG_PRODUCT"
-      oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.User
+      oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
       ' Add the property schema to the base schema.
       With oSchema

@@ -148,7 +148,7 @@ Public Class MeetingRequirementActuals : Inherits BusinessObjectCollection
         oProperty.Name = Me._ListInterface.FullName
         oProperty.ItemCaption = "Meeting Requirement Actual"
         oProperty.TableName = "MTG_REQUIREMENT_ACTUAL"
-        oProperty.DatabaseObjectType = DatabaseObjectTypeEnum.TableData
+        oProperty.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         Dim oMeetingRequirementActualId As New LongValuePropertyInfo
         With oMeetingRequirementActualId

@@ -133,7 +133,7 @@ Namespace MeetingInfo
       ISchema.ItemCaption = "Meeting Session Product Track"
       ISchema.TableName = "MTG_SESSION_PRODUCT_TRACK"
       ISchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
-      Dim pi As IPropertyInfo
+      Dim pi As Object
       pi = New LongValuePropertyInfo
 
       With pi

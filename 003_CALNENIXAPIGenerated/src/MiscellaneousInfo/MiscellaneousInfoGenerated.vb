@@ -483,7 +483,7 @@ Namespace MiscellaneousInfo
             ' after them alphabetically.
             propertyList = New String() {"MasterTable", "DetailTable", "Caption", "AddedBy", "AddedOn", "Moddoper", "ChangedOn", "ConcurrencyId"}
             ' Only properties marked Bindable(True) are included.
-            Dim descriptorCollection As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IAuditDetailTable)), New Attribute() {New BindableAttribute(True)})
+            Dim descriptorCollection As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IAuditDetailTable)), New Attribute() {New BindableAttribute(True)})
             Return descriptorCollection.Sort(propertyList)
 
         End Function

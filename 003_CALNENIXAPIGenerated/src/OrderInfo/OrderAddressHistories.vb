@@ -171,7 +171,7 @@ Namespace OrderInfo
             schema.Name = _ListInterface.FullName
             schema.ItemCaption = "Order Address History"
             schema.TableName = "ORDER_ADDRESS_HISTORY"
-            schema.DatabaseObjectType = DatabaseObjectTypeEnum.ObjectTable
+            schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
             Dim pi_LONG_ORDER_ADDRESS_HISTORY_ID As New LongValuePropertyInfo
             With pi_LONG_ORDER_ADDRESS_HISTORY_ID

@@ -132,7 +132,7 @@ Namespace OrderInfo
             attributes(0) = New BindableAttribute(True)
             ' The descriptors come from the API type mapped to IOrderCoupon rather than from this
             ' class, so bindable members must be declared on the interface.
-            colProperties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IOrderCoupon)), attributes)
+            colProperties = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IOrderCoupon)), attributes)
 
             ' Named properties come first in the order given. Any bindable property not named in
             ' sort follows them in alphabetical order. A name with no matching descriptor is

@@ -11,7 +11,7 @@ Namespace OrderInfo
 
     ''' <summary>
     ''' One deferred payment receipt on an order line. Each property reads or writes a field by name
-    ''' through the base indexer, so each string must match the schema field name exactly.
+    ''' through Getter and Setter, so each string must match the schema field name exactly.
     ''' </summary>
     <Serializable()> _
     <Description("Order Deferred Receipts")> _
@@ -55,50 +55,50 @@ Namespace OrderInfo
         Public Overridable Property DeferredAuthReference As String _
             Implements IOrderDeferredReceipts.DeferredAuthReference
             Get
-                Return CType(Me("DeferredAuthReference"), String)
+                Return CType(Getter("DeferredAuthReference"), String)
             End Get
             Set(ByVal Value As String)
-                Me("DeferredAuthReference") = Value
+                Setter("DeferredAuthReference", Value)
             End Set
         End Property
 
         Public Overridable Property OrderNumber As String _
             Implements IOrderDeferredReceipts.OrderNumber
             Get
-                Return CType(Me("OrderNumber"), String)
+                Return CType(Getter("OrderNumber"), String)
             End Get
             Set(ByVal Value As String)
-                Me("OrderNumber") = Value
+                Setter("OrderNumber", Value)
             End Set
         End Property
 
         Public Overridable Property OrderLineNumber As Integer _
             Implements IOrderDeferredReceipts.OrderLineNumber
             Get
-                Return CType(Me("OrderLineNumber"), Integer)
+                Return CType(Getter("OrderLineNumber"), Integer)
             End Get
             Set(ByVal Value As Integer)
-                Me("OrderLineNumber") = Value
+                Setter("OrderLineNumber", Value)
             End Set
         End Property
 
         Public Overridable Property DeferredReceiptNumber As Long _
             Implements IOrderDeferredReceipts.DeferredReceiptNumber
             Get
-                Return CType(Me("DeferredReceiptNumber"), Long)
+                Return CType(Getter("DeferredReceiptNumber"), Long)
             End Get
             Set(ByVal Value As Long)
-                Me("DeferredReceiptNumber") = Value
+                Setter("DeferredReceiptNumber", Value)
             End Set
         End Property
 
         Public Overridable Property DeferredCCAuthExpDate As Date _
             Implements IOrderDeferredReceipts.DeferredCCAuthExpDate
             Get
-                Return CType(Me("DeferredCCAuthExpDate"), Date)
+                Return CType(Getter("DeferredCCAuthExpDate"), Date)
             End Get
             Set(ByVal Value As Date)
-                Me("DeferredCCAuthExpDate") = Value
+                Setter("DeferredCCAuthExpDate", Value)
             End Set
         End Property
 
@@ -109,45 +109,45 @@ Namespace OrderInfo
         Public Overridable ReadOnly Property AddedBy As String _
             Implements IOrderDeferredReceipts.AddedBy
             Get
-                Return CType(Me("AddedBy"), String)
+                Return CType(Getter("AddedBy"), String)
             End Get
         End Property
 
         Public Overridable ReadOnly Property AddedOn As Date _
             Implements IOrderDeferredReceipts.AddedOn
             Get
-                Return CType(Me("AddedOn"), Date)
+                Return CType(Getter("AddedOn"), Date)
             End Get
         End Property
 
         Public Overridable ReadOnly Property ChangedBy As String _
             Implements IOrderDeferredReceipts.ChangedBy
             Get
-                Return CType(Me("ChangedBy"), String)
+                Return CType(Getter("ChangedBy"), String)
             End Get
         End Property
 
         Public Overridable ReadOnly Property ChangedOn As Date _
             Implements IOrderDeferredReceipts.ChangedOn
             Get
-                Return CType(Me("ChangedOn"), Date)
+                Return CType(Getter("ChangedOn"), Date)
             End Get
         End Property
 
         Public Overridable ReadOnly Property ConcurrencyId As String _
             Implements IOrderDeferredReceipts.ConcurrencyId
             Get
-                Return CType(Me("ConcurrencyId"), String)
+                Return CType(Getter("ConcurrencyId"), String)
             End Get
         End Property
 
         Public Overridable Property CustomerCreditCardProfileId As Long _
             Implements IOrderDeferredReceipts.CustomerCreditCardProfileId
             Get
-                Return CType(Me("CustomerCreditCardProfileId"), Long)
+                Return CType(Getter("CustomerCreditCardProfileId"), Long)
             End Get
             Set(ByVal Value As Long)
-                Me("CustomerCreditCardProfileId") = Value
+                Setter("CustomerCreditCardProfileId", Value)
             End Set
         End Property
 

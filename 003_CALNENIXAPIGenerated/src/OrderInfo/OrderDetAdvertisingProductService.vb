@@ -173,7 +173,7 @@ Public Class OrderDetAdvertisingProductService
 				"ConcurrencyId"}
 		' Only properties marked Bindable(True) are returned, so unmarked members never reach
 		' data-bound screens.
-		Dim properties As PropertyDescriptorCollection = TypeCache.GetProperties( _
+		Dim properties As PropertyDescriptorCollection = App.TypeCache.GetProperties( _
 				GetAPITypeForInterface(GetType(IOrderDetAdvertisingProductService)), _
 				New Attribute() {New BindableAttribute(True)})
 		' Sort places the listed names first, in array order, and any other bindable property

@@ -409,7 +409,7 @@ Namespace OrderInfo
     Public Shared Shadows Function PropertyDescriptors() As Global.System.ComponentModel.PropertyDescriptorCollection
 
       PropertyDescriptors = _
-        [Global].App.TypeCache.GetProperties([Global].App.GetAPITypeForInterface(GetType(CALNENIX.API.OrderInfo.IOrderDetailCCInfo)), New Attribute() {New BindableAttribute(True)}).Sort( _
+        [Global].App.TypeCache.GetProperties([Global].App.GetAPITypeForInterface(GetType(CALNENIX.API.OrderInfo.IOrderDetailCCInfo)), New Attribute() {New BindableAttribute(True)}).Sort(New String() { _
           "OrderNumber", _
           "OrderLineNumber", _
           "AddedBy", _
@@ -419,7 +419,7 @@ Namespace OrderInfo
           "ConcurrencyId", _
           "CustomerCreditCardProfileId", _
           "ReceiptTypeCode" _
-          )
+          })
 
     End Function
 

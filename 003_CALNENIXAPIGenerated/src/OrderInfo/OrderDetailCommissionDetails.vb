@@ -30,9 +30,9 @@ Implements IOrderDetailCommissionDetails
       Me._ListInterface = GetType(IOrderDetailCommissionDetails)
       ' List and item types are resolved through the application's interface mapping, so the
       ' runtime classes may differ from this generated class.
-      Me._ListType = CALNENIX.API.Global.App.GetAPITypeForInterface(Me._ListInterface)
+      Me._ListType = Global.App.GetAPITypeForInterface(Me._ListInterface)
       Me._ItemInterface = GetType(IOrderDetailCommissionDetail)
-      Me._ItemType = CALNENIX.API.Global.App.GetAPITypeForInterface(Me._ItemInterface)
+      Me._ItemType = Global.App.GetAPITypeForInterface(Me._ItemInterface)
    End Sub
    Public ReadOnly Property Item(ByVal nIndex As Integer) As IOrderDetailCommissionDetail Implements IOrderDetailCommissionDetails.Item
       Get
@@ -448,7 +448,7 @@ Implements IOrderDetailCommissionDetails
    Public Overloads Shared Function PropertyDescriptors() As PropertyDescriptorCollection
       Dim ItemType As Type
       Dim Method As System.Reflection.MethodInfo
-      ItemType = CALNENIX.API.Global.App.GetAPITypeForInterface(GetType(IOrderDetailCommissionDetail))
+      ItemType = Global.App.GetAPITypeForInterface(GetType(IOrderDetailCommissionDetail))
       ' FlattenHierarchy lets a public static PropertyDescriptors declared on a base class of the
       ' item type be found as well.
       Method = ItemType.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.FlattenHierarchy)

@@ -39,11 +39,11 @@ Public Class OrderDetailEftRejectedPaymentDetails
         _ListInterface = GetType(IOrderDetailEftRejectedPaymentDetails)
         ' The list and item types are resolved from their interfaces through App, so a registered
         ' replacement type is used in place of the generated one.
-        _ListType = CALNENIX.API.Core.App.GetAPITypeForInterface(_ListInterface)
+        _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
         _ItemInterface = GetType(IOrderDetailEftRejectedPaymentDetail)
         ' The item interface and type set here are what PropertyDescriptors and the base rely on
         ' when creating and describing items.
-        _ItemType = CALNENIX.API.Core.App.GetAPITypeForInterface(_ItemInterface)
+        _ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
 

@@ -431,7 +431,7 @@ Public Class OrderExhibitionBoothHistory
         _attributes(0) = New System.ComponentModel.BindableAttribute(True)
         ' Descriptors are read from the API type registered for IOrderExhibitionBoothHistory,
         ' which may differ from this class. Only properties marked Bindable(True) pass the filter.
-        Dim _list = TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(IOrderExhibitionBoothHistory)), _attributes)
+        Dim _list = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(IOrderExhibitionBoothHistory)), _attributes)
 
         ' Sort arranges the descriptors in the order of _names, so this list sets the order in
         ' which bound controls see the fields. It is not a complete field list: SizeChange and the

@@ -125,7 +125,7 @@ Namespace OrderInfo
             oSchema.ItemCaption = "Order Free Shipping Text"
             oSchema.TableName = "ORD_FREE_SHIPPING_TEXT"
             oSchema.UsePrimarySearchGroup = CBool("False")
-            oSchema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.User
+            oSchema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
             oLongValuePropertyInfo = New CALNENIX.API.Core.LongValuePropertyInfo()
             With oLongValuePropertyInfo
                 .Name = "FreeShippingTextId"

@@ -565,7 +565,7 @@ Namespace OrderInfo
         Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 
             Dim ItemMethod As System.Reflection.MethodInfo
-            Dim ItemType As System.Type = CALNENIX.API.App.GetAPITypeForInterface(GetType(IOrderFreeShipping))
+            Dim ItemType As System.Type = Global.App.GetAPITypeForInterface(GetType(IOrderFreeShipping))
             ' The search includes public static methods inherited by the item type, so a
             ' PropertyDescriptors defined on a base class is found too.
             ItemMethod = ItemType.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.FlattenHierarchy)

@@ -366,7 +366,7 @@ Public Class OrderMasterAsync
 		Dim Attribs() As Attribute = {New System.ComponentModel.BindableAttribute(True)}
 		' Only properties marked Bindable(True) are kept. They are read from the type found for
 		' IOrderMasterAsync, not taken directly from this class.
-		Dim Props2 As System.ComponentModel.PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IOrderMasterAsync)), Attribs)
+		Dim Props2 As System.ComponentModel.PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IOrderMasterAsync)), Attribs)
 		' Sort only orders the collection and drops nothing. Names in Props come first in the
 		' order given, and any other bindable property follows them. Names in Props that match no
 		' property are ignored.

@@ -520,7 +520,7 @@ Namespace OrderInfo
 
       ' The descriptors come from the type registered for the interface, not from GetType(Me), so
       ' the interface decides which members can appear.
-      Properties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IOrderMembershipInfoHouseholdMemberView)), Attributes)
+      Properties = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IOrderMembershipInfoHouseholdMemberView)), Attributes)
 
       
       ' Sort returns a new collection that puts the names in order first, in that sequence, then

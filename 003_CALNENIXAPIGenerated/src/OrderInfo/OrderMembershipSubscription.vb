@@ -148,7 +148,7 @@ Namespace OrderInfo
                 Return Me.Getter(Of System.String)("SubRateStructure", True)
             End Get
             Set(ByVal Value As System.String)
-                Me.SubRateStructure = CodeList.Lookup("OMRATESTRUCT")(Value)
+                Me.SubRateStructure = Me.SubRateStructure.List(Value).ToCodeObject
             End Set
         End Property
 
@@ -168,7 +168,7 @@ Namespace OrderInfo
             Set(ByVal Value As System.String)
                 ' The list name must match what the typed property expects. SubRateCode resolves
                 ' through OMDURATION, not a rate list.
-                Me.SubRateCode = CodeList.Lookup("OMDURATION")(Value)
+                Me.SubRateCode = Me.SubRateCode.List(Value).ToCodeObject
             End Set
         End Property
 
@@ -197,7 +197,7 @@ Namespace OrderInfo
             Set(ByVal Value As System.String)
                 ' Resolves through OMADDRESSTYPE and assigns through AddressTypeCode, so the typed
                 ' setter path still runs.
-                Me.AddressTypeCode = CodeList.Lookup("OMADDRESSTYPE")(Value)
+                Me.AddressTypeCode = Me.AddressTypeCode.List(Value).ToCodeObject
             End Set
         End Property
 
@@ -287,7 +287,7 @@ Namespace OrderInfo
             End Get
             Set(ByVal Value As System.String)
                 ' Resolves through OMSHIPPER and assigns through ShipViaCode.
-                Me.ShipViaCode = CodeList.Lookup("OMSHIPPER")(Value)
+                Me.ShipViaCode = Me.ShipViaCode.List(Value).ToCodeObject
             End Set
         End Property
 
@@ -382,7 +382,7 @@ Namespace OrderInfo
             End Get
             Set(ByVal Value As System.String)
                 ' Resolves through OMXFERTYPE and assigns through TransferPrintDigitalCode.
-                Me.TransferPrintDigitalCode = CodeList.Lookup("OMXFERTYPE")(Value)
+                Me.TransferPrintDigitalCode = Me.TransferPrintDigitalCode.List(Value).ToCodeObject
             End Set
         End Property
 

@@ -300,7 +300,7 @@ Public Class OrderVATTax
 		propertyNames(12) = "CountryCode"
 		propertyNames(13) = "CompanyNumber"
 		propertyNames(14) = "LiabilityAccount"
-		properties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IOrderVATTax)), attributes)
+		properties = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IOrderVATTax)), attributes)
 		' Sort puts the listed names first in this order. Properties not in the list follow in
 		' alphabetical order.
 		Return properties.Sort(propertyNames)

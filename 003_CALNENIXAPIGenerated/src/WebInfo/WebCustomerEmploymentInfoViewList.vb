@@ -186,7 +186,7 @@ Namespace WebInfo
             oSCH.TableName = "WEB_CUS_EMPLOYMENT_INFO_VW"
             oSCH.DatabaseObjectType = DatabaseObjectTypeEnum.View
 
-            With oSCH.Properties
+            With oSCH.PropertyInfoList
                 ' This is the first key column and is required. Values are uppercased and
                 ' left-padded with "0" to the runtime customer ID length; if that length were 8,
                 ' "123" would become "00000123".

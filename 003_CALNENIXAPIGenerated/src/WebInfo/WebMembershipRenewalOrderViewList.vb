@@ -129,7 +129,7 @@ Namespace WebInfo
             oSchema.Name = _ListInterface.FullName
             oSchema.ItemCaption = "Web Membership Renewal Order View"
             oSchema.TableName = "WEB_MBR_RENEWAL_ORDER_VW"
-            oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.SQLView
+            oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.View
 
             Dim piOrganizationId As New CALNENIX.API.Core.StringValuePropertyInfo
             ' Begin Property Initialization

@@ -38,6 +38,7 @@ Namespace WebInfo
 		Friend _HasRelatedSubscriptions As Boolean
 		Friend _HasRelatedMiscProducts As Boolean
 		Friend _HasRelatedProducts As Boolean
+		Friend SetReadOnlyProps As Boolean
 
 		#Region " Constructors "
 		

@@ -158,7 +158,7 @@ Public Class WebMetadataFields
         oSchema.Name = _ListInterface.FullName
         oSchema.ItemCaption = "Web Metadata Field"
         oSchema.TableName = "WEB_META_FIELD"
-        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.BaseTable
+        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         ' WebMetadataTableId
         Dim oProperty As New LongValuePropertyInfo()

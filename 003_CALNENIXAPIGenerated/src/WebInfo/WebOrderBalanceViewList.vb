@@ -168,7 +168,7 @@ Public Class WebOrderBalanceViewList
 		Dim lp As LongValuePropertyInfo = New LongValuePropertyInfo With {
 			.Name = "ProductId",
 			.ColumnName = "PRODUCT_ID",
-			.Type = GetType([Long]),
+			.Type = GetType(Long),
 			.PropertyType = PropertyTypeEnum.ValueProperty,
 			.Caption = "Product Id",
 			.Description = "Product Id",
@@ -342,7 +342,7 @@ Public Class WebOrderBalanceViewList
 		Dim iqp As LongValuePropertyInfo = New LongValuePropertyInfo With {
 			.Name = "OrderQuantity",
 			.ColumnName = "ORDER_QTY",
-			.Type = GetType([Long]),
+			.Type = GetType(Long),
 			.PropertyType = PropertyTypeEnum.ValueProperty,
 			.Caption = "Order Quantity",
 			.Description = "Order Quantity",

@@ -143,7 +143,7 @@ Namespace WebInfo
 		With newProperty
 				.Name = "WebSurveyQuestionId"
 				.ColumnName = "WEB_SURVEY_QUESTION_ID"
-				.Type = GetType(System.Long)
+				.Type = GetType(Long)
 				.PropertyType = PropertyTypeEnum.DatabaseField
 				.Caption = "Web Survey Question ID"
 				.Description = "Web Survey Question ID"
@@ -333,7 +333,7 @@ Namespace WebInfo
 
 				.Name = "ConcurrencyId"
 				.ColumnName = "CONCURRENCY_ID"
-				.Type = GetType(System.Long)
+				.Type = GetType(Long)
 				.PropertyType = PropertyTypeEnum.DatabaseField
 				.Caption = "Concurrency ID"
 				.Description = "Concurrency ID"

@@ -97,7 +97,7 @@ Public Class WebUsers
     oSchema.Name = Me._ListInterface.FullName
     oSchema.ItemCaption = "Web User"
     oSchema.TableName = "WEB_USER"
-    oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.NotDefined
+    oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
     Dim oStringPropInfo As StringValuePropertyInfo
     Dim oLongPropInfo As LongValuePropertyInfo
