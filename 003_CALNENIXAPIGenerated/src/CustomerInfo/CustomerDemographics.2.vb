@@ -8,6 +8,7 @@ Namespace CustomerInfo
 ''' <summary>
 ''' Collection of ICustomerDemographic items whose schema maps them to the CUS_DEMOGRAPHIC table.
 ''' </summary>
+<Serializable()> _
 Partial Public Class CustomerDemographics
     Inherits CALNENIX.API.Core.BusinessObjectCollection
     Implements CALNENIX.API.CustomerInfo.ICustomerDemographics
