@@ -296,7 +296,7 @@ Namespace MiscellaneousInfo
 
       ' Descriptors are taken from the concrete type mapped to the interface, then sorted into the
       ' order of propertyList.
-      Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.MiscellaneousInfo.IBPAParagraph9)), attributes).Sort(propertyList)
+      Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.MiscellaneousInfo.IBPAParagraph9)), attributes).Sort(propertyList)
 
     End Function
 

@@ -271,7 +271,7 @@ Namespace MiscellaneousInfo
       propertyList(0) = "TableName"
       propertyList(1) = "LevelIndicator"
 
-      Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.MiscellaneousInfo.IExcludeTab)), attributes).Sort(propertyList)
+      Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.MiscellaneousInfo.IExcludeTab)), attributes).Sort(propertyList)
 
     End Function
 

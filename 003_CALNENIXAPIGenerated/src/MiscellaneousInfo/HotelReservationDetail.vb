@@ -201,7 +201,7 @@ Public Class HotelReservationDetail
         ' The descriptors are read from the type returned for the IHotelReservationDetail
         ' interface rather than from this class, and only with the Bindable(True) attribute filter
         ' given above.
-        Dim properties_ As ComponentModel.PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.MiscellaneousInfo.IHotelReservationDetail)), attrs)
+        Dim properties_ As ComponentModel.PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.MiscellaneousInfo.IHotelReservationDetail)), attrs)
         Return properties_.Sort(Properties)
     End Function
 #End Region
