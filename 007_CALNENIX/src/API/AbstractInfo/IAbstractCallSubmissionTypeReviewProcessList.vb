@@ -1,6 +1,6 @@
 Namespace API.AbstractInfo
   ''' <summary>
-  ''' Named by the business objects' signatures; no class implements it yet.
+  ''' The list of AbstractCallSubmissionTypeReviewProcess rows.
   ''' </summary>
   Public Interface IAbstractCallSubmissionTypeReviewProcessList
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
