@@ -82,7 +82,7 @@ Public Class CustomerActivityProducts
   ''' <summary>
   ''' Loads the records that match both the given activity and the given product.
   ''' </summary>
-  Public Overridable Sub Fill(ByVal CustomerActivityId As Long,
+  Public Overridable Overloads Sub Fill(ByVal CustomerActivityId As Long,
                               ByVal ProductId As Long)
     ' The filter is cleared first, so criteria from an earlier Fill call do not narrow this load.
     ' Both ids are sent as text, so 42 becomes "42".
@@ -477,7 +477,7 @@ Public Class CustomerActivityProduct
     FilterProperties(4) = "ChangedBy"
     FilterProperties(5) = "ChangedOn"
     FilterProperties(6) = "ConcurrencyId"
-    Return Global.CALNENIX.App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerActivityProduct)), FilterAttributes).Sort(FilterProperties)
+    Return Global.App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CustomerInfo.ICustomerActivityProduct)), FilterAttributes).Sort(FilterProperties)
 
   End Function
 

@@ -1,6 +1,7 @@
 Option Strict On
 Option Explicit On
 Option Infer On
+Imports CALNENIX.API.CustomerInfo
 
 Namespace CustomerInfo
 
@@ -13,7 +14,7 @@ Namespace CustomerInfo
   System.ComponentModel.Bindable(True), System.ComponentModel.ListBindable(True)> _
   Public Class CustomerAddressDetails
     Inherits Core.BusinessObjectCollection
-    Implements CustomerInfo.ICustomerAddressDetails
+    Implements API.CustomerInfo.ICustomerAddressDetails
 
 
     Public Sub New()
@@ -48,14 +49,14 @@ Namespace CustomerInfo
       CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
       ' Each interface is assigned before the lookup that uses it on the next line. The concrete
       ' list and item types are resolved at run time rather than named here.
-      _ListInterface = GetType(CustomerInfo.ICustomerAddressDetails)
+      _ListInterface = GetType(API.CustomerInfo.ICustomerAddressDetails)
       _ListType = App.GetAPITypeForInterface(_ListInterface)
-      _ItemInterface = GetType(CustomerInfo.ICustomerAddressDetail)
+      _ItemInterface = GetType(API.CustomerInfo.ICustomerAddressDetail)
       _ItemType = App.GetAPITypeForInterface(_ItemInterface)
 
     End Sub
 
-    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As CustomerInfo.ICustomerAddressDetail _
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As API.CustomerInfo.ICustomerAddressDetail _
      Implements ICustomerAddressDetails.Item
       Get
 
@@ -63,7 +64,7 @@ Namespace CustomerInfo
         ' Callers must check the result. With 3 items, indexes 0 to 2 return items, and 3 or -1
         ' return Nothing.
         If nIndex >= 0 And nIndex < Items.Count Then
-          Return CType(MyBase.Item(nIndex), CustomerInfo.ICustomerAddressDetail)
+          Return CType(MyBase.Item(nIndex), API.CustomerInfo.ICustomerAddressDetail)
         Else
           Return Nothing
         End If
@@ -97,7 +98,7 @@ Namespace CustomerInfo
     ''' interface.
     ''' </summary>
     Public Shadows Function Add( _
-     ByVal Item As CustomerInfo.ICustomerAddressDetail) As Integer Implements ICustomerAddressDetails.Add
+     ByVal Item As API.CustomerInfo.ICustomerAddressDetail) As Integer Implements ICustomerAddressDetails.Add
 
       MyBase.Add(Item)
       ' The index returned assumes MyBase.Add appended the item at the end. With 3 items before
@@ -109,9 +110,9 @@ Namespace CustomerInfo
     ''' <summary>
     ''' Returns the base AddNew result cast to the item interface.
     ''' </summary>
-    Public Shadows Function AddNew() As CustomerInfo.ICustomerAddressDetail Implements ICustomerAddressDetails.AddNew
+    Public Shadows Function AddNew() As API.CustomerInfo.ICustomerAddressDetail Implements ICustomerAddressDetails.AddNew
 
-      Return CType(MyBase.AddNew(), CustomerInfo.ICustomerAddressDetail)
+      Return CType(MyBase.AddNew(), API.CustomerInfo.ICustomerAddressDetail)
 
     End Function
 
@@ -119,12 +120,12 @@ Namespace CustomerInfo
     ''' Unlike AddNew, this goes through BaseCreateNew and marks the object new itself. The object
     ''' is not passed to Add here.
     ''' </summary>
-    Public Function CreateNew() As CustomerInfo.ICustomerAddressDetail Implements ICustomerAddressDetails.CreateNew
+    Public Function CreateNew() As API.CustomerInfo.ICustomerAddressDetail Implements ICustomerAddressDetails.CreateNew
 
       Dim o As Core.IBusinessObject = MyBase.BaseCreateNew()
       ' Set before the object is returned, so the caller never receives it unmarked.
       o.IsNewObjectFlag = True
-      Return CType(o, CustomerInfo.ICustomerAddressDetail)
+      Return CType(o, API.CustomerInfo.ICustomerAddressDetail)
 
     End Function
 
@@ -133,7 +134,7 @@ Namespace CustomerInfo
     ''' interface.
     ''' </summary>
     Public Shadows Sub Remove( _
-     ByVal Item As CustomerInfo.ICustomerAddressDetail) Implements ICustomerAddressDetails.Remove
+     ByVal Item As API.CustomerInfo.ICustomerAddressDetail) Implements ICustomerAddressDetails.Remove
 
       MyBase.Remove(Item)
 
@@ -160,7 +161,7 @@ Namespace CustomerInfo
 
       '----- MasterCustomerId -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "MasterCustomerId"
         .ColumnName = "MASTER_CUSTOMER_ID"
@@ -190,7 +191,7 @@ Namespace CustomerInfo
 
       '----- SubCustomerId -----
       oProperty = New Core.IntegerValuePropertyInfo
-      With CType(oProperty, Core.IntegerPropertyInfo)
+      With CType(oProperty, Core.IntegerValuePropertyInfo)
 
         .Name = "SubCustomerId"
         .ColumnName = "SUB_CUSTOMER_ID"
@@ -213,7 +214,7 @@ Namespace CustomerInfo
 
       '----- CustomerAddressId -----
       oProperty = New Core.LongValuePropertyInfo
-      With CType(oProperty, Core.LongPropertyInfo)
+      With CType(oProperty, Core.LongValuePropertyInfo)
 
         .Name = "CustomerAddressId"
         .ColumnName = "CUS_ADDRESS_ID"
@@ -236,7 +237,7 @@ Namespace CustomerInfo
 
       '----- PrioritySeq -----
       oProperty = New Core.IntegerValuePropertyInfo
-      With CType(oProperty, Core.IntegerPropertyInfo)
+      With CType(oProperty, Core.IntegerValuePropertyInfo)
 
         .Name = "PrioritySeq"
         .ColumnName = "PRIORITY_SEQ"
@@ -256,7 +257,7 @@ Namespace CustomerInfo
 
       '----- LabelName -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "LabelName"
         .ColumnName = "LABEL_NAME"
@@ -277,7 +278,7 @@ Namespace CustomerInfo
 
       '----- CompanyName -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "CompanyName"
         .ColumnName = "COMPANY_NAME"
@@ -298,7 +299,7 @@ Namespace CustomerInfo
 
       '----- AttentionLine -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AttentionLine"
         .ColumnName = "ATTENTION_LINE"
@@ -317,7 +318,7 @@ Namespace CustomerInfo
 
       '----- PersonalLine -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "PersonalLine"
         .ColumnName = "PERSONAL_LINE"
@@ -336,7 +337,7 @@ Namespace CustomerInfo
 
       '----- JobTitle -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "JobTitle"
         .ColumnName = "JOB_TITLE"
@@ -354,7 +355,7 @@ Namespace CustomerInfo
 
       '----- MailStop -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "MailStop"
         .ColumnName = "MAIL_STOP"
@@ -372,7 +373,7 @@ Namespace CustomerInfo
 
       '----- FormattedDetail -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "FormattedDetail"
         .ColumnName = "FORMATTED_DETAIL"
@@ -395,7 +396,7 @@ Namespace CustomerInfo
 
       '----- APFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "APFlag"
         .ColumnName = "AP_FLAG"
@@ -414,7 +415,7 @@ Namespace CustomerInfo
 
       '----- ShipToFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "ShipToFlag"
         .ColumnName = "SHIP_TO_FLAG"
@@ -433,7 +434,7 @@ Namespace CustomerInfo
 
       '----- BillToFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "BillToFlag"
         .ColumnName = "BILL_TO_FLAG"
@@ -452,7 +453,7 @@ Namespace CustomerInfo
 
       '----- DirectoryFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "DirectoryFlag"
         .ColumnName = "DIRECTORY_FLAG"
@@ -471,7 +472,7 @@ Namespace CustomerInfo
 
       '----- ConfidentialFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "ConfidentialFlag"
         .ColumnName = "CONFIDENTIAL_FLAG"
@@ -490,7 +491,7 @@ Namespace CustomerInfo
 
       '----- DirectoryPriority -----
       oProperty = New Core.LongValuePropertyInfo
-      With CType(oProperty, Core.LongPropertyInfo)
+      With CType(oProperty, Core.LongValuePropertyInfo)
 
         .Name = "DirectoryPriority"
         .ColumnName = "DIRECTORY_PRIORITY"
@@ -512,7 +513,7 @@ Namespace CustomerInfo
 
       '----- AddressStatusChangeDate -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "AddressStatusChangeDate"
         .ColumnName = "ADDRESS_STATUS_CHANGE_DATE"
@@ -529,7 +530,7 @@ Namespace CustomerInfo
 
       '----- RecurFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "RecurFlag"
         .ColumnName = "RECUR_FLAG"
@@ -548,7 +549,7 @@ Namespace CustomerInfo
 
       '----- SeasonalStartDate -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "SeasonalStartDate"
         .ColumnName = "SEASONAL_START_DATE"
@@ -566,7 +567,7 @@ Namespace CustomerInfo
 
       '----- SeasonalEndDate -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "SeasonalEndDate"
         .ColumnName = "SEASONAL_END_DATE"
@@ -584,7 +585,7 @@ Namespace CustomerInfo
 
       '----- OneTimeUseFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "OneTimeUseFlag"
         .ColumnName = "ONE_TIME_USE_FLAG"
@@ -602,7 +603,7 @@ Namespace CustomerInfo
 
       '----- OneTimeUseOrderNumber -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "OneTimeUseOrderNumber"
         .ColumnName = "ONE_TIME_USE_ORDER_NO"
@@ -624,7 +625,7 @@ Namespace CustomerInfo
 
       '----- AddedBy -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddedBy"
         .ColumnName = "ADDOPER"
@@ -646,7 +647,7 @@ Namespace CustomerInfo
 
       '----- AddedOn -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "AddedOn"
         .ColumnName = "ADDDATE"
@@ -663,7 +664,7 @@ Namespace CustomerInfo
 
       '----- ChangedBy -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "ChangedBy"
         .ColumnName = "MODOPER"
@@ -682,7 +683,7 @@ Namespace CustomerInfo
 
       '----- ChangedOn -----
       oProperty = New Core.DateValuePropertyInfo
-      With CType(oProperty, Core.DatePropertyInfo)
+      With CType(oProperty, Core.DateValuePropertyInfo)
 
         .Name = "ChangedOn"
         .ColumnName = "MODDATE"
@@ -699,7 +700,7 @@ Namespace CustomerInfo
 
       '----- ConcurrencyId -----
       oProperty = New Core.LongValuePropertyInfo
-      With CType(oProperty, Core.LongPropertyInfo)
+      With CType(oProperty, Core.LongValuePropertyInfo)
 
         .Name = "ConcurrencyId"
         .ColumnName = "CONCURRENCY_ID"
@@ -720,7 +721,7 @@ Namespace CustomerInfo
 
       '----- AttentionMasterCustomer -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AttentionMasterCustomer"
         .ColumnName = "ATTENTION_MAST_CUST"
@@ -744,7 +745,7 @@ Namespace CustomerInfo
 
       '----- AttentionSubCustomer -----
       oProperty = New Core.IntegerValuePropertyInfo
-      With CType(oProperty, Core.IntegerPropertyInfo)
+      With CType(oProperty, Core.IntegerValuePropertyInfo)
 
         .Name = "AttentionSubCustomer"
         .ColumnName = "ATTENTION_SUB_CUST"
@@ -765,7 +766,7 @@ Namespace CustomerInfo
 
       '----- CompanyMasterCustomer -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "CompanyMasterCustomer"
         .ColumnName = "COMPANY_MAST_CUST"
@@ -788,7 +789,7 @@ Namespace CustomerInfo
 
       '----- CompanySubCustomer -----
       oProperty = New Core.IntegerValuePropertyInfo
-      With CType(oProperty, Core.IntegerPropertyInfo)
+      With CType(oProperty, Core.IntegerValuePropertyInfo)
 
         .Name = "CompanySubCustomer"
         .ColumnName = "COMPANY_SUB_CUST"
@@ -806,7 +807,7 @@ Namespace CustomerInfo
       oSchema.Add(oProperty)
       '----  ManualBadStatusFlag  ----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
         .Name = "ManualBadStatusFlag"
         .ColumnName = "MANUAL_BAD_STATUS_FLAG"
         .Type = GetType(Boolean)
@@ -823,7 +824,7 @@ Namespace CustomerInfo
 
       '----- WebMobileDirectory -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "WebMobileDirectory"
         .ColumnName = "WEB_MOBILE_DIRECTORY_FLAG"
@@ -897,14 +898,14 @@ Namespace CustomerInfo
       With oList
 
         .Name = "Histories"
-        .Type = GetType(CustomerInfo.ICustomerAddressHistories)
+        .Type = GetType(API.CustomerInfo.ICustomerAddressHistories)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = ""
         .Description = "This list property displays any customer histories."
         .IsValueType = False
         ' MaxOccurs is 0 here and in OrderAddressHistories, unlike the 1 used by the single-object
         ' relationships below.
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomerAddressHistories)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomerAddressHistories)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 0
         ' All four key fields are paired with propagation flag All. Histories stay tied to this
@@ -926,12 +927,12 @@ Namespace CustomerInfo
       With oList
 
         .Name = "OrderAddressHistories"
-        .Type = GetType(OrderInfo.IOrderAddressHistories)
+        .Type = GetType(API.OrderInfo.IOrderAddressHistories)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = ""
         .Description = "This list property displays order address histories."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderAddressHistories)
+        .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderAddressHistories)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 0
         .Relationship.Add(New Core.RelationshipPair("MasterCustomerId", "MasterCustomerId", True, Enumerations.ValuePropogationFlags.All))
@@ -951,12 +952,12 @@ Namespace CustomerInfo
         .Name = "Address"
         ' The property type is the single ICustomerAddress, while the target collection is
         ' ICustomerAddresses. MaxOccurs 1 allows at most one match.
-        .Type = GetType(CustomerInfo.ICustomerAddress)
+        .Type = GetType(API.CustomerInfo.ICustomerAddress)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = "Address"
         .Description = "This list property displays the customer address."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomerAddresses)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomerAddresses)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         ' Linked on CustomerAddressId alone; the customer ID fields are not paired here.
@@ -972,12 +973,12 @@ Namespace CustomerInfo
       With oList
 
         .Name = "AttentionCustomer"
-        .Type = GetType(CustomerInfo.ICustomer)
+        .Type = GetType(API.CustomerInfo.ICustomer)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = "Attention Customer"
         .Description = "This list property displays the attention customer name."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         ' Pairs the attention fields with the target's MasterCustomerId and SubCustomerId, so both
@@ -996,12 +997,12 @@ Namespace CustomerInfo
       With oList
 
         .Name = "CustomerInformation"
-        .Type = GetType(CustomerInfo.ICustomer)
+        .Type = GetType(API.CustomerInfo.ICustomer)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = "Customer Information"
         .Description = "This list property displays customer information."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         ' Matches on the record's own customer key, not the attention or company fields.
@@ -1018,12 +1019,12 @@ Namespace CustomerInfo
       With oList
 
         .Name = "CompanyCustomer"
-        .Type = GetType(CustomerInfo.ICustomer)
+        .Type = GetType(API.CustomerInfo.ICustomer)
         .PropertyType = Enumerations.PropertyTypeEnum.DependentCollection
         .Caption = "Company Customer"
         .Description = "This list property displays the company customer."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         .Relationship.Add(New Core.RelationshipPair("CompanyMasterCustomer", "MasterCustomerId", True, Enumerations.ValuePropogationFlags.All))
@@ -1036,7 +1037,7 @@ Namespace CustomerInfo
 
       '----- CreateCorporateRelationshipFlag -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         ' No ColumnName is set for this property or those after it. They are described as
         ' transient and are not mapped to a column.
@@ -1054,7 +1055,7 @@ Namespace CustomerInfo
 
       '----- AddressLabel -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddressLabel"
         .Type = GetType(String)
@@ -1070,7 +1071,7 @@ Namespace CustomerInfo
 
       '----- IsAddressLinked -----
       oProperty = New Core.BooleanValuePropertyInfo
-      With CType(oProperty, Core.BooleanPropertyInfo)
+      With CType(oProperty, Core.BooleanValuePropertyInfo)
 
         .Name = "IsAddressLinked"
         .Type = GetType(Boolean)
@@ -1085,7 +1086,7 @@ Namespace CustomerInfo
 
       '----- AddressLabelWithHTMLLineBrakes -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddressLabelWithHTMLLineBrakes"
         .Type = GetType(String)
@@ -1100,7 +1101,7 @@ Namespace CustomerInfo
 
       '----- AddressLabelWithoutAddressTypeCode -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddressLabelWithoutAddressTypeCode"
         .Type = GetType(String)
@@ -1115,7 +1116,7 @@ Namespace CustomerInfo
 
       '----- AddressTypeCodeList -----
       oProperty = New Core.ObjectValuePropertyInfo
-      With CType(oProperty, Core.ObjectPropertyInfo)
+      With CType(oProperty, Core.ObjectValuePropertyInfo)
 
         .Name = "AddressTypeCodeList"
         ' Holds an ICodeList object rather than a single code value.
@@ -1131,7 +1132,7 @@ Namespace CustomerInfo
 
       '----- AddressLabelWithoutAddressTypeCodeAndStreet -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
 
         .Name = "AddressLabelWithoutAddressTypeCodeAndStreet"
         .Type = GetType(String)
@@ -1146,7 +1147,7 @@ Namespace CustomerInfo
 
       '----- AddressLabelWithAddressID -----
       oProperty = New Core.StringValuePropertyInfo
-      With CType(oProperty, Core.StringPropertyInfo)
+      With CType(oProperty, Core.StringValuePropertyInfo)
         .Name = "AddressLabelWithAddressID"
         .Type = GetType(String)
         .PropertyType = Enumerations.PropertyTypeEnum.Value
@@ -1166,7 +1167,7 @@ Namespace CustomerInfo
       Dim type As System.Type
       Dim method As System.Reflection.MethodInfo
 
-      type = App.GetAPITypeForInterface(GetType(CustomerInfo.ICustomerAddressDetail))
+      type = App.GetAPITypeForInterface(GetType(API.CustomerInfo.ICustomerAddressDetail))
       ' FlattenHierarchy lets a public Shared PropertyDescriptors declared on a base class of the
       ' concrete type be found. If that type has more than one public Shared overload with this
       ' name, GetMethod throws AmbiguousMatchException rather than returning Nothing.

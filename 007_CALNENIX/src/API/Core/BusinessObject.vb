@@ -1535,6 +1535,13 @@ TryNewKey:
 		''' </summary>
 		''' <returns>Value to return back to calling context</returns>
 		''' <remarks>Overloaded. Value Property</remarks>
+		''' <summary>
+		''' Gets the value of the property at the given position in the schema
+		''' </summary>
+		Protected Overloads Function Getter(ByVal Index As Integer) As Object
+			Return Me.Getter(Me._Schema.Item(Index))
+		End Function
+
 		Protected Overloads Function Getter(ByVal oProperty As IPropertyInfo) As Object
 			Return Me.Getter(oProperty, False)
 		End Function
@@ -1725,6 +1732,27 @@ TryNewKey:
 				Return oCollection
 			End If
 
+		End Function
+
+		''' <summary>
+		''' Gets a property value as T; the name defaults to that of the calling property
+		''' </summary>
+		Protected Friend Overloads Function Getter(Of T)(<System.Runtime.CompilerServices.CallerMemberName()> Optional ByVal PropertyName As String = Nothing, Optional ByVal GetStringValue As Boolean = False) As T
+			Return CType(Me.Getter(PropertyName, GetStringValue), T)
+		End Function
+
+		''' <summary>
+		''' Sets a property value of type T by name
+		''' </summary>
+		Protected Function Setter(Of T)(ByVal PropertyName As String, ByVal Value As T) As Boolean
+			Return Me.Setter(PropertyName, CType(Value, Object))
+		End Function
+
+		''' <summary>
+		''' Sets the value of the property at the given position in the schema
+		''' </summary>
+		Protected Function Setter(ByVal Index As Integer, ByVal Value As Object) As Boolean
+			Return Me.Setter(Me._Schema.Item(Index), Value)
 		End Function
 
 		Protected Function Setter(ByVal PropertyName As String, ByVal Value As Object) As Boolean
