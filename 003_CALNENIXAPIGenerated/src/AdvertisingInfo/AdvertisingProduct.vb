@@ -98,13 +98,13 @@ Namespace AdvertisingInfo
 		''' This one property satisfies AddedBy on four interfaces. Changing its type or behaviour
 		''' changes all of them.
 		''' </summary>
-		Public Overridable ReadOnly Property AddedBy() As String Implements API.AdvertisingInfo.IAdvertisingProduct.AddedBy, API.ProductInfo.IProduct.AddedBy, API.AdvertisingInfo.IAdvertisingAdType.AddedBy, API.AdvertisingInfo.IAdvertisingPremiumPosition.AddedBy
+		Public Overridable ReadOnly Property AddedBy() As String Implements API.AdvertisingInfo.IAdvertisingProduct.AddedBy
 			Get
 				Return CStr(Getter("AddedBy"))
 			End Get
 		End Property
 
-		Public Overridable ReadOnly Property AddedOn() As Date Implements API.AdvertisingInfo.IAdvertisingProduct.AddedOn, API.ProductInfo.IProduct.AddedOn, API.AdvertisingInfo.IAdvertisingAdType.AddedOn, API.AdvertisingInfo.IAdvertisingPremiumPosition.AddedOn
+		Public Overridable ReadOnly Property AddedOn() As Date Implements API.AdvertisingInfo.IAdvertisingProduct.AddedOn
 			Get
 				' CDate needs a date-convertible value. An unset or non-date value makes the read
 				' throw instead of returning a default.
@@ -112,13 +112,13 @@ Namespace AdvertisingInfo
 			End Get
 		End Property
 
-		Public Overridable ReadOnly Property ChangedBy() As String Implements API.AdvertisingInfo.IAdvertisingProduct.ChangedBy, API.ProductInfo.IProduct.ChangedBy, API.AdvertisingInfo.IAdvertisingAdType.ChangedBy, API.AdvertisingInfo.IAdvertisingPremiumPosition.ChangedBy
+		Public Overridable ReadOnly Property ChangedBy() As String Implements API.AdvertisingInfo.IAdvertisingProduct.ChangedBy
 			Get
 				Return CStr(Getter("ChangedBy"))
 			End Get
 		End Property
 
-		Public Overridable ReadOnly Property ChangedOn() As Date Implements API.AdvertisingInfo.IAdvertisingProduct.ChangedOn, API.ProductInfo.IProduct.ChangedOn, API.AdvertisingInfo.IAdvertisingAdType.ChangedOn, API.AdvertisingInfo.IAdvertisingPremiumPosition.ChangedOn
+		Public Overridable ReadOnly Property ChangedOn() As Date Implements API.AdvertisingInfo.IAdvertisingProduct.ChangedOn
 			Get
 				Return CDate(Getter("ChangedOn"))
 			End Get
@@ -128,7 +128,7 @@ Namespace AdvertisingInfo
 		''' This is read-only like the other audit fields. It is part of the bindable list but
 		''' cannot be written through this class.
 		''' </summary>
-		Public Overridable ReadOnly Property ConcurrencyId() As Long Implements API.AdvertisingInfo.IAdvertisingProduct.ConcurrencyId, API.ProductInfo.IProduct.ConcurrencyId, API.AdvertisingInfo.IAdvertisingAdType.ConcurrencyId, API.AdvertisingInfo.IAdvertisingPremiumPosition.ConcurrencyId
+		Public Overridable ReadOnly Property ConcurrencyId() As Long Implements API.AdvertisingInfo.IAdvertisingProduct.ConcurrencyId
 			Get
 				Return CLng(Getter("ConcurrencyId"))
 			End Get
@@ -225,7 +225,7 @@ Namespace AdvertisingInfo
 			End Set
 		End Property
 
-		Public Overridable Property AdTypeCode() As Core.ICode Implements API.AdvertisingInfo.IAdvertisingProduct.AdTypeCode, API.AdvertisingInfo.IAdvertisingAdType.AdTypeCode
+		Public Overridable Property AdTypeCode() As Core.ICode Implements API.AdvertisingInfo.IAdvertisingProduct.AdTypeCode
 			Get
 				Return CType(Getter("AdTypeCode"), Core.ICode)
 			End Get
@@ -234,7 +234,7 @@ Namespace AdvertisingInfo
 			End Set
 		End Property
 
-		Public Property AdTypeCodeString() As String Implements API.AdvertisingInfo.IAdvertisingProduct.AdTypeCodeString, API.AdvertisingInfo.IAdvertisingAdType.AdTypeCodeString
+		Public Property AdTypeCodeString() As String Implements API.AdvertisingInfo.IAdvertisingProduct.AdTypeCodeString
 			Get
 				Return CStr(Getter("AdTypeCode", True))
 			End Get
@@ -303,7 +303,7 @@ Namespace AdvertisingInfo
 		''' This value is not read from the row. It comes only from the Friend field below, which
 		''' other code in this assembly must fill. Otherwise it stays String.Empty.
 		''' </summary>
-		Public Overridable ReadOnly Property AssociatedParentProduct() As String Implements API.AdvertisingInfo.IAdvertisingProduct.AssociatedParentProduct, API.ProductInfo.IProduct.ParentProduct, API.AdvertisingInfo.IAdvertisingAdType.ParentProduct, API.AdvertisingInfo.IAdvertisingPremiumPosition.ParentProduct
+		Public Overridable ReadOnly Property AssociatedParentProduct() As String Implements API.AdvertisingInfo.IAdvertisingProduct.AssociatedParentProduct
 			Get
 				Return _AssociatedParentProduct
 			End Get
@@ -315,7 +315,7 @@ Namespace AdvertisingInfo
 		''' </summary>
 		Friend _AssociatedParentProduct As String = String.Empty
 
-		Public Overridable ReadOnly Property AssociatedProductCode() As String Implements API.AdvertisingInfo.IAdvertisingProduct.AssociatedProductCode, API.ProductInfo.IProduct.ProductCode, API.AdvertisingInfo.IAdvertisingAdType.ProductCode, API.AdvertisingInfo.IAdvertisingPremiumPosition.ProductCode
+		Public Overridable ReadOnly Property AssociatedProductCode() As String Implements API.AdvertisingInfo.IAdvertisingProduct.AssociatedProductCode
 			Get
 				Return _AssociatedProductCode
 			End Get
@@ -339,7 +339,7 @@ Namespace AdvertisingInfo
 
 		Friend _AssociatedProductStatusCode As String = String.Empty
 
-		Public Overridable Property InvoiceRuleCode() As Core.ICode Implements API.AdvertisingInfo.IAdvertisingProduct.InvoiceRuleCode, API.AdvertisingInfo.IAdvertisingAdType.InvoiceRuleCode
+		Public Overridable Property InvoiceRuleCode() As Core.ICode Implements API.AdvertisingInfo.IAdvertisingProduct.InvoiceRuleCode
 			Get
 				Return CType(Getter("InvoiceRuleCode"), Core.ICode)
 			End Get
@@ -348,7 +348,7 @@ Namespace AdvertisingInfo
 			End Set
 		End Property
 
-		Public Property InvoiceRuleCodeString() As String Implements API.AdvertisingInfo.IAdvertisingProduct.InvoiceRuleCodeString, API.AdvertisingInfo.IAdvertisingAdType.InvoiceRuleCodeString
+		Public Property InvoiceRuleCodeString() As String Implements API.AdvertisingInfo.IAdvertisingProduct.InvoiceRuleCodeString
 			Get
 				Return CStr(Getter("InvoiceRuleCode", True))
 			End Get
@@ -366,7 +366,7 @@ Namespace AdvertisingInfo
 			End Set
 		End Property
 
-		Public Overridable Property ReportSortOrder() As Long Implements API.AdvertisingInfo.IAdvertisingProduct.ReportSortOrder, API.AdvertisingInfo.IAdvertisingAdType.ReportSortOrder, API.AdvertisingInfo.IAdvertisingPremiumPosition.ReportSortOrder
+		Public Overridable Property ReportSortOrder() As Long Implements API.AdvertisingInfo.IAdvertisingProduct.ReportSortOrder
 			Get
 				Return CLng(Getter("ReportSortOrder"))
 			End Get
@@ -412,7 +412,7 @@ Namespace AdvertisingInfo
 
 		Friend _MediaIsTermBased As Boolean
 
-		Public Overridable ReadOnly Property IsPremiumPositionProduct() As Boolean Implements API.AdvertisingInfo.IAdvertisingProduct.IsPremiumPositionProduct, API.AdvertisingInfo.IAdvertisingPremiumPosition.IsPremiumPositionProduct
+		Public Overridable ReadOnly Property IsPremiumPositionProduct() As Boolean Implements API.AdvertisingInfo.IAdvertisingProduct.IsPremiumPositionProduct
 			Get
 				Return _IsPremiumPositionProduct
 			End Get
@@ -430,7 +430,7 @@ Namespace AdvertisingInfo
 		''' This member backs four interface members at once. It is Nothing until assembly code
 		''' assigns _VolumeCodeList.
 		''' </summary>
-		Public Overridable ReadOnly Property VolumeCodeList() As Core.ICodeList Implements API.AdvertisingInfo.IAdvertisingProduct.VolumeCodeList, API.ProductInfo.IProduct.VolumeCodeList, API.AdvertisingInfo.IAdvertisingAdType.VolumeCodeList, API.AdvertisingInfo.IAdvertisingPremiumPosition.VolumeCodeList
+		Public Overridable ReadOnly Property VolumeCodeList() As Core.ICodeList Implements API.AdvertisingInfo.IAdvertisingProduct.VolumeCodeList
 			Get
 				Return _VolumeCodeList
 			End Get
@@ -442,7 +442,7 @@ Namespace AdvertisingInfo
 		''' This member is Nothing until assembly code assigns _SupplementCodeList. Like
 		''' VolumeCodeList, it answers for all four listed interfaces.
 		''' </summary>
-		Public Overridable ReadOnly Property SupplementCodeList() As Core.ICodeList Implements API.AdvertisingInfo.IAdvertisingProduct.SupplementCodeList, API.ProductInfo.IProduct.SupplementCodeList, API.AdvertisingInfo.IAdvertisingAdType.SupplementCodeList, API.AdvertisingInfo.IAdvertisingPremiumPosition.SupplementCodeList
+		Public Overridable ReadOnly Property SupplementCodeList() As Core.ICodeList Implements API.AdvertisingInfo.IAdvertisingProduct.SupplementCodeList
 			Get
 				Return _SupplementCodeList
 			End Get
@@ -466,7 +466,7 @@ Namespace AdvertisingInfo
 
 #Region " ** Generated Methods"
 
-		Public Overridable Sub SetProductTypeCodeFilter() Implements API.AdvertisingInfo.IAdvertisingProduct.SetProductTypeCodeFilter, API.ProductInfo.IProduct.SetProductTypeCodeFilter, API.AdvertisingInfo.IAdvertisingAdType.SetProductTypeCodeFilter, API.AdvertisingInfo.IAdvertisingPremiumPosition.SetProductTypeCodeFilter
+		Public Overridable Sub SetProductTypeCodeFilter() Implements API.AdvertisingInfo.IAdvertisingProduct.SetProductTypeCodeFilter
 			' This member always throws here. The interface call is usable only on a type that
 			' overrides it.
 			Throw New NotImplementedException(" SetProductTypeCodeFilter is not implemeted in the generated layer.  Please use the base layer method.")

@@ -200,7 +200,7 @@ Namespace ApplicationInfo
     '-----------------------------------------------------------------------
     'MetaQueryViewColumns
     '-----------------------------------------------------------------------
-    Public Overridable ReadOnly Property [MetaQueryViewColumns]() As MetaDataInfo.IMetadataQueryViewColumns Implements IApplicationMetadataView.MetaQueryViewColumns
+    Public Overridable ReadOnly Property [MetaQueryViewColumns]() As API.MetaDataInfo.IMetadataQueryViewColumns Implements IApplicationMetadataView.MetaQueryViewColumns
       Get
         'Standard Getter
         Return CType(Getter("MetaQueryViewColumns"), MetaDataInfo.IMetadataQueryViewColumns)
@@ -210,7 +210,7 @@ Namespace ApplicationInfo
     '-----------------------------------------------------------------------
     'PersonaSecutiryApplicaiton - PersonaSecutiryApplicaiton list property will be used to manage APP_META_VIEW table
     '-----------------------------------------------------------------------
-    Public Overridable ReadOnly Property [PersonaSecutiryApplicaiton]() As PersonaSecurityInfo.IPersonaSecurityApplication Implements IApplicationMetadataView.PersonaSecutiryApplicaiton
+    Public Overridable ReadOnly Property [PersonaSecutiryApplicaiton]() As API.PersonaSecurityInfo.IPersonaSecurityApplication Implements IApplicationMetadataView.PersonaSecutiryApplicaiton
       Get
         'Standard Getter
         Return CType(Getter("PersonaSecutiryApplicaiton"), PersonaSecurityInfo.IPersonaSecurityApplication)

@@ -18,7 +18,7 @@ Description("A collection of Application Product Question objects"), _
 ListBindable(true), Bindable(true)> _
 Public Class ApplicationProductQuestions
     Inherits BusinessObjectCollection
-    Implements ApplicationInfo.IApplicationProductQuestions
+    Implements API.ApplicationInfo.IApplicationProductQuestions
 
 
 #Region " Constructors "
@@ -76,7 +76,7 @@ Public Class ApplicationProductQuestions
 
 #Region " Item "
 
-    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As ApplicationInfo.IApplicationProductQuestion
+    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As API.ApplicationInfo.IApplicationProductQuestion
         Get
             ' An out-of-range index returns Nothing instead of throwing. This covers a negative
             ' index, an index equal to Count, and any index on an empty collection, so callers
@@ -113,7 +113,7 @@ Public Class ApplicationProductQuestions
 
 #Region " Add "
 
-    Public Overloads Function Add(Item As ApplicationInfo.IApplicationProductQuestion) As Integer Implements ApplicationInfo.IApplicationProductQuestions.Add
+    Public Overloads Function Add(Item As API.ApplicationInfo.IApplicationProductQuestion) As Integer Implements API.ApplicationInfo.IApplicationProductQuestions.Add
 
         MyBase.Add(Item)
         ' The value returned is Count - 1 after the add. For example, adding to a collection of 3
@@ -126,7 +126,7 @@ Public Class ApplicationProductQuestions
 
 #Region " AddNew "
 
-    Public Overloads Function AddNew() As ApplicationInfo.IApplicationProductQuestion Implements ApplicationInfo.IApplicationProductQuestions.AddNew
+    Public Overloads Function AddNew() As API.ApplicationInfo.IApplicationProductQuestion Implements API.ApplicationInfo.IApplicationProductQuestions.AddNew
         Return DirectCast(MyBase.AddNew, ApplicationInfo.IApplicationProductQuestion)
     End Function
 
@@ -134,7 +134,7 @@ Public Class ApplicationProductQuestions
 
 #Region " Create "
 
-    Public Function CreateNew() As ApplicationInfo.IApplicationProductQuestion Implements ApplicationInfo.IApplicationProductQuestions.CreateNew
+    Public Function CreateNew() As API.ApplicationInfo.IApplicationProductQuestion Implements API.ApplicationInfo.IApplicationProductQuestions.CreateNew
         Dim objNew As IBusinessObject
         objNew = MyBase.BaseCreateNew()
         ' Marks the object as new before it is handed out, so it is treated as unsaved.
@@ -147,7 +147,7 @@ Public Class ApplicationProductQuestions
 
 #Region " Remove "
 
-    Public Overloads Sub Remove(Item As ApplicationInfo.IApplicationProductQuestion) Implements ApplicationInfo.IApplicationProductQuestions.Remove
+    Public Overloads Sub Remove(Item As API.ApplicationInfo.IApplicationProductQuestion) Implements API.ApplicationInfo.IApplicationProductQuestions.Remove
         MyBase.Remove(Item)
     End Sub
 
@@ -156,7 +156,7 @@ Public Class ApplicationProductQuestions
 
 #Region " Move "
 
-    Public Overridable Overloads Sub Move(ApplicationProductQuestionId As Long, MoveUp As Boolean) Implements ApplicationInfo.IApplicationProductQuestions.Move
+    Public Overridable Overloads Sub Move(ApplicationProductQuestionId As Long, MoveUp As Boolean) Implements API.ApplicationInfo.IApplicationProductQuestions.Move
         ' Calling Move on this class always throws. A type that needs Move must override it.
         Throw New NotImplementedException(" Move is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub

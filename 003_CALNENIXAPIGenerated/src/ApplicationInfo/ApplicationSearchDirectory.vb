@@ -261,7 +261,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.DisplayName("Fund Raising Event Details"), System.ComponentModel.Description("Fund Raising Event Details")>
-        Public Overridable ReadOnly Property FundRaisingEventDetails As FundRaisingInfo.IFundRaisingEventDetails
+        Public Overridable ReadOnly Property FundRaisingEventDetails As API.FundRaisingInfo.IFundRaisingEventDetails
             Get
                 ' Not listed in PropertyDescriptors, so it is left out of the fixed ordering
                 ' below.

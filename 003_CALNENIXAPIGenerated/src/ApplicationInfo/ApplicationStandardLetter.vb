@@ -125,25 +125,25 @@ Namespace ApplicationInfo
         ''' <summary>
         ''' Audit fields are read-only here. Nothing in this class writes them.
         ''' </summary>
-        Public Overridable ReadOnly Property AddedBy() As String Implements IBusinessObject.AddedBy
+        Public Overridable ReadOnly Property AddedBy() As String
             Get
                 Return CType(Getter("AddedBy"), String)
             End Get
         End Property
 
-        Public Overridable ReadOnly Property AddedOn() As Date Implements IBusinessObject.AddedOn
+        Public Overridable ReadOnly Property AddedOn() As Date
             Get
                 Return CType(Getter("AddedOn"), Date)
             End Get
         End Property
 
-        Public Overridable ReadOnly Property ChangedBy() As String Implements IBusinessObject.ChangedBy
+        Public Overridable ReadOnly Property ChangedBy() As String
             Get
                 Return CType(Getter("ChangedBy"), String)
             End Get
         End Property
 
-        Public Overridable ReadOnly Property ChangedOn() As Date Implements IBusinessObject.ChangedOn
+        Public Overridable ReadOnly Property ChangedOn() As Date
             Get
                 Return CType(Getter("ChangedOn"), Date)
             End Get
@@ -152,7 +152,7 @@ Namespace ApplicationInfo
         ''' <summary>
         ''' Exposed read-only so screens cannot alter the value carried for concurrency checks.
         ''' </summary>
-        Public Overridable ReadOnly Property ConcurrencyId() As Long Implements IBusinessObject.ConcurrencyId
+        Public Overridable ReadOnly Property ConcurrencyId() As Long
             Get
                 Return CType(Getter("ConcurrencyId"), Long)
             End Get

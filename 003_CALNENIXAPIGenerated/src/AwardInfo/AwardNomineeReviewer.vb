@@ -43,7 +43,7 @@ Get
 End Get
 End Property
 
-Public Overridable Property OrganizationId As String Implements CALNENIX.API.Core.IBusinessObject.OrganizationId
+Public Overridable Property OrganizationId As String
     Get
         ' Each value is stored and read under its string key through Getter and Setter. Renaming a
         ' property means keeping this key, the one in Setter and the entry in the
@@ -55,7 +55,7 @@ Public Overridable Property OrganizationId As String Implements CALNENIX.API.Cor
     End Set
 End Property
 
-Public Overridable Property OrganizationUnitId As String Implements CALNENIX.API.Core.IBusinessObject.OrganizationUnitId
+Public Overridable Property OrganizationUnitId As String
     Get
         Return Me.Getter(Of String)("OrganizationUnitId")
     End Get
@@ -209,42 +209,42 @@ End Property
 ''' <summary>
 ''' The audit fields below have no setter. Their values can change only through the stored row.
 ''' </summary>
-Public Overridable ReadOnly Property AddedBy As String Implements CALNENIX.API.Core.IBusinessObject.AddedBy
+Public Overridable ReadOnly Property AddedBy As String
     Get
         Return Me.Getter(Of String)("AddedBy")
     End Get
     
 End Property
 
-Public Overridable ReadOnly Property AddedOn As Date Implements CALNENIX.API.Core.IBusinessObject.AddedOn
+Public Overridable ReadOnly Property AddedOn As Date
     Get
         Return Me.Getter(Of Date)("AddedOn")
     End Get
     
 End Property
 
-Public Overridable ReadOnly Property ChangedBy As String Implements CALNENIX.API.Core.IBusinessObject.ChangedBy
+Public Overridable ReadOnly Property ChangedBy As String
     Get
         Return Me.Getter(Of String)("ChangedBy")
     End Get
     
 End Property
 
-Public Overridable ReadOnly Property ChangedOn As Date Implements CALNENIX.API.Core.IBusinessObject.ChangedOn
+Public Overridable ReadOnly Property ChangedOn As Date
     Get
         Return Me.Getter(Of Date)("ChangedOn")
     End Get
     
 End Property
 
-Public Overridable ReadOnly Property ConcurrencyId As Long Implements CALNENIX.API.Core.IBusinessObject.ConcurrencyId
+Public Overridable ReadOnly Property ConcurrencyId As Long
     Get
         Return Me.Getter(Of Long)("ConcurrencyId")
     End Get
     
 End Property
 
-Public Overridable Property MasterCustomerId As String Implements CALNENIX.API.Core.IBusinessObject.MasterCustomerId
+Public Overridable Property MasterCustomerId As String
     Get
         Return Me.Getter(Of String)("MasterCustomerId")
     End Get
@@ -253,7 +253,7 @@ Public Overridable Property MasterCustomerId As String Implements CALNENIX.API.C
     End Set
 End Property
 
-Public Overridable Property SubCustomerId As Integer Implements CALNENIX.API.Core.IBusinessObject.SubCustomerId
+Public Overridable Property SubCustomerId As Integer
     Get
         Return Me.Getter(Of Integer)("SubCustomerId")
     End Get

@@ -210,7 +210,7 @@ Namespace AwardInfo
                 Return CType(Getter("ConcurrencyId"), Long)
             End Get
         End Property
-        Public Overridable ReadOnly Property Reviewer As CustomerInfo.ICustomer Implements IAwardProgramReviewer.Reviewer
+        Public Overridable ReadOnly Property Reviewer As API.CustomerInfo.ICustomer Implements IAwardProgramReviewer.Reviewer
             Get
                 Return CType(Getter("Reviewer"), CustomerInfo.ICustomer)
             End Get

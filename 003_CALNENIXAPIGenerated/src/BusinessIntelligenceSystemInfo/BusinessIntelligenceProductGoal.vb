@@ -253,7 +253,7 @@ Namespace BusinessIntelligenceSystemInfo
         ''' The related product and category objects are read-only and are left out of
         ''' propertyNames, so they sort after the listed properties.
         ''' </summary>
-        Public Overridable ReadOnly Property ProductInfo() As ProductInfo.IProduct Implements IBusinessIntelligenceProductGoal.ProductInfo
+        Public Overridable ReadOnly Property ProductInfo() As API.ProductInfo.IProduct Implements IBusinessIntelligenceProductGoal.ProductInfo
             Get
                 Return Getter(Of ProductInfo.IProduct)("ProductInfo")
             End Get

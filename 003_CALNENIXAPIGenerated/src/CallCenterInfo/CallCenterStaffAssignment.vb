@@ -115,7 +115,7 @@ Namespace CallCenterInfo
     ''' Call Topic Code
     ''' </summary>
     '''-----------------------------------------------------------------------------
-    <Category("88.02 - General"), Description("Call Topic."), TypeConverter(GetType(ICodeStringConverter))> _
+    <Category("88.02 - General"), Description("Call Topic."), TypeConverter(GetType(CodeConverter))> _
     Public Overridable Property CallTopicCode() As ICode Implements API.CallCenterInfo.ICallCenterStaffAssignment.CallTopicCode
       Get
         Return CType(Getter("CallTopicCode"), ICode)
@@ -143,7 +143,7 @@ Namespace CallCenterInfo
     ''' Call Topic Sub code
     ''' </summary>
     '''-----------------------------------------------------------------------------
-    <Category("88.02 - General"), Description("Sub-Topic."), TypeConverter(GetType(ICodeStringConverter))> _
+    <Category("88.02 - General"), Description("Sub-Topic."), TypeConverter(GetType(CodeConverter))> _
     Public Overridable Property CallTopicSubcode() As ICode Implements API.CallCenterInfo.ICallCenterStaffAssignment.CallTopicSubcode
       Get
         Return CType(Getter("CallTopicSubcode"), ICode)
@@ -234,7 +234,7 @@ Namespace CallCenterInfo
     ''' Staff Assigned
     ''' </summary>
     '''-----------------------------------------------------------------------------
-    <Category("88.02 - General"), Description("Staff Assigned."), TypeConverter(GetType(ICodeStringConverter))> _
+    <Category("88.02 - General"), Description("Staff Assigned."), TypeConverter(GetType(CodeConverter))> _
     Public Overridable Property StaffUserID() As ICode Implements API.CallCenterInfo.ICallCenterStaffAssignment.StaffUserID
       Get
         Return CType(Getter("StaffUserID"), ICode)

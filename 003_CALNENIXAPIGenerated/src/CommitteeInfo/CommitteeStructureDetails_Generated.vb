@@ -8,8 +8,6 @@ Imports CALNENIX.API.Core
 
 Namespace CommitteeInfo
 
-  <Serializable()> _
-  <System.ComponentModel.Description("Committees  Structure Detail")> _
   Partial Public Class CommitteeStructureDetails 
 
     Inherits BusinessObjectCollection 

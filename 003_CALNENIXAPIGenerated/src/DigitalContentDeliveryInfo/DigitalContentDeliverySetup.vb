@@ -229,7 +229,7 @@ Namespace DigitalContentDeliveryInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property ProductInfo() As ProductInfo.IProduct Implements IDigitalContentDeliverySetup.ProductInfo
+        Public Overridable ReadOnly Property ProductInfo() As API.ProductInfo.IProduct Implements IDigitalContentDeliverySetup.ProductInfo
             Get
                 ' Read-only view of the product this setup belongs to. ProductId is the writable
                 ' link.

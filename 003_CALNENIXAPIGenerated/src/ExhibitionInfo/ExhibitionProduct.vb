@@ -9,7 +9,7 @@ Namespace ExhibitionInfo
 <Description("Exhibition Product")> _
 Public Class ExhibitionProduct 
     Inherits BusinessObject
-    Implements ExhibitionInfo.IExhibitionProduct
+    Implements API.ExhibitionInfo.IExhibitionProduct
 
 
     Sub New()
@@ -58,7 +58,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property ProductId As Long Implements ExhibitionInfo.IExhibitionProduct.ProductId
+    Public Overridable Property ProductId As Long Implements API.ExhibitionInfo.IExhibitionProduct.ProductId
         Get
             ' The key string passed to Getter and Setter names the stored field and matches the
             ' property name used in SortOrder.
@@ -72,7 +72,7 @@ Public Class ExhibitionProduct
 
     <Description("Booth Type")> _
     <Bindable(True)> _
-    Public Overridable Property BoothTypeCode As ICode Implements ExhibitionInfo.IExhibitionProduct.BoothTypeCode
+    Public Overridable Property BoothTypeCode As ICode Implements API.ExhibitionInfo.IExhibitionProduct.BoothTypeCode
         Get
             Return Getter(Of ICode)("BoothTypeCode")
         End Get
@@ -81,7 +81,7 @@ Public Class ExhibitionProduct
         End Set
     End Property
     <Bindable(True)> _
-    Public Property BoothTypeCodeString As String Implements ExhibitionInfo.IExhibitionProduct.BoothTypeCodeString
+    Public Property BoothTypeCodeString As String Implements API.ExhibitionInfo.IExhibitionProduct.BoothTypeCodeString
         Get
             ' Reads the same stored field as BoothTypeCode, in its string form, rather than a
             ' separate column.
@@ -102,7 +102,7 @@ Public Class ExhibitionProduct
     ''' </summary>
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property StartDate As DateTime Implements ExhibitionInfo.IExhibitionProduct.StartDate
+    Public Overridable Property StartDate As DateTime Implements API.ExhibitionInfo.IExhibitionProduct.StartDate
         Get
             Return Getter(Of DateTime)("StartDate")
         End Get
@@ -114,7 +114,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property EndDate As DateTime Implements ExhibitionInfo.IExhibitionProduct.EndDate
+    Public Overridable Property EndDate As DateTime Implements API.ExhibitionInfo.IExhibitionProduct.EndDate
         Get
             Return Getter(Of DateTime)("EndDate")
         End Get
@@ -126,7 +126,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property LastRegistrationDate As DateTime Implements ExhibitionInfo.IExhibitionProduct.LastRegistrationDate
+    Public Overridable Property LastRegistrationDate As DateTime Implements API.ExhibitionInfo.IExhibitionProduct.LastRegistrationDate
         Get
             Return Getter(Of DateTime)("LastRegistrationDate")
         End Get
@@ -138,7 +138,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property LastRefundDate As DateTime Implements ExhibitionInfo.IExhibitionProduct.LastRefundDate
+    Public Overridable Property LastRefundDate As DateTime Implements API.ExhibitionInfo.IExhibitionProduct.LastRefundDate
         Get
             Return Getter(Of DateTime)("LastRefundDate")
         End Get
@@ -150,7 +150,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property EnforceInventoryFlag As Boolean Implements ExhibitionInfo.IExhibitionProduct.EnforceInventoryFlag
+    Public Overridable Property EnforceInventoryFlag As Boolean Implements API.ExhibitionInfo.IExhibitionProduct.EnforceInventoryFlag
         Get
             Return Getter(Of Boolean)("EnforceInventoryFlag")
         End Get
@@ -166,7 +166,7 @@ Public Class ExhibitionProduct
     ''' </summary>
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property FacilityMasterCustomer As String Implements ExhibitionInfo.IExhibitionProduct.FacilityMasterCustomer
+    Public Overridable Property FacilityMasterCustomer As String Implements API.ExhibitionInfo.IExhibitionProduct.FacilityMasterCustomer
         Get
             Return Getter(Of String)("FacilityMasterCustomer")
         End Get
@@ -178,7 +178,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property FacilitySubCustomer As Integer Implements ExhibitionInfo.IExhibitionProduct.FacilitySubCustomer
+    Public Overridable Property FacilitySubCustomer As Integer Implements API.ExhibitionInfo.IExhibitionProduct.FacilitySubCustomer
         Get
             Return Getter(Of Integer)("FacilitySubCustomer")
         End Get
@@ -190,7 +190,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property MinFreeBadgesPrimary As Integer Implements ExhibitionInfo.IExhibitionProduct.MinFreeBadgesPrimary
+    Public Overridable Property MinFreeBadgesPrimary As Integer Implements API.ExhibitionInfo.IExhibitionProduct.MinFreeBadgesPrimary
         Get
             Return Getter(Of Integer)("MinFreeBadgesPrimary")
         End Get
@@ -202,7 +202,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property MinFreeBadgesShare As Integer Implements ExhibitionInfo.IExhibitionProduct.MinFreeBadgesShare
+    Public Overridable Property MinFreeBadgesShare As Integer Implements API.ExhibitionInfo.IExhibitionProduct.MinFreeBadgesShare
         Get
             Return Getter(Of Integer)("MinFreeBadgesShare")
         End Get
@@ -214,7 +214,7 @@ Public Class ExhibitionProduct
 
     <Description("Minimum Qty rule")> _
     <Bindable(True)> _
-    Public Overridable Property FreeBadgeRuleCode As ICode Implements ExhibitionInfo.IExhibitionProduct.FreeBadgeRuleCode
+    Public Overridable Property FreeBadgeRuleCode As ICode Implements API.ExhibitionInfo.IExhibitionProduct.FreeBadgeRuleCode
         Get
             Return Getter(Of ICode)("FreeBadgeRuleCode")
         End Get
@@ -223,7 +223,7 @@ Public Class ExhibitionProduct
         End Set
     End Property
     <Bindable(True)> _
-    Public Property FreeBadgeRuleCodeString As String Implements ExhibitionInfo.IExhibitionProduct.FreeBadgeRuleCodeString
+    Public Property FreeBadgeRuleCodeString As String Implements API.ExhibitionInfo.IExhibitionProduct.FreeBadgeRuleCodeString
         Get
             Return Getter(Of String)("FreeBadgeRuleCode", True)
         End Get
@@ -237,7 +237,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property FreeBadgesPer As Integer Implements ExhibitionInfo.IExhibitionProduct.FreeBadgesPer
+    Public Overridable Property FreeBadgesPer As Integer Implements API.ExhibitionInfo.IExhibitionProduct.FreeBadgesPer
         Get
             Return Getter(Of Integer)("FreeBadgesPer")
         End Get
@@ -249,7 +249,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property FreeBadgePerSquareUnit As Integer Implements ExhibitionInfo.IExhibitionProduct.FreeBadgePerSquareUnit
+    Public Overridable Property FreeBadgePerSquareUnit As Integer Implements API.ExhibitionInfo.IExhibitionProduct.FreeBadgePerSquareUnit
         Get
             Return Getter(Of Integer)("FreeBadgePerSquareUnit")
         End Get
@@ -261,7 +261,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property PointsPerDollar As Decimal Implements ExhibitionInfo.IExhibitionProduct.PointsPerDollar
+    Public Overridable Property PointsPerDollar As Decimal Implements API.ExhibitionInfo.IExhibitionProduct.PointsPerDollar
         Get
             Return Getter(Of Decimal)("PointsPerDollar")
         End Get
@@ -273,7 +273,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property PointsPerBooth As Long Implements ExhibitionInfo.IExhibitionProduct.PointsPerBooth
+    Public Overridable Property PointsPerBooth As Long Implements API.ExhibitionInfo.IExhibitionProduct.PointsPerBooth
         Get
             Return Getter(Of Long)("PointsPerBooth")
         End Get
@@ -285,7 +285,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property PointsPerSquareUnit As Decimal Implements ExhibitionInfo.IExhibitionProduct.PointsPerSquareUnit
+    Public Overridable Property PointsPerSquareUnit As Decimal Implements API.ExhibitionInfo.IExhibitionProduct.PointsPerSquareUnit
         Get
             Return Getter(Of Decimal)("PointsPerSquareUnit")
         End Get
@@ -297,7 +297,7 @@ Public Class ExhibitionProduct
 
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable Property PointsThisProduct As Long Implements ExhibitionInfo.IExhibitionProduct.PointsThisProduct
+    Public Overridable Property PointsThisProduct As Long Implements API.ExhibitionInfo.IExhibitionProduct.PointsThisProduct
         Get
             Return Getter(Of Long)("PointsThisProduct")
         End Get
@@ -309,7 +309,7 @@ Public Class ExhibitionProduct
 
     <Description("Booth pricing")> _
     <Bindable(True)> _
-    Public Overridable Property BoothPricingCode As ICode Implements ExhibitionInfo.IExhibitionProduct.BoothPricingCode
+    Public Overridable Property BoothPricingCode As ICode Implements API.ExhibitionInfo.IExhibitionProduct.BoothPricingCode
         Get
             Return Getter(Of ICode)("BoothPricingCode")
         End Get
@@ -318,7 +318,7 @@ Public Class ExhibitionProduct
         End Set
     End Property
     <Bindable(True)> _
-    Public Property BoothPricingCodeString As String Implements ExhibitionInfo.IExhibitionProduct.BoothPricingCodeString
+    Public Property BoothPricingCodeString As String Implements API.ExhibitionInfo.IExhibitionProduct.BoothPricingCodeString
         Get
             Return Getter(Of String)("BoothPricingCode", True)
         End Get
@@ -336,7 +336,7 @@ Public Class ExhibitionProduct
     ''' </summary>
     <Description("Added By")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property AddedBy As String Implements ExhibitionInfo.IExhibitionProduct.AddedBy
+    Public Overridable ReadOnly Property AddedBy As String Implements API.ExhibitionInfo.IExhibitionProduct.AddedBy
         Get
             Return Getter(Of String)("AddedBy")
         End Get
@@ -345,7 +345,7 @@ Public Class ExhibitionProduct
 
     <Description("Added On")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property AddedOn As DateTime Implements ExhibitionInfo.IExhibitionProduct.AddedOn
+    Public Overridable ReadOnly Property AddedOn As DateTime Implements API.ExhibitionInfo.IExhibitionProduct.AddedOn
         Get
             Return Getter(Of DateTime)("AddedOn")
         End Get
@@ -354,7 +354,7 @@ Public Class ExhibitionProduct
 
     <Description("Changed By")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property ChangedBy As String Implements ExhibitionInfo.IExhibitionProduct.ChangedBy
+    Public Overridable ReadOnly Property ChangedBy As String Implements API.ExhibitionInfo.IExhibitionProduct.ChangedBy
         Get
             Return Getter(Of String)("ChangedBy")
         End Get
@@ -363,7 +363,7 @@ Public Class ExhibitionProduct
 
     <Description("Changed On")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property ChangedOn As DateTime Implements ExhibitionInfo.IExhibitionProduct.ChangedOn
+    Public Overridable ReadOnly Property ChangedOn As DateTime Implements API.ExhibitionInfo.IExhibitionProduct.ChangedOn
         Get
             Return Getter(Of DateTime)("ChangedOn")
         End Get
@@ -376,7 +376,7 @@ Public Class ExhibitionProduct
     ''' </summary>
     <Description("Concurrency Id")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property ConcurrencyId As Long Implements ExhibitionInfo.IExhibitionProduct.ConcurrencyId
+    Public Overridable ReadOnly Property ConcurrencyId As Long Implements API.ExhibitionInfo.IExhibitionProduct.ConcurrencyId
         Get
             Return Getter(Of Long)("ConcurrencyId")
         End Get
@@ -389,7 +389,7 @@ Public Class ExhibitionProduct
     ''' </summary>
     <Description("Exhibition Customer Points")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property CustomerPoints As ExhibitionInfo.IExhibitionCustomerPoints Implements ExhibitionInfo.IExhibitionProduct.CustomerPoints
+    Public Overridable ReadOnly Property CustomerPoints As API.ExhibitionInfo.IExhibitionCustomerPoints Implements API.ExhibitionInfo.IExhibitionProduct.CustomerPoints
         Get
             Return Getter(Of ExhibitionInfo.IExhibitionCustomerPoints)("CustomerPoints")
         End Get
@@ -398,7 +398,7 @@ Public Class ExhibitionProduct
 
     <Description("Exhibition Product Locations")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property Locations As ExhibitionInfo.IExhibitionProductLocations Implements ExhibitionInfo.IExhibitionProduct.Locations
+    Public Overridable ReadOnly Property Locations As API.ExhibitionInfo.IExhibitionProductLocations Implements API.ExhibitionInfo.IExhibitionProduct.Locations
         Get
             Return Getter(Of ExhibitionInfo.IExhibitionProductLocations)("Locations")
         End Get
@@ -407,7 +407,7 @@ Public Class ExhibitionProduct
 
     <Description("Exhibition Event Space Cancellation Fees")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property SpaceReductionFees As ExhibitionInfo.IExhibitionSpaceReductionFees Implements ExhibitionInfo.IExhibitionProduct.SpaceReductionFees
+    Public Overridable ReadOnly Property SpaceReductionFees As API.ExhibitionInfo.IExhibitionSpaceReductionFees Implements API.ExhibitionInfo.IExhibitionProduct.SpaceReductionFees
         Get
             Return Getter(Of ExhibitionInfo.IExhibitionSpaceReductionFees)("SpaceReductionFees")
         End Get
@@ -419,7 +419,7 @@ Public Class ExhibitionProduct
     ''' </summary>
     <Description("")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property ProductInfo As ProductInfo.IProduct Implements ExhibitionInfo.IExhibitionProduct.ProductInfo
+    Public Overridable ReadOnly Property ProductInfo As API.ProductInfo.IProduct Implements API.ExhibitionInfo.IExhibitionProduct.ProductInfo
         Get
             Return Getter(Of ProductInfo.IProduct)("ProductInfo")
         End Get
@@ -428,7 +428,7 @@ Public Class ExhibitionProduct
 
     <Description("Exhibition Booth Requests")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property BoothRequests As ExhibitionInfo.IExhibitionBoothRequests Implements ExhibitionInfo.IExhibitionProduct.BoothRequests
+    Public Overridable ReadOnly Property BoothRequests As API.ExhibitionInfo.IExhibitionBoothRequests Implements API.ExhibitionInfo.IExhibitionProduct.BoothRequests
         Get
             Return Getter(Of ExhibitionInfo.IExhibitionBoothRequests)("BoothRequests")
         End Get
@@ -441,7 +441,7 @@ Public Class ExhibitionProduct
     ''' </summary>
     <Description("Booth Location (Pavilion/Booth)")> _
     <Bindable(True)> _
-    Public Overridable Property Location As String Implements ExhibitionInfo.IExhibitionProduct.Location
+    Public Overridable Property Location As String Implements API.ExhibitionInfo.IExhibitionProduct.Location
         Get
             Return Getter(Of String)("Location")
         End Get
@@ -455,11 +455,11 @@ Public Class ExhibitionProduct
     ''' Friend so that other code in this assembly can attach the credits collection; nothing in
     ''' this class assigns it.
     ''' </summary>
-    Friend _SpaceCredits As ExhibitionInfo.IExhibitionSpaceCredits
+    Friend _SpaceCredits As API.ExhibitionInfo.IExhibitionSpaceCredits
 
     <Description("Exhibition Event Space Credits")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property SpaceCredits As ExhibitionInfo.IExhibitionSpaceCredits Implements ExhibitionInfo.IExhibitionProduct.SpaceCredits
+    Public Overridable ReadOnly Property SpaceCredits As API.ExhibitionInfo.IExhibitionSpaceCredits Implements API.ExhibitionInfo.IExhibitionProduct.SpaceCredits
         Get
             ' Unlike the other links, this does not go through Getter; it returns whatever was
             ' assigned to _SpaceCredits, and Nothing until then.
@@ -470,7 +470,7 @@ Public Class ExhibitionProduct
 
     <Description("Facility Customer Info")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property FacilityCustomerInfo As CustomerInfo.ICustomer Implements ExhibitionInfo.IExhibitionProduct.FacilityCustomerInfo
+    Public Overridable ReadOnly Property FacilityCustomerInfo As API.CustomerInfo.ICustomer Implements API.ExhibitionInfo.IExhibitionProduct.FacilityCustomerInfo
         Get
             Return Getter(Of CustomerInfo.ICustomer)("FacilityCustomerInfo")
         End Get
@@ -479,7 +479,7 @@ Public Class ExhibitionProduct
 
     <Description("Exhibition Product Booths")> _
     <Bindable(True)> _
-    Public Overridable ReadOnly Property ProductBooths As ExhibitionInfo.IExhibitionProductBooths Implements ExhibitionInfo.IExhibitionProduct.ProductBooths
+    Public Overridable ReadOnly Property ProductBooths As API.ExhibitionInfo.IExhibitionProductBooths Implements API.ExhibitionInfo.IExhibitionProduct.ProductBooths
         Get
             Return Getter(Of ExhibitionInfo.IExhibitionProductBooths)("ProductBooths")
         End Get

@@ -143,7 +143,7 @@ Public Class GLCashAccount
 '''  ApplicationEftInfo (FAEFT_INFORMATION) Collection
 '''  Collection of ApplicationEftInfo business objects
 	''' </summary>
-	Public Overridable ReadOnly Property ApplicationEftInfoList() As ApplicationInfo.IApplicationEftInfoList Implements IGLCashAccount.ApplicationEftInfoList
+	Public Overridable ReadOnly Property ApplicationEftInfoList() As API.ApplicationInfo.IApplicationEftInfoList Implements IGLCashAccount.ApplicationEftInfoList
 		Get
 			Return CType(Getter("ApplicationEftInfoList"), ApplicationInfo.IApplicationEftInfoList)
 		End Get
@@ -241,7 +241,7 @@ Public Class GLCashAccount
 #End Region
 
 #Region " ReceiptTypeInfo "
-	Public Overridable ReadOnly Property ReceiptTypeInfo() As AccountingInfo.IARReceiptType Implements IGLCashAccount.ReceiptTypeInfo
+	Public Overridable ReadOnly Property ReceiptTypeInfo() As API.AccountingInfo.IARReceiptType Implements IGLCashAccount.ReceiptTypeInfo
 		Get
 			Return CType(Getter("ReceiptTypeInfo"), AccountingInfo.IARReceiptType)
 		End Get

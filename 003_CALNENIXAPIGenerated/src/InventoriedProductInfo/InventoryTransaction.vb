@@ -367,31 +367,31 @@ Namespace InventoriedProductInfo
         ''' OrderLineInfo are read-only. They are absent from the sorted name list, so they follow
         ''' the listed properties.
         ''' </summary>
-        Public Overridable ReadOnly Property WarehouseInfo As ProductInfo.IProductWarehouse Implements IInventoryTransaction.WarehouseInfo
+        Public Overridable ReadOnly Property WarehouseInfo As API.ProductInfo.IProductWarehouse Implements IInventoryTransaction.WarehouseInfo
             Get
                 Return Getter("WarehouseInfo")
             End Get
         End Property
 
-        Public Overridable ReadOnly Property BinLocationInfo As ProductInfo.IProductWarehouseBin Implements IInventoryTransaction.BinLocationInfo
+        Public Overridable ReadOnly Property BinLocationInfo As API.ProductInfo.IProductWarehouseBin Implements IInventoryTransaction.BinLocationInfo
             Get
                 Return Getter("BinLocationInfo")
             End Get
         End Property
 
-        Public Overridable ReadOnly Property VendorInfo As CustomerInfo.ICustomer Implements IInventoryTransaction.VendorInfo
+        Public Overridable ReadOnly Property VendorInfo As API.CustomerInfo.ICustomer Implements IInventoryTransaction.VendorInfo
             Get
                 Return Getter("VendorInfo")
             End Get
         End Property
 
-        Public Overridable ReadOnly Property ProductInfo As ProductInfo.IProduct Implements IInventoryTransaction.ProductInfo
+        Public Overridable ReadOnly Property ProductInfo As API.ProductInfo.IProduct Implements IInventoryTransaction.ProductInfo
             Get
                 Return Getter("ProductInfo")
             End Get
         End Property
 
-        Public Overridable ReadOnly Property OrderLineInfo As OrderInfo.IOrderDetail Implements IInventoryTransaction.OrderLineInfo
+        Public Overridable ReadOnly Property OrderLineInfo As API.OrderInfo.IOrderDetail Implements IInventoryTransaction.OrderLineInfo
             Get
                 Return Getter("OrderLineInfo")
             End Get

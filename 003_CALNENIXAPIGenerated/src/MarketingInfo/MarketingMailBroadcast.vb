@@ -3,7 +3,6 @@ Imports System.Runtime.Serialization
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Interfaces
 Imports CALNENIX.API.MarketingInfo
-Imports App = CALNENIX.API.Core.Application
 
 
 Namespace MarketingInfo

@@ -379,7 +379,7 @@ Public Class MetadataValidationQuerys
 
 #End Region
 
-    Public Overloads ReadOnly Property Item(nIndex As Integer) As MetaDataInfo.IMetadataValidationQuery Implements IMetadataValidationQuerys.Item
+    Public Overloads ReadOnly Property Item(nIndex As Integer) As API.MetaDataInfo.IMetadataValidationQuery Implements IMetadataValidationQuerys.Item
 
         Get
 

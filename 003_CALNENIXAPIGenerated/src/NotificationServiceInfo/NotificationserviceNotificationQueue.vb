@@ -48,7 +48,7 @@ Public Class NotificationserviceNotificationQueues
     End Sub
 
 #Region "Default Property Overloads"
-    Public Default ReadOnly Property Item(ByVal nIndex As [Integer]) As INotificationserviceNotificationQueue
+    Public Default ReadOnly Property Item(ByVal nIndex As Integer) As INotificationserviceNotificationQueue
         Get
             ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers must
             ' check the result for Nothing before using it.
@@ -82,7 +82,7 @@ Public Class NotificationserviceNotificationQueues
 
 #End Region
 
-    Public Overloads Function Add(ByVal Item As INotificationserviceNotificationQueue) As [Integer]
+    Public Overloads Function Add(ByVal Item As INotificationserviceNotificationQueue) As Integer
         MyBase.Add(DirectCast(Item, IBusinessObject))
         ' The result is Count - 1 after the add. For example, adding to a collection of 3 items
         ' returns 3.

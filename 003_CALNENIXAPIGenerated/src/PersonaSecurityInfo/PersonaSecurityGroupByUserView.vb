@@ -58,7 +58,7 @@ Namespace PersonaSecurityInfo
             End Get
         End Property
         Public Overridable ReadOnly Property UserId() As String _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UserId
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UserId
             Get
                 ' Each property reads its value by name, so the string passed to Getter has to
                 ' equal the property name exactly. The compiler does not catch a typo here.
@@ -66,109 +66,109 @@ Namespace PersonaSecurityInfo
             End Get
         End Property
         Public Overridable ReadOnly Property GroupId() As String _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.GroupId
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.GroupId
             Get
                 Return CType(Getter("GroupId"), String)
             End Get
         End Property
         Public Overridable ReadOnly Property GroupName() As String _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.GroupName
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.GroupName
             Get
                 Return CType(Getter("GroupName"), String)
             End Get
         End Property
         Public Overridable ReadOnly Property GroupDescription() As String _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.GroupDescription
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.GroupDescription
             Get
                 Return CType(Getter("GroupDescription"), String)
             End Get
         End Property
         Public Overridable ReadOnly Property ActiveFlag() As System.Boolean _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.ActiveFlag
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.ActiveFlag
             Get
                 Return CType(Getter("ActiveFlag"), System.Boolean)
             End Get
         End Property
         Public Overridable ReadOnly Property UseApplicationDesignerFlag() As System.Boolean _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseApplicationDesignerFlag
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseApplicationDesignerFlag
             Get
                 Return CType(Getter("UseApplicationDesignerFlag"), System.Boolean)
             End Get
         End Property
         Public Overridable ReadOnly Property UseDbDesignerFlag() As System.Boolean _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseDbDesignerFlag
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseDbDesignerFlag
             Get
                 Return CType(Getter("UseDbDesignerFlag"), System.Boolean)
             End Get
         End Property
         Public Overridable ReadOnly Property UseToolbarDesignerFlag() As System.Boolean _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseToolbarDesignerFlag
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseToolbarDesignerFlag
             Get
                 Return CType(Getter("UseToolbarDesignerFlag"), System.Boolean)
             End Get
         End Property
         Public Overridable ReadOnly Property PublishScreensFlag() As System.Boolean _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.PublishScreensFlag
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.PublishScreensFlag
             Get
                 Return CType(Getter("PublishScreensFlag"), System.Boolean)
             End Get
         End Property
         Public Overridable ReadOnly Property AddedBy() As String _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.AddedBy
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.AddedBy
             Get
                 Return CType(Getter("AddedBy"), String)
             End Get
         End Property
         Public Overridable ReadOnly Property AddedOn() As System.DateTime _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.AddedOn
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.AddedOn
             Get
                 Return CType(Getter("AddedOn"), System.DateTime)
             End Get
         End Property
         Public Overridable ReadOnly Property ChangedBy() As String _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.ChangedBy
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.ChangedBy
             Get
                 Return CType(Getter("ChangedBy"), String)
             End Get
         End Property
         Public Overridable ReadOnly Property ChangedOn() As System.DateTime _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.ChangedOn
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.ChangedOn
             Get
                 Return CType(Getter("ChangedOn"), System.DateTime)
             End Get
         End Property
         Public Overridable ReadOnly Property ConcurrencyId() As Long _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.ConcurrencyId
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.ConcurrencyId
             Get
                 Return CType(Getter("ConcurrencyId"), Long)
             End Get
         End Property
         Public Overridable ReadOnly Property OrganizationId() As String _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.OrganizationId
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.OrganizationId
             Get
                 Return CType(Getter("OrganizationId"), String)
             End Get
         End Property
         Public Overridable ReadOnly Property OrganizationUnitId() As String _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.OrganizationUnitId
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.OrganizationUnitId
             Get
                 Return CType(Getter("OrganizationUnitId"), String)
             End Get
         End Property
         Public Overridable ReadOnly Property UseDebugToolsFlag() As System.Boolean _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseDebugToolsFlag
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseDebugToolsFlag
             Get
                 Return CType(Getter("UseDebugToolsFlag"), System.Boolean)
             End Get
         End Property
         Public Overridable ReadOnly Property UseStyleDesignerFlag() As System.Boolean _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseStyleDesignerFlag
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseStyleDesignerFlag
             Get
                 Return CType(Getter("UseStyleDesignerFlag"), System.Boolean)
             End Get
         End Property
         Public Overridable ReadOnly Property UseWebDesignerFlag() As System.Boolean _
-                   Implements PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseWebDesignerFlag
+                   Implements API.PersonaSecurityInfo.IPersonaSecurityGroupByUserView.UseWebDesignerFlag
             Get
                 Return CType(Getter("UseWebDesignerFlag"), System.Boolean)
             End Get

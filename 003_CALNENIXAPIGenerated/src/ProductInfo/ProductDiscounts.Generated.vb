@@ -10,7 +10,7 @@ Namespace ProductInfo
   System.ComponentModel.Description("A collection of ProductDiscount objects.")> _
   Public Class ProductDiscounts
     Inherits Core.BusinessObjectCollection
-    Implements ProductInfo.IProductDiscounts
+    Implements API.ProductInfo.IProductDiscounts
 
 #Region " Constructors "
 
@@ -71,7 +71,7 @@ Namespace ProductInfo
     ''' Overloads hides the base Item and returns the typed interface through DirectCast. An element
     ''' of another type in the list makes the cast throw.
     ''' </summary>
-    Default Public Overloads ReadOnly Property Item(nIndex As Integer) As ProductInfo.IProductDiscount
+    Default Public Overloads ReadOnly Property Item(nIndex As Integer) As API.ProductInfo.IProductDiscount
       Get
         ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers must
         ' check the result. VB's And does not short-circuit, but both comparisons are plain
@@ -90,7 +90,7 @@ Namespace ProductInfo
 
     ''' <summary>Load a collection of ProductDiscount objects.</summary>
     Public Overridable Overloads Sub Fill(ProductDiscountId As String, OrganizationId As String, OrganizationUnitId As String) _
-    Implements ProductInfo.IProductDiscounts.Fill
+    Implements API.ProductInfo.IProductDiscounts.Fill
       ' Reset clears any criteria left from an earlier load, so only these three key values filter
       ' the rows. The three filters match the key columns with KeyPosition 1 to 3.
       Filter.Reset()
@@ -102,8 +102,8 @@ Namespace ProductInfo
 
     ''' <summary>Add the specified ProductDiscount to the ProductDiscounts collection.</summary>
     ''' <param name="item">ProductDiscount to be added to the ProductDiscounts colleciton.</param>
-    Public Overloads Function Add(item As ProductInfo.IProductDiscount) As Integer _
-    Implements ProductInfo.IProductDiscounts.Add
+    Public Overloads Function Add(item As API.ProductInfo.IProductDiscount) As Integer _
+    Implements API.ProductInfo.IProductDiscounts.Add
       MyBase.Add(item)
       ' Returns the last index after the add. This is the new item's position only when the base
       ' Add appends at the end.
@@ -111,16 +111,16 @@ Namespace ProductInfo
     End Function
 
     ''' <summary>Add a new ProductDiscount to the ProductDiscounts collection.</summary>
-    Public Overloads Function AddNew() As ProductInfo.IProductDiscount _
-    Implements ProductInfo.IProductDiscounts.AddNew
+    Public Overloads Function AddNew() As API.ProductInfo.IProductDiscount _
+    Implements API.ProductInfo.IProductDiscounts.AddNew
       ' DirectCast throws if the base creates an object that does not implement IProductDiscount.
       Return DirectCast(MyBase.AddNew, ProductInfo.IProductDiscount)
     End Function
 
     ''' <summary>Create a new ProductDiscount, but do not add it to the ProductDiscounts collection.</summary>
     ''' <returns>The new ProductDiscount object.</returns>
-    Public Overloads Function CreateNew() As ProductInfo.IProductDiscount _
-    Implements ProductInfo.IProductDiscounts.CreateNew
+    Public Overloads Function CreateNew() As API.ProductInfo.IProductDiscount _
+    Implements API.ProductInfo.IProductDiscounts.CreateNew
       Dim businessObject = MyBase.BaseCreateNew()
       ' The object is not placed in the collection, so the flag is what marks it as new rather
       ' than loaded. Callers must Add it themselves if it is to be part of this list.
@@ -129,8 +129,8 @@ Namespace ProductInfo
     End Function
 
     ''' <summary>Removes the specified ProductDiscount from the ProductDiscounts collection.</summary>
-    Public Overloads Sub Remove(item As ProductInfo.IProductDiscount) _
-    Implements ProductInfo.IProductDiscounts.Remove
+    Public Overloads Sub Remove(item As API.ProductInfo.IProductDiscount) _
+    Implements API.ProductInfo.IProductDiscounts.Remove
       MyBase.Remove(item)
 
     End Sub
@@ -139,16 +139,16 @@ Namespace ProductInfo
 
 #Region "Convenience Methods"
 
-    Public Overridable Overloads Sub CreateAutomaticDiscount(DiscountPercentage As Double, Optional DiscountAmount As Double = 0.0, Optional Products() As ProductInfo.IProduct = Nothing, Optional RateStructure As ProductInfo.IRateStructure = Nothing, _
-                                       Optional RateCode As Core.ICode = Nothing, Optional ProductClass As Core.ICode = Nothing, Optional PurchasingGroup As OrderInfo.IOrderPurchasingGroup = Nothing, Optional Customer As CustomerInfo.ICustomer = Nothing, Optional MarketCode As String = "", Optional SalesMethod As String = "") _
-    Implements ProductInfo.IProductDiscounts.CreateAutomaticDiscount
+    Public Overridable Overloads Sub CreateAutomaticDiscount(DiscountPercentage As Double, Optional DiscountAmount As Double = 0.0, Optional Products() As API.ProductInfo.IProduct = Nothing, Optional RateStructure As API.ProductInfo.IRateStructure = Nothing, _
+                                       Optional RateCode As Core.ICode = Nothing, Optional ProductClass As Core.ICode = Nothing, Optional PurchasingGroup As API.OrderInfo.IOrderPurchasingGroup = Nothing, Optional Customer As API.CustomerInfo.ICustomer = Nothing, Optional MarketCode As String = "", Optional SalesMethod As String = "") _
+    Implements API.ProductInfo.IProductDiscounts.CreateAutomaticDiscount
       ' Overridable so that a derived class can supply the behaviour. Calling this implementation
       ' always throws, whatever arguments are given.
       Throw New NotImplementedException(" CreateAutomaticDiscount is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 
     Public Overridable Overloads Sub CreateManualDiscount(DiscountPercentage As Double, Optional DiscountAmount As Double = 0.0, Optional QuantityFrom As Integer = -1, Optional QuantityTo As Integer = -1) _
-    Implements ProductInfo.IProductDiscounts.CreateManualDiscount
+    Implements API.ProductInfo.IProductDiscounts.CreateManualDiscount
       ' Like CreateAutomaticDiscount, this always throws here. Quantity defaults of -1 are outside
       ' the 0 to 99999 range declared for QuantityFrom and QuantityTo.
       Throw New NotImplementedException(" CreateManualDiscount is not implemeted in the generated layer.  Please use the base layer method.")

@@ -1,4 +1,3 @@
-Imports App = CALNENIX.API.Core.Application
 Imports System.ComponentModel
 
 Namespace ProductInfo

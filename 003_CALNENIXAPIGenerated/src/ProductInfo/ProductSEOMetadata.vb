@@ -18,7 +18,7 @@ Namespace ProductInfo
      System.ComponentModel.Description("A collection of Product SEO Metadata objects")> _
 Public Class ProductSEOMetadataList
 		Inherits BusinessObjectCollection
-        Implements ProductInfo.IProductSEOMetadataList
+        Implements API.ProductInfo.IProductSEOMetadataList
 
 
 #Region " Constructors "
@@ -63,7 +63,7 @@ Public Class ProductSEOMetadataList
 #Region " Methods "
 
 		'Custom Item Property allows client code to use friendly Interface types
-        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As ProductInfo.IProductSEOMetadata Implements ProductInfo.IProductSEOMetadataList.Item
+        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As API.ProductInfo.IProductSEOMetadata Implements API.ProductInfo.IProductSEOMetadataList.Item
             Get
                 ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers
                 ' must check the result for Nothing.
@@ -75,7 +75,7 @@ Public Class ProductSEOMetadataList
         End Property
 
         ' Filter for a particular product and name
-        Public Overridable Overloads Sub Fill(ByVal ProductId As Long, ByVal Name As String) Implements ProductInfo.IProductSEOMetadataList.Fill
+        Public Overridable Overloads Sub Fill(ByVal ProductId As Long, ByVal Name As String) Implements API.ProductInfo.IProductSEOMetadataList.Fill
             ' Load the Filter with appropriate values
             Filter.Reset()
             ' Filter values are passed as strings, so the Long id is converted. For example, 1042
@@ -88,14 +88,14 @@ Public Class ProductSEOMetadataList
         End Sub
 
         'Custom Add Method that exposes specific interface
-        Public Function Add(ByVal Item As ProductInfo.IProductSEOMetadata) As Integer Implements ProductInfo.IProductSEOMetadataList.Add
+        Public Function Add(ByVal Item As API.ProductInfo.IProductSEOMetadata) As Integer Implements API.ProductInfo.IProductSEOMetadataList.Add
             MyBase.Add(Item)
             ' Returns the last index, where an appended item lands.
             Return Count - 1
         End Function
 
         'Add a new object
-        Public Function AddNew() As ProductInfo.IProductSEOMetadata Implements ProductInfo.IProductSEOMetadataList.AddNew
+        Public Function AddNew() As API.ProductInfo.IProductSEOMetadata Implements API.ProductInfo.IProductSEOMetadataList.AddNew
             ' The cast sends the call to BindingList's AddNew, which creates the item and adds it
             ' to this list. DirectCast throws if the base collection is not a BindingList(Of
             ' IBusinessObject).
@@ -103,7 +103,7 @@ Public Class ProductSEOMetadataList
         End Function
 
         'Create a new Object
-        Public Function CreateNew() As ProductInfo.IProductSEOMetadata Implements ProductInfo.IProductSEOMetadataList.CreateNew
+        Public Function CreateNew() As API.ProductInfo.IProductSEOMetadata Implements API.ProductInfo.IProductSEOMetadataList.CreateNew
             ' Unlike AddNew, this builds the item through BaseCreateNew and then sets the
             ' new-object flag explicitly.
             Dim item As IBusinessObject = MyBase.BaseCreateNew()
@@ -113,7 +113,7 @@ Public Class ProductSEOMetadataList
 
 
         'Custom Remove Method that exposes specific interface
-        Public Overloads Sub Remove(ByVal Item As ProductInfo.IProductSEOMetadata) Implements ProductInfo.IProductSEOMetadataList.Remove
+        Public Overloads Sub Remove(ByVal Item As API.ProductInfo.IProductSEOMetadata) Implements API.ProductInfo.IProductSEOMetadataList.Remove
             MyBase.Remove(Item)
         End Sub
 
@@ -282,7 +282,7 @@ End Class
 Global.System.ComponentModel.Description("Product SEO Metadata")> _
 Public Class ProductSEOMetadata
     Inherits BusinessObject
-    Implements ProductInfo.IProductSEOMetadata
+    Implements API.ProductInfo.IProductSEOMetadata
 
 #Region " Base Method Overloads "
 
@@ -325,7 +325,7 @@ Public Class ProductSEOMetadata
 #Region " Public Properties/Methods "
 
     ' Expose Properties
-    Public Overridable Property ProductId As Long Implements ProductInfo.IProductSEOMetadata.ProductId
+    Public Overridable Property ProductId As Long Implements API.ProductInfo.IProductSEOMetadata.ProductId
         Get
             ' If Getter returns Nothing, CType yields 0. Date properties yield the default Date in
             ' the same case.
@@ -336,7 +336,7 @@ Public Class ProductSEOMetadata
         End Set
     End Property
 
-    Public Overridable Property Name As String Implements ProductInfo.IProductSEOMetadata.Name
+    Public Overridable Property Name As String Implements API.ProductInfo.IProductSEOMetadata.Name
         Get
             Return CType(Getter("Name"), String)
         End Get
@@ -345,7 +345,7 @@ Public Class ProductSEOMetadata
         End Set
     End Property
 
-    Public Overridable Property Content As String Implements ProductInfo.IProductSEOMetadata.Content
+    Public Overridable Property Content As String Implements API.ProductInfo.IProductSEOMetadata.Content
         Get
             Return CType(Getter("Content"), String)
         End Get
@@ -357,31 +357,31 @@ Public Class ProductSEOMetadata
     ''' <summary>
     ''' The system fields have no setters here, so callers cannot assign them through this class.
     ''' </summary>
-    Public Overridable ReadOnly Property AddedBy As String Implements ProductInfo.IProductSEOMetadata.AddedBy
+    Public Overridable ReadOnly Property AddedBy As String Implements API.ProductInfo.IProductSEOMetadata.AddedBy
         Get
             Return CType(Getter("AddedBy"), String)
         End Get
     End Property
 
-    Public Overridable ReadOnly Property AddedOn As Date Implements ProductInfo.IProductSEOMetadata.AddedOn
+    Public Overridable ReadOnly Property AddedOn As Date Implements API.ProductInfo.IProductSEOMetadata.AddedOn
         Get
             Return CType(Getter("AddedOn"), Date)
         End Get
     End Property
 
-    Public Overridable ReadOnly Property ChangedBy As String Implements ProductInfo.IProductSEOMetadata.ChangedBy
+    Public Overridable ReadOnly Property ChangedBy As String Implements API.ProductInfo.IProductSEOMetadata.ChangedBy
         Get
             Return CType(Getter("ChangedBy"), String)
         End Get
     End Property
 
-    Public Overridable ReadOnly Property ChangedOn As Date Implements ProductInfo.IProductSEOMetadata.ChangedOn
+    Public Overridable ReadOnly Property ChangedOn As Date Implements API.ProductInfo.IProductSEOMetadata.ChangedOn
         Get
             Return CType(Getter("ChangedOn"), Date)
         End Get
     End Property
 
-    Public Overridable ReadOnly Property ConcurrencyId As String Implements ProductInfo.IProductSEOMetadata.ConcurrencyId
+    Public Overridable ReadOnly Property ConcurrencyId As String Implements API.ProductInfo.IProductSEOMetadata.ConcurrencyId
         Get
             Return CType(Getter("ConcurrencyId"), String)
         End Get

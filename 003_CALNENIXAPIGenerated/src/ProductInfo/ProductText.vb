@@ -193,14 +193,14 @@ Namespace ProductInfo
       Throw New NotImplementedException(" RemoveText is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function CreateText(ByVal RelatedProductId As Long, _
+    Public Overridable Overloads Function CreateText(ByVal RelatedProductId As Long, _
                                            ByVal Text As String, _
                                            ByVal TextType As String, _
                                            Optional ByVal TextId As Long = 0) As IProductText Implements API.ProductInfo.IProductTextList.CreateText
       Throw New NotImplementedException(" CreateText is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 
-    Public Overridable Function CreateText(ByVal RelatedProductId As Long, _
+    Public Overridable Overloads Function CreateText(ByVal RelatedProductId As Long, _
                                            ByVal Text As String, _
                                            ByVal TextType As String, _
                                            ByVal Language As String, _

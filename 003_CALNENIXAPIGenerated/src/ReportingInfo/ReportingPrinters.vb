@@ -237,7 +237,7 @@ Namespace ReportingInfo
 
 #Region "Public Properties"
 
-		Public Overloads ReadOnly Property Item(ByVal nIndex As [Integer]) As CALNENIX.API.ReportingInfo.IReportingPrinter Implements CALNENIX.API.ReportingInfo.IReportingPrinters.Item
+		Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ReportingInfo.IReportingPrinter Implements CALNENIX.API.ReportingInfo.IReportingPrinters.Item
 			Get
 				' An index outside the list returns Nothing instead of throwing.
 				If nIndex >= 0 And nIndex < Me.Items.Count Then Return CType(MyBase.Item(nIndex), CALNENIX.API.ReportingInfo.IReportingPrinter)
@@ -256,7 +256,7 @@ Namespace ReportingInfo
 			Fill()
 		End Sub
 
-		Public Overloads Function Add(ByVal Item As CALNENIX.API.ReportingInfo.IReportingPrinter) As [Integer] Implements CALNENIX.API.ReportingInfo.IReportingPrinters.Add
+		Public Overloads Function Add(ByVal Item As CALNENIX.API.ReportingInfo.IReportingPrinter) As Integer Implements CALNENIX.API.ReportingInfo.IReportingPrinters.Add
 			MyBase.Add(Item)
 			' The returned index assumes MyBase.Add appends the item at the end.
 			Return Count - 1
