@@ -62,7 +62,7 @@ Namespace AdvertisingInfo
       End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal AdvertisementFileId As Long)
+    Public Overridable Overloads Sub Fill(ByVal AdvertisementFileId As Long)
       ' The filter is cleared first so that criteria left from an earlier fill do not combine with
       ' the id.
       Me.Filter.Reset()

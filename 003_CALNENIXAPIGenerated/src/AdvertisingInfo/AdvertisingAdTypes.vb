@@ -54,7 +54,7 @@ Namespace AdvertisingInfo
       End Get
     End Property
 
-    Public Overridable Sub Fill(AdTypeCode As String)
+    Public Overridable Overloads Sub Fill(AdTypeCode As String)
       ' Clears earlier criteria so that only AdTypeCode constrains this fill.
       Filter.Reset()
       Filter.Add("AdTypeCode", AdTypeCode)

@@ -69,7 +69,7 @@ Namespace AdvertisingInfo
         ''' Fills by the four key columns. The filter is reset first so that criteria left from an
         ''' earlier search or fill do not narrow this one.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ContractId As Long, ByVal ContractMediaId As Long)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ContractId As Long, ByVal ContractMediaId As Long)
 
 			'** Initialize the filter
 			Me.Filter.Reset()

@@ -88,7 +88,7 @@ Namespace AdvertisingInfo
         End Property
 
         ' Generated
-        Public Overridable Sub Fill(MasterCustomerId As String, SubCustomerId As Integer) Implements CALNENIX.API.AdvertisingInfo.IAdvertisingCustomers.Fill
+        Public Overridable Overloads Sub Fill(MasterCustomerId As String, SubCustomerId As Integer) Implements CALNENIX.API.AdvertisingInfo.IAdvertisingCustomers.Fill
             ' Clears any earlier filter conditions first; otherwise they would still apply and
             ' narrow this load beyond the customer asked for.
             Me.Filter.Reset()

@@ -77,7 +77,7 @@ Namespace AdvertisingInfo
 			End Get
 		End Property
 
-		Public Overridable Sub Fill(ProductId As Long)
+		Public Overridable Overloads Sub Fill(ProductId As Long)
 			' The filter is reset first so that criteria left over from an earlier Fill are not
 			' combined with the ProductId condition.
 			filter.Reset()

@@ -96,7 +96,7 @@ Public Class AdvertisingScheduleDetailYears
   ''' the schema below, while the filter entries are added by property name, so their order here
   ''' does not have to match.
   ''' </summary>
-  Public Overridable Sub Fill(ByVal AdvertisingScheduleId As String, ByVal RateCardYearCode As String, ByVal RateStructure As String, ByVal RateCode As String, ByVal CurrencyCode As String, ByVal OrganizationId As String, ByVal OrganizationUnitId As String)
+  Public Overridable Overloads Sub Fill(ByVal AdvertisingScheduleId As String, ByVal RateCardYearCode As String, ByVal RateStructure As String, ByVal RateCode As String, ByVal CurrencyCode As String, ByVal OrganizationId As String, ByVal OrganizationUnitId As String)
 
     ' Clears criteria left from an earlier load so they do not combine with the seven values set
     ' here.

@@ -57,7 +57,7 @@ Implements CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunications
 	End Property
 
 
-	Public Overridable Sub Fill(ByVal ApplicationBroadcastCommunicationId As Int64)
+	Public Overridable Overloads Sub Fill(ByVal ApplicationBroadcastCommunicationId As Int64)
 		' Clear earlier criteria first so this fill selects by the id alone.
 		Filter.Reset()
 		' Filter values are strings; an id of 42 is passed as "42".

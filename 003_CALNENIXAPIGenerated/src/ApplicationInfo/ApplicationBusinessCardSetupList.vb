@@ -92,7 +92,7 @@ Namespace ApplicationInfo
         ''' Loads only the rows whose OrganizationUnitId matches the argument. OrganizationId is not
         ''' part of the filter, so units with the same ID under different organizations all match.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationUnitId As System.String)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationUnitId As System.String)
             ' Clearing the filter first stops conditions from an earlier Fill or caller from
             ' narrowing this query.
             Filter.Reset()

@@ -111,7 +111,7 @@ Public Class ApplicationDocuments
     ''' </summary>
     ''' <param name="DocumentFileName"></param>
     ''' -----------------------------------------------------------------------------
-    Overridable Sub Fill(ByVal DocumentFileName As String)
+    Overridable Overloads Sub Fill(ByVal DocumentFileName As String)
 
         Dim Filter As CALNENIX.API.Core.IFilter
         Filter = Me.Filter

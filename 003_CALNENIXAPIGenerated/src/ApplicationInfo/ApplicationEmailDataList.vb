@@ -75,7 +75,7 @@ Namespace ApplicationInfo
     ''' <remarks>
     '''   The ApplicationEmailDataId is the unique identifier for a <see cref="ApplicationEmailData">ApplicationEmailData</see> object.
     ''' </remarks>
-    Public Overridable Sub Fill(ByVal ApplicationEmailDataId As Int64)
+    Public Overridable Overloads Sub Fill(ByVal ApplicationEmailDataId As Int64)
       ' Clearing first makes the id the only criterion. Otherwise any filters already on this list
       ' would be combined with it.
       Filter.Reset()

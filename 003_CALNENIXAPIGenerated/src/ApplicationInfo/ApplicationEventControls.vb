@@ -75,7 +75,7 @@ Namespace ApplicationInfo
         ''' key order, Subsystem before EventCode, while CreateDefaultSetups takes EventCode first;
         ''' swapping the two strings filters each value against the other column.
         ''' </summary>
-        Public Overridable Sub Fill(OrganizationId As String, OrganizationUnitId As String, Subsystem As String, EventCode As String) Implements IApplicationEventControls.Fill
+        Public Overridable Overloads Sub Fill(OrganizationId As String, OrganizationUnitId As String, Subsystem As String, EventCode As String) Implements IApplicationEventControls.Fill
             ' The filter is reset before the four key values are added, so criteria left from an
             ' earlier Fill are not combined with these.
             Filter.Reset()

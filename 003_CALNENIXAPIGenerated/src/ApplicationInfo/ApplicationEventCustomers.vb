@@ -96,7 +96,7 @@ Public Class ApplicationEventCustomers
     ''' <remarks>
     ''' </remarks>
     ''' --------------------------------------------------------------------------------
-    Public Overridable Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Subsystem As String, ByVal EventCode As String)
+    Public Overridable Overloads Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Subsystem As String, ByVal EventCode As String)
 
         ' The filter is cleared first so values from an earlier Fill or filter setup cannot narrow
         ' this load.

@@ -72,7 +72,7 @@ Namespace ApplicationInfo
    End Property
 
    '---------------------------------------------------------------------------
-   Public Overridable Sub Fill(ByVal ApplicationGdprMasterRetentionReferenceId As String)
+   Public Overridable Overloads Sub Fill(ByVal ApplicationGdprMasterRetentionReferenceId As String)
       ' The filter is cleared first so that conditions left from an earlier Fill do not combine
       ' with this id.
       Me.Filter.Reset()

@@ -80,7 +80,7 @@ Namespace ApplicationInfo
 
 #Region " Fill "
 
-    Public Overridable Sub Fill(ByVal Zipcode As String, ByVal City As String)
+    Public Overridable Overloads Sub Fill(ByVal Zipcode As String, ByVal City As String)
 
       ' Reset comes first so filters from an earlier Fill don't combine with these. Both key parts
       ' are then set, which targets one Zipcode and City pair.

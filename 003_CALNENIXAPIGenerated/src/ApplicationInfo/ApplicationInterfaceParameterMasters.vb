@@ -3,6 +3,7 @@ Imports System
 Imports System.Runtime.Serialization
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.ApplicationInfo
+Imports CALNENIX.Enumerations
 
 Namespace ApplicationInfo
     ''' <summary>

@@ -71,7 +71,7 @@ Namespace ApplicationInfo
 
 #Region " Fill "
 
-		Public Overridable Sub Fill(ByVal ViewName As System.String, ByVal ColumnKey As System.String) Implements IApplicationLetterColumns.Fill
+		Public Overridable Overloads Sub Fill(ByVal ViewName As System.String, ByVal ColumnKey As System.String) Implements IApplicationLetterColumns.Fill
 			' Reset drops earlier criteria so repeated calls do not stack filters. Both parts of
 			' the two-part key are set, so one call targets a single key.
 			Me.Filter.Reset()

@@ -203,7 +203,7 @@ Namespace ApplicationInfo
     Public Overridable ReadOnly Property [MetaQueryViewColumns]() As API.MetaDataInfo.IMetadataQueryViewColumns Implements IApplicationMetadataView.MetaQueryViewColumns
       Get
         'Standard Getter
-        Return CType(Getter("MetaQueryViewColumns"), MetaDataInfo.IMetadataQueryViewColumns)
+        Return CType(Getter("MetaQueryViewColumns"), API.MetaDataInfo.IMetadataQueryViewColumns)
       End Get
     End Property
 
@@ -213,7 +213,7 @@ Namespace ApplicationInfo
     Public Overridable ReadOnly Property [PersonaSecutiryApplicaiton]() As API.PersonaSecurityInfo.IPersonaSecurityApplication Implements IApplicationMetadataView.PersonaSecutiryApplicaiton
       Get
         'Standard Getter
-        Return CType(Getter("PersonaSecutiryApplicaiton"), PersonaSecurityInfo.IPersonaSecurityApplication)
+        Return CType(Getter("PersonaSecutiryApplicaiton"), API.PersonaSecurityInfo.IPersonaSecurityApplication)
       End Get
     End Property
 

@@ -356,12 +356,12 @@ Namespace ApplicationInfo
       ' same query columns to both.
       With New ListPropertyInfo
         .Name = "MetaQueryViewColumns"
-        .Type = GetType(MetaDataInfo.IMetadataQueryViewColumns)
+        .Type = GetType(API.MetaDataInfo.IMetadataQueryViewColumns)
         .PropertyType = PropertyTypeEnum.ListProperty
         .Caption = "Meta Query View Columns"
         .Description = "This list property displays the MetaQuery columns."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(MetaDataInfo.IMetadataQueryViewColumns)
+        .Relationship.TargetCollectionInterface = GetType(API.MetaDataInfo.IMetadataQueryViewColumns)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 0
         .Relationship.Add(New RelationshipPair("ViewName", "ViewName", True, ValuePropogationFlags.OnlyOnCreateNew))
@@ -374,12 +374,12 @@ Namespace ApplicationInfo
       ' BaseObjects kind.
       With New ListPropertyInfo
         .Name = "PersonaSecutiryApplicaiton"
-        .Type = GetType(PersonaSecurityInfo.IPersonaSecurityApplication)
+        .Type = GetType(API.PersonaSecurityInfo.IPersonaSecurityApplication)
         .PropertyType = PropertyTypeEnum.ListProperty
         .Caption = "PersonaSecutiryApplicaiton"
         .Description = "PersonaSecutiryApplicaiton list property will be used to manage APP_META_VIEW table"
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(PersonaSecurityInfo.IPersonaSecurityApplications)
+        .Relationship.TargetCollectionInterface = GetType(API.PersonaSecurityInfo.IPersonaSecurityApplications)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         .Relationship.Add(New RelationshipPair("Application", "Application", True, ValuePropogationFlags.OnlyOnCreateNew))

@@ -81,7 +81,7 @@ Namespace ApplicationInfo
         ''' match key positions 1 to 3 in the schema, so this loads at most the rows for one
         ''' organization, org unit and product type.
         ''' </summary>
-        Public Overridable Sub Fill(OrganizationId As String, OrganizationUnitId As String, ProductTypeCode As String) Implements IApplicationOrganizationUnitAdvertisingProdDefaults.Fill
+        Public Overridable Overloads Sub Fill(OrganizationId As String, OrganizationUnitId As String, ProductTypeCode As String) Implements IApplicationOrganizationUnitAdvertisingProdDefaults.Fill
             Filter.Reset()
             Filter.Add("OrganizationId", OrganizationId)
             Filter.Add("OrganizationUnitId", OrganizationUnitId)

@@ -96,7 +96,7 @@ Namespace ApplicationInfo
     ''' </summary>
     ''' <remarks>This fill method will filter by Product Type code which is one of the keys
     ''' that includes org unit id and org id (both from app context). </remarks>
-    Public Overridable Sub Fill(ByVal ProductTypeCode As String)
+    Public Overridable Overloads Sub Fill(ByVal ProductTypeCode As String)
       ' Reset comes first so that criteria left from an earlier Fill are dropped. Only the product
       ' type code is then added as a filter before the reload.
       Filter.Reset()

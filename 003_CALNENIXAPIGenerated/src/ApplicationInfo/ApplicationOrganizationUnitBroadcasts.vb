@@ -73,7 +73,7 @@ Namespace ApplicationInfo
 			End Get
 		End Property
 
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String) Implements IApplicationOrganizationUnitBroadcasts.Fill
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String) Implements IApplicationOrganizationUnitBroadcasts.Fill
             ' Reset clears any earlier conditions, so the fill is limited to exactly this
             ' organization and organization unit.
             Me.Filter.Reset()

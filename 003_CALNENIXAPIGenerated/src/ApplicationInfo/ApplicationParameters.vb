@@ -67,7 +67,7 @@ Namespace ApplicationInfo
         ''' <summary> Fills collection with APPLICATION_PARAMETERS records.</summary>
         ''' <param name="Subsystem">Subsystem.</param>
         ''' <param name="ParameterName">Parameter name.</param>
-        Public Overridable Sub Fill(ByVal Subsystem As String, ByVal ParameterName As String) Implements IApplicationParameters.Fill
+        Public Overridable Overloads Sub Fill(ByVal Subsystem As String, ByVal ParameterName As String) Implements IApplicationParameters.Fill
             ' Resets the filter before adding criteria. Without the reset, conditions from an
             ' earlier Fill would stay and narrow this query.
             Me.Filter.reset()

@@ -58,11 +58,11 @@ Public Class ApplicationProductQuestions
             Name = "ApplicationProductQuestions"
         End If
         CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
-        _ListInterface = GetType(ApplicationInfo.IApplicationProductQuestions)
+        _ListInterface = GetType(API.ApplicationInfo.IApplicationProductQuestions)
         ' The list and item types are looked up from their interfaces rather than fixed here.
         ' InitializeSchema uses _ListInterface, so it depends on this having run first.
         _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
-        _ItemInterface = GetType(ApplicationInfo.IApplicationProductQuestion)
+        _ItemInterface = GetType(API.ApplicationInfo.IApplicationProductQuestion)
         _ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
@@ -82,7 +82,7 @@ Public Class ApplicationProductQuestions
             ' index, an index equal to Count, and any index on an empty collection, so callers
             ' must check the result for Nothing.
             If nIndex >= 0 And nIndex <= (Me.Items.Count - 1) Then
-                Item = DirectCast(MyBase.Item(nIndex), ApplicationInfo.IApplicationProductQuestion)
+                Item = DirectCast(MyBase.Item(nIndex), API.ApplicationInfo.IApplicationProductQuestion)
             Else
                 Item = Nothing
             End If
@@ -127,7 +127,7 @@ Public Class ApplicationProductQuestions
 #Region " AddNew "
 
     Public Overloads Function AddNew() As API.ApplicationInfo.IApplicationProductQuestion Implements API.ApplicationInfo.IApplicationProductQuestions.AddNew
-        Return DirectCast(MyBase.AddNew, ApplicationInfo.IApplicationProductQuestion)
+        Return DirectCast(MyBase.AddNew, API.ApplicationInfo.IApplicationProductQuestion)
     End Function
 
 #End Region
@@ -139,7 +139,7 @@ Public Class ApplicationProductQuestions
         objNew = MyBase.BaseCreateNew()
         ' Marks the object as new before it is handed out, so it is treated as unsaved.
         objNew.IsNewObjectFlag = True
-        Return DirectCast(objNew, ApplicationInfo.IApplicationProductQuestion)
+        Return DirectCast(objNew, API.ApplicationInfo.IApplicationProductQuestion)
     End Function
 
 #End Region
@@ -675,12 +675,12 @@ Public Class ApplicationProductQuestions
 
         With QuestionInfoProperty
             .Name = "QuestionInfo"
-            .Type = GetType(ApplicationInfo.IApplicationQuestion)
+            .Type = GetType(API.ApplicationInfo.IApplicationQuestion)
             .PropertyType = Enumerations.PropertyTypeEnum.List
             .Caption = "QuestionInfo"
             .Description = ""
             .IsValueType = CBool("False")
-            .Relationship.TargetCollectionInterface = GetType(ApplicationInfo.IApplicationQuestions)
+            .Relationship.TargetCollectionInterface = GetType(API.ApplicationInfo.IApplicationQuestions)
             .Relationship.MinOccurs = CInt("0")
             .Relationship.MaxOccurs = CInt("1")
             ' Joins on ApplicationQuestionId in both this schema and the question schema.
@@ -698,12 +698,12 @@ Public Class ApplicationProductQuestions
 
         With ProductInfoProperty
             .Name = "ProductInfo"
-            .Type = GetType(ProductInfo.IProduct)
+            .Type = GetType(API.ProductInfo.IProduct)
             .PropertyType = Enumerations.PropertyTypeEnum.List
             .Caption = "ProductInfo"
             .Description = ""
             .IsValueType = CBool("False")
-            .Relationship.TargetCollectionInterface = GetType(ProductInfo.IProducts)
+            .Relationship.TargetCollectionInterface = GetType(API.ProductInfo.IProducts)
             .Relationship.MinOccurs = CInt("0")
             .Relationship.MaxOccurs = CInt("1")
             ' Joins on ProductId in both this schema and the product schema, with at most one
@@ -752,7 +752,7 @@ Public Class ApplicationProductQuestions
         Dim myType As Type
         Dim myMethod As System.Reflection.MethodInfo
 
-        myType = App.GetAPITypeForInterface(GetType(ApplicationInfo.IApplicationProductQuestion))
+        myType = App.GetAPITypeForInterface(GetType(API.ApplicationInfo.IApplicationProductQuestion))
         ' FlattenHierarchy lets a public static PropertyDescriptors declared on a base of the item
         ' type be found too. If the type has more than one public static overload with this name,
         ' GetMethod throws AmbiguousMatchException.

@@ -65,7 +65,7 @@ Namespace ApplicationInfo
         ''' Loads the rows that match all three key columns. The filter names must match the Name
         ''' values declared in the schema.
         ''' </summary>
-        Public Overridable Sub Fill(Application As String, ByVal RegionName As String, ByVal Language As String)
+        Public Overridable Overloads Sub Fill(Application As String, ByVal RegionName As String, ByVal Language As String)
             ' Clears conditions left by an earlier call. Without it, repeated Fill calls would
             ' stack their filters.
             Filter.Reset()

@@ -59,7 +59,7 @@ Namespace ApplicationInfo
          End Get
       End Property
 
-      Public Overridable Sub Fill(ObjectName As String) Implements IApplicationSchemaDefinitions.Fill
+      Public Overridable Overloads Sub Fill(ObjectName As String) Implements IApplicationSchemaDefinitions.Fill
          ' Clearing the filter first keeps criteria from earlier calls from combining with this
          ' one.
          Filter.Reset()

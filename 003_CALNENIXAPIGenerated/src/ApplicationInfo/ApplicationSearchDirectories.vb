@@ -429,12 +429,12 @@ Public Class ApplicationSearchDirectories
             .Name = "FundRaisingEventDetails"
             ' The related fund-raising event details are aggregated, not owned, by each directory
             ' record.
-            .Type = GetType(FundRaisingInfo.IFundRaisingEventDetails)
+            .Type = GetType(API.FundRaisingInfo.IFundRaisingEventDetails)
             .PropertyType = PropertyTypeEnum.Relationship
             .Caption = "Fund Raising Event Details"
             .Description = ""
             .IsValueType = False
-            .Relationship.TargetCollectionInterface = GetType(FundRaisingInfo.IFundRaisingEventDetails)
+            .Relationship.TargetCollectionInterface = GetType(API.FundRaisingInfo.IFundRaisingEventDetails)
             .Relationship.MinOccurs = 0
             .Relationship.MaxOccurs = 0
             .Relationship.RelationshipType = RelationshipTypeEnum.Aggregation

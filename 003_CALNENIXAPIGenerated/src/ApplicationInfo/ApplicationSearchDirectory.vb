@@ -265,7 +265,7 @@ Namespace ApplicationInfo
             Get
                 ' Not listed in PropertyDescriptors, so it is left out of the fixed ordering
                 ' below.
-                Return CType(Getter("FundRaisingEventDetails"), FundRaisingInfo.IFundRaisingEventDetails)  ' Returns the value to the caller
+                Return CType(Getter("FundRaisingEventDetails"), API.FundRaisingInfo.IFundRaisingEventDetails)  ' Returns the value to the caller
             End Get
         End Property
 

@@ -61,7 +61,7 @@ Namespace ApplicationInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(ByVal ApplicationSfLookupDetailId As System.Int64)
+        Public Overridable Overloads Sub Fill(ByVal ApplicationSfLookupDetailId As System.Int64)
             ' Clears earlier criteria so the fill matches only this id. For example, id 42 becomes
             ' the filter text "42".
             Filter.Reset()

@@ -54,7 +54,7 @@ Namespace ApplicationInfo
 			End Get
 		End Property
 
-		Public Overridable Sub Fill(ByVal ApplicationSfMapId As Long)
+		Public Overridable Overloads Sub Fill(ByVal ApplicationSfMapId As Long)
 			' Clear any earlier criteria so the fill returns only the row with this key. The Long
 			' is passed as text, so 42 becomes "42".
 			Filter.Reset()

@@ -62,7 +62,7 @@ Public Class ApplicationTypes
             End If
         End Get
     End Property
-    Public Overridable Sub Fill(Subsystem As String, Type As String)
+    Public Overridable Overloads Sub Fill(Subsystem As String, Type As String)
         ' The filter is reset first so that repeated calls replace the previous Subsystem and Type
         ' criteria instead of adding to them.
         Me.Filter.Reset()

@@ -94,7 +94,7 @@ Namespace ApplicationInfo
       ''' <summary>
       ''' Retrieves a <see cref='API.ApplicationInfo.IApplicationExchangeRates'>Application Exchange Rates</see> object from the database using the specified key fields.
       ''' </summary>
-      Public Overridable Sub Fill(CurrencyCode As String, BaseCurrencyCode As String, XrateDate As Date)
+      Public Overridable Overloads Sub Fill(CurrencyCode As String, BaseCurrencyCode As String, XrateDate As Date)
          ' Reset runs before the three key criteria are added, so each call filters on this
          ' currency, base currency and date alone.
          Filter.Reset()

@@ -66,7 +66,7 @@ Namespace ApplicationInfo
         ''' <summary>
         ''' Fills the collection with business objects from the database using the specified criteria
         ''' </summary>
-        Public Overridable Sub Fill(ApplicationName As String, RunDate As Date, ArchiveRunmodeCode As String)
+        Public Overridable Overloads Sub Fill(ApplicationName As String, RunDate As Date, ArchiveRunmodeCode As String)
             ' The filter is reset first so criteria from an earlier Fill call are not combined
             ' with these three.
             Filter.Reset()

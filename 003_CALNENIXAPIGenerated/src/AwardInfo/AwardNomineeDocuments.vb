@@ -67,7 +67,7 @@ Public Class AwardNomineeDocuments
   ''' Reset must come before Add. Otherwise conditions left from an earlier fill would also narrow
   ''' this load. The id is passed as text, so 42 becomes "42".
   ''' </summary>
-  Public Overridable Sub Fill(AwardNomineeDocumentId As Long) Implements CALNENIX.API.AwardInfo.IAwardNomineeDocuments.Fill
+  Public Overridable Overloads Sub Fill(AwardNomineeDocumentId As Long) Implements CALNENIX.API.AwardInfo.IAwardNomineeDocuments.Fill
     Me.Filter.Reset()
     Me.Filter.Add("AwardNomineeDocumentId", CStr(AwardNomineeDocumentId))
     Me.Fill()

@@ -61,7 +61,7 @@ Namespace AwardInfo
 				End If
 			End Get
 		End Property
-		Public Overridable Sub Fill( AwardProgramLinkId as Long ) Implements API.AwardInfo.IAwardProgramLinks.Fill
+		Public Overridable Overloads Sub Fill( AwardProgramLinkId as Long ) Implements API.AwardInfo.IAwardProgramLinks.Fill
 			' The filter must be cleared first. Otherwise criteria left from an earlier fill would
 			' combine with this id.
 			Filter.Reset()

@@ -212,7 +212,7 @@ Namespace AwardInfo
         End Property
         Public Overridable ReadOnly Property Reviewer As API.CustomerInfo.ICustomer Implements IAwardProgramReviewer.Reviewer
             Get
-                Return CType(Getter("Reviewer"), CustomerInfo.ICustomer)
+                Return CType(Getter("Reviewer"), API.CustomerInfo.ICustomer)
             End Get
         End Property
         Public Overridable ReadOnly Property ReviewerPrimaryEmail As String Implements IAwardProgramReviewer.ReviewerPrimaryEmail

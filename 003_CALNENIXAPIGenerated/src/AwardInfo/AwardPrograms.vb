@@ -88,7 +88,7 @@ Namespace AwardInfo
 		''' <summary>
 		''' Loads only the programs of one award.
 		''' </summary>
-		Public Overridable Sub Fill(ByVal AwardId As Long) Implements CALNENIX.API.AwardInfo.IAwardPrograms.Fill
+		Public Overridable Overloads Sub Fill(ByVal AwardId As Long) Implements CALNENIX.API.AwardInfo.IAwardPrograms.Fill
 			' Earlier criteria are cleared first so a previous filter cannot narrow this load;
 			' only the AwardId condition remains.
 			Filter.Reset()

@@ -68,7 +68,7 @@ Namespace BusinessIntelligenceSystemInfo
       End Get
     End Property
 
-    Public Overridable Sub Fill(SubsystemKey As String)
+    Public Overridable Overloads Sub Fill(SubsystemKey As String)
       ' The filter is reset first so criteria left from an earlier load are not combined with the
       ' key. Only then does Fill run with the single SubsystemKey condition.
       Filter.Reset()

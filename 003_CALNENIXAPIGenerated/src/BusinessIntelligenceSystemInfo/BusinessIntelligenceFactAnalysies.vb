@@ -78,7 +78,7 @@ Namespace BusinessIntelligenceSystemInfo
         ''' Filters on all five key columns declared in InitializeSchema, in their key order, and
         ''' then loads.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal CategoryKey As String, ByVal PeriodKey As String, ByVal ProductKey As String, ByVal StateKey As String, ByVal SubsystemKey As String) Implements IBusinessIntelligenceFactAnalysies.Fill
+        Public Overridable Overloads Sub Fill(ByVal CategoryKey As String, ByVal PeriodKey As String, ByVal ProductKey As String, ByVal StateKey As String, ByVal SubsystemKey As String) Implements IBusinessIntelligenceFactAnalysies.Fill
             ' Clears any earlier conditions so a second Fill does not combine its keys with those
             ' of the previous call.
             Filter.Reset()

@@ -255,7 +255,7 @@ Namespace BusinessIntelligenceSystemInfo
         ''' </summary>
         Public Overridable ReadOnly Property ProductInfo() As API.ProductInfo.IProduct Implements IBusinessIntelligenceProductGoal.ProductInfo
             Get
-                Return Getter(Of ProductInfo.IProduct)("ProductInfo")
+                Return Getter(Of API.ProductInfo.IProduct)("ProductInfo")
             End Get
         End Property
 

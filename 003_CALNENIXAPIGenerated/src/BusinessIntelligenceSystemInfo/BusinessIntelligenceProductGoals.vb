@@ -69,7 +69,7 @@ Public Class BusinessIntelligenceProductGoals
   End Property
 
 
-  Public Overridable Sub Fill(ProductId As Int64, CategoryKey As Int64) Implements IBusinessIntelligenceProductGoals.Fill
+  Public Overridable Overloads Sub Fill(ProductId As Int64, CategoryKey As Int64) Implements IBusinessIntelligenceProductGoals.Fill
     ' Reset first so criteria left from an earlier Fill or set by the caller do not stack on top
     ' of these two.
     Me.Filter.Reset()

@@ -95,7 +95,7 @@ Namespace CertificationInfo
   ''' Loads the rows that match all seven values. This includes the application date, so a document
   ''' is matched to one application of a customer for one certification.
   ''' </summary>
-  Public Overridable Sub Fill(ByVal CertificationCustomerRelatedDocumentId As Date, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CertificationCode As String, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal ApplicationDate As Date) 
+  Public Overridable Overloads Sub Fill(ByVal CertificationCustomerRelatedDocumentId As Date, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CertificationCode As String, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal ApplicationDate As Date) 
     ' Clears earlier conditions so that filters from a previous Fill are not combined with these.
     Me.Filter.Reset()
     ' The filter takes text. Dates and the integer go through CStr, so the date text follows the

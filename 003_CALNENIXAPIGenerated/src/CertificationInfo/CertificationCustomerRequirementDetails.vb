@@ -91,7 +91,7 @@ Namespace CertificationInfo
         ''' and application date. Every part is added to the filter, so only an exact key match is
         ''' asked for.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As System.String, ByVal OrganizationUnitId As System.String, ByVal CertificationCode As System.String, ByVal RequirementId As System.String, ByVal OptionNumber As System.Int32, ByVal MasterCustomerId As System.String, ByVal SubCustomerId As System.Int32, ByVal ApplicationDate As System.DateTime) Implements CALNENIX.API.CertificationInfo.ICertificationCustomerRequirementDetails.Fill
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As System.String, ByVal OrganizationUnitId As System.String, ByVal CertificationCode As System.String, ByVal RequirementId As System.String, ByVal OptionNumber As System.Int32, ByVal MasterCustomerId As System.String, ByVal SubCustomerId As System.Int32, ByVal ApplicationDate As System.DateTime) Implements CALNENIX.API.CertificationInfo.ICertificationCustomerRequirementDetails.Fill
             ' Reset clears the conditions from any earlier Fill on this instance. Without it, a
             ' second call would add a second set of eight key conditions on top of the first.
             Filter.Reset()

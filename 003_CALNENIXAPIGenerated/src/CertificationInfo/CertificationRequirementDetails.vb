@@ -67,7 +67,7 @@ Namespace CertificationInfo
 		''' over into this query. The five values cover every key column (KeyPosition 1 to 5), so
 		''' the query is narrowed to one requirement option.
 		''' </summary>
-		Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CertificationCode As String, ByVal RequirementId As String, ByVal OptionNumber As Integer) Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetails.Fill
+		Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CertificationCode As String, ByVal RequirementId As String, ByVal OptionNumber As Integer) Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetails.Fill
 			Filter.Reset()
 			Filter.Add("OrganizationId", OrganizationId)
 			Filter.Add("OrganizationUnitId", OrganizationUnitId)

@@ -70,7 +70,7 @@ Namespace CertificationInfo
         ''' values are the four key columns in key order, so a full set selects at most one
         ''' requirement.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CertificationCode As String, ByVal RequirementId As String)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CertificationCode As String, ByVal RequirementId As String)
             Filter.Reset()
             Filter.Add("OrganizationId", OrganizationId)
             Filter.Add("OrganizationUnitId", OrganizationUnitId)

@@ -70,7 +70,7 @@ Public Class CommitteeStructureMasters
 		End Get
 	End Property
 
-	Overridable Sub Fill(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Int32, ByVal BeginDate As DateTime)
+	Overridable Overloads Sub Fill(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Int32, ByVal BeginDate As DateTime)
 		' Clear earlier criteria first so they are not combined with the three set here. Together
 		' these three values match the full record key.
 		Me.Filter.Reset()

@@ -125,7 +125,7 @@ Namespace CreditCardInfo
         ''' </summary>
         ''' <param name="CreditCardBinRangeId"></param>
         ''' <remarks></remarks>
-        Public Overridable Sub Fill(ByVal CreditCardBinRangeId As Long)
+        Public Overridable Overloads Sub Fill(ByVal CreditCardBinRangeId As Long)
 
             ' Reset comes before Add so this fill is constrained by the id alone, not by criteria
             ' left from an earlier call.

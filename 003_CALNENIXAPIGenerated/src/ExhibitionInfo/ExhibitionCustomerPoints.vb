@@ -80,7 +80,7 @@ Public Class ExhibitionCustomerPoints
     ''' filters are the same fields as key positions 1 to 3 in the schema, so one exhibitor, sub ID
     ''' and product selects one record.
     ''' </summary>
-    Public Overridable Sub Fill(MasterCustomerId As String, SubCustomerId As Integer, ProductId As Long)
+    Public Overridable Overloads Sub Fill(MasterCustomerId As String, SubCustomerId As Integer, ProductId As Long)
         Me.Filter.Reset()
         Me.Filter.Add("MasterCustomerId", MasterCustomerId)
         ' The numeric keys are passed to the filter as strings. For example, SubCustomerId 0

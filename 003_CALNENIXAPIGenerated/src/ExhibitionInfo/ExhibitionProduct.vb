@@ -391,7 +391,7 @@ Public Class ExhibitionProduct
     <Bindable(True)> _
     Public Overridable ReadOnly Property CustomerPoints As API.ExhibitionInfo.IExhibitionCustomerPoints Implements API.ExhibitionInfo.IExhibitionProduct.CustomerPoints
         Get
-            Return Getter(Of ExhibitionInfo.IExhibitionCustomerPoints)("CustomerPoints")
+            Return Getter(Of API.ExhibitionInfo.IExhibitionCustomerPoints)("CustomerPoints")
         End Get
     End Property
 
@@ -400,7 +400,7 @@ Public Class ExhibitionProduct
     <Bindable(True)> _
     Public Overridable ReadOnly Property Locations As API.ExhibitionInfo.IExhibitionProductLocations Implements API.ExhibitionInfo.IExhibitionProduct.Locations
         Get
-            Return Getter(Of ExhibitionInfo.IExhibitionProductLocations)("Locations")
+            Return Getter(Of API.ExhibitionInfo.IExhibitionProductLocations)("Locations")
         End Get
     End Property
 
@@ -409,7 +409,7 @@ Public Class ExhibitionProduct
     <Bindable(True)> _
     Public Overridable ReadOnly Property SpaceReductionFees As API.ExhibitionInfo.IExhibitionSpaceReductionFees Implements API.ExhibitionInfo.IExhibitionProduct.SpaceReductionFees
         Get
-            Return Getter(Of ExhibitionInfo.IExhibitionSpaceReductionFees)("SpaceReductionFees")
+            Return Getter(Of API.ExhibitionInfo.IExhibitionSpaceReductionFees)("SpaceReductionFees")
         End Get
     End Property
 
@@ -421,7 +421,7 @@ Public Class ExhibitionProduct
     <Bindable(True)> _
     Public Overridable ReadOnly Property ProductInfo As API.ProductInfo.IProduct Implements API.ExhibitionInfo.IExhibitionProduct.ProductInfo
         Get
-            Return Getter(Of ProductInfo.IProduct)("ProductInfo")
+            Return Getter(Of API.ProductInfo.IProduct)("ProductInfo")
         End Get
     End Property
 
@@ -430,7 +430,7 @@ Public Class ExhibitionProduct
     <Bindable(True)> _
     Public Overridable ReadOnly Property BoothRequests As API.ExhibitionInfo.IExhibitionBoothRequests Implements API.ExhibitionInfo.IExhibitionProduct.BoothRequests
         Get
-            Return Getter(Of ExhibitionInfo.IExhibitionBoothRequests)("BoothRequests")
+            Return Getter(Of API.ExhibitionInfo.IExhibitionBoothRequests)("BoothRequests")
         End Get
     End Property
 
@@ -472,7 +472,7 @@ Public Class ExhibitionProduct
     <Bindable(True)> _
     Public Overridable ReadOnly Property FacilityCustomerInfo As API.CustomerInfo.ICustomer Implements API.ExhibitionInfo.IExhibitionProduct.FacilityCustomerInfo
         Get
-            Return Getter(Of CustomerInfo.ICustomer)("FacilityCustomerInfo")
+            Return Getter(Of API.CustomerInfo.ICustomer)("FacilityCustomerInfo")
         End Get
     End Property
 
@@ -481,7 +481,7 @@ Public Class ExhibitionProduct
     <Bindable(True)> _
     Public Overridable ReadOnly Property ProductBooths As API.ExhibitionInfo.IExhibitionProductBooths Implements API.ExhibitionInfo.IExhibitionProduct.ProductBooths
         Get
-            Return Getter(Of ExhibitionInfo.IExhibitionProductBooths)("ProductBooths")
+            Return Getter(Of API.ExhibitionInfo.IExhibitionProductBooths)("ProductBooths")
         End Get
     End Property
 
@@ -529,7 +529,7 @@ Public Class ExhibitionProduct
         BoundOnly(0) = New BindableAttribute(True)
         ' Properties come from the type App maps to IExhibitionProduct, which need not be this
         ' class, so a registered subclass's bindable properties appear too.
-        Props = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(ExhibitionInfo.IExhibitionProduct)), BoundOnly)
+        Props = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(API.ExhibitionInfo.IExhibitionProduct)), BoundOnly)
         ' Sort returns a new collection: names in SortOrder come first in that order, and the
         ' other bindable properties (the CodeString views and the linked collections) follow in
         ' default alphabetical order.

@@ -105,7 +105,7 @@ Namespace ExhibitionInfo
 		''' <summary>
 		''' Filters the collection down to one item and fills the collection
 		''' </summary>		
-		Public Overridable Sub Fill(ByVal ProductId As Long, ByVal EffectiveBeginDate As Date) 
+		Public Overridable Overloads Sub Fill(ByVal ProductId As Long, ByVal EffectiveBeginDate As Date) 
 			' Clears earlier criteria so a previous Fill does not carry its filter over into this
 			' one.
 			Me.Filter.Reset()

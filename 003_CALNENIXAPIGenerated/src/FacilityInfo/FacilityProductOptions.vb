@@ -114,7 +114,7 @@ Namespace FacilityInfo
         ''' <param name="RequirementSubcode">
         ''' A string value up to maximum length of 5 characters.
         ''' </param>
-        Public Overridable Sub Fill(ProductId As Long, RequirementCode As String, RequirementSubcode As String)
+        Public Overridable Overloads Sub Fill(ProductId As Long, RequirementCode As String, RequirementSubcode As String)
             ' Clears any previous filter state so conditions from an earlier call are not carried
             ' into this load.
             Me.Filter.Reset()

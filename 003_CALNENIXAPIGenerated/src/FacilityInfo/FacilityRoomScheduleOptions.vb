@@ -74,7 +74,7 @@ Namespace FacilityInfo
         End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal FacilityRoomScheduleOptionId As Long)
+    Public Overridable Overloads Sub Fill(ByVal FacilityRoomScheduleOptionId As Long)
         ' Reset comes first so that criteria left from an earlier fill do not combine with this
         ' id.
         Filter.Reset()

@@ -145,7 +145,7 @@ Public Class GLCashAccount
 	''' </summary>
 	Public Overridable ReadOnly Property ApplicationEftInfoList() As API.ApplicationInfo.IApplicationEftInfoList Implements IGLCashAccount.ApplicationEftInfoList
 		Get
-			Return CType(Getter("ApplicationEftInfoList"), ApplicationInfo.IApplicationEftInfoList)
+			Return CType(Getter("ApplicationEftInfoList"), API.ApplicationInfo.IApplicationEftInfoList)
 		End Get
 	End Property
 
@@ -243,7 +243,7 @@ Public Class GLCashAccount
 #Region " ReceiptTypeInfo "
 	Public Overridable ReadOnly Property ReceiptTypeInfo() As API.AccountingInfo.IARReceiptType Implements IGLCashAccount.ReceiptTypeInfo
 		Get
-			Return CType(Getter("ReceiptTypeInfo"), AccountingInfo.IARReceiptType)
+			Return CType(Getter("ReceiptTypeInfo"), API.AccountingInfo.IARReceiptType)
 		End Get
 	End Property
 #End Region

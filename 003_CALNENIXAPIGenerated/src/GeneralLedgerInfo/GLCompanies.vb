@@ -58,7 +58,7 @@ Public Class GLCompanies
 #End Region
 #Region " Named Fill Methods "
 
-  Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal CompanyNumber As String) Implements CALNENIX.API.GeneralLedgerInfo.IGLCompanies.Fill
+  Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal CompanyNumber As String) Implements CALNENIX.API.GeneralLedgerInfo.IGLCompanies.Fill
     ' Clearing the filter first stops conditions left from an earlier fill being combined with
     ' these two, so each call loads by exactly this organization and company number. The filters
     ' must be set before Fill runs.

@@ -63,7 +63,7 @@ Namespace GeneralLedgerInfo
 		''' Loads the pairs that match all five values that make up the key: organization, unit,
 		''' subsystem, revenue account and deferred account.
 		''' </summary>
-		Public Overridable Sub Fill(ByVal OrganizationId As String, _
+		Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, _
         ByVal OrganizationUnitId As String, _
         ByVal Subsystem As String, _
         ByVal RevenueAccount As String, _

@@ -70,7 +70,7 @@ Public Class GLSystemAccounts
     ''' <param name="nIndex">Index of GLSystemAccount</param>
     ''' <value>Reference to business object GLSystemAccount</value>
     ''' <returns>Reference to business object GLSystemAccount</returns>
-    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IGLSystemAccount
+    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IGLSystemAccount Implements IGLSystemAccounts.Item
         Get
             ' An index outside 0 to Count - 1, including a negative one, returns Nothing rather
             ' than throwing. And evaluates both tests, which does no harm here because neither

@@ -57,7 +57,7 @@ Namespace InventoriedProductInfo
 #Region "Methods"
     ''' <summary>Fetch data into the collection given the values of the contained filter properties.</summary>
     ''' <remarks>Generated, but may be extended.</remarks>
-    Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal WarehouseId As String, ByVal VendorShipViaCode As String) _
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal WarehouseId As String, ByVal VendorShipViaCode As String) _
                Implements CALNENIX.API.InventoriedProductInfo.IINV610ShipviaMappings.Fill
       Filter.Reset() ' Reset the filter.
       Filter.Add("WarehouseId", WarehouseId)

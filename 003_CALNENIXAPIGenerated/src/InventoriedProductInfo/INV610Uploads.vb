@@ -79,7 +79,7 @@ Namespace InventoriedProductInfo
 		''' <param name="ReportingJobId"></param>
 		''' <param name="OrderNumber"></param>
 		''' <param name="OrderLineNumber"></param>
-		Public Overridable Sub Fill(ByVal ReportingJobId As Long, ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal)
+		Public Overridable Overloads Sub Fill(ByVal ReportingJobId As Long, ByVal OrderNumber As String, ByVal OrderLineNumber As Decimal)
 			' Reset comes first so filter values from an earlier Fill do not combine with the new
 			' ones.
 			Filter.Reset()

@@ -65,7 +65,7 @@ As CALNENIX.API.LockBoxInfo.ILockBoxMap Implements CALNENIX.API.LockBoxInfo.ILoc
 
 #Region "Fill Methods"
 
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal MapId As String)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal MapId As String)
             ' Clears earlier conditions so that only this map's key restricts the fill.
             Filter.Reset()
             ' These three filters match key positions 1 to 3 in InitializeSchema, the full key of

@@ -677,7 +677,7 @@ Namespace MarketingInfo
     ''' <summary>
     ''' Fill loads the single detail row with the given ID into the collection.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal MarketingListDetailId As Long)
+    Public Overridable Overloads Sub Fill(ByVal MarketingListDetailId As Long)
 
       ' Criteria from any earlier fill are cleared first, so only the detail ID limits the load.
       ' The filter stays set after the call and applies to the next parameterless Fill.

@@ -63,7 +63,7 @@ Public Class MarketingListMapMasters
         End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal ListSourceCode As String, ByVal ListCategory As String)
+    Public Overridable Overloads Sub Fill(ByVal ListSourceCode As String, ByVal ListCategory As String)
         ' Reset clears earlier criteria so a second Fill does not combine them with these two
         ' values.
         Filter.Reset()

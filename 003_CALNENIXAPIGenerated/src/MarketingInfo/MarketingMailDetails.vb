@@ -77,7 +77,7 @@ Public Class MarketingMailDetails
 	''' <summary>
 	''' Populate a MarketingMailDetails collection according to its search parameters.
 	''' </summary>
-	Public Overridable Sub Fill(ByVal MarketingMailDetailId As Long)
+	Public Overridable Overloads Sub Fill(ByVal MarketingMailDetailId As Long)
 		' Clear earlier criteria first. Otherwise a filter left from a previous Fill would also
 		' restrict this lookup.
 		Filter.Reset()

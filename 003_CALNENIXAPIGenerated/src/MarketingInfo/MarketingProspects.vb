@@ -1,4 +1,5 @@
 Imports CALNENIX.API.Core
+Imports CALNENIX.Enumerations
 
 Namespace MarketingInfo
 

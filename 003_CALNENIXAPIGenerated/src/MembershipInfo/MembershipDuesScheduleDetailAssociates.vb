@@ -98,7 +98,7 @@ Public Class MembershipDuesScheduleDetailAssociates
 	''' <param name="BasisFrom"></param>
 	''' <param name="AssociateClassCode"></param>
 	''' <remarks></remarks>
-	Public Overridable Sub Fill(ByVal ScheduleId As String,
+	Public Overridable Overloads Sub Fill(ByVal ScheduleId As String,
 								 ByVal BasisFrom As Decimal,
 								 ByVal AssociateClassCode As String
 								 ) Implements IMembershipDuesScheduleDetailAssociates.Fill

@@ -76,7 +76,7 @@ Public Class MembershipGroups
 
 #Region " Public Methods "
 
-    Public Overridable Sub Fill(OrganizationId As String, OrganizationUnitId As String, MemberGroup As String)
+    Public Overridable Overloads Sub Fill(OrganizationId As String, OrganizationUnitId As String, MemberGroup As String)
         ' Earlier filter criteria are cleared first, so this load matches only the three values
         ' given here.
         Filter.Reset()

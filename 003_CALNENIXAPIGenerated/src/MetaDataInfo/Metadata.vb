@@ -252,7 +252,7 @@ Namespace MetaDataInfo
         ''' <summary>
         ''' Loads the tables that match one table name and one submitted state.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal TableName As String, ByVal SubmittedFlag As Boolean) Implements CALNENIX.API.MetaDataInfo.IMetadataTables.Fill
+        Public Overridable Overloads Sub Fill(ByVal TableName As String, ByVal SubmittedFlag As Boolean) Implements CALNENIX.API.MetaDataInfo.IMetadataTables.Fill
             ' Reset clears the criteria left by any earlier Fill. Without it, the conditions from
             ' repeated calls would pile up in the filter.
             Filter.Reset()

@@ -71,7 +71,7 @@ Public Class MetadataControlEvents
     ''' Loads the rows matching all six key fields. Filter.Reset runs first so that conditions from
     ''' an earlier fill do not narrow this one.
     ''' </summary>
-    Public Overridable Sub Fill(FormName As String, ControlName As String, ControlIndex As Integer, ParentForm As String, ControleventCode As String, SubmittedFlag As Boolean)
+    Public Overridable Overloads Sub Fill(FormName As String, ControlName As String, ControlIndex As Integer, ParentForm As String, ControleventCode As String, SubmittedFlag As Boolean)
         Filter.Reset()
 		Filter.Add("FormName", FormName)
 		Filter.Add("ControlName", ControlName)

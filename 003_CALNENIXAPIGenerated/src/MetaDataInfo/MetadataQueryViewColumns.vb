@@ -75,7 +75,7 @@ Public Class MetadataQueryViewColumns
     ''' <summary>
     ''' Loads the rows matching both key properties, ViewName and ColumnName.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal ViewName As String, ByVal ColumnName As String)
+    Public Overridable Overloads Sub Fill(ByVal ViewName As String, ByVal ColumnName As String)
         ' Clears earlier criteria so filters left from a previous Fill cannot narrow this load.
         Filter.Reset()
         Filter.Add("ViewName", ViewName)

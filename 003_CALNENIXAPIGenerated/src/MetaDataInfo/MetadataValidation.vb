@@ -385,7 +385,7 @@ Public Class MetadataValidationQuerys
 
             ' Out-of-range indexes, including negative ones, return Nothing instead of throwing.
             If nIndex >= 0 And nIndex < Items.Count Then
-                Return CType(MyBase.Item(nIndex), MetaDataInfo.IMetadataValidationQuery)
+                Return CType(MyBase.Item(nIndex), API.MetaDataInfo.IMetadataValidationQuery)
             Else
                 Return Nothing
             End If

@@ -116,7 +116,7 @@ Namespace NotificationServiceInfo
         ''' <param name= "NotificationId" >The search criteria for the NotificationId </param>
         ''' <param name= "NotificationProcessId" >The search criteria for the NotificationProcessId </param>
         ''' <param name= "NotificationProcessDetailId" >The search criteria for the NotificationProcessDetailId </param>
-        Public Overridable Sub Fill(ByVal NotificationId As Long,ByVal NotificationProcessId As Long,ByVal NotificationProcessDetailId As Long)
+        Public Overridable Overloads Sub Fill(ByVal NotificationId As Long,ByVal NotificationProcessId As Long,ByVal NotificationProcessDetailId As Long)
             ' The filter is cleared first so that criteria from an earlier Fill are not combined
             ' with these three. The keys are added in the same order as KeyPosition 1 to 3 in the
             ' schema. They are passed as text, so a key of 0 filters on "0" rather than being left

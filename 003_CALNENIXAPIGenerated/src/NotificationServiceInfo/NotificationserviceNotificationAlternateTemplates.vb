@@ -104,7 +104,7 @@ Namespace NotificationServiceInfo
         ''' <remarks>
         ''' Add filter statements with statements like:  Me.Filter.Add("SomePropertyName", SomeValue [,operator])
         ''' </remarks>
-        Public Overridable Sub Fill(ByVal AlternateTemplateId As Long)
+        Public Overridable Overloads Sub Fill(ByVal AlternateTemplateId As Long)
             With Me.Filter
                 ' Reset clears any earlier criteria first. Without it, the id test would be
                 ' combined with whatever filters were left from a previous fill.

@@ -67,7 +67,7 @@ System.ComponentModel.Description("A collection of Notificationservice Notificat
       End Get
     End Property
 
-    Public Overridable Sub Fill(ByVal NotificationId As Long, ByVal NotificationDetailId As Long, ByVal TableOrder As Integer, ByVal TableName As String)
+    Public Overridable Overloads Sub Fill(ByVal NotificationId As Long, ByVal NotificationDetailId As Long, ByVal TableOrder As Integer, ByVal TableName As String)
         ' Reset comes first so conditions from an earlier fill do not carry over. All four key
         ' columns are filtered, so if the key is unique at most one row matches. Filters are added
         ' by name, so their order need not follow the parameter order.

@@ -69,7 +69,7 @@ Namespace NotificationServiceInfo
         ''' Fills the Collection based on arguments
         ''' </summary>
         ''' -----------------------------------------------------------------------------
-        Public Overridable Sub Fill(ByVal NotificationId As Int64, ByVal OrganizationId As String, ByVal OrganizationUnitId As String)
+        Public Overridable Overloads Sub Fill(ByVal NotificationId As Int64, ByVal OrganizationId As String, ByVal OrganizationUnitId As String)
             ' Clears earlier conditions so that only the three below filter this fill.
             Filter.Reset()
 

@@ -101,7 +101,7 @@ Namespace PersonaSecurityInfo
       ''' <param name="OrganizationId"></param>
       ''' <param name="OrganizationUnitId"></param>
       ''' <remarks>Raises a FillException if unable to fill.</remarks>
-      Public Overridable Sub Fill(ByVal PersonaCode as string, ByVal UserId As String, ByVal OrganizationId As String, ByVal OrganizationUnitId As String)
+      Public Overridable Overloads Sub Fill(ByVal PersonaCode as string, ByVal UserId As String, ByVal OrganizationId As String, ByVal OrganizationUnitId As String)
         ' Reset clears criteria left from any earlier fill, so each call searches only on the four
         ' values passed here.
         Me.Filter.Reset()

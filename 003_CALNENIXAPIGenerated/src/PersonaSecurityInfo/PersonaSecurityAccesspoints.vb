@@ -98,7 +98,7 @@ Namespace PersonaSecurityInfo
     ''' </summary>
     ''' <param name="AccesspointCode">Access-point Code</param>
     ''' <remarks>The Fill method generated here will accept the indicated parameters, clear the existing DataFilter object, populate it with the current parameters, then call the base layer Fill method.</remarks>
-    Public Overridable Sub Fill(ByVal AccesspointCode As String)
+    Public Overridable Overloads Sub Fill(ByVal AccesspointCode As String)
       ' Reset discards criteria left from an earlier call, so this load is filtered only by the
       ' given access point code.
       Filter.Reset()

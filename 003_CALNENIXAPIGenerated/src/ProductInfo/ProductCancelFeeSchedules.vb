@@ -81,7 +81,7 @@ Namespace ProductInfo
       End Get
     End Property
 
-    Public Overridable Sub Fill(OrganizationId As String,
+    Public Overridable Overloads Sub Fill(OrganizationId As String,
                                 OrganizationUnitId As String,
                                 ScheduleId As String) Implements IProductCancelFeeSchedules.Fill
       ' The filter is cleared first so that criteria from an earlier fill do not narrow this one.

@@ -68,7 +68,7 @@ Public Class ProductCancelFees
     ''' five key columns declared in InitializeSchema (positions 1 to 5), so one fee row at most is
     ''' expected for a given set of arguments.
     ''' </summary>
-    Public Overridable Sub Fill(ProductId As Long, RateStructure As String, RateCode As String, CurrencyCode As String, EffectiveBeginDate As DateTime)
+    Public Overridable Overloads Sub Fill(ProductId As Long, RateStructure As String, RateCode As String, CurrencyCode As String, EffectiveBeginDate As DateTime)
         Filter.Reset()
         Filter.Add("ProductId", ProductId)
         Filter.Add("RateCode", RateCode)

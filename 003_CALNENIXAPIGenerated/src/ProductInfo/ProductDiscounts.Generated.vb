@@ -50,13 +50,13 @@ Namespace ProductInfo
       ' Places the collection in the Products namespace for lookups that use CALNENIXNamespace.
       CALNENIXNamespace = Enumerations.NamespaceEnum.Products
 
-      _ListInterface = GetType(ProductInfo.IProductDiscounts)
+      _ListInterface = GetType(API.ProductInfo.IProductDiscounts)
       ' The concrete list and item types are resolved at runtime from their interfaces through
       ' App, rather than fixed to a class here. A replacement registered for the interface is
       ' therefore picked up without editing this file.
       _ListType = App.GetAPITypeForInterface(_ListInterface)
 
-      _ItemInterface = GetType(ProductInfo.IProductDiscount)
+      _ItemInterface = GetType(API.ProductInfo.IProductDiscount)
       ' The item type is resolved the same way as the list type, so both follow whatever App maps
       ' the interfaces to.
       _ItemType = App.GetAPITypeForInterface(_ItemInterface)
@@ -77,7 +77,7 @@ Namespace ProductInfo
         ' check the result. VB's And does not short-circuit, but both comparisons are plain
         ' integer tests, so evaluating both is harmless.
         If nIndex >= 0 And nIndex < Items.Count Then
-          Return DirectCast(MyBase.Item(nIndex), ProductInfo.IProductDiscount)
+          Return DirectCast(MyBase.Item(nIndex), API.ProductInfo.IProductDiscount)
         Else
           Return Nothing
         End If
@@ -114,7 +114,7 @@ Namespace ProductInfo
     Public Overloads Function AddNew() As API.ProductInfo.IProductDiscount _
     Implements API.ProductInfo.IProductDiscounts.AddNew
       ' DirectCast throws if the base creates an object that does not implement IProductDiscount.
-      Return DirectCast(MyBase.AddNew, ProductInfo.IProductDiscount)
+      Return DirectCast(MyBase.AddNew, API.ProductInfo.IProductDiscount)
     End Function
 
     ''' <summary>Create a new ProductDiscount, but do not add it to the ProductDiscounts collection.</summary>
@@ -125,7 +125,7 @@ Namespace ProductInfo
       ' The object is not placed in the collection, so the flag is what marks it as new rather
       ' than loaded. Callers must Add it themselves if it is to be part of this list.
       businessObject.IsNewObjectFlag = True
-      Return DirectCast(businessObject, ProductInfo.IProductDiscount)
+      Return DirectCast(businessObject, API.ProductInfo.IProductDiscount)
     End Function
 
     ''' <summary>Removes the specified ProductDiscount from the ProductDiscounts collection.</summary>
@@ -185,7 +185,7 @@ Namespace ProductInfo
         .Name = "ProductDiscountId"
         .ColumnName = "PRODUCT_DISCOUNT_ID"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Discount ID"
         .Description = "This value property displays the product discount ID."
         .IsValueType = True
@@ -210,7 +210,7 @@ Namespace ProductInfo
         .Name = "OrganizationId"
         .ColumnName = "ORG_ID"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Organization"
         .Description = "This value property displays the organization ID."
         .IsValueType = True
@@ -232,7 +232,7 @@ Namespace ProductInfo
         .Name = "OrganizationUnitId"
         .ColumnName = "ORG_UNIT_ID"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Org Unit"
         .Description = "This value property displays the Org Unit ID."
         .IsValueType = True
@@ -252,7 +252,7 @@ Namespace ProductInfo
         .Name = "Description"
         .ColumnName = "DESCRIPTION"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Description"
         .Description = "This value property displays the description."
         .IsValueType = True
@@ -268,7 +268,7 @@ Namespace ProductInfo
         .Name = "ActiveFlag"
         .ColumnName = "ACTIVE_FLAG"
         .Type = GetType(Boolean)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Active"
         .Description = "This value property allows for the setting of the Active flag."
         .IsValueType = True
@@ -284,7 +284,7 @@ Namespace ProductInfo
         .Name = "ProductOrganizationUnitId"
         .ColumnName = "PRODUCT_ORG_UNIT_ID"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Member Org Unit"
         .Description = "This value property displays the product organization ID."
         .IsValueType = True
@@ -301,7 +301,7 @@ Namespace ProductInfo
         .Name = "ParentProduct"
         .ColumnName = "PARENT_PRODUCT"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Parent Product"
         .Description = "This value property displays the parent product.."
         .IsValueType = True
@@ -316,7 +316,7 @@ Namespace ProductInfo
         .Name = "ProductCode"
         .ColumnName = "PRODUCT_CODE"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Product Code"
         .Description = "This value property displays the product code."
         .IsValueType = True
@@ -331,7 +331,7 @@ Namespace ProductInfo
         .Name = "MemberParentProduct"
         .ColumnName = "MEMBER_PARENT_PRODUCT"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Parent Product"
         .Description = "This value property displays the parent product."
         .IsValueType = True
@@ -346,7 +346,7 @@ Namespace ProductInfo
         .Name = "MemberProductCode"
         .ColumnName = "MEMBER_PRODUCT_CODE"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Product Code"
         .Description = "This value property displays the product code."
         .IsValueType = True
@@ -361,7 +361,7 @@ Namespace ProductInfo
         .Name = "MasterCustomerId"
         .ColumnName = "MASTER_CUSTOMER_ID"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Customer ID"
         .Description = "This value property displays the customer ID."
         .IsValueType = True
@@ -386,7 +386,7 @@ Namespace ProductInfo
         .Name = "SubCustomerId"
         .ColumnName = "SUB_CUSTOMER_ID"
         .Type = GetType(Integer)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Sub ID"
         .Description = "This value property displays the subcustomer ID."
         .IsValueType = True
@@ -404,7 +404,7 @@ Namespace ProductInfo
         .Name = "QuantityFrom"
         .ColumnName = "QTY_FROM"
         .Type = GetType(Long)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Quantity from"
         .Description = "This value property displays the minimum amount of the product you must purchase to receive the discount."
         .IsValueType = True
@@ -421,7 +421,7 @@ Namespace ProductInfo
         .Name = "QuantityTo"
         .ColumnName = "QTY_TO"
         .Type = GetType(Long)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "To"
         .Description = "This value property displays the maximum amount of the product you can purchase and still recieve the diiscount."
         .IsValueType = True
@@ -437,7 +437,7 @@ Namespace ProductInfo
         .Name = "EffectiveBeginDate"
         .ColumnName = "EFFECTIVE_BEGIN_DATE"
         .Type = GetType(Date)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Valid from"
         .Description = "This value property displays the effective begin date."
         .IsValueType = True
@@ -451,7 +451,7 @@ Namespace ProductInfo
         .Name = "EffectiveEndDate"
         .ColumnName = "EFFECTIVE_END_DATE"
         .Type = GetType(Date)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Valid thru"
         .Description = "This value property displays the effective end date."
         .IsValueType = True
@@ -465,7 +465,7 @@ Namespace ProductInfo
         .Name = "DiscountPercentage"
         .ColumnName = "DISCOUNT_PCT"
         .Type = GetType(Decimal)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Discount Percent"
         .Description = "This value property displays the percentage discount."
         .IsValueType = True
@@ -484,7 +484,7 @@ Namespace ProductInfo
         .Name = "ManualFlag"
         .ColumnName = "MANUAL_FLAG"
         .Type = GetType(Boolean)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Manual Discount"
         .Description = "This value proeprty allows for the setting of the Manual Discount flag."
         .IsValueType = True
@@ -500,7 +500,7 @@ Namespace ProductInfo
         .Name = "AddedBy"
         .ColumnName = "ADDOPER"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Added by"
         .Description = "This value property displays the name of the person who added the record."
         .IsValueType = True
@@ -521,7 +521,7 @@ Namespace ProductInfo
         .Name = "AddedOn"
         .ColumnName = "ADDDATE"
         .Type = GetType(Date)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Added on"
         .Description = "This value property displays the date the record  was added."
         .IsValueType = True
@@ -537,7 +537,7 @@ Namespace ProductInfo
         .Name = "ChangedBy"
         .ColumnName = "MODOPER"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Modified by"
         .Description = "This value property displays the name of the person who last modified the record."
         .IsValueType = True
@@ -554,7 +554,7 @@ Namespace ProductInfo
         .Name = "ChangedOn"
         .ColumnName = "MODDATE"
         .Type = GetType(Date)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Modified on"
         .Description = "This value property displays the date the record was last modified."
         .IsValueType = True
@@ -569,7 +569,7 @@ Namespace ProductInfo
         .Name = "ConcurrencyId"
         .ColumnName = "CONCURRENCY_ID"
         .Type = GetType(Long)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Concurrency ID"
         .Description = "This value property displays the concurrency ID."
         .IsValueType = True
@@ -588,7 +588,7 @@ Namespace ProductInfo
         .Name = "OrderLevelFlag"
         .ColumnName = "ORDER_LEVEL_FLAG"
         .Type = GetType(Boolean)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Order Level"
         .Description = "This value property allows for the setting of the Order Level flag."
         .IsValueType = True
@@ -603,7 +603,7 @@ Namespace ProductInfo
         .Name = "FlatAmountFlag"
         .ColumnName = "FLAT_AMOUNT_FLAG"
         .Type = GetType(Boolean)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Fixed Line Level"
         .Description = "This value property allows for the setting of the Fixed Line Level flag."
         .IsValueType = True
@@ -618,7 +618,7 @@ Namespace ProductInfo
         .Name = "FlatDiscountAmount"
         .ColumnName = "FLAT_DISCOUNT_AMOUNT"
         .Type = GetType(Decimal)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Fixed Amount"
         .Description = "This value property displays the flat discount amount."
         .IsValueType = True
@@ -636,7 +636,7 @@ Namespace ProductInfo
         .Name = "ManualOverrideFlag"
         .ColumnName = "MANUAL_OVERRIDE_FLAG"
         .Type = GetType(Boolean)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Manual Override"
         .Description = "This value property allows for the setting of the Override Manually flag."
         .IsValueType = True
@@ -651,7 +651,7 @@ Namespace ProductInfo
         .Name = "MarketCode"
         .ColumnName = "MARKET_CODE"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Market Code"
         .Description = "This value property displays the market code."
         .IsValueType = True
@@ -666,7 +666,7 @@ Namespace ProductInfo
         .Name = "PurchasingGroup"
         .ColumnName = "PURCHASING_GROUP"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Purchasing Group"
         .Description = "This value property displays the purchasing group."
         .IsValueType = True
@@ -684,7 +684,7 @@ Namespace ProductInfo
         .Name = "QuantityDiscountDisplayForOnlineCustomersFlag"
         .ColumnName = "QTY_DISCOUNT_DISPLAY_FOR_ONLINE_CUSTOMERS_FLAG"
         .Type = GetType(Boolean)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Display on Web/Mobile for All Customers"
         .Description = "This value property controls if this discount need to be shown online on Purchase More and Save control."
         .IsValueType = True
@@ -699,7 +699,7 @@ Namespace ProductInfo
         .Name = "RateCode"
         .ColumnName = "RATE_CODE"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.AppCode)
         .Caption = "Rate Code"
         .Description = "This code property displays the Rate Code."
@@ -715,7 +715,7 @@ Namespace ProductInfo
         .Name = "ProductClassCode"
         .ColumnName = "PRODUCT_CLASS_CODE"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.ProductClassCode)
         .Caption = "Product Class"
         .Description = "This code property displays the Product Class code."
@@ -733,7 +733,7 @@ Namespace ProductInfo
         .Name = "OrderMethodCode"
         .ColumnName = "ORDER_METHOD_CODE"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.AppCode)
         .Caption = "Order Method"
         .Description = "This code property displays the Order Method Code."
@@ -748,7 +748,7 @@ Namespace ProductInfo
         .Name = "MemberOrganizationUnitId"
         .ColumnName = "MEMBER_ORG_UNIT_ID"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.OrganizationUnitLookup)
         .Caption = "Member Org Unit"
         .Description = "This code property displays the Member Org Unit ID."
@@ -765,7 +765,7 @@ Namespace ProductInfo
         .Name = "RateStructure"
         .ColumnName = "RATE_STRUCTURE"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         ' Rate Structure is the only code property declared with no lookup parameters.
         .Type = GetType(Core.RateStructureList)
         .Caption = "Rate Structure"
@@ -779,7 +779,7 @@ Namespace ProductInfo
         .Name = "Subsystem"
         .ColumnName = "SUBSYSTEM"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.AppSubsystem)
         .Caption = "Subsystem"
         .Description = "This code property displays the Subsystem."
@@ -794,7 +794,7 @@ Namespace ProductInfo
         .Name = "DiscountCategoryCode"
         .ColumnName = "DISCOUNT_CATEGORY_CODE"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.AppCode)
         .Caption = "Discount Category"
         .Description = "This code property displays the Discount Category Code."
@@ -809,7 +809,7 @@ Namespace ProductInfo
         .Name = "CustomerClassCode"
         .ColumnName = "CUSTOMER_CLASS_CODE"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.AppCode)
         .Caption = "Customer Class"
         .Description = "This code property displays the Customer Class Code."
@@ -824,7 +824,7 @@ Namespace ProductInfo
         .Name = "CustomerStatusCode"
         .ColumnName = "CUSTOMER_STATUS_CODE"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.AppCode)
         .Caption = "Customer Status"
         .Description = "This code property displays the Customer Status code."
@@ -839,7 +839,7 @@ Namespace ProductInfo
         .Name = "PurchasingGroupBillShipCode"
         .ColumnName = "PURCHASING_GROUP_BILL_SHIP_CODE"
         .IsValueType = True
-        .PropertyType = Core.PropertyTypeEnum.CodeProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.CodeProperty
         .Type = GetType(Core.AppCode)
         .Caption = "Earned By"
         .Description = "This code property displays value of PurchasingGroupBillShipCode"
@@ -855,12 +855,12 @@ Namespace ProductInfo
       listProp = New Core.ListPropertyInfo
       With listProp
         .Name = "Details"
-        .Type = GetType(ProductInfo.IProductDiscountDetails)
-        .PropertyType = Core.PropertyTypeEnum.ListProperty
+        .Type = GetType(API.ProductInfo.IProductDiscountDetails)
+        .PropertyType = Enumerations.PropertyTypeEnum.ListProperty
         .Caption = "Product Discount Details"
         .Description = "This list property displays the product's discount details."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(ProductInfo.IProductDiscountDetails)
+        .Relationship.TargetCollectionInterface = GetType(API.ProductInfo.IProductDiscountDetails)
         .Relationship.MinOccurs = 0
         ' MinOccurs and MaxOccurs are both 0 here and for Orders, unlike the customer and member
         ' product links, which allow at most one.
@@ -879,12 +879,12 @@ Namespace ProductInfo
       listProp = New Core.ListPropertyInfo
       With listProp
         .Name = "DiscountCustomer"
-        .Type = GetType(CustomerInfo.ICustomer)
-        .PropertyType = Core.PropertyTypeEnum.ListProperty
+        .Type = GetType(API.CustomerInfo.ICustomer)
+        .PropertyType = Enumerations.PropertyTypeEnum.ListProperty
         .Caption = "Discount Customer"
         .Description = "This list property displays the customer who the discount applies to."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomers)
+        .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomers)
         .Relationship.MinOccurs = 0
         ' MaxOccurs 1 allows at most one customer, keyed by MasterCustomerId plus SubCustomerId.
         .Relationship.MaxOccurs = 1
@@ -898,12 +898,12 @@ Namespace ProductInfo
       listProp = New Core.ListPropertyInfo
       With listProp
         .Name = "Orders"
-        .Type = GetType(OrderInfo.IOrderDetails)
-        .PropertyType = Core.PropertyTypeEnum.ListProperty
+        .Type = GetType(API.OrderInfo.IOrderDetails)
+        .PropertyType = Enumerations.PropertyTypeEnum.ListProperty
         .Caption = "Orders"
         .Description = "This list property displays any orders."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderDetails)
+        .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderDetails)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 0
         ' Orders are linked on ProductDiscountId alone, without organization or org unit. The
@@ -917,12 +917,12 @@ Namespace ProductInfo
       listProp = New Core.ListPropertyInfo
       With listProp
         .Name = "MemberProductInfo"
-        .Type = GetType(ProductInfo.IProduct)
-        .PropertyType = Core.PropertyTypeEnum.ListProperty
+        .Type = GetType(API.ProductInfo.IProduct)
+        .PropertyType = Enumerations.PropertyTypeEnum.ListProperty
         .Caption = "MemberProductInfo"
         .Description = "This list poperty displays information about the product."
         .IsValueType = False
-        .Relationship.TargetCollectionInterface = GetType(ProductInfo.IProducts)
+        .Relationship.TargetCollectionInterface = GetType(API.ProductInfo.IProducts)
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         ' The member fields map onto differently named product fields. MemberParentProduct maps to
@@ -942,7 +942,7 @@ Namespace ProductInfo
         ' and defaults to False.
         .Name = "IsSubsystemValid"
         .Type = GetType(Boolean)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Is Subsystem Valid"
         .Description = "This transient property validates whether the subsystem entered by the user is valid."
         .IsValueType = True
@@ -956,7 +956,7 @@ Namespace ProductInfo
         ' Unlike IsSubsystemValid, this transient flag declares no DefaultValue.
         .Name = "IsMemberProductValid"
         .Type = GetType(Boolean)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Is Member Product Valid"
         .Description = "This transient property is true if the product is valid."
         .IsValueType = True
@@ -970,7 +970,7 @@ Namespace ProductInfo
         ' flags.
         .Name = "MemberProductDescription"
         .Type = GetType(String)
-        .PropertyType = Core.PropertyTypeEnum.DataProperty
+        .PropertyType = Enumerations.PropertyTypeEnum.DataProperty
         .Caption = "Description"
         .Description = "This transient property displays the products description."
         .IsValueType = True
@@ -990,7 +990,7 @@ Namespace ProductInfo
     Public Overloads Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 
       ' this is here to work around a bug in .net... it cannot get property descriptors on an interface
-      Dim type = App.GetAPITypeForInterface(GetType(ProductInfo.IProductDiscount))
+      Dim type = App.GetAPITypeForInterface(GetType(API.ProductInfo.IProductDiscount))
       ' FlattenHierarchy with Static and Public also finds a shared PropertyDescriptors declared
       ' on a base class of the item type. A non-public or instance method is never found and leads
       ' to the TypeDescriptor fallback.

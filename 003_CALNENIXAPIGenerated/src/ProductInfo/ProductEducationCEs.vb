@@ -80,7 +80,7 @@ Public Class ProductEducationCEs
     ''' </summary>
     ''' <param name="ProductId">Product ID.</param>
     ''' <param name="CECreditTypeCode">CE Credit Type.</param>
-    Public Overridable Sub Fill(ProductId As Long, CECreditTypeCode As String) Implements CALNENIX.API.ProductInfo.IProductEducationCEs.Fill
+    Public Overridable Overloads Sub Fill(ProductId As Long, CECreditTypeCode As String) Implements CALNENIX.API.ProductInfo.IProductEducationCEs.Fill
         ' Reset clears conditions left from an earlier Fill so they do not combine with the two
         ' set here.
         Me.Filter.Reset()

@@ -73,7 +73,7 @@ Public Class ProductEducationList
     ''' <summary>
     ''' Loads the records for one product, replacing any earlier filter.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal ProductId As Long)
+    Public Overridable Overloads Sub Fill(ByVal ProductId As Long)
         ' Reset clears earlier criteria before the ProductId filter is added. Without it, a second
         ' Fill on the same list would combine both products' filters.
         Me.Filter.Reset()

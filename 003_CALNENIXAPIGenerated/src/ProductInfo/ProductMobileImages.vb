@@ -69,7 +69,7 @@ Namespace ProductInfo
 			End Get
 		End Property
 
-		Public Overridable Sub Fill(ProductId As Long)
+		Public Overridable Overloads Sub Fill(ProductId As Long)
 
 			' Clearing the filter first makes ProductId the only condition. Without it, conditions
 			' from an earlier Fill would also apply.

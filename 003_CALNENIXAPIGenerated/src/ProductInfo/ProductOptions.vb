@@ -54,7 +54,7 @@ Public Class ProductOptions
 			End If
 		End Get
 	End Property
-	Public Overridable Sub Fill(ByVal ProductOptionId As Decimal) Implements IProductOptions.Fill
+	Public Overridable Overloads Sub Fill(ByVal ProductOptionId As Decimal) Implements IProductOptions.Fill
 		' Clears earlier criteria so the load uses only this id. Without the reset, older filters
 		' would still narrow the result.
 		Filter.Reset()

@@ -58,7 +58,7 @@ Namespace ProductInfo
         '''<summary>
         ''' Fills the object's data based on the supplied key parameter values.
         '''</summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String _
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String _
                                    , ByVal ProductId As Long, ByVal UserId As String)
             ' Reset clears any earlier criteria first, so a previous Fill or filter cannot narrow
             ' or widen this load.

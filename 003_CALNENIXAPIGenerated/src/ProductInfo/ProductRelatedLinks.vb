@@ -105,7 +105,7 @@ Namespace ProductInfo
         ''' <summary>
         ''' Fill Collection 
         ''' </summary>
-        Public Overridable Sub Fill(ByVal ProductRelatedLinkId As Long, ByVal ProductId As Long)
+        Public Overridable Overloads Sub Fill(ByVal ProductRelatedLinkId As Long, ByVal ProductId As Long)
             ' Reset comes first so criteria from an earlier fill are not combined with these two.
             Me.Filter.Reset()
             ' Both key parts are always filtered, so a fill returns at most the one row with that

@@ -406,10 +406,10 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable Property [ProductId] As Long Implements IProductSEO.ProductId
             Get
-                Return Getter
+                Return Getter("ProductId")
             End Get
             Set(Value As Long)
-                Setter(Value)
+                Setter("ProductId", Value)
             End Set
         End Property
 
@@ -419,10 +419,10 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable Property [PageUrlMask] As String Implements IProductSEO.PageUrlMask
             Get
-                Return Getter
+                Return Getter("PageUrlMask")
             End Get
             Set(Value As String)
-                Setter(Value)
+                Setter("PageUrlMask", Value)
             End Set
         End Property
 
@@ -432,10 +432,10 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable Property [TitleContent] As String Implements IProductSEO.TitleContent
             Get
-                Return Getter
+                Return Getter("TitleContent")
             End Get
             Set(Value As String)
-                Setter(Value)
+                Setter("TitleContent", Value)
             End Set
         End Property
 
@@ -445,10 +445,10 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable Property [DescriptionContent] As String Implements IProductSEO.DescriptionContent
             Get
-                Return Getter
+                Return Getter("DescriptionContent")
             End Get
             Set(Value As String)
-                Setter(Value)
+                Setter("DescriptionContent", Value)
             End Set
         End Property
 
@@ -458,10 +458,10 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable Property [KeywordsContent] As String Implements IProductSEO.KeywordsContent
             Get
-                Return Getter
+                Return Getter("KeywordsContent")
             End Get
             Set(Value As String)
-                Setter(Value)
+                Setter("KeywordsContent", Value)
             End Set
         End Property
 
@@ -471,10 +471,10 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable Property [TwitterUsername] As String Implements IProductSEO.TwitterUsername
             Get
-                Return Getter
+                Return Getter("TwitterUsername")
             End Get
             Set(Value As String)
-                Setter(Value)
+                Setter("TwitterUsername", Value)
             End Set
         End Property
 
@@ -486,7 +486,7 @@ Public Class ProductSEO
             Get
                 ' AddedBy and the other audit and concurrency properties have no setter here. They
                 ' can only be read through this class.
-                Return Getter
+                Return Getter("AddedBy")
             End Get
         End Property
 
@@ -496,7 +496,7 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable ReadOnly Property [AddedOn] As DateTime Implements IProductSEO.AddedOn
             Get
-                Return Getter
+                Return Getter("AddedOn")
             End Get
         End Property
 
@@ -506,7 +506,7 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable ReadOnly Property [ChangedBy] As String Implements IProductSEO.ChangedBy
             Get
-                Return Getter
+                Return Getter("ChangedBy")
             End Get
         End Property
 
@@ -516,7 +516,7 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable ReadOnly Property [ChangedOn] As DateTime Implements IProductSEO.ChangedOn
             Get
-                Return Getter
+                Return Getter("ChangedOn")
             End Get
         End Property
 
@@ -526,14 +526,14 @@ Public Class ProductSEO
         '''	</summary>
         Public Overridable ReadOnly Property [ConcurrencyId] As String Implements IProductSEO.ConcurrencyId
             Get
-                Return Getter
+                Return Getter("ConcurrencyId")
             End Get
         End Property
 
     
         Public ReadOnly Property [Metadata] As IProductSEOMetadataList Implements IProductSEO.Metadata
             Get
-                Return Getter
+                Return Getter("Metadata")
             End Get
         End Property
 

@@ -50,11 +50,11 @@ Public Class ProductSEOMetadataList
         If Me.Name.Length = 0 Then _
          Me.Name = "ProductSEOMetadataList"
         Me.CALNENIXNamespace = NamespaceEnum.ProductInfo
-        _ListInterface = GetType(ProductInfo.IProductSEOMetadataList)
+        _ListInterface = GetType(API.ProductInfo.IProductSEOMetadataList)
         ' Concrete list and item types are looked up from their interfaces, so a type registered
         ' in App replaces these classes.
         _ListType = App.GetAPITypeForInterface(_ListInterface)
-        _ItemInterface = GetType(ProductInfo.IProductSEOMetadata)
+        _ItemInterface = GetType(API.ProductInfo.IProductSEOMetadata)
         _ItemType = App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
@@ -68,7 +68,7 @@ Public Class ProductSEOMetadataList
                 ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers
                 ' must check the result for Nothing.
                 If nIndex >= 0 And nIndex < Items.Count Then
-                    Return DirectCast(MyBase.Item(nIndex), ProductInfo.IProductSEOMetadata)
+                    Return DirectCast(MyBase.Item(nIndex), API.ProductInfo.IProductSEOMetadata)
                 End If
                 Return Nothing
             End Get
@@ -99,7 +99,7 @@ Public Class ProductSEOMetadataList
             ' The cast sends the call to BindingList's AddNew, which creates the item and adds it
             ' to this list. DirectCast throws if the base collection is not a BindingList(Of
             ' IBusinessObject).
-            Return DirectCast(DirectCast(Me, BindingList(Of IBusinessObject)).AddNew(), ProductInfo.IProductSEOMetadata)
+            Return DirectCast(DirectCast(Me, BindingList(Of IBusinessObject)).AddNew(), API.ProductInfo.IProductSEOMetadata)
         End Function
 
         'Create a new Object
@@ -108,7 +108,7 @@ Public Class ProductSEOMetadataList
             ' new-object flag explicitly.
             Dim item As IBusinessObject = MyBase.BaseCreateNew()
             item.IsNewObjectFlag = True
-            Return DirectCast(item, ProductInfo.IProductSEOMetadata)
+            Return DirectCast(item, API.ProductInfo.IProductSEOMetadata)
         End Function
 
 
@@ -259,7 +259,7 @@ Public Class ProductSEOMetadataList
     Public Shared Shadows Function PropertyDescriptors() As PropertyDescriptorCollection
         ' Resolves the type registered for the interface, which may differ from
         ' ProductSEOMetadata.
-        Dim type As Type = App.GetAPITypeForInterface(GetType(ProductInfo.IProductSEOMetadata))
+        Dim type As Type = App.GetAPITypeForInterface(GetType(API.ProductInfo.IProductSEOMetadata))
         ' FlattenHierarchy also finds a public shared PropertyDescriptors inherited by the
         ' registered type. Without one, TypeDescriptor returns every property, with no Bindable
         ' filter and no fixed order.
@@ -406,7 +406,7 @@ Public Class ProductSEOMetadata
 
         ' Only properties marked Bindable(True) are returned. Sort puts the listed names first, in
         ' this order, and any others follow in the default order.
-        Dim props As PropertyDescriptorCollection = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(ProductInfo.IProductSEOMetadata)), attributes)
+        Dim props As PropertyDescriptorCollection = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(API.ProductInfo.IProductSEOMetadata)), attributes)
         Return props.Sort(sortProperties)
     End Function
 

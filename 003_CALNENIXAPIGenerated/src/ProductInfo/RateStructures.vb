@@ -61,7 +61,7 @@ Namespace ProductInfo
 			End Get
 		End Property
 		'------------------------------------------------------------------------------------------------------------
-		Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal RateStructure As String) Implements CALNENIX.API.ProductInfo.IRateStructures.Fill
+		Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal RateStructure As String) Implements CALNENIX.API.ProductInfo.IRateStructures.Fill
 			' Clearing first keeps criteria from an earlier query from combining with these three.
 			Me.Filter.Reset()
 			' The three filters cover key positions 1 to 3, so a fill matches at most one rate

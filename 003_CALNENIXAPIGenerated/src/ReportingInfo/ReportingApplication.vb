@@ -257,13 +257,13 @@ Namespace ReportingInfo
 
     Public Overridable ReadOnly Property PSMApplicationInfo() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplication
       Get
-        Return Me.Getter(Of PersonaSecurityInfo.IPersonaSecurityApplication)("PSMApplicationInfo")
+        Return Me.Getter(Of API.PersonaSecurityInfo.IPersonaSecurityApplication)("PSMApplicationInfo")
       End Get
     End Property
 
     Public Overridable ReadOnly Property OnlineReportInfo() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityOnlineReport
       Get
-        Return Me.Getter(Of PersonaSecurityInfo.IPersonaSecurityOnlineReport)("OnlineReportInfo")
+        Return Me.Getter(Of API.PersonaSecurityInfo.IPersonaSecurityOnlineReport)("OnlineReportInfo")
       End Get
     End Property
 

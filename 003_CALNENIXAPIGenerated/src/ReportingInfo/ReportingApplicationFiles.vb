@@ -68,7 +68,7 @@ Namespace ReportingInfo
         ''' <summary>
         ''' Retrieves the specified ReportingApplicationFile object and adds it to the collection.
         ''' </summary>
-        Public Overridable Sub Fill(Application As String, FileSeq As Integer) _
+        Public Overridable Overloads Sub Fill(Application As String, FileSeq As Integer) _
         Implements API.ReportingInfo.IReportingApplicationFiles.Fill
             ' Clears earlier criteria so a previous Fill's filter cannot narrow or widen this
             ' lookup.

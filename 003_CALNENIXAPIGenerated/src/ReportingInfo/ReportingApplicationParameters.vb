@@ -111,7 +111,7 @@ Namespace ReportingInfo
     ''' </summary>
         ''' <param name="Application">The selected application.</param>
         ''' <param name="ParameterName">The selected parameter name.</param>
-    Public Overridable Sub Fill(ByVal Application As String, ByVal ParameterName As String)
+    Public Overridable Overloads Sub Fill(ByVal Application As String, ByVal ParameterName As String)
       ' reset any filters currently in place
       Filter.Reset()
 

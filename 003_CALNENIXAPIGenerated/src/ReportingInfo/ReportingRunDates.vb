@@ -57,7 +57,7 @@ Namespace ReportingInfo
             End Get
         End Property
 
-        Public Overridable Sub Fill(ByVal Application As String, _
+        Public Overridable Overloads Sub Fill(ByVal Application As String, _
                                     ByVal OrganizationId As String, _
                                     ByVal OrganizationUnitId As String)
             ' Reset must come first. Otherwise conditions from an earlier Fill would stay in the

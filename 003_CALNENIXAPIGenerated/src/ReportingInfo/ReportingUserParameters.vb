@@ -124,7 +124,7 @@ Namespace ReportingInfo
     ''' <summary>
     ''' This method fills a collection of ReportingUserParameters based on the primary keys.
 		''' </summary>
-    Public Overridable Sub Fill(ByVal Application As String, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal SetupCode As String, ByVal ParameterName As String)
+    Public Overridable Overloads Sub Fill(ByVal Application As String, ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal SetupCode As String, ByVal ParameterName As String)
       ' Reset comes first so conditions left by an earlier Fill do not narrow this load.
       Filter.Reset()
       ' These are the five key columns (KeyPosition 1 to 5 in InitializeSchema), so the load

@@ -90,7 +90,7 @@ Public Class RoleBasedSecurityObjectProperties
   ''' Calls base class to clear existing items and setup filter. Then automatically
   ''' retrieves objects from the database and populates list.
   ''' </remarks>
-  Public Overridable Sub Fill( _
+  Public Overridable Overloads Sub Fill( _
     ByVal NamespaceId As String, _
     ByVal ObjectId As String, _
     ByVal ObjectPropertyId As String _

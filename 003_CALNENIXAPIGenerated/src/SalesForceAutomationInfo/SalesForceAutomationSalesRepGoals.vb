@@ -110,7 +110,7 @@ Namespace SalesForceAutomationInfo
         ''' <summary>
         ''' Gets a list of <see cref="ISalesForceAutomationSalesRepGoal">Sales Force Automation Sales Rep Goal</see> information based on the search parameters specified in the collection's filter
         ''' </summary>
-        Public Overridable Sub Fill(ByVal SalesForceAutomationSalesRepGoalId As Long)
+        Public Overridable Overloads Sub Fill(ByVal SalesForceAutomationSalesRepGoalId As Long)
             ' Reset removes earlier criteria so that only the id condition applies to this fill.
             Filter.Reset()
             ' The filter takes the id as text, so 42 becomes "42".

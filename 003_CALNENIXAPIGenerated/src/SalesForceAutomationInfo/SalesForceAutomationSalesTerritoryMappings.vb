@@ -774,12 +774,12 @@ Namespace SalesForceAutomationInfo
         Dim CustomerSalesAssignments As New ListPropertyInfo
         With CustomerSalesAssignments
           .Name = "CustomerSalesAssignments"
-          .Type = GetType(CustomerInfo.ICustomerSalesAssignments)
+          .Type = GetType(API.CustomerInfo.ICustomerSalesAssignments)
           .PropertyType = PropertyTypeEnum.Child
           .Caption = "Customer Sales Assignments"
           .Description = "Customer Sales Assignments"
           .IsValueType = False
-          .Relationship.TargetCollectionInterface = GetType(CustomerInfo.ICustomerSalesAssignments)
+          .Relationship.TargetCollectionInterface = GetType(API.CustomerInfo.ICustomerSalesAssignments)
           .Relationship.MinOccurs = 0
           ' The relationship for customer sales assignments uses MaxOccurs 0, where the other
           ' child lists here use 1.
@@ -798,12 +798,12 @@ Namespace SalesForceAutomationInfo
         Dim OrderMasterBillSalesTerritory As New ListPropertyInfo
         With OrderMasterBillSalesTerritory
           .Name = "OrderMasterBillSalesTerritory"
-          .Type = GetType(OrderInfo.IOrderMaster)
+          .Type = GetType(API.OrderInfo.IOrderMaster)
           .PropertyType = PropertyTypeEnum.Child
           .Caption = "Bill Sales Territory"
           .Description = "Order that references this Bill Sales Territory"
           .IsValueType = False
-          .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderMasters)
+          .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderMasters)
           .Relationship.MinOccurs = 0
           .Relationship.MaxOccurs = 1
           .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.Get))
@@ -819,12 +819,12 @@ Namespace SalesForceAutomationInfo
         Dim OrderMasterShipSalesTerritory As New ListPropertyInfo
         With OrderMasterShipSalesTerritory
           .Name = "OrderMasterShipSalesTerritory"
-          .Type = GetType(OrderInfo.IOrderMaster)
+          .Type = GetType(API.OrderInfo.IOrderMaster)
           .PropertyType = PropertyTypeEnum.Child
           .Caption = "Ship Sales Territory"
           .Description = "Order that references this Ship Sales Territory"
           .IsValueType = False
-          .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderMasters)
+          .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderMasters)
           .Relationship.MinOccurs = 0
           .Relationship.MaxOccurs = 1
           .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.Get))
@@ -841,12 +841,12 @@ Namespace SalesForceAutomationInfo
         Dim OrderDetailShipSalesTerritory As New ListPropertyInfo
         With OrderDetailShipSalesTerritory
           .Name = "OrderDetailShipSalesTerritory"
-          .Type = GetType(OrderInfo.IOrderDetail)
+          .Type = GetType(API.OrderInfo.IOrderDetail)
           .PropertyType = PropertyTypeEnum.Child
           .Caption = "Ship Sales Territory"
           .Description = "Order detail object that references this Ship Sales Territory"
           .IsValueType = False
-          .Relationship.TargetCollectionInterface = GetType(OrderInfo.IOrderDetails)
+          .Relationship.TargetCollectionInterface = GetType(API.OrderInfo.IOrderDetails)
           .Relationship.MinOccurs = 0
           .Relationship.MaxOccurs = 1
           .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.Get))

@@ -112,7 +112,7 @@ Namespace SecurityInfo
         ''' Loads by the full two-part key from the schema: SecurityMenuGroupId is key position 1
         ''' and MenuItem is key position 2.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal SecurityMenuGroupId As Long, ByVal MenuItem As String)
+        Public Overridable Overloads Sub Fill(ByVal SecurityMenuGroupId As Long, ByVal MenuItem As String)
             ' Reset must come before the Add calls. Otherwise conditions from an earlier fill
             ' would stay in the filter and combine with these two.
             Filter.Reset()

@@ -63,7 +63,7 @@ Namespace SecurityInfo
     ''' Loads the tabs matching one value for each of the four key columns: Application and
     ''' TabLevel1 to TabLevel3.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal Application As String, ByVal TabLevel1 As String, ByVal TabLevel2 As String, ByVal TabLevel3 As String)
+    Public Overridable Overloads Sub Fill(ByVal Application As String, ByVal TabLevel1 As String, ByVal TabLevel2 As String, ByVal TabLevel3 As String)
       ' Clears criteria left from an earlier call, so filters from repeated Fill calls do not pile
       ' up.
       Filter.Reset()

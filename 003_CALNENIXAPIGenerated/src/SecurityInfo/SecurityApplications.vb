@@ -67,7 +67,7 @@ Namespace SecurityInfo
 		End Property
 
 
-		Public Overridable Sub Fill(ByVal Application As String)
+		Public Overridable Overloads Sub Fill(ByVal Application As String)
 			' The filter is cleared first so that criteria from an earlier fill cannot narrow this
 			' one.
 			Filter.Reset()

@@ -79,7 +79,7 @@ Namespace SecurityInfo
 #Region "Fill Methods"
 
 
-        Public Overridable Sub Fill(UserId As String) Implements ISecurityUsers.Fill
+        Public Overridable Overloads Sub Fill(UserId As String) Implements ISecurityUsers.Fill
             ' Earlier filter criteria are cleared first, so the load is narrowed by the user ID
             ' alone.
             Me.Filter.Reset()

@@ -58,7 +58,7 @@ Public Class SubscriptionAuditNewRenewalDetails
     ''' Reset must come first, so criteria left by an earlier fill cannot narrow this load. The ID
     ''' goes in as text, so 42 becomes "42", and it filters on the schema's only key.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal SubAuditNewRenewalDetailId As Long) Implements API.SubscriptionInfo.ISubscriptionAuditNewRenewalDetails.Fill
+    Public Overridable Overloads Sub Fill(ByVal SubAuditNewRenewalDetailId As Long) Implements API.SubscriptionInfo.ISubscriptionAuditNewRenewalDetails.Fill
         Filter.Reset()
         Filter.Add("SubAuditNewRenewalDetailId", CStr(SubAuditNewRenewalDetailId))
         Fill()

@@ -172,7 +172,7 @@ Partial Public Class SubscriptionAuditNewRenewals
 	''' Fills collection for a specified primary key
 	''' </summary>
 	''' <remarks></remarks>
-    Public Overridable Sub Fill(ByVal SubAuditNewRenewalId As Long) Implements CALNENIX.API.SubscriptionInfo.ISubscriptionAuditNewRenewals.Fill
+    Public Overridable Overloads Sub Fill(ByVal SubAuditNewRenewalId As Long) Implements CALNENIX.API.SubscriptionInfo.ISubscriptionAuditNewRenewals.Fill
 
 
 		'standard keyfill

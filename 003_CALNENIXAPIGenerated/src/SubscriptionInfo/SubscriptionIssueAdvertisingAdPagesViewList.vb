@@ -68,7 +68,7 @@ Namespace SubscriptionInfo
 
 #Region " Business Methods "
     ''' <inheritdoc/>
-    Public Overridable Sub Fill(ByVal OrganizationId As String, OrganizationUnitId As String, ByVal MediaCode As String, ByVal ProductId As Long, ByVal IssueSeq As Long, ByVal SupplementSeq As Long, ByVal ClassifiedAdPages As Decimal, ByVal DisplayAdPages As Decimal) Implements ISubscriptionIssueAdvertisingAdPagesViewList.Fill
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, OrganizationUnitId As String, ByVal MediaCode As String, ByVal ProductId As Long, ByVal IssueSeq As Long, ByVal SupplementSeq As Long, ByVal ClassifiedAdPages As Decimal, ByVal DisplayAdPages As Decimal) Implements ISubscriptionIssueAdvertisingAdPagesViewList.Fill
       ' Clears earlier criteria so a second Fill does not combine its values with those of a
       ' previous call.
       Me.Filter.Reset()

@@ -60,7 +60,7 @@ Namespace TranscriptInfo
     ''' The arguments come in the order credit type, country, state, while the filter and the key
     ''' list state before country, so callers must pass country before state.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CECreditTypeCode As String, ByVal CountryCode As String, StateCode As String)
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CECreditTypeCode As String, ByVal CountryCode As String, StateCode As String)
 
       ' Clears earlier criteria so a repeated Fill does not combine old and new filters.
       Filter.Reset()

@@ -53,7 +53,7 @@ Public Class TranscriptCourseCEs
 		End Get
 	End Property
 
-	Public Overridable Sub Fill(
+	Public Overridable Overloads Sub Fill(
             ByVal OrganizationId As String, 
             ByVal OrganizationUnitId As String, 
             ByVal CourseCode As String, 

@@ -70,7 +70,7 @@ Namespace TranscriptInfo
 		''' Resetting first drops any earlier filter, so only the product ID filter applies. The ID
 		''' is passed as a string, for example 42 becomes "42".
 		''' </summary>
-		Public Overridable Sub Fill(ByVal ProductId As Long) Implements CALNENIX.API.TranscriptInfo.ITranscriptProducts.Fill
+		Public Overridable Overloads Sub Fill(ByVal ProductId As Long) Implements CALNENIX.API.TranscriptInfo.ITranscriptProducts.Fill
 			Me.Filter.Reset()
 			Me.Filter.Add("ProductId", CStr(ProductId))
 			Fill()

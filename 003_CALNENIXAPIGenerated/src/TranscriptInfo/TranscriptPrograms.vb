@@ -1132,7 +1132,7 @@ Namespace TranscriptInfo
         ''' comes first so criteria left over from an earlier fill cannot narrow or widen this
         ''' query.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ProgramId As String)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ProgramId As String)
             Filter.Reset()
             Filter.Add("OrganizationId", OrganizationId)
             Filter.Add("OrganizationUnitId", OrganizationUnitId)

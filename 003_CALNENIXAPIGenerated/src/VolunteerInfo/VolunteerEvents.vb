@@ -123,7 +123,7 @@ Namespace VolunteerInfo
     ''' </summary>
     ''' <param name="VolunteerEventId">Pass by value argument used to fill the volunteer information.</param>
     ''' <remarks></remarks>
-    Public Overridable Sub Fill(ByVal VolunteerEventId As Long)
+    Public Overridable Overloads Sub Fill(ByVal VolunteerEventId As Long)
       ' The filter is reset first so that earlier criteria cannot narrow or conflict with the id.
       Filter.Reset()
       ' VolunteerEventId is the only key column declared in the schema, so this filter targets a

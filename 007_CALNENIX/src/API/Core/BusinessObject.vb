@@ -1531,6 +1531,22 @@ TryNewKey:
 		End Function
 
 		''' <summary>
+		''' Gets a property value by name as T; without a name, the calling property's own name.
+		''' </summary>
+		Protected Friend Overloads Function Getter(Of T)(<System.Runtime.CompilerServices.CallerMemberName> Optional ByVal PropertyName As String = Nothing, Optional ByVal GetStringValue As Boolean = False) As T
+			Return CType(Microsoft.VisualBasic.CompilerServices.Conversions.ChangeType(Me.Getter(PropertyName, GetStringValue), GetType(T)), T)
+		End Function
+
+		''' <summary>
+		''' Gets a property value by name as T, or DefaultValue when the value is empty.
+		''' </summary>
+		Public Overloads Function Getter(Of T)(ByVal PropertyName As String, ByVal DefaultValue As T) As T
+			Dim Value As Object = Me.Getter(PropertyName)
+			If Value Is Nothing OrElse IsDBNull(Value) Then Return DefaultValue
+			Return CType(Microsoft.VisualBasic.CompilerServices.Conversions.ChangeType(Value, GetType(T)), T)
+		End Function
+
+		''' <summary>
 		''' Method to get values for current property
 		''' </summary>
 		''' <returns>Value to return back to calling context</returns>
@@ -1740,6 +1756,12 @@ TryNewKey:
 			End If
 
 
+		End Function
+		''' <summary>
+		''' Sets a property value by name from a typed value.
+		''' </summary>
+		Protected Function Setter(Of T)(ByVal PropertyName As String, ByVal Value As T) As Boolean
+			Return Me.Setter(PropertyName, CObj(Value))
 		End Function
 		Protected Function StripUnwantedStringValues(ByVal input As String) As String
 			Dim scriptText As String = "<script([\w\W]*?)</script>"

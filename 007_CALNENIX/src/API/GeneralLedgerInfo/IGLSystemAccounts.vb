@@ -4,6 +4,7 @@ Namespace API.GeneralLedgerInfo
   ''' </summary>
   Public Interface IGLSystemAccounts
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.GeneralLedgerInfo.IGLSystemAccount
     Overloads Function Add(ByVal Item As CALNENIX.API.GeneralLedgerInfo.IGLSystemAccount) As Integer
     Overloads Function AddNew() As CALNENIX.API.GeneralLedgerInfo.IGLSystemAccount
     Function CreateNew() As CALNENIX.API.GeneralLedgerInfo.IGLSystemAccount
