@@ -918,7 +918,7 @@ Namespace AdvertisingInfo
 			_Attributes(0) = New System.ComponentModel.BindableAttribute(True)
 			' Only properties carrying BindableAttribute(True) come back. A name in _Names that is
 			' not bindable, or is misspelled, adds nothing to the result and raises no error.
-			_Collection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IAdvertisement)), _Attributes)
+			_Collection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IAdvertisement)), _Attributes)
 
 			' PropertyDescriptorCollection.Sort(String()) puts the descriptors named in _Names
 			' first, in array order. Any other descriptor that passed the filter follows in the

@@ -92,7 +92,7 @@ Namespace AdvertisingInfo
       scm.Name = Me._ListInterface.FullName
       scm.ItemCaption = "Advertisement Text"
       scm.TableName = "ADV_ADVERTISEMENT_TEXT"
-      scm.DatabaseObjectType = DatabaseObjectTypeEnum.SingleTable
+      scm.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
       'Begin Property Declaration
       Dim AdvertisementId As New LongValuePropertyInfo

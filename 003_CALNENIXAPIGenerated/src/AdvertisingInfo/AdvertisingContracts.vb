@@ -982,7 +982,7 @@ Namespace AdvertisingInfo
                     ' Contacts, MediaList and SalesReps are Parent relationships keyed on
                     ' ContractId, with MaxOccurs 0. The single-customer lookups use MaxOccurs 1
                     ' instead.
-                    .Add(New RelationshipPair("ContractId", "ContractId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("ContractId", "ContractId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Parent
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1001,7 +1001,7 @@ Namespace AdvertisingInfo
                     .TargetCollectionInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingContractMediaList)
                     .MinOccurs = 0
                     .MaxOccurs = 0
-                    .Add(New RelationshipPair("ContractId", "ContractId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("ContractId", "ContractId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Parent
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1022,7 +1022,7 @@ Namespace AdvertisingInfo
                     .MaxOccurs = 0
                     ' Orders are found by their AdvertisingContractId, not their own ID. This is a
                     ' Child relationship, unlike the Contacts list above.
-                    .Add(New RelationshipPair("ContractId", "AdvertisingContractId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("ContractId", "AdvertisingContractId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Child
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1043,8 +1043,8 @@ Namespace AdvertisingInfo
                     .MaxOccurs = 1
                     ' A customer is identified by both master and sub ID, so the advertiser lookup
                     ' needs both pairs. MaxOccurs 1 allows at most one customer.
-                    .Add(New RelationshipPair("AdvertiserMasterCustomerId", "MasterCustomerId", , ValuePropogationFlags.Long))
-                    .Add(New RelationshipPair("AdvertiserSubCustomerId", "SubCustomerId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("AdvertiserMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("AdvertiserSubCustomerId", "SubCustomerId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Child
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1065,8 +1065,8 @@ Namespace AdvertisingInfo
                     .MaxOccurs = 1
                     ' Same two-part key as the advertiser lookup. With no agency ID set, this
                     ' finds no customer, which MinOccurs 0 allows.
-                    .Add(New RelationshipPair("AgencyMasterCustomerId", "MasterCustomerId", , ValuePropogationFlags.Long))
-                    .Add(New RelationshipPair("AgencySubCustomerId", "SubCustomerId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("AgencyMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("AgencySubCustomerId", "SubCustomerId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Child
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1087,8 +1087,8 @@ Namespace AdvertisingInfo
                     .MaxOccurs = 1
                     ' The bill-to lookup joins on the same fields that ContractAddressInfo uses to
                     ' pick the bill address.
-                    .Add(New RelationshipPair("BillMasterCustomerId", "MasterCustomerId", , ValuePropogationFlags.Long))
-                    .Add(New RelationshipPair("BillSubCustomerId", "SubCustomerId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("BillMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("BillSubCustomerId", "SubCustomerId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Child
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1110,7 +1110,7 @@ Namespace AdvertisingInfo
                     ' At most one contract is returned: the one whose ContractId equals this
                     ' LinkedToContractId. Unlike DesignatedPrimaryContractInfo, this lookup does
                     ' not also match on organization and org unit.
-                    .Add(New RelationshipPair("LinkedToContractId", "ContractId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("LinkedToContractId", "ContractId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Child
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1158,7 +1158,7 @@ Namespace AdvertisingInfo
                     .TargetCollectionInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingContractSalesReps)
                     .MinOccurs = 0
                     .MaxOccurs = 0
-                    .Add(New RelationshipPair("ContractId", "ContractId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("ContractId", "ContractId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Parent
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1179,7 +1179,7 @@ Namespace AdvertisingInfo
                     .MaxOccurs = 0
                     ' AR detail rows link on AdvertisingContractId, like OrderMasters, but this is
                     ' declared as a Parent relationship.
-                    .Add(New RelationshipPair("ContractId", "AdvertisingContractId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("ContractId", "AdvertisingContractId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Parent
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1198,13 +1198,13 @@ Namespace AdvertisingInfo
                     .TargetCollectionInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingContracts)
                     .MinOccurs = 0
                     .MaxOccurs = 0
-                    .Add(New RelationshipPair("OrganizationId", "OrganizationId", , ValuePropogationFlags.Long))
-                    .Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.Long))
                     ' This is the reverse of LinkedContractInfo and DesignatedPrimaryContractInfo.
                     ' It gathers every contract whose LinkedToContractId equals this ContractId.
                     ' The organization and org unit pairs keep contracts from other units out,
                     ' even when their IDs match.
-                    .Add(New RelationshipPair("ContractId", "LinkedToContractId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("ContractId", "LinkedToContractId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Parent
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
@@ -1223,14 +1223,14 @@ Namespace AdvertisingInfo
                     .TargetCollectionInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingContracts)
                     .MinOccurs = 0
                     .MaxOccurs = 1
-                    .Add(New RelationshipPair("OrganizationId", "OrganizationId", , ValuePropogationFlags.Long))
-                    .Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.Long))
                     ' DesignatedPrimaryContractInfo follows LinkedToContractId forward to the one
                     ' contract it points at, within the same organization and org unit.
                     ' LinkedContracts at 1080 runs the other way, so LinkedToContractId is the
                     ' single field that ties both lists together. Renaming it or changing its
                     ' meaning breaks both at once.
-                    .Add(New RelationshipPair("LinkedToContractId", "ContractId", , ValuePropogationFlags.Long))
+                    .Add(New RelationshipPair("LinkedToContractId", "ContractId", True, ValuePropogationFlags.Long))
                     .RelationshipType = RelationshipTypeEnum.Parent
                 End With
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public

@@ -937,7 +937,7 @@ Namespace AdvertisingInfo
             Dim t As System.Type
 
             ' Get Concrete Type
-            t = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingCustomer))
+            t = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingCustomer))
 
             ' Get shared implementation, if present
             mi = t.GetMethod("PropertyDescriptors", Reflection.BindingFlags.Public Or Reflection.BindingFlags.FlattenHierarchy Or Reflection.BindingFlags.Static)

@@ -93,7 +93,7 @@ Public Class AdvertisingProductQuantityByIssueViewList
 	''' key. Renaming any of those properties breaks the filter. The Long arguments are sent as
 	''' text, for example IssueSeq 42 becomes "42".
 	''' </summary>
-	Public Overridable Shadows Sub Fill(ByVal AdvertisingProductId As String, ByVal IssueSeq As Long, ByVal SupplementSeq As Long)
+	Public Overridable Overloads Sub Fill(ByVal AdvertisingProductId As String, ByVal IssueSeq As Long, ByVal SupplementSeq As Long)
 		Me.Filter.Reset()
 		Me.Filter.Add("AdvertisingProductId", AdvertisingProductId)
 		Me.Filter.Add("IssueSeq", CStr(IssueSeq))

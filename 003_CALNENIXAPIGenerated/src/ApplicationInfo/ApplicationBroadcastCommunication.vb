@@ -158,7 +158,7 @@ Implements CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunication
         Dim PropertySortOrderArray() As String = {"ApplicationBroadcastCommunicationId", "OrganizationId", "OrganizationUnitId", "SourceApplication", "TotalRecords", "AddedBy", "AddedOn", "ChangedBy", "ChangedOn", "ConcurrencyId", "Comment"}
         ' Looks up the mapped type rather than this class, so a type App maps in its place is
         ' described instead.
-        Dim objPDC As PropertyDescriptorCollection = Global.CALNENIX.API.Global.App.TypeCache.GetProperties(Global.CALNENIX.API.Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunication)), PropertySortOrderAttribute)
+        Dim objPDC As PropertyDescriptorCollection = Global.App.TypeCache.GetProperties(Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunication)), PropertySortOrderAttribute)
         Return objPDC.Sort(PropertySortOrderArray)
     End Function
 

@@ -40,9 +40,9 @@ Implements CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunications
 		_ListInterface = GetType( CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunications )
 		' Concrete list and item types are looked up from the interfaces instead of named
 		' directly, so they follow whatever type App maps each interface to.
-		_ListType = CALNENIX.API.Global.App.GetAPITypeForInterface(_ListInterface)
+		_ListType = Global.App.GetAPITypeForInterface(_ListInterface)
 		_ItemInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunication)
-		_ItemType = CALNENIX.API.Global.App.GetAPITypeForInterface(_ItemInterface)
+		_ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
 	End Sub
 
 	' Access object through a zero-based index. The index can range from 0 to Count - 1.
@@ -346,7 +346,7 @@ Implements CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunications
 	''' sort.
 	''' </summary>
 	Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
-		Dim GeneratedChildType As Type = CALNENIX.API.Global.App.GetAPITypeForInterface( GetType( CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunication ) )
+		Dim GeneratedChildType As Type = Global.App.GetAPITypeForInterface( GetType( CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunication ) )
 		Dim CustomPropertyDescriptorsMethod As System.Reflection.MethodInfo
 		' FlattenHierarchy lets the lookup find a Shared PropertyDescriptors declared on a base
 		' class when App maps the interface to a derived type.

@@ -478,7 +478,7 @@ Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDe
 		Attributes(Attributes.Length - 1) = HideAttribute
 		' The descriptors come from the type that GetAPITypeForInterface returns for
 		' IApplicationCode. This Shared method does not look at a live instance.
-		Dim baseDescriptors As System.ComponentModel.PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationCode)), Attributes)
+		Dim baseDescriptors As System.ComponentModel.PropertyDescriptorCollection = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationCode)), Attributes)
 		Dim allowedProperties() As String = {"Type","Description","SystemFlag","DisplayOrder","ScreenRestriction","ActiveFlag","StatusChangeDate","AutoPopulateFlag","AvailableToWebFlag","Option1","Option2","Option3","SubcodeOption1RequiredFlag","SubcodeOption2RequiredFlag","SubcodeOption3RequiredFlag","SubcodeOption1Caption","SubcodeOption2Caption","SubcodeOption3Caption","AddedBy","AddedOn","ChangedBy","ChangedOn","ConcurrencyId","Option4","Subsystem","Code","PrimarySubcode","Option5","Option6","AccessPointCode","UserInstruction","HelpText","ResourceId"}
 		' Sort does not drop anything. The names listed here come first, in this order, and any
 		' other bindable property follows them. A new record-backed property must be added to this

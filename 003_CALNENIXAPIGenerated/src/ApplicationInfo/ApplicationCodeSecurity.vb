@@ -182,7 +182,7 @@ Namespace ApplicationInfo
 
             ' Only properties marked Bindable(True) are returned. They are ordered as listed here:
             ' the key columns in key order, then the audit columns, then ConcurrencyId.
-            Return Global.CALNENIX.App.TypeCache.GetProperties(Global.CALNENIX.App.GetAPITypeForInterface(GetType(IApplicationCodeSecurity)), New System.Attribute() {New System.ComponentModel.BindableAttribute(True)}).Sort(New String() {
+            Return Global.App.TypeCache.GetProperties(Global.App.GetAPITypeForInterface(GetType(IApplicationCodeSecurity)), New System.Attribute() {New System.ComponentModel.BindableAttribute(True)}).Sort(New String() {
 "Subsystem",
 "Type",
 "Code",

@@ -154,7 +154,7 @@ Namespace ApplicationInfo
             Schema.Name = _ListInterface.FullName
             Schema.ItemCaption = "Application Currency"
             Schema.TableName = "APP_CURRENCY"
-            Schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.StoredProcedure
+            Schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
 
             ' Now Add Property Definitions
 

@@ -163,7 +163,7 @@ Namespace ApplicationInfo
             ' Passed as the attribute filter, so only properties marked Bindable(True) are
             ' intended to be returned.
             Attributes(0) = New ComponentModel.BindableAttribute(True)
-            Return App.TypeCache.GetProperties(Global.CALNENIX.API.Global.App.GetAPITypeForInterface(GetType(API.ApplicationInfo.IApplicationEventColumn)), Attributes).Sort(Props)
+            Return App.TypeCache.GetProperties(Global.App.GetAPITypeForInterface(GetType(API.ApplicationInfo.IApplicationEventColumn)), Attributes).Sort(Props)
         End Function
 #End Region
 

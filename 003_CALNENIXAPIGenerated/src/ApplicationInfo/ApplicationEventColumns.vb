@@ -276,7 +276,7 @@ Namespace ApplicationInfo
             Dim t As Type
             Dim m As System.Reflection.MethodInfo
 
-            t = CALNENIX.API.Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationEventColumn))
+            t = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationEventColumn))
             m = t.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.FlattenHierarchy)
 
             If m Is Nothing Then

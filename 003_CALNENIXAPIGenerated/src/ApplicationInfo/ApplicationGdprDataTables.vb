@@ -76,7 +76,7 @@ Namespace ApplicationInfo
     ''' The filter is reset first so that conditions left from an earlier fill do not narrow this
     ''' load. It then filters on the schema's only key column.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal ApplicationGdprDataTableId As String)
+    Public Overridable Overloads Sub Fill(ByVal ApplicationGdprDataTableId As String)
       Filter.Reset()
       Filter.Add("ApplicationGdprDataTableId", ApplicationGdprDataTableId)
       Fill()

@@ -99,7 +99,7 @@ Namespace ApplicationInfo
         .Name = _ListInterface.FullName
         .ItemCaption = "Application Gdpr Data Update History"
         .TableName = "APP_GDPR_DATA_UPDATE_HISTORY"
-        .DatabaseObjectType = Core.DatabaseObjectTypeEnum.BaseTable
+        .DatabaseObjectType = Core.DatabaseObjectTypeEnum.Table
 
         Dim oApplicationGdprDataUpdateHistoryIdProp As StringValuePropertyInfo = New StringValuePropertyInfo
         With oApplicationGdprDataUpdateHistoryIdProp

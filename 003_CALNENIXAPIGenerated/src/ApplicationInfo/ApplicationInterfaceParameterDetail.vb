@@ -72,85 +72,85 @@ Namespace ApplicationInfo
 
         Public Overridable Property OrganizationId() As System.String
             Get
-                Return GetString("OrganizationId")
+                Return Getter(Of String)("OrganizationId")
             End Get
             Set(ByVal Value As System.String)
-                SetString("OrganizationId", Value)
+                Setter("OrganizationId", Value)
             End Set
         End Property
 
         Public Overridable Property OrganizationUnitId() As System.String
             Get
-                Return GetString("OrganizationUnitId")
+                Return Getter(Of String)("OrganizationUnitId")
             End Get
             Set(ByVal Value As System.String)
-                SetString("OrganizationUnitId", Value)
+                Setter("OrganizationUnitId", Value)
             End Set
         End Property
 
         Public Overridable Property ParameterName() As System.String
             Get
-                Return GetString("ParameterName")
+                Return Getter(Of String)("ParameterName")
             End Get
             Set(ByVal Value As System.String)
-                SetString("ParameterName", Value)
+                Setter("ParameterName", Value)
             End Set
         End Property
 
         Public Overridable Property ParameterValue() As System.String
             Get
-                Return GetString("ParameterValue")
+                Return Getter(Of String)("ParameterValue")
             End Get
             Set(ByVal Value As System.String)
-                SetString("ParameterValue", Value)
+                Setter("ParameterValue", Value)
             End Set
         End Property
 
         Public Overridable Property DisplaySequence() As System.String
             Get
-                Return GetString("DisplaySequence")
+                Return Getter(Of String)("DisplaySequence")
             End Get
             Set(ByVal Value As System.String)
-                SetString("DisplaySequence", Value)
+                Setter("DisplaySequence", Value)
             End Set
         End Property
 
         Public Overridable Property RequiredFlag() As System.Boolean
             Get
-                Return GetBoolean("RequiredFlag")
+                Return Getter(Of Boolean)("RequiredFlag")
             End Get
             Set(ByVal Value As System.Boolean)
-                SetBoolean("RequiredFlag", Value)
+                Setter("RequiredFlag", Value)
             End Set
         End Property
 
         Public Overridable ReadOnly Property AddedBy() As System.String
             Get
-                Return GetString("AddedBy")
+                Return Getter(Of String)("AddedBy")
             End Get
         End Property
 
         Public Overridable ReadOnly Property AddedOn() As System.DateTime
             Get
-                Return GetDateTime("AddedOn")
+                Return Getter(Of Date)("AddedOn")
             End Get
         End Property
 
         Public Overridable ReadOnly Property ChangedBy() As System.String
             Get
-                Return GetString("ChangedBy")
+                Return Getter(Of String)("ChangedBy")
             End Get
         End Property
 
         Public Overridable ReadOnly Property ChangedOn() As System.DateTime
             Get
-                Return GetDateTime("ChangedOn")
+                Return Getter(Of Date)("ChangedOn")
             End Get
         End Property
 
         Public Overridable ReadOnly Property ConcurrencyId() As System.Int64
             Get
-                Return GetInt64("ConcurrencyId")
+                Return Getter(Of Int64)("ConcurrencyId")
             End Get
         End Property
 
@@ -168,19 +168,19 @@ Namespace ApplicationInfo
         ''' </summary>
         Public Overridable Property InterfaceName() As System.String
             Get
-                Return GetString("InterfaceName")
+                Return Getter(Of String)("InterfaceName")
             End Get
             Set(ByVal Value As System.String)
-                SetString("InterfaceName", Value)
+                Setter("InterfaceName", Value)
             End Set
         End Property
 
         Public Overridable Property InterfaceExt() As System.String
             Get
-                Return GetString("InterfaceExt")
+                Return Getter(Of String)("InterfaceExt")
             End Get
             Set(ByVal Value As System.String)
-                SetString("InterfaceExt", Value)
+                Setter("InterfaceExt", Value)
             End Set
         End Property
 
@@ -190,10 +190,10 @@ Namespace ApplicationInfo
 
         Public Overridable Property RecordType() As System.String
             Get
-                Return GetString("RecordType")
+                Return Getter(Of String)("RecordType")
             End Get
             Set(ByVal Value As System.String)
-                SetString("RecordType", Value)
+                Setter("RecordType", Value)
             End Set
         End Property
 
@@ -218,10 +218,10 @@ Namespace ApplicationInfo
         Friend _ParameterValueDecrypted As String = String.Empty
         Public Overridable Property EncryptedFlag() As System.Boolean
             Get
-                Return GetBoolean("EncryptedFlag")
+                Return Getter(Of Boolean)("EncryptedFlag")
             End Get
             Set(ByVal Value As System.Boolean)
-                SetBoolean("EncryptedFlag", Value)
+                Setter("EncryptedFlag", Value)
             End Set
         End Property
 

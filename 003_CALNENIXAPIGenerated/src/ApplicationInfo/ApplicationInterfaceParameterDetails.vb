@@ -94,7 +94,7 @@ Namespace ApplicationInfo
 #End Region
 
 #Region " Fill() "
-  Public Overridable Shadows Sub Fill(OrganizationId as String, OrganizationUnitId as String, _
+  Public Overridable Overloads Sub Fill(OrganizationId as String, OrganizationUnitId as String, _
                                       InterfaceName as String, RecordType as String, InterfaceExt as String, _
                                       ParameterName as String)
 

@@ -163,7 +163,7 @@ Public Class ApplicationInterfaceParameterMaster
                     "InterfaceExt"}
 
         ' Only properties marked Bindable(True) on the API type for the interface are returned.
-        Dim Output As System.ComponentModel.PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterMaster)), New Attribute() {New System.ComponentModel.BindableAttribute(True)})
+        Dim Output As System.ComponentModel.PropertyDescriptorCollection = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterMaster)), New Attribute() {New System.ComponentModel.BindableAttribute(True)})
         ' Sort places the named descriptors first, in the array's order, and puts any others after
         ' them alphabetically.
         Return Output.Sort(Values)

@@ -366,7 +366,7 @@ Namespace ApplicationInfo
         ''' </summary>
         Public Overloads Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 
-            Dim itemType As System.Type = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterMaster))
+            Dim itemType As System.Type = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterMaster))
             Dim thisClass As Type = itemType
             Dim myProps As System.Reflection.MethodInfo = thisClass.GetMethod("PropertyDescriptors", _
                 System.Reflection.BindingFlags.FlattenHierarchy Or _

@@ -44,7 +44,7 @@ Namespace ApplicationInfo
     ''' </summary>
     Public Function GetParamDetailValues(InterfaceName As String, InterfaceExt As String) As Hashtable Implements API.ApplicationInfo.IApplicationInterfaceParameters.GetParamDetailValues
       Dim oValues As New Hashtable(StringComparer.OrdinalIgnoreCase)
-      For Each oDetail As API.ApplicationInfo.IApplicationInterfaceParameterDetail In Details()
+      For Each oDetail As ApplicationInterfaceParameterDetail In Details()
         If SameName(oDetail.InterfaceName, InterfaceName) AndAlso SameName(oDetail.InterfaceExt, InterfaceExt) AndAlso Not oValues.ContainsKey(oDetail.ParameterName) Then
           oValues.Add(oDetail.ParameterName, oDetail.ParameterValue)
         End If
@@ -58,7 +58,7 @@ Namespace ApplicationInfo
     ''' </summary>
     Public Function GetInterfaceParamDetailValues(InterfaceName As String, ParameterName As String) As Hashtable Implements API.ApplicationInfo.IApplicationInterfaceParameters.GetInterfaceParamDetailValues
       Dim oValues As New Hashtable(StringComparer.OrdinalIgnoreCase)
-      For Each oDetail As API.ApplicationInfo.IApplicationInterfaceParameterDetail In Details()
+      For Each oDetail As ApplicationInterfaceParameterDetail In Details()
         If SameName(oDetail.InterfaceName, InterfaceName) AndAlso SameName(oDetail.ParameterName, ParameterName) AndAlso oDetail.InterfaceExt IsNot Nothing AndAlso Not oValues.ContainsKey(oDetail.InterfaceExt) Then
           oValues.Add(oDetail.InterfaceExt, oDetail.ParameterValue)
         End If

@@ -109,7 +109,7 @@ Namespace ApplicationInfo
 			oSchema.Name = Me._ListInterface.FullName
 			oSchema.ItemCaption = "Application Metadata View Column"
 			oSchema.TableName = "APP_META_VIEW_COLUMN"
-			oSchema.DatabaseObjectType = Global.CALNENIX.API.Core.DatabaseObjectTypeEnum.TableOrView
+			oSchema.DatabaseObjectType = Global.CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
 
 			Dim oProperty As Global.CALNENIX.API.Core.StringValuePropertyInfo
 

@@ -134,7 +134,7 @@ Namespace ApplicationInfo
             Schema.Name = _ListInterface.FullName
             Schema.ItemCaption = "Application Organization Unit Sales Commission"
             Schema.TableName = "APP_ORG_UNIT_SALES_COMMISSION"
-            Schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Base
+            Schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
 
             Dim OrganizationIdProperty As New StringValuePropertyInfo
             With OrganizationIdProperty

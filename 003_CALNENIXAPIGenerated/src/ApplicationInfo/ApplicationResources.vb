@@ -141,7 +141,7 @@ Public Class ApplicationResources
         oSchema.Name = MyBase._ListInterface.FullName
         oSchema.ItemCaption = "Application Resource"
         oSchema.TableName = "APP_RESOURCE"
-        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.CalnenixTable
+        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         oProperty = New StringValuePropertyInfo
         With oProperty

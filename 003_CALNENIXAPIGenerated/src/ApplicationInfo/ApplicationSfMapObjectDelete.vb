@@ -180,7 +180,7 @@ Public Class ApplicationSfMapObjectDelete
             "ObjectActionTypeCode", "ObjectFieldName", "ObjectFieldValue", "AddedBy", 
             "AddedOn", "ChangedBy", "ChangedOn", "ConcurrencyId"
         }
-        Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(IApplicationSfMapObjectDelete)),Atts).Sort(Cols)
+        Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IApplicationSfMapObjectDelete)),Atts).Sort(Cols)
     End Function
 End Class
 End Namespace

@@ -131,7 +131,7 @@ Namespace ApplicationInfo
         ''' </summary>
         Protected Overrides Sub InitializeSchema()
             Dim obj As New Schema
-            Dim propInfo As PropertyInfo
+            Dim propInfo As Object
             obj.Name = _ListInterface.FullName
             obj.ItemCaption = "Application Sf Map Object"
             obj.TableName = "APP_SF_MAP_OBJECT"

@@ -70,7 +70,7 @@ Namespace ApplicationInfo
 
 		#Region " Methods "
 
-		Public Overridable Shadows Sub Fill(ImageId As Int64) Implements CALNENIX.API.ApplicationInfo.IApplicationImages.Fill
+		Public Overridable Overloads Sub Fill(ImageId As Int64) Implements CALNENIX.API.ApplicationInfo.IApplicationImages.Fill
 			' The filter is reset so that conditions left by an earlier fill do not narrow this
 			' lookup.
 			Me.Filter.Reset()

@@ -75,7 +75,7 @@ Namespace AwardInfo
     ''' Loads the list using all six key values. Each call replaces any earlier criteria rather than
     ''' adding to them.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal AwardId As Long, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal NomineeId As Long, ByVal RecognitionLevelCode As String, ByVal Status As String)
+    Public Overridable Overloads Sub Fill(ByVal AwardId As Long, ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal NomineeId As Long, ByVal RecognitionLevelCode As String, ByVal Status As String)
       ' Clears criteria left over from an earlier Fill, so values from a previous load cannot
       ' narrow this one.
       Filter.Reset()

@@ -313,10 +313,10 @@ Namespace AwardInfo
 
     Public Property NominationStatusCodeString As String
       Get
-        ' The third argument asks Getter for a string form of the NominationStatusCode field. This
+        ' The second argument asks Getter for a string form of the NominationStatusCode field. This
         ' property is not Overridable and not part of IAwardNomineeNomination, so callers that
         ' hold only the interface cannot reach it.
-        Return Getter(Of String)("NominationStatusCode", , True)
+        Return Getter(Of String)("NominationStatusCode", True)
       End Get
       Set(ByVal Value As String)
         ' Looks the string up in the list of the current NominationStatusCode and stores the

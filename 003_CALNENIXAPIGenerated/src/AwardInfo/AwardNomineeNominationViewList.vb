@@ -168,7 +168,7 @@ Namespace AwardInfo
             ' Marks the source as a database view rather than a table.
             s.DatabaseObjectType = DatabaseObjectTypeEnum.View
 
-            Dim p As ValuePropertyInfo
+            Dim p As Object
 
             p = New CALNENIX.API.Core.StringValuePropertyInfo
             With p

@@ -896,7 +896,7 @@ Namespace AwardInfo
       Attributes(0) = New System.ComponentModel.BindableAttribute(True)
       ' Descriptors come from the type GetAPITypeForInterface returns for IAwardProgram, not from
       ' AwardProgram directly.
-      MyPropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.AwardInfo.IAwardProgram)), Attributes)
+      MyPropertyDescriptorCollection = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.AwardInfo.IAwardProgram)), Attributes)
       ' PropertyDescriptorCollection.Sort with a name array returns a new collection. The named
       ' properties come first, in array order, and any others follow in the default alphabetical
       ' order. For example, with A and C listed and B and D not listed, the result is A, C, B, D.

@@ -58,9 +58,9 @@ Public Class AwardProgramAwardScoringQuestions
     _ListInterface = GetType(IAwardProgramAwardScoringQuestions)
     ' List and item types are resolved from their interfaces, so the concrete types are whatever
     ' GetAPITypeForInterface maps them to.
-    _ListType = _ListInterface.GetAPITypeForInterface()
+    _ListType = App.GetAPITypeForInterface(_ListInterface)
     _ItemInterface = GetType(IAwardProgramAwardScoringQuestion)
-    _ItemType = _ItemInterface.GetAPITypeForInterface()
+    _ItemType = App.GetAPITypeForInterface(_ItemInterface)
   End Sub
 
   Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IAwardProgramAwardScoringQuestion Implements IAwardProgramAwardScoringQuestions.Item
@@ -512,7 +512,7 @@ Public Class AwardProgramAwardScoringQuestions
 	Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 		' Looks for a public static PropertyDescriptors on the item type. FlattenHierarchy also
 		' finds one declared on a base class.
-		Dim apiType As Type = GetType(IAwardProgramAwardScoringQuestion).GetAPITypeForInterface
+		Dim apiType As Type = App.GetAPITypeForInterface(GetType(IAwardProgramAwardScoringQuestion))
 		Dim mi As System.Reflection.MethodInfo = apiType.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.FlattenHierarchy)
 		If mi Is Nothing Then
 			' With no such method, falls back to the standard descriptors of the item type.

@@ -140,7 +140,7 @@ Public Class AwardProgramFiles
         Schema.TableName = "AWD_PROGRAM_FILE"
         ' CBool("False") evaluates to False, so the primary search group is not used.
         Schema.UsePrimarySearchGroup = CBool("False")
-        Schema.DatabaseObjectType = DatabaseObjectTypeEnum.UserTable
+        Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
 
         ' ********* AwardProgramFileId ************

@@ -116,7 +116,7 @@ Namespace AwardInfo
         .TableName = "AWD_PROGRAM_LINK"
         ' This setting takes the string "False", not a Boolean.
         .UsePrimarySearchGroup = "False"
-        .DatabaseObjectType = Global.CALNENIX.API.Core.DatabaseObjectTypeEnum.None
+        .DatabaseObjectType = Global.CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
       '---------------------------------------------
       'AwardProgramLinkId
       '---------------------------------------------

@@ -317,7 +317,7 @@ Public Class AwardProgramMaster
         Attrs(0) = New BindableAttribute(True)
         ' Only properties carrying Bindable(True) are returned. They are read from the API type
         ' mapped to IAwardProgramMaster, not from this class.
-        PDC = TypeCache.GetProperties( _
+        PDC = App.TypeCache.GetProperties( _
             GetAPITypeForInterface(GetType(IAwardProgramMaster)), Attrs)
 
         ' Sort puts the sixteen listed names first, in exactly the order of Props, and appends any

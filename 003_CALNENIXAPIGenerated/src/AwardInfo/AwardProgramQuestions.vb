@@ -85,7 +85,7 @@ Public Class AwardProgramQuestions
     ''' Loads the questions whose AwardQuestionId equals the given value. It works through the
     ''' shared Filter, so the reset comes first to keep earlier criteria from narrowing this load.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal AwardQuestionId As Long) Implements CALNENIX.API.AwardInfo.IAwardProgramQuestions.Fill
+    Public Overridable Overloads Sub Fill(ByVal AwardQuestionId As Long) Implements CALNENIX.API.AwardInfo.IAwardProgramQuestions.Fill
         Filter.Reset()
         ' The filter holds text values, so the id is converted with CStr; for example, 42 becomes
         ' "42".

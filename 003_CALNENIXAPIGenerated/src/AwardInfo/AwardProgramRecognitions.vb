@@ -412,7 +412,7 @@ Namespace AwardInfo
     ''' </summary>
     Public Shared Shadows Function PropertyDescriptors() As PropertyDescriptorCollection
 
-      Dim ItemType As Type = CALNENIX.App.GetAPITypeForInterface(GetType(IAPI.IAwardProgramRecognition))
+      Dim ItemType As Type = Global.App.GetAPITypeForInterface(GetType(IAPI.IAwardProgramRecognition))
       ' FlattenHierarchy lets a public static PropertyDescriptors inherited from a base class of
       ' the item type be found as well.
       Dim oMethod = ItemType.GetMethod("PropertyDescriptors", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.FlattenHierarchy)

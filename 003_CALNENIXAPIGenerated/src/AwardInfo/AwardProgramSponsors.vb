@@ -126,7 +126,7 @@ Public Class AwardProgramSponsors
         objSchema.Name = Me._ListInterface.FullName
         objSchema.ItemCaption = "Award Program Sponsor"
         objSchema.TableName = "AWD_PROGRAM_SPONSOR"
-        objSchema.DatabaseObjectType = DatabaseObjectTypeEnum.StandardDataTable
+        objSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         'Create the schema for each property in the collection
         objStringValuePropertyInfo = New StringValuePropertyInfo With
@@ -474,7 +474,7 @@ Public Class AwardProgramSponsors
     Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
         Dim o As System.Reflection.MethodInfo
         Dim oApiType As Type
-        With APP
+        With [Global].App
             oApiType = .GetAPITypeForInterface(GetType(CALNENIX.API.AwardInfo.IAwardProgramSponsor))
             o = oApiType.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Static Or _
             Reflection.BindingFlags.Public Or Reflection.BindingFlags.FlattenHierarchy)

@@ -112,7 +112,7 @@ Namespace BusinessIntelligenceSystemInfo
 		''' Category Key = CategoryKey
 		''' 
 		''' </remarks>
-		Public Overridable Shadows Sub Fill(ByVal CategoryKey As Long)
+		Public Overridable Overloads Sub Fill(ByVal CategoryKey As Long)
 			' Reset runs first so that CategoryKey is the only criterion in Filter when the
 			' parameterless Fill runs.
 			Filter.Reset()

@@ -103,7 +103,7 @@ Namespace BusinessIntelligenceSystemInfo
 
     Protected Overrides Sub InitializeSchema()
       Dim Schema As CALNENIX.API.Core.ISchema = New CALNENIX.API.Core.Schema()
-      Dim Prop As CALNENIX.API.Core.IPropertyInfo
+      Dim Prop As CALNENIX.API.Core.IValuePropertyInfo
       ' The schema name depends on _ListInterface, which InitializeClass assigns. If it were still
       ' Nothing, FullName would throw here.
       Schema.Name = _ListInterface.FullName

@@ -78,7 +78,7 @@ Public Class BusinessIntelligenceMembershipGoals
     ''' key positions: OrganizationId 1, OrganizationUnitId 2, MemberGroup 3, Level1 4, CategoryKey
     ''' 5.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal MemberGroup As String, ByVal Level1 As String, ByVal CategoryKey As Long)
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal MemberGroup As String, ByVal Level1 As String, ByVal CategoryKey As Long)
         ' Clears earlier criteria, so repeated Fill calls on one collection do not stack filters.
         Filter.Reset()
         Filter.Add("OrganizationId",OrganizationId)

@@ -189,7 +189,7 @@ Public Class BusinessIntelligenceRunControl
         attribs(0) = New ComponentModel.BindableAttribute(True)
         ' Descriptors come from the type the App maps to the interface rather than from this class
         ' directly.
-        props = App.TypeCache.GetProperties(Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.BusinessIntelligenceSystemInfo.IBusinessIntelligenceRunControl)), attribs)
+        props = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.BusinessIntelligenceSystemInfo.IBusinessIntelligenceRunControl)), attribs)
         ' PropertyDescriptorCollection.Sort puts the listed names first, in the given order, and
         ' the rest after them in alphabetical order. RunStatusString and FullRefreshIntervalString
         ' are not listed, so they come last.

@@ -190,7 +190,7 @@ Namespace CertificationInfo
             s.Name = _ListInterface.FullName
             s.ItemCaption = "Certification Customer Activity"
             s.TableName = "CRT_CUS_ACTIVITY"
-            s.DatabaseObjectType = DatabaseObjectTypeEnum.Default
+            s.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
 #Region " Application Specific Properties "
 

@@ -193,7 +193,7 @@ Namespace CertificationInfo
                 .Name = _ListInterface.FullName
                 .ItemCaption = "Customer Certification"
                 .TableName = "CRT_CUS_CERTIFICATION"
-                .DatabaseObjectType = DatabaseObjectTypeEnum.CALNENIXTable
+                .DatabaseObjectType = DatabaseObjectTypeEnum.Table
             End With
 
             Dim pi As ListPropertyInfo
@@ -1258,7 +1258,7 @@ Namespace CertificationInfo
             ' The item type is resolved through App on every call. The descriptors come from
             ' whatever type App maps the item interface to, which need not be a class in this
             ' file.
-            objType = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.CertificationInfo.ICertificationCustomerCertification))
+            objType = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.CertificationInfo.ICertificationCustomerCertification))
             ' FlattenHierarchy lets a public static PropertyDescriptors declared on a base class
             ' of the item type be found. Looking it up by name alone raises
             ' AmbiguousMatchException if more than one public static overload with that name

@@ -63,7 +63,7 @@ End Property
 ''' collection. Every argument is applied, including zero or empty values, so none of them acts as a
 ''' wildcard.
 ''' </summary>
-Public Overridable Shadows Sub Fill(OrganizationId As String, _
+Public Overridable Overloads Sub Fill(OrganizationId As String, _
   OrganizationUnitId As String, _
   CertificationCode As String, _
   MasterCustomerId As String, _
@@ -569,7 +569,7 @@ End Sub
     Public Shared Function PropertyDescriptors() As ComponentModel.PropertyDescriptorCollection
         ' The item type is resolved from the interface at runtime, the same way InitializeClass
         ' resolves it.
-        Dim oType As Type = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.CertificationInfo.ICertificationCustomerCommittee))
+        Dim oType As Type = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.CertificationInfo.ICertificationCustomerCommittee))
         ' FlattenHierarchy also finds a public static PropertyDescriptors declared on a base of
         ' the item type. If more than one overload matches, GetMethod throws
         ' AmbiguousMatchException.

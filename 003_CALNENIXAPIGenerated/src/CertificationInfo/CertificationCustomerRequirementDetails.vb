@@ -159,7 +159,7 @@ Namespace CertificationInfo
             oSchema.Name = _ListInterface.FullName
             oSchema.ItemCaption = "Certification Customer Requirement Detail"
             oSchema.TableName = "CRT_CUS_REQUIREMENT_DETAIL"
-            oSchema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.TableOrView
+            oSchema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
 
             Dim oOrganizationIdInfo As New CALNENIX.API.Core.StringValuePropertyInfo
             With oOrganizationIdInfo

@@ -95,7 +95,7 @@ Namespace CertificationInfo
             Set(ByVal Value As String)
                 ' The code list is reached through the current CertificationCode, so that property
                 ' must already hold a code before a string is assigned here.
-                Me.CertificationCode = Me.CertificationCode.List.Code(Value).ToCodeObject
+                Me.CertificationCode = Me.CertificationCode.List(Value).ToCodeObject
             End Set
         End Property
 

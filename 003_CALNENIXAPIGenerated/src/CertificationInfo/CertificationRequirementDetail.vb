@@ -613,7 +613,7 @@ Public Class CertificationRequirementDetail
         attrs(0) = New BindableAttribute(True)
         ' Only properties marked Bindable(True) are returned, taken from the type resolved for
         ' ICertificationRequirementDetail rather than from GetType(Me).
-        Dim pdc As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICertificationRequirementDetail)), attrs)
+        Dim pdc As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(ICertificationRequirementDetail)), attrs)
         ' Sort places the named properties first, in the order of props. Any other returned
         ' properties follow in the collection's default, usually alphabetical, order, and names
         ' that match no returned property are ignored.

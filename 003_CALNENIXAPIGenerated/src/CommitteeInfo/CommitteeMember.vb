@@ -506,7 +506,7 @@ Namespace CommitteeInfo
 
             ' Only properties carrying Bindable(True) are requested, and they are read from the
             ' type found for ICommitteeMember rather than from this class directly.
-            Dim objectProperties As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CommitteeInfo.ICommitteeMember)), Attributes)
+            Dim objectProperties As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CommitteeInfo.ICommitteeMember)), Attributes)
 
             ' Sort returns a new collection; the names listed come first in this order, and any
             ' other bindable property follows in the collection's default order. A name here must

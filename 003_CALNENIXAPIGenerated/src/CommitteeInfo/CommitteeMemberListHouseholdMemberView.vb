@@ -401,7 +401,7 @@ Namespace CommitteeInfo
       Attributes(0) = New BindableAttribute(True)
       ' Descriptors are taken from the API type that the interface maps to, not from this class,
       ' with the single Bindable(True) attribute passed as the filter.
-      Dim Collection As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CommitteeInfo.ICommitteeMemberListHouseholdMemberView)), Attributes)
+      Dim Collection As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CommitteeInfo.ICommitteeMemberListHouseholdMemberView)), Attributes)
       ' Sort places the descriptors named in Properties first, in array order, and the rest after
       ' them in default order. The String code variants, the three ICustomer properties and
       ' EndDateString are not listed, so if they are returned at all they come after

@@ -260,7 +260,7 @@ Namespace CommitteeInfo
             ' The length comes from the runtime parameters rather than a constant, so it follows
             ' the configured customer ID length. Left padding with "0" puts the zeros before the
             ' digits, e.g. "123" padded to six characters is "000123".
-            .MaxLength = CALNENIX.API.Core.App.ApplicationRuntimeParameters.CustomerIDLength
+            .MaxLength = Global.App.ApplicationRuntimeParameters.CustomerIDLength
             .Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.Proper
             .PaddingDirection = CALNENIX.Enumerations.StringPaddingDirectionEnum.Left
             .PaddingCharacter = "0"c
@@ -300,7 +300,7 @@ Namespace CommitteeInfo
             .Description = "This value property displays the member customer ID."
             .IsValueType = True
             .IsRequired = True
-            .MaxLength = CALNENIX.API.Core.App.ApplicationRuntimeParameters.CustomerIDLength
+            .MaxLength = Global.App.ApplicationRuntimeParameters.CustomerIDLength
             .Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.Proper
             .PaddingDirection = CALNENIX.Enumerations.StringPaddingDirectionEnum.Left
             .PaddingCharacter = "0"c
@@ -367,7 +367,7 @@ Namespace CommitteeInfo
             .Caption = "Suggested by"
             .Description = "This value property displays the customer ID of the person who made the suggestion."
             .IsValueType = True
-            .MaxLength = CALNENIX.API.Core.App.ApplicationRuntimeParameters.CustomerIDLength
+            .MaxLength = Global.App.ApplicationRuntimeParameters.CustomerIDLength
             .Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.Proper
             .PaddingDirection = CALNENIX.Enumerations.StringPaddingDirectionEnum.Left
             .PaddingCharacter = "0"c
@@ -416,7 +416,7 @@ Namespace CommitteeInfo
             .Caption = "Nominated by"
             .Description = "This value property displays the nominated customer's ID."
             .IsValueType = True
-            .MaxLength = CALNENIX.API.Core.App.ApplicationRuntimeParameters.CustomerIDLength
+            .MaxLength = Global.App.ApplicationRuntimeParameters.CustomerIDLength
             .Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.Proper
             .PaddingDirection = CALNENIX.Enumerations.StringPaddingDirectionEnum.Left
             .PaddingCharacter = "0"c
@@ -451,7 +451,7 @@ Namespace CommitteeInfo
             .Caption = "Representing"
             .Description = "This value property displays the representing customer ID."
             .IsValueType = True
-            .MaxLength = CALNENIX.API.Core.App.ApplicationRuntimeParameters.CustomerIDLength
+            .MaxLength = Global.App.ApplicationRuntimeParameters.CustomerIDLength
             .Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.Proper
             .PaddingDirection = CALNENIX.Enumerations.StringPaddingDirectionEnum.Left
             .PaddingCharacter = "0"c

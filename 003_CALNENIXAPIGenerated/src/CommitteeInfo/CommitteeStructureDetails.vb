@@ -88,7 +88,7 @@ Namespace CommitteeInfo
         Schema.Name = _ListInterface.FullName
         Schema.ItemCaption = "Committee  Structure Detail"
         Schema.TableName = "COM_COMMITTEE_STRUCT_DTL" 'CCD table 5434
-        Schema.DatabaseObjectType = DatabaseObjectTypeEnum.CommandTable 'we don't usually need "Dataview" for the CCD Ezy detail subform
+        Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table 'we don't usually need "Dataview" for the CCD Ezy detail subform
 
         Dim pi As StringValuePropertyInfo
 

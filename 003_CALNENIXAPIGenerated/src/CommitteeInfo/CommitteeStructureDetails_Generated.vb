@@ -16,9 +16,9 @@ Namespace CommitteeInfo
 #Region " Get New "
 
     Public Overridable Shadows Function [New]() As CALNENIX.API.CommitteeInfo.ICommitteeStructureDetail Implements CALNENIX.API.CommitteeInfo.ICommitteeStructureDetails.New
-      ' Shadows hides the base New; the CType throws InvalidCastException if NewBusinessObject
+      ' Shadows hides the base New; the CType throws InvalidCastException if BaseCreateNew
       ' returns an object lacking ICommitteeStructureDetail.
-      Return CType(Me.NewBusinessObject, CALNENIX.API.CommitteeInfo.ICommitteeStructureDetail)
+      Return CType(Me.BaseCreateNew, CALNENIX.API.CommitteeInfo.ICommitteeStructureDetail)
     End Function
 
 #End Region

@@ -838,7 +838,7 @@ Namespace CreditCardInfo
     ' Bindable(True) attribute. A property the filter leaves out cannot be placed by the name list
     ' below, whatever its position there.
     Dim coll As PropertyDescriptorCollection = _
-      TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CreditCardInfo.ICreditCardReqAnswerView)), Attributes)
+      App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.CreditCardInfo.ICreditCardReqAnswerView)), Attributes)
     ' Sort the properties in a fixed order and return.
     Dim SortedProperties(87) As String
     ' The position in this list sets the bound order. Keep it consistent with any layout that

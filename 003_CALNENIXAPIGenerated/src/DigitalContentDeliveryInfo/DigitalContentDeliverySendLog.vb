@@ -293,7 +293,7 @@ Namespace DigitalContentDeliveryInfo
         ' Only properties marked Bindable(True) are returned. Sort puts the listed names first, in
         ' this order, and places any other bindable property after them alphabetically. A new
         ' bindable property must be added here to get a chosen position.
-        Return App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliverySendLog)), New Attribute(0) {New System.ComponentModel.BindableAttribute(True)}).Sort(
+        Return App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliverySendLog)), New Attribute(0) {New System.ComponentModel.BindableAttribute(True)}).Sort(New String() {
             "SendLogId",
             "MasterCustomerId",
             "SubCustomerId",
@@ -315,7 +315,7 @@ Namespace DigitalContentDeliveryInfo
             "ChangedOn",
             "ConcurrencyId",
             "OrderLineNumber",
-            "Status")
+            "Status"})
     End Function
 
   End Class

@@ -60,7 +60,7 @@ Namespace ExhibitionInfo
     ''' Filter.Reset clears every earlier condition, so this loads by request number alone. The id
     ''' is passed as text, e.g. 42 becomes "42".
     ''' </summary>
-    Overridable Shadows Sub Fill(ByVal ExhibitionBoothRequestId As Long)
+    Overridable Overloads Sub Fill(ByVal ExhibitionBoothRequestId As Long)
       Filter.Reset()
       Filter.Add("ExhibitionBoothRequestId", CStr(ExhibitionBoothRequestId))
 

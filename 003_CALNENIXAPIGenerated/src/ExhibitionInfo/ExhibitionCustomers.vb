@@ -172,7 +172,7 @@ Namespace ExhibitionInfo
             piInfo.Name = _ListInterface.FullName
             piInfo.ItemCaption = "Exhibition Customer"
             piInfo.TableName = "XBT_CUSTOMER"
-            piInfo.DatabaseObjectType = DatabaseObjectTypeEnum.TableBased
+            piInfo.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
             Dim pi As StringValuePropertyInfo
             Dim dtpi As DateValuePropertyInfo

@@ -513,7 +513,7 @@ Namespace ExhibitionInfo
             ' The type comes from the interface rather than from this class, so the descriptors
             ' belong to whichever type that lookup returns. Only properties that pass the
             ' Bindable(True) filter are returned.
-            Properties = CALNENIX.API.Core.App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.ExhibitionInfo.IExhibitionProductBooth)), Filter)
+            Properties = Global.App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.ExhibitionInfo.IExhibitionProductBooth)), Filter)
             ' PropertyDescriptorCollection.Sort(String()) puts the listed names first in array
             ' order and the remaining descriptors after them in default order. An unlisted
             ' bindable property therefore still appears, just after DirectoryDescription.

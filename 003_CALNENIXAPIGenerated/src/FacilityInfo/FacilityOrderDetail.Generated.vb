@@ -82,9 +82,7 @@ Namespace FacilityInfo
 				Return DirectCast(Getter("FacilityRoomId"), CALNENIX.API.Core.ICode)
 			End Get
 			Set(ByVal Value As CALNENIX.API.Core.ICode)
-				' The code object is converted to its stored form before it is written, so the
-				' getter and the setter do not hold the same representation.
-				Setter("FacilityRoomId", Agent.ConvertParameterToStoreType(Me.GetType, "FacilityRoomId", Value, StoreTypeEnum.PropertyElement))
+				Setter("FacilityRoomId", Value)
 			End Set
 		End Property
 		Public Property FacilityRoomIdString() As String
@@ -150,7 +148,7 @@ Namespace FacilityInfo
 				Return DirectCast(Getter("ConfigurationCode"), CALNENIX.API.Core.ICode)
 			End Get
 			Set(ByVal Value As CALNENIX.API.Core.ICode)
-				Setter("ConfigurationCode", Agent.ConvertParameterToStoreType(Me.GetType, "ConfigurationCode", Value, StoreTypeEnum.PropertyElement))
+				Setter("ConfigurationCode", Value)
 			End Set
 		End Property
 		Public Property ConfigurationCodeString() As String
@@ -218,7 +216,7 @@ Namespace FacilityInfo
 
 			' Descriptors are read from the concrete type registered for the interface, not from
 			' this class directly.
-			props = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.FacilityInfo.IFacilityOrderDetail)), attributes)
+			props = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.FacilityInfo.IFacilityOrderDetail)), attributes)
 			Return props.Sort(propertydefs)
 		End Function
 #End Region
@@ -342,7 +340,7 @@ Namespace FacilityInfo
 				' The length comes from the runtime customer ID length parameter. Values are
 				' uppercased and left-padded with "0", so with a length of 8, "123" would be
 				' stored as "00000123".
-				.MaxLength = CInt(ApplicationRuntimeParameters.CustomerIDLength)
+				.MaxLength = CInt(App.ApplicationRuntimeParameters.CustomerIDLength)
 				.Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.Uppercase
 				.PaddingDirection = CALNENIX.Enumerations.StringPaddingDirectionEnum.Left
 				.PaddingCharacter = CChar("0")

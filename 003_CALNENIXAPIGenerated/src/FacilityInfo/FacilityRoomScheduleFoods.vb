@@ -106,7 +106,7 @@ Namespace FacilityInfo
         ' CBool("False") evaluates to False, so the primary search group is not used.
         .UsePrimarySearchGroup = CBool("False")
 
-        .DatabaseObjectType = DatabaseObjectTypeEnum.None
+        .DatabaseObjectType = DatabaseObjectTypeEnum.Table
       End With
 
       objProperty = New LongValuePropertyInfo()

@@ -343,7 +343,7 @@ End Sub
 		Schema.ItemCaption = "GL Account Master" 'Do not localize
 		' Properties below map by ColumnName to columns of this table.
 		Schema.TableName = "FGL_ACCOUNT_MASTER"
-		Schema.DatabaseObjectType = DatabaseObjectTypeEnum.CALNENIXTable
+		Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
 		Dim prop As StringValuePropertyInfo 'Organization Id
 

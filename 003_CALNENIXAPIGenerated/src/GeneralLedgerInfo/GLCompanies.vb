@@ -178,7 +178,7 @@ Public Class GLCompanies
     schema.ItemCaption = "GL Company"
     ' All mapped columns below belong to this table. The transient properties have no column.
     schema.TableName = "FGL_COMPANY"
-    schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.IsTable
+    schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
     With schema
 
       valProp = New CALNENIX.API.Core.StringValuePropertyInfo

@@ -64,7 +64,7 @@ Namespace GeneralLedgerInfo
             o.Name = _ListInterface.FullName
             o.ItemCaption = "GL Intercompany Account"
             o.TableName = "FGL_INTERCOMPANY_ACCOUNT"
-            o.DatabaseObjectType = DatabaseObjectTypeEnum.BusinessObject
+            o.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 			Dim addedBy as StringValuePropertyInfo
 			Dim addedOn as DateValuePropertyInfo
 			Dim lastUpdatedBy as StringValuePropertyInfo

@@ -121,7 +121,7 @@ Namespace GeneralLedgerInfo
         End Property
         Public Property DeferredAccountString As String Implements IGLRevenueAccountPair.DeferredAccountString
             Get
-                Return GetString("DeferredAccount", True)
+                Return Getter(Of String)("DeferredAccount", True)
             End Get
             Set(ByVal Value As String)
                 ' This setter reads the current DeferredAccount to get its code list, so a code
@@ -140,7 +140,7 @@ Namespace GeneralLedgerInfo
         End Property
         Public Property DeferredCompanyAccountString As String Implements IGLRevenueAccountPair.DeferredCompanyAccountString
             Get
-                Return GetString("DeferredCompanyAccount", True)
+                Return Getter(Of String)("DeferredCompanyAccount", True)
             End Get
             Set(ByVal Value As String)
                 ' Same rule as DeferredAccountString: the list comes from the current code object,
@@ -158,7 +158,7 @@ Namespace GeneralLedgerInfo
         End Property
         Public Property RevenueAccountString As String Implements IGLRevenueAccountPair.RevenueAccountString
             Get
-                Return GetString("RevenueAccount", True)
+                Return Getter(Of String)("RevenueAccount", True)
             End Get
             Set(ByVal Value As String)
                 ' Same rule as DeferredAccountString: the list comes from the current code object,
@@ -176,7 +176,7 @@ Namespace GeneralLedgerInfo
         End Property
         Public Property RevenueCompanyAccountString As String Implements IGLRevenueAccountPair.RevenueCompanyAccountString
             Get
-                Return GetString("RevenueCompanyAccount", True)
+                Return Getter(Of String)("RevenueCompanyAccount", True)
             End Get
             Set(ByVal Value As String)
                 ' Same rule as DeferredAccountString: the list comes from the current code object,
@@ -194,7 +194,7 @@ Namespace GeneralLedgerInfo
         End Property
         Public Property SubsystemString As String Implements IGLRevenueAccountPair.SubsystemString
             Get
-                Return GetString("Subsystem", True)
+                Return Getter(Of String)("Subsystem", True)
             End Get
             Set(ByVal Value As String)
                 ' Same rule as DeferredAccountString: the list comes from the current code object,

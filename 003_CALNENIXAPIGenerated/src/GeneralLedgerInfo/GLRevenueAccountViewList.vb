@@ -92,7 +92,7 @@ Namespace GeneralLedgerInfo
         ''' Fills the list with data from the data store.
         ''' </summary>
         ''' <remarks></remarks>
-        Public Overridable Shadows Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Subsystem As String, ByVal RevenueAccount As String, ByVal DeferredAccount As String) Implements IGLRevenueAccountViewList.Fill
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Subsystem As String, ByVal RevenueAccount As String, ByVal DeferredAccount As String) Implements IGLRevenueAccountViewList.Fill
             ' Reset clears the criteria from any earlier call, so a second Fill does not mix old
             ' and new values.
             Filter.Reset()

@@ -346,7 +346,7 @@ Namespace GeneralLedgerInfo
 
       ' Only properties carrying BindableAttribute(True) are requested. Descriptors come from the
       ' API type registered for IGLShippingAccount, not from this class directly.
-      desc = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IGLShippingAccount)), default_attributes)
+      desc = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IGLShippingAccount)), default_attributes)
       ' Sort puts the descriptors named in default_desc first, in array order. Any other
       ' descriptor, such as the String or info properties, follows in alphabetical order.
       Return desc.Sort(default_desc)

@@ -67,7 +67,7 @@ Namespace GeneralLedgerInfo
     ''' Shadows hides every base Fill overload behind this signature. Callers reach the
     ''' parameterless load only through this class or the base type.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CompanyNumber As String, ByVal Subsystem As String, ByVal ShipViaCode As String, ByVal EffectiveBeginDate As Date)
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CompanyNumber As String, ByVal Subsystem As String, ByVal ShipViaCode As String, ByVal EffectiveBeginDate As Date)
       ' Reset clears the criteria first so that no earlier filter narrows this load. Each of the
       ' six key columns is then set to exactly one value.
       [Filter].Reset()
@@ -111,7 +111,7 @@ Namespace GeneralLedgerInfo
       s.Name = Me._ListInterface.FullName
       s.ItemCaption = "GL Shipping Account"
       s.TableName = "FGL_SHIPPING_ACCOUNT"
-      s.DatabaseObjectType = DatabaseObjectTypeEnum.None
+      s.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
       Dim organizationIdInfo As New StringValuePropertyInfo
       With organizationIdInfo

@@ -218,7 +218,7 @@ End Sub
             ' Get the schema definaton from the database schema, and save a copy here to load on the client.
             s.TableName = "INV_TXN"
             ' No database object type is fixed here.
-            s.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Unknown
+            s.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
 
             pi = New LongValuePropertyInfo
             With CType(pi, ValuePropertyInfo)

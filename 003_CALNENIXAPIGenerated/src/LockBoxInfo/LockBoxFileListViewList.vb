@@ -66,7 +66,7 @@ Namespace LockBoxInfo
 
 #Region "Public Methods"
 
-        Public Overridable Shadows Sub Fill(OrganizationId As String, OrganizationUnitId As String, FileId As Long) Implements ILockBoxFileListViewList.Fill
+        Public Overridable Overloads Sub Fill(OrganizationId As String, OrganizationUnitId As String, FileId As Long) Implements ILockBoxFileListViewList.Fill
             ' Clears earlier criteria first, so a second Fill does not combine its filters with
             ' those of the previous one.
             Filter.Reset()
@@ -123,7 +123,7 @@ Namespace LockBoxInfo
                 .ItemCaption = "Lock Box File List View"
                 .TableName = "LCK_FILE_LIST_VW"
                 ' Backed by a database view. Every data property below is Read_Only.
-                .DatabaseObjectType = DatabaseObjectTypeEnum.View_
+                .DatabaseObjectType = DatabaseObjectTypeEnum.View
 
                 oPropInfo = New StringValuePropertyInfo
                 With CType(oPropInfo, StringValuePropertyInfo)

@@ -203,7 +203,7 @@ Namespace LockBoxInfo
             objSchema.TableName = "LCK_HOLDING_MASTER_INFO_VW"
             ' The source is a database view, which matches every property being declared with Read
             ' access only.
-            objSchema.DatabaseObjectType = DatabaseObjectTypeEnum.DataView
+            objSchema.DatabaseObjectType = DatabaseObjectTypeEnum.View
 
 #Region "Property Initialization"
 

@@ -271,7 +271,7 @@ Namespace LockBoxInfo
 			attributes(0) = New System.ComponentModel.BindableAttribute(True)
 			' Descriptors come from the type resolved for the interface, filtered by
 			' Bindable(True).
-			props = Global.[Global].App.TypeCache.GetProperties(Global.[Global].App.GetAPITypeForInterface(GetType(CALNENIX.API.LockBoxInfo.ILockBoxMapMaster)), attributes)
+			props = Global.App.TypeCache.GetProperties(Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.LockBoxInfo.ILockBoxMapMaster)), attributes)
 			' Sort(String()) puts the named properties first, in this order. Any property not
 			' listed follows in default (alphabetical) order.
 			Return props.Sort(strings)

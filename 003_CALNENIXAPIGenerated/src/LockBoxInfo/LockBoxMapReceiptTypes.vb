@@ -37,9 +37,9 @@ Namespace LockBoxInfo
 			_ListInterface = GetType(CALNENIX.API.LockBoxInfo.ILockBoxMapReceiptTypes)
 			' Each concrete type is resolved from the interface set on the line before it, so
 			' these pairs must stay in this order.
-			_ListType = Global.[Global].App.GetAPITypeForInterface(_ListInterface)
+			_ListType = Global.App.GetAPITypeForInterface(_ListInterface)
 			_ItemInterface = GetType(CALNENIX.API.LockBoxInfo.ILockBoxMapReceiptType)
-			_ItemType = Global.[Global].App.GetAPITypeForInterface(_ItemInterface)
+			_ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
 		End Sub
 
 		Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.LockBoxInfo.ILockBoxMapReceiptType _
@@ -287,7 +287,7 @@ Namespace LockBoxInfo
 
 		Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 			Dim method As System.Reflection.MethodInfo
-			Dim itemType As System.Type = Global.[Global].App.GetAPITypeForInterface(GetType(CALNENIX.API.LockBoxInfo.ILockBoxMapReceiptType))
+			Dim itemType As System.Type = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.LockBoxInfo.ILockBoxMapReceiptType))
 			' FlattenHierarchy lets the search find a public static PropertyDescriptors declared
 			' on a base class of the item type.
 			method = itemType.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.FlattenHierarchy)

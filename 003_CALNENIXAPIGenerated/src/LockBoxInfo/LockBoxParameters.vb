@@ -73,7 +73,7 @@ Public Class LockBoxParameters
   ''' The argument order is unit first, then organization. This is the reverse of the (OrgId,
   ''' OrgUnitId) constructor, so swapping them silently filters on the wrong keys.
   ''' </summary>
-  Public Overridable Shadows Sub Fill(ByVal OrganizationUnitId As String, ByVal OrganizationId As String)
+  Public Overridable Overloads Sub Fill(ByVal OrganizationUnitId As String, ByVal OrganizationId As String)
     ' Clears any earlier criteria so that only the two key columns limit this fill. Without the
     ' reset, conditions from a previous call would carry over.
     Filter.Reset()

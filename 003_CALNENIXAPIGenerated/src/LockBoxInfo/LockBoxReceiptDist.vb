@@ -4,7 +4,7 @@ Namespace LockBoxInfo
     ''' <summary>
     ''' One distribution line of a lockbox receipt: the amount of a receipt applied to one order
     ''' line. Stored values are read and written by property name through Getter and Setter, using
-    ''' the name constants declared on ILockBoxReceiptDist.
+    ''' the property names.
     ''' </summary>
     <Serializable, System.ComponentModel.Description("LockBox Receipt Dist")>
     Public Class LockBoxReceiptDist
@@ -96,10 +96,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property Batch() As String Implements API.LockBoxInfo.ILockBoxReceiptDist.Batch
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.BatchProperty)
+                Return Getter("Batch")
             End Get
             Set(Value As String)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.BatchProperty, Value)
+                Setter("Batch", Value)
             End Set
         End Property
 
@@ -108,10 +108,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property FileId() As Long Implements API.LockBoxInfo.ILockBoxReceiptDist.FileId
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.FileIdProperty)
+                Return Getter("FileId")
             End Get
             Set(Value As Long)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.FileIdProperty, Value)
+                Setter("FileId", Value)
             End Set
         End Property
 
@@ -120,10 +120,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property BankSeq() As Integer Implements API.LockBoxInfo.ILockBoxReceiptDist.BankSeq
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.BankSeqProperty)
+                Return Getter("BankSeq")
             End Get
             Set(Value As Integer)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.BankSeqProperty, Value)
+                Setter("BankSeq", Value)
             End Set
         End Property
 
@@ -132,10 +132,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property OrderNumber() As String Implements API.LockBoxInfo.ILockBoxReceiptDist.OrderNumber
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.OrderNumberProperty)
+                Return Getter("OrderNumber")
             End Get
             Set(Value As String)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.OrderNumberProperty, Value)
+                Setter("OrderNumber", Value)
             End Set
         End Property
 
@@ -144,10 +144,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property OrderLineNumber() As Integer Implements API.LockBoxInfo.ILockBoxReceiptDist.OrderLineNumber
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.OrderLineNumberProperty)
+                Return Getter("OrderLineNumber")
             End Get
             Set(Value As Integer)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.OrderLineNumberProperty, Value)
+                Setter("OrderLineNumber", Value)
             End Set
         End Property
 
@@ -156,10 +156,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property OrganizationId() As String Implements API.LockBoxInfo.ILockBoxReceiptDist.OrganizationId
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.OrganizationIdProperty)
+                Return Getter("OrganizationId")
             End Get
             Set(Value As String)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.OrganizationIdProperty, Value)
+                Setter("OrganizationId", Value)
             End Set
         End Property
 
@@ -168,10 +168,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property OrganizationUnitId() As String Implements API.LockBoxInfo.ILockBoxReceiptDist.OrganizationUnitId
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.OrganizationUnitIdProperty)
+                Return Getter("OrganizationUnitId")
             End Get
             Set(Value As String)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.OrganizationUnitIdProperty, Value)
+                Setter("OrganizationUnitId", Value)
             End Set
         End Property
 
@@ -180,10 +180,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property ReceiptAmount() As Decimal Implements API.LockBoxInfo.ILockBoxReceiptDist.ReceiptAmount
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.ReceiptAmountProperty)
+                Return Getter("ReceiptAmount")
             End Get
             Set(Value As Decimal)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.ReceiptAmountProperty, Value)
+                Setter("ReceiptAmount", Value)
             End Set
         End Property
 
@@ -192,10 +192,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property ReceiptNumber() As Long Implements API.LockBoxInfo.ILockBoxReceiptDist.ReceiptNumber
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.ReceiptNumberProperty)
+                Return Getter("ReceiptNumber")
             End Get
             Set(Value As Long)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.ReceiptNumberProperty, Value)
+                Setter("ReceiptNumber", Value)
             End Set
         End Property
 
@@ -206,7 +206,7 @@ Namespace LockBoxInfo
             Get
                 ' The audit and concurrency properties from here on have no setter, so callers can
                 ' only read the values the object already holds.
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.AddedOnProperty)
+                Return Getter("AddedOn")
             End Get
         End Property
 
@@ -215,7 +215,7 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable ReadOnly Property ChangedBy() As String Implements API.LockBoxInfo.ILockBoxReceiptDist.ChangedBy
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.ChangedByProperty)
+                Return Getter("ChangedBy")
             End Get
         End Property
 
@@ -224,7 +224,7 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable ReadOnly Property ChangedOn() As DateTime Implements API.LockBoxInfo.ILockBoxReceiptDist.ChangedOn
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.ChangedOnProperty)
+                Return Getter("ChangedOn")
             End Get
         End Property
 
@@ -233,7 +233,7 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable ReadOnly Property ConcurrencyId() As Long Implements API.LockBoxInfo.ILockBoxReceiptDist.ConcurrencyId
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.ConcurrencyIdProperty)
+                Return Getter("ConcurrencyId")
             End Get
         End Property
 
@@ -242,7 +242,7 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable ReadOnly Property AddedBy() As String Implements API.LockBoxInfo.ILockBoxReceiptDist.AddedBy
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.AddedByProperty)
+                Return Getter("AddedBy")
             End Get
         End Property
 
@@ -251,10 +251,10 @@ Namespace LockBoxInfo
         ''' </summary>
         Public Overridable Property ActualReceiptAmount() As Decimal Implements API.LockBoxInfo.ILockBoxReceiptDist.ActualReceiptAmount
             Get
-                Return Getter(API.LockBoxInfo.ILockBoxReceiptDist.ActualReceiptAmountProperty)
+                Return Getter("ActualReceiptAmount")
             End Get
             Set(Value As Decimal)
-                Setter(API.LockBoxInfo.ILockBoxReceiptDist.ActualReceiptAmountProperty, Value)
+                Setter("ActualReceiptAmount", Value)
             End Set
         End Property
 
@@ -282,22 +282,22 @@ Namespace LockBoxInfo
         Public Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
             ' This array sets the order of the columns. LineBalance is not listed, and any name
             ' missing here comes after the listed ones in the collection's default, usually
-            ' alphabetical, order. Keep the list in step with the interface's property constants.
-            Dim orderedProperties As String() = {API.LockBoxInfo.ILockBoxReceiptDist.BatchProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.FileIdProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.BankSeqProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.OrderNumberProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.OrderLineNumberProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.OrganizationIdProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.OrganizationUnitIdProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.ReceiptAmountProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.ReceiptNumberProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.AddedOnProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.ChangedByProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.ChangedOnProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.ConcurrencyIdProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.AddedByProperty,
-API.LockBoxInfo.ILockBoxReceiptDist.ActualReceiptAmountProperty
+            ' alphabetical, order. Keep the list in step with the properties.
+            Dim orderedProperties As String() = {"Batch",
+"FileId",
+"BankSeq",
+"OrderNumber",
+"OrderLineNumber",
+"OrganizationId",
+"OrganizationUnitId",
+"ReceiptAmount",
+"ReceiptNumber",
+"AddedOn",
+"ChangedBy",
+"ChangedOn",
+"ConcurrencyId",
+"AddedBy",
+"ActualReceiptAmount"
 }
 
             ' A one-element array holding BindableAttribute(True), passed as the attribute filter

@@ -279,37 +279,37 @@ End Class
 
     Public Overridable Property ColumnKey() As String Implements API.MarketingInfo.IMarketingEmailColumn.ColumnKey
 		Get
-			Return Getter(API.MarketingInfo.IMarketingEmailColumn.ColumnKeyProperty)
+			Return Getter("ColumnKey")
 		End Get
 		Set(Value As String)
-			Setter(API.MarketingInfo.IMarketingEmailColumn.ColumnKeyProperty, Value)
+			Setter("ColumnKey", Value)
 		End Set
 	End Property
 
 	Public Overridable Property TableName() As String Implements API.MarketingInfo.IMarketingEmailColumn.TableName
 		Get
-			Return Getter(API.MarketingInfo.IMarketingEmailColumn.TableNameProperty)
+			Return Getter("TableName")
 		End Get
 		Set(Value As String)
-			Setter(API.MarketingInfo.IMarketingEmailColumn.TableNameProperty, Value)
+			Setter("TableName", Value)
 		End Set
 	End Property
 
 	Public Overridable Property ColumnName() As String Implements API.MarketingInfo.IMarketingEmailColumn.ColumnName
 		Get
-			Return Getter(API.MarketingInfo.IMarketingEmailColumn.ColumnNameProperty)
+			Return Getter("ColumnName")
 		End Get
 		Set(Value As String)
-			Setter(API.MarketingInfo.IMarketingEmailColumn.ColumnNameProperty, Value)
+			Setter("ColumnName", Value)
 		End Set
 	End Property
 
 	Public Overridable Property TestData() As String Implements API.MarketingInfo.IMarketingEmailColumn.TestData
 		Get
-			Return Getter(API.MarketingInfo.IMarketingEmailColumn.TestDataProperty)
+			Return Getter("TestData")
 		End Get
 		Set(Value As String)
-			Setter(API.MarketingInfo.IMarketingEmailColumn.TestDataProperty, Value)
+			Setter("TestData", Value)
 		End Set
 	End Property
 
@@ -319,13 +319,13 @@ End Class
 	''' </summary>
 	Public Overridable ReadOnly Property AddedBy() As String Implements API.MarketingInfo.IMarketingEmailColumn.AddedBy
 		Get
-			Return Getter(API.MarketingInfo.IMarketingEmailColumn.AddedByProperty)
+			Return Getter("AddedBy")
 		End Get
 	End Property
 
 	Public Overridable ReadOnly Property AddedOn() As DateTime Implements API.MarketingInfo.IMarketingEmailColumn.AddedOn
 		Get
-			Return Getter(API.MarketingInfo.IMarketingEmailColumn.AddedOnProperty)
+			Return Getter("AddedOn")
 		End Get
 	End Property
 
@@ -339,12 +339,12 @@ End Class
 		' Display order of the bindable properties. Any name missing here comes after these in
 		' default order.
 		Dim orderedProperties As String() = New String() { _
-			API.MarketingInfo.IMarketingEmailColumn.ColumnKeyProperty, _
-		API.MarketingInfo.IMarketingEmailColumn.TableNameProperty, _
-		API.MarketingInfo.IMarketingEmailColumn.ColumnNameProperty, _
-		API.MarketingInfo.IMarketingEmailColumn.TestDataProperty, _
-		API.MarketingInfo.IMarketingEmailColumn.AddedByProperty, _
-		API.MarketingInfo.IMarketingEmailColumn.AddedOnProperty _
+			"ColumnKey", _
+		"TableName", _
+		"ColumnName", _
+		"TestData", _
+		"AddedBy", _
+		"AddedOn" _
 		}
 	
 		Dim attributeList(0) As System.Attribute

@@ -78,7 +78,7 @@ Namespace MarketingInfo
 		'''<summary> 
 		''' Fills the collection object with all data items which meet the current filter conditions.
 		'''</summary>   
-	    Public Overridable Shadows Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal EmailMessageCode As String) Implements API.MarketingInfo.IMarketingEmailMessages.Fill
+	    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal EmailMessageCode As String) Implements API.MarketingInfo.IMarketingEmailMessages.Fill
 			' Filters from earlier calls are cleared first, so this load uses only the three
 			' values below and not conditions left by a previous Fill.
 			Me.Filter.Reset()

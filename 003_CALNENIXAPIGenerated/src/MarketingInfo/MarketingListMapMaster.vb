@@ -553,7 +553,7 @@ End Sub
 			' The interface is mapped to its concrete API type before descriptors are read. v is
 			' passed along with it, so properties without Bindable(True) are expected to be left
 			' out.
-			Dim col As System.ComponentModel.PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.MarketingInfo.IMarketingListMapMaster)), v)
+			Dim col As System.ComponentModel.PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.MarketingInfo.IMarketingListMapMaster)), v)
 			' Sort returns a new collection, so the cached result of GetProperties is not
 			' reordered.
 			Return col.Sort(deps)

@@ -343,7 +343,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "RecordsUploaded"
             .ColumnName = "RECORDS_UPLOADED"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Records Uploaded"
             .Description = "This value property displays the records that have been uploaded."
@@ -365,7 +365,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "RecordsRejected"
             .ColumnName = "RECORDS_REJECTED"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Records Rejected"
             .Description = "This value property displays the records that have been rejected."
@@ -389,7 +389,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "CustomersReferenced"
             .ColumnName = "CUSTOMERS_REFERENCED"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Customers Referenced"
             .Description = "This value property displays the customers that have been referenced."
@@ -408,7 +408,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "ProspectsReferenced"
             .ColumnName = "PROSPECTS_REFERENCED"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Prospect Referenced"
             .Description = "This value property displays the prospects that have been referenced."
@@ -427,7 +427,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "NewProspectsAdded"
             .ColumnName = "NEW_PROSPECTS_ADDED"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "New Prospects Added"
             .Description = "This value property displays the new prospects added."
@@ -446,7 +446,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "RemovalsRejected"
             .ColumnName = "REMOVALS_REJECTED"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Removals Rejected"
             .Description = "This value property displays the removals rejected."
@@ -795,7 +795,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "SubmittedJobId"
             .ColumnName = "SUBMITTED_JOB_ID"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Job"
             .Description = "This value property displays the job ID."
@@ -891,7 +891,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "ConcurrencyId"
             .ColumnName = "CONCURRENCY_ID"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Concurrency ID"
             .Description = "This value property displays the concurrency ID."
@@ -1137,7 +1137,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "HouseholdsReferenced"
             .ColumnName = "HOUSEHOLDS_REFERENCED"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Households Referenced"
             .Description = "HouseholdsReferenced returns the count for the housed refreneced in the llist"
@@ -1157,7 +1157,7 @@ Public Class MarketingListMasters
         With propLongInfo
             .Name = "ExcludedProductId"
             .ColumnName = "EXCLUDED_PRODUCT_ID"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Excluded Product Id"
             .Description = "Excluded Product Id from the Mkt list"
@@ -1788,7 +1788,7 @@ Public Class MarketingListMasters
         ' No range is declared for this transient count, unlike the persisted COUNT_LARGE fields.
         With propLongInfo
             .Name = "QueryNoOFRecords"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "Records to be obtained"
             .Description = "This transient property displays the records to be obtained."
@@ -1883,7 +1883,7 @@ Public Class MarketingListMasters
         propLongInfo = New LongValuePropertyInfo
         With propLongInfo
             .Name = "TRSJobId"
-            .Type = GetType(System.Long)
+            .Type = GetType(System.Int64)
             .PropertyType = PropertyTypeEnum.DataValue
             .Caption = "TRS Job ID"
             .Description = "This transient property displays TRS Job ID."

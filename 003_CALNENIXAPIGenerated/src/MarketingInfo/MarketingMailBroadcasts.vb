@@ -154,7 +154,7 @@ Public Class MarketingMailBroadcasts
         objSchema.Name = _ListInterface.FullName
         objSchema.ItemCaption = "Marketing Mail Broadcast"
         objSchema.TableName = "MKT_MAIL_BROADCAST"
-        objSchema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.None
+        objSchema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
 #Region "PropertyInfo: OrganizationId "
         Dim pOrganizationId As New CALNENIX.API.Core.StringValuePropertyInfo
         With pOrganizationId

@@ -96,7 +96,7 @@ Namespace MarketingInfo
 			sch.ItemCaption = "Marketing Map Function"
 			
 			sch.TableName = "MKT_MAP_FUNCTION"
-			sch.DatabaseObjectType = DatabaseObjectTypeEnum.tiDatabaseObjectType_Table
+			sch.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 			
 			Dim p0 As New CALNENIX.API.Core.StringValuePropertyInfo
 			With p0

@@ -6,7 +6,7 @@ Imports CALNENIX.type.extension
 Namespace MarketingInfo
 	''' <summary>
 	''' Read-only view of one market usage row. Every property reads a named column through Getter
-	''' or CodeGetter, so each name string must match the schema property name exactly.
+	''' (value or code text), so each name string must match the schema property name exactly.
 	''' </summary>
 	<Serializable()> _
 	<System.ComponentModel.Description("Marketing Market Usage View")> _
@@ -42,17 +42,17 @@ Namespace MarketingInfo
 
 		Public Overridable ReadOnly Property ListSourceCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.MarketingInfo.IMarketingMarketUsageView.ListSourceCode
 			Get
-				Return CodeGetter("ListSourceCode")
+				Return Getter("ListSourceCode")
 			End Get
 		End Property
 		''' <summary>
-		''' Reads the same column as ListSourceCode. The True argument makes CodeGetter return the
+		''' Reads the same column as ListSourceCode. The True argument makes Getter return the
 		''' code as a string rather than the ICode object. This property is not in the
 		''' PropertyDescriptors order list.
 		''' </summary>
 		Public ReadOnly Property ListSourceCodeString() As System.String
 			Get
-				Return CodeGetter("ListSourceCode", True)
+				Return Getter("ListSourceCode", True)
 			End Get
 		End Property
 		Public Overridable ReadOnly Property ProcessDate() As System.DateTime Implements CALNENIX.API.MarketingInfo.IMarketingMarketUsageView.ProcessDate

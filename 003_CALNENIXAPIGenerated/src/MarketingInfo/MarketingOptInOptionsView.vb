@@ -81,16 +81,16 @@ Namespace MarketingInfo
 		''' </summary>
 		Public Overridable ReadOnly Property DefaultCommunicationMethodCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.MarketingInfo.IMarketingOptInOptionsView.DefaultCommunicationMethodCode
 			Get
-				Return CodeGetter("DefaultCommunicationMethodCode")
+				Return Getter("DefaultCommunicationMethodCode")
 			End Get
 		End Property
 		''' <summary>
 		''' Reads the same column as DefaultCommunicationMethodCode. The True argument makes
-		''' CodeGetter return the code as a string rather than the ICode object.
+		''' Getter return the code as a string rather than the ICode object.
 		''' </summary>
 		Public ReadOnly Property DefaultCommunicationMethodCodeString() As System.String
 			Get
-				Return CodeGetter("DefaultCommunicationMethodCode", True)
+				Return Getter("DefaultCommunicationMethodCode", True)
 			End Get
 		End Property
 		''' <summary>

@@ -88,7 +88,7 @@ Implements IMarketingProspectActivities
     ''' Filter.Reset drops any earlier conditions so that only this activity number is applied. The
     ''' number is sent as its string form, e.g. 42 becomes "42".
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal ProspectActivityId As Int64)
+    Public Overridable Overloads Sub Fill(ByVal ProspectActivityId As Int64)
         Filter.Reset()
         Filter.Add("ProspectActivityId", CStr(ProspectActivityId))
         Fill()

@@ -1552,7 +1552,7 @@ Namespace MarketingInfo
 
       ' Registration happens last, so the schema is added only after every property and
       ' relationship has been attached.
-      CALNENIX.API.Core.BusinessObjectCollection.Schemas.Add(oSchema)
+      Schemas.Add(oSchema)
 
     End Sub
 

@@ -73,7 +73,7 @@ Namespace MembershipInfo
         ''' Filter.Reset drops any criteria left from earlier loads, so only the id filter applies.
         ''' The id is passed as text, e.g. 42 becomes "42".
         ''' </summary>
-        Public Overridable Shadows Sub Fill(ByVal MembershipDirSetupSearchId As Long) Implements IMembershipDirSetupSearches.Fill
+        Public Overridable Overloads Sub Fill(ByVal MembershipDirSetupSearchId As Long) Implements IMembershipDirSetupSearches.Fill
             Filter.Reset()
             Filter.Add("MembershipDirSetupSearchId", CStr(MembershipDirSetupSearchId))
             Fill()
@@ -116,7 +116,7 @@ Namespace MembershipInfo
             oMemberDirSetupSearchSchema.TableName = "MBR_DIR_SETUP_SEARCH"
             ' This setting takes the string "False", not a Boolean.
             oMemberDirSetupSearchSchema.UsePrimarySearchGroup = "False"
-            oMemberDirSetupSearchSchema.DatabaseObjectType = APICore.DatabaseObjectTypeEnum.InternalTable
+            oMemberDirSetupSearchSchema.DatabaseObjectType = APICore.DatabaseObjectTypeEnum.Table
 
             'Initialize PropertyInfo Objects
             Dim MembershipDirSetupSearchId As New APICore.LongValuePropertyInfo()

@@ -88,7 +88,7 @@ Public Class MembershipDuesScheduleDetails
     ''' </summary>
     ''' <param name="ScheduleId"></param>
     ''' <param name="BasisFrom"></param>
-    Public Overridable Shadows Sub Fill(ByVal ScheduleId As String, ByVal BasisFrom As Decimal)
+    Public Overridable Overloads Sub Fill(ByVal ScheduleId As String, ByVal BasisFrom As Decimal)
         ' Reset clears the criteria left by an earlier Fill, so the two tests below never combine
         ' with older ones.
         Filter.Reset()
@@ -164,7 +164,7 @@ Public Class MembershipDuesScheduleDetails
         oSchema.Name = _ListInterface.FullName
         oSchema.ItemCaption = "Membership Dues Schedule Detail"
         oSchema.TableName = "MBR_DUES_SCHEDULE_DETAIL"
-        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.List
+        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         Dim oScheduleId As New StringValuePropertyInfo()
         With oScheduleId

@@ -48,28 +48,28 @@ Public Class MembershipGroupDetail
         Get
             ' Each field is stored under a string key. Renaming a property means changing its key
             ' here and its entry in PropertyDescriptors together.
-            Return GetValue(Of System.String)("OrganizationId")
+            Return Getter(Of System.String)("OrganizationId")
         End Get
         Set
-            SetValue("OrganizationId", Value)
+            Setter("OrganizationId", Value)
         End Set
     End Property
 
     Public Overridable Property OrganizationUnitId As System.String Implements IMembershipGroupDetail.OrganizationUnitId
         Get
-            Return GetValue(Of System.String)("OrganizationUnitId")
+            Return Getter(Of System.String)("OrganizationUnitId")
         End Get
         Set
-            SetValue("OrganizationUnitId", Value)
+            Setter("OrganizationUnitId", Value)
         End Set
     End Property
 
     Public Overridable Property MemberGroup As CALNENIX.API.Core.ICode Implements IMembershipGroupDetail.MemberGroup
         Get
-            Return GetValue(Of CALNENIX.API.Core.ICode)("MemberGroup")
+            Return Getter(Of CALNENIX.API.Core.ICode)("MemberGroup")
         End Get
         Set
-            SetValue("MemberGroup", Value)
+            Setter("MemberGroup", Value)
         End Set
     End Property
 
@@ -77,7 +77,7 @@ Public Class MembershipGroupDetail
         Get
             ' This reads the same "MemberGroup" field as the ICode property, so the string and
             ' object forms always reflect one stored value.
-            Return GetCodeValue("MemberGroup")
+            Return Getter(Of String)("MemberGroup", True)
         End Get
         Set
             ' The lookup goes through the current MemberGroup value, so that property must not be
@@ -88,70 +88,70 @@ Public Class MembershipGroupDetail
 
     Public Overridable Property Level1 As System.String Implements IMembershipGroupDetail.Level1
         Get
-            Return GetValue(Of System.String)("Level1")
+            Return Getter(Of System.String)("Level1")
         End Get
         Set
-            SetValue("Level1", Value)
+            Setter("Level1", Value)
         End Set
     End Property
 
     Public Overridable Property Description As System.String Implements IMembershipGroupDetail.Description
         Get
-            Return GetValue(Of System.String)("Description")
+            Return Getter(Of System.String)("Description")
         End Get
         Set
-            SetValue("Description", Value)
+            Setter("Description", Value)
         End Set
     End Property
 
     Public Overridable Property ActiveFlag As System.Boolean Implements IMembershipGroupDetail.ActiveFlag
         Get
-            Return GetValue(Of System.Boolean)("ActiveFlag")
+            Return Getter(Of System.Boolean)("ActiveFlag")
         End Get
         Set
-            SetValue("ActiveFlag", Value)
+            Setter("ActiveFlag", Value)
         End Set
     End Property
 
     Public Overridable Property PrimaryFlag As System.Boolean Implements IMembershipGroupDetail.PrimaryFlag
         Get
-            Return GetValue(Of System.Boolean)("PrimaryFlag")
+            Return Getter(Of System.Boolean)("PrimaryFlag")
         End Get
         Set
-            SetValue("PrimaryFlag", Value)
+            Setter("PrimaryFlag", Value)
         End Set
     End Property
 
     Public Overridable Property IncludeZipLinksFlag As System.Boolean Implements IMembershipGroupDetail.IncludeZipLinksFlag
         Get
-            Return GetValue(Of System.Boolean)("IncludeZipLinksFlag")
+            Return Getter(Of System.Boolean)("IncludeZipLinksFlag")
         End Get
         Set
-            SetValue("IncludeZipLinksFlag", Value)
+            Setter("IncludeZipLinksFlag", Value)
         End Set
     End Property
 
     Public Overridable Property ZipLinkedFlag As System.Boolean Implements IMembershipGroupDetail.ZipLinkedFlag
         Get
-            Return GetValue(Of System.Boolean)("ZipLinkedFlag")
+            Return Getter(Of System.Boolean)("ZipLinkedFlag")
         End Get
         Set
-            SetValue("ZipLinkedFlag", Value)
+            Setter("ZipLinkedFlag", Value)
         End Set
     End Property
 
     Public Overridable Property RecordTypeCode As CALNENIX.API.Core.ICode Implements IMembershipGroupDetail.RecordTypeCode
         Get
-            Return GetValue(Of CALNENIX.API.Core.ICode)("RecordTypeCode")
+            Return Getter(Of CALNENIX.API.Core.ICode)("RecordTypeCode")
         End Get
         Set
-            SetValue("RecordTypeCode", Value)
+            Setter("RecordTypeCode", Value)
         End Set
     End Property
 
     Public Property RecordTypeCodeString As System.String Implements IMembershipGroupDetail.RecordTypeCodeString
         Get
-            Return GetCodeValue("RecordTypeCode")
+            Return Getter(Of String)("RecordTypeCode", True)
         End Get
         Set
             ' As with MemberGroupString, RecordTypeCode must already hold a code object before
@@ -166,49 +166,49 @@ Public Class MembershipGroupDetail
     ''' </summary>
     Public Overridable ReadOnly Property AddedBy As System.String Implements IMembershipGroupDetail.AddedBy
         Get
-            Return GetValue(Of System.String)("AddedBy")
+            Return Getter(Of System.String)("AddedBy")
         End Get
     End Property
 
     Public Overridable ReadOnly Property AddedOn As System.DateTime Implements IMembershipGroupDetail.AddedOn
         Get
-            Return GetValue(Of System.DateTime)("AddedOn")
+            Return Getter(Of System.DateTime)("AddedOn")
         End Get
     End Property
 
     Public Overridable ReadOnly Property ChangedBy As System.String Implements IMembershipGroupDetail.ChangedBy
         Get
-            Return GetValue(Of System.String)("ChangedBy")
+            Return Getter(Of System.String)("ChangedBy")
         End Get
     End Property
 
     Public Overridable ReadOnly Property ChangedOn As System.DateTime Implements IMembershipGroupDetail.ChangedOn
         Get
-            Return GetValue(Of System.DateTime)("ChangedOn")
+            Return Getter(Of System.DateTime)("ChangedOn")
         End Get
     End Property
 
     Public Overridable ReadOnly Property ConcurrencyId As System.Int64 Implements IMembershipGroupDetail.ConcurrencyId
         Get
-            Return GetValue(Of System.Int64)("ConcurrencyId")
+            Return Getter(Of System.Int64)("ConcurrencyId")
         End Get
     End Property
 
     Public Overridable ReadOnly Property Products As IMembershipProducts Implements IMembershipGroupDetail.Products
         Get
-            Return GetValue(Of IMembershipProducts)("Products")
+            Return Getter(Of IMembershipProducts)("Products")
         End Get
     End Property
 
     Public Overridable ReadOnly Property MemberGroupInfo As IMembershipGroup Implements IMembershipGroupDetail.MemberGroupInfo
         Get
-            Return GetValue(Of IMembershipGroup)("MemberGroupInfo")
+            Return Getter(Of IMembershipGroup)("MemberGroupInfo")
         End Get
     End Property
 
     Public Overridable ReadOnly Property MemberProductsView As IMembershipProductViewList Implements IMembershipGroupDetail.MemberProductsView
         Get
-            Return GetValue(Of IMembershipProductViewList)("MemberProductsView")
+            Return Getter(Of IMembershipProductViewList)("MemberProductsView")
         End Get
     End Property
 

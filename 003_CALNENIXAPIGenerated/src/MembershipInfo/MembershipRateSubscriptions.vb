@@ -108,7 +108,7 @@ Namespace MembershipInfo
 				.Name = _ListInterface.FullName
 				.ItemCaption = "Membership Rate Subscription"
 				.TableName = "MBR_RATE_SUBSCRIPTION"
-				.DatabaseObjectType = Enumerations.DatabaseObjectTypeEnum.Table
+				.DatabaseObjectType = Core.DatabaseObjectTypeEnum.Table
 				Dim oProductID As LongValuePropertyInfo = New LongValuePropertyInfo
 				With oProductID
 					.Name = "ProductId"
@@ -545,7 +545,7 @@ Namespace MembershipInfo
 		End Sub
 		Public Overloads Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 			' The purpose of overloading this shared sub is to give the opportunity to make this object work without a constructor
-			Dim oType As Type = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.MembershipInfo.IMembershipRateSubscription))
+			Dim oType As Type = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.MembershipInfo.IMembershipRateSubscription))
 			' FlattenHierarchy also finds a public shared PropertyDescriptors that the item type
 			' inherits from a base class.
 			Dim oTypeInfo As System.Reflection.MethodInfo = oType.GetMethod("PropertyDescriptors", System.Reflection.BindingFlags.Static Or

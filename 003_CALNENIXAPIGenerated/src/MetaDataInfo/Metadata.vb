@@ -308,7 +308,7 @@ Namespace MetaDataInfo
             pi.Name = _ListInterface.FullName
             pi.ItemCaption = "Metadata Table"
             pi.TableName = "META_TABLE"
-            pi.DatabaseObjectType = DatabaseObjectTypeEnum.None
+            pi.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
             p = New StringValuePropertyInfo
             With p

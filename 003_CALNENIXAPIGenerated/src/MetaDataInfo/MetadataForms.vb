@@ -100,7 +100,7 @@ Namespace MetaDataInfo
     ''' </summary>
     Protected Overrides Sub InitializeSchema()
       Dim oSchema As ISchema
-      Dim oProperty As IPropertyInfo
+      Dim oProperty As Object
 
       oSchema = New Schema
       oSchema.Name = _ListInterface.FullName

@@ -264,7 +264,7 @@ Namespace MetaDataInfo
             ' to keep its place.
             propertyList = New String() {"MetadataValidationQueryId", "ValidationCode", "ColumnName", "OperatorCode", "FilterData", "QueryOrder", "ConnectorCode", "AddedBy", "AddedOn", "ChangedBy", "ChangedOn", "ConcurrencyId", "SubmittedFlag"}
             ' Only properties marked Bindable(True) are included.
-            Dim descriptorCollection As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IMetadataValidationQuery)), New Attribute() {New BindableAttribute(True)})
+            Dim descriptorCollection As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IMetadataValidationQuery)), New Attribute() {New BindableAttribute(True)})
             Return descriptorCollection.Sort(propertyList)
 
         End Function

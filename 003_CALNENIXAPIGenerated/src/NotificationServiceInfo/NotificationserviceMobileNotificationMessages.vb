@@ -157,7 +157,7 @@ Namespace NotificationServiceInfo
 			oSchema.Name = Me._ListInterface.FullName
 			oSchema.ItemCaption = "Notificationservice Mobile Notification Message"
 			oSchema.TableName = "NTS_MOBILE_NOTIFICATION_MESSAGE"
-			oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.eTable
+			oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 			MessageId_Property = New Core.LongValuePropertyInfo
 			With MessageId_Property
 				.Name = "MessageId"

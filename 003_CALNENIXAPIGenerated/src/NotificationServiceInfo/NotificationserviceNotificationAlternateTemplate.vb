@@ -341,12 +341,12 @@ Public Class NotificationserviceNotificationAlternateTemplate
 	Public Overloads Shared Function PropertyDescriptors() as PropertyDescriptorCollection
  		' Descriptors come from the API type mapped to the interface, not from this class. Only
  		' members marked Bindable(True) are returned.
- 		Dim returnCollection As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(API.NotificationServiceInfo.INotificationserviceNotificationAlternateTemplate)), new Attribute() {New BindableAttribute(True)})
+ 		Dim returnCollection As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(API.NotificationServiceInfo.INotificationserviceNotificationAlternateTemplate)), new Attribute() {New BindableAttribute(True)})
  		' The names must match property names exactly and follow the sequence values in the
  		' attributes, 1 to 23. Any descriptor not named here is placed after the listed ones in
  		' the collection's default order. A new bindable property needs its name added here to
  		' hold a fixed place.
- 		Return returnCollection.Sort("AlternateTemplateId","OrganizationId","OrganizationUnitId","TemplateKey","EmailSubject","EmailTemplateBody","EmailFromAddress","EmailCCAddress","EmailBccAddress","EmailReplyToAddress","ActiveFlag","AddedBy","AddedOn","ChangedBy","ChangedOn","ConcurrencyId","NotificationId","EmailHeaderId","EmailFooterId","MobileSubject","MobileTemplateBody","MobileActionLabel","MobileActionURL")
+ 		Return returnCollection.Sort(New String() {"AlternateTemplateId","OrganizationId","OrganizationUnitId","TemplateKey","EmailSubject","EmailTemplateBody","EmailFromAddress","EmailCCAddress","EmailBccAddress","EmailReplyToAddress","ActiveFlag","AddedBy","AddedOn","ChangedBy","ChangedOn","ConcurrencyId","NotificationId","EmailHeaderId","EmailFooterId","MobileSubject","MobileTemplateBody","MobileActionLabel","MobileActionURL"})
   	End Function
 
 #End If

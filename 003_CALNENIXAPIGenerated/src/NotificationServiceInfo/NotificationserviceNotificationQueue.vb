@@ -497,7 +497,7 @@ Public Class NotificationserviceNotificationQueue
 
     Public Overridable ReadOnly Property ConcurrencyId() As Long Implements INotificationserviceNotificationQueue.ConcurrencyId
         Get
-            Return CType(Getter("ConcurrencyId"), [Long])
+            Return CType(Getter("ConcurrencyId"), Long)
         End Get
     End Property
 

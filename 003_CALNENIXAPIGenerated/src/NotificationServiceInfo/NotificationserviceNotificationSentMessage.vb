@@ -350,7 +350,7 @@ Namespace NotificationServiceInfo
 
             ' PropertyDescriptorCollection.Sort with a name array puts the listed properties first
             ' in array order, followed by any others in alphabetical order.
-            Return CALNENIX.API.Global.App.TypeCache.GetProperties(CALNENIX.API.Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessage)), Attribs).Sort(Properties)
+            Return Global.App.TypeCache.GetProperties(Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessage)), Attribs).Sort(Properties)
 
         End Function
 #End Region

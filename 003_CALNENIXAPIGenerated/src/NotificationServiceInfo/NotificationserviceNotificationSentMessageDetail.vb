@@ -350,7 +350,7 @@ Namespace NotificationServiceInfo
             Dim Names(7) As String
             ' Only properties marked Bindable(True) are returned.
             Dim Attributes(0) As Attribute : Attributes(0) = New BindableAttribute(True)
-            Dim d As PropertyDescriptorCollection : With App
+            Dim d As PropertyDescriptorCollection : With [Global].App
                 Names(0) = "MessageId"
                 Names(1) = "MasterCustomerId"
                 Names(2) = "SubCustomerId"

@@ -55,9 +55,9 @@ Namespace NotificationServiceInfo
             _ListInterface = GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessages)
             ' The concrete list and item types are looked up from their interfaces through App
             ' rather than named here, so whatever type App maps to each interface is the one used.
-            _ListType = CALNENIX.API.Global.App.GetAPITypeForInterface(_ListInterface)
+            _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
             _ItemInterface = GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessage)
-            _ItemType = CALNENIX.API.Global.App.GetAPITypeForInterface(_ItemInterface)
+            _ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
         End Sub
 
         Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessage Implements CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessages.Item
@@ -421,7 +421,7 @@ Namespace NotificationServiceInfo
         Public Shared Shadows Function PropertyDescriptors() As PropertyDescriptorCollection
             'TypeDescriptors are used by Windows Forms data binding
             Dim aMethod As System.Reflection.MethodInfo
-            Dim aType As System.Type = CALNENIX.API.Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessage))
+            Dim aType As System.Type = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessage))
 
             ' FlattenHierarchy also finds a public static PropertyDescriptors declared on a base
             ' class of the mapped type.

@@ -487,26 +487,26 @@ Public Class NotificationserviceNotificationFooter
 	'property: FooterId
 	Public Overridable Property FooterId() As Int64 Implements INotificationserviceNotificationFooter.FooterId
 		Get
-			Return CType(GetValue("FooterId"), Int64)
+			Return CType(Getter("FooterId"), Int64)
 		End Get
 		Set(ByVal Value As Int64)
-			SetValue("FooterId", Value)
+			Setter("FooterId", Value)
 		End Set
 	End Property
 
 	'property: OrganizationId
 	Public Overridable Property OrganizationId() As Core.ICode Implements INotificationserviceNotificationFooter.OrganizationId
 		Get
-			Return CType(GetValue("OrganizationId"), Core.ICode)
+			Return CType(Getter("OrganizationId"), Core.ICode)
 		End Get
 		Set(ByVal Value As Core.ICode)
-			SetValue("OrganizationId", Value)
+			Setter("OrganizationId", Value)
 		End Set
 	End Property
 
     Public Property OrganizationIdString() As String Implements INotificationserviceNotificationFooter.OrganizationIdString
         Get
-            Return GetStringValue("OrganizationId")
+            Return Getter(Of String)("OrganizationId", True)
         End Get
         Set(ByVal Value As String)
             ' The code is looked up in the list of the current OrganizationId value, so that value
@@ -517,16 +517,16 @@ Public Class NotificationserviceNotificationFooter
 	'property: OrganizationUnitId
     Public Overridable Property OrganizationUnitId() As Core.ICode Implements INotificationserviceNotificationFooter.OrganizationUnitId
         Get
-            Return CType(GetValue("OrganizationUnitId"), Core.ICode)
+            Return CType(Getter("OrganizationUnitId"), Core.ICode)
         End Get
         Set(ByVal Value As Core.ICode)
-            SetValue("OrganizationUnitId", Value)
+            Setter("OrganizationUnitId", Value)
         End Set
     End Property
 
     Public Property OrganizationUnitIdString() As String Implements INotificationserviceNotificationFooter.OrganizationUnitIdString
         Get
-            Return GetStringValue("OrganizationUnitId")
+            Return Getter(Of String)("OrganizationUnitId", True)
         End Get
         Set(ByVal Value As String)
             ' The code is looked up in the list of the current OrganizationUnitId value, so that
@@ -537,47 +537,47 @@ Public Class NotificationserviceNotificationFooter
 	'property: FooterName
 	Public Overridable Property FooterName() As String Implements INotificationserviceNotificationFooter.FooterName
 		Get
-			Return CType(GetValue("FooterName"), String)
+			Return CType(Getter("FooterName"), String)
 		End Get
 		Set(ByVal Value As String)
-			SetValue("FooterName", Value)
+			Setter("FooterName", Value)
 		End Set
 	End Property
 
 	'property: FooterDescription
 	Public Overridable Property FooterDescription() As String Implements INotificationserviceNotificationFooter.FooterDescription
 		Get
-			Return CType(GetValue("FooterDescription"), String)
+			Return CType(Getter("FooterDescription"), String)
 		End Get
 		Set(ByVal Value As String)
-			SetValue("FooterDescription", Value)
+			Setter("FooterDescription", Value)
 		End Set
 	End Property
 
 	'property: FooterText
 	Public Overridable Property FooterText() As String Implements INotificationserviceNotificationFooter.FooterText
 		Get
-			Return CType(GetValue("FooterText"), String)
+			Return CType(Getter("FooterText"), String)
 		End Get
 		Set(ByVal Value As String)
-			SetValue("FooterText", Value)
+			Setter("FooterText", Value)
 		End Set
 	End Property
 
 	'property: ActiveFlag
 	Public Overridable Property ActiveFlag() As Boolean Implements INotificationserviceNotificationFooter.ActiveFlag
 		Get
-			Return CType(GetValue("ActiveFlag"), Boolean)
+			Return CType(Getter("ActiveFlag"), Boolean)
 		End Get
 		Set(ByVal Value As Boolean)
-			SetValue("ActiveFlag", Value)
+			Setter("ActiveFlag", Value)
 		End Set
 	End Property
 
 	'property: AddedBy
     Public Overridable ReadOnly Property AddedBy() As String Implements INotificationserviceNotificationFooter.AddedBy
 		Get
-			Return CType(GetValue("AddedBy"), String)
+			Return CType(Getter("AddedBy"), String)
 		End Get
 
 	End Property
@@ -585,7 +585,7 @@ Public Class NotificationserviceNotificationFooter
 	'property: AddedOn
     Public Overridable ReadOnly Property AddedOn() As System.DateTime Implements INotificationserviceNotificationFooter.AddedOn
 		Get
-			Return CType(GetValue("AddedOn"), System.DateTime)
+			Return CType(Getter("AddedOn"), System.DateTime)
 		End Get
 
 	End Property
@@ -593,7 +593,7 @@ Public Class NotificationserviceNotificationFooter
 	'property: ChangedBy
     Public Overridable ReadOnly Property ChangedBy() As String Implements INotificationserviceNotificationFooter.ChangedBy
 		Get
-			Return CType(GetValue("ChangedBy"), String)
+			Return CType(Getter("ChangedBy"), String)
 		End Get
 
 	End Property
@@ -601,7 +601,7 @@ Public Class NotificationserviceNotificationFooter
 	'property: ChangedOn
     Public Overridable ReadOnly Property ChangedOn() As System.DateTime Implements INotificationserviceNotificationFooter.ChangedOn
 		Get
-			Return CType(GetValue("ChangedOn"), System.DateTime)
+			Return CType(Getter("ChangedOn"), System.DateTime)
 		End Get
 
 	End Property
@@ -609,7 +609,7 @@ Public Class NotificationserviceNotificationFooter
 	'property: ConcurrencyId
     Public Overridable ReadOnly Property ConcurrencyId() As Int64 Implements INotificationserviceNotificationFooter.ConcurrencyId
 		Get
-			Return CType(GetValue("ConcurrencyId"), Int64)
+			Return CType(Getter("ConcurrencyId"), Int64)
 		End Get
 
 	End Property
@@ -617,7 +617,7 @@ Public Class NotificationserviceNotificationFooter
 	'list property: Notifications
 	Public Overridable ReadOnly Property Notifications() As INotificationserviceNotifications Implements INotificationserviceNotificationFooter.Notifications
 		Get
-			Return CType(GetValue("Notifications"), INotificationserviceNotifications)
+			Return CType(Getter("Notifications"), INotificationserviceNotifications)
 		End Get
 
 	End Property
@@ -625,7 +625,7 @@ Public Class NotificationserviceNotificationFooter
 	'list property: AlternateTemplates
 	Public Overridable ReadOnly Property AlternateTemplates() As INotificationserviceNotificationAlternateTemplates Implements INotificationserviceNotificationFooter.AlternateTemplates
 		Get
-            Return CType(GetValue("AlternateTemplates"), INotificationserviceNotificationAlternateTemplates)
+            Return CType(Getter("AlternateTemplates"), INotificationserviceNotificationAlternateTemplates)
 		End Get
 
 	End Property

@@ -344,7 +344,7 @@ Namespace PersonaSecurityInfo
             sAttributes(0) = New BindableAttribute(True)
             ' The concrete type is resolved from the interface, so the descriptors come from
             ' whichever implementation is registered for IPersonaSecurityApplication.
-            sProperties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(IPersonaSecurityApplication)), sAttributes)
+            sProperties = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IPersonaSecurityApplication)), sAttributes)
             ' Names in this array come first, in this order. Any other bindable property follows
             ' in the collection's default order. A renamed property missing from the array loses
             ' its fixed position.

@@ -209,7 +209,7 @@ Namespace PersonaSecurityInfo
             ' Only properties marked Bindable(True) are included. The listed names come first in
             ' this order, and any other bindable properties follow in the collection's default
             ' alphabetical order.
-            PropertyDescriptors = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(IPersonaSecurityGroupMember)), New Attribute() {New System.ComponentModel.BindableAttribute(True)}).Sort(
+            PropertyDescriptors = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(IPersonaSecurityGroupMember)), New Attribute() {New System.ComponentModel.BindableAttribute(True)}).Sort(New String() {
             "GroupId",
             "UserId",
             "OrganizationId",
@@ -218,7 +218,7 @@ Namespace PersonaSecurityInfo
             "AddedOn",
             "ChangedBy",
             "ChangedOn",
-            "ConcurrencyId")
+            "ConcurrencyId"})
         End Function
 
 #End Region

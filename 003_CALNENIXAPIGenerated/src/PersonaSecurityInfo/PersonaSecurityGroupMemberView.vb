@@ -136,14 +136,14 @@ Namespace PersonaSecurityInfo
             ' Only Bindable(True) properties are included. The sort order is the order the list's
             ' InitializeSchema adds the columns, and any other bindable properties follow
             ' alphabetically.
-            PropertyDescriptors = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(IPersonaSecurityGroupMemberView)), New Attribute() {New System.ComponentModel.BindableAttribute(True)}).Sort(
+            PropertyDescriptors = App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(IPersonaSecurityGroupMemberView)), New Attribute() {New System.ComponentModel.BindableAttribute(True)}).Sort(New String() {
             "UserId",
             "OrganizationId",
             "OrganizationUnitId",
             "GroupId",
             "GroupName",
             "Selection",
-            "ActiveFlag")
+            "ActiveFlag"})
         End Function
 
 #End Region

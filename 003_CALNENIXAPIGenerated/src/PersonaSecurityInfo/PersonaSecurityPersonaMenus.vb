@@ -14,6 +14,27 @@ Namespace PersonaSecurityInfo
         Inherits Core.BusinessObjectCollection
         Implements IPersonaSecurityPersonaMenus
 
+        ''' <summary>
+        ''' The property names the items read and write their values by.
+        ''' </summary>
+        Public Const ActiveFlagProperty As String = "ActiveFlag"
+        Public Const DisplayOrderProperty As String = "DisplayOrder"
+        Public Const MenuCaptionProperty As String = "MenuCaption"
+        Public Const ImageNameProperty As String = "ImageName"
+        Public Const CommandProperty As String = "Command"
+        Public Const AddedByProperty As String = "AddedBy"
+        Public Const AddedOnProperty As String = "AddedOn"
+        Public Const ChangedByProperty As String = "ChangedBy"
+        Public Const ChangedOnProperty As String = "ChangedOn"
+        Public Const ConcurrencyIdProperty As String = "ConcurrencyId"
+        Public Const MenuIdProperty As String = "MenuId"
+        Public Const ParentMenuIdProperty As String = "ParentMenuId"
+        Public Const AccessPointCodeProperty As String = "AccessPointCode"
+        Public Const ToolTipProperty As String = "ToolTip"
+        Public Const OrganizationUnitIdProperty As String = "OrganizationUnitId"
+        Public Const OrganizationIdProperty As String = "OrganizationId"
+        Public Const PersonaCodeProperty As String = "PersonaCode"
+
         Public Sub New()
             MyBase.New()
         End Sub
@@ -50,9 +71,9 @@ Namespace PersonaSecurityInfo
             Me._ListInterface = GetType(IPersonaSecurityPersonaMenus)
             ' The concrete list and item types are looked up at runtime from their interfaces, not
             ' fixed in this class.
-            Me._ListType = CALNENIX.API.Core.Global.App.GetAPITypeForInterface(Me._ListInterface)
+            Me._ListType = Global.App.GetAPITypeForInterface(Me._ListInterface)
             Me._ItemInterface = GetType(IPersonaSecurityPersonaMenu)
-            Me._ItemType = CALNENIX.API.Core.Global.App.GetAPITypeForInterface(Me._ItemInterface)
+            Me._ItemType = Global.App.GetAPITypeForInterface(Me._ItemInterface)
 
         End Sub
 
@@ -476,7 +497,7 @@ Namespace PersonaSecurityInfo
             Dim m As System.Reflection.MethodInfo
             ' Descriptors describe the item type resolved from the item interface, not this
             ' collection.
-            t = CALNENIX.API.Core.Global.App.GetAPITypeForInterface(GetType(IPersonaSecurityPersonaMenu))
+            t = Global.App.GetAPITypeForInterface(GetType(IPersonaSecurityPersonaMenu))
             ' FlattenHierarchy lets a public static PropertyDescriptors declared on a base class
             ' of the item type be found too. If more than one public static overload with this
             ' name exists, GetMethod throws an AmbiguousMatchException instead of picking one.

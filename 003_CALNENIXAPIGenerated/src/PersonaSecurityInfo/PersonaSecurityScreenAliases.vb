@@ -180,7 +180,7 @@ Namespace PersonaSecurityInfo
             mySchema.TableName = "PSM_SCREEN_ALIAS"
             mySchema.UsePrimarySearchGroup = "False"
             mySchema.DatabaseObjectType = Core.DatabaseObjectTypeEnum.TABLE
-            With mySchema.Properties
+            With mySchema
                 'PSM_SCREEN_ALIAS_ID,NUMBER,22,"0",Y,Y,Y,Y,Y,,,
                 'ORG_ID,VARCHAR2,8,,Y,Y,Y,Y,Y,,,"ORG"
                 'ORG_UNIT_ID,VARCHAR2,8,,Y,Y,Y,Y,Y,,,"ORG"
@@ -218,7 +218,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "NUMERIC_ID"
                 End With
-                mySchema.Properties.Add(PersonaSecurityScreenAliasId)
+                mySchema.Add(PersonaSecurityScreenAliasId)
 
                 '----- Property : OrganizationId
                 Dim OrganizationId As New Core.StringValuePropertyInfo
@@ -238,7 +238,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "ORG"
                 End With
-                mySchema.Properties.Add(OrganizationId)
+                mySchema.Add(OrganizationId)
 
                 '----- Property : OrganizationUnitId
                 Dim OrganizationUnitId As New Core.StringValuePropertyInfo
@@ -256,7 +256,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "ORG"
                 End With
-                mySchema.Properties.Add(OrganizationUnitId)
+                mySchema.Add(OrganizationUnitId)
 
                 '----- Property : OriginalScreenName
                 Dim OriginalScreenName As New Core.StringValuePropertyInfo
@@ -276,7 +276,7 @@ Namespace PersonaSecurityInfo
                     ' and limited to 120 characters.
                     .IsAvailableforAdvancedSearch = True
                 End With
-                mySchema.Properties.Add(OriginalScreenName)
+                mySchema.Add(OriginalScreenName)
 
                 '----- Property : ScreenToOpen
                 Dim ScreenToOpen As New Core.StringValuePropertyInfo
@@ -294,7 +294,7 @@ Namespace PersonaSecurityInfo
                     .TypeRef = "APPLICATION_CODE_MEDIUM"
                     .IsAvailableforAdvancedSearch = True
                 End With
-                mySchema.Properties.Add(ScreenToOpen)
+                mySchema.Add(ScreenToOpen)
 
                 '----- Property : ActiveFlag
                 Dim ActiveFlag As New Core.BooleanValuePropertyInfo
@@ -311,7 +311,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "YES_NO"
                 End With
-                mySchema.Properties.Add(ActiveFlag)
+                mySchema.Add(ActiveFlag)
 
                 '----- Property : AddedBy
                 Dim AddedBy As New Core.StringValuePropertyInfo
@@ -331,7 +331,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "USER_ID"
                 End With
-                mySchema.Properties.Add(AddedBy)
+                mySchema.Add(AddedBy)
 
                 '----- Property : AddedOn
                 Dim AddedOn As New Core.DateValuePropertyInfo
@@ -350,7 +350,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "datetime"
                 End With
-                mySchema.Properties.Add(AddedOn)
+                mySchema.Add(AddedOn)
 
                 '----- Property : ChangedBy
                 Dim ChangedBy As New Core.StringValuePropertyInfo
@@ -369,7 +369,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "USER_ID"
                 End With
-                mySchema.Properties.Add(ChangedBy)
+                mySchema.Add(ChangedBy)
 
                 '----- Property : ChangedOn
                 Dim ChangedOn As New Core.DateValuePropertyInfo
@@ -384,7 +384,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "datetime"
                 End With
-                mySchema.Properties.Add(ChangedOn)
+                mySchema.Add(ChangedOn)
 
                 '----- Property : ConcurrencyId
                 Dim ConcurrencyId As New Core.LongValuePropertyInfo
@@ -404,7 +404,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .TypeRef = "CONCURRENCY_ID"
                 End With
-                mySchema.Properties.Add(ConcurrencyId)
+                mySchema.Add(ConcurrencyId)
 
                 '----- Property : PersonaCode
                 Dim PersonaCode As New Core.CodePropertyInfo
@@ -424,7 +424,7 @@ Namespace PersonaSecurityInfo
                     .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
                     .Parameters.Add(New CodeParameter("Type", "PERSONA", False))
                 End With
-                mySchema.Properties.Add(PersonaCode)
+                mySchema.Add(PersonaCode)
 
 
             End With

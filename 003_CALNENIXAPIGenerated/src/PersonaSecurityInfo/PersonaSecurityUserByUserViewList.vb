@@ -22,7 +22,7 @@ Namespace PersonaSecurityInfo
         Public Sub New()
 #If DEBUG Then
             ' This trace is compiled only in DEBUG builds and does nothing in release builds.
-            DebugOut(DebugLevels.API, String.Format("{0}.New", Me.GetType.FullName))
+            Debug.WriteLine(String.Format("{0}.New", Me.GetType.FullName), "API")
 #End If
             ' Default constructor must be explicitly defined
             ' since we are also creating a constructor which

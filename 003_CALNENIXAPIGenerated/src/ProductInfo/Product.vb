@@ -2283,7 +2283,7 @@ Namespace ProductInfo
             ' Descriptors named in propertyNames come first in that order, and any others follow
             ' in the collection's default alphabetical order. The collection TypeCache hands back
             ' is left as it was.
-            Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(IProduct)), attributes).Sort(propertyNames)
+            Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(IProduct)), attributes).Sort(propertyNames)
 
         End Function
 #End Region

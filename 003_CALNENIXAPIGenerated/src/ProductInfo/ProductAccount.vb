@@ -696,7 +696,7 @@ Namespace ProductInfo
       ' Descriptors come from the type that GetAPITypeForInterface returns for IProductAccount,
       ' not from GetType(ProductAccount). The single BindableAttribute(True) is passed as the
       ' attribute filter.
-      Dim Properties As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(Info.IProductAccount)), Attributes)
+      Dim Properties As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(Info.IProductAccount)), Attributes)
       ' Sort places the named descriptors first, in array order. Any other descriptor in the
       ' collection, such as Subsystem, Product or the collections, follows in alphabetical order.
       ' Reordering the names changes the column order on data-bound screens.

@@ -59,28 +59,28 @@ Public Class ProductCategory
 #Region "Properties"
     Overridable Property ProductCategoryId As Int64 Implements IProductCategory.ProductCategoryId
         Get
-            Return GetProperty(Of Int64)()
+            Return Getter(Of Int64)()
         End Get
         Set(value As Int64)
-            SetProperty(value)
+            Setter("ProductCategoryId", value)
         End Set
     End Property
 
     Overridable Property ProductId As Int64 Implements IProductCategory.ProductId
         Get
-            Return GetProperty(Of Int64)()
+            Return Getter(Of Int64)()
         End Get
         Set(value As Int64)
-            SetProperty(value)
+            Setter("ProductId", value)
         End Set
     End Property
 
     Overridable Property Category As ICode Implements IProductCategory.Category
         Get
-            Return GetProperty(Of ICode)()
+            Return Getter(Of ICode)()
         End Get
         Set(value As ICode)
-            SetProperty(value)
+            Setter("Category", value)
         End Set
     End Property
 
@@ -101,37 +101,37 @@ Public Class ProductCategory
     ''' </summary>
     Overridable ReadOnly Property AddedBy As String Implements IProductCategory.AddedBy
         Get
-            Return GetProperty(Of String)()
+            Return Getter(Of String)()
         End Get
     End Property
 
     Overridable ReadOnly Property AddedOn As Date Implements IProductCategory.AddedOn
         Get
-            Return GetProperty(Of Date)()
+            Return Getter(Of Date)()
         End Get
     End Property
 
     Overridable ReadOnly Property ChangedBy As String Implements IProductCategory.ChangedBy
         Get
-            Return GetProperty(Of String)()
+            Return Getter(Of String)()
         End Get
     End Property
 
     Overridable ReadOnly Property ChangedOn As Date Implements IProductCategory.ChangedOn
         Get
-            Return GetProperty(Of Date)()
+            Return Getter(Of Date)()
         End Get
     End Property
 
     Overridable ReadOnly Property ConcurrencyId As Int64 Implements IProductCategory.ConcurrencyId
         Get
-            Return GetProperty(Of Int64)()
+            Return Getter(Of Int64)()
         End Get
     End Property
 
     Overridable ReadOnly Property SubCategories As IProductSubCategories Implements IProductCategory.SubCategories
         Get
-            Return GetProperty(Of IProductSubCategories)()
+            Return Getter(Of IProductSubCategories)()
         End Get
     End Property
     Overridable ReadOnly Property Subsystem As String Implements IProductCategory.Subsystem
@@ -142,22 +142,22 @@ Public Class ProductCategory
 
     Overridable ReadOnly Property Product As IProduct Implements IProductCategory.Product
         Get
-            Return GetProperty(Of IProduct)()
+            Return Getter(Of IProduct)()
         End Get
     End Property
 
     Overridable Property ResourceId As Int64 Implements IProductCategory.ResourceId
         Get
-            Return GetProperty(Of Int64)()
+            Return Getter(Of Int64)()
         End Get
         Set(value As Int64)
-            SetProperty(value)
+            Setter("ResourceId", value)
         End Set
     End Property
 
     Overridable ReadOnly Property ResourceInfo As IApplicationResource Implements IProductCategory.ResourceInfo
         Get
-            Return GetProperty(Of IApplicationResource)()
+            Return Getter(Of IApplicationResource)()
         End Get
     End Property
 #End Region

@@ -178,7 +178,7 @@ Public Class ProductClassTextList
         schemaInfo.TableName = "PRODUCT_CLASS_TEXT"
         ' CBool("False") evaluates to False.
         schemaInfo.UsePrimarySearchGroup = CBool("False")
-        schemaInfo.DatabaseObjectType = DatabaseObjectTypeEnum.Undefined
+        schemaInfo.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         orderConfirmationTextInfo = New StringValuePropertyInfo
         With orderConfirmationTextInfo

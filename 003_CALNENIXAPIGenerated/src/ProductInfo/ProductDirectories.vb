@@ -91,7 +91,7 @@ Public Class ProductDirectories : Inherits BusinessObjectCollection
         mSchema.Name = _ListInterface.FullName
         mSchema.ItemCaption = "Product Directory"
         mSchema.TableName = "PRODUCT_DIRECTORY"
-        mSchema.DatabaseObjectType = DatabaseObjectTypeEnum.BaseTable
+        mSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
 Dim mAddedByProperty as StringValuePropertyInfo
 Dim mAddedOnProperty as DateValuePropertyInfo

@@ -122,7 +122,7 @@ Implements CALNENIX.API.ProductInfo.IProductImages
         oSchema.TableName = "PRODUCT_IMAGE"
         ' The string "False" converts to False, so the primary search group is not used.
         oSchema.UsePrimarySearchGroup = CType("False", Boolean)
-        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Undefined
+        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
 
         '**** Begin Property Infos ***

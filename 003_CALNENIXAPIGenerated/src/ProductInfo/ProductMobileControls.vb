@@ -140,7 +140,7 @@ Public Class ProductMobileControls
         oSchema.Name = _ListInterface.FullName
         oSchema.ItemCaption = "Product Mobile Control"
         oSchema.TableName = "PRODUCT_MOBILE_CONTROL"
-        oSchema.DatabaseObjectType = Core.DatabaseObjectTypeEnum.Collection
+        oSchema.DatabaseObjectType = Core.DatabaseObjectTypeEnum.Table
 
         ' Add the Property Information objects to the schema
         With oSchema

@@ -102,7 +102,7 @@ Namespace ProductInfo
     ''' product, rate structure, rate code, currency and begin date. Reset comes first so that
     ''' filters left by an earlier fill cannot add conditions to this load.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal ProductId As Long, ByVal RateStructure As String, ByVal RateCode As String, ByVal CurrencyCode As String, ByVal PriceBeginDate As DateTime) Implements CALNENIX.API.ProductInfo.IProductPricingList.Fill
+    Public Overridable Overloads Sub Fill(ByVal ProductId As Long, ByVal RateStructure As String, ByVal RateCode As String, ByVal CurrencyCode As String, ByVal PriceBeginDate As DateTime) Implements CALNENIX.API.ProductInfo.IProductPricingList.Fill
       Filter.Reset()
       Filter.Add("ProductId", ProductId)
       Filter.Add("RateCode", RateCode)

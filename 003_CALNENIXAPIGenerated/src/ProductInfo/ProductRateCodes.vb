@@ -204,7 +204,7 @@ Namespace ProductInfo
             Schema.Name = _ListInterface.FullName
             Schema.ItemCaption = "Product Rate Code"
             Schema.TableName = "PRODUCT_RATE_CODE"
-            Schema.DatabaseObjectType = DatabaseObjectTypeEnum.StandardCollection
+            Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
             'Key Property Infos
             lPropertyInfo = New LongValuePropertyInfo

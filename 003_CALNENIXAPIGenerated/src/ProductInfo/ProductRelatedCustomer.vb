@@ -385,7 +385,7 @@ Public Class ProductRelatedCustomer
 		attributes(0) = New System.ComponentModel.BindableAttribute(True)
 		' Only properties carrying Bindable(True) are asked for, so the Code String helpers appear
 		' in the list only if they carry that attribute.
-		properties = TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.ProductInfo.IProductRelatedCustomer)), attributes)
+		properties = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.ProductInfo.IProductRelatedCustomer)), attributes)
 		' Properties named in sortOrder come first in that order, and any others follow
 		' alphabetically. A name that matches no property is ignored, so each entry must match the
 		' property name exactly as declared.

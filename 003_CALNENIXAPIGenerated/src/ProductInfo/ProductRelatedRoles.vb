@@ -118,7 +118,7 @@ Namespace ProductInfo
 			Schema.Name = _ListInterface.FullName
 			Schema.ItemCaption = "Product Related Role"
 			Schema.TableName = "PRODUCT_RELATED_ROLE"
-			Schema.DatabaseObjectType = DatabaseObjectTypeEnum.CalnenixTable
+			Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
 			_ProductIdPropertyInfo = New LongValuePropertyInfo
             With _ProductIdPropertyInfo

@@ -141,7 +141,7 @@ Public Class ProductRevenueDistributions
         oSchema.Name = Me._ListInterface.FullName
         oSchema.ItemCaption = "Product Revenue Distribution"
         oSchema.TableName = "PRODUCT_REVENUE_DISTRIBUTION"
-        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.TableObject
+        oSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         'ProductId
         oLongProperty = New LongValuePropertyInfo

@@ -81,7 +81,7 @@ Public Class ProductSocialUsages
 		End Get
 	End Property
 
-	Public Overridable Shadows Sub Fill(ByVal ProductSocialUsageId As Long)
+	Public Overridable Overloads Sub Fill(ByVal ProductSocialUsageId As Long)
 		' Clears earlier criteria so the fill matches only this id. Without the reset, the old
 		' filters would be combined with the new one.
 		Filter.Reset()
@@ -126,7 +126,7 @@ Public Class ProductSocialUsages
 		' set default search method
 		dbsSchema.UsePrimarySearchGroup = CBool("False")
 
-		dbsSchema.DatabaseObjectType = DatabaseObjectTypeEnum.TableObject
+		dbsSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
 
 		' create the product_social_control_usage_id ValuePropertyInfo object

@@ -340,7 +340,7 @@ Namespace ProductInfo
       ' Only properties marked Bindable(True) on the API type for IProductWarehouse are returned,
       ' ordered by the sorts array. Names in sorts must match those property names to take their
       ' place in the order.
-      Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(API.ProductInfo.IProductWarehouse)), filter).Sort(sorts)
+      Return App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(API.ProductInfo.IProductWarehouse)), filter).Sort(sorts)
 
     End Function
 

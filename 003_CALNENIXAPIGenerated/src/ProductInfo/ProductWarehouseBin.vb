@@ -105,7 +105,7 @@ Public Class ProductWarehouseBins
     ''' <summary>
     ''' Fill list with IProductWarehouseBin objects.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal OrganizationId As String,
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String,
                                         ByVal OrganizationUnitId As String,
                                         ByVal WarehouseId As String,
                                         ByVal BinLocation As String)

@@ -668,7 +668,7 @@ Namespace ProductInfo
             ' IRateStructureDefault, not on this class directly. A bindable property added here
             ' but absent from that type will not be listed. Sort(props) then applies the order of
             ' the name array.
-            Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.ProductInfo.IRateStructureDefault)), attrs).Sort(props)
+            Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(CALNENIX.API.ProductInfo.IRateStructureDefault)), attrs).Sort(props)
         End Function
 
 

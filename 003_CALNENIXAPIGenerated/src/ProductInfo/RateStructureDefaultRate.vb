@@ -124,7 +124,7 @@ Namespace ProductInfo
 				.Name = _ListInterface.FullName
 				.ItemCaption = "Rate Structure Default Rate"
 				.TableName = "RATE_STRUCTURE_DEFAULT_RATE"
-				.DatabaseObjectType = DatabaseObjectTypeEnum.Root
+				.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 				' objects
 				Dim vpiOrganizationId As New StringValuePropertyInfo
 				With vpiOrganizationId

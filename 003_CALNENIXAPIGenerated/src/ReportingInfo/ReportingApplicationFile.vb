@@ -192,7 +192,7 @@ Namespace ReportingInfo
 
             ' Only properties carrying Bindable(True) are returned and sorted.
             Filters(0) = New BindableAttribute(True)
-            pdc = Global.CALNENIX.API.Core.App.TypeCache.GetProperties(thisType, Filters)
+            pdc = Global.App.TypeCache.GetProperties(thisType, Filters)
             Return pdc.Sort(Sort)
 
         End Function

@@ -132,7 +132,7 @@ Namespace ReportingInfo
                 .Name = _ListInterface.FullName
                 .ItemCaption = "Reporting Application File"
                 .TableName = "TRS_APPL_FILE"
-                .DatabaseObjectType = DatabaseObjectTypeEnum.Undefined
+                .DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
                 Dim _Application As New StringValuePropertyInfo()
                 With _Application

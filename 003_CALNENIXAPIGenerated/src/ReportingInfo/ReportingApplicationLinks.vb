@@ -51,9 +51,9 @@ Public Class ReportingApplicationLinks
       _ListInterface = GetType(CALNENIX.API.ReportingInfo.IReportingApplicationLinks)
       ' The concrete list and item types are looked up from their interfaces rather than named
       ' here, so they follow whatever type the app maps to each interface.
-      _ListType = CType(Global.CALNENIX.App.GetAPITypeForInterface(_ListInterface), Type)
+      _ListType = CType(Global.App.GetAPITypeForInterface(_ListInterface), Type)
       _ItemInterface = GetType(CALNENIX.API.ReportingInfo.IReportingApplicationLink)
-      _ItemType = CType(Global.CALNENIX.App.GetAPITypeForInterface(_ItemInterface), Type)
+      _ItemType = CType(Global.App.GetAPITypeForInterface(_ItemInterface), Type)
 
     End Sub
     ''' <summary>Returns the specified item from the collection by it's index.</summary>
@@ -115,7 +115,7 @@ Public Class ReportingApplicationLinks
       ' All columns below map to this table. HasViewPermission is the one property that sets no
       ' column.
       schema.TableName = "TRS_APPLICATION_LINK"
-      schema.DatabaseObjectType = DatabaseObjectTypeEnum.None
+      schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
       Dim prop As ValuePropertyInfo
       Dim propcode As CodePropertyInfo

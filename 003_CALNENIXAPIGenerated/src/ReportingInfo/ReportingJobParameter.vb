@@ -70,7 +70,7 @@ Public Class ReportingJobParameters
    ''' <summary>
    ''' Populates the collection based on the specified ReportingJobId, ParameterName.
    ''' </summary>
-   Public Overridable Shadows Sub Fill(ByVal ReportingJobId As Long, ByVal ParameterName As String) Implements CALNENIX.API.ReportingInfo.IReportingJobParameters.Fill
+   Public Overridable Overloads Sub Fill(ByVal ReportingJobId As Long, ByVal ParameterName As String) Implements CALNENIX.API.ReportingInfo.IReportingJobParameters.Fill
       ' Clears earlier criteria so conditions from a previous Fill do not narrow this query.
       Filter.Reset()
       ' The job id is passed as its text, for example 42 becomes "42".

@@ -242,7 +242,7 @@ Public Class ReportingUserFile
 
 		' The concrete type is resolved from the interface, so the descriptors describe the type
 		' that implements IReportingUserFile.
-		Descriptors = Global.App.TypeCache.GetProperties(GetType(CALNENIX.API.ReportingInfo.IReportingUserFile).GetAPITypeForInterface, attributes)
+		Descriptors = Global.App.TypeCache.GetProperties(App.GetAPITypeForInterface(GetType(CALNENIX.API.ReportingInfo.IReportingUserFile)), attributes)
 		' The names set the order of the returned descriptors. Properties not named here follow
 		' the named ones.
 		Return Descriptors.Sort(NameArray)

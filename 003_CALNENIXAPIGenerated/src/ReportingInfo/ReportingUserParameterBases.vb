@@ -37,9 +37,9 @@ Namespace ReportingInfo
 			' The order of these lines matters because each concrete type is resolved from the
 			' interface assigned just before it.
 			_ListInterface = GetType(CALNENIX.API.ReportingInfo.IReportingUserParameterBases)
-			_ListType = _ListInterface.GetAPITypeForInterface
+			_ListType = App.GetAPITypeForInterface(_ListInterface)
 			_ItemInterface = GetType(CALNENIX.API.ReportingInfo.IReportingUserParameterBase)
-			_ItemType = _ItemInterface.GetAPITypeForInterface
+			_ItemType = App.GetAPITypeForInterface(_ItemInterface)
 
 		End Sub
 
@@ -274,7 +274,7 @@ Namespace ReportingInfo
 		''' </summary>
 		Public Shared Function PropertyDescriptors() As ComponentModel.PropertyDescriptorCollection
 			Dim DescriptorsMethod As Reflection.MethodInfo
-			Dim ItemType As Type = GetType(CALNENIX.API.ReportingInfo.IReportingUserParameterBase).GetAPITypeForInterface
+			Dim ItemType As Type = App.GetAPITypeForInterface(GetType(CALNENIX.API.ReportingInfo.IReportingUserParameterBase))
 			DescriptorsMethod = ItemType.GetMethod("PropertyDescriptors", Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.FlattenHierarchy)
 			If DescriptorsMethod Is Nothing Then
 				Return ComponentModel.TypeDescriptor.GetProperties(ItemType)

@@ -65,7 +65,7 @@ Namespace RoleBasedSecurityInfo
         ''' exactly these four columns and nothing left over from an earlier call. All four values
         ''' are always added, whatever they are.
         ''' </summary>
-        Public Overridable Shadows Sub Fill(NamespaceId As String, ObjectId As String, GroupId As String, PermissionId As String)
+        Public Overridable Overloads Sub Fill(NamespaceId As String, ObjectId As String, GroupId As String, PermissionId As String)
             Filter.Reset()
             Filter.Add("NamespaceId", NamespaceId)
             Filter.Add("ObjectId", ObjectId)

@@ -456,7 +456,7 @@ Namespace RoleBasedSecurityInfo
             ' Properties without column bindings (ComponentModel browsable attribute is False) never get 
             ' included in this list, regardless of their placement here.
             Dim sProperties As String()
-            Dim oBrowse As System.ComponentModel.Attribute()
+            Dim oBrowse As System.Attribute()
             ' This bound is the highest index, so the array holds 9 names, 0 through 8. Adding a
             ' property here means raising the bound as well.
             ReDim sProperties(8)

@@ -44,7 +44,7 @@ Public Class RoleBasedSecurityPermissions
 			Return Nothing
         End Get
 	End Property
-	Public Overridable Shadows Sub Fill(ByVal PermissionId As String) Implements CALNENIX.API.RoleBasedSecurityInfo.IRoleBasedSecurityPermissions.Fill
+	Public Overridable Overloads Sub Fill(ByVal PermissionId As String) Implements CALNENIX.API.RoleBasedSecurityInfo.IRoleBasedSecurityPermissions.Fill
 		' The filter is reset first so that no earlier criteria narrow this load to fewer rows.
 		Filter.Reset()
 		Filter.Add("PermissionId", PermissionId)

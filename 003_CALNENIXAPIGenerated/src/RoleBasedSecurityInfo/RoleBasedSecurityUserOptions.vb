@@ -101,7 +101,7 @@ Public Class RoleBasedSecurityUserOptions
         s.ItemCaption = "Role Based Security User Option"     'Entity Caption
         s.TableName = "RBS_USER_OPTION"   'Database Table
         ' Data access for this entity goes through stored procedures, not direct table access.
-        s.DatabaseObjectType = DatabaseObjectTypeEnum.StoredProcedure
+        s.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
         Dim UserIdProperty As New StringValuePropertyInfo()
         With UserIdProperty

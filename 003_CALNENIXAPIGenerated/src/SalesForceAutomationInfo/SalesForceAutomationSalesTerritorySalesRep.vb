@@ -363,7 +363,7 @@ Namespace SalesForceAutomationInfo
             PropertyNames(Column) = "SubCustomerId" : Column += 1
             ' Descriptors come from the API type registered for the interface, not from this
             ' class. Members added only here and not on the interface are not listed.
-            Return TypeCache.GetProperties(GetAPITypeForInterface(GetType(ISalesForceAutomationSalesTerritorySalesRep)), Attributes).Sort(PropertyNames)
+            Return App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(ISalesForceAutomationSalesTerritorySalesRep)), Attributes).Sort(PropertyNames)
         End Function
     End Class
 

@@ -150,7 +150,7 @@ Namespace SecurityInfo
 				.MaxLength = 20
 				' The schema marks user IDs for upper case, up to 20 characters.
 				.Capitalization = CapitalizationRuleEnum.Uppercase
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "USER_ID"
 			End With
 			_schema.Add(_property_UserId)
@@ -169,7 +169,7 @@ Namespace SecurityInfo
 				.KeyPosition = 2
 	
 				.MaxLength = 30
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "varchar"
 			End With
 			_schema.Add(_property_MenuItem)
@@ -188,7 +188,7 @@ Namespace SecurityInfo
 				' Display order is optional and limited to -99 through 99.
 				.MinValue = -99
 				.MaxValue = 99
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "numeric"
 			End With
 			_schema.Add(_property_DisplaySeqn)
@@ -208,7 +208,7 @@ Namespace SecurityInfo
 				.MaxLength = 12
 				' Application codes are marked for upper case, up to 12 characters.
 				.Capitalization = CapitalizationRuleEnum.Uppercase
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "APPLICATION_CODE"
 			End With
 			_schema.Add(_property_Application)
@@ -225,7 +225,7 @@ Namespace SecurityInfo
 				.IsValueType = True
 	
 				.MaxLength = 30
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "varchar"
 			End With
 			_schema.Add(_property_IconFile)
@@ -245,7 +245,7 @@ Namespace SecurityInfo
 				.IsRequired = True
 	
 				.MaxLength = 20
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "varchar"
 			End With
 			_schema.Add(_property_AddedBy)
@@ -262,7 +262,7 @@ Namespace SecurityInfo
 				.IsValueType = True
 	
 	
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "datetime"
 			End With
 			_schema.Add(_property_AddedOn)
@@ -279,7 +279,7 @@ Namespace SecurityInfo
 				.IsValueType = True
 	
 				.MaxLength = 20
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "varchar"
 			End With
 			_schema.Add(_property_ChangedBy)
@@ -296,7 +296,7 @@ Namespace SecurityInfo
 				.IsValueType = True
 	
 	
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "datetime"
 			End With
 			_schema.Add(_property_ChangedOn)
@@ -315,7 +315,7 @@ Namespace SecurityInfo
 				.MinValue = 0
 				' Twelve nines does not fit in an Integer, so the value is held as Long.
 				.MaxValue = 999999999999
-				.AccessModifier = PropertyInfo.Friends
+				.AccessModifier = AccessModifiers.Friends
 				.TypeRef = "CONCURRENCY_ID"
 			End With
 			_schema.Add(_property_ConcurrencyId)

@@ -100,7 +100,7 @@ Namespace SpeakerInfo
 		schema.Name = Me._ListInterface.FullName
         schema.ItemCaption = "Speaker Customer"
         schema.TableName = "SPK_CUSTOMER"
-		schema.DatabaseObjectType = DatabaseObjectTypeEnum.CalnenixCurrentDatabase
+		schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 		With schema
             Dim MasterCustomerId As New StringValuePropertyInfo
             With MasterCustomerId

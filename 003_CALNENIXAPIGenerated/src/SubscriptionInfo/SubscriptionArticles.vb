@@ -184,7 +184,7 @@ Namespace SubscriptionInfo
             Schema.TableName = "SUB_ARTICLE"
 
             ' Only the Database-defined object types should be Database Objects
-            Schema.DatabaseObjectType = DatabaseObjectTypeEnum.None ' Can be either Table or View
+            Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table ' Can be either Table or View
 
             ' One variable is reused for every property, so each block must assign a fresh
             ' instance before its With; otherwise it would change the object already added to the

@@ -139,7 +139,7 @@ Namespace SubscriptionInfo
         .Name = _ListInterface.FullName
         .ItemCaption = "Subscription Audit View"
         .TableName = "SUB_AUDIT_VW"
-        .DatabaseObjectType = Core.DatabaseObjectTypeEnum.BaseObject
+        .DatabaseObjectType = Core.DatabaseObjectTypeEnum.View
 
         ' MasterCustomerId
         Dim MasterCustomerIdPropertyInfo As New API.Core.StringValuePropertyInfo

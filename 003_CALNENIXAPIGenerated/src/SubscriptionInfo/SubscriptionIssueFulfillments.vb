@@ -74,7 +74,7 @@ Public Class SubscriptionIssueFulfillments
 		schema.Name = Me._ListInterface.FullName
 		schema.ItemCaption = "Subscription Issue Fulfillment"
 		schema.TableName = "SUB_ISSUE_FULFILLMENT"
-		schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.CollectionTable
+		schema.DatabaseObjectType = CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
 
 		' Base Properties
 		pi = New CALNENIX.API.Core.LongValuePropertyInfo

@@ -150,7 +150,7 @@ Namespace SubscriptionInfo
         .KeyPosition = 1
         ' The length comes from a runtime parameter rather than a fixed number. The ID is
         ' uppercased and left-padded with '0' to that length.
-        .MaxLength = ApplicationRuntimeParameters.CustomerIDLength
+        .MaxLength = App.ApplicationRuntimeParameters.CustomerIDLength
         .Capitalization = CapitalizationRuleEnum.Uppercase
         .PaddingDirection = StringPaddingDirectionEnum.Left
         .PaddingCharacter = "0"c

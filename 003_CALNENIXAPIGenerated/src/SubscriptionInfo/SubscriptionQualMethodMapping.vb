@@ -400,7 +400,7 @@ End Class
     End Property
     Public Property OrderMethodCodeString As String Implements ISubscriptionQualMethodMapping.OrderMethodCodeString
         Get
-            Return CStr(Getter(PropertyName:="OrderMethodCode", AsString:=True))
+            Return CStr(Getter(PropertyName:="OrderMethodCode", GetStringValue:=True))
         End Get
         Set(value As String)
             ' Looks up the text in the code list of the current OrderMethodCode, so that property
@@ -418,7 +418,7 @@ End Class
     End Property
     Public Property QualificationMethodCodeString As String Implements ISubscriptionQualMethodMapping.QualificationMethodCodeString
         Get
-            Return CStr(Getter(PropertyName:="QualificationMethodCode", AsString:=True))
+            Return CStr(Getter(PropertyName:="QualificationMethodCode", GetStringValue:=True))
         End Get
         Set(value As String)
             ' Uses the list of the current QualificationMethodCode; it must not be Nothing when
@@ -471,7 +471,7 @@ End Class
     End Property
     Public Property RecordTypeString As String Implements ISubscriptionQualMethodMapping.RecordTypeString
         Get
-            Return CStr(Getter(PropertyName:="RecordType", AsString:=True))
+            Return CStr(Getter(PropertyName:="RecordType", GetStringValue:=True))
         End Get
         Set(value As String)
             ' Uses the list of the current RecordType; it must hold a code object first.

@@ -103,7 +103,7 @@ Namespace TranscriptInfo
       ' CECreditTypeCode, 4 CountryCode, 5 StateCode. Properties are added in a different order,
       ' so KeyPosition rather than add order sets the key.
       Schema.TableName = "TRN_CE_TYPE_MAPPING"
-      Schema.DatabaseObjectType = DatabaseObjectTypeEnum.MasterTable
+      Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
       Dim Property0 As New StringValuePropertyInfo
       With Property0

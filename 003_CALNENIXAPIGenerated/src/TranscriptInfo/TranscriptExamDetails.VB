@@ -61,7 +61,7 @@ Namespace TranscriptInfo
       End Get
     End Property
 
-    Public Overridable Shadows Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ExamCode As String, ByVal TestCode As String)
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ExamCode As String, ByVal TestCode As String)
       Filter.Reset()
       Filter.Add("OrganizationId", OrganizationId)
       Filter.Add("OrganizationUnitId", OrganizationUnitId)
@@ -98,7 +98,7 @@ Namespace TranscriptInfo
       s.Name = _ListInterface.FullName
       s.ItemCaption = "Transcript Exam Detail"
       s.TableName = "TRN_EXAM_DETAIL"
-      s.DatabaseObjectType = DatabaseObjectTypeEnum.TableView
+      s.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
       ' Access Field Definitions
 

@@ -630,7 +630,7 @@ Namespace TranscriptInfo
       Dim props() As String = {"OrganizationId", "OrganizationUnitId", "ProgramTitle", "ActivityTypeCode", "ContentTypeCode", "StartDate", "EndDate", "ValidUntilDate", "PassingGradeCode", "RelatedProductTypeCode", "ProductId", "Subsystem", "ParentProduct", "ProductCode", "ApprovedProgramFlag", "RelatedProductDescription", "SponsorMasterCustomer", "SponsorSubCustomer", "SponsorName", "JointSponsorMasterCustomer", "JointSponsorSubCustomer", "JointSponsorName", "LocationMasterCustomer", "LocationSubCustomer", "LocationName", "SubIssueDate", "SubIssueSeq", "RecordCEOnPurchaseFlag", "AddedBy", "AddedOn", "ChangedBy", "ChangedOn", "ConcurrencyId", "IncludeSubProductFlag", "ProgramId", "TestCode", "CourseCode", "ExamCode"}
       Dim attr() As Attribute = {New BindableAttribute(True)}
 
-      Dim objProperties As PropertyDescriptorCollection = TypeCache.GetProperties(GetAPITypeForInterface(GetType(ITranscriptProgram)), attr)
+      Dim objProperties As PropertyDescriptorCollection = App.TypeCache.GetProperties(GetAPITypeForInterface(GetType(ITranscriptProgram)), attr)
 
       ' The sorted result is returned as a new collection, so objProperties itself keeps its
       ' original order.

@@ -95,7 +95,7 @@ Namespace TranscriptInfo
 		''' ProgramId + 
 		''' CECreditTypeCode
 		''' </summary>
-		Public Overridable Shadows Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ProgramId As String, ByVal CECreditTypeCode As String)
+		Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ProgramId As String, ByVal CECreditTypeCode As String)
 			' Reset clears criteria left from an earlier Fill; without it, old values would stay
 			' in the filter along with the new ones.
 			Filter.Reset()

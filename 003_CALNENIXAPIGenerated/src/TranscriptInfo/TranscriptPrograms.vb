@@ -1188,7 +1188,7 @@ Namespace TranscriptInfo
             Dim t As Type
             Dim m As MethodInfo
 
-            t = Global.CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.TranscriptInfo.ITranscriptProgram))
+            t = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.TranscriptInfo.ITranscriptProgram))
             ' FlattenHierarchy lets a public static PropertyDescriptors declared on a base class
             ' of the item type be found as well. The lookup does not filter by parameter types,
             ' and Invoke below passes no arguments, so a match must take no parameters.

@@ -86,7 +86,7 @@ Namespace TranscriptInfo
     ''' Fills the collection with rows whose SequenceNumber equals the given value, replacing any
     ''' filter set earlier.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(ByVal SequenceNumber As Long) Implements ITranscriptUploads.Fill
+    Public Overridable Overloads Sub Fill(ByVal SequenceNumber As Long) Implements ITranscriptUploads.Fill
 
       ' Clears any earlier conditions first, so a previous Fill cannot narrow or widen this one.
       Filter.Reset()

@@ -83,7 +83,7 @@ Namespace VolunteerInfo
     ''' This member shadows rather than overrides, so a call made through a base-class reference
     ''' binds to the base Fill, not this one.
     ''' </summary>
-    Public Overridable Shadows Sub Fill(VolunteerEventJobId As Long)
+    Public Overridable Overloads Sub Fill(VolunteerEventJobId As Long)
       Filter.Reset()
       Filter.Add("VolunteerEventJobId", CStr(VolunteerEventJobId))
       Fill()

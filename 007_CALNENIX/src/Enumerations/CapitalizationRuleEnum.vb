@@ -68,6 +68,7 @@ Namespace Enumerations
     FirstWordAllFirstCapital = ProperCase
     FirstWordFirstLetter = ProperCase
     FirstWordOnly = ProperCase
+    Fixed = None
     ForceToUppercase = UpperCase
     ForceUpper = UpperCase
     ForceUpperCase = UpperCase
@@ -86,6 +87,7 @@ Namespace Enumerations
     Mixed = ProperCase
     MixedCase = ProperCase
     Name = ProperCase
+    NameProper = ProperCase
     NO_CONVERSION = None
     NoCapitalization = None
     NoCaseChange = None

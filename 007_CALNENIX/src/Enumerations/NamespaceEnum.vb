@@ -190,6 +190,7 @@ Namespace Enumerations
     I
     IDS
     Information
+    [Interface]
     INV
     Inventory
     Jalbetor

@@ -40,6 +40,7 @@ Namespace Enumerations
     ChildToOne = OneToOne
     ChildToParent = OneToMany
     CollectionCascadeDelete = OneToMany
+    CollectionChild = OneToMany
     CollectionLoad = OneToMany
     Component = OneToMany
     ComponentOfParent = OneToMany
@@ -122,6 +123,7 @@ Namespace Enumerations
     Normal = OneToOne
     [object] = OneToOne
     ObjectList = OneToOne
+    ObjectReference = OneToOne
     OLTP = OneToMany
     One_One = OneToOne
     ONE_TO_MANY = OneToMany

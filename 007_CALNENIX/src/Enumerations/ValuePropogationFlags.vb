@@ -177,6 +177,7 @@ Namespace Enumerations
     parentChild = CopyAlways
     ParentID = CopyAlways
     ParentInitializesChild = CopyAlways
+    ParentInitialNewDefault = CopyAlways
     ParentPropertyPrimaryKey = CopyAlways
     ParentToChild = CopyAlways
     PopulateOriginalValue = CopyAlways
@@ -219,6 +220,7 @@ Namespace Enumerations
     SetOnFill = CopyAlways
     SetOnly = CopyAlways
     SetOnlyIfDestinationIsNull = CopyNotNullValuesOnly
+    SetOnNew = CopyAlways
     SetSearchValues = CopyAlways
     SetsTargetProperties = CopyAlways
     SetToSourcePropertyValue = CopyAlways

@@ -225,6 +225,15 @@ Namespace API.Core
             End Set
         End Property
 
+        ''' <summary>
+        ''' The property info itself, for use inside a With block over a new instance.
+        ''' </summary>
+        Public ReadOnly Property Self() As PropertyInfo
+            Get
+                Return Me
+            End Get
+        End Property
+
     End Class
 
 End Namespace

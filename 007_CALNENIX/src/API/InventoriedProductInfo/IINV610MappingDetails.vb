@@ -1,6 +1,6 @@
 Namespace API.InventoriedProductInfo
   ''' <summary>
-  ''' Named by the business objects' signatures; no class implements it yet.
+  ''' The members that the INV610MappingDetails classes implement.
   ''' </summary>
   Public Interface IINV610MappingDetails
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
