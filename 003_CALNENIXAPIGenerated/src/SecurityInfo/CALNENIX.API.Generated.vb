@@ -505,7 +505,7 @@ Namespace SecurityInfo
         Public Overridable Property SecurityMenuGroupId() As Long Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.SecurityMenuGroupId
             Get
                 ' An unset group ID reads as 0, which the schema minimum allows.
-                Return DirectCast(Me, BusinessObject).Getter(Of Long)("SecurityMenuGroupId", 0)
+                Return Getter(Of Long)("SecurityMenuGroupId")
             End Get
             Set(ByVal Value As Long)
                 Me.Setter("SecurityMenuGroupId", Value)
@@ -516,7 +516,7 @@ Namespace SecurityInfo
         <Description("Menu Item")> _
         Public Overridable Property MenuItem() As String Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.MenuItem
             Get
-                Return DirectCast(Me, BusinessObject).Getter(Of String)("MenuItem", String.Empty)
+                Return Getter(Of String)("MenuItem")
             End Get
             Set(ByVal Value As String)
                 Me.Setter("MenuItem", Value)
@@ -527,7 +527,7 @@ Namespace SecurityInfo
         <Description("Display Order")> _
         Public Overridable Property DisplaySeqn() As Integer Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.DisplaySeqn
             Get
-                Return DirectCast(Me, BusinessObject).Getter(Of Integer)("DisplaySeqn", 0)
+                Return Getter(Of Integer)("DisplaySeqn")
             End Get
             Set(ByVal Value As Integer)
                 Me.Setter("DisplaySeqn", Value)
@@ -538,7 +538,7 @@ Namespace SecurityInfo
         <Description("Application")> _
         Public Overridable Property Application() As String Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.Application
             Get
-                Return DirectCast(Me, BusinessObject).Getter(Of String)("Application", String.Empty)
+                Return Getter(Of String)("Application")
             End Get
             Set(ByVal Value As String)
                 Me.Setter("Application", Value)
@@ -549,7 +549,7 @@ Namespace SecurityInfo
         <Description("Icon File")> _
         Public Overridable Property IconFile() As String Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.IconFile
             Get
-                Return DirectCast(Me, BusinessObject).Getter(Of String)("IconFile", String.Empty)
+                Return Getter(Of String)("IconFile")
             End Get
             Set(ByVal Value As String)
                 Me.Setter("IconFile", Value)
@@ -560,7 +560,7 @@ Namespace SecurityInfo
         <Description("Added by")> _
         Public Overridable ReadOnly Property AddedBy() As String Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.AddedBy
             Get
-                Return DirectCast(Me, BusinessObject).Getter(Of String)("AddedBy", String.Empty)
+                Return Getter(Of String)("AddedBy")
             End Get
         End Property
 
@@ -570,7 +570,7 @@ Namespace SecurityInfo
             Get
                 ' For a Date, Nothing in VB is the type's default value, midnight on 1 January of
                 ' year 1, so an unset date reads as that value rather than as a null.
-                Return DirectCast(Me, BusinessObject).Getter(Of Date)("AddedOn", Nothing)
+                Return Getter(Of Date)("AddedOn")
             End Get
         End Property
 
@@ -578,7 +578,7 @@ Namespace SecurityInfo
         <Description("Modified by")> _
         Public Overridable ReadOnly Property ChangedBy() As String Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.ChangedBy
             Get
-                Return DirectCast(Me, BusinessObject).Getter(Of String)("ChangedBy", String.Empty)
+                Return Getter(Of String)("ChangedBy")
             End Get
         End Property
 
@@ -586,7 +586,7 @@ Namespace SecurityInfo
         <Description("Modified on")> _
         Public Overridable ReadOnly Property ChangedOn() As Date Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.ChangedOn
             Get
-                Return DirectCast(Me, BusinessObject).Getter(Of Date)("ChangedOn", Nothing)
+                Return Getter(Of Date)("ChangedOn")
             End Get
         End Property
 
@@ -595,7 +595,7 @@ Namespace SecurityInfo
         Public Overridable ReadOnly Property ConcurrencyId() As Long Implements CALNENIX.API.SecurityInfo.ISecurityMenuItem.ConcurrencyId
             Get
                 ' For a Long, Nothing in VB is 0, so an unset concurrency ID reads as 0.
-                Return DirectCast(Me, BusinessObject).Getter(Of Long)("ConcurrencyId", Nothing)
+                Return Getter(Of Long)("ConcurrencyId")
             End Get
         End Property
 

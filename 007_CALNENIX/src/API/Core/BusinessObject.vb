@@ -1531,26 +1531,17 @@ TryNewKey:
 		End Function
 
 		''' <summary>
-		''' Gets a property value by name as T; without a name, the calling property's own name.
-		''' </summary>
-		Protected Friend Overloads Function Getter(Of T)(<System.Runtime.CompilerServices.CallerMemberName> Optional ByVal PropertyName As String = Nothing, Optional ByVal GetStringValue As Boolean = False) As T
-			Return CType(Microsoft.VisualBasic.CompilerServices.Conversions.ChangeType(Me.Getter(PropertyName, GetStringValue), GetType(T)), T)
-		End Function
-
-		''' <summary>
-		''' Gets a property value by name as T, or DefaultValue when the value is empty.
-		''' </summary>
-		Public Overloads Function Getter(Of T)(ByVal PropertyName As String, ByVal DefaultValue As T) As T
-			Dim Value As Object = Me.Getter(PropertyName)
-			If Value Is Nothing OrElse IsDBNull(Value) Then Return DefaultValue
-			Return CType(Microsoft.VisualBasic.CompilerServices.Conversions.ChangeType(Value, GetType(T)), T)
-		End Function
-
-		''' <summary>
 		''' Method to get values for current property
 		''' </summary>
 		''' <returns>Value to return back to calling context</returns>
 		''' <remarks>Overloaded. Value Property</remarks>
+		''' <summary>
+		''' Gets the value of the property at the given position in the schema
+		''' </summary>
+		Protected Overloads Function Getter(ByVal Index As Integer) As Object
+			Return Me.Getter(Me._Schema.Item(Index))
+		End Function
+
 		Protected Overloads Function Getter(ByVal oProperty As IPropertyInfo) As Object
 			Return Me.Getter(oProperty, False)
 		End Function
@@ -1743,6 +1734,27 @@ TryNewKey:
 
 		End Function
 
+		''' <summary>
+		''' Gets a property value as T; the name defaults to that of the calling property
+		''' </summary>
+		Protected Friend Overloads Function Getter(Of T)(<System.Runtime.CompilerServices.CallerMemberName()> Optional ByVal PropertyName As String = Nothing, Optional ByVal GetStringValue As Boolean = False) As T
+			Return CType(Me.Getter(PropertyName, GetStringValue), T)
+		End Function
+
+		''' <summary>
+		''' Sets a property value of type T by name
+		''' </summary>
+		Protected Function Setter(Of T)(ByVal PropertyName As String, ByVal Value As T) As Boolean
+			Return Me.Setter(PropertyName, CType(Value, Object))
+		End Function
+
+		''' <summary>
+		''' Sets the value of the property at the given position in the schema
+		''' </summary>
+		Protected Function Setter(ByVal Index As Integer, ByVal Value As Object) As Boolean
+			Return Me.Setter(Me._Schema.Item(Index), Value)
+		End Function
+
 		Protected Function Setter(ByVal PropertyName As String, ByVal Value As Object) As Boolean
 
 			Dim oProp As IPropertyInfo = CType(Me._Schema.PropertyInfo(PropertyName), IPropertyInfo)
@@ -1756,12 +1768,6 @@ TryNewKey:
 			End If
 
 
-		End Function
-		''' <summary>
-		''' Sets a property value by name from a typed value.
-		''' </summary>
-		Protected Function Setter(Of T)(ByVal PropertyName As String, ByVal Value As T) As Boolean
-			Return Me.Setter(PropertyName, CObj(Value))
 		End Function
 		Protected Function StripUnwantedStringValues(ByVal input As String) As String
 			Dim scriptText As String = "<script([\w\W]*?)</script>"

@@ -33,14 +33,7 @@ Namespace API.Core
 			_ValuePropogationRule = ValuePropogationFlags.DoNothing
 		End Sub
 
-		''' <summary>
-		''' Names and join-key flag; DoNothing propagation, as with the two-name constructor.
-		''' </summary>
-		Public Sub New(ByVal SourcePropertyName As String, ByVal TargetPropertyName As String, ByVal IsJoinKey As Boolean)
-			Me.New(SourcePropertyName, TargetPropertyName, IsJoinKey, ValuePropogationFlags.DoNothing)
-		End Sub
-
-		Public Sub New(ByVal SourcePropertyName As String, ByVal TargetPropertyName As String, ByVal IsJoinKey As Boolean, ByVal ValuePropogationRule As ValuePropogationFlags)
+		Public Sub New(ByVal SourcePropertyName As String, ByVal TargetPropertyName As String, ByVal IsJoinKey As Boolean, Optional ByVal ValuePropogationRule As ValuePropogationFlags = ValuePropogationFlags.DoNothing)
 			_SourcePropertyName = SourcePropertyName
 			_TargetPropertyName = TargetPropertyName
 			_IsJoinKey = IsJoinKey
