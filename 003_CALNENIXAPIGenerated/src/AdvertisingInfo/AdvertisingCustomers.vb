@@ -88,7 +88,7 @@ Namespace AdvertisingInfo
         End Property
 
         ' Generated
-        Public Overridable Sub Fill(MasterCustomerId As String, SubCustomerId As Integer) Implements CALNENIX.API.AdvertisingInfo.IAdvertisingCustomers.Fill
+        Public Overridable Overloads Sub Fill(MasterCustomerId As String, SubCustomerId As Integer) Implements CALNENIX.API.AdvertisingInfo.IAdvertisingCustomers.Fill
             ' Clears any earlier filter conditions first; otherwise they would still apply and
             ' narrow this load beyond the customer asked for.
             Me.Filter.Reset()
@@ -937,7 +937,7 @@ Namespace AdvertisingInfo
             Dim t As System.Type
 
             ' Get Concrete Type
-            t = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingCustomer))
+            t = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingCustomer))
 
             ' Get shared implementation, if present
             mi = t.GetMethod("PropertyDescriptors", Reflection.BindingFlags.Public Or Reflection.BindingFlags.FlattenHierarchy Or Reflection.BindingFlags.Static)

@@ -3,6 +3,7 @@ Imports System
 Imports System.Runtime.Serialization
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.ApplicationInfo
+Imports CALNENIX.Enumerations
 
 Namespace ApplicationInfo
     ''' <summary>
@@ -365,7 +366,7 @@ Namespace ApplicationInfo
         ''' </summary>
         Public Overloads Shared Function PropertyDescriptors() As System.ComponentModel.PropertyDescriptorCollection
 
-            Dim itemType As System.Type = CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterMaster))
+            Dim itemType As System.Type = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterMaster))
             Dim thisClass As Type = itemType
             Dim myProps As System.Reflection.MethodInfo = thisClass.GetMethod("PropertyDescriptors", _
                 System.Reflection.BindingFlags.FlattenHierarchy Or _

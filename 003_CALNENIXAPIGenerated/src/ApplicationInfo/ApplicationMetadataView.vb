@@ -200,20 +200,20 @@ Namespace ApplicationInfo
     '-----------------------------------------------------------------------
     'MetaQueryViewColumns
     '-----------------------------------------------------------------------
-    Public Overridable ReadOnly Property [MetaQueryViewColumns]() As MetaDataInfo.IMetadataQueryViewColumns Implements IApplicationMetadataView.MetaQueryViewColumns
+    Public Overridable ReadOnly Property [MetaQueryViewColumns]() As API.MetaDataInfo.IMetadataQueryViewColumns Implements IApplicationMetadataView.MetaQueryViewColumns
       Get
         'Standard Getter
-        Return CType(Getter("MetaQueryViewColumns"), MetaDataInfo.IMetadataQueryViewColumns)
+        Return CType(Getter("MetaQueryViewColumns"), API.MetaDataInfo.IMetadataQueryViewColumns)
       End Get
     End Property
 
     '-----------------------------------------------------------------------
     'PersonaSecutiryApplicaiton - PersonaSecutiryApplicaiton list property will be used to manage APP_META_VIEW table
     '-----------------------------------------------------------------------
-    Public Overridable ReadOnly Property [PersonaSecutiryApplicaiton]() As PersonaSecurityInfo.IPersonaSecurityApplication Implements IApplicationMetadataView.PersonaSecutiryApplicaiton
+    Public Overridable ReadOnly Property [PersonaSecutiryApplicaiton]() As API.PersonaSecurityInfo.IPersonaSecurityApplication Implements IApplicationMetadataView.PersonaSecutiryApplicaiton
       Get
         'Standard Getter
-        Return CType(Getter("PersonaSecutiryApplicaiton"), PersonaSecurityInfo.IPersonaSecurityApplication)
+        Return CType(Getter("PersonaSecutiryApplicaiton"), API.PersonaSecurityInfo.IPersonaSecurityApplication)
       End Get
     End Property
 

@@ -18,7 +18,7 @@ Description("A collection of Application Product Question objects"), _
 ListBindable(true), Bindable(true)> _
 Public Class ApplicationProductQuestions
     Inherits BusinessObjectCollection
-    Implements ApplicationInfo.IApplicationProductQuestions
+    Implements API.ApplicationInfo.IApplicationProductQuestions
 
 
 #Region " Constructors "
@@ -58,11 +58,11 @@ Public Class ApplicationProductQuestions
             Name = "ApplicationProductQuestions"
         End If
         CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
-        _ListInterface = GetType(ApplicationInfo.IApplicationProductQuestions)
+        _ListInterface = GetType(API.ApplicationInfo.IApplicationProductQuestions)
         ' The list and item types are looked up from their interfaces rather than fixed here.
         ' InitializeSchema uses _ListInterface, so it depends on this having run first.
         _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
-        _ItemInterface = GetType(ApplicationInfo.IApplicationProductQuestion)
+        _ItemInterface = GetType(API.ApplicationInfo.IApplicationProductQuestion)
         _ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
@@ -76,13 +76,13 @@ Public Class ApplicationProductQuestions
 
 #Region " Item "
 
-    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As ApplicationInfo.IApplicationProductQuestion
+    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As API.ApplicationInfo.IApplicationProductQuestion
         Get
             ' An out-of-range index returns Nothing instead of throwing. This covers a negative
             ' index, an index equal to Count, and any index on an empty collection, so callers
             ' must check the result for Nothing.
             If nIndex >= 0 And nIndex <= (Me.Items.Count - 1) Then
-                Item = DirectCast(MyBase.Item(nIndex), ApplicationInfo.IApplicationProductQuestion)
+                Item = DirectCast(MyBase.Item(nIndex), API.ApplicationInfo.IApplicationProductQuestion)
             Else
                 Item = Nothing
             End If
@@ -113,7 +113,7 @@ Public Class ApplicationProductQuestions
 
 #Region " Add "
 
-    Public Overloads Function Add(Item As ApplicationInfo.IApplicationProductQuestion) As Integer Implements ApplicationInfo.IApplicationProductQuestions.Add
+    Public Overloads Function Add(Item As API.ApplicationInfo.IApplicationProductQuestion) As Integer Implements API.ApplicationInfo.IApplicationProductQuestions.Add
 
         MyBase.Add(Item)
         ' The value returned is Count - 1 after the add. For example, adding to a collection of 3
@@ -126,20 +126,20 @@ Public Class ApplicationProductQuestions
 
 #Region " AddNew "
 
-    Public Overloads Function AddNew() As ApplicationInfo.IApplicationProductQuestion Implements ApplicationInfo.IApplicationProductQuestions.AddNew
-        Return DirectCast(MyBase.AddNew, ApplicationInfo.IApplicationProductQuestion)
+    Public Overloads Function AddNew() As API.ApplicationInfo.IApplicationProductQuestion Implements API.ApplicationInfo.IApplicationProductQuestions.AddNew
+        Return DirectCast(MyBase.AddNew, API.ApplicationInfo.IApplicationProductQuestion)
     End Function
 
 #End Region
 
 #Region " Create "
 
-    Public Function CreateNew() As ApplicationInfo.IApplicationProductQuestion Implements ApplicationInfo.IApplicationProductQuestions.CreateNew
+    Public Function CreateNew() As API.ApplicationInfo.IApplicationProductQuestion Implements API.ApplicationInfo.IApplicationProductQuestions.CreateNew
         Dim objNew As IBusinessObject
         objNew = MyBase.BaseCreateNew()
         ' Marks the object as new before it is handed out, so it is treated as unsaved.
         objNew.IsNewObjectFlag = True
-        Return DirectCast(objNew, ApplicationInfo.IApplicationProductQuestion)
+        Return DirectCast(objNew, API.ApplicationInfo.IApplicationProductQuestion)
     End Function
 
 #End Region
@@ -147,7 +147,7 @@ Public Class ApplicationProductQuestions
 
 #Region " Remove "
 
-    Public Overloads Sub Remove(Item As ApplicationInfo.IApplicationProductQuestion) Implements ApplicationInfo.IApplicationProductQuestions.Remove
+    Public Overloads Sub Remove(Item As API.ApplicationInfo.IApplicationProductQuestion) Implements API.ApplicationInfo.IApplicationProductQuestions.Remove
         MyBase.Remove(Item)
     End Sub
 
@@ -156,7 +156,7 @@ Public Class ApplicationProductQuestions
 
 #Region " Move "
 
-    Public Overridable Overloads Sub Move(ApplicationProductQuestionId As Long, MoveUp As Boolean) Implements ApplicationInfo.IApplicationProductQuestions.Move
+    Public Overridable Overloads Sub Move(ApplicationProductQuestionId As Long, MoveUp As Boolean) Implements API.ApplicationInfo.IApplicationProductQuestions.Move
         ' Calling Move on this class always throws. A type that needs Move must override it.
         Throw New NotImplementedException(" Move is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
@@ -675,12 +675,12 @@ Public Class ApplicationProductQuestions
 
         With QuestionInfoProperty
             .Name = "QuestionInfo"
-            .Type = GetType(ApplicationInfo.IApplicationQuestion)
+            .Type = GetType(API.ApplicationInfo.IApplicationQuestion)
             .PropertyType = Enumerations.PropertyTypeEnum.List
             .Caption = "QuestionInfo"
             .Description = ""
             .IsValueType = CBool("False")
-            .Relationship.TargetCollectionInterface = GetType(ApplicationInfo.IApplicationQuestions)
+            .Relationship.TargetCollectionInterface = GetType(API.ApplicationInfo.IApplicationQuestions)
             .Relationship.MinOccurs = CInt("0")
             .Relationship.MaxOccurs = CInt("1")
             ' Joins on ApplicationQuestionId in both this schema and the question schema.
@@ -698,12 +698,12 @@ Public Class ApplicationProductQuestions
 
         With ProductInfoProperty
             .Name = "ProductInfo"
-            .Type = GetType(ProductInfo.IProduct)
+            .Type = GetType(API.ProductInfo.IProduct)
             .PropertyType = Enumerations.PropertyTypeEnum.List
             .Caption = "ProductInfo"
             .Description = ""
             .IsValueType = CBool("False")
-            .Relationship.TargetCollectionInterface = GetType(ProductInfo.IProducts)
+            .Relationship.TargetCollectionInterface = GetType(API.ProductInfo.IProducts)
             .Relationship.MinOccurs = CInt("0")
             .Relationship.MaxOccurs = CInt("1")
             ' Joins on ProductId in both this schema and the product schema, with at most one
@@ -752,7 +752,7 @@ Public Class ApplicationProductQuestions
         Dim myType As Type
         Dim myMethod As System.Reflection.MethodInfo
 
-        myType = App.GetAPITypeForInterface(GetType(ApplicationInfo.IApplicationProductQuestion))
+        myType = App.GetAPITypeForInterface(GetType(API.ApplicationInfo.IApplicationProductQuestion))
         ' FlattenHierarchy lets a public static PropertyDescriptors declared on a base of the item
         ' type be found too. If the type has more than one public static overload with this name,
         ' GetMethod throws AmbiguousMatchException.

@@ -54,7 +54,7 @@ Namespace ApplicationInfo
 			End Get
 		End Property
 
-		Public Overridable Sub Fill(ByVal ApplicationSfMapId As Long)
+		Public Overridable Overloads Sub Fill(ByVal ApplicationSfMapId As Long)
 			' Clear any earlier criteria so the fill returns only the row with this key. The Long
 			' is passed as text, so 42 becomes "42".
 			Filter.Reset()
@@ -312,7 +312,7 @@ Namespace ApplicationInfo
 				.Relationship.MaxOccurs = 0
 				' Detail rows are linked by ApplicationSfMapId on both sides, one map to many
 				' ModelDetails rows.
-				.Relationship.Add(New RelationshipPair("ApplicationSfMapId", "ApplicationSfMapId", True, 4))
+				.Relationship.Add(New RelationshipPair("ApplicationSfMapId", "ApplicationSfMapId", True, CType(4, Enumerations.ValuePropogationFlags)))
 				.Relationship.RelationshipType = CALNENIX.Enumerations.RelationshipTypeEnum.x1_n
 				.AccessModifier = CALNENIX.Enumerations.AccessModifiers.Regular_Access
 			End With

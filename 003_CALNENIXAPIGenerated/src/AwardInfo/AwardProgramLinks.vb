@@ -61,7 +61,7 @@ Namespace AwardInfo
 				End If
 			End Get
 		End Property
-		Public Overridable Sub Fill( AwardProgramLinkId as Long ) Implements API.AwardInfo.IAwardProgramLinks.Fill
+		Public Overridable Overloads Sub Fill( AwardProgramLinkId as Long ) Implements API.AwardInfo.IAwardProgramLinks.Fill
 			' The filter must be cleared first. Otherwise criteria left from an earlier fill would
 			' combine with this id.
 			Filter.Reset()
@@ -116,7 +116,7 @@ Namespace AwardInfo
         .TableName = "AWD_PROGRAM_LINK"
         ' This setting takes the string "False", not a Boolean.
         .UsePrimarySearchGroup = "False"
-        .DatabaseObjectType = Global.CALNENIX.API.Core.DatabaseObjectTypeEnum.None
+        .DatabaseObjectType = Global.CALNENIX.API.Core.DatabaseObjectTypeEnum.Table
       '---------------------------------------------
       'AwardProgramLinkId
       '---------------------------------------------

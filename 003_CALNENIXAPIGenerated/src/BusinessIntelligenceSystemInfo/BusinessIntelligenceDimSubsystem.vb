@@ -68,7 +68,7 @@ Namespace BusinessIntelligenceSystemInfo
       End Get
     End Property
 
-    Public Overridable Sub Fill(SubsystemKey As String)
+    Public Overridable Overloads Sub Fill(SubsystemKey As String)
       ' The filter is reset first so criteria left from an earlier load are not combined with the
       ' key. Only then does Fill run with the single SubsystemKey condition.
       Filter.Reset()
@@ -103,7 +103,7 @@ Namespace BusinessIntelligenceSystemInfo
 
     Protected Overrides Sub InitializeSchema()
       Dim Schema As CALNENIX.API.Core.ISchema = New CALNENIX.API.Core.Schema()
-      Dim Prop As CALNENIX.API.Core.IPropertyInfo
+      Dim Prop As CALNENIX.API.Core.IValuePropertyInfo
       ' The schema name depends on _ListInterface, which InitializeClass assigns. If it were still
       ' Nothing, FullName would throw here.
       Schema.Name = _ListInterface.FullName

@@ -143,9 +143,9 @@ Public Class GLCashAccount
 '''  ApplicationEftInfo (FAEFT_INFORMATION) Collection
 '''  Collection of ApplicationEftInfo business objects
 	''' </summary>
-	Public Overridable ReadOnly Property ApplicationEftInfoList() As ApplicationInfo.IApplicationEftInfoList Implements IGLCashAccount.ApplicationEftInfoList
+	Public Overridable ReadOnly Property ApplicationEftInfoList() As API.ApplicationInfo.IApplicationEftInfoList Implements IGLCashAccount.ApplicationEftInfoList
 		Get
-			Return CType(Getter("ApplicationEftInfoList"), ApplicationInfo.IApplicationEftInfoList)
+			Return CType(Getter("ApplicationEftInfoList"), API.ApplicationInfo.IApplicationEftInfoList)
 		End Get
 	End Property
 
@@ -241,9 +241,9 @@ Public Class GLCashAccount
 #End Region
 
 #Region " ReceiptTypeInfo "
-	Public Overridable ReadOnly Property ReceiptTypeInfo() As AccountingInfo.IARReceiptType Implements IGLCashAccount.ReceiptTypeInfo
+	Public Overridable ReadOnly Property ReceiptTypeInfo() As API.AccountingInfo.IARReceiptType Implements IGLCashAccount.ReceiptTypeInfo
 		Get
-			Return CType(Getter("ReceiptTypeInfo"), AccountingInfo.IARReceiptType)
+			Return CType(Getter("ReceiptTypeInfo"), API.AccountingInfo.IARReceiptType)
 		End Get
 	End Property
 #End Region

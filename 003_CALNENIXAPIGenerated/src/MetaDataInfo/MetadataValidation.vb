@@ -379,13 +379,13 @@ Public Class MetadataValidationQuerys
 
 #End Region
 
-    Public Overloads ReadOnly Property Item(nIndex As Integer) As MetaDataInfo.IMetadataValidationQuery Implements IMetadataValidationQuerys.Item
+    Public Overloads ReadOnly Property Item(nIndex As Integer) As API.MetaDataInfo.IMetadataValidationQuery Implements IMetadataValidationQuerys.Item
 
         Get
 
             ' Out-of-range indexes, including negative ones, return Nothing instead of throwing.
             If nIndex >= 0 And nIndex < Items.Count Then
-                Return CType(MyBase.Item(nIndex), MetaDataInfo.IMetadataValidationQuery)
+                Return CType(MyBase.Item(nIndex), API.MetaDataInfo.IMetadataValidationQuery)
             Else
                 Return Nothing
             End If

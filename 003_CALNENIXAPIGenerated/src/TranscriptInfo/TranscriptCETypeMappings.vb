@@ -60,7 +60,7 @@ Namespace TranscriptInfo
     ''' The arguments come in the order credit type, country, state, while the filter and the key
     ''' list state before country, so callers must pass country before state.
     ''' </summary>
-    Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CECreditTypeCode As String, ByVal CountryCode As String, StateCode As String)
+    Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal CECreditTypeCode As String, ByVal CountryCode As String, StateCode As String)
 
       ' Clears earlier criteria so a repeated Fill does not combine old and new filters.
       Filter.Reset()
@@ -103,7 +103,7 @@ Namespace TranscriptInfo
       ' CECreditTypeCode, 4 CountryCode, 5 StateCode. Properties are added in a different order,
       ' so KeyPosition rather than add order sets the key.
       Schema.TableName = "TRN_CE_TYPE_MAPPING"
-      Schema.DatabaseObjectType = DatabaseObjectTypeEnum.MasterTable
+      Schema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
       Dim Property0 As New StringValuePropertyInfo
       With Property0

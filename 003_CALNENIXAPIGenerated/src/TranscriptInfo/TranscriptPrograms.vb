@@ -1132,7 +1132,7 @@ Namespace TranscriptInfo
         ''' comes first so criteria left over from an earlier fill cannot narrow or widen this
         ''' query.
         ''' </summary>
-        Public Overridable Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ProgramId As String)
+        Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal ProgramId As String)
             Filter.Reset()
             Filter.Add("OrganizationId", OrganizationId)
             Filter.Add("OrganizationUnitId", OrganizationUnitId)
@@ -1188,7 +1188,7 @@ Namespace TranscriptInfo
             Dim t As Type
             Dim m As MethodInfo
 
-            t = Global.CALNENIX.API.Core.App.GetAPITypeForInterface(GetType(CALNENIX.API.TranscriptInfo.ITranscriptProgram))
+            t = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.TranscriptInfo.ITranscriptProgram))
             ' FlattenHierarchy lets a public static PropertyDescriptors declared on a base class
             ' of the item type be found as well. The lookup does not filter by parameter types,
             ' and Invoke below passes no arguments, so a match must take no parameters.
