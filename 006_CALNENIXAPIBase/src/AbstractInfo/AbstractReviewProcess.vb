@@ -64,7 +64,7 @@ Public Class AbstractReviewProcess
 
             Dim oProcessList As CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewProcessList = DirectCast(
                        [Global].GetCollection(Submission.OrganizationId, Submission.OrganizationUnitId,
-                       CALNENIX.Enumerations.NamespaceEnum.ABSTRACTS,
+                       CALNENIX.Enumerations.NamespaceEnum.AbstractInfo,
                        "AbstractCallSubmissionTypeReviewProcessList"), CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewProcessList)
 
             With oProcessList

@@ -415,7 +415,7 @@ Namespace AccountingInfo
     Private Function GetParticalDetails(RecordType As String) As IARInterfaceMapDetails
       ' Builds a separate collection for the matching rows. Callers sort and search this copy, so
       ' the order of Me.Details is left as it is.
-      Dim out As IARInterfaceMapDetails = DirectCast(Me.GetCollection(Enumerations.NamespaceEnum.Admin, "ARInterfaceMapDetails"), IARInterfaceMapDetails)
+      Dim out As IARInterfaceMapDetails = DirectCast(Me.GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARInterfaceMapDetails"), IARInterfaceMapDetails)
       For Each Detail As IARInterfaceMapDetail In Details
         ' Deleted rows and rows with no record type are left out, so an unassigned row is neither
         ' MASTER nor DETAIL.

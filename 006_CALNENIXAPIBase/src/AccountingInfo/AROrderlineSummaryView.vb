@@ -41,7 +41,7 @@ Namespace AccountingInfo
         ' line number. An empty result is never reused, so it is queried again on each read.
         If _ReceiptAnalysisTransactions IsNot Nothing AndAlso _ReceiptAnalysisTransactions.Count > 0 AndAlso _ReceiptAnalysisTransactions(0).OrderNumber = OrderNumber AndAlso _ReceiptAnalysisTransactions(0).OrderLineNumber = OrderLineNumber Then Return _ReceiptAnalysisTransactions
         _ReceiptAnalysisTransactions = Nothing
-        _ReceiptAnalysisTransactions = DirectCast(Me.GetCollection(Enumerations.NamespaceEnum.Admin, "ARTransactions"), IARTransactions)
+        _ReceiptAnalysisTransactions = DirectCast(Me.GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARTransactions"), IARTransactions)
         With _ReceiptAnalysisTransactions
           .Filter.Add("ReceiptNumber", CStr(Me.ReceiptNumber))
           .Filter.Add("OrderNumber", Me.OrderNumber)

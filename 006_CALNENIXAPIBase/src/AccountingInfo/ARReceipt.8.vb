@@ -400,7 +400,7 @@ Namespace AccountingInfo
         Me.Transactions.ClearAll()
       End If
       With Me.Transactions
-        oOrder = CType(Me.GetCollectionReadOnly(NamespaceEnum.Orders, "OrderMasters"), IOrderMasters)
+        oOrder = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
         oOrder.Fill(OrderNumber)
         If oOrder.Count > 0 Then
           If oOrder(0).PONumber.Length > 0 Then
@@ -411,7 +411,7 @@ Namespace AccountingInfo
           End If
         End If
 
-        oOBVList = CType(Me.GetCollection(NamespaceEnum.Orders, "OrderBalanceViewList"), IOrderBalanceViewList)
+        oOBVList = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderBalanceViewList"), IOrderBalanceViewList)
         With oOBVList
           .Filter.Add("OrganizationId", Me.BusinessContext.OrgId)
           .Filter.Add("OrganizationUnitId", Me.BusinessContext.OrgUnitId)
@@ -518,7 +518,7 @@ Namespace AccountingInfo
         Me.Transactions.ClearAll()
       End If
       With Me.Transactions
-        oOBVList = CType(Me.GetCollection(NamespaceEnum.Orders, "OrderBalanceViewList"), IOrderBalanceViewList)
+        oOBVList = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderBalanceViewList"), IOrderBalanceViewList)
 
         With oOBVList
           .Filter.Add("OrganizationId", Me.BusinessContext.OrgId)
@@ -539,7 +539,7 @@ Namespace AccountingInfo
         End If
 
         If Me.POReference.Length = 0 AndAlso oOrder Is Nothing Then
-          oOrder = CType(Me.GetCollection(NamespaceEnum.Orders, "OrderMasters"), IOrderMasters)
+          oOrder = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
           oOrder.Fill(oOBVList.Item(0).OrderNumber)
           If oOrder.Count > 0 Then
             If oOrder(0).PONumber.Length > 0 Then

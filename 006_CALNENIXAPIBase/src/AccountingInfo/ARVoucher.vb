@@ -487,7 +487,7 @@ Namespace AccountingInfo
 
 
                     Dim arReceiptsRefund As API.AccountingInfo.IARReceipts =
-                            GetCollection(CALNENIX.Enumerations.NamespaceEnum.ARInfo, "ARReceipts")
+                            GetCollection(CALNENIX.Enumerations.NamespaceEnum.AccountingInfo, "ARReceipts")
                     With arReceiptsRefund
 
                         .Filter.Add("ReceiptNumber", ReceiptNumber)
@@ -920,7 +920,7 @@ Namespace AccountingInfo
 
         Private Function IsCreditCardNumberValid() As Boolean
             Dim oARReceiptTypes As API.AccountingInfo.IARReceiptTypes
-            oARReceiptTypes = GetCollection(Enumerations.NamespaceEnum.ARInfo, "ARReceiptTypes")
+            oARReceiptTypes = GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARReceiptTypes")
 
             ''TT 287100979555
             'Replaced orgId and orgUnitId with BusinessContext.OrgId and BusinessContext.OrgUnitId

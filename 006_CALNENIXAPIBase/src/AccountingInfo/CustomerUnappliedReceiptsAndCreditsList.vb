@@ -310,7 +310,7 @@ Namespace AccountingInfo
         ''' transactions with receipt number 0 or less are ignored.
         ''' </summary>
         Private Function GetReceiptsForTransfer(unappliedLine As ICustomerUnappliedReceiptsAndCredits) As IARReceipts
-            Dim _arTransactions As IARTransactions = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.AR, "ARTransactions"), IARTransactions)
+            Dim _arTransactions As IARTransactions = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.AccountingInfo, "ARTransactions"), IARTransactions)
             _arTransactions.Filter.Add("OrderNumber", unappliedLine.OrderNumber)
             _arTransactions.Filter.Add("OrderLineNumber", unappliedLine.OrderLineNumber)
             _arTransactions.Filter.Add("Subsystem", unappliedLine.Subsystem)
@@ -319,7 +319,7 @@ Namespace AccountingInfo
             _arTransactions.Filter.Add("PaymentCurrencyCode", _OrderMasterTo.CurrencyCodeString)
             _arTransactions.Fill()
 
-            Dim _arReceipts As IARReceipts = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.AR, "ARReceipts"), IARReceipts)
+            Dim _arReceipts As IARReceipts = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.AccountingInfo, "ARReceipts"), IARReceipts)
             For receiptCounter As Integer = 0 To CType(_arTransactions, IBusinessObjectCollection).Count - 1
                 If _arTransactions.Item(receiptCounter).ReceiptNumber > 0 AndAlso CType(_arReceipts, IBusinessObjectCollection).FindObject("ReceiptNumber", _arTransactions.Item(receiptCounter).ReceiptNumber) Is Nothing Then
                     _arReceipts.Add(_arTransactions.Item(receiptCounter).ReceiptInfo)
@@ -394,7 +394,7 @@ Namespace AccountingInfo
             Dim indexCount As Integer = 0
             Dim amountToTransfer As Decimal = 0
             If _OrderMastersTo Is Nothing Then
-                _OrderMastersTo = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.OP, "OrderMasters"), CALNENIX.API.OrderInfo.IOrderMasters)
+                _OrderMastersTo = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.OrderInfo, "OrderMasters"), CALNENIX.API.OrderInfo.IOrderMasters)
                 _OrderMastersTo.Fill(OrderNumber)
                 _OrderMasterTo = _OrderMastersTo.Item(0)
                 ' Transaction currency is used so balances compare with credit amounts in the
@@ -409,7 +409,7 @@ Namespace AccountingInfo
             For index As Integer = 0 To resulDs.Tables(0).Rows.Count - 1
                 amountToTransfer = 0
                 Dim dataRow As DataRow = resulDs.Tables(0).Rows(index)
-                arTransaction = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.AR, "ARTransactions"), IARTransactions)
+                arTransaction = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.AccountingInfo, "ARTransactions"), IARTransactions)
                 arTransaction.Filter.Add("OrderNumber", dataRow.Item("Order_NO"))
                 arTransaction.Filter.Add("OrderLineNumber", dataRow.Item("Order_Line_NO"))
                 arTransaction.Fill()

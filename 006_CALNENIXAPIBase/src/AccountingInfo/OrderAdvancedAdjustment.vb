@@ -24,7 +24,7 @@ Public Class OrderAdvancedAdjustment
 
     Private Function GetAccountInfo(ByVal accountNo As String) As GeneralLedgerInfo.IGLAccountMasters
         Dim GLAccounts As GeneralLedgerInfo.IGLAccountMasters = Nothing
-        GLAccounts = Me.GetCollection(NamespaceEnum.GeneralLedger, "GLAccountMasters")
+        GLAccounts = Me.GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters")
         With GLAccounts
             .Filter.Add("Account", accountNo)
             ' The lookup is limited to the current organization. Container must be set before

@@ -1640,7 +1640,7 @@ Namespace AccountingInfo
 
             'Get the intercompany accounts
             GLIntercompanyAccounts = GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, _
-                                                   NamespaceEnum.GeneralLedger, "GLIntercompanyAccounts")
+                                                   NamespaceEnum.GeneralLedgerInfo, "GLIntercompanyAccounts")
 
             'Establish External Company as that one for the new FAR Txn Detail
             ExternalCompanyNumber = newFARTXNDetail.CompanyNumber
@@ -1720,7 +1720,7 @@ Namespace AccountingInfo
 
             'Load Collection and select Account information for external and self companies
             GLIntercompanyAccounts = GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId,
-                                                   NamespaceEnum.GeneralLedger, "GLIntercompanyAccounts")
+                                                   NamespaceEnum.GeneralLedgerInfo, "GLIntercompanyAccounts")
 
             GLIntercompanyAccounts.Filter.Add("OrganizationId", Me.BusinessContext.OrgId)
             GLIntercompanyAccounts.Filter.Add("CompanyNumber", ExternalCompanyNumber)

@@ -54,7 +54,7 @@ Namespace AccountingInfo
                     ' This needs Container to be set first. GetCollection reads
                     ' Container.BusinessContext, so a missing container throws
                     ' NullReferenceException here.
-                    _OrderDetailShipSummaryViewList = GetCollection(CALNENIX.Enumerations.NamespaceEnum.BusinessObjects, "OrderDetailShipSummaryViewList")
+                    _OrderDetailShipSummaryViewList = GetCollection(CALNENIX.Enumerations.NamespaceEnum.OrderInfo, "OrderDetailShipSummaryViewList")
                     ' The filter captures the order number at load time, so OrderNumber must be
                     ' assigned before the first read.
                     _OrderDetailShipSummaryViewList.Filter.Add("OrderNumber", _OrderNumber)

@@ -41,7 +41,7 @@ Namespace AccountingInfo
         ' return the cached collection. Setting the property to Nothing makes the next read query
         ' again.
         If _ReceiptOrderlineInfo Is Nothing Then
-          _ReceiptOrderlineInfo = GetCollection(NamespaceEnum.AccountsReceivable, "AROrderlineSummaryViewList")
+          _ReceiptOrderlineInfo = GetCollection(NamespaceEnum.AccountingInfo, "AROrderlineSummaryViewList")
           _ReceiptOrderlineInfo.Filter.Add("ReceiptNumber", Me._ReceiptNumber)
           _ReceiptOrderlineInfo.Fill()
         End If

@@ -202,7 +202,7 @@ Namespace AccountingInfo
         '/ According to the implementation in OrderJobResultDetail, RE_Orders generated through 'Payment in advance' will not have the writeoff. 
         '/ Since the implementation doesn't have a means to identify a writeoff at this stage, performs another lookup using Fill on the OrderBalanceViewList
         oOrderBalanceView = [Global].GetCollection(BusinessContext.OrgId,
-                                       BusinessContext.OrgUnitId, CEnums.NamespaceEnum.CALNENIX_OrderBalanceView, "OrderBalanceViewList")
+                                       BusinessContext.OrgUnitId, CEnums.NamespaceEnum.OrderInfo, "OrderBalanceViewList")
 
         With oOrderBalanceView
           .Filter.Add("OrderNumber", oARTransaction.OrderNumber)

@@ -82,7 +82,7 @@ Namespace AccountingInfo
 
                 ' A new query runs for each transaction, filtered on order and line, so payments
                 ' from every receipt on that line are found, not just this receipt's.
-                oARTxns = GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.API, "ARTransactions")
+                oARTxns = GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.AccountingInfo, "ARTransactions")
                 With oARTxns
                     .Filter.Add("OrderNumber", oAR.OrderNumber)
                     .Filter.Add("OrderLineNumber", oAR.OrderLineNumber.ToString)

@@ -33,7 +33,7 @@ Namespace AccountingInfo
                 If _ARTransactions Is Nothing Then
                     ' The query needs Container, since GetCollection reads its BusinessContext.
                     ' Reading Transactions before Container is set throws NullReferenceException.
-                    _ARTransactions = GetCollection(NamespaceEnum.API, "ARTransactions")
+                    _ARTransactions = GetCollection(NamespaceEnum.AccountingInfo, "ARTransactions")
                     _ARTransactions.Filter.Add("VoucherNumber", Me._VoucherNumber)
                     _ARTransactions.Fill()
                 End If

@@ -41,7 +41,7 @@ Namespace AccountingInfo
         Public Property UnappliedReceiptDetailList() As IBusinessObjectCollection Implements IUnappliedReceipt.UnappliedReceiptDetailList
             Get
                 If _UnappliedReceiptDetailList Is Nothing Then
-                    _UnappliedReceiptDetailList = Me.GetCollection(NamespaceEnum.FinanceNamespace, "ARUnappliedDetailViewList")
+                    _UnappliedReceiptDetailList = Me.GetCollection(NamespaceEnum.AccountingInfo, "ARUnappliedDetailViewList")
                     _UnappliedReceiptDetailList.Filter.Add("OrderNumber", _OrderNumber)
 
                     _UnappliedReceiptDetailList.Fill()

@@ -645,7 +645,7 @@ Namespace AdvertisingInfo
       Dim bStatus As Boolean = False
       'Select Case associate advertising contract
       Dim oContract As IAdvertisingContract
-      Dim oContracts As IAdvertisingContracts = GetCollection(NamespaceEnum.CALNENIXAdvertising, "AdvertisingContracts")
+      Dim oContracts As IAdvertisingContracts = GetCollection(NamespaceEnum.AdvertisingInfo, "AdvertisingContracts")
       oContracts.Fill(LinkContractId)
       If oContracts.Count > 0 Then
         oContract = oContracts(0)
@@ -958,7 +958,7 @@ Namespace AdvertisingInfo
     Private Sub AutoCreateMediaList()
       Dim oAdvMediaList As IAdvertisingMedia
       If _AutoGeneratableMediaList Is Nothing Then
-        _AutoGeneratableMediaList = GetCollection(Enumerations.NamespaceEnum.CALNENIXAdvertising, "AdvertisingMediaList")
+        _AutoGeneratableMediaList = GetCollection(Enumerations.NamespaceEnum.AdvertisingInfo, "AdvertisingMediaList")
 
         With _AutoGeneratableMediaList.Filter
           .Add("OrganizationId", Me.OrganizationId)

@@ -432,7 +432,7 @@ Namespace AdvertisingInfo
                 ' Created on first read only when the object belongs to a container. Otherwise
                 ' Nothing is returned.
                 If (_FilteredQtyByIssueViewList Is Nothing AndAlso Not Me.Container Is Nothing) Then
-                    _FilteredQtyByIssueViewList = CType(Me.GetCollection(Enumerations.NamespaceEnum.Advertising, "AdvertisingProductQuantityByIssueViewList"), IAdvertisingProductQuantityByIssueViewList)
+                    _FilteredQtyByIssueViewList = CType(Me.GetCollection(Enumerations.NamespaceEnum.AdvertisingInfo, "AdvertisingProductQuantityByIssueViewList"), IAdvertisingProductQuantityByIssueViewList)
 
                 End If
 
@@ -454,7 +454,7 @@ Namespace AdvertisingInfo
             Dim bOKQFIs As Boolean
             Dim bOKQFfu As Boolean
 
-            _FilteredQtyByIssueViewList = CType(Me.GetCollection(Enumerations.NamespaceEnum.Advertising, "AdvertisingProductQuantityByIssueViewList"), IAdvertisingProductQuantityByIssueViewList)
+            _FilteredQtyByIssueViewList = CType(Me.GetCollection(Enumerations.NamespaceEnum.AdvertisingInfo, "AdvertisingProductQuantityByIssueViewList"), IAdvertisingProductQuantityByIssueViewList)
 
             Dim _adv As IAdvertisingProductQuantityByIssueView
 

@@ -396,7 +396,7 @@ Namespace ApplicationInfo
                 ' callers get Nothing rather than an empty collection.
                 If _CustomerAddressDetailStructures Is Nothing Then
 
-                    _CustomerAddressDetailStructures = GetCollection(NamespaceEnum.Customer, "CustomerAddressDetailStructures")
+                    _CustomerAddressDetailStructures = GetCollection(NamespaceEnum.CustomerInfo, "CustomerAddressDetailStructures")
                     With _CustomerAddressDetailStructures
                         .Filter.Add("Subsystem", "CUS")
                         .Filter.Add("Type", "CUSTOMER_TYPE")
@@ -758,7 +758,7 @@ Namespace ApplicationInfo
             ' The marketing list masters are fetched once and cached. Later calls reuse the result
             ' even if Code has changed since.
             If _OptInInterestAreaMktListMasters Is Nothing Then
-                _OptInInterestAreaMktListMasters = GetCollection(NamespaceEnum.Marketing, "MarketingListMasters")
+                _OptInInterestAreaMktListMasters = GetCollection(NamespaceEnum.MarketingInfo, "MarketingListMasters")
                 With _OptInInterestAreaMktListMasters
                     .Filter.Add("OptInInterestAreaCode", Me.Code)
                     .Fill()
@@ -775,7 +775,7 @@ Namespace ApplicationInfo
             ' The customer opt-ins are cached after the first query. Expired opt-ins still count,
             ' so an interest area stays in use after its opt-ins expire.
             If _CustomerOptIns Is Nothing Then
-                _CustomerOptIns = GetCollection(NamespaceEnum.Customer, "CustomerOptIns")
+                _CustomerOptIns = GetCollection(NamespaceEnum.CustomerInfo, "CustomerOptIns")
                 With _CustomerOptIns
                     .Filter.Add("OptionTypeCode", "INTEREST_AREA")
                     'Choose app code as the filter param.

@@ -65,7 +65,7 @@ Namespace ApplicationInfo
             ' are lost.
             Details.RemoveAll()
 
-            Dim oSubcodes As IApplicationSubcodes = GetCollection(NamespaceEnum.Information, "ApplicationSubcodes")
+            Dim oSubcodes As IApplicationSubcodes = GetCollection(NamespaceEnum.ApplicationInfo, "ApplicationSubcodes")
             ' Template rows are the CCP PAYMENT_HANDLER subcodes whose code matches the
             ' upper-cased interface name. No match leaves Details empty.
             With oSubcodes.Filter

@@ -212,7 +212,7 @@ Namespace ApplicationInfo
                     ' Job id 0 means no file has been uploaded through this object, so a read-only
                     ' collection is returned instead of the filtered base one.
                     If Me.GetJobID() = 0 Then
-                        _TranscriptUploads = DirectCast(Me.GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.TrnCom, "TranscriptUploads"), ITranscriptUploads)
+                        _TranscriptUploads = DirectCast(Me.GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.TranscriptInfo, "TranscriptUploads"), ITranscriptUploads)
                         Return _TranscriptUploads
                     Else
                         Me.RefreshTranscriptUpload()
@@ -243,7 +243,7 @@ Namespace ApplicationInfo
             ' to the caller with nothing to close. Once opened, Finally closes it on every path.
             sr = System.IO.File.OpenText(pstrFileName)
             Try
-                transcriptUploads = DirectCast(Me.GetCollection(CALNENIX.Enumerations.NamespaceEnum.TrnCom, "TranscriptUploads"), ITranscriptUploads)
+                transcriptUploads = DirectCast(Me.GetCollection(CALNENIX.Enumerations.NamespaceEnum.TranscriptInfo, "TranscriptUploads"), ITranscriptUploads)
                 _UploadBatchId = pintUploadBatchId
                 ' Clearing this flag makes the next RefreshTranscriptUpload rebuild its filter for
                 ' the new job id instead of keeping the previous job's rows.
@@ -515,7 +515,7 @@ Namespace ApplicationInfo
                 If Not String.IsNullOrEmpty(value) Then
 
                     ' Get new master. It picks up a cached version for this session
-                    Dim marketingListMasters As IMarketingListMasters = DirectCast(GetCollection(NamespaceEnum.MktCom, "MarketingListMasters"), IMarketingListMasters)
+                    Dim marketingListMasters As IMarketingListMasters = DirectCast(GetCollection(NamespaceEnum.MarketingInfo, "MarketingListMasters"), IMarketingListMasters)
                     marketingListMasters.Filter.Add("ListCode", value)
                     marketingListMasters.Fill()
                     If marketingListMasters.Count = 1 Then
@@ -731,7 +731,7 @@ Namespace ApplicationInfo
         End Sub
 
         Public Overrides Function SetCurrentECommerceBatch() As IARBatches
-            Dim ecommerceBatches As IARBatches = DirectCast(GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.ArCom, "ARBatches"), IARBatches)
+            Dim ecommerceBatches As IARBatches = DirectCast(GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.AccountingInfo, "ARBatches"), IARBatches)
             ecommerceBatches.Filter.Add("BatchTypeCode", "ECOMMERCE")
             ecommerceBatches.Filter.Add("BatchStatusCode", "AVAILABLE")
             ecommerceBatches.Filter.Add("BatchDate", App.ServerDateTime.Date)
@@ -1075,7 +1075,7 @@ Namespace ApplicationInfo
         Public Overrides Sub CopyAdvSetup()
             If Me.AdvertisingProductDefaults.Count = 0 Then
                 Dim advDefault As IApplicationOrganizationUnitAdvertisingProdDefault = Nothing
-                Dim appOrgUnitProdDefaultBases As IApplicationOrganizationUnitAdvertisingProdDefaultsBases = DirectCast(Me.GetCollection(NamespaceEnum.AppCom, "ApplicationOrganizationUnitAdvertisingProdDefaultsBases"), IApplicationOrganizationUnitAdvertisingProdDefaultsBases)
+                Dim appOrgUnitProdDefaultBases As IApplicationOrganizationUnitAdvertisingProdDefaultsBases = DirectCast(Me.GetCollection(NamespaceEnum.ApplicationInfo, "ApplicationOrganizationUnitAdvertisingProdDefaultsBases"), IApplicationOrganizationUnitAdvertisingProdDefaultsBases)
                 appOrgUnitProdDefaultBases.Fill()
                 For Each appOrgUnitProdDefaultBase As IApplicationOrganizationUnitAdvertisingProdDefaultsBase In appOrgUnitProdDefaultBases
                     advDefault = Me.AdvertisingProductDefaults.AddNew()
@@ -1099,7 +1099,7 @@ Namespace ApplicationInfo
             Dim advDefaults As IApplicationOrganizationUnitAdvertisingProdDefaultsBases
             Dim advDefaultOverride As IApplicationOrganizationUnitAdvertisingProdDefault
             Dim errMsg As StringBuilder = New StringBuilder()
-            advDefaults = DirectCast(Me.GetCollection(NamespaceEnum.AppCom, "ApplicationOrganizationUnitAdvertisingProdDefaultsBases"), IApplicationOrganizationUnitAdvertisingProdDefaultsBases)
+            advDefaults = DirectCast(Me.GetCollection(NamespaceEnum.ApplicationInfo, "ApplicationOrganizationUnitAdvertisingProdDefaultsBases"), IApplicationOrganizationUnitAdvertisingProdDefaultsBases)
             advDefaults.Fill()
             For Each advDefault In advDefaults
                 With advDefault

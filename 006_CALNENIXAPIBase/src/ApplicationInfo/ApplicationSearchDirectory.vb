@@ -77,7 +77,7 @@ Namespace ApplicationInfo
 #Region " Public Methods "
 
         Public Overridable Function GetFundRaisingEventDetails(oFilter As Filter) As IFundRaisingEventDetails
-            Dim oFundRaisingEventDetailsCollection As IFundRaisingEventDetails = GetCollection(NamespaceEnum.DataServices, "FundRaisingEventDetails")
+            Dim oFundRaisingEventDetailsCollection As IFundRaisingEventDetails = GetCollection(NamespaceEnum.FundRaisingInfo, "FundRaisingEventDetails")
 
             ' The given filter is added to the fresh collection's filter before the fill.
             oFundRaisingEventDetailsCollection.Filter.Add(oFilter)

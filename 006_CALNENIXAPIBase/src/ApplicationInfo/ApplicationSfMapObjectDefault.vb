@@ -76,7 +76,7 @@ Namespace ApplicationInfo
 
     Public Overrides Sub Validate()
       MyBase.Validate()
-      Dim objList As IApplicationSfMapMetaViewColumns = DirectCast(GetCollectionReadOnly(NamespaceEnum.IDS, "ApplicationSfMapMetaViewColumns"), IApplicationSfMapMetaViewColumns)
+      Dim objList As IApplicationSfMapMetaViewColumns = DirectCast(GetCollectionReadOnly(NamespaceEnum.ApplicationInfo, "ApplicationSfMapMetaViewColumns"), IApplicationSfMapMetaViewColumns)
       objList.Filter.Add("Application", ObjectLocationTypeCodeString)
 
       ' The model filter depends on the side. Any other location code adds no model filter, so the

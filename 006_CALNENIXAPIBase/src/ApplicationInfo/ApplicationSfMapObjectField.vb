@@ -79,7 +79,7 @@ Namespace ApplicationInfo
 
       ' Each side is checked against its own metadata rows and raises its own issue, so one side
       ' can fail while the other passes.
-      Dim objList As IApplicationSfMapMetaViewColumns = DirectCast(GetCollectionReadOnly(NamespaceEnum.IDS, "ApplicationSfMapMetaViewColumns"), IApplicationSfMapMetaViewColumns)
+      Dim objList As IApplicationSfMapMetaViewColumns = DirectCast(GetCollectionReadOnly(NamespaceEnum.ApplicationInfo, "ApplicationSfMapMetaViewColumns"), IApplicationSfMapMetaViewColumns)
       objList.Filter.Add("Application", "PERSONIFY")
       objList.Filter.Add("ModelName", CType(ParentObject, ApplicationSfMapObject).PersonifyObjectName)
       objList.Filter.Add("ColumnName", PersonifyFieldName)
@@ -94,7 +94,7 @@ Namespace ApplicationInfo
       End If
 
       ' Second lookup, filtered by the Salesforce object and field name.
-      objList = DirectCast(GetCollectionReadOnly(NamespaceEnum.IDS, "ApplicationSfMapMetaViewColumns"), IApplicationSfMapMetaViewColumns)
+      objList = DirectCast(GetCollectionReadOnly(NamespaceEnum.ApplicationInfo, "ApplicationSfMapMetaViewColumns"), IApplicationSfMapMetaViewColumns)
       objList.Filter.Add("Application", "SF")
       objList.Filter.Add("ModelName", CType(ParentObject, ApplicationSfMapObject).SalesforceObjectName)
       objList.Filter.Add("ColumnName", SalesforceFieldName)

@@ -38,7 +38,7 @@ Public Class WebserviceAuthentication
 
     Private Function ValidateUserId(OrgId As String, OrgUnitId As String, UserId As String) As Result_AuthorizeUser
         Dim ReturnObject As New Result_AuthorizeUser
-        Dim usersByUserID As IPersonaSecurityUsers = CType([Global].GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.CreditCards, "PersonaSecurityUsers"), IPersonaSecurityUsers)
+        Dim usersByUserID As IPersonaSecurityUsers = CType([Global].GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
         usersByUserID.Filter.Add("UserId", UserId)
         usersByUserID.Fill()
 

@@ -110,7 +110,7 @@ Namespace CustomerInfo
 
             If oOrderMembershipInfoViewList Is Nothing Then
 
-                oOrderMembershipInfoViewList = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+                oOrderMembershipInfoViewList = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
 
                 With oOrderMembershipInfoViewList
                     'filter order member ship view and order member ship collection
@@ -148,7 +148,7 @@ Namespace CustomerInfo
                     ' Results go into a fresh collection while the shared source list is walked.
                     ' Adding to the list being enumerated by For Each would fail, and the shared
                     ' list stays untouched for the other properties.
-                    _MembershipsCurrent = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+                    _MembershipsCurrent = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
                     'having two collection because foreach complains if update a list in a foreach
                     Dim oFilter As IFilter
                     oFilter = New Filter
@@ -194,7 +194,7 @@ Namespace CustomerInfo
             Get
 
                 If _MembershipsRecentlyExpired Is Nothing Then
-                    _MembershipsRecentlyExpired = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+                    _MembershipsRecentlyExpired = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
                     'having two collection because foreach complains if update a list in a foreach
                     Dim oFilter As IFilter
 
@@ -244,7 +244,7 @@ Namespace CustomerInfo
             Get
 
                 If _MembershipsWithRenewalRequests Is Nothing Then
-                    _MembershipsWithRenewalRequests = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+                    _MembershipsWithRenewalRequests = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
                     'having two collection because foreach complains if update a list in a foreach
                     Dim oFilter As IFilter
                     oFilter = New Filter
@@ -281,7 +281,7 @@ Namespace CustomerInfo
 
             If oAllOrderMembershipInfoViewList Is Nothing Then
 
-                oAllOrderMembershipInfoViewList = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+                oAllOrderMembershipInfoViewList = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
 
                 With oAllOrderMembershipInfoViewList
                     'filter order member ship view and order member ship collection
@@ -308,7 +308,7 @@ Namespace CustomerInfo
             Get
 
                 If _AllMembershipsCurrent Is Nothing Then
-                    _AllMembershipsCurrent = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+                    _AllMembershipsCurrent = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
                     'having two collection because foreach complains if update a list in a foreach
                     Dim oFilter As IFilter
                     oFilter = New Filter
@@ -349,7 +349,7 @@ Namespace CustomerInfo
             Get
 
                 If _AllMembershipsRecentlyExpired Is Nothing Then
-                    _AllMembershipsRecentlyExpired = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+                    _AllMembershipsRecentlyExpired = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
                     'having two collection because foreach complains if update a list in a foreach
                     Dim oFilter As IFilter
 
@@ -382,7 +382,7 @@ Namespace CustomerInfo
             Get
 
                 If _AllMembershipsWithRenewalRequests Is Nothing Then
-                    _AllMembershipsWithRenewalRequests = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+                    _AllMembershipsWithRenewalRequests = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
                     'having two collection because foreach complains if update a list in a foreach
                     Dim oFilter As IFilter
                     oFilter = New Filter
@@ -461,8 +461,8 @@ Namespace CustomerInfo
             'and return primary membership in org (org not corporate)
 
             'get uncorporated memberships
-            oUncorporatedMemberShips = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
-            oCorporatedMemberShips = DirectCast(GetCollection(NamespaceEnum.OrderMembershipInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+            oUncorporatedMemberShips = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
+            oCorporatedMemberShips = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipInfoViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)
 
             oFitleredMemberShipViewList = GetOrderMembershipInfoViewListWithFilter(pFilterForOrgUnit)
 

@@ -195,7 +195,7 @@ Namespace CustomerInfo
 #End Region
         Private Function GetCustomerAppearanceViewListWithFilter() As ICustomerAppearanceViewList
             Dim oCustomerAppearanceViewList As ICustomerAppearanceViewList = _
-              CType(GetCollection(NamespaceEnum.Customer, "CustomerAppearanceViewList"), ICustomerAppearanceViewList)
+              CType(GetCollection(NamespaceEnum.CustomerInfo, "CustomerAppearanceViewList"), ICustomerAppearanceViewList)
 
             With oCustomerAppearanceViewList
                 .Filter.Add("MasterCustomerId", QueryOperatorEnum.Equal, Me.MasterCustomerId)

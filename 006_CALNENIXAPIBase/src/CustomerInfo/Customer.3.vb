@@ -374,7 +374,7 @@ Namespace CustomerInfo
 
             If IsAssignSalesTerritoryToCustomerRequired() Then
                 orgUnit = CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
-                oMappingsCollectionObj = Me.GetCollection(Enums.NamespaceEnum.SalesForceAutomationSalesTerritory,
+                oMappingsCollectionObj = Me.GetCollection(Enums.NamespaceEnum.SalesForceAutomationInfo,
                                                    "SalesForceAutomationSalesTerritoryMappings")
                 oMappingsCollectionObj.Filter.Add("OrganizationId", Me.BusinessContext.OrgId)
                 oMappingsCollectionObj.Filter.Add("OrganizationUnitId", Me.BusinessContext.OrgUnitId)

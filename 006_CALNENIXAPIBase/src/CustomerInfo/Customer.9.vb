@@ -360,7 +360,7 @@ Namespace CustomerInfo
         Public Overrides ReadOnly Property OrdersWithBalances() As IOrderMasters
             Get
                 Dim olist As Global.CALNENIX.API.OrderInfo.IOrderMasters = MyBase.OrdersWithBalances
-                Dim oNewList As Global.CALNENIX.API.OrderInfo.IOrderMasters = DirectCast(Me.GetCollection(Global.CALNENIX.Enumerations.NamespaceEnum.Orders, "OrderMasters"), Global.CALNENIX.API.OrderInfo.IOrderMasters)
+                Dim oNewList As Global.CALNENIX.API.OrderInfo.IOrderMasters = DirectCast(Me.GetCollection(Global.CALNENIX.Enumerations.NamespaceEnum.OrderInfo, "OrderMasters"), Global.CALNENIX.API.OrderInfo.IOrderMasters)
                 For Each orderMaster As Global.CALNENIX.API.OrderInfo.IOrderMaster In olist
                     ' Only strictly positive balances are kept, so zero and credit balances are
                     ' left out. The base collection itself is left unchanged.
@@ -809,7 +809,7 @@ Namespace CustomerInfo
             Dim Product As IProduct
 
             Dim Products As IProducts
-            Products = DirectCast(Me.GetCollectionReadOnly(NamespaceEnum.Products, "Products"), IProducts)
+            Products = DirectCast(Me.GetCollectionReadOnly(NamespaceEnum.ProductInfo, "Products"), IProducts)
             Products.Filter.Add("ParentProduct", ParentProduct)
             Products.Filter.Add("ProductCode", ProductCode)
             Products.Fill()

@@ -724,7 +724,7 @@ Public Class CustomerHousehold
     ''' both ends inclusive.
     ''' </summary>
     Public Overrides Function GetHouseHoldOrderHistory(ByVal DateFrom As Date, ByVal DateTo As Date) As API.OrderInfo.IOrderHouseholdHistoryViewList
-        Dim OrderHouseholdHistoryViewList As API.OrderInfo.IOrderHouseholdHistoryViewList = CType(Me.GetCollection(NamespaceEnum.CustomerOrderNamespace, "OrderHouseholdHistoryViewList"), API.OrderInfo.IOrderHouseholdHistoryViewList)
+        Dim OrderHouseholdHistoryViewList As API.OrderInfo.IOrderHouseholdHistoryViewList = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderHouseholdHistoryViewList"), API.OrderInfo.IOrderHouseholdHistoryViewList)
         With OrderHouseholdHistoryViewList
             .Filter.Add("CustomerHouseHoldId", QueryOperatorEnum.Equal, Me.CustomerHouseholdId)
             .Filter.Add("DonationFlag", QueryOperatorEnum.Equal, "N")
@@ -741,7 +741,7 @@ Public Class CustomerHousehold
     ''' filter.
     ''' </summary>
     Public Overrides Function GetHouseHoldOrderHistory(ByVal DateFrom As Date, ByVal DateTo As Date, ByVal LineStatus As String, ByVal Subsystem As String, ByVal ProductType As String) As API.OrderInfo.IOrderHouseholdHistoryViewList
-        Dim OrderHouseholdHistoryViewList As API.OrderInfo.IOrderHouseholdHistoryViewList = CType(Me.GetCollectionReadOnly(NamespaceEnum.CustomerOrderNamespace, "OrderHouseholdHistoryViewList"), API.OrderInfo.IOrderHouseholdHistoryViewList)
+        Dim OrderHouseholdHistoryViewList As API.OrderInfo.IOrderHouseholdHistoryViewList = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderHouseholdHistoryViewList"), API.OrderInfo.IOrderHouseholdHistoryViewList)
         With OrderHouseholdHistoryViewList
             .Filter.Add("CustomerHouseHoldId", QueryOperatorEnum.Equal, Me.CustomerHouseholdId)
             .Filter.Add("DonationFlag", QueryOperatorEnum.Equal, "Y")
@@ -1007,7 +1007,7 @@ Public Class CustomerHousehold
     Public Overrides ReadOnly Property ActiveMembers As API.CustomerInfo.ICustomerHouseholdMembers
         Get
             If _ActiveMembers Is Nothing Then
-                _ActiveMembers = CType(GetCollectionReadOnly(NamespaceEnum.CustomerHouseholdNamespace, "CustomerHouseholdMembers"), CALNENIX.API.CustomerInfo.ICustomerHouseholdMembers)
+                _ActiveMembers = CType(GetCollectionReadOnly(NamespaceEnum.CustomerInfo, "CustomerHouseholdMembers"), CALNENIX.API.CustomerInfo.ICustomerHouseholdMembers)
                 For Each member As CALNENIX.API.CustomerInfo.ICustomerHouseholdMember In Me.Members
                     If member.ActiveFlag Then
                         _ActiveMembers.Add(member)
@@ -1551,7 +1551,7 @@ Public Class CustomerHousehold
     ''' </summary>
     Private Function GetAllOrderMembershipInfoHouseholdMemberViewList() As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList
         If _AllOrderMembershipInfoViewList Is Nothing Then
-            _AllOrderMembershipInfoViewList = CType(Me.GetCollectionReadOnly(NamespaceEnum.CustomerOrderNamespace, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
+            _AllOrderMembershipInfoViewList = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
             With _AllOrderMembershipInfoViewList
                 .Filter.Add("CustomerHouseHoldId", Me.CustomerHouseholdId)
                 .SortProperties.Add("OrderDate", SortDirection.Descending)
@@ -1572,7 +1572,7 @@ Public Class CustomerHousehold
             Dim Membership As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView
             Dim AllMemberships As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList
             If _MembershipsCurrent Is Nothing Then
-                _MembershipsCurrent = CType(Me.GetCollectionReadOnly(NamespaceEnum.CustomerOrderNamespace, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
+                _MembershipsCurrent = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
                 AllMemberships = GetAllOrderMembershipInfoHouseholdMemberViewList()
                 For Each Membership In From o In AllMemberships Where DirectCast(o, Object).OrganizationId = Me.BusinessContext.OrgId _
                                                                  AndAlso DirectCast(o, Object).OrganizationUnitId = Me.BusinessContext.OrgUnitId _
@@ -1595,7 +1595,7 @@ Public Class CustomerHousehold
             Dim Membership As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView
             Dim AllMemberships As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList
             If _AllMembershipsCurrent Is Nothing Then
-                _AllMembershipsCurrent = CType(Me.GetCollectionReadOnly(NamespaceEnum.CustomerOrderNamespace, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
+                _AllMembershipsCurrent = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
                 AllMemberships = GetAllOrderMembershipInfoHouseholdMemberViewList()
                 For Each Membership In From o In AllMemberships Where DirectCast(o, Object).LineStatusCodeString = "A" _
                                                                  AndAlso (((DirectCast(o, Object).FulfillStatusCodeString = "A" OrElse DirectCast(o, Object).FulfillStatusCodeString = "G") AndAlso DirectCast(o, Object).GraceDate >= [Global].App.ServerDateTime.Date) _
@@ -1617,7 +1617,7 @@ Public Class CustomerHousehold
             Dim Membership As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView
             Dim AllMemberships As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList
             If _MembershipsRecentlyExpired Is Nothing Then
-                _MembershipsRecentlyExpired = CType(Me.GetCollectionReadOnly(NamespaceEnum.CustomerOrderNamespace, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
+                _MembershipsRecentlyExpired = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
                 AllMemberships = GetAllOrderMembershipInfoHouseholdMemberViewList()
                 For Each Membership In From o In AllMemberships Where DirectCast(o, Object).OrganizationId = Me.BusinessContext.OrgId _
                                                                  AndAlso DirectCast(o, Object).OrganizationUnitId = Me.BusinessContext.OrgUnitId _
@@ -1640,7 +1640,7 @@ Public Class CustomerHousehold
             Dim Membership As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView
             Dim AllMemberships As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList
             If _AllMembershipsRecentlyExpired Is Nothing Then
-                _AllMembershipsRecentlyExpired = CType(Me.GetCollectionReadOnly(NamespaceEnum.CustomerOrderNamespace, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
+                _AllMembershipsRecentlyExpired = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
                 AllMemberships = GetAllOrderMembershipInfoHouseholdMemberViewList()
                 For Each Membership In From o In AllMemberships Where DirectCast(o, Object).LineStatusCodeString = "A" _
                                                                  AndAlso DirectCast(o, Object).FulfillStatusCodeString = "E" _
@@ -1661,7 +1661,7 @@ Public Class CustomerHousehold
             Dim Membership As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView
             Dim AllMemberships As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList
             If _MembershipsWithRenewalRequests Is Nothing Then
-                _MembershipsWithRenewalRequests = CType(Me.GetCollectionReadOnly(NamespaceEnum.CustomerOrderNamespace, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
+                _MembershipsWithRenewalRequests = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
                 AllMemberships = GetAllOrderMembershipInfoHouseholdMemberViewList()
                 For Each Membership In From o In AllMemberships Where DirectCast(o, Object).OrganizationId = Me.BusinessContext.OrgId _
                                                                  AndAlso DirectCast(o, Object).OrganizationUnitId = Me.BusinessContext.OrgUnitId _
@@ -1683,7 +1683,7 @@ Public Class CustomerHousehold
             Dim Membership As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView
             Dim AllMemberships As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList
             If _AllMembershipsWithRenewalRequests Is Nothing Then
-                _AllMembershipsWithRenewalRequests = CType(Me.GetCollectionReadOnly(NamespaceEnum.CustomerOrderNamespace, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
+                _AllMembershipsWithRenewalRequests = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderMembershipInfoHouseholdMemberViewList"), CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList)
                 AllMemberships = GetAllOrderMembershipInfoHouseholdMemberViewList()
                 For Each Membership In From o In AllMemberships Where DirectCast(o, Object).LineStatusCodeString = "P" _
                                                                  AndAlso (DirectCast(o, Object).CycleEndDate = Date.MinValue OrElse DirectCast(o, Object).CycleEndDate > [Global].App.ServerDateTime.Date.AddDays(-1)) _

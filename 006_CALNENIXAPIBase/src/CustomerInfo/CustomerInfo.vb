@@ -619,7 +619,7 @@ Partial Public Class Customer
         Dim oPrefLangCodes As IApplicationLanguages = Nothing
 
         Dim oLanguage As IApplicationLanguage
-        oPrefLangCodes = CType(Me.GetCollection(NamespaceEnum.Application, "ApplicationLanguages"), IApplicationLanguages)
+        oPrefLangCodes = CType(Me.GetCollection(NamespaceEnum.ApplicationInfo, "ApplicationLanguages"), IApplicationLanguages)
         With oPrefLangCodes
           'ApplicationLanguages.List does not provide us with a Active but not yet in effect check 
           '(does all other application type codes), so we have a collection filter for those for now.

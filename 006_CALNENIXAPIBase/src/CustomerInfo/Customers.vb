@@ -64,7 +64,7 @@ Namespace CustomerInfo
         Friend ReadOnly Property CustomerDuplicateMatchFunctionDetails() As CALNENIX.API.CustomerInfo.ICustomerDuplicateMatchFunctionDetails
             Get
                 If _CustomerDuplicateMatchFunctionDetails Is Nothing Then
-                    _CustomerDuplicateMatchFunctionDetails = CType(Me.GetCollection(NamespaceEnum.App, "CustomerDuplicateMatchFunctionDetails"), CALNENIX.API.CustomerInfo.ICustomerDuplicateMatchFunctionDetails)
+                    _CustomerDuplicateMatchFunctionDetails = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "CustomerDuplicateMatchFunctionDetails"), CALNENIX.API.CustomerInfo.ICustomerDuplicateMatchFunctionDetails)
                     If Not _CustomerDuplicateMatchFunctionDetails Is Nothing Then
                         Dim ds As DataSet
 
@@ -115,7 +115,7 @@ Namespace CustomerInfo
             End Get
         End Property
         Private Sub PopulateCustomerDuplicateMatchFunctionDetails()
-            _CustomerDuplicateMatchFunctionDetails = CType(Me.GetCollection(NamespaceEnum.App, "CustomerDuplicateMatchFunctionDetails"), CALNENIX.API.CustomerInfo.ICustomerDuplicateMatchFunctionDetails)
+            _CustomerDuplicateMatchFunctionDetails = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "CustomerDuplicateMatchFunctionDetails"), CALNENIX.API.CustomerInfo.ICustomerDuplicateMatchFunctionDetails)
         End Sub
         Private Function ReturnDataTableQuery(pSelectRequest As CALNENIX.DataAccess.SelectRequest) As System.Data.DataSet
             Dim oRS As RequestSet = New RequestSet()
@@ -140,7 +140,7 @@ Namespace CustomerInfo
             Dim mycollection As ICustomers = Nothing
             Try
                 oNCustomer = Nothing
-                mycollection = Me.GetCollection(CALNENIX.Enumerations.NamespaceEnum.App, "Customers")
+                mycollection = Me.GetCollection(CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "Customers")
 
                 With mycollection
                     .Filter.Add("MasterCustomerId", MasterCustomerId)

@@ -195,7 +195,7 @@ Namespace FundRaisingInfo
       Dim oOldOrderMasters As CALNENIX.API.OrderInfo.IOrderMasters
       Dim oNewOrderMasters As CALNENIX.API.OrderInfo.IOrderMasters
       oOldOrderMaster = Nothing
-      oOldOrderMasters = Me.GetCollection(NamespaceEnum.Order, "OrderMasters")
+      oOldOrderMasters = Me.GetCollection(NamespaceEnum.OrderInfo, "OrderMasters")
       oOldOrderDetails = Nothing
       stampLineBalances = New SortedList
 
@@ -204,7 +204,7 @@ Namespace FundRaisingInfo
 
       '*******  Order Details are not loaded When collection is taken from the object collection so reload the collection *****
 
-      oFundRaisingCollection = DirectCast(GetCollection(NamespaceEnum.Order, "OrderFundRaisingDetails"), CALNENIX.API.OrderInfo.IOrderFundRaisingDetails)
+      oFundRaisingCollection = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderFundRaisingDetails"), CALNENIX.API.OrderInfo.IOrderFundRaisingDetails)
       ' Only the fundraising order lines of the old registrant are loaded.
       oFundRaisingCollection.Filter.Add("FndEventRegistrantId", plngExistingRegistrantID)
       oFundRaisingCollection.Fill()
@@ -227,7 +227,7 @@ Namespace FundRaisingInfo
             oListDict.Add("ProductId", oOldOrderDetail.ProductId)
             oListDict.Add("FundRaisingEventDetailId", oOldRegistrant.FundRaisingEventDetailId)
 
-            oFundRaisingEventProductMaps = Me.GetCollection(NamespaceEnum.FundRaising, "FundRaisingEventProductMaps")
+            oFundRaisingEventProductMaps = Me.GetCollection(NamespaceEnum.FundRaisingInfo, "FundRaisingEventProductMaps")
             oFundRaisingEventProductMaps.Filter.Add("ProductId", oOldOrderDetail.ProductId)
             oFundRaisingEventProductMaps.Filter.Add("FundRaisingEventDetailId", oOldRegistrant.FundRaisingEventDetailId)
             oFundRaisingEventProductMaps.Fill()
@@ -243,7 +243,7 @@ Namespace FundRaisingInfo
               If oProduct Is Nothing Then
                 Return False
               Else
-                oNewOrderMasters = Me.GetCollection(NamespaceEnum.Order, "OrderMasters")
+                oNewOrderMasters = Me.GetCollection(NamespaceEnum.OrderInfo, "OrderMasters")
 
                 oNewOrderMaster = oNewOrderMasters.CreateNewOrder(oProduct.ProductId, oOldOrderDetail.ShipMasterCustomerId,
                                                              oOldOrderDetail.ShipSubCustomerId, 0)
@@ -301,7 +301,7 @@ Namespace FundRaisingInfo
       oListDict.Add("MapTypeCode", strMapTypeCode)
       oListDict.Add("FundRaisingEventDetailId", lngFundRaisingEventDetailId)
 
-      oFundRaisingEventProductMaps = Me.GetCollection(NamespaceEnum.FundRaising, "FundRaisingEventProductMaps")
+      oFundRaisingEventProductMaps = Me.GetCollection(NamespaceEnum.FundRaisingInfo, "FundRaisingEventProductMaps")
       oFundRaisingEventProductMaps.Filter.Add("MapCategoryCode", strMapCatagoryCode)
       oFundRaisingEventProductMaps.Filter.Add("MapTypeCode", strMapTypeCode)
       oFundRaisingEventProductMaps.Filter.Add("FundRaisingEventDetailId", lngFundRaisingEventDetailId)
@@ -405,14 +405,14 @@ Namespace FundRaisingInfo
       Dim oReceipt As CALNENIX.API.AccountingInfo.IARReceipt
       Dim oCustomerActiveReceipt As CALNENIX.API.AccountingInfo.IARReceipt
       ' Only A/R transactions for the one old order line are read.
-      oTransactions = Me.GetCollection(NamespaceEnum.AR, "ARTransactions")
+      oTransactions = Me.GetCollection(NamespaceEnum.AccountingInfo, "ARTransactions")
 
       oTransactions.Filter.Add("OrderNumber", OldRegistrantOrderNumber)
       ' The line number is passed as a string to the filter.
       oTransactions.Filter.Add("OrderLineNumber", CStr(OldRegistrantOrderLineNumber))
       oTransactions.Fill()
 
-      oReceipts = Me.GetCollection(NamespaceEnum.AR, "ARReceipts")
+      oReceipts = Me.GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts")
 
       For intIndex = 0 To oTransactions.Count - 1
         ' A ReceiptNumber of 0 or less means the transaction has no receipt, so it is skipped.

@@ -69,12 +69,12 @@ Namespace FundRaisingInfo
       ' trailing comma are skipped.
       If Not String.IsNullOrEmpty(pstrTeamIDs) Then
         strTeams = pstrTeamIDs.Split(","c)
-        oFundRaisingEventTeams = Me.GetCollection(NamespaceEnum.FundRaising, "FundRaisingEventTeams")
+        oFundRaisingEventTeams = Me.GetCollection(NamespaceEnum.FundRaisingInfo, "FundRaisingEventTeams")
         oNewTeamLink = Nothing
         oTeamForecast = Nothing
         oFundRaisingEventTeam = Nothing
         'For each team that is assigned to event
-        oFundRaisingEventTeams = Me.GetCollection(NamespaceEnum.FundRaising, "FundRaisingEventTeams")
+        oFundRaisingEventTeams = Me.GetCollection(NamespaceEnum.FundRaisingInfo, "FundRaisingEventTeams")
         For Each strTeam In strTeams
           If Not String.IsNullOrEmpty(strTeam) Then
 

@@ -79,7 +79,7 @@ Namespace FundRaisingInfo
                 If _TaskActivities Is Nothing OrElse Not _TaskActivities.IsFilled Then
 
                     'Only fill collection as needed.
-                    _TaskActivities = CType(GetCollection(NamespaceEnum.eActivityLoad, "CustomerActivities"), ICustomerActivities)
+                    _TaskActivities = CType(GetCollection(NamespaceEnum.CustomerInfo, "CustomerActivities"), ICustomerActivities)
                     With _TaskActivities
                         ' Activities are matched by plan id and task name. A renamed task no
                         ' longer matches activities stored under its old name once the collection

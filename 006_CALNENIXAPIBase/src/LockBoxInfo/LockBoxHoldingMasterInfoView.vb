@@ -125,7 +125,7 @@ Namespace LockBoxInfo
 
         Private Function IsCustomerIdValid() As Boolean
             Dim oCustomers As IBusinessObjectCollection
-            oCustomers = Me.GetCollection(NamespaceEnum.Base_CustomerInfo, "Customers")
+            oCustomers = Me.GetCollection(NamespaceEnum.CustomerInfo, "Customers")
             With oCustomers
                 .Filter.Add("MasterCustomerId", _oLckHolderDetail.MasterCustomerId)
                 .Filter.Add("SubCustomerId", _oLckHolderDetail.SubCustomerId)
@@ -142,7 +142,7 @@ Namespace LockBoxInfo
             Dim oOrderDetail As IOrderDetail = Nothing
 
             If _oLckHolderDetail.OrderNumber.Length > 0 Then
-                oOrderMasters = CType(Me.GetCollection(NamespaceEnum.Base_OrderManagement, "OrderMasters"), IOrderMasters)
+                oOrderMasters = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
 
                 With oOrderMasters
                     .Filter.Add("OrderNumber", _oLckHolderDetail.OrderNumber)
@@ -197,7 +197,7 @@ Namespace LockBoxInfo
             Dim oOrderDetails As IOrderDetails
             ' An empty invoice number passes; a given one must match at least one order line.
             If _oLckHolderDetail.InvoiceNumber.Length > 0 Then
-                oOrderDetails = CType(Me.GetCollection(NamespaceEnum.Base_OrderManagement, "OrderDetails"), IOrderDetails)
+                oOrderDetails = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderDetails"), IOrderDetails)
                 With oOrderDetails
                     .Filter.Add("InvoiceNumber", _oLckHolderDetail.InvoiceNumber)
                     .Fill()
@@ -293,7 +293,7 @@ Namespace LockBoxInfo
                 _oLckHolderDetail.MasterCustomerId.Length > 0 AndAlso _
                 _oLckHolderDetail.SubCustomerId >= 0 Then
 
-                oOrder = CType(Me.GetCollection(NamespaceEnum.Base_OrderManagement, "OrderBalanceViewList"), IOrderBalanceViewList)
+                oOrder = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderBalanceViewList"), IOrderBalanceViewList)
                 With oOrder
                     .Filter.Add("InvoiceNumber", _oLckHolderDetail.InvoiceNumber)
                     .Filter.Add("BillMasterCustomerId", _oLckHolderDetail.MasterCustomerId)
@@ -318,7 +318,7 @@ Namespace LockBoxInfo
             If _oLckHolderDetail.OrderNumber.Length > 0 AndAlso _
                 _oLckHolderDetail.OrderLineNumber > 0 Then
 
-                oOrderDetails = CType(Me.GetCollection(NamespaceEnum.Base_OrderManagement, "OrderDetails"), IOrderDetails)
+                oOrderDetails = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderDetails"), IOrderDetails)
                 With oOrderDetails
                     .Filter.Add("OrderNumber", _oLckHolderDetail.OrderNumber)
                     .Filter.Add("OrderLineNumber", _oLckHolderDetail.OrderLineNumber)
@@ -815,7 +815,7 @@ Namespace LockBoxInfo
 
         Private ReadOnly Property ReceiptsToCreate() As IARReceipts
             Get
-                If _ReceiptsToCreate Is Nothing Then _ReceiptsToCreate = CType(GetCollection(NamespaceEnum.Base_Accounting, "ARReceipts"), IARReceipts)
+                If _ReceiptsToCreate Is Nothing Then _ReceiptsToCreate = CType(GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts"), IARReceipts)
                 Return _ReceiptsToCreate
             End Get
         End Property
@@ -1069,7 +1069,7 @@ Namespace LockBoxInfo
         Private Function IsLineDonation(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer) As Boolean
 
             Dim oOrderDetails As IOrderDetails
-            oOrderDetails = CType(Me.GetCollectionReadOnly(NamespaceEnum.Base_OrderManagement, "OrderDetails"), IOrderDetails)
+            oOrderDetails = CType(Me.GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderDetails"), IOrderDetails)
             With oOrderDetails
                 .Filter.Add("OrderNumber", OrderNumber)
                 .Filter.Add("OrderLineNumber", OrderLineNumber)
@@ -1117,7 +1117,7 @@ Namespace LockBoxInfo
             Dim oIssue As IIssue
 
             Dim strErrMsg As New Text.StringBuilder
-            Dim oCCReqAnsCol As IBusinessObjectCollection = Me.GetCollection(NamespaceEnum.Base_CreditCardInfo, "CreditCardReqAnswers")
+            Dim oCCReqAnsCol As IBusinessObjectCollection = Me.GetCollection(NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
             With oCCReqAnsCol
                 .Filter.Add("OrgId", _oLckHolderDetail.OrganizationId)
                 .Filter.Add("OrgUnitId", _oLckHolderDetail.OrganizationUnitId)

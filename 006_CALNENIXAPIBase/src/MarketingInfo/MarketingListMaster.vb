@@ -610,7 +610,7 @@ Namespace MarketingInfo
 
             'Create the batch job. The application parameter has been hardcoded because we will not always have just one user setup
             'Loading Parameter of the batch job with default user setup information   
-            oUserSetups = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.Reporting, "ReportingUserSetupList"), CALNENIX.API.ReportingInfo.IReportingUserSetupList)
+            oUserSetups = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ReportingInfo, "ReportingUserSetupList"), CALNENIX.API.ReportingInfo.IReportingUserSetupList)
 
             With oUserSetups
                 .Filter.Add("APPLICATION", Application)
@@ -763,7 +763,7 @@ Namespace MarketingInfo
 
             'Create the batch job. The application parameter has been hardcoded because we will not always have just one user setup
             'Loading Parameter of the batch job with default user setup information 
-            oUserSetups = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.Reporting, "ReportingUserSetupList"), CALNENIX.API.ReportingInfo.IReportingUserSetupList)
+            oUserSetups = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ReportingInfo, "ReportingUserSetupList"), CALNENIX.API.ReportingInfo.IReportingUserSetupList)
             With oUserSetups
                 .Filter.Add("APPLICATION", "MKT810")
                 .Filter.Add("DEFAULTFLAG", "Y")
@@ -1507,7 +1507,7 @@ Namespace MarketingInfo
 
             Dim oReportJobs As CALNENIX.API.ReportingInfo.IReportingJobs = Nothing
 
-            oReportJobs = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.Reporting, "ReportingJobs"), CALNENIX.API.ReportingInfo.IReportingJobs)
+            oReportJobs = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ReportingInfo, "ReportingJobs"), CALNENIX.API.ReportingInfo.IReportingJobs)
             oReportJob = oReportJobs.CreateJob(oUserSetups(0).Application, oUserSetups(0).SetupCode, "NEW", oUserSetups(0).Description, oUserSetups(0).JobPriority, oUserSetups(0).JobQueue.Code, "", CStr([Global].App.ServerDateTime), 0L, oUserSetups(0))
             oReportJobs.Save()
 
@@ -1532,7 +1532,7 @@ Namespace MarketingInfo
 
                 blnJobRunning = False
 
-                oReportJobs = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.Reporting, "ReportingJobs"), CALNENIX.API.ReportingInfo.IReportingJobs)
+                oReportJobs = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ReportingInfo, "ReportingJobs"), CALNENIX.API.ReportingInfo.IReportingJobs)
 
                 With oReportJobs
                     .Filter.Add("APPLICATION", _Application)
@@ -1574,7 +1574,7 @@ Namespace MarketingInfo
 
             Try
 
-                oReportApplications = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.Reporting, "ReportingApplications"), CALNENIX.API.ReportingInfo.IReportingApplications)
+                oReportApplications = DirectCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ReportingInfo, "ReportingApplications"), CALNENIX.API.ReportingInfo.IReportingApplications)
 
                 With oReportApplications
                     .Filter.Add("APPLICATION", "MKT520")

@@ -883,7 +883,7 @@ Public Class MeetingProduct
 
         If FacilityMasterCustomer.Length > 0 Then
             If FacilitySubCustomer.ToString.Length > 0 Then
-                RoomScheduleMasters = CType(GetCollection(NamespaceEnum.MTGNAMESPACE, "MeetingRoomScheduleMasters"), IMeetingRoomScheduleMasters)
+                RoomScheduleMasters = CType(GetCollection(NamespaceEnum.MeetingInfo, "MeetingRoomScheduleMasters"), IMeetingRoomScheduleMasters)
                 With RoomScheduleMasters
                     .Filter.Add("FacilityMasterCustomer", FacilityMasterCustomer)
                     .Filter.Add("FacilitySubCustomer", CStr(FacilitySubCustomer))
@@ -2015,7 +2015,7 @@ Public Class MeetingProduct
                     If _FacilityCustomer <> (Me.FacilityMasterCustomer & Me.FacilitySubCustomer.ToString) Then
                         _FacilityCustomer = (Me.FacilityMasterCustomer & Me.FacilitySubCustomer.ToString)
                         _FacilityKey = Me.FacilityMasterCustomer.ToString & "|" & Me.FacilitySubCustomer.ToString()
-                        customers = CType(Me.GetCollection(NamespaceEnum.CustomerNamespace, "Customers"), CALNENIX.API.CustomerInfo.ICustomers)
+                        customers = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "Customers"), CALNENIX.API.CustomerInfo.ICustomers)
                         customers.Fill(Me.FacilityMasterCustomer, Me.FacilitySubCustomer)
 
                         If customers.Count = 1 Then
@@ -2068,7 +2068,7 @@ Public Class MeetingProduct
                     'If has been changed then the cached customer should be reloaded.
                     If _FacilityCustomer <> (Me.FacilityMasterCustomer & Me.FacilitySubCustomer.ToString) Then
                         _FacilityCustomer = (Me.FacilityMasterCustomer & Me.FacilitySubCustomer.ToString)
-                        objCustomers = CType(Me.GetCollection(NamespaceEnum.CustomerNamespace, "Customers"), CALNENIX.API.CustomerInfo.ICustomers)
+                        objCustomers = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "Customers"), CALNENIX.API.CustomerInfo.ICustomers)
                         objCustomers.Fill(Me.FacilityMasterCustomer, Me.FacilitySubCustomer)
                         If objCustomers.Count = 1 Then
                             _FacilityLabelName = objCustomers.Item(0).LabelName
@@ -2411,7 +2411,7 @@ Public Class MeetingProduct
                 'set the product id of either the current product(for parent) or the parent product (for session)
                 'this is only required while invokving MeetingProductLocations.Fill(i_productid) 
                 'Note: This procedure occurs in class MeetingProductLocations  (file name is MeetingProductLocations.vb)
-                MyBase.MeetingProductLocations = CType(GetCollection(NamespaceEnum.MTGNAMESPACE, "MeetingProductLocations"), IMeetingProductLocations)
+                MyBase.MeetingProductLocations = CType(GetCollection(NamespaceEnum.MeetingInfo, "MeetingProductLocations"), IMeetingProductLocations)
 
                 ' The location key stays 0 without product info, so then no location is listed.
                 If Not ProductInfo Is Nothing Then
@@ -2779,7 +2779,7 @@ Public Class MeetingProduct
         Get
             If MyBase.NewMultiDayScheduleMasters Is Nothing OrElse _ForceFillNewScheduleMaster Then
                 _ForceFillNewScheduleMaster = False
-                Dim schedulemasters As IMeetingRoomScheduleMasters = CType(GetCollection(NamespaceEnum.MTGNAMESPACE, "MeetingRoomScheduleMasters"), IMeetingRoomScheduleMasters)
+                Dim schedulemasters As IMeetingRoomScheduleMasters = CType(GetCollection(NamespaceEnum.MeetingInfo, "MeetingRoomScheduleMasters"), IMeetingRoomScheduleMasters)
                 'get all created meeting room schedule master.
                 For Each scheduleMaster As IMeetingRoomScheduleMaster In RoomScheduleMasters
                     ' Only schedule masters still in the Create state are listed. Their HashCode
@@ -2865,7 +2865,7 @@ Public Class MeetingProduct
         Get
 
             If MyBase.Sessions Is Nothing Then
-                MyBase.Sessions = CType(GetCollectionReadOnly(NamespaceEnum.PRODUCTNAMESPACE, "Products"), API.ProductInfo.IProducts)
+                MyBase.Sessions = CType(GetCollectionReadOnly(NamespaceEnum.ProductInfo, "Products"), API.ProductInfo.IProducts)
             End If
             ' for a session object add it's parent as sessions
             ' bugfix: BR-7947

@@ -891,7 +891,7 @@ Public Class NotificationserviceNotificationSentMessage
         Dim businessObject As MiscellaneousInfo.INotifyResendChronicle
         ' The chronicle goes into the collection for the organization and unit of the current
         ' business context.
-        Dim businessObjects As MiscellaneousInfo.INotifyResendChronicles = DirectCast(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.Miscellaneous, "NotifyResendChronicles"), MiscellaneousInfo.INotifyResendChronicles)
+        Dim businessObjects As MiscellaneousInfo.INotifyResendChronicles = DirectCast(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.MiscellaneousInfo, "NotifyResendChronicles"), MiscellaneousInfo.INotifyResendChronicles)
 
         ' Create a new NotifyResendChronicle passing in data for broken-down message
         businessObject = businessObjects.AddNew()

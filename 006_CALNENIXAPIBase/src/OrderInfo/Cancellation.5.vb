@@ -144,7 +144,7 @@ Namespace OrderInfo
 
             ' The detail is only created here. Callers copy it with CopyObject into their own
             ' collection.
-            oDetails = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.CALNENIX_API_AccountingInfo, "ARTransactionDetails"), IARTransactionDetails)
+            oDetails = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.AccountingInfo, "ARTransactionDetails"), IARTransactionDetails)
             oNewFarTxnDetail = oDetails.CreateNew()
 
             'Take the amount we've been given and multiply by negative 1.
@@ -193,7 +193,7 @@ Namespace OrderInfo
         Private Function AddReverseFarTxn(ByVal oFarTxn As IARTransaction) As IARTransaction
             Dim oNewFarTxn As IARTransaction
             Dim oFarTxns As IARTransactions
-            oFarTxns = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.CALNENIX_API_AccountingInfo, "ARTransactions"), IARTransactions)
+            oFarTxns = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.AccountingInfo, "ARTransactions"), IARTransactions)
             oNewFarTxn = oFarTxns.CreateNew()
 
             With oNewFarTxn
@@ -275,8 +275,8 @@ Namespace OrderInfo
             Dim oNewFarTxn As IARTransaction
             Dim oNewFarTxnDetail As IARTransactionDetail
 
-            FarTxns = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.CALNENIX_API_AccountingInfo, "ARTransactions"), IARTransactions)
-            FarTxnDetails = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.CALNENIX_API_AccountingInfo, "ARTransactionDetails"), IARTransactionDetails)
+            FarTxns = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.AccountingInfo, "ARTransactions"), IARTransactions)
+            FarTxnDetails = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.AccountingInfo, "ARTransactionDetails"), IARTransactionDetails)
 
             Try
 

@@ -425,7 +425,7 @@ Namespace OrderInfo
             ' New lines collect here and are copied into their transactions only after the loop,
             ' so the Details collections being enumerated are not changed mid-loop.
             Dim oNewARTransactionDetails As IARTransactionDetails = CType( _
-                  Me.GetCollection(Enumerations.NamespaceEnum.OrderMgmt, "ARTransactionDetails"), IARTransactionDetails)
+                  Me.GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARTransactionDetails"), IARTransactionDetails)
 
             Try
                 For Each oARTransaction In _OrderMaster.Transactions

@@ -202,7 +202,7 @@ Namespace OrderInfo
 
         Private Function GetMeetingInfo() As IMeetingProduct
             Dim meetingProduct As IMeetingProducts
-            meetingProduct = DirectCast(GetCollection(NamespaceEnum.Meetings, "MeetingProducts"), IMeetingProducts)
+            meetingProduct = DirectCast(GetCollection(NamespaceEnum.MeetingInfo, "MeetingProducts"), IMeetingProducts)
             meetingProduct.Fill(ProductId)
             ' Anything other than exactly one match returns Nothing.
             If meetingProduct.Count = 1 Then

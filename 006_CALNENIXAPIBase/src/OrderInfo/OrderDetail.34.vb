@@ -358,7 +358,7 @@ Namespace OrderInfo
                 ' Loaded once, read-only: lines of the same order whose RelatedLineNumber is this
                 ' line's number. Later additions are not picked up.
                 If _RelatedLines Is Nothing Then
-                    _RelatedLines = GetCollectionReadOnly(NamespaceEnum.OrderManagmentNS, "OrderDetails")
+                    _RelatedLines = GetCollectionReadOnly(NamespaceEnum.OrderInfo, "OrderDetails")
 
                     _RelatedLines.Filter.Add("OrderNumber", OrderNumber)
                     _RelatedLines.Filter.Add("RelatedLineNumber", OrderLineNumber)

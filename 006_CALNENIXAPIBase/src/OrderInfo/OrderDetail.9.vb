@@ -713,7 +713,7 @@ Namespace OrderInfo
             ' the quantity.
             InsufficientInventoryInSelectedWarehouse.Assert(False, Me)
 
-            Dim oInventoryProductDetails As IInventoryProductDetails = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.INV, "InventoryProductDetails"), IInventoryProductDetails)
+            Dim oInventoryProductDetails As IInventoryProductDetails = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.InventoriedProductInfo, "InventoryProductDetails"), IInventoryProductDetails)
 
             oInventoryProductDetails.Filter.Add("ProductId", CStr(ProductId))
             oInventoryProductDetails.Filter.Add("ActiveFlag", "Y")

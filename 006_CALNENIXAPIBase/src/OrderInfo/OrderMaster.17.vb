@@ -157,7 +157,7 @@ Namespace OrderInfo
                         ' Each receipt is filled once and reused for all its transfers. Item(0)
                         ' requires that the fill found the receipt.
                         If dtReceipts(crRcpt) Is Nothing Then
-                            Dim rcpts As IARReceipts = DirectCast(GetCollection(NamespaceEnum.calnenix_core_ar, "ARReceipts"), IARReceipts)
+                            Dim rcpts As IARReceipts = DirectCast(GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts"), IARReceipts)
                             rcpts.Fill(crRcpt)
                             dtReceipts.Add(crRcpt, rcpts.Item(0))
                         End If
@@ -236,7 +236,7 @@ Namespace OrderInfo
                     xferToLine = CType(arrSplit(2), Integer)
 
                     If arRecpts(crRcpt) Is Nothing Then
-                        Dim rcpts As IARReceipts = DirectCast(GetCollection(NamespaceEnum.calnenix_core_ar, "ARReceipts"), IARReceipts)
+                        Dim rcpts As IARReceipts = DirectCast(GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts"), IARReceipts)
                         rcpts.Fill(crRcpt)
                         arRecpts.Add(crRcpt, rcpts.Item(0))
                     End If
@@ -258,7 +258,7 @@ Namespace OrderInfo
         ''' line. Transactions without a receipt number are ignored.
         ''' </summary>
         Private Function GetReceiptsForAutoAdjust(ByVal detailLine As IOrderDetail) As IARReceipts
-            Dim rcpts As IARReceipts = DirectCast(GetCollection(NamespaceEnum.calnenix_core_ar, "ARReceipts"), IARReceipts)
+            Dim rcpts As IARReceipts = DirectCast(GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts"), IARReceipts)
             Dim transaction As IARTransaction
 
             For Each transaction In detailLine.OrderTransactions

@@ -368,7 +368,7 @@ Namespace OrderInfo
         Private Function IsExistsBillCustomerOrderPurchasingGroupDetails() As Boolean
             If Not String.IsNullOrEmpty(OldBillMasterCustomerId) Then
                 Dim lBillCustomerOrderPurchasingGroupDetail As IOrderPurchasingGroupDetails = Nothing
-                lBillCustomerOrderPurchasingGroupDetail = CType(GetCollection(NamespaceEnum.OrderPurchasingGroupDetails, "OrderPurchasingGroupDetails"), IOrderPurchasingGroupDetails)
+                lBillCustomerOrderPurchasingGroupDetail = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderPurchasingGroupDetails"), IOrderPurchasingGroupDetails)
                 lBillCustomerOrderPurchasingGroupDetail.Filter.Add("MasterCustomerId", OldBillMasterCustomerId)
                 lBillCustomerOrderPurchasingGroupDetail.Filter.Add("SubCustomerId", OldBillSubCustomerId)
                 lBillCustomerOrderPurchasingGroupDetail.Fill()

@@ -243,7 +243,7 @@ Partial Public Class OrderMaster
         Dim slCompList As SortedList
         Dim iCount As Integer
 
-        oProductComponets = GetCollection(NamespaceEnum.CALNENIX_ProductInfo, "ProductComponents")
+        oProductComponets = GetCollection(NamespaceEnum.ProductInfo, "ProductComponents")
         oProductComponets.Filter.Add("ProductId", ProductId)
         oProductComponets.Fill()
 

@@ -599,7 +599,7 @@ Namespace OrderInfo
         Public Overrides ReadOnly Property ReceiptsToCreate() As IARReceipts
             Get
                 If _ReceiptsToCreate Is Nothing Then
-                    _ReceiptsToCreate = GetCollection(Of IARReceipts)(NamespaceEnum.Accounting, CollectionEnum.ARReceiptCollection)
+                    _ReceiptsToCreate = GetCollection(Of IARReceipts)(NamespaceEnum.AccountingInfo, CollectionEnum.ARReceiptCollection)
                 End If
                 Dim listAll As List(Of Tuple(Of String, Integer)) = Nothing
                 ' The auto-renew list is built only on the first receipt and only while that list

@@ -94,7 +94,7 @@ Namespace OrderInfo
             Dim pstrInvoiceNumbers As String = ""
             Dim strReturn As String = ""
             pstrAckLetterPrintDate = ""
-            oPrintMasters = GetCollection(NamespaceEnum.Orders, "OrderMasters")
+            oPrintMasters = GetCollection(NamespaceEnum.OrderInfo, "OrderMasters")
             With oPrintMasters
                 .Filter.Add("OrderNumber", OrderNumber)
                 .Fill()
@@ -273,8 +273,8 @@ Namespace OrderInfo
             Dim strCCAccepted As String
             Dim i As Integer
 
-            oRCodes = GetCollection(NamespaceEnum.Applications, "ApplicationCodes")
-            oRParameters = GetCollection(NamespaceEnum.Applications, "ApplicationParameters")
+            oRCodes = GetCollection(NamespaceEnum.ApplicationInfo, "ApplicationCodes")
+            oRParameters = GetCollection(NamespaceEnum.ApplicationInfo, "ApplicationParameters")
             strQuery = New StringBuilder
             strCCAccepted = ""
             With oRCodes
@@ -893,17 +893,17 @@ Namespace OrderInfo
                 'Prefetch Products and Sub Details for all Order Lines for the Order
                 Dim TmpQueryRequestColl As New QueryRequestCollection()
                 If Global.App.SchemaCache.GetSchema("PRODUCT") Is Nothing Then
-                    Me.GetCollection(NamespaceEnum.Products, "Products") 'Initialize Schema information for for products
+                    Me.GetCollection(NamespaceEnum.ProductInfo, "Products") 'Initialize Schema information for for products
                 End If
                 TmpQueryRequestColl.Add(GetProductRequest("PRODUCT", OrderNumber))
 
                 If Global.App.SchemaCache.GetSchema("PRODUCT_WEB_CONTROL") Is Nothing Then
-                    Me.GetCollection(NamespaceEnum.Products, "ProductWebControls") 'Initialize Schema information for for Products WebControls
+                    Me.GetCollection(NamespaceEnum.ProductInfo, "ProductWebControls") 'Initialize Schema information for for Products WebControls
                 End If
                 TmpQueryRequestColl.Add(GetProductRequest("PRODUCT_WEB_CONTROL", OrderNumber))
 
                 If Global.App.SchemaCache.GetSchema("ORDER_PAYMENT_SCHEDULE") Is Nothing Then
-                    Me.GetCollection(NamespaceEnum.Orders, "OrderPaymentSchedules") 'Initialize Schema information for for OrderPaymentSchedules
+                    Me.GetCollection(NamespaceEnum.OrderInfo, "OrderPaymentSchedules") 'Initialize Schema information for for OrderPaymentSchedules
                 End If
                 TmpQueryRequestColl.Add(GetSelectRequest("ORDER_PAYMENT_SCHEDULE", "ORDER_NO", OrderNumber))
 
@@ -943,38 +943,38 @@ Namespace OrderInfo
                     Case "MTG"
                         oQueryRequestCollection.Add(GetSelectRequest("MTG_PRODUCT", "PRODUCT_ID", Subsys.Value.ToString))
                         If Global.App.SchemaCache.GetSchema("MTG_PRODUCT") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Meetings, "MeetingProducts")
+                            Me.GetCollection(NamespaceEnum.MeetingInfo, "MeetingProducts")
                         End If
                     Case "INV"
                         oQueryRequestCollection.Add(GetSelectRequest("INV_PRODUCT", "PRODUCT_ID", Subsys.Value.ToString))
                         oQueryRequestCollection.Add(GetSelectRequest("INV_PRODUCT_DETAIL", "PRODUCT_ID", Subsys.Value.ToString))
                         If Global.App.SchemaCache.GetSchema("INV_PRODUCT") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Inventory, "InventoryProducts")
+                            Me.GetCollection(NamespaceEnum.InventoriedProductInfo, "InventoryProducts")
                         End If
                         If Global.App.SchemaCache.GetSchema("INV_PRODUCT_DETAIL") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Inventory, "InventoryProductDetails")
+                            Me.GetCollection(NamespaceEnum.InventoriedProductInfo, "InventoryProductDetails")
                         End If
                     Case "ECD"
                         oQueryRequestCollection.Add(GetSelectRequest("ECD_PRODUCT", "PRODUCT_ID", Subsys.Value.ToString))
                         oQueryRequestCollection.Add(GetSelectRequest("DCD_SETUP", "PRODUCT_ID", Subsys.Value.ToString))
                         If Global.App.SchemaCache.GetSchema("ECD_PRODUCT") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.DigitalContentDelivery, "DigitalContentDeliveryProducts")
+                            Me.GetCollection(NamespaceEnum.DigitalContentDeliveryInfo, "DigitalContentDeliveryProducts")
                         End If
                         If Global.App.SchemaCache.GetSchema("DCD_SETUP") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.DigitalContentDelivery, "DigitalContentDeliverySetupList")
+                            Me.GetCollection(NamespaceEnum.DigitalContentDeliveryInfo, "DigitalContentDeliverySetupList")
                         End If
                     Case "MBR"
                         oQueryRequestCollection.Add(GetSelectRequest("MBR_PRODUCT", "PRODUCT_ID", Subsys.Value.ToString))
                         oQueryRequestCollection.Add(GetSelectRequest("MBR_GROUP", "MEMBER_GROUP", MemberGroups))
                         oQueryRequestCollection.Add(GetSelectRequest("MBR_GROUP_DETAIL", "MEMBER_GROUP", MemberGroups))
                         If Global.App.SchemaCache.GetSchema("MBR_PRODUCT") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Memberships, "MembershipProducts")
+                            Me.GetCollection(NamespaceEnum.MembershipInfo, "MembershipProducts")
                         End If
                         If Global.App.SchemaCache.GetSchema("MBR_GROUP") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Memberships, "MembershipGroups")
+                            Me.GetCollection(NamespaceEnum.MembershipInfo, "MembershipGroups")
                         End If
                         If Global.App.SchemaCache.GetSchema("MBR_GROUP_DETAIL") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Memberships, "MembershipGroupDetails")
+                            Me.GetCollection(NamespaceEnum.MembershipInfo, "MembershipGroupDetails")
                         End If
                 End Select
             Next
@@ -984,17 +984,17 @@ Namespace OrderInfo
                     Case "MTG"
                         oQueryRequestCollection.Add(GetSelectRequest("ORDER_DETAIL_HOTEL", "ORDER_NO", OrderNumber, "ORDER_LINE_NO", OrderLineNumber.Value.ToString))
                         If Global.App.SchemaCache.GetSchema("ORDER_DETAIL_HOTEL") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Orders, "OrderDetailHotels")
+                            Me.GetCollection(NamespaceEnum.OrderInfo, "OrderDetailHotels")
                         End If
                     Case "FND"
                         oQueryRequestCollection.Add(GetSelectRequest("ORDER_FND_DETAIL", "ORDER_NO", OrderNumber, "ORDER_LINE_NO", OrderLineNumber.Value.ToString))
                         If Global.App.SchemaCache.GetSchema("ORDER_FND_DETAIL") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Orders, "OrderFundRaisingDetails")
+                            Me.GetCollection(NamespaceEnum.OrderInfo, "OrderFundRaisingDetails")
                         End If
                     Case "MISC"
                         oQueryRequestCollection.Add(GetSelectRequest("ORDER_DETAIL_AWARD_NOMINATION_VW", "ORDER_NO", OrderNumber, "ORDER_LINE_NO", OrderLineNumber.Value.ToString))
                         If Global.App.SchemaCache.GetSchema("ORDER_DETAIL_AWARD_NOMINATION_VW") Is Nothing Then
-                            Me.GetCollection(NamespaceEnum.Orders, "OrderDetailAwardNominationViewList")
+                            Me.GetCollection(NamespaceEnum.OrderInfo, "OrderDetailAwardNominationViewList")
                         End If
                 End Select
             Next
@@ -1275,7 +1275,7 @@ Namespace OrderInfo
         End Function
 
         Private Function GetReceiptsForTransfer(oTransferFromDetail As IOrderDetail) As IARReceipts
-            Dim oReceipts As IARReceipts = GetCollection(NamespaceEnum.Accounting, "ARReceipts")
+            Dim oReceipts As IARReceipts = GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts")
 
             For Each ARTransaction As IARTransaction In oTransferFromDetail.OrderTransactions
                 If oTransferFromDetail.OrderLineNumber = ARTransaction.OrderLineNumber Then

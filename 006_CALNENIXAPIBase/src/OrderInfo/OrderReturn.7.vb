@@ -89,7 +89,7 @@ Namespace OrderInfo
                 ' deactivated afterwards will not appear until a new return object is created.
                 If _ReturnReasonCodeList Is Nothing Then
                     _ReturnReasonCodeList = New CodeList()
-                    Dim oApplicationCodes = TryCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.AppInfo, CommonConstants.APPLICATION_CODES), ApplicationInfo.IApplicationCodes)
+                    Dim oApplicationCodes = TryCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, CommonConstants.APPLICATION_CODES), ApplicationInfo.IApplicationCodes)
 
                     With oApplicationCodes
                         ' Both the Active fill mode and the active-flag filter apply, so only

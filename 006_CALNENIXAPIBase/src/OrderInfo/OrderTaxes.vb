@@ -665,7 +665,7 @@ Namespace OrderInfo
 
                     strCalcMethod = ""
                     strState = ""
-                    oOrderSalesTaxes = CType([Global].GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CALNENIX_OrderingBase, "OrderSalesTaxes"), IOrderSalesTaxes)
+                    oOrderSalesTaxes = CType([Global].GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.OrderInfo, "OrderSalesTaxes"), IOrderSalesTaxes)
 
                     With oOrderSalesTaxes
                         .Filter.Add("CountryCode", _TaxableCountry)
@@ -900,7 +900,7 @@ Namespace OrderInfo
             Dim oApplicationCountries As IApplicationCountries
             Try
 
-                oApplicationCountries = CType([Global].GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CALNENIX_ApplicationInfo, "ApplicationCountries"), IApplicationCountries)
+                oApplicationCountries = CType([Global].GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCountries"), IApplicationCountries)
                 ' One query fetches both countries, using a comma-separated In filter. A flag
                 ' keeps its incoming value when its country is not found.
                 oApplicationCountries.Filter.Add("CountryCode", QueryOperatorEnum.In, pDefaultCountryCode + "," + pCustomerCountryCode)

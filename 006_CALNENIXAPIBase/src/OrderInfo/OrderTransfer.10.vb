@@ -188,7 +188,7 @@ Namespace OrderInfo
             Dim strPreRequisite As New StringBuilder
             Dim relation As CALNENIX.API.ProductInfo.IProductRelation
 
-            PreqProductList = GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.Products, "Products")
+            PreqProductList = GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.ProductInfo, "Products")
 
             PreqProductList.Fill(intTransferToProductId)
             dtTransferDate = TransferDate
@@ -390,7 +390,7 @@ Namespace OrderInfo
             For intCntr = 0 To arrRequiredProducts.GetUpperBound(0)
                 longProductID = Convert.ToInt64(arrRequiredProducts(intCntr))
 
-                RequiredProductList = GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.Products, "Products")
+                RequiredProductList = GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.ProductInfo, "Products")
                 RequiredProductList.Fill(longProductID)
                 ' Only the first non-master product gets an issue, and checking stops there.
                 If Not RequiredProductList(0).MasterProductFlag Then
@@ -466,7 +466,7 @@ Namespace OrderInfo
         Private Sub RequiredProductIssue(ByVal productID As Int64, ByVal Key As String)
             Dim transferIssue As OrderTransferIssue
             Dim RequiredProduct As CALNENIX.API.ProductInfo.IProducts
-            RequiredProduct = GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.Products, "Products")
+            RequiredProduct = GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.ProductInfo, "Products")
             RequiredProduct.Fill(productID)
 
 

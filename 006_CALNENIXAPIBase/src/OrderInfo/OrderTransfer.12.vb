@@ -381,7 +381,7 @@ Partial Public Class OrderTransfer
         Dim oProductTransferTo As CALNENIX.API.ProductInfo.IProducts
         If _TransferredFromOrderMaster.IsPaymentReceived Then
             'SBT-1246 WI-T21
-            oProductTransferTo = GetCollectionReadOnly(Enumerations.NamespaceEnum.TIMSSAPI, "Products")
+            oProductTransferTo = GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "Products")
             oProductTransferTo.Fill(TransferToProductID)
             If oProductTransferTo(0).CurrencyLockCodeString.Length > 0 Then
                 If Not StringsEqual(oProductTransferTo(0).CurrencyLockCodeString, _TransferredFromOrderMaster.LockedCurrency) Then
@@ -423,7 +423,7 @@ Partial Public Class OrderTransfer
         Dim collProducts As CALNENIX.API.ProductInfo.IProducts
         Dim wantedProduct As CALNENIX.API.ProductInfo.IProduct
 
-        collProducts = GetCollectionReadOnly(Enumerations.NamespaceEnum.TIMSSAPI, "Products")
+        collProducts = GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "Products")
         collProducts.Fill(TransferToProductID)
         'SBT-1175
         If collProducts.Count = 1 Then

@@ -30,7 +30,7 @@ Partial Class OrderTransfer
             Dim shippingDetail As IGLShippingAccount = Nothing
             Dim ar As IARTransactionDetail
             Dim arDetails As IARTransactionDetails
-            arDetails = GetCollection(NamespaceEnum.AccountingNamespace, "ARTransactionDetails")
+            arDetails = GetCollection(NamespaceEnum.AccountingInfo, "ARTransactionDetails")
             Dim distResult As IARTransactionDetail = Nothing
             Dim Account As String = String.Empty
             Dim TransactionFunction As String = String.Empty
@@ -409,7 +409,7 @@ End_Function:
         ''' </summary>
         Private Function GetCompanyForAccount(pstrAccount As String) As String
             Dim sAccounts As IGLAccountMasters
-            sAccounts = GetCollection(NamespaceEnum.GeneralLedgerNamespace, "GLAccountMasters")
+            sAccounts = GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters")
             sAccounts.Fill(Me.Container.BusinessContext.OrgId, pstrAccount)
             ' An unknown account records a set-up issue and returns Nothing. Callers treat an
             ' empty result as "no company".
@@ -430,7 +430,7 @@ End_Function:
         Private Sub CreateInterCompanyTransactions(ByVal oDetail As IOrderDetail, ByVal ARTransactions As IARTransactions)
 
             Dim _GLIntercompanyAccounts As IGLIntercompanyAccounts
-            _GLIntercompanyAccounts = DirectCast(GetCollection(NamespaceEnum.GeneralLedgerNamespace, "GLIntercompanyAccounts"), IGLIntercompanyAccounts)
+            _GLIntercompanyAccounts = DirectCast(GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLIntercompanyAccounts"), IGLIntercompanyAccounts)
             Dim transferMasterTD As ICancellationDetail = Nothing
             _GLIntercompanyAccounts.Filter.Add("OrganizationId", _OrderMaster.OrganizationId)
             _GLIntercompanyAccounts.Fill()

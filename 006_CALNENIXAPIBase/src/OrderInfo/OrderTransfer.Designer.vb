@@ -109,7 +109,7 @@ Namespace OrderInfo
         Private Function SetMainTransferredDetailLineCycleEndDate() As Boolean
             Dim issues As ISubscriptionIssues
 
-            issues = Me.GetCollection(NamespaceEnum.Subscription, "SubscriptionIssues")
+            issues = Me.GetCollection(NamespaceEnum.SubscriptionInfo, "SubscriptionIssues")
 
             'Determine the endDates for Original line
             If OriginalBeginDate > TransferDate Then
@@ -364,7 +364,7 @@ Namespace OrderInfo
 
                     startDate = GetStartDateForTransferToSubscription()
 
-                    issues = Me.GetCollection(NamespaceEnum.Subscription, "SubscriptionIssues")
+                    issues = Me.GetCollection(NamespaceEnum.SubscriptionInfo, "SubscriptionIssues")
 
                     issues.Filter.Add("ProductID", CStr(_MainTransferredOrderDetailLine.ProductId))
                     issues.Fill()

@@ -229,7 +229,7 @@ Namespace OrderInfo
             Dim dr As DataRow
             Dim collOrders As CALNENIX.API.CustomerInfo.ICustomers
 
-            collOrders = [Global].GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.Customer, "Customers")
+            collOrders = [Global].GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.CustomerInfo, "Customers")
             collOrders.Fill(_MasterCustomerId, _SubCustomerId)
             ' Exactly one customer must match. Otherwise _Customer is cleared and nothing is
             ' filled, and the address properties keep their previous values.

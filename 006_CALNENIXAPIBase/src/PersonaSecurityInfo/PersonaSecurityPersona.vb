@@ -250,7 +250,7 @@ Namespace PersonaSecurityInfo
         ' One collection per persona, shared by FillPersonaMenu, AssignMenus and AddMenu, so
         ' refilling changes what later copies read.
         If _AllPersonaMenus Is Nothing Then
-          _AllPersonaMenus = CType(GetCollection(Enumerations.NamespaceEnum.Code, "PersonaSecurityPersonaMenus"), CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPersonaMenus)
+          _AllPersonaMenus = CType(GetCollection(Enumerations.NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityPersonaMenus"), CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPersonaMenus)
         End If
         Return _AllPersonaMenus
       End Get
@@ -259,7 +259,7 @@ Namespace PersonaSecurityInfo
     Public Overrides ReadOnly Property AllPersonaMenusBase() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPersonaMenuBases
       Get
         If _AllPersonaMenusBase Is Nothing Then
-          _AllPersonaMenusBase = CType(GetCollection(Enumerations.NamespaceEnum.Code, "PersonaSecurityPersonaMenuBases"), CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPersonaMenuBases)
+          _AllPersonaMenusBase = CType(GetCollection(Enumerations.NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityPersonaMenuBases"), CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPersonaMenuBases)
         End If
         Return _AllPersonaMenusBase
       End Get

@@ -58,7 +58,7 @@ Namespace ProductInfo
 
             Try
                 'construct the order attributes for processing the order
-                tempOrderMasters = CType(GetCollection(NamespaceEnum.Order, "OrderMasters"), CALNENIX.API.OrderInfo.IOrderMasters)
+                tempOrderMasters = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), CALNENIX.API.OrderInfo.IOrderMasters)
 
                 'If the collection returned not null then set pricing filled flag as true
                 If Not tempOrderMasters Is Nothing Then
@@ -622,7 +622,7 @@ Namespace ProductInfo
                     Dim oBadgeConfigMasters As CALNENIX.API.MeetingInfo.IMeetingBadgeConfigMasters
                     Dim select1 As New System.Text.StringBuilder
                     'Keep a reference to the property 
-                    oBadgeConfigMasters = GetCollection(NamespaceEnum.Meeting, "MeetingBadgeConfigMasters")
+                    oBadgeConfigMasters = GetCollection(NamespaceEnum.MeetingInfo, "MeetingBadgeConfigMasters")
                     select1 = New System.Text.StringBuilder
                     With select1
                         .Append(" MTG_BADGE_CONFIG_MASTER_ID =   ")

@@ -437,7 +437,7 @@ Namespace ProductInfo
                 ' The booth list is loaded once, read-only. It holds only booths of this product
                 ' that have a booth number. It is not refreshed after later booth changes.
                 If _BoothsWithBoothNumber Is Nothing Then
-                    _BoothsWithBoothNumber = GetCollectionReadOnly(NamespaceEnum.NameSpace_ExhibitionInfo, "ExhibitionProductBooths")
+                    _BoothsWithBoothNumber = GetCollectionReadOnly(NamespaceEnum.ExhibitionInfo, "ExhibitionProductBooths")
                     _BoothsWithBoothNumber.Filter.Add(New FilterItem($"BOOTH_PRODUCT_ID={Me.ProductId} AND BOOTH_NO IS NOT NULL"))
                     _BoothsWithBoothNumber.Fill()
                 End If

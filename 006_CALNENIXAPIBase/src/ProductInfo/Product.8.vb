@@ -23,7 +23,7 @@ Namespace ProductInfo
             Dim crtCusReqDetail As CertificationInfo.ICertificationCustomerRequirementDetails
             Dim sb As System.Text.StringBuilder = New StringBuilder
 
-            crtCusReqDetail = GetCollection(NamespaceEnum.Certification, "CertificationCustomerRequirementDetails")
+            crtCusReqDetail = GetCollection(NamespaceEnum.CertificationInfo, "CertificationCustomerRequirementDetails")
 
             sb = New StringBuilder
             With sb
@@ -158,7 +158,7 @@ Namespace ProductInfo
             Dim crtOrderDetail As OrderInfo.IOrderDetails
             Dim sb As System.Text.StringBuilder = New StringBuilder
 
-            crtOrderDetail = GetCollection(NamespaceEnum.Order, "OrderDetails")
+            crtOrderDetail = GetCollection(NamespaceEnum.OrderInfo, "OrderDetails")
 
             sb = New StringBuilder
             With sb

@@ -190,7 +190,7 @@ Namespace ProductInfo
         ''' be set.
         ''' </summary>
         Private Sub SetPPlAccount()
-            Dim GlGLARAccountPair As CalnenixGL.IGLARAccountPairs = DirectCast(GetCollection(NamespaceEnum.CALNENIX_GENERALLEDGER, "GLARAccountPairs"), CalnenixGL.IGLARAccountPairs)
+            Dim GlGLARAccountPair As CalnenixGL.IGLARAccountPairs = DirectCast(GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLARAccountPairs"), CalnenixGL.IGLARAccountPairs)
 
             GlGLARAccountPair.Filter.Add("OrganizationId", Product.OrganizationId) ' product has organizationid
             GlGLARAccountPair.Filter.Add("OrganizationUnitId", Product.OrganizationUnitId) ' product has organizationUnitId
@@ -860,7 +860,7 @@ Namespace ProductInfo
             MyBase.Validate()
 
             If ObjectState = BusinessObjectState.New_Object OrElse ObjectState = BusinessObjectState.Modified_Object Then
-                Accounts = DirectCast(GetCollection(NamespaceEnum.CALNENIX_GENERALLEDGER, "GLAccountMasters"), CalnenixGL.IGLAccountMasters)
+                Accounts = DirectCast(GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), CalnenixGL.IGLAccountMasters)
                 ' The company number is refreshed only when exactly one GL account master matches
                 ' the organization and AR code.
                 Accounts.Fill(BusinessContext.OrgId, ARAccountString)

@@ -57,7 +57,7 @@ Namespace ProductInfo
                 ' Built once per object. Later changes to the product's fields do not refresh the
                 ' list.
                 If Me._subProducts Is Nothing Then
-                    Me._subProducts = Me.GetCollectionReadOnly(Enumerations.NamespaceEnum.dnProductInfo, "ProductChooserViewList")
+                    Me._subProducts = Me.GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "ProductChooserViewList")
                     ' MBR and ADV group by the shared ParentProduct. Other subsystems treat this
                     ' product's code as the parent.
                     If StringInArr(SubsystemString, New String() {"MBR", "ADV"}) Then
@@ -86,7 +86,7 @@ Namespace ProductInfo
                 If Me._badgeProducts Is Nothing AndAlso Not _isBadgeProductsFetched AndAlso (Me.IsXBTProduct OrElse Me.IsMTGProduct) Then
                     Dim bProducts As CALNENIX.API.ProductInfo.IProductChooserViewList
                     Dim badgeTypeCode As String = ""
-                    bProducts = Me.GetCollection(Enumerations.NamespaceEnum.dnProductInfo, "ProductChooserViewList")
+                    bProducts = Me.GetCollection(Enumerations.NamespaceEnum.ProductInfo, "ProductChooserViewList")
                     ' XBT badges use type code BADGES, while MTG badges use BADGE. Both are found
                     ' under the shared ParentProduct.
                     If Me.IsXBTProduct Then

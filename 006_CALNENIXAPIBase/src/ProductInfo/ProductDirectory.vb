@@ -107,7 +107,7 @@ Namespace ProductInfo
 
         Public Overridable Function GetProducts(ByVal oFilter As Filter) As API.WebInfo.ICalmedorWebProductViewList
             Dim oProductList As API.WebInfo.ICalmedorWebProductViewList
-            oProductList = CType(Me.GetCollection(NamespaceEnum.CALMEDOR_WEB_PRODUCT_VIEW_LIST, "CalmedorWebProductViewList"), API.WebInfo.ICalmedorWebProductViewList)
+            oProductList = CType(Me.GetCollection(NamespaceEnum.WebInfo, "CalmedorWebProductViewList"), API.WebInfo.ICalmedorWebProductViewList)
 
             ' The filter must be added before Fill, which loads only the matching rows.
             oProductList.Filter.Add(oFilter)

@@ -264,7 +264,7 @@ Namespace ProductInfo
             Dim targetOrderDetail As OrderInfo.IOrderDetail = Nothing
             ' The order is fetched once per line and then reused for every later split.
             If IsNothing(_OrderMasters) Then
-                _OrderMasters = GetCollection(Container.BusinessContext.OrgId, Container.BusinessContext.OrgUnitId, Global.CALNENIX.Enumerations.NamespaceEnum.Orders, "OrderMasters")
+                _OrderMasters = GetCollection(Container.BusinessContext.OrgId, Container.BusinessContext.OrgUnitId, Global.CALNENIX.Enumerations.NamespaceEnum.OrderInfo, "OrderMasters")
                 _OrderMasters.Fill(OrderNumber)
             End If
 

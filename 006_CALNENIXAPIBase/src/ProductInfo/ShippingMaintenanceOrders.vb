@@ -273,7 +273,7 @@ Public Class ShippingMaintenanceOrders
             If _ShippingAccounts Is Nothing Then
                 ' Shipping accounts are loaded once per instance for the INV subsystem and are
                 ' never refreshed.
-                _ShippingAccounts = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GLMgmt, "GLShippingAccounts"), GeneralLedgerInfo.IGLShippingAccounts)
+                _ShippingAccounts = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GeneralLedgerInfo, "GLShippingAccounts"), GeneralLedgerInfo.IGLShippingAccounts)
                 _ShippingAccounts.Filter.Add("Subsystem", "INV")
                 _ShippingAccounts.Fill()
             End If
@@ -284,7 +284,7 @@ Public Class ShippingMaintenanceOrders
     Public ReadOnly Property AccountMasters() As GeneralLedgerInfo.IGLAccountMasters Implements IShipMaint323.AccountMasters
         Get
             If _AccountMasters Is Nothing Then
-                _AccountMasters = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GLMgmt, "GLAccountMasters"), GeneralLedgerInfo.IGLAccountMasters)
+                _AccountMasters = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), GeneralLedgerInfo.IGLAccountMasters)
                 _AccountMasters.Filter.Add("OrganizationId", BusinessContext.OrgId)
                 _AccountMasters.Fill()
             End If
@@ -294,7 +294,7 @@ Public Class ShippingMaintenanceOrders
     Public ReadOnly Property OrderMasters() As IOrderMasters Implements IShipMaint323.OrderMasters
         Get
             If _OrderMasters Is Nothing Then
-                _OrderMasters = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.OrderMaint, "OrderMasters"), IOrderMasters)
+                _OrderMasters = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
                 ' The web user id from the constructor is recorded as the modifying operator on
                 ' saves through this collection.
                 _OrderMasters.AddModOperatorAlias = _WebUserId
@@ -1504,7 +1504,7 @@ Public Class ShippingMaintenanceOrders
                             ARTransaction = CType(OrderDetail1.OrderTransactions.FindObject("TransactionTypeCode", "4"),  _
                                                                   CALNENIX.API.AccountingInfo.IARTransaction)
                             If ARTransaction IsNot Nothing Then
-                                ARTransactionsCollection = CType(GetCollection(OrderDetail1.Container.BusinessContext.OrgId, OrderDetail1.Container.BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.AcctMgmt, "ARTransactions"), CALNENIX.API.AccountingInfo.IARTransactions)
+                                ARTransactionsCollection = CType(GetCollection(OrderDetail1.Container.BusinessContext.OrgId, OrderDetail1.Container.BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.AccountingInfo, "ARTransactions"), CALNENIX.API.AccountingInfo.IARTransactions)
                                 ARTransactionsCollection.AddModOperatorAlias = _WebUserId
                                 With ARTransactionsCollection
                                     .Filter.Add("ARTransactionNumber", ARTransaction.ARTransactionNumber)
@@ -2233,7 +2233,7 @@ Public Class ShippingMaintenanceOrders
         Dim DeferredPaymentAmount As Decimal
         Dim DeferredTaxAmount As Decimal
         Dim ReceiptTransactions As CALNENIX.API.AccountingInfo.IARReceipts = _
-            CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.AcctMgmt, "ARReceipts"), CALNENIX.API.AccountingInfo.IARReceipts)
+            CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.AccountingInfo, "ARReceipts"), CALNENIX.API.AccountingInfo.IARReceipts)
         Dim ReceiptTransaction As CALNENIX.API.AccountingInfo.IARTransaction
         Dim NewCCReqId As Long
         ReceiptTransactions.Fill(ReceiptNumber)
@@ -2291,7 +2291,7 @@ Public Class ShippingMaintenanceOrders
         ' caller records the line but leaves the receipt amounts alone.
         IsNetworkError = True
 
-        Dim CCPReqAnsOriginal As CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CreditCard, "CreditCardReqAnswers"), CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers)
+        Dim CCPReqAnsOriginal As CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers"), CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers)
         Dim CCProcessingInterface As CALNENIX.API.Core.CCProcessingInterface
         CCPReqAnsOriginal.Filter.Add("AuthReference", DeferredAuthReference)
         CCPReqAnsOriginal.Fill()
@@ -2381,7 +2381,7 @@ Public Class ShippingMaintenanceOrders
                 NewCCPReqID = ICCPReqAnswers.CreditCardReqAnswerId
                 CCPReqAnsOriginal.Save()
                 CCPReqAnsOriginal = Nothing
-                CCPReqAnsOriginal = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CreditCard, "CreditCardReqAnswers"), CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers)
+                CCPReqAnsOriginal = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers"), CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers)
                 CCPReqAnsOriginal.Filter.Add("CreditCardReqAnswerId", NewCCPReqID)
                 CCPReqAnsOriginal.Fill()
                 CCPReqAnsOriginal.Item(0).ErrorCode = RejectCode
@@ -2414,7 +2414,7 @@ Public Class ShippingMaintenanceOrders
 
         End If
 
-        CCPReqAnsOriginal = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CreditCard, "CreditCardReqAnswers"), CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers)
+        CCPReqAnsOriginal = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers"), CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers)
         CCPReqAnsOriginal.Fill(NewCCPReqID)
         If CCPReqAnsOriginal.Count = 0 Then
             ErrorMessage = "Invalid Credit Card Request Id " + NewCCPReqID.ToString()

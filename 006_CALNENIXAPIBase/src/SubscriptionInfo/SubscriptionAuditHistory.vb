@@ -84,7 +84,7 @@ Namespace SubscriptionInfo
         Private Function IsParentProductValid() As Boolean
             ' Valid when at least one product carries this parent product. A read-only collection
             ' with minimal fill is enough for a count.
-            Dim Products As IProducts = CType(GetCollectionReadOnly(Enumerations.NamespaceEnum.Product, "Products"), IProducts)
+            Dim Products As IProducts = CType(GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "Products"), IProducts)
             Products.FillMode = Enumerations.CollectionFillModeEnum.Minimum
             Products.Filter.Add("ParentProduct", ParentProduct)
             Products.Fill()

@@ -177,7 +177,7 @@ Namespace SubscriptionInfo
         Private Function IsPostalCodeValidForState(ByVal ZipCode As String, ByVal State As String) As Boolean
             Dim IsValid As Boolean = True
             If State.Length > 0 Then
-                Dim PostalCodes As IApplicationPostalCodes = DirectCast(GetCollection(Enumerations.NamespaceEnum.Application, "ApplicationPostalCodes"), IApplicationPostalCodes)
+                Dim PostalCodes As IApplicationPostalCodes = DirectCast(GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationPostalCodes"), IApplicationPostalCodes)
                 PostalCodes.FillMode = Enumerations.CollectionFillModeEnum.ExactMatch
                 PostalCodes.Filter.Add("PostalCode", ZipCode)
                 PostalCodes.Filter.Add("State", State)

@@ -297,7 +297,7 @@ Namespace TranscriptInfo
       If lvExamCode = "" Then
 
         'THIS WILL CHECK THE OLD COLLECTION
-        lvProductEducationInfo = CType(Me.GetCollection(NamespaceEnum.pPRODUCTINFO, "ProductEducationList"), CALNENIX.API.ProductInfo.IProductEducationList)
+        lvProductEducationInfo = CType(Me.GetCollection(NamespaceEnum.ProductInfo, "ProductEducationList"), CALNENIX.API.ProductInfo.IProductEducationList)
 
         lvProductEducationInfo.Fill(ProductId)
 
@@ -317,7 +317,7 @@ Namespace TranscriptInfo
       Dim lvProductEducation As CALNENIX.API.ProductInfo.IProductEducation
 
       'THIS WILL CHECK THE OLD COLLECTION
-      lvProductEducationInfo = CType(Me.GetCollection(NamespaceEnum.pPRODUCTINFO, "ProductEducationList"), CALNENIX.API.ProductInfo.IProductEducationList)
+      lvProductEducationInfo = CType(Me.GetCollection(NamespaceEnum.ProductInfo, "ProductEducationList"), CALNENIX.API.ProductInfo.IProductEducationList)
 
       lvProductEducationInfo.Fill(ProductId)
 

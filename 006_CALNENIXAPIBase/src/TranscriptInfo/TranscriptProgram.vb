@@ -474,7 +474,7 @@ Public Class TranscriptProgram
       Dim nCustTrans As ITranscriptUpload
       Dim CloneOrderDesc As IOrderDetail
 
-      Dim OrderDesc As IOrderDetails = GetCollection(NamespaceEnum.Order, "OrderDetails")
+      Dim OrderDesc As IOrderDetails = GetCollection(NamespaceEnum.OrderInfo, "OrderDetails")
 
       If Not StringInArr(RelatedProductTypeCodeString, New String() {"COURSE", "EXAM", "PRODUCT"}) Then
         Return False
@@ -652,7 +652,7 @@ Public Class TranscriptProgram
       nFileStream = IO.File.OpenText(pstrFileName)
 
       Try
-        nTranscriptUploads = GetCollection(NamespaceEnum.Transcript, "TranscriptUploads")
+        nTranscriptUploads = GetCollection(NamespaceEnum.TranscriptInfo, "TranscriptUploads")
         ' Each file gets a fresh job id, so the later refresh and the stored procedure only see
         ' this file's rows. The filter flag is cleared so the next read reloads.
         _UploadBatchId = CStr(pintUploadBatchId)
@@ -1193,7 +1193,7 @@ Public Class TranscriptProgram
     ''' date leaves that side of the range open, and both bounds are inclusive.
     ''' </summary>
     Private Function GetOrderDetails(ByVal CECreditTypeCode As String, ByVal Startdate As String, ByVal Enddate As String) As IOrderDetails
-      Dim cOrderDetails As IOrderDetails = GetCollection(NamespaceEnum.Order, "OrderDetails")
+      Dim cOrderDetails As IOrderDetails = GetCollection(NamespaceEnum.OrderInfo, "OrderDetails")
       Dim nSQL As New StringBuilder
 
       With nSQL
@@ -1239,7 +1239,7 @@ Public Class TranscriptProgram
     End Function
 
     Private Function GetTranscriptUploadASCIIs() As ITranscriptUploadASCIIs
-      Dim cTranscriptUploadASCIIs As ITranscriptUploadASCIIs = GetCollection(NamespaceEnum.Transcript, "TranscriptUploadASCIIs")
+      Dim cTranscriptUploadASCIIs As ITranscriptUploadASCIIs = GetCollection(NamespaceEnum.TranscriptInfo, "TranscriptUploadASCIIs")
 
       With cTranscriptUploadASCIIs
         .Filter.Add(TranscriptProgramFieldNames.ProgramId, ProgramId)

@@ -45,7 +45,7 @@ Namespace WebInfo
 
             Dim thisView As [ICalmedorWebCurrMeetingRegistrationsView]
             Dim ThisList As [ICalmedorWebCurrMeetingRegistrationsViewList] = _
-                DirectCast(MyBase.GetCollection(NamespaceEnum.CALNENIX_Web_Info, "CalmedorWebCurrMeetingRegistrationsViewList"), [ICalmedorWebCurrMeetingRegistrationsViewList])
+                DirectCast(MyBase.GetCollection(NamespaceEnum.WebInfo, "CalmedorWebCurrMeetingRegistrationsViewList"), [ICalmedorWebCurrMeetingRegistrationsViewList])
 
             ' Subproducts are gathered only when the given product is itself the master
             ' (ProductCode equals ParentProduct). Otherwise the new list comes back empty, never

@@ -42,7 +42,7 @@ Public Class CalmedorWebProductView
 			' product gets Nothing. The list is filled once and cached, so later changes are not
 			' seen.
 			If ProductCode = ParentProduct AndAlso moSubProducts Is Nothing Then
-				moSubProducts = GetCollection(Enumerations.NamespaceEnum.ProductsAndServices, "CalmedorWebProductViewList")
+				moSubProducts = GetCollection(Enumerations.NamespaceEnum.WebInfo, "CalmedorWebProductViewList")
 				moSubProducts.Filter.Add("parent_product", ProductCode)
 				' The parent row carries its own code in parent_product, so this filter keeps it
 				' out of its own list.

@@ -37,7 +37,7 @@ Namespace WebInfo
         ''' </summary>
         Public Overrides Function GetPromotionalProducts() As API.WebInfo.ICalmedorWebProductViewList
             Dim thisList As [ICalmedorWebProductViewList] = _
-                DirectCast(MyBase.GetCollection(NamespaceEnum.CALNENIX_Web_Info, "CalmedorWebProductViewList"), [ICalmedorWebProductViewList])
+                DirectCast(MyBase.GetCollection(NamespaceEnum.WebInfo, "CalmedorWebProductViewList"), [ICalmedorWebProductViewList])
 
             For Each thisview As [ICalmedorWebProductView] In Me
                 If thisview.IsPromotional Then
@@ -50,7 +50,7 @@ Namespace WebInfo
 
         Public Overrides Function GetFeaturedProducts() As API.WebInfo.ICalmedorWebProductViewList
             Dim thisList As [ICalmedorWebProductViewList] = _
-                DirectCast(MyBase.GetCollection(NamespaceEnum.CALNENIX_Web_Info, "CalmedorWebProductViewList"), [ICalmedorWebProductViewList])
+                DirectCast(MyBase.GetCollection(NamespaceEnum.WebInfo, "CalmedorWebProductViewList"), [ICalmedorWebProductViewList])
 
             For Each thisview As [ICalmedorWebProductView] In Me
                 If thisview.IsFeatured Then
@@ -63,7 +63,7 @@ Namespace WebInfo
 
         Public Overrides Function GetFeaturedAndPromotionalProducts() As API.WebInfo.ICalmedorWebProductViewList
             Dim thisList As [ICalmedorWebProductViewList] = _
-                DirectCast(MyBase.GetCollection(NamespaceEnum.CALNENIX_Web_Info, "CalmedorWebProductViewList"), [ICalmedorWebProductViewList])
+                DirectCast(MyBase.GetCollection(NamespaceEnum.WebInfo, "CalmedorWebProductViewList"), [ICalmedorWebProductViewList])
 
             For Each thisview As [ICalmedorWebProductView] In Me
                 ' A product that is both featured and promotional is added once, not twice.

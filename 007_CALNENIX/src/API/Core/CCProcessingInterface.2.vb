@@ -26,7 +26,7 @@ Namespace API.Core
             Dim CustomerProfileReference As String = String.Empty
 
             'Get original creditcard request answer record
-            Dim CreditCardReqAnswers As IBusinessObjectCollection = [Global].GetCollection(OrgId, OrgUnitId, NamespaceEnum.CreditCardTransactions, "CreditCardReqAnswers")
+            Dim CreditCardReqAnswers As IBusinessObjectCollection = [Global].GetCollection(OrgId, OrgUnitId, NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
             ' ApprovedFlag defaults to "Y", so only an approved original is loaded. Every other
             ' filter is passed as 0 or empty and is therefore not applied.
             Dim OriginalCreditCardReqAnswer As IBusinessObject = Me.GetCreditCardRequestAnswer(OrgId, OrgUnitId, OriginalCreditCardReqAnswerId, 0, String.Empty, String.Empty, ApprovedFlag, String.Empty, String.Empty, 0)
@@ -279,7 +279,7 @@ Namespace API.Core
         ''' </summary>
         Public Function GetCreditCardRequestAnswer(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal creditCardReqAnswerId As Long, ByVal receiptNumber As Long, ByVal requestType As String,
                                                    ByVal settlementNumber As String, ByVal approvedFlag As String, ByVal SessionID As String, ByVal CCBatch As String, ByVal maxCreditCardReqAnswerId As Long) As IBusinessObject Implements ICCProcessingInterface.GetCreditCardRequestAnswer
-            Dim CreditCardReqAnswers As IBusinessObjectCollection = [Global].GetCollectionReadOnly(OrgId, OrgUnitId, NamespaceEnum.CreditCardTransactions, "CreditCardReqAnswers")
+            Dim CreditCardReqAnswers As IBusinessObjectCollection = [Global].GetCollectionReadOnly(OrgId, OrgUnitId, NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
             With CreditCardReqAnswers
                 If creditCardReqAnswerId > 0 Then
                     .Filter.Add("creditCardReqAnswerId", creditCardReqAnswerId)
@@ -320,7 +320,7 @@ Namespace API.Core
         ''' the read-only lookups here.
         ''' </summary>
         Public Function GetCustomerCreditCardProfile(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal CustomerCreditCardProfileId As Long) As IBusinessObject
-            Dim CustomerCreditCardProfiles As IBusinessObjectCollection = [Global].GetCollection(OrgId, OrgUnitId, NamespaceEnum.CustomerProfiles, "CustomerCreditCardProfiles")
+            Dim CustomerCreditCardProfiles As IBusinessObjectCollection = [Global].GetCollection(OrgId, OrgUnitId, NamespaceEnum.CustomerInfo, "CustomerCreditCardProfiles")
             CustomerCreditCardProfiles.Filter.Add("CustomerCreditCardProfileId", CustomerCreditCardProfileId)
             CustomerCreditCardProfiles.Fill()
             If CustomerCreditCardProfiles.Count > 0 Then
@@ -333,7 +333,7 @@ Namespace API.Core
         ''' </summary>
         Private ReadOnly Property Payor(ByVal OrgID As String, ByVal OrgUnitID As String, ByVal masterCustomerId As String, ByVal subCustomerId As Integer) As IBusinessObject
             Get
-                Dim Customers As IBusinessObjectCollection = [Global].GetCollectionReadOnly(OrgID, OrgUnitID, NamespaceEnum.CustomerProfiles, "Customers")
+                Dim Customers As IBusinessObjectCollection = [Global].GetCollectionReadOnly(OrgID, OrgUnitID, NamespaceEnum.CustomerInfo, "Customers")
                 With Customers
                     .Filter.Add("MasterCustomerId", masterCustomerId)
                     .Filter.Add("SubCustomerId", subCustomerId)
@@ -393,7 +393,7 @@ Namespace API.Core
                                                                 ByVal ActualAmount As Decimal, ByVal BaseAmount As Decimal, ByVal Batch As String, ByVal ReceiptNumber As Long, ByVal VoucherNumber As Long, ByVal Application As String, ByRef Message As String) As IBusinessObjectCollection
             Try
                 ' Organization and unit are taken from the original record, not from the caller.
-                Dim CreditCardReqAnswers As IBusinessObjectCollection = [Global].GetCollection(OriginalCreditCardReqAnswer.GetPropertyValue("OrganizationId"), OriginalCreditCardReqAnswer.GetPropertyValue("OrganizationUnitId"), NamespaceEnum.CreditCardTransactions, "CreditCardReqAnswers")
+                Dim CreditCardReqAnswers As IBusinessObjectCollection = [Global].GetCollection(OriginalCreditCardReqAnswer.GetPropertyValue("OrganizationId"), OriginalCreditCardReqAnswer.GetPropertyValue("OrganizationUnitId"), NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
                 If Not OriginalCreditCardReqAnswer Is Nothing Then
                     ' The new record is saved under the original record's operator alias.
                     CreditCardReqAnswers.AddModOperatorAlias = OriginalCreditCardReqAnswer.AddModOperatorAlias

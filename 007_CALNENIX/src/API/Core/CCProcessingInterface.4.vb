@@ -115,7 +115,7 @@ Partial Public Class CCProcessingInterface
         Dim CommString1 As String = String.Empty
         Dim Phone As String = String.Empty
         Dim CustComms As BusObj.IBusinessObjectCollection
-        CustComms = GetCollectionReadOnly(OrgId, OrgUnitId, Enumerations.NamespaceEnum.Customer, "CustomerCommunications")
+        CustComms = GetCollectionReadOnly(OrgId, OrgUnitId, Enumerations.NamespaceEnum.CustomerInfo, "CustomerCommunications")
         CustComms.Filter.Add("MasterCustomerId", MasterCustId)
         ' The filter takes string values, so the numeric sub-customer id is converted.
         CustComms.Filter.Add("SubCustomerId", CStr(SubCustId))

@@ -104,7 +104,7 @@ Partial Public Class CCProcessingInterface
                                                             ByVal CCReference As String) As Long
         Dim coll As IBusinessObjectCollection
 
-        coll = GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.CreditCards, "CustomerCreditCardProfiles")
+        coll = GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.CustomerInfo, "CustomerCreditCardProfiles")
 
         coll.Filter.Add("MasterCustomerId", MasterCustomerId)
         coll.Filter.Add("SubCustomerId", CStr(SubCustomerId))

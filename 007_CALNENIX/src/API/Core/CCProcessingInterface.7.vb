@@ -76,7 +76,7 @@ Namespace API.Core
                 ' are replaced below and the caller loses the reference to this one.
                 CreditCardReqAnswers.Save()
                 'Get Collection of CreditCardReqAnswers to add a Request
-                CreditCardReqAnswers = CALNENIX.Global.GetCollection(FARReceipt.Container.BusinessContext.OrgId, FARReceipt.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.TRANSACTIONS, Enumerations.CollectionName.CreditCardReqAnswers)
+                CreditCardReqAnswers = CALNENIX.Global.GetCollection(FARReceipt.Container.BusinessContext.OrgId, FARReceipt.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.CreditCardInfo, Enumerations.CollectionName.CreditCardReqAnswers)
                 'Add a new Request to perform a Refund
                 CreditCardReqAnswer = CreditCardReqAnswers.AddNew()
                 'Record credit card request information using the Customer Credit Card record.
@@ -141,7 +141,7 @@ Namespace API.Core
                 UpdateCCPRequestAnswer(response, CreditCardReqAnswer, Message)
                 CreditCardReqAnswers.Save()
                 'Get Collection of CreditCardReqAnswers to add a Request
-                CreditCardReqAnswers = CALNENIX.Global.GetCollection(OrgID, OrgUnitID, Enumerations.NamespaceEnum.TRANSACTIONS, Enumerations.CollectionName.CreditCardReqAnswers)
+                CreditCardReqAnswers = CALNENIX.Global.GetCollection(OrgID, OrgUnitID, Enumerations.NamespaceEnum.CreditCardInfo, Enumerations.CollectionName.CreditCardReqAnswers)
                 'Add a new Request to perform a Refund
                 CreditCardReqAnswer = CreditCardReqAnswers.AddNew()
                 'Record credit card request information using the Customer Credit Card record.
@@ -233,7 +233,7 @@ Namespace API.Core
                 If CreditCardReqAnswer.GetPropertyValue("PaymentHandler") = "VANTIV" Then
                     Dim orgId As String = CreditCardReqAnswer.Container.BusinessContext.OrgId
                     Dim orgUnitId As String = CreditCardReqAnswer.Container.BusinessContext.OrgUnitId
-                    FARReceipts = CALNENIX.Global.GetCollectionReadOnly(orgId, orgUnitId, Enumerations.NamespaceEnum.ACCOUNTING, Enumerations.CollectionName.ARReceipts)
+                    FARReceipts = CALNENIX.Global.GetCollectionReadOnly(orgId, orgUnitId, Enumerations.NamespaceEnum.AccountingInfo, Enumerations.CollectionName.ARReceipts)
                     ReceiptNumber = CreditCardReqAnswer.GetPropertyValue("ReceiptNumber")
                     With FARReceipts
                         ' With no positive ReceiptNumber, no filter is added, so Fill runs
@@ -379,7 +379,7 @@ Namespace API.Core
                     OrElse String.Equals(CardType, "VI") AndAlso CDbl(IntendedTaxPercent) > 0.001 AndAlso CDbl(IntendedTaxPercent) < 0.22 _
                     OrElse Not (String.Equals(CardType, "MC") OrElse String.Equals(CardType, "VI")) Then
                     'Create new level 2 information record based on calculated tax amount
-                    CreditCardLevel2InfoList = CALNENIX.Global.GetCollection(FARReceipt.Container.BusinessContext.OrgId, FARReceipt.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.TRANSACTIONS, Enumerations.CollectionName.CreditCardLevel2InfoList)
+                    CreditCardLevel2InfoList = CALNENIX.Global.GetCollection(FARReceipt.Container.BusinessContext.OrgId, FARReceipt.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.CreditCardInfo, Enumerations.CollectionName.CreditCardLevel2InfoList)
                     If CreditCardLevel2InfoList IsNot Nothing Then
                         ' The new row carries the receipt's operator alias.
                         CreditCardLevel2InfoList.AddModOperatorAlias = FARReceipt.AddModOperatorAlias
@@ -422,13 +422,13 @@ Namespace API.Core
             Dim CustomerCollection As IBusinessObjectCollection
             Dim OrganizationCollection As IBusinessObjectCollection
 
-            OrganizationCollection = CALNENIX.Global.GetCollectionReadOnly(OrgID, OrgUnitID, Enumerations.NamespaceEnum.APPLICATION, Enumerations.CollectionName.ApplicationOrganizationUnits)
+            OrganizationCollection = CALNENIX.Global.GetCollectionReadOnly(OrgID, OrgUnitID, Enumerations.NamespaceEnum.ApplicationInfo, Enumerations.CollectionName.ApplicationOrganizationUnits)
             OrganizationCollection.Filter.Add("OrganizationID", OrgID)
             OrganizationCollection.Filter.Add("OrganizationUnitID", OrgUnitID)
             OrganizationCollection.Fill()
             ' Zero or several organization units matching leaves the tax ID empty.
             If OrganizationCollection.Count = 1 Then
-                CustomerCollection = CALNENIX.Global.GetCollectionReadOnly(OrgID, OrgUnitID, Enumerations.NamespaceEnum.CUSTOMERS, Enumerations.CollectionName.Customers)
+                CustomerCollection = CALNENIX.Global.GetCollectionReadOnly(OrgID, OrgUnitID, Enumerations.NamespaceEnum.CustomerInfo, Enumerations.CollectionName.Customers)
                 CustomerCollection.Filter.Add("MasterCustomerId", CObj(OrganizationCollection(0)).MasterCustomerId)
                 CustomerCollection.Filter.Add("SubCustomerId", CObj(OrganizationCollection(0)).SubCustomerId)
                 CustomerCollection.Fill()

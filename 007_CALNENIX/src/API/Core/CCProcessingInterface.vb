@@ -39,7 +39,7 @@ Partial Public Class CCProcessingInterface
     Message = String.Empty
 
     'Get required information from the farReceipt
-    CCAuthBOC = [Global].GetCollection(FARReceipt.Container.BusinessContext.OrgId, FARReceipt.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.AR, "CreditCardReqAnswers")
+    CCAuthBOC = [Global].GetCollection(FARReceipt.Container.BusinessContext.OrgId, FARReceipt.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
 
     ' The new row takes the receipt's operator alias rather than a default.
     CCAuthBOC.AddModOperatorAlias = FARReceipt.AddModOperatorAlias
@@ -138,7 +138,7 @@ Partial Public Class CCProcessingInterface
       'Save the original message for the logger call
       OriginalMessage = Message
       Message = String.Empty
-      RefundBOC = [Global].GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.AR, "CreditCardReqAnswers")
+      RefundBOC = [Global].GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
       RefundBO = RefundBOC.AddNew
 
       ''check if 3pp is advantages
@@ -146,7 +146,7 @@ Partial Public Class CCProcessingInterface
       ''check if payment handler is vantiv or advantage
       If PreSettledFlag = False AndAlso PaymentHandler = "VANTIV" Then
         'US4653,US1212,StCh1,T3, added chart of account detail lines
-        Dim arrecieptBOC As IBusinessObjectCollection = [Global].GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.FinancialTransaction, "ARReceipts")
+        Dim arrecieptBOC As IBusinessObjectCollection = [Global].GetCollection(OrgId, OrgUnitId, Enumerations.NamespaceEnum.AccountingInfo, "ARReceipts")
         arrecieptBOC.Filter.Add("ReceiptNumber", CStr(ReceiptNumber))
         arrecieptBOC.Fill()
         If arrecieptBOC.Count = 1 Then
@@ -255,7 +255,7 @@ Partial Public Class CCProcessingInterface
       If RequestType = Enumerations.CreditCardInfo.RequestType.PreCreditReversal Then
         RequestTypeString = GetRequestTypeString(RequestType)
         OriginalMessage = "Request Completed"
-        RefundBOC = [Global].GetCollection(Voucher.Container.BusinessContext.OrgId, Voucher.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.AR, "CreditCardReqAnswers")
+        RefundBOC = [Global].GetCollection(Voucher.Container.BusinessContext.OrgId, Voucher.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
         RefundBO = RefundBOC.AddNew
         FillCreditCardRequestRecord(RefundBO, CStr(Voucher.GetPropertyValue("OrganizationId")), _
                                  CStr(Voucher.GetPropertyValue("OrganizationUnitId")), _
@@ -331,7 +331,7 @@ Partial Public Class CCProcessingInterface
     'Initialize the global variables passed in
     RequestTypeString = String.Empty
     'Get required information from the farReceipt
-    CCAuthBOC = [Global].GetCollection(OrgID, OrgUnitID, Enumerations.NamespaceEnum.AR, "CreditCardReqAnswers")
+    CCAuthBOC = [Global].GetCollection(OrgID, OrgUnitID, Enumerations.NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
     CCAuthBO = CCAuthBOC.AddNew
     ' A delete is only sent when a token is supplied. A ProfileDelete without a token is handled
     ' as a profile create.
@@ -447,7 +447,7 @@ Partial Public Class CCProcessingInterface
 
     'Get required information from the farReceipt 
     'US3542,US1212,StCh1,T3, Added the AREcheckReqAnswersEx BOC 
-    ECheckBOC = [Global].GetCollection(FARReceipt.Container.BusinessContext.OrgId, FARReceipt.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.FinancialTransaction, "AREcheckReqAnswers")
+    ECheckBOC = [Global].GetCollection(FARReceipt.Container.BusinessContext.OrgId, FARReceipt.Container.BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.AccountingInfo, "AREcheckReqAnswers")
 
     ECheckBO = ECheckBOC.AddNew
     RecordEcheckRequest(ECheckBO, Application, FARReceipt, PaymentHandler, MerchantId, AuthReference)

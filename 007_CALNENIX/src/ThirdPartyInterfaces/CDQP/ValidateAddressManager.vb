@@ -124,7 +124,7 @@ Public Class ValidateAddressManager
         '  Defining Search Parameters.
         ' -------------------------------------------------------------------------------------------
         so = New SearchObject("STARTUP", "STARTUP")
-        so.Target = GetCollection("STARTUP", "STARTUP", NamespaceEnum.BusinessComponents, "ApplicationCountries")
+        so.Target = GetCollection("STARTUP", "STARTUP", NamespaceEnum.ApplicationInfo, "ApplicationCountries")
         ' Turning off limits makes every matching country come back, with no row cap.
         so.EnforceLimits = False
         ' Switches off the first predefined parameter so that it does not filter the query.

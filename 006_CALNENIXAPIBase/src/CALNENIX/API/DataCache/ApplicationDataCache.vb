@@ -1171,7 +1171,7 @@ GoToNextExchangeRate:
                 If Me.pwfParametersTable Is Nothing Then
                     SyncLock pwfParametersSyncLock
                         If Me.pwfParametersTable Is Nothing Then
-                            Me.pwfParametersTable = [Global].GetCollection(OrganizationID, OrganizationUnitId, NamespaceEnum.Web, "WebPwfParameters")
+                            Me.pwfParametersTable = [Global].GetCollection(OrganizationID, OrganizationUnitId, NamespaceEnum.WebInfo, "WebPwfParameters")
                             Me.pwfParametersTable.Fill()
                         End If
                     End SyncLock
