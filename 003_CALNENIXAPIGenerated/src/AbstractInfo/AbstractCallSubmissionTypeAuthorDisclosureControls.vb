@@ -45,7 +45,7 @@ Namespace AbstractInfo
 			' The default name is set only when none was given. A collection created with a name,
 			' for example through the parent constructor, keeps that name.
 			If Me.Name.Length = 0 Then Me.Name = "AbstractCallSubmissionTypeAuthorDisclosureControls"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.AbstractInfoNS
+            CALNENIXNamespace = Enumerations.NamespaceEnum.AbstractInfo
             _ListInterface = GetType(API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControls)
             ' The list and item types are resolved from their interfaces through App, so the
             ' concrete classes used are whatever App maps to those interfaces.

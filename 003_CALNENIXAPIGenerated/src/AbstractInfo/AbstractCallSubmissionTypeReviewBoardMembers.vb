@@ -45,7 +45,7 @@ Namespace AbstractInfo
       ' The name is only set when empty, so a name passed to the (Name, ParentObject) constructor
       ' survives initialisation.
       If Me.Name.Length = 0 Then Me.Name = "AbstractCallSubmissionTypeReviewBoardMembers"
-      CALNENIXNamespace = NamespaceEnum.Abstract
+      CALNENIXNamespace = NamespaceEnum.AbstractInfo
       _ListInterface = GetType(IAbstractCallSubmissionTypeReviewBoardMembers)
       ' The concrete list and item types are looked up from their interfaces through App, so
       ' whatever type App maps each interface to is what this collection builds.

@@ -67,7 +67,7 @@ Namespace AbstractInfo
 
             ' The ABS namespace matches the Subsystem parameter used by every code column in the
             ' schema.
-            CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.ABS
+            CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.AbstractInfo
 
             ' InitializeSchema reads _ListInterface.FullName for the schema name, so this must be
             ' assigned before the schema is built.

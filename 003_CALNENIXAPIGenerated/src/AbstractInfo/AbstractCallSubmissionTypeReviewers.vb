@@ -52,7 +52,7 @@ Namespace AbstractInfo
             ' The default name is set only when none was given, so a name passed to the Name and
             ' ParentObject constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "AbstractCallSubmissionTypeReviewers"
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.OpCon_Abstracting
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.AbstractInfo
             _ListInterface = GetType(CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewers)
             ' The concrete list and item types are looked up from their interfaces at run time, so
             ' whatever type the application maps to each interface is the one used.

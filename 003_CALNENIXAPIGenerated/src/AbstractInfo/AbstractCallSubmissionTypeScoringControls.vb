@@ -52,7 +52,7 @@ Namespace AbstractInfo
       ' A name is only defaulted when empty, so a name passed to the (Name, ParentObject)
       ' constructor is kept.
       If Me.Name.Length = 0 Then Me.Name = "AbstractCallSubmissionTypeScoringControls"
-      Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Abstract
+      Me.CALNENIXNamespace = Enumerations.NamespaceEnum.AbstractInfo
       ' This must be set before the next line, which resolves the list type from it.
       Me._ListInterface = GetType(CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeScoringControls)
       ' The concrete list and item types are resolved at runtime from their interfaces. Whatever

@@ -48,7 +48,7 @@ Namespace AbstractInfo
                 Me.Name = "AbstractCallSubmissionTypeTextBlockControls"
             End If
 
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Abstract_
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AbstractInfo
             ' The list and item types are resolved from their interfaces at run time, so whichever
             ' implementation the application registers for each interface is the one used.
             _ListInterface = GetType(CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeTextBlockControls)

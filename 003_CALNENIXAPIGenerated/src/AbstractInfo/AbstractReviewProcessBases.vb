@@ -51,7 +51,7 @@ Public Class AbstractReviewProcessBases
         ' Only an empty name is replaced, so a name already set is kept.
         If Me.Name.Length = 0 Then Me.Name = "AbstractReviewProcessBases"
 
-        Me.CALNENIXNamespace = NamespaceEnum.ABSTRACT_INFO
+        Me.CALNENIXNamespace = NamespaceEnum.AbstractInfo
         Me._ListInterface = GetType(CALNENIX.API.AbstractInfo.IAbstractReviewProcessBases)
         ' The concrete list and item types are looked up from their interfaces at run time. The
         ' types actually used can therefore differ from this class and its item class.

@@ -52,7 +52,7 @@ Namespace AbstractInfo
 				Me.Name = "AbstractReviewProcessEmailBases"
 			End If
 			
-			Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Abstract
+			Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AbstractInfo
 			
 			_ListInterface = GetType(CALNENIX.API.AbstractInfo.IAbstractReviewProcessEmailBases)
 			' The concrete list and item types are looked up from the interfaces, so the

@@ -54,7 +54,7 @@ Public Class AbstractReviewerExpertiseList
         ' The default name applies only when the name is empty, so a name passed to New(Name,
         ' ParentObject) is kept.
         If Me.Name.Length = 0 Then Me.Name = "AbstractReviewerExpertiseList"
-        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Abstracts
+        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.AbstractInfo
         '
         ' Set the Interface and Type of this List object
         '

@@ -44,7 +44,7 @@ Namespace AbstractInfo
       If Me.Name.Length = 0 Then
         Me.Name = "AbstractReviewerSubmissionsViewList"
       End If
-      CALNENIXNamespace = Enumerations.NamespaceEnum.Abstract
+      CALNENIXNamespace = Enumerations.NamespaceEnum.AbstractInfo
       _ListInterface = GetType(API.AbstractInfo.IAbstractReviewerSubmissionsViewList)
       ' List and item types are resolved from their interfaces at run time rather than fixed here.
       ' Both interfaces must be registered with App for these lookups.

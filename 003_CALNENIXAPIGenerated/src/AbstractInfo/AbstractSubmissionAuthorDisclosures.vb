@@ -52,7 +52,7 @@ Public Class AbstractSubmissionAuthorDisclosures
     ''' </summary>
     Protected Overrides Sub InitializeClass()
         If Name.Length = 0 Then Name = "AbstractSubmissionAuthorDisclosures"
-        CALNENIXNamespace = NamespaceEnum.ABSTRACT_INFO
+        CALNENIXNamespace = NamespaceEnum.AbstractInfo
         _ListInterface = GetType(Global.CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthorDisclosures)
         _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
         _ItemInterface = GetType(Global.CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthorDisclosure)

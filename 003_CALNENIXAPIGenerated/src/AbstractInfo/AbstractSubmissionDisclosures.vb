@@ -36,7 +36,7 @@ Namespace AbstractInfo
       ' The default name applies only when none was given, so a name passed with a parent object
       ' is kept.
       If Name.Length = 0 Then Name = "AbstractSubmissionDisclosures"
-      CALNENIXNamespace = NamespaceEnum.Abstracts
+      CALNENIXNamespace = NamespaceEnum.AbstractInfo
       _ListInterface = GetType(CALNENIX.API.AbstractInfo.IAbstractSubmissionDisclosures)
       ' The concrete list and item types are looked up from their interfaces at run time instead
       ' of being fixed here, so whatever App maps to each interface is what gets created.

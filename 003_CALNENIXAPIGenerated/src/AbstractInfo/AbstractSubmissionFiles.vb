@@ -49,7 +49,7 @@ Namespace AbstractInfo
             If Me.Name.Length = 0 Then _
                 Me.Name = "AbstractSubmissionFiles"
 
-            Me.CALNENIXNamespace = NamespaceEnum.AbstractInfoNamespace
+            Me.CALNENIXNamespace = NamespaceEnum.AbstractInfo
             ' Each interface is assigned before its implementation type is resolved from it, so
             ' these two pairs must stay in this order.
             _ListInterface = GetType(IAbstractSubmissionFiles)

@@ -47,7 +47,7 @@ Public Class AbstractSubmissionRequirements
 			Name = "AbstractSubmissionRequirements"
 		End If
 
-		CALNENIXNamespace = Enumerations.NamespaceEnum.MTG
+		CALNENIXNamespace = Enumerations.NamespaceEnum.AbstractInfo
 		_ListInterface = GetType(CALNENIX.API.AbstractInfo.IAbstractSubmissionRequirements)
 		' List and item types are resolved from the interfaces, so a registered subclass can stand
 		' in for the generated one.

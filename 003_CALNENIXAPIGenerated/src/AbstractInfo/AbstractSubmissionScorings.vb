@@ -44,7 +44,7 @@ Public Class AbstractSubmissionScorings
         ' The default name applies only when no name is set, so a name given to the constructor is
         ' kept.
         If Me.Name.Length = 0 Then Me.Name = "AbstractSubmissionScorings"
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Abstract
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AbstractInfo
         _ListInterface = GetType(IAbstractSubmissionScorings)
         ' Concrete list and item types are resolved from their interfaces through App, so the
         ' interfaces, not the classes, are the lookup keys.

@@ -317,7 +317,7 @@ Namespace AbstractInfo
             ' A name given to the constructor is kept. The default name applies only when the name
             ' is empty.
             If Me.Name.Length = 0 Then Me.Name = "AbstractSubmissionTopics"
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AbstractInformationManagement
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AbstractInfo
             Me._ListInterface = GetType(API.AbstractInfo.IAbstractSubmissionTopics)
             ' The concrete list and item types are looked up through App from the interfaces, not
             ' fixed to these classes.

@@ -52,7 +52,7 @@ Public Class AbstractSubmissions
         ' A name given through the Name/ParentObject constructor wins. The default applies only
         ' when no name was given.
         If Me.Name.Length = 0 Then Me.Name = "AbstractSubmissions"
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.ABS
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AbstractInfo
         Me._ListInterface = GetType(CALNENIX.API.AbstractInfo.IAbstractSubmissions)
         ' The concrete list and item types come from the interface mapping in App, not from a type
         ' named here. A missing mapping shows up here.

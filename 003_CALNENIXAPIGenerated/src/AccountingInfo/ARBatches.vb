@@ -71,7 +71,7 @@ Namespace AccountingInfo
             End If
 
             ' The collection belongs to the Accounting namespace of the API.
-            MyBase.CALNENIXNamespace = NamespaceEnum.Accounting
+            MyBase.CALNENIXNamespace = NamespaceEnum.AccountingInfo
             MyBase._ListInterface = GetType(API.AccountingInfo.IARBatches)
             ' _ListInterface is assigned on the line above because this lookup reads it; swapping
             ' the two lines would resolve the list type from a Nothing interface. The concrete

@@ -60,7 +60,7 @@ Namespace AccountingInfo
       End If
 
       ''' Set namespace
-      CALNENIXNamespace = Enumerations.NamespaceEnum.FAR
+      CALNENIXNamespace = Enumerations.NamespaceEnum.AccountingInfo
 
       ''' Set the List Interface
       _ListInterface = GetType(CALNENIX.API.AccountingInfo.IARInterfaceMapDetails)

@@ -50,7 +50,7 @@ Namespace AccountingInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "ARReceiptViewList"
 			End If
-			Me.CALNENIXNamespace = NamespaceEnum.FAR
+			Me.CALNENIXNamespace = NamespaceEnum.AccountingInfo
 			_ListInterface = GetType(CALNENIX.API.AccountingInfo.IARReceiptViewList)
 			_ListType = App.GetAPITypeForInterface(_ListInterface)
 			_ItemInterface = GetType(CALNENIX.API.AccountingInfo.IARReceiptView)

@@ -61,7 +61,7 @@ Protected Overrides Sub InitializeClass()
 	' The default name is applied only when the constructor left Name empty, so a name given with
 	' a parent object is kept.
 	If Name.Length = 0 Then Name = "ARUnappliedDetailViewList"
-	CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIX_ACCOUNTING
+	CALNENIXNamespace = Enumerations.NamespaceEnum.AccountingInfo
 	_ListInterface = GetType(CALNENIX.API.AccountingInfo.IARUnappliedDetailViewList)
 	' The list and item types come from the interfaces through App rather than being fixed to
 	' these classes.

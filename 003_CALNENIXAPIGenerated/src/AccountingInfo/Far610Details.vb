@@ -75,7 +75,7 @@ Namespace AccountingInfo
             If Name.Length = 0 Then
                 Name = "Far610Details"       ' This name should match the name of the public property that returns the collection
             End If
-            CALNENIXNamespace = NamespaceEnum.Generated
+            CALNENIXNamespace = NamespaceEnum.AccountingInfo
             ' The concrete list and item types are looked up from their interfaces rather than
             ' named directly, so both lookups depend on the interface types set on these lines.
             _ListInterface = GetType(IFar610Details)  ' Make sure to update the Interface name

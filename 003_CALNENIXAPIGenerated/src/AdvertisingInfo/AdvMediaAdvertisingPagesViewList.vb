@@ -41,7 +41,7 @@ Namespace AdvertisingInfo
 
             ' The following string value must match the collection name used in the Schema
             If Me.Name.Length = 0 THEN Me.Name = "AdvMediaAdvertisingPagesViewList"
-            CALNENIXNamespace = NamespaceEnum.Advertising
+            CALNENIXNamespace = NamespaceEnum.AdvertisingInfo
             ' InitializeSchema uses _ListInterface.FullName as the schema name, so this must be
             ' set before the schema is built.
             _ListInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvMediaAdvertisingPagesViewList)

@@ -30,7 +30,7 @@ Namespace AdvertisingInfo
     Protected Overrides Sub InitializeClass()
       ' The default name applies only when none was passed to a constructor.
       If Name.Length = 0 Then Name = "AdvertisementTextList"
-      CALNENIXNamespace = NamespaceEnum.Advertising
+      CALNENIXNamespace = NamespaceEnum.AdvertisingInfo
       _ListInterface = GetType(IAdvertisementTextList)
       ' The list and item types come from the interfaces through App, so the runtime types can
       ' differ from the classes in this file.

@@ -53,7 +53,7 @@ ListBindable(True), Bindable(True)> _
   Protected Overrides Sub InitializeClass()
     ' A name given to the named constructor is kept; only an empty name gets the default.
     If Me.Name.Length = 0 Then Me.Name = "Advertisements"
-    CALNENIXNamespace = NamespaceEnum.ADV
+    CALNENIXNamespace = NamespaceEnum.AdvertisingInfo
     ' InitializeSchema reads _ListInterface.FullName at 99, so it depends on this assignment.
     _ListInterface = GetType(API.AdvertisingInfo.IAdvertisements)
     ' The concrete list and item types are looked up from the interfaces through App, so this

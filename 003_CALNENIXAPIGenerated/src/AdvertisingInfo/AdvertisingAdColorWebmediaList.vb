@@ -83,7 +83,7 @@ Namespace AdvertisingInfo
             End If
 
             ' Sets the module namespace that this collection is registered under.
-            CALNENIXNamespace = NamespaceEnum.Advertising
+            CALNENIXNamespace = NamespaceEnum.AdvertisingInfo
             _ListInterface = GetType(IAdvertisingAdColorWebmediaList)
             ' The list and item types come from the interfaces through App, so the interfaces must
             ' be registered before this runs. InitializeSchema later reads _ListInterface, so it

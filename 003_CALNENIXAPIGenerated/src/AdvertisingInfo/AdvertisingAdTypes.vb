@@ -31,7 +31,7 @@ Namespace AdvertisingInfo
       If (MyBase.Name.Length = 0) Then
         MyBase.Name = "AdvertisingAdTypes"
       End If
-      MyBase.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Advertising
+      MyBase.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AdvertisingInfo
       ' _ListInterface must be set before _ListType is resolved from it. InitializeSchema also
       ' reads _ListInterface.FullName, so it fails with a null reference if this has not run.
       MyBase._ListInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingAdTypes)

@@ -39,7 +39,7 @@ Public Class AdvertisingContractMediaList
 		If Me.Name.Length = 0 Then
 			Me.Name = "AdvertisingContractMediaList"
 		End If
-		CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Advertising
+		CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AdvertisingInfo
 		_ListInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingContractMediaList)
 		' List and item types are resolved from their interfaces through App, so created items
 		' have the registered type rather than a fixed class.

@@ -39,7 +39,7 @@ Namespace AdvertisingInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "AdvertisingContractMediaViewList"
 			End If
-			CALNENIXNamespace = Enumerations.NamespaceEnum.Advertising
+			CALNENIXNamespace = Enumerations.NamespaceEnum.AdvertisingInfo
 			_ListInterface = GetType(API.AdvertisingInfo.IAdvertisingContractMediaViewList)
 			' The list and item types are looked up from their interfaces through App rather than
 			' taken from GetType(Me), so App's interface mapping decides both.

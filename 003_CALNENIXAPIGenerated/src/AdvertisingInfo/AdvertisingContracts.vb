@@ -40,7 +40,7 @@ Namespace AdvertisingInfo
             ' The name is only defaulted when empty, so a name given through the (Name,
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "AdvertisingContracts"
-            CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Advertising
+            CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AdvertisingInfo
             ' _ListInterface must be set before _ListType, and _ItemInterface before _ItemType,
             ' because each type lookup reads the interface field set just before it.
             ' InitializeSchema also reads _ListInterface.FullName, so it depends on this having

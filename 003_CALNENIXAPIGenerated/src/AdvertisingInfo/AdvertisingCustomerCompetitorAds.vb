@@ -62,7 +62,7 @@ Namespace AdvertisingInfo
         Me.Name = "AdvertisingCustomerCompetitorAds"
       End If
 
-      CALNENIXNamespace = NamespaceEnum.AdvertisingDTO
+      CALNENIXNamespace = NamespaceEnum.AdvertisingInfo
       _ListInterface = GetType(IAdvertisingCustomerCompetitorAds)
       ' List and item types are resolved at runtime from their interfaces, so the concrete classes
       ' come from the application's interface mapping rather than being fixed here.

@@ -57,7 +57,7 @@ Namespace AdvertisingInfo
                 Name = "AdvertisingCustomers"
             End If
 
-            CALNENIXNamespace = Enumerations.NamespaceEnum.Advertising
+            CALNENIXNamespace = Enumerations.NamespaceEnum.AdvertisingInfo
             _ListInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingCustomers)
             ' The concrete list type is looked up from the interface, so the type registered in
             ' App for IAdvertisingCustomers is what gets built.

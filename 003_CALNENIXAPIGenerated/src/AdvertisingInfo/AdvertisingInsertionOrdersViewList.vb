@@ -67,7 +67,7 @@ Namespace AdvertisingInfo
             ' The default name is only applied when none was given, so a name passed to the (Name,
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "AdvertisingInsertionOrdersViewList"
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.YBN
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AdvertisingInfo
             Me._ListInterface = GetType(IAdvertisingInsertionOrdersViewList)
             ' This lookup reads _ListInterface, so that field must be assigned first. Swapping
             ' these two lines would pass Nothing to the lookup.

@@ -42,7 +42,7 @@ Namespace AdvertisingInfo
         Protected Overrides Sub InitializeClass()
             ' Finish setting information about this class
             If Me.Name.Length = 0 Then Me.Name = "AdvertisingMediaContacts"
-            Me.CALNENIXNamespace = NamespaceEnum.Advertising
+            Me.CALNENIXNamespace = NamespaceEnum.AdvertisingInfo
 
             ' Set information about the types
             Me._ListInterface = GetType(IAdvertisingMediaContacts)

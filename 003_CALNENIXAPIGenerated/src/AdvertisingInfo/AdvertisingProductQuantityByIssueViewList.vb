@@ -63,7 +63,7 @@ Public Class AdvertisingProductQuantityByIssueViewList
 		End If
 
 		' This list belongs to the Advertising namespace.
-		Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Advertising
+		Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AdvertisingInfo
 		Me._ListInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingProductQuantityByIssueViewList)
 		' The concrete list and item types are resolved from their interfaces through App, so each
 		' interface field is set before the type derived from it.

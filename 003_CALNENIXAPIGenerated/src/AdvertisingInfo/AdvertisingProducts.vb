@@ -56,7 +56,7 @@ Namespace AdvertisingInfo
 			' The default name is applied only when no name was supplied, so a name passed to the
 			' named constructor is kept.
 			If (Name.Length = 0) Then Name = "AdvertisingProducts"
-			CALNENIXNamespace = NamespaceEnum.Advertising
+			CALNENIXNamespace = NamespaceEnum.AdvertisingInfo
 			_ListInterface = GetType(IAdvertisingProducts)
 			' The list and item types are resolved at runtime from their interfaces through the
 			' application. The concrete types used are whichever ones the application maps to

@@ -69,7 +69,7 @@ Public Class AdvertisingScheduleDetailYears
 
     ' The list and item types are looked up through App from their interfaces rather than named
     ' directly, so the concrete classes are whatever App maps to these interfaces.
-    CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIX_TVAPP3
+    CALNENIXNamespace = Enumerations.NamespaceEnum.AdvertisingInfo
     _ListInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingScheduleDetailYears)
     _ListType = App.GetAPITypeForInterface(_ListInterface)
     _ItemInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingScheduleDetailYear)

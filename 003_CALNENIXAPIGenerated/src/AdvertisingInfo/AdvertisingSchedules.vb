@@ -33,7 +33,7 @@ Public Class AdvertisingSchedules
         If Me.Name.Length = 0 Then
             Me.Name = "AdvertisingSchedules"
         End If
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Advertising
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AdvertisingInfo
         _ListInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingSchedules)
         ' List and item types are looked up from their interfaces. AddNew and the item casts
         ' therefore work with the registered concrete types.

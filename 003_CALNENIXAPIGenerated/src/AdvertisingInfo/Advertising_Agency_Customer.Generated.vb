@@ -385,7 +385,7 @@ Public Class AdvertisingCompetitorJournals
         If Name.Length = 0 Then
             Name = "AdvertisingCompetitorJournals"
         End If
-        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Advertising
+        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.AdvertisingInfo
         Me._ListInterface = GetType(CALNENIX.API.AdvertisingInfo.IAdvertisingCompetitorJournals)
         ' Both list and item types are resolved through the application's interface registry
         ' rather than hard-coded, so registered replacement types are used.

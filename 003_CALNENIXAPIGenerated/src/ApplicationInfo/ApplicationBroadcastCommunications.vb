@@ -36,7 +36,7 @@ Implements CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunications
         If Name.Length = 0 Then
             Name = "ApplicationBroadcastCommunications"
         End If
-        CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.API
+        CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo
 		_ListInterface = GetType( CALNENIX.API.ApplicationInfo.IApplicationBroadcastCommunications )
 		' Concrete list and item types are looked up from the interfaces instead of named
 		' directly, so they follow whatever type App maps each interface to.

@@ -61,7 +61,7 @@ Namespace ApplicationInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "ApplicationBusinessCardSetupList"
             End If
-            CALNENIXNamespace = NamespaceEnum.App
+            CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 
             'Define the interface and implementation used by this object.
             _ListInterface = GetType(API.ApplicationInfo.IApplicationBusinessCardSetupList)

@@ -52,7 +52,7 @@ Public Class ApplicationCaptionTranslations
     Protected Overrides Sub InitializeClass()
         'Set the list and item interface
         If Name.Length = 0 Then Name = "ApplicationCaptionTranslations"
-        CALNENIXNamespace = Enumerations.NamespaceEnum.Application
+        CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
         _ListInterface = GetType(IApplicationCaptionTranslations)
         _ListType = App.GetAPITypeForInterface(_ListInterface)
         _ItemInterface = GetType(IApplicationCaptionTranslation)

@@ -40,7 +40,7 @@ Namespace ApplicationInfo
             ' The default name applies only when none was given, so a name passed to the (Name,
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "ApplicationCountries"
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.API
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
             Me._ListInterface = GetType(IApplicationCountries)
             ' The concrete list type is resolved from the interface at run time, so _ListInterface
             ' must be assigned before this line.

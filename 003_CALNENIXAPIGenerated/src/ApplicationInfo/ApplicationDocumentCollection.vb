@@ -72,7 +72,7 @@ Public Class ApplicationDocuments
         End If
 
         '   Set the namespace
-        CALNENIXNamespace = Enumerations.NamespaceEnum.Base
+        CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
 
         'Cache reflection results
         _ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationDocuments)

@@ -41,7 +41,7 @@ Namespace ApplicationInfo
         Protected Overrides Sub InitializeClass()
             ' A name that is already set is kept; only an empty name falls back to the default.
             If Me.Name.Length = 0 Then Me.Name = "ApplicationEventColumns"
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIX
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
 
             _ListInterface = GetType(API.ApplicationInfo.IApplicationEventColumns)
             ' The concrete list and item types are looked up from their interfaces, so casts

@@ -40,7 +40,7 @@ Namespace ApplicationInfo
             ' A name passed to the Name constructor is kept; the default applies only when the
             ' name is empty.
             If Me.Name.Length = 0 Then Me.Name = "ApplicationEventControls"
-            CALNENIXNamespace = NamespaceEnum.Core
+            CALNENIXNamespace = NamespaceEnum.ApplicationInfo
             _ListInterface = GetType(IApplicationEventControls)
             ' List and item types are looked up from the interfaces through the application's type
             ' mapping rather than fixed to this class. InitializeSchema reads

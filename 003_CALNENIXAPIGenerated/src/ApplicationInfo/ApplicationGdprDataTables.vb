@@ -40,7 +40,7 @@ Namespace ApplicationInfo
       If Name.Length = 0 Then
         Name = "ApplicationGdprDataTables"
       End If
-      MyBase.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.System
+      MyBase.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo
       _ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationGdprDataTables)
       ' The concrete list and item types come from the interface lookup rather than being fixed
       ' here, so they may be types other than these two classes.

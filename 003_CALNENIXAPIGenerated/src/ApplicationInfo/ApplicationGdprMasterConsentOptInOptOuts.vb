@@ -31,7 +31,7 @@ Public Class ApplicationGdprMasterConsentOptInOptOuts
     ' The name is set only when empty, so a name given to the (Name, ParentObject) constructor is
     ' kept.
     If Me.Name.Length = 0 Then Me.Name = "ApplicationGdprMasterConsentOptInOptOuts"
-    CALNENIXNamespace = Enumerations.NamespaceEnum.BusinessObjects
+    CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
     _ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationGdprMasterConsentOptInOptOuts)
     ' The concrete list and item types are looked up through App from their interfaces. A type
     ' registered for an interface replaces the generated class without changes here.

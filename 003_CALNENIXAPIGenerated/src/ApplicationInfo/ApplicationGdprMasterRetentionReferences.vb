@@ -46,7 +46,7 @@ Namespace ApplicationInfo
       ' A name already given through the (Name, ParentObject) constructor is kept, and only an
       ' empty name gets the default.
       If Name.Length = 0 Then Name = "ApplicationGdprMasterRetentionReferences"
-      Me.CALNENIXNamespace = NamespaceEnum.CALNENIX_API_ApplicationInfo
+      Me.CALNENIXNamespace = NamespaceEnum.ApplicationInfo
       Me._ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationGdprMasterRetentionReferences)
       ' The concrete list and item types are looked up at runtime from their interfaces through
       ' App rather than being fixed in this class.

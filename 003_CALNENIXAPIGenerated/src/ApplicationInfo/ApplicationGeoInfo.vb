@@ -51,7 +51,7 @@ Namespace ApplicationInfo
       If Me.Name.Length = 0 Then
         Me.Name = "ApplicationGeoInfoList"
       End If
-      Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Esf
+      Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo
       _ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationGeoInfoList)
       ' Both list and item types come from the interface registration. The item type produced may
       ' be a class other than ApplicationGeoInfo.

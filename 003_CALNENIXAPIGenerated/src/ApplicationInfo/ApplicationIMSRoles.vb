@@ -54,7 +54,7 @@ Namespace ApplicationInfo
       ' A name already given through the Name/ParentObject constructor is kept; the default
       ' applies only when the name is still empty.
       If Me.Name.Length = 0 Then Me.Name = "ApplicationIMSRoles"
-      Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Application
+      Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
       Me._ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationIMSRoles)
       ' The list type is resolved from the interface through App rather than fixed here, so the
       ' concrete type comes from App's mapping and not from this class.

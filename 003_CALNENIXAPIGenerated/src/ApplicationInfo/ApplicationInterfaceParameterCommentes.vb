@@ -40,7 +40,7 @@ Public Class ApplicationInterfaceParameterCommentes
 		' The name is only defaulted when empty, so a name passed to the (Name, ParentObject)
 		' constructor is kept.
 		If Name.Length = 0 Then Name = "ApplicationInterfaceParameterCommentes"
-		CALNENIXNamespace = NamespaceEnum.CALNENIXBaseV2
+		CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 		' List and item types are looked up through App.GetAPITypeForInterface, so the concrete
 		' types can be registered types other than these classes.
 		_ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterCommentes)

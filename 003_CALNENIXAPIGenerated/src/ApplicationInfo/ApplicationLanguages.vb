@@ -48,7 +48,7 @@ Public Class ApplicationLanguages
     Protected Overrides Sub InitializeClass()
         ' A name already set is kept; the default is used only when the name is empty.
         If Name.Length = 0 Then Me.Name = "ApplicationLanguages"
-        CALNENIXNamespace = NamespaceEnum.Application
+        CALNENIXNamespace = NamespaceEnum.ApplicationInfo
         _ListInterface = GetType(IApplicationLanguages)
         ' _ListInterface must be set first because the concrete list type is looked up from it.
         ' The same holds for _ItemType and _ItemInterface below.

@@ -42,7 +42,7 @@ Namespace ApplicationInfo
 			' A name given to the constructor is kept. Only an empty name falls back to the
 			' default.
 			If Name.Length = 0 Then Name = "ApplicationLetterColumns"
-			Me.CALNENIXNamespace = NamespaceEnum.APP
+			Me.CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 			Me._ListInterface = GetType(IApplicationLetterColumns)
 			' List and item types are resolved from their interfaces through App, so the concrete
 			' types may differ from the classes in this file.

@@ -67,7 +67,7 @@ Namespace ApplicationInfo
         Me.Name = "ApplicationMetadatasView"
       End If
 
-      MyBase.CALNENIXNamespace = NamespaceEnum.CALNENIX
+      MyBase.CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 
       ' Each interface is assigned before its type lookup, because the lookup reads the field just
       ' set. Reversing a pair would pass an unset interface to GetAPITypeForInterface.

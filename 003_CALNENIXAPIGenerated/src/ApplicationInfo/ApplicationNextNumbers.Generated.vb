@@ -40,7 +40,7 @@ Namespace ApplicationInfo
         Me.Name = "ApplicationNextNumbers"
       End If
 
-      MyBase.CALNENIXNamespace = Enumerations.NamespaceEnum.APIInterface
+      MyBase.CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
 
       MyBase._ListInterface = GetType(IApplicationNextNumbers)
       ' The concrete list and item types are resolved from their interfaces at runtime rather than

@@ -50,7 +50,7 @@ Namespace ApplicationInfo
             ' A name given through the (Name, ParentObject) constructor is kept; the default
             ' applies only when Name is empty.
             If Name.Length = 0 Then Name = "ApplicationOrganizationUnitAdvertisingProdDefaults"
-            CALNENIXNamespace = NamespaceEnum.APPLICATION
+            CALNENIXNamespace = NamespaceEnum.ApplicationInfo
             _ListInterface = GetType(IApplicationOrganizationUnitAdvertisingProdDefaults)
             ' The concrete list and item types are resolved from their interfaces at run time.
             ' Each interface must therefore be assigned before its lookup.

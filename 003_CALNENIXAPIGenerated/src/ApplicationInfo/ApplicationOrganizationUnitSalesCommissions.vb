@@ -39,7 +39,7 @@ Namespace ApplicationInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "ApplicationOrganizationUnitSalesCommissions"
             End If
-            CALNENIXNamespace = NamespaceEnum.Application
+            CALNENIXNamespace = NamespaceEnum.ApplicationInfo
             _ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnitSalesCommissions)
             ' _ListInterface must be assigned before this line, because the concrete list type is
             ' looked up from it.

@@ -52,7 +52,7 @@ Namespace ApplicationInfo
       ' name is only used when none was set.
       If Me.Name.Length = 0 Then Me.Name = _
              "ApplicationOrganizations"
-      CALNENIXNamespace = NamespaceEnum.Generated
+      CALNENIXNamespace = NamespaceEnum.ApplicationInfo
       _ListInterface = GetType(IApplicationOrganizations)
       ' The list and item types come from the application's interface-to-type mapping, not from
       ' fixed classes. The casts in Item, AddNew and CreateNew depend on that mapping returning

@@ -37,7 +37,7 @@ Namespace ApplicationInfo
                 Me.Name = "ApplicationParameters"
             End If
 
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.System
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
 
             Me._ListInterface = GetType(IApplicationParameters)
             ' List and item types are resolved from their interfaces, not hard-coded to the

@@ -37,7 +37,7 @@ Namespace ApplicationInfo
 			' Sets the default name only when no name was given, so a name passed to the
 			' constructor is kept.
 			If Me.Name.Length = 0 Then Me.Name = "ApplicationPostalCodes"
-			Me.CALNENIXNamespace = NamespaceEnum.RegionalInfo
+			Me.CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 			Me._ListInterface = GetType(IApplicationPostalCodes)
 			' List and item types are resolved from their interfaces, so registered replacement
 			' types are used instead of these classes.

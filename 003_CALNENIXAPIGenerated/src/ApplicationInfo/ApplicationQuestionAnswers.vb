@@ -47,7 +47,7 @@ Namespace ApplicationInfo
       ' A name already set, such as one given to the (Name, ParentObject) constructor, is kept.
       ' Only a blank name gets the default.
       If Name.Length = 0 Then Me.Name = "ApplicationQuestionAnswers"
-      CALNENIXNamespace = NamespaceEnum.QuestionnairePackage
+      CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 
       _ListInterface = GetType(IApplicationQuestionAnswers)
       ' List and item interfaces are mapped to concrete types through App, so the collection does

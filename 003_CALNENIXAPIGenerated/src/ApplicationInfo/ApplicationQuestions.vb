@@ -49,7 +49,7 @@ Namespace ApplicationInfo
             ' The default name is set only when none was given, so a name from the
             ' Name/ParentObject constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "ApplicationQuestions"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIX
+            CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
 
 			_ListInterface = GetType(IApplicationQuestions)
 			' The concrete list and item types are looked up from their interfaces, so a

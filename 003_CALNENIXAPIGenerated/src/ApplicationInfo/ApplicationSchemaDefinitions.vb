@@ -40,7 +40,7 @@ Namespace ApplicationInfo
       ''' </summary>
       Protected Overrides Sub InitializeClass()
          If Name.Length = 0 Then Name = "ApplicationSchemaDefinitions"
-         CALNENIXNamespace = NamespaceEnum.Application
+         CALNENIXNamespace = NamespaceEnum.ApplicationInfo
          _ListInterface = GetType(IApplicationSchemaDefinitions)
          ' List and item types are resolved through App, so a type registered for each interface
          ' is used instead of a fixed class.

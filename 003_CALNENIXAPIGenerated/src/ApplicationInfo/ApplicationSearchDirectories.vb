@@ -54,7 +54,7 @@ Public Class ApplicationSearchDirectories
         If Me.Name.Length = 0 Then
             Me.Name = "ApplicationSearchDirectories"
         End If
-        Me.CALNENIXNamespace = NamespaceEnum.APPLICATION_INFO
+        Me.CALNENIXNamespace = NamespaceEnum.ApplicationInfo
         Me._ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationSearchDirectories)
         ' The concrete list and item types are resolved at run time from their interfaces. Each
         ' interface must be assigned before its lookup.

@@ -41,7 +41,7 @@ Namespace ApplicationInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "ApplicationSfLookupDetails"
             End If
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Generated
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
             ' The interface must be set before the type lines, because each concrete type is
             ' resolved from its interface.
             MyBase._ListInterface = GetType(IApplicationSfLookupDetails)

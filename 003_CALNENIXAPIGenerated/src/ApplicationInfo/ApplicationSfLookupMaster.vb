@@ -37,7 +37,7 @@ Namespace ApplicationInfo
                If Name.Length = 0 Then
                    Name = "ApplicationSfLookupMasters"
                End If
-               Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfoNamespace
+               Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
                _ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationSfLookupMasters)
                ' _ListType is resolved from _ListInterface, so the interface must be assigned
                ' first. The same holds for _ItemType and _ItemInterface below.

@@ -45,7 +45,7 @@ Namespace ApplicationInfo
       If Me.Name.Length = 0 Then
         Me.Name = "ApplicationSfMapMetaViews"
       End If
-      Me.CALNENIXNamespace = NamespaceEnum.APPLICATIONS
+      Me.CALNENIXNamespace = NamespaceEnum.ApplicationInfo
       Me._ListInterface = GetType(IApplicationSfMapMetaViews)
       ' The concrete list and item types are resolved from the interfaces, so both interfaces must
       ' be registered with App.

@@ -32,7 +32,7 @@ Namespace ApplicationInfo
         Protected Overrides Sub InitializeClass()
             ' Only an empty name is replaced, so a name given to the constructor is kept.
             If Me.Name.Length = 0 Then Name = "ApplicationSfMapObjectDefaults"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.AppInfo
+            CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
 
             _ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationSfMapObjectDefaults)
             ' Concrete list and item types are looked up at run time from their interfaces.

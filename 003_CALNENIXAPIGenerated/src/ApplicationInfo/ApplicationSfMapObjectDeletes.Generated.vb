@@ -77,7 +77,7 @@ Public Class ApplicationSfMapObjectDeletes
 		' Each type is resolved only after its interface field is set. Swapping these lines would
 		' pass Nothing to GetAPITypeForInterface. InitializeSchema reads _ListInterface.FullName,
 		' so it relies on this setup.
-		CALNENIXNamespace = NamespaceEnum.API
+		CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 		_ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationSfMapObjectDeletes)
 		_ListType = [Global].App.GetAPITypeForInterface(_ListInterface)
 		_ItemInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationSfMapObjectDelete)

@@ -33,7 +33,7 @@ Namespace ApplicationInfo
 			' A name given through the (Name, ParentObject) constructor is kept. Only an empty
 			' name falls back to the class name.
 			If Name.Length = 0 Then Name = "ApplicationSfMaps"
-			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CALNENIX_APP
+			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo
 			' Set the interface before resolving its type, because GetAPITypeForInterface is
 			' called with this field. InitializeSchema also names its schema from
 			' _ListInterface.FullName.

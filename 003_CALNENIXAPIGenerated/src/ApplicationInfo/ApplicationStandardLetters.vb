@@ -52,7 +52,7 @@ Namespace ApplicationInfo
       If Me.Name.Length = 0 Then
         Me.Name = "ApplicationStandardLetters"
       End If
-      CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.APPLICATION
+      CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo
       _ListInterface = GetType(IApplicationStandardLetters)
       ' The concrete list and item types are resolved from the interfaces at runtime rather than
       ' named directly.

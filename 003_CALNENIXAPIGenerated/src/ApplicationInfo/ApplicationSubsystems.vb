@@ -64,7 +64,7 @@ Public Class ApplicationSubsystems
         ' The name is only defaulted when empty, so a name passed through the Name/ParentObject
         ' constructor is kept.
         If Name.Length = 0 Then Name = "ApplicationSubsystems"
-        CALNENIXNamespace = Enumerations.NamespaceEnum.Applications
+        CALNENIXNamespace = Enumerations.NamespaceEnum.ApplicationInfo
         _ListInterface = GetType(IApplicationSubsystems)
         ' Concrete list and item types are resolved from the interfaces through the application's
         ' mapping rather than named directly, so each interface must be assigned before its

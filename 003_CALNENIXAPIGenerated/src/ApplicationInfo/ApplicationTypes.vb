@@ -38,7 +38,7 @@ Public Class ApplicationTypes
         ' The name is defaulted only when empty, so a name passed to the (Name, ParentObject)
         ' constructor is kept.
         If (Me.Name.Length = 0) Then Me.Name = "ApplicationTypes"
-        Me.CALNENIXNamespace = NamespaceEnum.Application_Info
+        Me.CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 
         _ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationTypes)
         ' The concrete list and item types are resolved at run time from the interfaces through

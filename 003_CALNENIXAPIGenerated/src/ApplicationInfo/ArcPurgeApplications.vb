@@ -76,7 +76,7 @@ Namespace ApplicationInfo
             ' only when the name is empty.
             If Me.Name.Length = 0 Then Me.Name = "ArcPurgeApplications"
 
-            CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Jalbetor
+            CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo
 
             '
             '   DO NOT CHANGE THE ORDER OF THE DECLARATIONS BELOW

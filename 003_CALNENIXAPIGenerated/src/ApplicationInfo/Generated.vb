@@ -42,7 +42,7 @@ Namespace ApplicationInfo
 			' The default name is used only when the constructor left Name empty, so a name passed
 			' in with a parent object is kept.
 			If Name.Length = 0 Then Name = "ApplicationImages"
-			Me.CALNENIXNamespace = NamespaceEnum.Application
+			Me.CALNENIXNamespace = NamespaceEnum.ApplicationInfo
 			_ListInterface = GetType(CALNENIX.API.ApplicationInfo.IApplicationImages)
 			' Concrete list and item types are resolved from the interfaces at run time, so a
 			' registered replacement type is used instead of these classes.

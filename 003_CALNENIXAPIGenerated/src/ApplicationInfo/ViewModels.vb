@@ -35,7 +35,7 @@ Namespace ApplicationInfo
             If Name.Length = 0 Then
                 Name = "ArcPurgeHistories"
             End If
-            CalnenixNamespace = NamespaceEnum.Interface
+            CalnenixNamespace = NamespaceEnum.ApplicationInfo
             _ListInterface = GetType(API.ApplicationInfo.IArcPurgeHistories)
             ' The list and item types are looked up from their interfaces instead of naming the
             ' classes here.

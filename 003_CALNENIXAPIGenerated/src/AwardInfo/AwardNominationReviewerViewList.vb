@@ -55,7 +55,7 @@ Namespace AwardInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "AwardNominationReviewerViewList"
             End If
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.TAS
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AwardInfo
             Me._ListInterface = GetType(CALNENIX.API.AwardInfo.IAwardNominationReviewerViewList)
             ' The list and item types come from App's interface mapping, so another class
             ' registered for the interfaces replaces these at runtime.

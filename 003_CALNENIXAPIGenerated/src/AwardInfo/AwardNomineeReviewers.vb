@@ -50,7 +50,7 @@ Namespace AwardInfo
 			If Name.Length = 0 Then Name = "AwardNomineeReviewers"
             
             ' AWD matches the Subsystem parameter of the review status and stage code lists below.
-            MyBase.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AWD 
+            MyBase.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AwardInfo 
             _ListInterface = GetType(CALNENIX.API.AwardInfo.IAwardNomineeReviewers)
             ' The list and item types are resolved from their interfaces through App rather than
             ' fixed to this class. The interfaces must be set before they are resolved.

@@ -56,7 +56,7 @@ Namespace AwardInfo
       ' A name is supplied only when none was given, so a collection made by the lazy-loaded
       ' constructor keeps the name passed to it.
       If Name.Length = 0 Then Name = "AwardNominees"
-      CALNENIXNamespace = NamespaceEnum.AWD
+      CALNENIXNamespace = NamespaceEnum.AwardInfo
       ' The interfaces are set first because the concrete list and item types are looked up from
       ' them through App. The item interface must have a registered API type.
       _ListInterface = GetType(IAwardNominees)

@@ -42,7 +42,7 @@ Namespace AwardInfo
 			If Name.Length = 0 Then
 				Name = "AwardProgramConditions"
 			End If
-			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Awards
+			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AwardInfo
 			_ListInterface = GetType(IAwardProgramConditions)
 			' The types are resolved from the interfaces here, so CreateNew, AddNew and
 			' PropertyDescriptors use whatever type is registered for IAwardProgramCondition.

@@ -68,7 +68,7 @@ Public Class AwardProgramDocuments
             Me.Name = "AwardProgramDocuments"
         End If
 
-        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.AW
+        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.AwardInfo
         Me._ListInterface = GetType(CALNENIX.API.AwardInfo.IAwardProgramDocuments)
         ' The concrete list and item types come from App's interface-to-type mapping, so whatever
         ' type App maps to each interface is what this collection builds.

@@ -66,7 +66,7 @@ Namespace AwardInfo
 		Protected Overrides Sub InitializeClass()
 			' A name given through a constructor is kept; only an empty name gets the default.
 			If Me.Name.Length = 0 Then Me.Name = "AwardPrograms"
-			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum._AWD
+			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.AwardInfo
 			_ListInterface = GetType(CALNENIX.API.AwardInfo.IAwardPrograms)
 			_ListType = App.GetAPITypeForInterface(_ListInterface)
 			_ItemInterface = GetType(CALNENIX.API.AwardInfo.IAwardProgram)

@@ -48,7 +48,7 @@ Public Class AwardReviewerScorings
         ' The default name applies only when none was given, so a name passed with a parent object
         ' is kept.
         If Name.Length = 0 Then Name = "AwardReviewerScorings"
-        CALNENIXNamespace = NamespaceEnum.Awards
+        CALNENIXNamespace = NamespaceEnum.AwardInfo
         ' The list and item interfaces are mapped to concrete types at runtime, so the classes
         ' actually created are whatever the application registers for these interfaces.
         _ListInterface = GetType(IAwardReviewerScorings)

@@ -51,7 +51,7 @@ Namespace BusinessIntelligenceSystemInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "BusinessIntelligenceDashboardReports"
 			End If
-			MyBase.CALNENIXNamespace = NamespaceEnum.BusinessIntelligenceSystems
+			MyBase.CALNENIXNamespace = NamespaceEnum.BusinessIntelligenceSystemInfo
 			' InitializeSchema reads _ListInterface.FullName, so these fields must be assigned
 			' before the schema is built.
 			_ListInterface = GetType(IBusinessIntelligenceDashboardReports)

@@ -45,7 +45,7 @@ Public Class BusinessIntelligenceProductGoals
   Protected Overrides Sub InitializeClass()
     ' Class initialization
     If Me.Name.Length = 0 Then Me.Name = "BusinessIntelligenceProductGoals"
-    Me.CALNENIXNamespace = Enumerations.NamespaceEnum.BusinessIntelligence
+    Me.CALNENIXNamespace = Enumerations.NamespaceEnum.BusinessIntelligenceSystemInfo
     'List interface
     Me._ListInterface = GetType(IBusinessIntelligenceProductGoals)
     ' The concrete list and item types are looked up from the interfaces, so no fixed class is

@@ -66,7 +66,7 @@ Public Class CallCenterParameters
         If Me.Name.Length = 0 Then Me.Name = "CallCenterParameters"
         ' The collection belongs to the MRM namespace, the same subsystem named by the code
         ' properties in the schema.
-        MyBase.CALNENIXNamespace = NamespaceEnum.MRM
+        MyBase.CALNENIXNamespace = NamespaceEnum.CallCenterInfo
 
         ' The interface types are assigned before the concrete types because each concrete type is
         ' looked up from its interface through App.GetAPITypeForInterface.

@@ -66,7 +66,7 @@ Namespace CertificationInfo
             End If
 
             ' Matches the "CRT" subsystem used to look up activity codes further down.
-            CALNENIXNamespace = Enumerations.NamespaceEnum.CRT
+            CALNENIXNamespace = Enumerations.NamespaceEnum.CertificationInfo
 
             ' The list and item types are looked up from their interfaces, so both depend on what
             ' App has registered for them.

@@ -61,7 +61,7 @@ Namespace CertificationInfo
       Me.Name = "CertificationCustomerCertificationRelatedDocuments"
     End If
 
-    Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Certification
+    Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CertificationInfo
 
     _ListInterface = GetType(ICertificationCustomerCertificationRelatedDocuments)
     ' The concrete types come from the interface-to-type mapping rather than being fixed here, so

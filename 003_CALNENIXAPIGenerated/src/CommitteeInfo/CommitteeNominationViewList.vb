@@ -57,7 +57,7 @@ Namespace CommitteeInfo
         If (Me.Name.Length = 0) Then
             Me.Name = "CommitteeNominationViewList"
         End If
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Committees
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CommitteeInfo
         Me._ListInterface = GetType(CALNENIX.API.CommitteeInfo.ICommitteeNominationViewList)
         ' The concrete list and item types are not fixed here. They are whatever App maps the two
         ' interfaces to, so both interface fields must be set before these lookups.

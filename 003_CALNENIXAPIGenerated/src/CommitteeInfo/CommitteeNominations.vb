@@ -60,7 +60,7 @@ Namespace CommitteeInfo
                 ' A name that is already set is kept; only an empty name gets this default.
                 Name = "CommitteeNominations"
             End If
-            CALNENIXNamespace = NamespaceEnum.Committee
+            CALNENIXNamespace = NamespaceEnum.CommitteeInfo
             _ListInterface = GetType(ICommitteeNominations)
             ' The concrete list and item types are resolved through App from their interfaces, so
             ' this class does not fix which item class is created. Each interface must be assigned

@@ -47,7 +47,7 @@ Public Class CommitteeStructureMasters
 		If Me.Name.Length = 0 Then
 			Me.Name = "CommitteeStructureMasters"
 		End If
-		CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Command
+		CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CommitteeInfo
 		_ListInterface = GetType(CALNENIX.API.CommitteeInfo.ICommitteeStructureMasters)
 		' Concrete types are looked up from the interfaces at runtime, so the registered
 		' implementation is used.

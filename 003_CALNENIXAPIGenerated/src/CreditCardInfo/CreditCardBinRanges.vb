@@ -71,7 +71,7 @@ Namespace CreditCardInfo
             If Me.Name.Length = 0 Then Me.Name = "CreditCardBinRanges"
 
             'Specifies this classes namespace within the framework schema (illustrated in method InitializeSchema).
-            Me.CALNENIXNamespace = NamespaceEnum.CCP
+            Me.CALNENIXNamespace = NamespaceEnum.CreditCardInfo
 
             'Specifies the List interface for this object class; and the 
             '  concrete class that should be instantiated for this class's List type.

@@ -39,7 +39,7 @@ Namespace CreditCardInfo
       If (Me.Name.Length = 0) Then
         Me.Name = "CreditCardReqAnswerViewList"
       End If
-      CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.Generated
+      CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.CreditCardInfo
       _ListInterface = GetType(ICreditCardReqAnswerViewList)
       _ListType = [Global].App.GetAPITypeForInterface(_ListInterface)
       _ItemInterface = GetType(ICreditCardReqAnswerView)

@@ -60,7 +60,7 @@ Public Class CustomerAPVendors
         If Name.Length = 0 Then    
             Name = "CustomerAPVendors"   
         End IF
-        CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.Customer_Info
+        CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.CustomerInfo
         _ListInterface = GetType(API.CustomerInfo.ICustomerAPVendors)
         ' List and item types are resolved from their interfaces, so the collection creates
         ' whatever implementations App maps ICustomerAPVendor(s) to.

@@ -49,7 +49,7 @@ Namespace CustomerInfo
             ' The name is set only when it is empty, so a name passed to New(Name, ParentObject)
             ' is kept.
             If Me.Name.Length = 0 Then Me.Name = "CustomerActivities"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.tmsCI
+            CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
             ' Each interface is assigned before its concrete type is resolved from it through App.
             ' _ListInterface must be set here before InitializeSchema reads its FullName.
             _ListInterface = GetType(ICustomerActivities)

@@ -30,7 +30,7 @@ Public Class CustomerActivitySubjects
         ' The default name applies only when none was supplied, so a name given through the (Name,
         ' ParentObject) constructor is kept.
         If Name.Length = 0 Then Name = "CustomerActivitySubjects"
-        CALNENIXNamespace = Enumerations.NamespaceEnum.CUS
+        CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
         _ListInterface = GetType(API.CustomerInfo.ICustomerActivitySubjects)
         ' The concrete list and item types are resolved from their interfaces through
         ' App.GetAPITypeForInterface, so whatever that mapping returns is what gets created.

@@ -29,7 +29,7 @@ Public Class CustomerActivityTextList
     Protected Overrides Sub InitializeClass()
         ' The default name applies only when none was supplied through a constructor.
         If Name.Length = 0 Then Name = "CustomerActivityTextList"
-        CALNENIXNamespace = Enumerations.NamespaceEnum.CUS
+        CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
         _ListInterface = GetType(API.CustomerInfo.ICustomerActivityTextList)
         _ListType = App.GetAPITypeForInterface(_ListInterface)
         _ItemInterface = GetType(API.CustomerInfo.ICustomerActivityText)

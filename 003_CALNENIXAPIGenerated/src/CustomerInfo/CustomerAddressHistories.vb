@@ -47,7 +47,7 @@ Public Class CustomerAddressHistories
         ' The list and item interfaces must be assigned before the matching GetAPITypeForInterface
         ' calls that read them. InitializeSchema also reads _ListInterface, so this method has to
         ' run first.
-        CALNENIXNamespace = NamespaceEnum.Generated_CustomerInfo 
+        CALNENIXNamespace = NamespaceEnum.CustomerInfo 
         _ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerAddressHistories)
 		' The concrete list and item types are looked up through Global.App at runtime rather than
 		' being fixed in this class.

@@ -46,7 +46,7 @@ Namespace CustomerInfo
             ' The default name applies only when the constructor left Name empty, so a name passed
             ' in with a parent object is kept.
             If Name.Length = 0 Then Name = "CustomerAlerts"
-            Me.CALNENIXNamespace = NamespaceEnum.CustomerInfoRoot
+            Me.CALNENIXNamespace = NamespaceEnum.CustomerInfo
             ' InitializeSchema reads _ListInterface.FullName for the schema name, so this must be
             ' assigned before the schema is built.
             Me._ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerAlerts)

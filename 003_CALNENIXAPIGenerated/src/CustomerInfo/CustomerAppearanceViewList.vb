@@ -52,7 +52,7 @@ Namespace CustomerInfo
             ' The default name is applied only when the name is empty, so a name already set is
             ' kept.
             If Name.Length = 0 Then Name = "CustomerAppearanceViewList"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerNS
+            CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
             _ListInterface = GetType(CustomerInfoApi.ICustomerAppearanceViewList)
             ' The concrete list and item types are resolved from their interfaces at run time
             ' rather than fixed in this class.

@@ -37,7 +37,7 @@ Public Class CustomerAuditSetupList
         ' Sets the default name only when none was given, so a name passed to the (Name,
         ' ParentObject) constructor is kept.
         If (Name.Length = 0) Then Name = "CustomerAuditSetupList"
-        CALNENIXNamespace = NamespaceEnum.CUSTOMER_INFO
+        CALNENIXNamespace = NamespaceEnum.CustomerInfo
         _ListInterface = GetType(ICustomerAuditSetupList)
         ' Concrete types are looked up from the interfaces rather than fixed here, so list and
         ' item creation follow whatever type App maps to each interface.

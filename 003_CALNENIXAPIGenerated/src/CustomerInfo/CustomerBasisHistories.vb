@@ -31,7 +31,7 @@ Public Class CustomerBasisHistories
         If Me.Name.Length = 0 Then
             Me.Name = "CustomerBasisHistories"
         End If
-        CALNENIXNamespace = Enumerations.NamespaceEnum.CUSTOMER_BASIS_HISTORY
+        CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
         _ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerBasisHistories)
         ' The list and item types are resolved at run time from their interfaces rather than being
         ' fixed in this class.

@@ -52,7 +52,7 @@ Namespace CustomerInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "CustomerCommentHouseholdMemberViewList"
             End If
-            CALNENIXNamespace = NamespaceEnum.Customer
+            CALNENIXNamespace = NamespaceEnum.CustomerInfo
             ' List and item types are resolved from their interfaces through App, so another type
             ' registered for an interface replaces these.
             _ListInterface = GetType(ICustomerCommentHouseholdMemberViewList)

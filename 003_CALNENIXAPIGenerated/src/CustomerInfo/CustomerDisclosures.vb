@@ -44,7 +44,7 @@ Namespace CustomerInfo
             ' A name is only defaulted when none was given, so a name passed to the (Name,
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "CustomerDisclosures"
-            Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.CALNENIX_CUSTOMER
+            Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.CustomerInfo
             ' InitializeSchema reads _ListInterface.FullName for the schema name, so this must be
             ' set before the schema is built.
             _ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerDisclosures)

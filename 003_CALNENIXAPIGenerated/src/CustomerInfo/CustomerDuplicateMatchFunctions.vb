@@ -51,7 +51,7 @@ Public Class CustomerDuplicateMatchFunctions
             Name = "CustomerDuplicateMatchFunctions"
         End If
 
-        CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.Customer
+        CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.CustomerInfo
 
         ' Both the list type and the item type are found by asking App for the type mapped to each
         ' interface. Items may therefore be of a type other than CustomerDuplicateMatchFunction if

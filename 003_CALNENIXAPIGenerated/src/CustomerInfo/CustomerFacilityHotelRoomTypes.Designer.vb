@@ -39,7 +39,7 @@ Partial Public Class CustomerFacilityHotelRoomTypes
         If Name.Length = 0 Then
             Name = "CustomerFacilityHotelRoomTypes"
         End If
-        CALNENIXNamespace = Enums.NamespaceEnum.customer_info
+        CALNENIXNamespace = Enums.NamespaceEnum.CustomerInfo
         _ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerFacilityHotelRoomTypes)
         _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
         _ItemInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerFacilityHotelRoomType)

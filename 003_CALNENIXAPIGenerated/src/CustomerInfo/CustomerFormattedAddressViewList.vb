@@ -30,7 +30,7 @@ Partial Public Class CustomerFormattedAddressViewList
 		' A name passed to the constructor is kept; the default applies only when the name is
 		' empty.
 		If Me.Name.Length = 0 Then Me.Name = "CustomerFormattedAddressViewList"
-		Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Customer
+		Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CustomerInfo
 		Me._ListInterface = GetType(I.CustomerInfo.ICustomerFormattedAddressViewList)
 		Me._ListType = App.GetAPITypeForInterface(Me._ListInterface)
 		Me._ItemInterface = GetType(I.CustomerInfo.ICustomerFormattedAddressView)

@@ -52,7 +52,7 @@ Namespace CustomerInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "CustomerHouseholds"
 			End If
-			MyBase.CALNENIXNamespace = Enumerations.NamespaceEnum.Customer
+			MyBase.CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
 			MyBase._ListInterface = GetType(ICustomerHouseholds)
 			MyBase._ListType = [Global].App.GetAPITypeForInterface(_ListInterface)
 			MyBase._ItemInterface = GetType(ICustomerHousehold)

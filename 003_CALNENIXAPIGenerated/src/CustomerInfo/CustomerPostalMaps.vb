@@ -45,7 +45,7 @@ Namespace CustomerInfo
       If Name.Length = 0 Then
         Name = "CustomerPostalMaps"
       End If
-      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CALNENIX
+      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CustomerInfo
       _ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerPostalMaps)
       ' List and item types are resolved through App, so a registered subclass is created in place
       ' of the generated class.

@@ -45,7 +45,7 @@ Namespace CustomerInfo
                 Name = "CustomerProductRelationshipsViewList"
             End If
 
-            CALNENIXNamespace = Enumerations.NamespaceEnum.Customer
+            CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
             _ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerProductRelationshipsViewList)
             ' The list and item types come from the interface registration, so a registered
             ' override type is the one that gets created.

@@ -64,7 +64,7 @@ Namespace CustomerInfo
                 Name = "CustomerProducts"
             End If
 
-            Me.CALNENIXNamespace = NamespaceEnum.Customer
+            Me.CALNENIXNamespace = NamespaceEnum.CustomerInfo
 
             ' InitializeSchema names the schema from _ListInterface, so it has to be set here. The
             ' concrete list and item types are resolved from the interfaces through App.

@@ -55,7 +55,7 @@ Public Class CustomerScoreRollupInfoList
     ''' </summary>
     Protected Overrides Sub InitializeClass()
         If Name.Length = 0 Then Name = "CustomerScoreRollupInfoList"
-        CALNENIXNamespace = NamespaceEnum.CALNENIXCustomerInfo
+        CALNENIXNamespace = NamespaceEnum.CustomerInfo
         ' Each interface field must be set before the type lookup on the next line reads it.
         ' InitializeSchema also reads _ListInterface.FullName, so it relies on this assignment.
         _ListInterface = GetType(API.CustomerInfo.ICustomerScoreRollupInfoList)

@@ -66,7 +66,7 @@ Namespace CustomerInfo
 			' A name passed to a constructor is kept, and the default applies only when none was
 			' given.
 			If Name.Length = 0 Then Name = "CustomerSocialScores"
-			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.API_CustomerInfo
+			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CustomerInfo
 			_ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerSocialScores)
 			' The concrete list type is resolved from the interface, so _ListInterface must be
 			' assigned before this line.

@@ -50,7 +50,7 @@ Namespace CustomerInfo
         Protected Overrides Sub InitializeClass()
 
             If Name.Length = 0 Then Name = "CustomerSpecialNeeds"
-            CALNENIXNamespace = NamespaceEnum.Customer_Information
+            CALNENIXNamespace = NamespaceEnum.CustomerInfo
             _ListInterface = GetType(API.CustomerInfo.ICustomerSpecialNeeds)
             _ListType = [Global].App.GetAPITypeForInterface(_ListInterface)
             _ItemInterface = GetType(API.CustomerInfo.ICustomerSpecialNeed)

@@ -38,7 +38,7 @@ Namespace CustomerInfo
       If Me.Name.Length = 0 Then
         Me.Name = "CustomerSpecialties"
       End If
-      Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Customers
+      Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CustomerInfo
       ' The interface must be set before the type lookup on the next line, which reads it.
       _ListInterface = GetType(ICustomerSpecialties)
       _ListType = App.GetApiTypeForInterface(_ListInterface)

@@ -35,7 +35,7 @@ Public Class CustomerStateChapterMaps
         ' A name passed through the Name/ParentObject constructor is kept, and the default applies
         ' only when the name is empty.
         If Me.Name.Length = 0 Then Me.Name = "CustomerStateChapterMaps"
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Customer
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CustomerInfo
         Me._ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerStateChapterMaps)
         ' List and item types are resolved through App from their interfaces, so they may differ
         ' from the classes in this namespace.

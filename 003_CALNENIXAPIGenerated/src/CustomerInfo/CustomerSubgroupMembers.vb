@@ -46,7 +46,7 @@ Namespace CustomerInfo
             ' The class name is only a default. A name passed to the (Name, ParentObject)
             ' constructor is kept.
             If Name.Length = 0 Then Name = "CustomerSubgroupMembers" ' No need to specify Name if it is the same as the class name
-            CALNENIXNamespace = NamespaceEnum.Customer              ' Namespace to which this object belongs.
+            CALNENIXNamespace = NamespaceEnum.CustomerInfo              ' Namespace to which this object belongs.
             _ListInterface = GetType(ICustomerSubgroupMembers)
             ' The concrete list and item types come from App at runtime rather than being fixed
             ' here. Each interface must be assigned before its lookup, because the lookup reads

@@ -34,7 +34,7 @@ Namespace CustomerInfo
 			' The default name is applied only when none was given, so a name passed through the
 			' (Name, ParentObject) constructor is kept.
 			If Me.Name.Length = 0 Then Me.Name = "CustomerVolunteerEvaluations"
-			Me.CALNENIXNamespace = Enumerations.NamespaceEnum.CUS
+			Me.CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
 			Me._ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerVolunteerEvaluations)
 			' List and item types are looked up from their interfaces at run time, so the concrete
 			' classes come from Global.App's mapping rather than being fixed here.

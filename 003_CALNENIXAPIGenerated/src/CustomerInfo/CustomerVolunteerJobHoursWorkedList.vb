@@ -41,7 +41,7 @@ Public Class CustomerVolunteerJobHoursWorkedList
 		If Me.Name.Length = 0 Then
 			Me.Name = "CustomerVolunteerJobHoursWorkedList"
 		End If
-		MyBase.CalnenixNamespace = Enumerations.NamespaceEnum.CUS
+		MyBase.CalnenixNamespace = Enumerations.NamespaceEnum.CustomerInfo
 		_ListInterface = GetType(API.CustomerInfo.ICustomerVolunteerJobHoursWorkedList)
 		' The concrete list and item classes are looked up from their interfaces at run time, not
 		' fixed in this file.

@@ -40,7 +40,7 @@ Public Class CustomerVolunteerQualifActivities
 		' The default name is applied only when no name was supplied, so a name passed to the
 		' named constructor is kept.
 		If Me.Name.Length = 0 Then Name = "CustomerVolunteerQualifActivities"
-		CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfoEnum
+		CALNENIXNamespace = Enumerations.NamespaceEnum.CustomerInfo
         ' The concrete list and item types are resolved from their interfaces through App rather
         ' than named directly. _ListInterface is also read later, when the schema is named.
         _ListInterface = GetType(CALNENIX.API.CustomerInfo.ICustomerVolunteerQualifActivities)

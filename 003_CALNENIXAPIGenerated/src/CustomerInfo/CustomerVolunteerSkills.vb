@@ -41,7 +41,7 @@ Namespace CustomerInfo
 			' A name passed to the Name/ParentObject constructor is kept. The default applies only
 			' when the name is empty.
 			If Name.Length = 0 Then Name = "CustomerVolunteerSkills"
-			CALNENIXNamespace = NamespaceEnum.Customer
+			CALNENIXNamespace = NamespaceEnum.CustomerInfo
 			_ListInterface = GetType(ICustomerVolunteerSkills)
 			' _ListInterface must be assigned first, because the list type is resolved from it.
 			' The item type is resolved the same way below.

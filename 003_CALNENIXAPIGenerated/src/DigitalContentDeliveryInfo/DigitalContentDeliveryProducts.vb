@@ -38,7 +38,7 @@ Public Class DigitalContentDeliveryProducts
     If Me.Name.Length = 0 Then
       Me.Name = "DigitalContentDeliveryProducts"
     End If
-    CALNENIXNamespace = global.CALNENIX.Enumerations.NamespaceEnum.DigitalContentDelivery
+    CALNENIXNamespace = global.CALNENIX.Enumerations.NamespaceEnum.DigitalContentDeliveryInfo
     ' Set InterfaceType and ItemType
     _ListInterface = GetType(global.CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliveryProducts)
     ' Both types resolve through GetAPITypeForInterface, so a type registered for an interface

@@ -77,7 +77,7 @@ Namespace ExhibitionInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "ExhibitionSpaceReductionFees"
 			End If
-			Me.CALNENIXNamespace = NamespaceEnum.Exhibitions
+			Me.CALNENIXNamespace = NamespaceEnum.ExhibitionInfo
 			Me._ListInterface = GetType(IExhibitionSpaceReductionFees)
 			' The concrete list and item types are resolved from the interfaces through App, so
 			' they may differ from this class and its item class.

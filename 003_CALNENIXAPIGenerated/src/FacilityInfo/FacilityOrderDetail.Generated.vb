@@ -244,7 +244,7 @@ Namespace FacilityInfo
 			' The default name is applied only when none was given, so a name passed to the (Name,
 			' ParentObject) constructor is kept.
 			If Me.Name.Length = 0 Then Me.Name = "FacilityProductFacilities"
-			Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Facility
+			Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FacilityInfo
 			Me._ListInterface = GetType(CALNENIX.API.FacilityInfo.IFacilityProductFacilities)
 			' The concrete list and item types are resolved from their interfaces at run time, so
 			' both interfaces must have a registered implementation.

@@ -43,7 +43,7 @@ Public Class FacilityOrderDetailOptions
         Protected Overrides Sub InitializeClass()
             'Initialize the object
             If Me.Name.Length = 0 Then Me.Name = "FacilityOrderDetailOptions"
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FAC
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FacilityInfo
             _ListInterface = GetType(CALNENIX.API.FacilityInfo.IFacilityOrderDetailOptions)
             ' List and item types are resolved at run time from their interfaces rather than named
             ' directly, so this class follows whatever concrete type App returns for each

@@ -45,7 +45,7 @@ Public Class FacilityOrderDetails
       Me.Name = "FacilityOrderDetails"
     End If
 
-    Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Facility
+    Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FacilityInfo
     ' InitializeSchema reads _ListInterface for the schema name, so it depends on this field
     ' having been set.
     Me._ListInterface = GetType(CALNENIX.API.FacilityInfo.IFacilityOrderDetails)

@@ -67,7 +67,7 @@ Namespace FacilityInfo
             End If
 
 
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Facilities
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FacilityInfo
 
             ' InitializeSchema reads _ListInterface.FullName for the schema name, so this must be
             ' assigned before the schema is built.

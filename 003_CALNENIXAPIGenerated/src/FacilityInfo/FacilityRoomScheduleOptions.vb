@@ -48,7 +48,7 @@ Namespace FacilityInfo
         ' A default name is filled in only when none was given, so a name passed to New(Name,
         ' ParentObject) is kept.
         If Me.Name.Length = 0 Then Me.Name = "FacilityRoomScheduleOptions"
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Facility
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FacilityInfo
         Me._ListInterface = GetType(IFacilityRoomScheduleOptions)
         ' The concrete list and item types are resolved from their interfaces at run time, so
         ' whatever type App maps each interface to is the one used.

@@ -39,7 +39,7 @@ Namespace FacilityInfo
             If Name.Length = 0 Then
                 Name = "FacilityViewList"
             End If
-            Me.CALNENIXNamespace = NamespaceEnum.FacilityInfoNamespace
+            Me.CALNENIXNamespace = NamespaceEnum.FacilityInfo
             Me._ListInterface = GetType(CALNENIX.API.FacilityInfo.IFacilityViewList)
             Me._ListType = App.GetAPITypeForInterface(Me._ListInterface)
 

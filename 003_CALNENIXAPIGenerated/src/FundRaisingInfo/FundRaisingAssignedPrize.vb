@@ -44,7 +44,7 @@ Protected Overrides Sub InitializeClass()
     If Name.Length = 0 Then
         Name = "FundRaisingEventAssignedPrizes"
     End If
-    CALNENIXNamespace = NamespaceEnum.FND
+    CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
     _ListInterface = GetType(IFundRaisingEventAssignedPrizes)
     ' The concrete list and item types are looked up from their interfaces through App rather than
     ' fixed here.

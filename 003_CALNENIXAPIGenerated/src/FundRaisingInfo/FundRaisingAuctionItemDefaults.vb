@@ -48,7 +48,7 @@ Public Class FundRaisingAuctionItemDefaults
         ' A name given through the Name/ParentObject constructor is kept. The default name applies
         ' only when none was set.
         If Name.Length = 0 Then Name = "FundRaisingAuctionItemDefaults"
-        CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaising
+        CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
         _ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingAuctionItemDefaults)
         ' The concrete list and item types come from the interfaces through App, not from class
         ' names written here.

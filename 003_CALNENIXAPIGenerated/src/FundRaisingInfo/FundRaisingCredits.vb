@@ -45,7 +45,7 @@ Implements API.FundRaisingInfo.IFundRaisingCredits
         If Me.Name.Length = 0 Then
             Me.Name = "FundRaisingCredits"
         End If
-        CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaising
+        CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
 
         _ListInterface = GetType(API.FundRaisingInfo.IFundRaisingCredits)
         ' Concrete types come from App.GetAPITypeForInterface, so a type registered for either

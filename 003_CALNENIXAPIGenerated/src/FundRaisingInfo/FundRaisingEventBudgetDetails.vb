@@ -64,7 +64,7 @@ Public Class FundRaisingEventBudgetDetails
             Name = "FundRaisingEventBudgetDetails"
         End If
 
-        CALNENIXNamespace = Enumerations.NamespaceEnum.FUNDRAISING
+        CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
         ' InitializeSchema names the schema from _ListInterface, and this is the only place it is
         ' set here.
         _ListInterface = GetType(IFundRaisingEventBudgetDetails)

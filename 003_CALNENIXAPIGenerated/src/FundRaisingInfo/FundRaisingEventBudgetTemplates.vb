@@ -37,7 +37,7 @@ Namespace FundRaisingInfo
             ' A name given through the Name constructor is kept. The class name is used only when
             ' Name is empty.
             If Name.Length = 0 Then Name = "FundRaisingEventBudgetTemplates"
-            CALNENIXNamespace = NamespaceEnum.Fund
+            CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
             _ListInterface = GetType(IFundRaisingEventBudgetTemplates)
             ' Concrete list and item types are resolved from the interfaces at run time, so they
             ' follow whatever App maps them to.

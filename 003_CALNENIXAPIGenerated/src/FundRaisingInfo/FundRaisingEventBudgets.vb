@@ -52,7 +52,7 @@ Public Class FundRaisingEventBudgets
   Protected Overrides Sub InitializeClass()
     ' A name that is already set is kept; the default is applied only when Name is empty.
     If Me.Name.Length = 0 Then Me.Name = "FundRaisingEventBudgets"
-    CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CALNENIX_API_ModuleNamespace
+    CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
     _ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgets)
     ' The concrete list and item classes are looked up from their interfaces, so these fields
     ' depend on _ListInterface and _ItemInterface being set first.

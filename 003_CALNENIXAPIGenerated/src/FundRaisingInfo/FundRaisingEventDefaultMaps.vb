@@ -56,7 +56,7 @@ Namespace FundRaisingInfo
             If Name.Length = 0 Then
                 Name = "FundRaisingEventDefaultMaps"
             End If
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FND
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
             _ListInterface = GetType(IFundRaisingEventDefaultMaps)
             _ListType = App.GetAPITypeForInterface(_ListInterface)
             _ItemInterface = GetType(IFundRaisingEventDefaultMap)

@@ -46,7 +46,7 @@ Public Class FundRaisingEventProducts
       ' The default name is applied only when none was given, so a name passed to the (Name,
       ' ParentObject) constructor is kept.
       If Me.Name.Length = 0 Then Me.Name = "FundRaisingEventProducts"
-      Me.CALNENIXNamespace = NamespaceEnum.FndNs
+      Me.CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
       Me._ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventProducts)
       ' Concrete types come from Global.App, not from this file. The DirectCast calls in Item,
       ' AddNew and CreateNew need the resolved item type to implement IFundRaisingEventProduct, or

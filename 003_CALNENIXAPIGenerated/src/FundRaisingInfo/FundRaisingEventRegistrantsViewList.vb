@@ -50,7 +50,7 @@ Namespace FundRaisingInfo
             ' A name passed to the Name/ParentObject constructor is kept. Only an empty name gets
             ' replaced by the default list name.
             If Me.Name.Length = 0 Then Me.Name = "FundRaisingEventRegistrantsViewList"
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaising
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
             Me._ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingEventRegistrantsViewList)
             ' The concrete list and item types are looked up from their interfaces at run time, so
             ' whatever type the application registers for each interface is the one created.

@@ -298,7 +298,7 @@ Namespace FundRaisingInfo
             ' A name already given through the Name/ParentObject constructor is kept. The default
             ' applies only when the name is empty.
             If Me.Name.Length = 0 Then Me.Name = "FundRaisingEventRelatedCustomerViewList"
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaising
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
             Me._ListInterface = GetType(IFundRaisingEventRelatedCustomerViewList)
             ' The concrete list type is resolved from the interface, so _ListInterface must be set
             ' first.

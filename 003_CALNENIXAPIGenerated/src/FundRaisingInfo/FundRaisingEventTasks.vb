@@ -47,7 +47,7 @@ Namespace FundRaisingInfo
             ' constructor survives initialization.
             If Me.Name.Length = 0 Then Me.Name = "FundRaisingEventTasks"
 
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaising
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
 
             ' Set up the list implementor
             Me._ListInterface = GetType(IFundRaisingEventTasks)

@@ -62,7 +62,7 @@ Public Class FundRaisingEventTeamLinkHistoryViewList
       Name = "FundRaisingEventTeamLinkHistoryViewList"
     End If
 
-    CALNENIXNamespace = Enumerations.NamespaceEnum.Fnd
+    CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
     _ListInterface = GetType(IFundRaisingEventTeamLinkHistoryViewList)
     ' Must follow the assignment above, since it resolves the concrete list type from
     ' _ListInterface; the item pair below keeps the same order.

@@ -52,7 +52,7 @@ Namespace FundRaisingInfo
          ' The name is replaced only when empty, so a name given to the (Name, ParentObject)
          ' constructor is kept.
          If Me.Name.Length = 0 Then Name = "FundRaisingEventTeamLinks"
-         Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.FundRaisingExpRev
+         Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
 
          ' InitializeSchema reads _ListInterface.FullName, so this field must be set before the
          ' schema is built. The concrete list and item types are resolved through

@@ -40,7 +40,7 @@ Namespace FundRaisingInfo
             If Name.Length = 0 Then
                 Name = "FundRaisingEventTeamViewList" ' /*--{x-----}--*/
             End If
-            CALNENIXNamespace = NamespaceEnum.FundRaisingInfoBO
+            CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
             _ListInterface = GetType(IFundRaisingEventTeamViewList)
             ' List and item types are resolved from their interfaces through App. Whatever type is
             ' registered for each interface is created, rather than a fixed class.

@@ -48,7 +48,7 @@ Namespace FundRaisingInfo
 			' A name already given through New(Name, ParentObject) is kept. The type name is used
 			' only when none was supplied.
 			If Me.Name.Length = 0 Then Me.Name = "FundRaisingFundProductAccountDefaults"
-			Me.CALNENIXNamespace = NamespaceEnum.FundRaisingInfoNamespace
+			Me.CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
 			Me._ListInterface = GetType(IFundRaisingFundProductAccountDefaults)
 			' The concrete list type is looked up from the interface at run time, so it must be
 			' set after _ListInterface.

@@ -39,7 +39,7 @@ Public Class FundRaisingFunds
         ' A name already given through the Name/ParentObject constructor is kept. The default is
         ' used only when the name is empty.
         If Name.Length = 0 Then Name = "FundRaisingFunds"
-        CalnenixNameSpace = CALNENIX.Enumerations.NamespaceEnum.CALNENIX_FundRaisingInfo
+        CalnenixNameSpace = CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
         _ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingFunds)
         ' The list and item types are resolved from their interfaces through [Global].App rather
         ' than fixed in this class.

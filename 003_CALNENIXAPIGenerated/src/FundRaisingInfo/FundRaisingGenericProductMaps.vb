@@ -47,7 +47,7 @@ Public Class FundRaisingGenericProductMaps
         ' ParentObject) constructor.
         If Name.Length = 0 Then Name = "FundRaisingGenericProductMaps"
 
-        CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaising
+        CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
         ' Each interface is set before its concrete type is resolved from it through App.
         _ListInterface = GetType(IFundRaisingGenericProductMaps)
         _ListType = App.GetAPITypeForInterface(_ListInterface)

@@ -55,7 +55,7 @@ Namespace FundRaisingInfo
 
         Protected Overrides Sub InitializeClass()
             If Me.Name.Length = 0 Then Me.Name = "FundRaisingHouseholdCredits"
-            CALNENIXNamespace = NamespaceEnum.Fundraising
+            CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
             _ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingHouseholdCredits)
             _ListType = App.GetAPITypeForInterface(_ListInterface)
             _ItemInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingHouseholdCredit)

@@ -44,7 +44,7 @@ Public Class FundRaisingMovesPlanTemplates
     ''' </summary>
     Protected Overrides Sub InitializeClass()
         If Me.Name.Length = 0 Then Me.Name = "FundRaisingMovesPlanTemplates"
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CALNENIX_FundRaisingInfo
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
         Me._ListInterface = GetType(API.FundRaisingInfo.IFundRaisingMovesPlanTemplates)
         Me._ListType = [Global].App.GetAPITypeForInterface(Me._ListInterface)
         Me._ItemInterface = GetType(API.FundRaisingInfo.IFundRaisingMovesPlanTemplate)

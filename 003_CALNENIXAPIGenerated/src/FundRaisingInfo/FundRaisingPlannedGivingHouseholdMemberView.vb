@@ -76,7 +76,7 @@ Namespace FundRaisingInfo
     Protected Overrides Sub InitializeClass()
       ' Only an empty name is replaced, so a name already set is kept.
       If Name.Length = 0 Then Name = "FundRaisingPlannedGivingHouseholdMemberViewList"
-      CALNENIXNamespace = NamespaceEnum.FND
+      CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
       _ListInterface = GetType(IFundRaisingPlannedGivingHouseholdMemberViewList)
       ' The list and item types are resolved from the interfaces at run time, not fixed to the
       ' classes in this file.

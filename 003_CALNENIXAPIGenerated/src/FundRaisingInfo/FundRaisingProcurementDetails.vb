@@ -43,7 +43,7 @@ Namespace FundRaisingInfo
             ' Only an empty name is replaced, so a name given to the (Name, ParentObject)
             ' constructor survives initialization.
             If Me.Name.Length = 0 Then Me.Name = "FundRaisingProcurementDetails"
-            CALNENIXNamespace = NamespaceEnum.FundRaising
+            CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
             _ListInterface = GetType(IFundRaisingProcurementDetails)
             ' The concrete list and item types are looked up from their interfaces through App.
             ' That mapping, not this class, decides which classes are created.

@@ -51,7 +51,7 @@ Namespace FundRaisingInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "FundRaisingProcurementHistories"
             End If
-            CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaising
+            CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
             ' Each interface is assigned before its concrete type is resolved from it; swapping
             ' the pairs would pass an unset or stale interface to GetAPITypeForInterface.
             _ListInterface = GetType(IFundRaisingProcurementHistories)

@@ -49,7 +49,7 @@ Namespace FundRaisingInfo
             If Name.Length = 0 Then
                 Name = "FundRaisingProcurementLocationViewList"
             End If
-            CALNENIXNamespace = NamespaceEnum.Generated
+            CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
             _ListInterface = GetType(IFundRaisingProcurementLocationViewList)
             _ListType = App.GetAPITypeForInterface(_ListInterface)
             _ItemInterface = GetType(IFundRaisingProcurementLocationView)

@@ -48,7 +48,7 @@ Partial Public Class FundRaisingProcurements
         If Me.Name.Length = 0 Then
             Me.Name = "FundRaisingProcurements"
         End If
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Fundraising
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
         Me._ListInterface = GetType(IFundRaisingProcurements)
         ' _ListType is derived from _ListInterface, so _ListInterface must be assigned first. The
         ' same order holds for _ItemInterface and _ItemType below. The concrete types are looked

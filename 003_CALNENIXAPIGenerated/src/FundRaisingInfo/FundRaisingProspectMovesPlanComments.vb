@@ -48,7 +48,7 @@ Namespace FundRaisingInfo
     ''' </summary>
     Protected Overrides Sub InitializeClass()
       If Me.Name.Length = 0 Then Me.Name = "FundRaisingProspectMovesPlanComments"
-      CALNENIXNamespace = NamespaceEnum.CALNENIX_FundRaising
+      CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
       _ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlanComments)
       _ListType = GetAPITypeForInterface(_ListInterface)
       _ItemInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlanComment)

@@ -45,7 +45,7 @@ Namespace FundRaisingInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "FundRaisingProspectMovesPlanHouseholdMemberViewList"
             End If
-            CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.zzCALNENIX_Solutions
+            CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
             _ListInterface = GetType(IFundRaisingProspectMovesPlanHouseholdMemberViewList)
             ' List and item types are resolved from their interfaces, so a type registered for the
             ' interface replaces these generated classes.

@@ -56,7 +56,7 @@ Namespace FundRaisingInfo
             ' The default name is applied only when no name was given, so a name passed to the
             ' Name/ParentObject constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "FundRaisingProspectMovesPlanTasks"
-			CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.FundRaising
+			CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
 			_ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlanTasks)
 			' The concrete list and item types come from App's interface mapping rather than being
 			' named here. InitializeSchema reads _ListInterface, so that interface must be set

@@ -70,7 +70,7 @@ Namespace FundRaisingInfo
             If Name.Length = 0 Then Name = "FundRaisingRecognitionHouseholdMemberViewList"
 
             'Set the CALNENIXNamespace
-            Me.CALNENIXNamespace = NamespaceEnum.FND
+            Me.CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
 
             ' Store the type descriptors
             _ListInterface = GetType(IFundRaisingRecognitionHouseholdMemberViewList)

@@ -40,7 +40,7 @@ Public Class FundRaisingRecognitionStructures
         ' A name passed to a constructor is kept. The default is applied only when the name is
         ' empty.
         If Me.Name.Length = 0 Then Me.Name = "FundRaisingRecognitionStructures"
-        CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaising
+        CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
         Me._ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingRecognitionStructures)
         ' The concrete list and item types are looked up from their interfaces at runtime rather
         ' than referenced directly, so whatever type App maps to the interface is the one created.

@@ -65,7 +65,7 @@ Public Class FundRaisingSolicitorGoals
             Me.Name = "FundRaisingSolicitorGoals"
         End If
 
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaising
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.FundRaisingInfo
 
         ' Set the list and item interface and type
         Me._ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingSolicitorGoals)

@@ -37,7 +37,7 @@ Public Class FundRaisingSolicitorTeamHouseholdMemberViewList
         If Name.Length = 0 Then
             Name = "FundRaisingSolicitorTeamHouseholdMemberViewList"
         End If
-        Me.CALNENIXNamespace = NamespaceEnum.FUND_RAISING
+        Me.CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
         Me._ListInterface = GetType(IFundRaisingSolicitorTeamHouseholdMemberViewList)
         ' The concrete list type is looked up from the interface at runtime rather than named
         ' here, so the type used depends on what App maps to the interface.

@@ -51,7 +51,7 @@ Namespace FundRaisingInfo
             End If
             ' The collection belongs to the fundraising namespace, which is set here along with
             ' its types.
-            CALNENIXNamespace = NamespaceEnum.ns_FundRaising
+            CALNENIXNamespace = NamespaceEnum.FundRaisingInfo
             _ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingSolicitors)
             ' The concrete list and item types are looked up from the interfaces at run time. The
             ' types actually built are whatever the application maps to these interfaces.

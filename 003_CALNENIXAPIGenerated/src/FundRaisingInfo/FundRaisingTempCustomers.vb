@@ -49,7 +49,7 @@ Namespace FundRaisingInfo
     If Me.Name.Length = 0 Then
       Me.Name = "FundRaisingTempCustomers"
     End If
-    Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FND
+    Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
 
     ' The interfaces are stored first because the concrete list and item types are looked up from
     ' them. The types returned by the lookup may be subclasses registered for these interfaces

@@ -52,7 +52,7 @@ Namespace FundRaisingInfo
                 If .Name.Length = 0 Then
                     .Name = "FundRaisingWalkerTransactionsViewList"
                 End If
-                .CALNENIXNamespace = Enumerations.NamespaceEnum.FND
+                .CALNENIXNamespace = Enumerations.NamespaceEnum.FundRaisingInfo
                 ._ListInterface = GetType(CALNENIX.API.FundRaisingInfo.IFundRaisingWalkerTransactionsViewList)
                 ' List and item types are looked up by interface, so a type registered for the
                 ' interface at runtime is used instead of this class.

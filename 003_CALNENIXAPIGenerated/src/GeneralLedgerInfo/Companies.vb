@@ -238,7 +238,7 @@ Protected Overrides Sub InitializeClass()
 		' the default.
 		If Name.Length = 0 Then Name = "GLAccountMasters" 'Do not localize
 		
-		Me.CALNENIXNamespace = Enumerations.NamespaceEnum.GL
+		Me.CALNENIXNamespace = Enumerations.NamespaceEnum.GeneralLedgerInfo
 		Me._ListInterface = GetType(CALNENIX.API.GeneralLedgerInfo.IGLAccountMasters)
 		' The concrete list type is resolved from the interface assigned on the line above, so
 		' these two lines must stay in this order.

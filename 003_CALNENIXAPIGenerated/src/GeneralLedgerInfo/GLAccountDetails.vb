@@ -45,7 +45,7 @@ Public Class GLAccountDetails
     ' name is replaced.
     If Name.Length = 0 Then Name = "GLAccountDetails"
 
-    CALNENIXNamespace = Enumerations.NamespaceEnum.GeneralLedger
+    CALNENIXNamespace = Enumerations.NamespaceEnum.GeneralLedgerInfo
     _ListInterface = GetType(IGLAccountDetails)
     ' List and item types come from whatever App has registered for the interfaces, not from fixed
     ' classes.

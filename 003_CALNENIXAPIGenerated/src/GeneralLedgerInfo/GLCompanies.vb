@@ -30,7 +30,7 @@ Public Class GLCompanies
       Name = "GLCompanies"
     End If
 
-    Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.GeneralLedger
+    Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.GeneralLedgerInfo
     Me._ListInterface = GetType(CALNENIX.API.GeneralLedgerInfo.IGLCompanies)
     ' List and item types are resolved from their interfaces through Global.App, so the type
     ' registered for each interface is used instead of a fixed class.

@@ -37,7 +37,7 @@ Namespace GeneralLedgerInfo
 
             ' Only supplies a default. A name passed to the Name/ParentObject constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "GLProductAccountDefaults"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.GeneralLedger
+            CALNENIXNamespace = Enumerations.NamespaceEnum.GeneralLedgerInfo
             _ListInterface = GetType(IGLProductAccountDefaults)
             ' The concrete list and item types are looked up from their interfaces. Each interface
             ' field must therefore be assigned before the line that looks it up.

@@ -35,7 +35,7 @@ Namespace GeneralLedgerInfo
       ' A name given through a constructor is kept, and the default is used only when none was
       ' set.
       If Me.Name.Length = 0 Then Me.Name = "GLShippingAccounts"
-      Me.CALNENIXNamespace = NamespaceEnum.GeneralLedger
+      Me.CALNENIXNamespace = NamespaceEnum.GeneralLedgerInfo
       _ListInterface = GetType(CALNENIX.API.GeneralLedgerInfo.IGLShippingAccounts)
       ' The list and item types are looked up from their interfaces at run time rather than fixed
       ' here.

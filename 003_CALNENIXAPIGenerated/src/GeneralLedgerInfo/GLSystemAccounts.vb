@@ -52,7 +52,7 @@ Public Class GLSystemAccounts
         If Me.Name.Length = 0 Then
             Me.Name = "GLSystemAccounts"
         End If
-        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.FGL
+        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.GeneralLedgerInfo
 
 
         ' InitializeSchema names the schema from _ListInterface.FullName, so this must be set

@@ -33,7 +33,7 @@ Namespace InventoriedProductInfo
     ''' </summary>
     Protected Overrides Sub InitializeClass()
       If Name.Length = 0 Then Name = "INV610ShipviaMappings"
-      CALNENIXNamespace = NamespaceEnum.I
+      CALNENIXNamespace = NamespaceEnum.InventoriedProductInfo
       _ListInterface = GetType(IINV610ShipviaMappings)
       _ListType = App.GetAPITypeForInterface(_ListInterface)
       _ItemInterface = GetType(IINV610ShipviaMapping)

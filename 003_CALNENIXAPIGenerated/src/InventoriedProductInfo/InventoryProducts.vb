@@ -38,7 +38,7 @@ Namespace InventoriedProductInfo
             ' The default name is set only when none was given, so a name passed to the Name and
             ' ParentObject constructor is kept.
             If Name.Length = 0 Then Me.Name = "InventoryProducts"
-            CALNENIXNamespace = NamespaceEnum.inv
+            CALNENIXNamespace = NamespaceEnum.InventoriedProductInfo
             ' InitializeSchema reads _ListInterface.FullName, so this must be assigned before the
             ' schema is built.
             _ListInterface = GetType(API.InventoriedProductInfo.IInventoryProducts)

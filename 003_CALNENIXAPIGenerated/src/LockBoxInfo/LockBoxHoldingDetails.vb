@@ -23,7 +23,7 @@ Public Class LockBoxHoldingDetails
 		' A name is assigned only when none was given, so the constructor that takes Name and
 		' ParentObject keeps the caller's name.
 		If Me.Name.Length = 0 Then Me.Name = "LockBoxHoldingDetails"
-		CALNENIXNamespace = Enumerations.NamespaceEnum.B13Namespace
+		CALNENIXNamespace = Enumerations.NamespaceEnum.LockBoxInfo
 		_ListInterface =  GetType(CALNENIX.API.LockBoxInfo.ILockBoxHoldingDetails)
 		' The concrete list and item types are resolved from the interfaces through the
 		' application registry rather than fixed here, so this class works with whatever type is

@@ -34,7 +34,7 @@ Namespace LockBoxInfo
             ' Only sets the default name when none was given, so a name passed to the (Name,
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "LockBoxMapDetails"
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.LCK
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.LockBoxInfo
             Me._ListInterface = GetType(CALNENIX.API.LockBoxInfo.ILockBoxMapDetails)
             ' The concrete list and item types are resolved from their interfaces at run time
             ' rather than named here.

@@ -53,7 +53,7 @@ Public Class MarketingEmailColumns
         If Me.Name.Length = 0 Then
             Me.Name = "MarketingEmailColumns"
         End If
-        CALNENIXNamespace = NamespaceEnum.API_MarketingInfo
+        CALNENIXNamespace = NamespaceEnum.MarketingInfo
         ' InitializeSchema reads _ListInterface.FullName, so this must be set before the schema is
         ' built. Each interface is also assigned before App resolves it to a concrete type.
         _ListInterface = GetType(API.MarketingInfo.IMarketingEmailColumns)

@@ -38,7 +38,7 @@ Namespace MarketingInfo
       ' A name passed to the (Name, ParentObject) constructor is kept. The default applies only
       ' when the name is empty.
       If Name.Length = 0 Then Name = "MarketingListServeHistories"
-      CALNENIXNamespace = NamespaceEnum.Marketing
+      CALNENIXNamespace = NamespaceEnum.MarketingInfo
       _ListInterface = GetType(CALNENIX.API.MarketingInfo.IMarketingListServeHistories)
       ' The concrete type comes from the interface lookup, so whatever type is registered for
       ' IMarketingListServeHistories is used here.

@@ -45,7 +45,7 @@ Public Class MarketingMailBroadcasts
         ' This only supplies a default name, so a name passed to the (Name, ParentObject)
         ' constructor is kept.
         If Me.Name.Length = 0 Then Me.Name = "MarketingMailBroadcasts"
-        CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CALNENIX_Mkt
+        CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MarketingInfo
         ' InitializeSchema reads this value as the schema name, so it must be set before the
         ' schema is built.
         _ListInterface = GetType(CALNENIX.API.MarketingInfo.IMarketingMailBroadcasts)

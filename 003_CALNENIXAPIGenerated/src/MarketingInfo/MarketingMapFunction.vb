@@ -35,7 +35,7 @@ Namespace MarketingInfo
 			' The default name applies only when the constructor was not given one.
 			If Name.Length = 0 Then Name = "MarketingMapFunctions"
 			
-			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.tiNamespace_CoreMarketingInfo
+			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MarketingInfo
 			
 			_ListInterface = GetType(CALNENIX.API.MarketingInfo.IMarketingMapFunctions)
 			' The concrete list and item types are looked up from the interfaces at run time, so a

@@ -68,7 +68,7 @@ Public Class MarketingMarketMasters
             Name = "MarketingMarketMasters"
         End If
 
-        CALNENIXNamespace = Enumerations.NamespaceEnum.Marketing
+        CALNENIXNamespace = Enumerations.NamespaceEnum.MarketingInfo
 
         _ListInterface = GetType(CALNENIX.API.MarketingInfo.IMarketingMarketMasters)
         ' The concrete list type comes from the interface registered with App, so a different

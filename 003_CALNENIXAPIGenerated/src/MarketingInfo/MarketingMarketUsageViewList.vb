@@ -49,7 +49,7 @@ Namespace MarketingInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "MarketingMarketUsageViewList"
             End If
-            Me.CALNENIXNamespace = NamespaceEnum.Marketing
+            Me.CALNENIXNamespace = NamespaceEnum.MarketingInfo
             ' The interfaces are fixed here and the concrete list and item types are resolved from
             ' them through App. InitializeSchema reads _ListInterface, so it depends on this
             ' having run first.

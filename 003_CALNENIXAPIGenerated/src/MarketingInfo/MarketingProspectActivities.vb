@@ -53,7 +53,7 @@ Implements IMarketingProspectActivities
         If Name.Length = 0 Then
             Name = "MarketingProspectActivities"
         End If
-        CALNENIXNamespace = NamespaceEnum.markinginfo_lni
+        CALNENIXNamespace = NamespaceEnum.MarketingInfo
         _ListInterface = GetType(IMarketingProspectActivities)
         ' The concrete list and item types are looked up from the interfaces through the
         ' application, so a different class registered for an interface is what gets used.

@@ -41,7 +41,7 @@ Namespace MarketingInfo
     ''' </summary>
     Protected Overrides Sub InitializeClass()
       If Me.Name.Length = 0 Then Me.Name = "MarketingProspects"
-      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Marketing
+      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MarketingInfo
       _ListInterface = GetType(CALNENIX.API.MarketingInfo.IMarketingProspects)
       _ListType = App.GetAPITypeForInterface(_ListInterface)
       _ItemInterface = GetType(CALNENIX.API.MarketingInfo.IMarketingProspect)

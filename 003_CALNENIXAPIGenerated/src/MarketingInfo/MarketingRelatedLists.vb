@@ -50,7 +50,7 @@ Namespace MarketingInfo
       ' The list and item types are resolved through App from the interfaces, so a type registered
       ' for an interface takes the place of these classes. InitializeSchema reads
       ' _ListInterface.FullName, which needs this set first.
-      CALNENIXNamespace = NamespaceEnum.Marketing_info
+      CALNENIXNamespace = NamespaceEnum.MarketingInfo
       _ListInterface = GetType(CALNENIX.API.MarketingInfo.IMarketingRelatedLists)
       _ListType = App.GetAPITypeForInterface(_ListInterface)
       _ItemInterface = GetType(CALNENIX.API.MarketingInfo.IMarketingRelatedList)

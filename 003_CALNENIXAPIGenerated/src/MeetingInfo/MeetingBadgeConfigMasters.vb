@@ -38,7 +38,7 @@ Namespace MeetingInfo
             ' empty.
             If Me.Name.Length = 0 Then Me.Name = "MeetingBadgeConfigMasters"
 
-            Me.CALNENIXNamespace = NamespaceEnum.BUSCMP
+            Me.CALNENIXNamespace = NamespaceEnum.MeetingInfo
             Me._ListInterface = GetType(IMeetingBadgeConfigMasters)
             ' _ListInterface must be assigned on the line above, because the API type is resolved
             ' from it. The same order applies to _ItemInterface and _ItemType below.

@@ -64,7 +64,7 @@ Public Class MeetingProductViewList
         End If
 
         ' Set the programming namespace for the object
-        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Meeting
+        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.MeetingInfo
 
         ' Specify the type of list interface associated with this class
         _ListInterface = GetType(IMeetingProductViewList)

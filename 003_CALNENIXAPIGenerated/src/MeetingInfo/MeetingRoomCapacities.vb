@@ -41,7 +41,7 @@ Namespace MeetingInfo
         ''' </summary>
         Protected Overrides Sub InitializeClass()
             If Name.Length = 0 Then Name = "MeetingRoomCapacities"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.Meeting
+            CALNENIXNamespace = Enumerations.NamespaceEnum.MeetingInfo
 
             _ListInterface = GetType(IMeetingRoomCapacities)
             _ListType = App.GetAPITypeForInterface(_ListInterface)

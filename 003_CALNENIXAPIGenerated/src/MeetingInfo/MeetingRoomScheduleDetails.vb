@@ -71,7 +71,7 @@ Namespace MeetingInfo
                 Name = "MeetingRoomScheduleDetails"
             End If
 
-            CALNENIXNamespace = NamespaceEnum.FacilityMeetingAvailability
+            CALNENIXNamespace = NamespaceEnum.MeetingInfo
 
             ' InitializeSchema names the schema from _ListInterface.FullName, so this field must
             ' be set before the schema is built.

@@ -43,7 +43,7 @@ Namespace MembershipInfo
             ' The default name is used only when none was given, so a name passed to the
             ' constructor is kept.
             If Name.Length = 0 Then Name = "MembershipDirSetupSearches"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.Membership
+            CALNENIXNamespace = Enumerations.NamespaceEnum.MembershipInfo
             _ListInterface = GetType(IMembershipDirSetupSearches)
             ' The list and item types are looked up from their interfaces at run time, so the
             ' concrete types come from whatever the application registers for them.

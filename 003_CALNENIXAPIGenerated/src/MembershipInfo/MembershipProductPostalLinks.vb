@@ -116,7 +116,7 @@ Namespace MembershipInfo
             End If
 
             ' Set the CALNENIX namespace
-            Me.CALNENIXNamespace = NamespaceEnum.CorpMembership
+            Me.CALNENIXNamespace = NamespaceEnum.MembershipInfo
 
             ' Set the interface type
             Me._ListInterface = GetType(IMembershipProductPostalLinks)

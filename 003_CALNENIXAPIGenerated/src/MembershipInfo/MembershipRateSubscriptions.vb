@@ -34,7 +34,7 @@ Namespace MembershipInfo
 			' A name passed to the constructor is kept; the default applies only when the name is
 			' empty.
 			If Name.Length = 0 Then Name = "MembershipRateSubscriptions"
-			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Membership
+			CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MembershipInfo
 			_ListInterface = GetType(CALNENIX.API.MembershipInfo.IMembershipRateSubscriptions)
 			' The concrete list type is resolved from the interface at run time, so it is whatever
 			' type App maps to that interface.

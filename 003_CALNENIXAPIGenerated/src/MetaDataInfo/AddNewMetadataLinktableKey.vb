@@ -76,7 +76,7 @@ Namespace MetaDataInfo
             ' Only an empty name is replaced, so a name given through the Name and ParentObject
             ' constructor is kept. Name must not be Nothing, or Length throws.
             If Name.Length = 0 Then Name = "MetadataLinktableKeys"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.Metadata
+            CALNENIXNamespace = Enumerations.NamespaceEnum.MetaDataInfo
 
             _ListInterface = GetType(CALNENIX.API.MetaDataInfo.IMetadataLinktableKeys)
             ' The concrete types come from App's mapping of each interface, so at run time they

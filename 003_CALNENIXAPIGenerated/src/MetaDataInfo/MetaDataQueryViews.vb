@@ -318,7 +318,7 @@ End Class
         If Name.Length = 0 Then
             Name = "MetaDataQueryViewSecurities"
         End If
-        CALNENIXNamespace = NamespaceEnum.MetaData
+        CALNENIXNamespace = NamespaceEnum.MetaDataInfo
         _ListInterface = GetType(IMetaDataQueryViewSecurities)
         ' List and item types are looked up from their interfaces, so a type registered for the
         ' interface replaces the generated class.

@@ -30,7 +30,7 @@ Public Class MetaDataRequiredFields
     Protected Overrides Sub InitializeClass()
         ' An empty name gets the default. A name passed to the constructor is kept.
         If Name.Length = 0 Then Name = "MetaDataRequiredFields"
-        CALNENIXNamespace = NamespaceEnum.META_DATA_INFO
+        CALNENIXNamespace = NamespaceEnum.MetaDataInfo
         ' The list and item types are resolved from their interfaces. Item casts and Add rely on
         ' these being set.
         _ListInterface = GetType(CALNENIX.API.MetaDataInfo.IMetaDataRequiredFields)

@@ -216,7 +216,7 @@ Namespace MetaDataInfo
         Name = "MetadataDbChangeHistories"
       End If
 
-      CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.TNSmeta_data_info
+      CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.MetaDataInfo
 
       _ListInterface = GetType(CALNENIX.API.MetaDataInfo.IMetadataDbChangeHistories)
       ' The concrete list and item types are resolved from the interfaces, so the interface fields

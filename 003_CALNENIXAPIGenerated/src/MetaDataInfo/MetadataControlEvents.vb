@@ -45,7 +45,7 @@ Public Class MetadataControlEvents
         If Me.Name.Length = 0 Then Me.Name = "MetadataControlEvents"
 
 
-        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Metadata
+        Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MetaDataInfo
 
         ' List and item types are resolved from their interfaces through App, so the types
         ' registered for those interfaces are the ones used. InitializeSchema reads

@@ -36,7 +36,7 @@ Namespace MetaDataInfo
             ' The default name applies only when none was supplied, so a name passed to the
             ' constructor is kept.
             If Name.Length = 0 Then Name = "MetadataFormEvents"
-            CALNENIXNamespace = NamespaceEnum.CALNENIX_Schema
+            CALNENIXNamespace = NamespaceEnum.MetaDataInfo
             _ListInterface = GetType(IMetadataFormEvents)
             ' The concrete list and item types are looked up through App from the interfaces
             ' rather than being fixed to these classes.

@@ -65,7 +65,7 @@ Public Class MetadataGridColumns
 		' The name is only set when it is empty, so a name given to the (Name, ParentObject)
 		' constructor is kept.
 		If Me.Name.Length = 0 Then Me.Name = "MetadataGridColumns"
-		Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Metadata
+		Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MetaDataInfo
 		_ListInterface = GetType(CALNENIX.API.MetaDataInfo.IMetadataGridColumns)
 		' The concrete list and item types are looked up from their interfaces at run time instead
 		' of being fixed to this class.

@@ -48,7 +48,7 @@ Public Class MetadataQueryViewColumns
         If Name.Length = 0 Then
             Name = "MetadataQueryViewColumns"
         End If
-        CALNENIXNamespace = NamespaceEnum.Metadata
+        CALNENIXNamespace = NamespaceEnum.MetaDataInfo
 
         ' The list and item classes are looked up from their interfaces through App, so item
         ' creation and PropertyDescriptors follow whatever class App maps to each interface.

@@ -47,7 +47,7 @@ Namespace MetaDataInfo
       ' A name given through the constructor is kept; the default applies only when the name is
       ' empty.
       If Me.Name.Length = 0 Then Me.Name = "MetadataSavedQueryDetails"
-      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MetaData
+      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MetaDataInfo
       _ListInterface = GetType(CALNENIX.API.MetaDataInfo.IMetadataSavedQueryDetails)
       ' Looking the type up from the interface lets a registered concrete type stand in for the
       ' generated one.

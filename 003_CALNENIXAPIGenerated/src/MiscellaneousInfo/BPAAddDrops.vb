@@ -52,7 +52,7 @@ Namespace MiscellaneousInfo
         Name = "BPAAddDrops"
       End If
 
-      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Miscellaneous
+      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.MiscellaneousInfo
 
       _ListInterface = GetType(IBPAAddDrops)
       ' The concrete list and item types come from the application's mapping for each interface,

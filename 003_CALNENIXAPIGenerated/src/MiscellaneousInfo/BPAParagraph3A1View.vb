@@ -55,7 +55,7 @@ Namespace MiscellaneousInfo
         Name = "BPAParagraph3A1ViewList"
       End If
       '2. Set Type-Safe Business Object (factory-assigned) properties
-      CALNENIXNamespace = NamespaceEnum.APIMiscellaneousInfo
+      CALNENIXNamespace = NamespaceEnum.MiscellaneousInfo
             '3. Determine LIST Type of Collection
             _ListInterface = GetType(IBPAParagraph3A1ViewList)
       _ListType = App.GetAPITypeForInterface(_ListInterface)

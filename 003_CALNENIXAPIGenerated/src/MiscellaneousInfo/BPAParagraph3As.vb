@@ -73,7 +73,7 @@ Namespace MiscellaneousInfo
       ' The default name applies only when none was given, so a name passed to the (Name,
       ' ParentObject) constructor is kept.
       If Me.Name.Length = 0 Then Me.Name = "BPAParagraph3As"
-      Me.CALNENIXNamespace = NamespaceEnum.PAY
+      Me.CALNENIXNamespace = NamespaceEnum.MiscellaneousInfo
       Me._ListInterface = GetType(CALNENIX.API.MiscellaneousInfo.IBPAParagraph3As)
       ' Concrete list and item types are looked up from their interfaces at run time. The
       ' interfaces must have a registered implementation before this runs.

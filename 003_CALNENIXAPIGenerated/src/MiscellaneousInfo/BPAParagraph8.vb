@@ -49,7 +49,7 @@ Public Class BPAParagraph8S
     Protected Overrides Sub InitializeClass()
         ' A name passed to a constructor is kept. The default applies only when the name is empty.
         If Name.Length = 0 Then Name = "BPAParagraph8S"
-        CALNENIXNamespace = NamespaceEnum.MISCELLANEOUS_INFO
+        CALNENIXNamespace = NamespaceEnum.MiscellaneousInfo
         _ListInterface = GetType(IBPAParagraph8S)
         ' The concrete list and item types are looked up from their interfaces and may differ from
         ' the classes in this file.

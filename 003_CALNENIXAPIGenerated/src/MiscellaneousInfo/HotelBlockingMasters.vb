@@ -43,7 +43,7 @@ Namespace MiscellaneousInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "HotelBlockingMasters"
             End If
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.MISCELLANEOUS_INFO
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.MiscellaneousInfo
             _ListInterface = GetType(IHotelBlockingMasters)
             ' The concrete list and item types are looked up from the interfaces through App. Each
             ' interface must be assigned before its type is resolved.

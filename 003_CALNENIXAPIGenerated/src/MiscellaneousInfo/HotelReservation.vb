@@ -398,7 +398,7 @@ Public Class HotelReservationSharings
 			' The default name is applied only when none was set, so a name passed to the
 			' constructor survives.
 			If Me.Name.Length = 0 Then Me.Name = "HotelReservationSharings"
-			CALNENIXNamespace = NamespaceEnum.App
+			CALNENIXNamespace = NamespaceEnum.MiscellaneousInfo
 			_ListInterface = GetType(CALNENIX.API.MiscellaneousInfo.IHotelReservationSharings)
 			' Must run after _ListInterface is set, because the concrete type is resolved from it.
 			' The same order applies to _ItemType below.

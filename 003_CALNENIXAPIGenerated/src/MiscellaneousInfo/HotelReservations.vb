@@ -41,7 +41,7 @@ Namespace MiscellaneousInfo
             ' A name passed to a constructor is kept. The default applies only when the name is
             ' empty.
             If Me.Name.Length = 0 Then Me.Name = "HotelReservations"
-            CALNENIXNamespace = NamespaceEnum.MISC
+            CALNENIXNamespace = NamespaceEnum.MiscellaneousInfo
             _ListInterface = GetType(IHotelReservations)
             ' Concrete list and item types are resolved at run time from their interfaces, so each
             ' interface must be set before its lookup.

@@ -56,7 +56,7 @@ Namespace MiscellaneousInfo
                 Me.Name = "AuditDetailTables"
             End If
 
-            CALNENIXNamespace = NamespaceEnum.Miscellaneous
+            CALNENIXNamespace = NamespaceEnum.MiscellaneousInfo
             ' The list and item interfaces are recorded and resolved to concrete types here.
             ' InitializeSchema and PropertyDescriptors use these to find the schema name and item
             ' type.

@@ -46,7 +46,7 @@ Public Class NotifyResendChronicles
     Protected Overrides Sub InitializeClass()
         ' A name that is already set is kept; only an empty name gets the default.
         If Me.Name.Length = 0 Then Me.Name = "NotifyResendChronicles"
-        Me.CALNENIXNamespace = NamespaceEnum.Reminders
+        Me.CALNENIXNamespace = NamespaceEnum.MiscellaneousInfo
         ' InitializeSchema reads _ListInterface.FullName as the schema name, so it throws a null
         ' reference if it runs before this value is set.
         _ListInterface = GetType(MiscInfo.INotifyResendChronicles)

@@ -28,7 +28,7 @@ Namespace MiscellaneousInfo
 		Protected Overrides Sub InitializeClass()
 			' The default name applies only when none was passed in.
 			If Name.Length = 0 Then Name = "ProductInvoiceMessages"
-			CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.Miscellaneous
+			CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.MiscellaneousInfo
 			_ListInterface = GetType(CALNENIX.API.MiscellaneousInfo.IProductInvoiceMessages)
 			' List and item types are resolved from their interfaces through App. Any override
 			' registered there replaces these generated classes.

@@ -85,7 +85,7 @@ Namespace NotificationServiceInfo
         ''' </summary>
         Protected Overrides Sub InitializeClass()
             If Name.Length = 0 Then Name = "NotificationserviceNotificationProcessDetails"
-            CALNENIXNamespace = NamespaceEnum.Notificationservice
+            CALNENIXNamespace = NamespaceEnum.NotificationServiceInfo
             _ListInterface = GetType(INotificationserviceNotificationProcessDetails)
             _ListType = App.GetAPITypeForInterface(_ListInterface)
             _ItemInterface = GetType(INotificationserviceNotificationProcessDetail)

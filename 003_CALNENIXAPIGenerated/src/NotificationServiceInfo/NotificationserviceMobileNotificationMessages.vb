@@ -57,7 +57,7 @@ Namespace NotificationServiceInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "NotificationserviceMobileNotificationMessages"
 			End If
-			Me.CALNENIXNamespace = NamespaceEnum.eNotificationServices
+			Me.CALNENIXNamespace = NamespaceEnum.NotificationServiceInfo
 			Me._ListInterface = GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceMobileNotificationMessages)
 			' The concrete list and item types are looked up from the interfaces at run time, so
 			' the interfaces must be assigned before these lookups.

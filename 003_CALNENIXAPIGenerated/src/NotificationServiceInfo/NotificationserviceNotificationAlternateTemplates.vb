@@ -64,7 +64,7 @@ Namespace NotificationServiceInfo
             ' Only an empty name is replaced, so a name given through the Name/ParentObject
             ' constructor is kept.
             If (Me.Name.Length = 0) Then Me.Name = "NotificationserviceNotificationAlternateTemplates"
-            Me.CALNENIXNamespace = NamespaceEnum.NotificationService
+            Me.CALNENIXNamespace = NamespaceEnum.NotificationServiceInfo
             Me._ListInterface = GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationAlternateTemplates)
             ' The interface must be assigned before this lookup because the concrete list type is
             ' resolved from it. The item type below follows the same order.

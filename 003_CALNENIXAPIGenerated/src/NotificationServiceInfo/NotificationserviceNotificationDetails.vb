@@ -45,7 +45,7 @@ System.ComponentModel.Description("A collection of Notificationservice Notificat
         If Me.Name.Length = 0 Then
             Me.Name = "NotificationserviceNotificationDetails"
         End If
-        CALNENIXNamespace = Enumerations.NamespaceEnum.NotificationService
+        CALNENIXNamespace = Enumerations.NamespaceEnum.NotificationServiceInfo
         _ListInterface = GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationDetails)
         ' This is resolved from the interface set on the line above, so the two lines must stay in
         ' this order. The concrete type is whatever App maps the interface to.

@@ -45,7 +45,7 @@ Namespace NotificationServiceInfo
     ''' </summary>
     Protected Overrides Sub InitializeClass()
       If Name.Length = 0 Then Name = "NotificationserviceNotificationHeaders"
-			CALNENIXNamespace = NamespaceEnum.NotificationService
+			CALNENIXNamespace = NamespaceEnum.NotificationServiceInfo
 			' InitializeSchema reads _ListInterface.FullName, so this assignment has to happen
 			' before the schema is built. If _ListInterface is still Nothing at that point,
 			' building the schema fails.

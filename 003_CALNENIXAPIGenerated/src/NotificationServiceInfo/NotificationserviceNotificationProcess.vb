@@ -50,7 +50,7 @@ Namespace NotificationServiceInfo
             ' A default name is set only when no name was already supplied, for example through
             ' the Name/ParentObject constructor.
             If Me.Name.Length = 0 Then Me.Name = "NotificationserviceNotificationProcessList"
-            CALNENIXNamespace = NamespaceEnum.NotificationService
+            CALNENIXNamespace = NamespaceEnum.NotificationServiceInfo
             _ListInterface = GetType(INotificationserviceNotificationProcessList)
             ' The concrete list type is looked up from the interface, not fixed here, so
             ' _ListInterface must be set first.

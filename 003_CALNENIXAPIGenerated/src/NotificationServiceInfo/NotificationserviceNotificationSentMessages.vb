@@ -49,7 +49,7 @@ Namespace NotificationServiceInfo
             'The name is set here only if it has not been set yet, so that
             'it is available before the base class uses it.
             If Me.Name.Length = 0 Then Me.Name = "NotificationserviceNotificationSentMessages"
-            Me.CALNENIXNamespace = NamespaceEnum.NotificationserviceNotificationSentMessages
+            Me.CALNENIXNamespace = NamespaceEnum.NotificationServiceInfo
             ' InitializeSchema names the schema from _ListInterface.FullName, so this must be set
             ' before the schema is built.
             _ListInterface = GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationSentMessages)

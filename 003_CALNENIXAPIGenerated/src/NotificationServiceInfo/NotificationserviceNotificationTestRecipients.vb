@@ -68,7 +68,7 @@ Namespace NotificationServiceInfo
             ' The name is set only when none was given. A name passed to the containment
             ' constructor is kept.
             If Name.Length = 0 Then Name = "NotificationserviceNotificationTestRecipients"
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.NotificationService
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.NotificationServiceInfo
 
             _ListInterface = GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationTestRecipients)
             ' The concrete list and item types are resolved through App from the interfaces. They

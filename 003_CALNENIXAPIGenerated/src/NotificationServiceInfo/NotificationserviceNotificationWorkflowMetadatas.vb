@@ -32,7 +32,7 @@ Namespace NotificationServiceInfo
             ' Only an empty name is replaced with the class name, so a name already set, for
             ' example through the (Name, ParentObject) constructor, is kept.
             If Me.Name.Length = 0 Then Me.Name = "NotificationserviceNotificationWorkflowMetadatas"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.NOTIFICATIONS
+            CALNENIXNamespace = Enumerations.NamespaceEnum.NotificationServiceInfo
             _ListInterface = GetType(CALNENIX.API.NotificationServiceInfo.INotificationserviceNotificationWorkflowMetadatas)
             ' This reads _ListInterface, so the assignment above must stay first. The concrete
             ' list and item types come from App's interface mapping, not from this class.

@@ -35,7 +35,7 @@ Namespace NotificationServiceInfo
             ' Keeps a name given through the Name/ParentObject constructor; only an empty name is
             ' replaced with the default.
             If Me.Name.Length = 0 Then Me.Name = "NotificationserviceNotifications"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.NotificationService
+            CALNENIXNamespace = Enumerations.NamespaceEnum.NotificationServiceInfo
             _ListInterface = GetType(INotificationserviceNotifications)
             ' Concrete types are looked up from the interfaces at run time, so the list and item
             ' may be any classes registered for these interfaces.

@@ -39,7 +39,7 @@ Public Class NotificationserviceNotificationFooters
         ' The default name is only set when none was given, so a collection built with a name and
         ' parent keeps that name.
         If Name.Length = 0 Then Name = "NotificationserviceNotificationFooters"
-        CALNENIXNamespace = NamespaceEnum.TNotificationservice
+        CALNENIXNamespace = NamespaceEnum.NotificationServiceInfo
         _ListInterface = GetType(INotificationserviceNotificationFooters)
         ' The concrete list and item types are looked up from their interfaces rather than fixed
         ' here.

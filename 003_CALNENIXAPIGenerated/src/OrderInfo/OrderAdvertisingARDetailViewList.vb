@@ -39,7 +39,7 @@ Namespace OrderInfo
       ' A name supplied through the Name/ParentObject constructor is kept; only an empty name
       ' falls back to the class name.
       If Me.Name.Length = 0 Then Me.Name = "OrderAdvertisingARDetailViewList"
-      CALNENIXNamespace = NamespaceEnum.Order
+      CALNENIXNamespace = NamespaceEnum.OrderInfo
       _ListInterface = GetType(IOrderAdvertisingARDetailViewList)
       ' The concrete list and item types come from the interface registry in App. The types used
       ' are whatever is registered for these interfaces, not necessarily the generated classes.

@@ -53,7 +53,7 @@ Namespace OrderInfo
         Protected Overrides Sub InitializeClass()
             If Me.Name.Length = 0 Then Me.Name = "OrderDetAdvertisingProductServices"
 
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Orders
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.OrderInfo
             _ListInterface = GetType(IOrderDetAdvertisingProductServices)
             ' List and item types come from the interface registration, so a registered
             ' replacement type is used instead of the generated one.

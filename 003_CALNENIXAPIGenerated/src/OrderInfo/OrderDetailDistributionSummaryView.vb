@@ -53,7 +53,7 @@ Namespace OrderInfo
         Name = "OrderDetailDistributionSummaryViewList"
       End If
 
-      CALNENIXNamespace = Orders
+      CALNENIXNamespace = NamespaceEnum.OrderInfo
 
       _ListInterface = GetType(IOrderDetailDistributionSummaryViewList)
       ' The concrete list and item types are looked up through App at run time, so an interface

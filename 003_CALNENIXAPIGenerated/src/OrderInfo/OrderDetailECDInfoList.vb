@@ -41,7 +41,7 @@ Namespace OrderInfo
 			' Name and ParentObject constructor is kept.
 			If (Me.Name.Length = 0) Then Me.Name = "OrderDetailECDInfoList"
 
-			Me.CALNENIXNamespace = NamespaceEnum.CORE
+			Me.CALNENIXNamespace = NamespaceEnum.OrderInfo
 
 			Me._ListInterface = GetType(CALNENIX.API.OrderInfo.IOrderDetailECDInfoList)
 			' The concrete list and item types are resolved at run time from their interfaces

@@ -61,7 +61,7 @@ Namespace OrderInfo
             ' A list built without a name takes the class name as its default.
             If Name.Length = 0 Then Name = "OrderDetailEftInfoList"
             'Initialize CALNENIX Name space
-            CALNENIXNamespace = NamespaceEnum.Order
+            CALNENIXNamespace = NamespaceEnum.OrderInfo
 
             'Setup the type references for the item and list interfaces
             _ListInterface = GetType(IOrderDetailEftInfoList)

@@ -35,7 +35,7 @@ Public Class OrderDetailEftRejectedPaymentDetails
         ' A name passed to the constructor is kept. The default is used only when the name is
         ' empty.
         If Name.Length = 0 Then Name = "OrderDetailEftRejectedPaymentDetails"
-        CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.ord
+        CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.OrderInfo
         _ListInterface = GetType(IOrderDetailEftRejectedPaymentDetails)
         ' The list and item types are resolved from their interfaces through App, so a registered
         ' replacement type is used in place of the generated one.

@@ -62,7 +62,7 @@ Namespace OrderInfo
             If Name.Length = 0 Then
                 Name = "OrderDetails"
             End If
-            CALNENIXNamespace = NamespaceEnum.OrderManager_Order
+            CALNENIXNamespace = NamespaceEnum.OrderInfo
             _ListInterface = GetType(IOrderDetails)
             ' The concrete list and item types are looked up from the interfaces, so they follow
             ' whatever types the application maps to them.

@@ -52,7 +52,7 @@ Public Class OrderDistributionSummaryViewList
         If Name.Length = 0 Then
           Name = "OrderDistributionSummaryViewList"
         End If
-        Me.CALNENIXNamespace = [Enumerations].NamespaceEnum.ORD_ORDER_DISTRIBUTION_SUMMARY_VW
+        Me.CALNENIXNamespace = [Enumerations].NamespaceEnum.OrderInfo
 			
         ' The list and item types come from App.GetAPITypeForInterface, not from GetType of these
         ' classes, so the type created may differ from the classes in this file.

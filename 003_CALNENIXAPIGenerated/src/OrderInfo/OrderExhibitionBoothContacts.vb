@@ -45,7 +45,7 @@ Partial Public Class OrderExhibitionBoothContacts
   Protected Overrides Sub InitializeClass()
     ' Only an empty name is replaced, so a name set before this runs is kept.
     If Me.Name.Length = 0 Then Me.Name = "OrderExhibitionBoothContacts"
-    Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Orders
+    Me.CALNENIXNamespace = Enumerations.NamespaceEnum.OrderInfo
     _ListInterface = GetType(IOrderExhibitionBoothContacts)
     ' The concrete list and item types come from whatever the application maps to each interface,
     ' not from this class.

@@ -66,7 +66,7 @@ Namespace OrderInfo
             If Name.Length = 0 Then
                 Name = "OrderFundRaisingDetails"
             End If
-            CALNENIXNamespace = NamespaceEnum.Order
+            CALNENIXNamespace = NamespaceEnum.OrderInfo
             ' Both the list and item interfaces are resolved to concrete types through App, so the
             ' types used at run time can differ from the generated classes. The item type found
             ' here is what CreateNew and AddNew are expected to produce.

@@ -44,7 +44,7 @@ Namespace OrderInfo
       ' The default name is used only when the name-and-parent constructor did not supply one.
       If Name.Length = 0 Then Name = "OrderMasterAsyncBatchViewList"
 
-      CALNENIXNamespace = NamespaceEnum.Order
+      CALNENIXNamespace = NamespaceEnum.OrderInfo
 
 
       ' The concrete list and item types are resolved from their interfaces at run time. They may

@@ -53,7 +53,7 @@ Public Class OrderMembershipInfoViewList
     ' Only defaults the name when none was given, so a name passed to the parent-object
     ' constructor is kept.
     If Name.Length = 0 Then Name = "OrderMembershipInfoViewList"
-    CALNENIXNamespace = NamespaceEnum.CALNENIXOrderInfoBO
+    CALNENIXNamespace = NamespaceEnum.OrderInfo
     ' The list and item interfaces must be set before their lookups, because the concrete types
     ' are resolved from these interfaces through App.
     _ListInterface = GetType(CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList)

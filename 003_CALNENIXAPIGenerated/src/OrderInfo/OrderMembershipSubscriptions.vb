@@ -54,7 +54,7 @@ Namespace OrderInfo
         Name = "OrderMembershipSubscriptions"
       End If
 
-      CALNENIXNamespace = NamespaceEnum.OrderInfo_1_0
+      CALNENIXNamespace = NamespaceEnum.OrderInfo
 
       _ListInterface = GetType(API.OrderInfo.IOrderMembershipSubscriptions)
       ' The concrete list and item classes are whatever types the application has registered for

@@ -74,7 +74,7 @@ Namespace OrderInfo
                 Me.Name = "OrderProductQuestionAnswers"
             End If
 
-            CALNENIXNamespace = NamespaceEnum.CALNENIX_Order
+            CALNENIXNamespace = NamespaceEnum.OrderInfo
 
             ' InitializeSchema reads _ListInterface.FullName, so this must be set before the
             ' schema is built or that line fails on Nothing.

@@ -47,7 +47,7 @@ Namespace OrderInfo
             End If
 
             ' Places this collection in the Orders namespace of the application.
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Orders
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.OrderInfo
 
             Me._ListInterface = GetType(CALNENIX.API.OrderInfo.IOrderProductQuestions)
             ' The concrete list and item types come from the application's interface mapping, so a

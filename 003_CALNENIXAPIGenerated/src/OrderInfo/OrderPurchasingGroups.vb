@@ -48,7 +48,7 @@ Namespace OrderInfo
 			' default.
 			If Me.Name.Length = 0 Then Me.Name = "OrderPurchasingGroups"
 
-			Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.OrderInfo_MasterData
+			Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.OrderInfo
 
 			Me._ListInterface = GetType(CALNENIX.API.OrderInfo.IOrderPurchasingGroups)
 			' List and item types are looked up from the interfaces at run time rather than fixed

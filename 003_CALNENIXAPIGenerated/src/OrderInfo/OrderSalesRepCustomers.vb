@@ -42,7 +42,7 @@ Namespace OrderInfo
             ' The default name is applied only when no name was given, so a name passed by a
             ' parent is kept.
             If Me.Name.Length = 0 Then Me.Name = "OrderSalesRepCustomers"
-            CALNENIXNamespace = NamespaceEnum.CALNENIX_SHARED_OF_SIMS_LOGISTICS
+            CALNENIXNamespace = NamespaceEnum.OrderInfo
             _ListInterface = GetType(API.OrderInfo.IOrderSalesRepCustomers)
             ' The concrete list and item types are looked up from the interfaces, so the classes
             ' actually created depend on what App has registered.

@@ -60,7 +60,7 @@ Namespace OrderInfo
       End If
 
       ' Set class members
-      CALNENIXNamespace = NamespaceEnum.ORDER_SHIPPING_SCHEDULES
+      CALNENIXNamespace = NamespaceEnum.OrderInfo
       _ListInterface = GetType(CALNENIX.API.OrderInfo.IOrderShippingSchedules)
       ' _ListInterface must be set before this line, because the concrete list type is looked up
       ' from it. InitializeSchema also reads _ListInterface.FullName, so it depends on this method

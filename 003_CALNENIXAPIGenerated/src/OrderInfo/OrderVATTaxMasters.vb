@@ -49,7 +49,7 @@ Namespace OrderInfo
 				If Me.Name.Length = 0 Then
 					Me.Name = "OrderVATTaxMasters"
 				End If
-				CALNENIXNamespace = NamespaceEnum.OrderNamespace
+				CALNENIXNamespace = NamespaceEnum.OrderInfo
 				_ListInterface = GetType(IOrderVATTaxMasters)
 				' Concrete list and item types are resolved from the interfaces, so whatever type
 				' is registered for an interface is the one that gets built.

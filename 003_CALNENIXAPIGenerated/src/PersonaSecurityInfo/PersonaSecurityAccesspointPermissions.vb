@@ -44,7 +44,7 @@ Namespace PersonaSecurityInfo
 		' A name given through the (Name, ParentObject) constructor is kept; only an empty name
 		' falls back to the class name.
 		If Me.Name.Length = 0 Then Me.Name = "PersonaSecurityAccesspointPermissions"
-			MyBase.CALNENIXNamespace = NamespaceEnum.PersonaSecurity
+			MyBase.CALNENIXNamespace = NamespaceEnum.PersonaSecurityInfo
 			MyBase._ListInterface = GetType(IPersonaSecurityAccesspointPermissions)
 			' _ListInterface and _ItemInterface must be set before their types are resolved from
 			' them. InitializeSchema later names the schema after _ListInterface.

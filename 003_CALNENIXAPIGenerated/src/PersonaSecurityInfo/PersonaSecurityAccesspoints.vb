@@ -60,7 +60,7 @@ Namespace PersonaSecurityInfo
       ' The default name is applied only when none was supplied, so the parent-given name from the
       ' constructor above survives.
       If Name.Length = 0 Then Name = "PersonaSecurityAccesspoints"
-      CALNENIXNamespace = NamespaceEnum.PersonaSecurity
+      CALNENIXNamespace = NamespaceEnum.PersonaSecurityInfo
       _ListInterface = GetType(CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityAccesspoints)
       ' This must come after _ListInterface is assigned on the previous line, because the concrete
       ' list type is resolved from it.

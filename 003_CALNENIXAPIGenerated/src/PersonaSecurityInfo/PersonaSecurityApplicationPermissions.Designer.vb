@@ -65,7 +65,7 @@ Public Class PersonaSecurityApplicationPermissions
 	Protected Overrides Sub InitializeClass()
 
     If Name.Length = 0 Then Name = "PersonaSecurityApplicationPermissions"
-    CALNENIXNamespace = NamespaceEnum.General
+    CALNENIXNamespace = NamespaceEnum.PersonaSecurityInfo
     _ListInterface = GetType(CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplicationPermissions)
     _ListType = Global.App.GetAPITypeForInterface(_ListInterface)
     _ItemInterface = GetType(CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplicationPermission)

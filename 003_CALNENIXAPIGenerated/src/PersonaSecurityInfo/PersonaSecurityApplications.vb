@@ -36,7 +36,7 @@ Namespace PersonaSecurityInfo
             ' A name is only assigned when none was given, so a name passed through the (Name,
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "PersonaSecurityApplications"
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.System
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.PersonaSecurityInfo
             _ListInterface = GetType(CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplications)
             ' List and item types are looked up from their interfaces, so a registered subclass is
             ' what gets created. Both pairs must stay in step with the interfaces named here.

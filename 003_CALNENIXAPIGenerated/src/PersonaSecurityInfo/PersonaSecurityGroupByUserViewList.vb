@@ -60,7 +60,7 @@ Public Class PersonaSecurityGroupByUserViewList
             Name = "PersonaSecurityGroupByUserViewList"
         End If
 
-        Me.CALNENIXNamespace = NamespaceEnum.PersonaSecurity
+        Me.CALNENIXNamespace = NamespaceEnum.PersonaSecurityInfo
 
 
         ' List and item types are found at run time from their interfaces through App, not named

@@ -52,7 +52,7 @@ Namespace PersonaSecurityInfo
         ''' </summary>
         Protected Overrides Sub InitializeClass()
             If Me.Name.Length = 0 Then Me.Name = "PersonaSecurityGroupMemberViewList"
-            CALNENIXNamespace = NamespaceEnum.PersonaMemberships
+            CALNENIXNamespace = NamespaceEnum.PersonaSecurityInfo
             _ListInterface = GetType(IPersonaSecurityGroupMemberViewList)
             _ListType = App.GetAPITypeForInterface(_ListInterface)
             _ItemInterface = GetType(IPersonaSecurityGroupMemberView)

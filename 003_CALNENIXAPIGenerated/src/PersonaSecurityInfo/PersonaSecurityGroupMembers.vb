@@ -38,7 +38,7 @@ Namespace PersonaSecurityInfo
             ' A name already given through the Name/ParentObject constructor is kept; only an
             ' empty name falls back to the class name.
             If (Me.Name.Length = 0) Then Me.Name = "PersonaSecurityGroupMembers"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.PersonaSecurity
+            CALNENIXNamespace = Enumerations.NamespaceEnum.PersonaSecurityInfo
             ' InitializeSchema names the schema from _ListInterface.FullName, so this must be
             ' assigned by the time the schema is built.
             _ListInterface = GetType(IPersonaSecurityGroupMembers)

@@ -33,7 +33,7 @@ Namespace PersonaSecurityInfo
         Protected Overrides Sub InitializeClass()
             'Called from base class constructors
             If Me.Name.Length = 0 Then Me.Name = "PersonaSecurityOnlineReportViewList"
-            Me.CALNENIXNamespace = NamespaceEnum.PSM
+            Me.CALNENIXNamespace = NamespaceEnum.PersonaSecurityInfo
             'Here we set the Interface that defines this List
             Me._ListInterface = GetType(API.PersonaSecurityInfo.IPersonaSecurityOnlineReportViewList)
             'Here we set the actual Type created by the .Net framework

@@ -59,7 +59,7 @@ Namespace PersonaSecurityInfo
          Me.Name = "PersonaSecurityOnlineReports"
       End If
 
-      Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.PSM
+      Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.PersonaSecurityInfo
       Me._ListInterface = GetType(IPersonaSecurityOnlineReports)
       ' The list and item types are resolved from their interfaces at run time, so whatever type
       ' is registered for each interface is created instead of a fixed class.

@@ -35,7 +35,7 @@ Public Class PersonaSecurityPersonaBases
     If Name.Length = 0 Then
       Name = "PersonaSecurityPersonaBases"
     End If
-    CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIX_PersonaSecurityInfo
+    CALNENIXNamespace = Enumerations.NamespaceEnum.PersonaSecurityInfo
 
     _ListInterface = GetType(IPersonaSecurityPersonaBases)
     ' The concrete list and item types are resolved from their interfaces at run time instead of

@@ -47,7 +47,7 @@ Namespace PersonaSecurityInfo
             End If
             ' The list interface resolved here is read by InitializeSchema for the schema name, so
             ' it must be set before the schema is built.
-            MyBase.CALNENIXNamespace = Enumerations.NamespaceEnum.PersonaSecurity
+            MyBase.CALNENIXNamespace = Enumerations.NamespaceEnum.PersonaSecurityInfo
             _ListInterface = GetType(IPersonaSecurityPersonaByUserViewList)
             ' Concrete list and item types come from the interface through Global.App, not from
             ' this class, so the registered implementation is the one used.

@@ -289,7 +289,7 @@ Namespace PersonaSecurityInfo
       ' A name already supplied through the Name/ParentObject constructor is kept. Only an empty
       ' name gets the default.
       If Name.Length = 0 Then Name = "PersonaSecurityPersonaMemberViewList"
-      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.PersonaSecurity
+      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.PersonaSecurityInfo
       _ListInterface = GetType(CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPersonaMemberViewList)
       ' The concrete list and item types are resolved from the interfaces at runtime. Each
       ' interface must therefore be assigned before it is passed to App.GetAPITypeForInterface.

@@ -67,7 +67,7 @@ Namespace PersonaSecurityInfo
             If Name.Length = 0 Then
                 Name = "PersonaSecurityPersonaMenus"
             End If
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIX_PersonaSecurity
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.PersonaSecurityInfo
             Me._ListInterface = GetType(IPersonaSecurityPersonaMenus)
             ' The concrete list and item types are looked up at runtime from their interfaces, not
             ' fixed in this class.

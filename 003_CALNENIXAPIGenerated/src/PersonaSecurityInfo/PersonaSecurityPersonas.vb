@@ -44,7 +44,7 @@ Namespace PersonaSecurityInfo
             ' A name passed to a constructor is kept; the default name applies only when none was
             ' set.
             If Me.Name.Length = 0 Then Me.Name = "PersonaSecurityPersonas"
-            Me.CALNENIXNamespace = NamespaceEnum.PersonaSecurity
+            Me.CALNENIXNamespace = NamespaceEnum.PersonaSecurityInfo
             Me._ListInterface = GetType(IPersonaSecurityPersonas)
             ' List and item types are resolved from their interfaces through App, so the concrete
             ' types used at run time come from that mapping and not from this file.

@@ -78,7 +78,7 @@ Namespace PersonaSecurityInfo
             If Name.Length = 0 Then
                 Name = "PersonaSecurityScreenAliases"
             End If
-            CALNENIXNamespace = Enumerations.NamespaceEnum.PERSONA_SECURITY_INFO
+            CALNENIXNamespace = Enumerations.NamespaceEnum.PersonaSecurityInfo
             ' InitializeSchema names the schema from _ListInterface.FullName, so this field must
             ' be set before the schema is built.
             _ListInterface = GetType(IPersonaSecurityScreenAliases)

@@ -30,7 +30,7 @@ Public Class PersonaSecurityUserFavoriteApplications
 		If Me.Name.Length = 0 Then
 			Me.Name = "PersonaSecurityUserFavoriteApplications"
 		End If
-		CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIX_API_PersonaSecurityInfo
+		CALNENIXNamespace = Enumerations.NamespaceEnum.PersonaSecurityInfo
 		' The interfaces must be assigned before the lookups that map them to concrete API types.
 		_ListInterface = GetType(CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityUserFavoriteApplications)
 		_ListType = App.GetAPITypeForInterface(_ListInterface)

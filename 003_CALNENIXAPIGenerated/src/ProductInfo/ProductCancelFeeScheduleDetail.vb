@@ -36,7 +36,7 @@ Public Class ProductCancelFeeScheduleDetails
     ' Keeps a name supplied through the (Name, ParentObject) constructor and falls back to the
     ' type name only when none was given.
     If (Name.Length = 0) Then Name = "ProductCancelFeeScheduleDetails"
-    CALNENIXNamespace = NamespaceEnum.ProductData
+    CALNENIXNamespace = NamespaceEnum.ProductInfo
     _ListInterface = GetType(IProductCancelFeeScheduleDetails)
     ' List and item types come from the interface mapping in [Global].App, not from these classes
     ' directly.

@@ -70,7 +70,7 @@ Public Class ProductDiscountDetails
             ' name gets the default.
             Name = "ProductDiscountDetails"
         End If
-        CALNENIXNamespace = NamespaceEnum.CALNENIX_PRODUCT_INFO_BPL
+        CALNENIXNamespace = NamespaceEnum.ProductInfo
 
         _ListInterface = GetType(CALNENIX.API.ProductInfo.IProductDiscountDetails)
         ' Both the list and item types come from the interface mapping rather than the generated

@@ -48,7 +48,7 @@ Namespace ProductInfo
       End If
 
       ' Places the collection in the Products namespace for lookups that use CALNENIXNamespace.
-      CALNENIXNamespace = Enumerations.NamespaceEnum.Products
+      CALNENIXNamespace = Enumerations.NamespaceEnum.ProductInfo
 
       _ListInterface = GetType(API.ProductInfo.IProductDiscounts)
       ' The concrete list and item types are resolved at runtime from their interfaces through

@@ -46,7 +46,7 @@ Namespace ProductInfo
             If Name.Length = 0 Then
                 Name = "ProductKeywords"
             End If
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIX_003_PRODUCTINFO
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ProductInfo
             ' InitializeSchema names the schema after _ListInterface.FullName, so the interfaces
             ' must be set before the schema is built. The concrete list and item types are looked
             ' up from the interfaces, so a type registered for IProductKeyword takes the place of

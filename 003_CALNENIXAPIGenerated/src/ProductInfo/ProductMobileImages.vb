@@ -47,7 +47,7 @@ Namespace ProductInfo
 			' A name given to the constructor is kept. The default applies only when the name is
 			' empty.
 			If (Name.Length = 0) Then Name = "ProductMobileImages"
-			Me.CALNENIXNamespace = NamespaceEnum.ProductsObjectNamespace
+			Me.CALNENIXNamespace = NamespaceEnum.ProductInfo
 			_ListInterface = GetType(IProductMobileImages)
 			' List and item types are resolved from their interfaces at run time, so a registered
 			' subtype replaces these classes without changes here.

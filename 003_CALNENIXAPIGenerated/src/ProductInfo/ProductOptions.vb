@@ -35,7 +35,7 @@ Public Class ProductOptions
 		If (Name.Length = 0) Then
 			Name = "ProductOptions"
 		End If
-		CALNENIXNamespace = NamespaceEnum.ORD
+		CALNENIXNamespace = NamespaceEnum.ProductInfo
 		_ListInterface = GetType(IProductOptions)
 		' Resolved through App, so whatever type App maps to the interface is the one created and
 		' listed.

@@ -37,7 +37,7 @@ Namespace ProductInfo
             ' The default name is applied only when none was given, so a name passed to the (Name,
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "ProductQuickPicks"
-            CALNENIXNamespace = NamespaceEnum.Product
+            CALNENIXNamespace = NamespaceEnum.ProductInfo
             ' The list and item types are resolved from their interfaces through App, so the
             ' concrete classes are not named here.
             _ListInterface = GetType(IProductQuickPicks)

@@ -48,7 +48,7 @@ Namespace ProductInfo
 
       If Name.Length = 0 Then Name = "ProductRelatedCustomers"
 
-      CALNENIXNamespace = NamespaceEnum.ProductInfoObjects
+      CALNENIXNamespace = NamespaceEnum.ProductInfo
 
       _ListInterface = GetType(CALNENIX.API.ProductInfo.IProductRelatedCustomers)
       _ListType = Global.App.GetAPITypeForInterface(_ListInterface)

@@ -69,7 +69,7 @@ Namespace ProductInfo
             ' A default name is applied only when none was given, so a name passed in by a parent
             ' is not overwritten.
             If Name.Length = 0 Then Name = "ProductRelatedLinks"
-            CALNENIXNamespace = NamespaceEnum.ProductInfoTM
+            CALNENIXNamespace = NamespaceEnum.ProductInfo
             _ListInterface = GetType(IProductRelatedLinks)
             ' Concrete list and item types come from the registered implementations of the
             ' interfaces, not from fixed classes.

@@ -39,7 +39,7 @@ Public Class ProductSEOList
         If Name.Length = 0 Then
             Name = "ProductSEOList"
         End If
-        CALNENIXNamespace = Enumerations.NamespaceEnum.ProductCatalog
+        CALNENIXNamespace = Enumerations.NamespaceEnum.ProductInfo
         ' The interface fields are set before their concrete types are resolved, because each
         ' resolution reads the interface just stored. InitializeSchema also reads _ListInterface.
         _ListInterface = GetType(IProductSEOList)

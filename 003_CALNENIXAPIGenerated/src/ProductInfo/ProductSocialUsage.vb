@@ -53,7 +53,7 @@ Public Class ProductSocialUsages
 		End If
 
 		'Constructs the schema
-		Me.CALNENIXNamespace = NamespaceEnum.API_ProductSocialUsage
+		Me.CALNENIXNamespace = NamespaceEnum.ProductInfo
 
 		'Constructs and caches the current type
 		'   The following three lines of code are REQUIRED to be in every override of InitializeClass

@@ -69,7 +69,7 @@ Public Class ProductWarehouseBins
             ' name gets the default.
             Me.Name = "ProductWarehouseBins"
         End If
-        Me.CALNENIXNamespace = NamespaceEnum.API
+        Me.CALNENIXNamespace = NamespaceEnum.ProductInfo
         Me._ListInterface = GetType(IProductWarehouseBins)
         ' The list and item types are looked up from the interfaces at run time rather than fixed
         ' to these classes, so the created type may differ from ProductWarehouseBin.

@@ -48,7 +48,7 @@ Namespace ReportingInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "ReportingApplicationFileUserGroupPrivilegeViewList"
             End If
-            CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Reporting
+            CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.ReportingInfo
             ' _ListInterface must be assigned before the next line resolves it, and the same holds
             ' for _ItemInterface two lines down.
             _ListInterface = GetType(CALNENIX.API.ReportingInfo.IReportingApplicationFileUserGroupPrivilegeViewList)

@@ -72,7 +72,7 @@ Namespace ReportingInfo
       If (Name.Length = 0) Then
         Name = "ReportingApplicationParameters"
       End If
-      CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.API_ReportingInfo
+      CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.ReportingInfo
       _ListInterface = GetType(API.ReportingInfo.IReportingApplicationParameters)
       ' The concrete list type is looked up from the interface through the application, so
       ' _ListInterface has to be assigned first. The same order applies to the item type below.

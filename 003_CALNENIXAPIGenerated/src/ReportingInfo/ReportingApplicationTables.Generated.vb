@@ -37,7 +37,7 @@ Namespace ReportingInfo
       ' A name passed to the constructor is kept. The default name applies only when the name is
       ' empty.
       If Me.Name.Length = 0 Then Me.Name = "ReportingApplicationTables"
-      Me.CALNENIXNamespace = NamespaceEnum.CALNENIX_API_ReportingInfo
+      Me.CALNENIXNamespace = NamespaceEnum.ReportingInfo
       ' List and item types are resolved through App, so items are created as whatever type is
       ' registered for the interfaces.
       _ListInterface = GetType(IReportingApplicationTables)

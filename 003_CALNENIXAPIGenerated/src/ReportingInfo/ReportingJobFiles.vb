@@ -41,7 +41,7 @@ Namespace ReportingInfo
                 Name = "ReportingJobFiles"
             End If
 
-            CALNENIXNamespace = NamespaceEnum.CALNENIX
+            CALNENIXNamespace = NamespaceEnum.ReportingInfo
 
             'List Info
             _ListInterface = GetType(CALNENIX.API.ReportingInfo.IReportingJobFiles)

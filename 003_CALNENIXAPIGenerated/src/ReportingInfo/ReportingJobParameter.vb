@@ -44,7 +44,7 @@ Public Class ReportingJobParameters
          Me.Name = "ReportingJobParameters"
       End If
 
-      Me.CALNENIXNamespace = NamespaceEnum.Reporting
+      Me.CALNENIXNamespace = NamespaceEnum.ReportingInfo
       ' The item and list types are resolved through App from their interfaces, so the collection
       ' works with whatever concrete types are registered.
       Me._ListInterface = GetType(CALNENIX.API.ReportingInfo.IReportingJobParameters)

@@ -52,7 +52,7 @@ Public Class ReportingJobParameterViewList
 		If Me.Name.Length = 0 Then
 			Me.Name = "ReportingJobParameterViewList"
 		End If
-		CALNENIXNamespace = NamespaceEnum.App
+		CALNENIXNamespace = NamespaceEnum.ReportingInfo
 		_ListInterface = GetType(IReportingJobParameterViewList)
 		' List and item types are resolved through App from their interfaces, so whatever type is
 		' registered for each interface is the one used.

@@ -37,7 +37,7 @@ Public Class ReportingJobStatuses
         ' The default name is only applied when none is given, so a name passed to the (Name,
         ' ParentObject) constructor is kept.
         If Name.Length = 0 Then Name = "ReportingJobStatuses"
-        CALNENIXNamespace = Enumerations.NamespaceEnum.Reporting
+        CALNENIXNamespace = Enumerations.NamespaceEnum.ReportingInfo
         _ListInterface = GetType(CALNENIX.API.ReportingInfo.IReportingJobStatuses)
         ' List and item types are resolved from the interfaces through the application, so
         ' registered subclasses are created in place of these generated classes.

@@ -45,7 +45,7 @@ Public Class ReportingJobs
     If Me.Name.Length = 0 Then
       Me.Name = "ReportingJobs"
     End If
-    Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Reporting
+    Me.CALNENIXNamespace = Enumerations.NamespaceEnum.ReportingInfo
     Me._ListInterface = GetType(API.ReportingInfo.IReportingJobs)
     ' The concrete list and item types are resolved through the application's interface-to-type
     ' mapping rather than named directly. A type registered for these interfaces takes effect here

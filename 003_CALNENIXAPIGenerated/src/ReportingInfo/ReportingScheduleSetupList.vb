@@ -49,7 +49,7 @@ Public Class ReportingScheduleSetupList
         ' Order matters here. Each interface must be assigned before App resolves its concrete
         ' type from it. InitializeSchema also reads _ListInterface.FullName, so this must have run
         ' before the schema is built, or that line throws NullReferenceException.
-        CALNENIXNamespace = NamespaceEnum.TRS
+        CALNENIXNamespace = NamespaceEnum.ReportingInfo
         _ListInterface = GetType(IReportingScheduleSetupList)
         _ListType = App.GetAPITypeForInterface(_ListInterface)
         _ItemInterface = GetType(IReportingScheduleSetup)

@@ -38,7 +38,7 @@ Namespace RoleBasedSecurityInfo
             ' The name is only filled in when empty, so a name already set, such as one given to
             ' the (Name, ParentObject) constructor, is kept.
             If Me.Name.Length = 0 Then Me.Name = "RoleBasedSecurityObjectPermissions"
-            Me.CALNENIXNamespace = NamespaceEnum.RoleBasedSecurity
+            Me.CALNENIXNamespace = NamespaceEnum.RoleBasedSecurityInfo
             _listInterface = GetType(IRoleBasedSecurityObjectPermissions)
             ' The list and item types are resolved at run time from their interfaces, not fixed to
             ' the classes in this file.

@@ -36,7 +36,7 @@ Namespace RoleBasedSecurityInfo
 			' A name supplied through the Name and ParentObject constructor is kept; the default
 			' applies only when Name is empty.
 			If Me.Name.Length = 0 Then Me.Name = "RoleBasedSecurityGroupMembers"
-			Me.CALNENIXNamespace = Enumerations.NamespaceEnum.RBS
+			Me.CALNENIXNamespace = Enumerations.NamespaceEnum.RoleBasedSecurityInfo
 			Me._ListInterface = GetType(CALNENIX.API.RoleBasedSecurityInfo.IRoleBasedSecurityGroupMembers)
 			' The list and item types are resolved at runtime from their interfaces, not named
 			' directly.

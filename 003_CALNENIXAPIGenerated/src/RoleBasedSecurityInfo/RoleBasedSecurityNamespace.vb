@@ -45,7 +45,7 @@ Namespace RoleBasedSecurityInfo
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "RoleBasedSecurityNamespaces"
             ' Items in this collection fall under the permissions namespace.
-            CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.NsPermissions
+            CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.RoleBasedSecurityInfo
             _ListInterface = GetType(CALNENIX.API.RoleBasedSecurityInfo.IRoleBasedSecurityNamespaces)
             ' The concrete list and item types are looked up at runtime from their interfaces.
             ' Each interface must be assigned before its type is looked up.

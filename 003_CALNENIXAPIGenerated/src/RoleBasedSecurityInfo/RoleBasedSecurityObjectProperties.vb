@@ -51,7 +51,7 @@ Public Class RoleBasedSecurityObjectProperties
       ' an empty name.
       Name = "RoleBasedSecurityObjectProperties"
     End If
-    Me.CALNENIXNamespace = NamespaceEnum.RoleBasedSecurityInfoNamespace
+    Me.CALNENIXNamespace = NamespaceEnum.RoleBasedSecurityInfo
     ' InitializeSchema uses _ListInterface.FullName as the schema name, so it depends on this
     ' being set.
     Me._ListInterface = GetType(CALNENIX.API.RoleBasedSecurityInfo.IRoleBasedSecurityObjectProperties)

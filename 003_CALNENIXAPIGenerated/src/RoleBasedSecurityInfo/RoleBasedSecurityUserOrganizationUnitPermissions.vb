@@ -41,7 +41,7 @@ Public Class RoleBasedSecurityUserOrganizationUnitPermissions
 		If Me.Name.Length = 0 Then
 			Me.Name = "RoleBasedSecurityUserOrganizationUnitPermissions"
 		End If		
-		CALNENIXNamespace = NamespaceEnum.RoleBasedSecurity
+		CALNENIXNamespace = NamespaceEnum.RoleBasedSecurityInfo
 		' The list and item types are resolved from their interfaces at run time, so a registered
 		' subtype can take their place.
 		_ListInterface = GetType(IRoleBasedSecurityUserOrganizationUnitPermissions)

@@ -69,7 +69,7 @@ Namespace SalesForceAutomationInfo
             If Name.Length = 0 Then Name = "SalesForceAutomationSalesRepGoals"
             ' InitializeSchema reads _ListInterface.FullName, so the schema depends on these
             ' fields having been set first.
-            CALNENIXNamespace = Enumerations.NamespaceEnum.CALNENIXSalesForceAutomation
+            CALNENIXNamespace = Enumerations.NamespaceEnum.SalesForceAutomationInfo
             _ListInterface = GetType(ISalesForceAutomationSalesRepGoals)
             ' The concrete list and item types are resolved from the registered interfaces, so a
             ' registered substitute type takes the place of the generated one.

@@ -49,7 +49,7 @@ Namespace SalesForceAutomationInfo
             ' ParentObject) constructor is kept.
             If (Me.Name.Length = 0) Then _
                 Me.Name = "SalesForceAutomationSalesRepSubsystems"
-            CALNENIXNamespace = NamespaceEnum.SalesForceAutomation_SalesRepSubsystems
+            CALNENIXNamespace = NamespaceEnum.SalesForceAutomationInfo
             _ListInterface = GetType(ISalesForceAutomationSalesRepSubsystems)
             ' Concrete list and item types are resolved from their interfaces at run time, so the
             ' interfaces are the contract other code relies on.

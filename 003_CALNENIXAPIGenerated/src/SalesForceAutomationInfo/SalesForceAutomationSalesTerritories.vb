@@ -44,7 +44,7 @@ Namespace SalesForceAutomationInfo
             If Me.Name.Length = 0 Then
                 Me.Name = "SalesForceAutomationSalesTerritories"
             End If
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.SalesForceAutomation
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.SalesForceAutomationInfo
             ' InitializeSchema reads _ListInterface.FullName as the schema name, so this field
             ' must be set before the schema is built.
             Me._ListInterface = GetType(CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritories)

@@ -54,7 +54,7 @@ Namespace SalesForceAutomationInfo
       ' The default name is applied only when none was given, so a name passed to the constructor
       ' is kept.
       If Me.Name.Length = 0 Then Name = "SalesForceAutomationSalesTerritoryGoals"
-      Me.CALNENIXNamespace = NamespaceEnum.SFA
+      Me.CALNENIXNamespace = NamespaceEnum.SalesForceAutomationInfo
       _ListInterface = GetType(CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritoryGoals)
       ' The concrete list and item types are resolved from their interfaces through App rather
       ' than named directly.

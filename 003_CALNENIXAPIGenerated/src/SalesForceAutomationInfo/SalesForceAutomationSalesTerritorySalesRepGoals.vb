@@ -32,7 +32,7 @@ Namespace SalesForceAutomationInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "SalesForceAutomationSalesTerritorySalesRepGoals"
 			End If
-			Me.CALNENIXNamespace = Enumerations.NamespaceEnum.SalesForceAutomation
+			Me.CALNENIXNamespace = Enumerations.NamespaceEnum.SalesForceAutomationInfo
 			Me._ListInterface = GetType(ISalesForceAutomationSalesTerritorySalesRepGoals)
 			Me._ListType = App.GetAPITypeForInterface(Me._ListInterface)
 			Me._ItemInterface = GetType(ISalesForceAutomationSalesTerritorySalesRepGoal)

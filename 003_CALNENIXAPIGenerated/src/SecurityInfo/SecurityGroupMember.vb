@@ -255,7 +255,7 @@ Public Class SecurityGroupMembers
       End If
 
       ' This could be set in the class constructor or override initialize class
-      CALNENIXNamespace = NamespaceEnum.Security
+      CALNENIXNamespace = NamespaceEnum.SecurityInfo
 
       ' Set the Item Type properties
       _ListInterface = GetType(CALNENIX.API.SecurityInfo.ISecurityGroupMembers)

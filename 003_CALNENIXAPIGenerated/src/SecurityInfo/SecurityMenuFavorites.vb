@@ -25,7 +25,7 @@ Namespace SecurityInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "SecurityMenuFavorites"
 			End If
-			CALNENIXNamespace = NamespaceEnum.CALNENIX_SECURITY
+			CALNENIXNamespace = NamespaceEnum.SecurityInfo
 			_ListInterface = GetType(ISecurityMenuFavorites)
 			_ListType = App.GetAPITypeForInterface(_ListInterface)
 			_ItemInterface = GetType(ISecurityMenuFavorite)

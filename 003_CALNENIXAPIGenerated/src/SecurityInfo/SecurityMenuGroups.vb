@@ -48,7 +48,7 @@ Namespace SecurityInfo
     Protected Overrides Sub InitializeClass()
       ' Initialize the Class properties
       If Name.Length = 0 Then Name = "SecurityMenuGroups"
-      CALNENIXNamespace = Enumerations.NamespaceEnum.Security
+      CALNENIXNamespace = Enumerations.NamespaceEnum.SecurityInfo
       _ListInterface = GetType(API.SecurityInfo.ISecurityMenuGroups)
       ' The item and list types come from the interfaces through GetAPITypeForInterface, so a
       ' different registered implementation can replace this class.

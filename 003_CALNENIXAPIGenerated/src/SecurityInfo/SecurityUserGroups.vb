@@ -51,7 +51,7 @@ Namespace SecurityInfo
 			If Me.Name.Length = 0 Then
 				Me.Name = "SecurityUserGroups"
 			End If
-			Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.SystemSecurity
+			Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.SecurityInfo
 
 			' The concrete list and item types are looked up from their interfaces at run time,
 			' not fixed here.

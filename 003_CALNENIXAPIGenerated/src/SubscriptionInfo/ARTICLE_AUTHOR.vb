@@ -31,7 +31,7 @@ Namespace SubscriptionInfo
             ' A name already supplied through the Name/ParentObject constructor is kept. The
             ' default applies only when the name is empty.
             If Me.Name.Length = 0 Then Me.Name = "SubscriptionArticleAuthors"
-            CALNENIXNamespace = Enumerations.NamespaceEnum.SubscriptionsNamespace
+            CALNENIXNamespace = Enumerations.NamespaceEnum.SubscriptionInfo
             _ListInterface = GetType(API.SubscriptionInfo.ISubscriptionArticleAuthors)
             ' The list and item types are looked up from the interfaces, not fixed to these
             ' classes, so a type registered for the interface is used instead.

@@ -45,7 +45,7 @@ Namespace SubscriptionInfo
             ' The default name is used only when none was given, so a name passed to the (Name,
             ' ParentObject) constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "SubscriptionArticles"
-            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Subscription
+            Me.CALNENIXNamespace = Enumerations.NamespaceEnum.SubscriptionInfo
 
             MyBase._ListInterface = GetType(ISubscriptionArticles)
 

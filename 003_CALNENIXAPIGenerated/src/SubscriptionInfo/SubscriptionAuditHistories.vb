@@ -48,7 +48,7 @@ Namespace SubscriptionInfo
             ' A name already given, for example through the (Name, ParentObject) constructor, is
             ' kept; only an empty name gets the default.
             If Me.Name.Length = 0 Then Me.Name = "SubscriptionAuditHistories"
-            Me.CALNENIXNamespace = NamespaceEnum.SUBSCRIPTION_INFO
+            Me.CALNENIXNamespace = NamespaceEnum.SubscriptionInfo
             Me._ListInterface = GetType(ISubscriptionAuditHistories)
             ' _ListInterface and _ItemInterface are assigned before they are passed to App, and
             ' the concrete list and item types are whatever App maps those interfaces to.

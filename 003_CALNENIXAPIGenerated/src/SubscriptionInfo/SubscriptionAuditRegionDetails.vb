@@ -41,7 +41,7 @@ Namespace SubscriptionInfo
             ' The default name is set only when no name was given, so a name passed to the
             ' constructor is kept.
             If Me.Name.Length = 0 Then Me.Name = "SubscriptionAuditRegionDetails"
-            Me.CALNENIXNamespace = NamespaceEnum.SubscriptionManagement
+            Me.CALNENIXNamespace = NamespaceEnum.SubscriptionInfo
             Me._ListInterface = GetType(ISubscriptionAuditRegionDetails)
             ' The concrete list and item types are looked up from their interfaces, so whatever
             ' type App maps to each interface is the one used.

@@ -61,7 +61,7 @@ Namespace SubscriptionInfo
       End If
 
       ' Set the Namespace for the class
-      CALNENIXNamespace = NamespaceEnum.ctCALNENIX
+      CALNENIXNamespace = NamespaceEnum.SubscriptionInfo
 
       ' Set the type of list this is and the type of item this is
       _ListInterface = GetType(API.SubscriptionInfo.ISubscriptionAuditViewList)

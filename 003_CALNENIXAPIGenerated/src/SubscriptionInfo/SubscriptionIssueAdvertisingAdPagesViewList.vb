@@ -42,7 +42,7 @@ Namespace SubscriptionInfo
       If Name.Length = 0 Then
         Name = "SubscriptionIssueAdvertisingAdPagesViewList"
       End If
-      CALNENIXNamespace = NamespaceEnum.SubscriptionsIssuesViews
+      CALNENIXNamespace = NamespaceEnum.SubscriptionInfo
       ' InitializeSchema reads _ListInterface.FullName, so it depends on this field being
       ' assigned.
       _ListInterface = GetType(ISubscriptionIssueAdvertisingAdPagesViewList)

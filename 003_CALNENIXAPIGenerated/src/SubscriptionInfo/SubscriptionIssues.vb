@@ -51,7 +51,7 @@ Namespace SubscriptionInfo
       If Me.Name.Length = 0 Then Me.Name = "SubscriptionIssues"
       ' The namespace value places this collection in the subscription info area used by the rest
       ' of the layer.
-      Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.SUBSCRIPTION_INFO
+      Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.SubscriptionInfo
       Me._ListInterface = GetType(Global.CALNENIX.API.SubscriptionInfo.ISubscriptionIssues)
       ' List and item types are looked up from the interfaces at run time, not fixed to this
       ' class. Code that checks the concrete type should use _ListType and _ItemType.

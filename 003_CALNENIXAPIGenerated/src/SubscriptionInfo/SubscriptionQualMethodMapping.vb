@@ -49,7 +49,7 @@ Public Class SubscriptionQualMethodMappings
         If Name.Length() = 0 Then
             Name = "SubscriptionQualMethodMappings"
         End If
-        Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.OrderingSubscription
+        Me.CALNENIXNamespace = Global.CALNENIX.Enumerations.NamespaceEnum.SubscriptionInfo
         _ListInterface = GetType(CALNENIX.API.SubscriptionInfo.ISubscriptionQualMethodMappings)
         ' List and item types are resolved from the interfaces rather than fixed to the classes in
         ' this file.

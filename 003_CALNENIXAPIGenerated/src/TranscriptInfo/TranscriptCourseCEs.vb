@@ -32,7 +32,7 @@ Public Class TranscriptCourseCEs
     ''' </summary>
     Protected Overrides Sub InitializeClass()
         If Me.Name.Length = 0 Then Me.Name = "TranscriptCourseCEs"
-        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.Transcript_Info
+        Me.CALNENIXNamespace = Enumerations.NamespaceEnum.TranscriptInfo
 		' The list and item types are resolved from their interfaces through App, so the concrete
 		' classes depend on that mapping rather than on this file. InitializeSchema reads
 		' _ListInterface, so it must already be set.

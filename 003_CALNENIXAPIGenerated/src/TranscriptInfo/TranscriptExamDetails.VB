@@ -33,7 +33,7 @@ Namespace TranscriptInfo
       If Name.Length = 0 Then
         Name = "TranscriptExamDetails"
       End If
-      CALNENIXNamespace = Enumerations.NamespaceEnum.Transcripts
+      CALNENIXNamespace = Enumerations.NamespaceEnum.TranscriptInfo
       _ListInterface = GetType(CALNENIX.API.TranscriptInfo.ITranscriptExamDetails)
       _ListType = [Global].App.GetAPITypeForInterface(_ListInterface)
       _ItemInterface = GetType(CALNENIX.API.TranscriptInfo.ITranscriptExamDetail)

@@ -61,7 +61,7 @@ Namespace TranscriptInfo
       If Name.Length = 0 Then Name = "TranscriptUploadASCIIs"
 
       'Set the CALNENIX Namespace for this object.
-      CALNENIXNamespace = Enumerations.NamespaceEnum.Transcript
+      CALNENIXNamespace = Enumerations.NamespaceEnum.TranscriptInfo
 
       'Set the interface that defines this object.
       _ListInterface = GetType(ITranscriptUploadASCIIs)

@@ -49,7 +49,7 @@ Namespace VolunteerInfo
       ' A name given through the Name and ParentObject constructor is kept. Only an empty name
       ' falls back to "VolunteerEventJobs".
       If Name.Length = 0 Then Name = "VolunteerEventJobs"
-      CALNENIXNamespace = Enumerations.NamespaceEnum.Volunteer
+      CALNENIXNamespace = Enumerations.NamespaceEnum.VolunteerInfo
       _ListInterface = GetType(API.VolunteerInfo.IVolunteerEventJobs)
       ' The list and item types are resolved at run time from their interfaces, so the concrete
       ' classes are whichever ones the application maps to these interfaces.

@@ -76,7 +76,7 @@ Namespace VolunteerInfo
       If Me.Name.Length = 0 Then Me.Name = "VolunteerEvents"
 
       ' initialize the collection's main assembly
-      Me.CALNENIXNamespace = NamespaceEnum.Volunteer
+      Me.CALNENIXNamespace = NamespaceEnum.VolunteerInfo
 
       ' initialize the list type
       Me._ListInterface = GetType(CALNENIX.API.VolunteerInfo.IVolunteerEvents)

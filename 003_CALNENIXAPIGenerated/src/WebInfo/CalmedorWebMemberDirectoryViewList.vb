@@ -43,7 +43,7 @@ Public Class CalmedorWebMemberDirectoryViewList
         ' The default name is set only when none was given, so a name passed to the Name and
         ' ParentObject constructor is kept.
         If Name.Length = 0 Then Name = "CalmedorWebMemberDirectoryViewList"
-		CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.CalnenixApi
+		CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.WebInfo
         _ListInterface = GetType(CALNENIX.API.WebInfo.ICalmedorWebMemberDirectoryViewList)
 		' The concrete list and item types are looked up from the interfaces through App, so they
 		' are not fixed in this class.

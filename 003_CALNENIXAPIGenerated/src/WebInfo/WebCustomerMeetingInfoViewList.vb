@@ -68,7 +68,7 @@ Namespace WebInfo
 			' A name passed to a constructor is kept; the default name applies only when none was
 			' given.
 			If Me.Name.Length = 0 Then Me.Name = "WebCustomerMeetingInfoViewList"
-			Me.CALNENIXNamespace = NamespaceEnum.Web_Info
+			Me.CALNENIXNamespace = NamespaceEnum.WebInfo
 			Me._ListInterface = GetType(CALNENIX.API.WebInfo.IWebCustomerMeetingInfoViewList)
 			' The concrete list type is resolved from the interface through App, so _ListInterface
 			' must be assigned before this line.

@@ -40,7 +40,7 @@ Namespace WebInfo
         Me.Name = "WebMembershipJoinProductsViewList"
       End If
 
-      CALNENIXNamespace = NamespaceEnum.Web_Info
+      CALNENIXNamespace = NamespaceEnum.WebInfo
       _ListInterface = GetType(CALNENIX.API.WebInfo.IWebMembershipJoinProductsViewList)
       ' List and item types are resolved through App from the interfaces rather than fixed to
       ' these classes.

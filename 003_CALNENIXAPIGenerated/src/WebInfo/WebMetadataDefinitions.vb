@@ -305,7 +305,7 @@ Namespace WebInfo
       ' A name given through the constructor is kept; the default is used only when the name is
       ' empty.
       If Name.Length = 0 Then Name = "WebMetadataTables"
-      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.WEBD
+      CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.WebInfo
       ' _ListType and _ItemType are resolved from these interfaces through App, so each interface
       ' must be assigned before the line that resolves it.
       _ListInterface = GetType(IWebMetadataTables)

@@ -48,7 +48,7 @@ Public Class WebOrderBalanceViewList
 		' A name passed in through a constructor is kept; the default applies only when the name
 		' is empty.
 		If Name.Length = 0 Then Name = "WebOrderBalanceViewList"
-		CALNENIXNamespace = NamespaceEnum.Web
+		CALNENIXNamespace = NamespaceEnum.WebInfo
 		_ListInterface = GetType(IWebOrderBalanceViewList)
 		' Concrete list and item types are looked up at run time from their interfaces, not fixed
 		' here.

@@ -56,7 +56,7 @@ Public Class WebProductInfoList
         ' Only an empty Name is replaced, so a name that is already set stays as it is.
         If Me.Name.Length = 0 Then Me.Name = "WebProductInfoList"
         ' Places this list in the CALMEDORWeb namespace of the enumeration.
-        CALNENIXNamespace = NamespaceEnum.CALMEDORWeb
+        CALNENIXNamespace = NamespaceEnum.WebInfo
         _ListInterface = GetType(CALNENIX.API.WebInfo.IWebProductInfoList)
         ' Needs _ListInterface from the line above. Moving this lookup earlier would pass Nothing
         ' to GetAPITypeForInterface.

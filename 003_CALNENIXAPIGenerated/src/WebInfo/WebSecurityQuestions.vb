@@ -51,7 +51,7 @@ Namespace WebInfo
         If Me.Name.Length = 0 Then
             Me.Name = "WebSecurityQuestions"
         End If
-        Me.CALNENIXNamespace = NamespaceEnum.CalnenixWebItemMaint
+        Me.CALNENIXNamespace = NamespaceEnum.WebInfo
 
         _ListInterface = GetType(CALNENIX.API.WebInfo.IWebSecurityQuestions)
         ' Each type is resolved from its interface, so the interface field has to be assigned

@@ -63,7 +63,7 @@ Namespace WebInfo
       If Name.Length = 0 Then
         Name = "WebSegEmploymentEmployeesInfoViewList"
       End If
-      CALNENIXNamespace = NamespaceEnum.Web_
+      CALNENIXNamespace = NamespaceEnum.WebInfo
       _ListInterface = GetType(IWebSegEmploymentEmployeesInfoViewList)
       ' The concrete list and item types are looked up from their interfaces through App rather
       ' than named here. Whatever type is registered for each interface is the one the collection

@@ -64,7 +64,7 @@ Namespace WebInfo
             If Name.Length = 0 Then
                 Name = "WebShoppingCartItems"
             End If
-            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.Web_Info
+            Me.CALNENIXNamespace = CALNENIX.Enumerations.NamespaceEnum.WebInfo
             Me._ListInterface = GetType(API.WebInfo.IWebShoppingCartItems)
             ' The list type is resolved from the interface at runtime rather than fixed to this
             ' class. The item type below is resolved the same way.

@@ -33,7 +33,7 @@ Public Class WebUsers
     ' The default name is applied only when none was given, so a name passed to the
     ' Name/ParentObject constructor is kept.
     If Me.Name.Length = 0 Then Me.Name = "WebUsers"
-		Me.CALNENIXNamespace = Enumerations.NamespaceEnum.WebUser
+		Me.CALNENIXNamespace = Enumerations.NamespaceEnum.WebInfo
 		Me._ListInterface = GetType(IWebUsers)
 		' Concrete list and item types are looked up from the interfaces at runtime, so whatever
 		' type is registered for IWebUsers or IWebUser is the one used.

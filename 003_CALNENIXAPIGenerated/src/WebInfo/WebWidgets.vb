@@ -40,7 +40,7 @@ Public Class WebWidgets
 	Protected Overrides Sub InitializeClass()
 		' A name given through a constructor is kept. Only an empty name gets the default.
 		If Me.Name.Length = 0 Then Me.Name = "WebWidgets"
-		CALNENIXNamespace = NamespaceEnum.APIWorld
+		CALNENIXNamespace = NamespaceEnum.WebInfo
 		_ListInterface = GetType(API.WebInfo.IWebWidgets)
 		' The list and item types are resolved from their interfaces, so whatever implementation
 		' App maps to is used instead of these classes.
