@@ -1,8 +1,6 @@
 Imports Xunit
 Imports CALNENIX.Messaging.Delivery
-Imports CALNENIX.Messaging.Dispatching
 Imports CALNENIX.Messaging.RemotingContext
-Imports CALNENIX.Server.BusinessMessages.DataAccess
 Imports CALNENIX.Server.DataAccess
 Imports CALNENIX.SqlObjects
 
@@ -16,20 +14,15 @@ Namespace Core
     Private Shared _Context As BaseRemotingContext
 
     ''' <summary>
-    ''' What the start sets up for Global's data calls: the data-access processors registered for
-    ''' their messages on the CI database, and a remoting context holding the administrator's
-    ''' application context.
+    ''' What the start sets up for Global's data calls: the configuration read from Resources/Config,
+    ''' the start's data-access setup strategy (the CI database named in the tests' App.config), and a
+    ''' remoting context holding the administrator's application context.
     ''' </summary>
     Friend Shared Sub Connect()
       SyncLock GetType(DataAccessTests)
         If _Context IsNot Nothing Then Return
-        DataAccessProcessor.ConnectionString = "Host=localhost;Port=5432;Username=calnenix;Password=calnenix;Database=calnenix"
-        With DictionaryBasedMessageDispatchingStrategy.Instance
-          .Associate(New GetNextNumberProcessor(), GetType(GetNextNumberRequest).FullName)
-          .Associate(New OldSaveDataProcessor(), GetType(OldSaveDataRequest).FullName)
-          .Associate(New OldGetDataProcessor(), GetType(OldGetDataRequest).FullName)
-          .Associate(New QueryRequestExecutionProcessor(), GetType(QueryRequestExecutionRequest).FullName)
-        End With
+        Configuration.Manager.Instance.AddSource("Config", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources/Config"), Enumerations.Configuration.ConfigurationSourceType.FileSystem, Enumerations.Configuration.ConfigurationLayerType.Application)
+        Call New SetupStrategy().SetUp()
         _Context = New BaseRemotingContext With {.MessageProcessor = GlobalMessageDeliveryStrategyContainer.MessageProcessor}
         _Context.Contexts("PersonifyApplicationContext") = New CALNENIX.Common.ApplicationContext("ADMIN")
         [Global].BaseRemotingContext = _Context

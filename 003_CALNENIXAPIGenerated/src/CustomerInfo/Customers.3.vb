@@ -3221,8 +3221,7 @@ Partial Public Class Customers
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 0
 			.Relationship.Add(New RelationshipPair("MasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
-			.Relationship.Add(New RelationshipPair("SubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstSubCustomerList)

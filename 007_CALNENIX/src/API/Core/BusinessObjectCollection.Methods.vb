@@ -735,7 +735,7 @@ Namespace API.Core
 
 #Region " Protected Methods "
 
-        Protected Sub AddingNewHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AddingNewEventArgs)
+        Protected Sub AddingNewHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AddingNewEventArgs) Handles MyBase.AddingNew
             Dim bolPreviousValue As Boolean
 
             ' Incremental loading is switched off only while the new object is created and is then
