@@ -22,7 +22,7 @@ Namespace Server.Reporting
 
     Public Function ProcessSync(message As Messaging.IMessage) As Messaging.IMessage Implements Messaging.ISynchronousMessageProcessor.ProcessSync
       Dim request As ReportingRequest = CType(message, ReportingRequest)
-      Dim response As Object = Activator.CreateInstance(Type.GetType(request.GetType().FullName.Replace("Request", "Response"), True))
+      Dim response As Object = Activator.CreateInstance(request.GetType().Assembly.GetType(request.GetType().FullName.Replace("Request", "Response"), True))
       Dim server As String = FormPost.Address("reporting server", CStr(request.BoParms("SERVER")), CStr(request.BoParms("PORT")), "")
       Dim req As Object = request
       response.Status = Success
@@ -74,7 +74,8 @@ Namespace Server.Reporting
             If TypeOf request Is GetListofWEBIDocumentsColumnsRequest Then
               ids = {CStr(req.ReportId)}
             Else
-              ids = If(FormPost.Send(server & "/list", New NameValueCollection From {{"folderId", CStr(req.FolderId)}}).GetValues("DocumentId"), New String() {})
+              ' Folder 0, the one a request names when it names none, is the root.
+              ids = If(FormPost.Send(server & "/list", New NameValueCollection From {{"folderId", If(req.FolderId = 0, "", CStr(req.FolderId))}}).GetValues("DocumentId"), New String() {})
             End If
             Dim documents As DataTable = Table("Documents", {"LIST_QUERY_ID", "LIST_QUERY_NAME", "LIST_QUERY_STRING"}, New List(Of Object()))
             Dim columns As DataTable = Table("Columns", {"LIST_QUERY_ID", "COLUMN_NO", "COLUMN_NAME"}, New List(Of Object()))
