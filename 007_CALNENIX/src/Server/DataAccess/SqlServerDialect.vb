@@ -65,7 +65,11 @@ Namespace Server.DataAccess
       For Each column As DataColumn In table.Columns
         If column.ColumnName = column.ColumnName.ToLowerInvariant() Then
           Dim spelling As String = Nothing
-          column.ColumnName = If(spellings.TryGetValue(column.ColumnName, spelling), spelling, column.ColumnName.ToUpperInvariant())
+          If Not spellings.TryGetValue(column.ColumnName, spelling) Then spelling = column.ColumnName.ToUpperInvariant()
+          ' A change of case alone leaves the table's case-sensitive lookup (which DataSet.Merge
+          ' uses to match columns) on the old name; an interim name renames the column in full.
+          column.ColumnName = spelling & "~"
+          column.ColumnName = spelling
         End If
       Next
     End Sub
