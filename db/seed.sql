@@ -1,9 +1,10 @@
 -- The rows the start and the jobs need: one organization and unit, its currency and country, an
 -- administrator (persona security user, password, organization unit, group, access points),
 -- the application parameters read at start, the subsystems and the codes the customer, order
--- and product jobs look up. The administrator signs in as ADMIN with the password calnenix; its
--- stored password is SHA-1 over the user id and the password, as the authentication web
--- service computes it.
+-- and product jobs look up, and where the address-quality service and the reporting server of
+-- the third-party interfaces listen (their stand-ins in stubs/ on this machine). The
+-- administrator signs in as ADMIN with the password calnenix; its stored password is SHA-1 over
+-- the user id and the password, as the authentication web service computes it.
 
 INSERT INTO app_currency (currency_code, descr, currency_symbol, currency_precision, addoper, adddate) VALUES
   ('USD', 'US Dollar', '$', 2, 'ADMIN', LOCALTIMESTAMP);
@@ -11,6 +12,9 @@ INSERT INTO app_exchange_rate (base_currency_code, currency_code, xrate, xrate_d
   ('USD', 'USD', 1, DATE '2000-01-01', 'ADMIN', LOCALTIMESTAMP);
 INSERT INTO app_country (country_code, country_descr, active_flag, validate_state_flag, validate_postal_code_flag, currency_code, iso2_country_code, display_order, addoper, adddate) VALUES
   ('USA', 'United States', 'Y', 'N', 'N', 'USD', 'US', 1, 'ADMIN', LOCALTIMESTAMP);
+-- Canadian addresses go through the address-quality service.
+INSERT INTO app_country (country_code, country_descr, active_flag, validate_state_flag, validate_postal_code_flag, iso2_country_code, display_order, address_interface, addoper, adddate) VALUES
+  ('CAN', 'Canada', 'Y', 'N', 'N', 'CA', 2, 'UNIVERSAL_ADDRESS', 'ADMIN', LOCALTIMESTAMP);
 
 INSERT INTO app_organization (org_id, org_name, currency_code, default_country_code, fiscal_year_end, addoper, adddate) VALUES
   ('CALNENIX', 'CALNENIX Association', 'USD', 'USA', 12, 'ADMIN', LOCALTIMESTAMP);
@@ -95,3 +99,11 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MISC', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
   ('MISC', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
   ('MISC', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP);
+
+INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper, adddate) VALUES
+  ('CALNENIX', 'CALNENIX', 'UNIVERSAL_ADDRESS', 'HOST', 'localhost', 'ADMIN', LOCALTIMESTAMP),
+  ('CALNENIX', 'CALNENIX', 'UNIVERSAL_ADDRESS', 'PORT', '8771', 'ADMIN', LOCALTIMESTAMP),
+  ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'HOST', 'localhost', 'ADMIN', LOCALTIMESTAMP),
+  ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'PORT', '8771', 'ADMIN', LOCALTIMESTAMP),
+  ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN', LOCALTIMESTAMP),
+  ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN', LOCALTIMESTAMP);
