@@ -1,9 +1,16 @@
 Imports Xunit
+Imports CALNENIX.API.Core
+Imports CALNENIX.Client.Implementation.Security.Authentication
+Imports CALNENIX.Configuration.ApplicationSettingsProxy
+Imports CALNENIX.Enumerations
+Imports CALNENIX.Enumerations.Configuration
+Imports CALNENIX.ExecutionEnvironment
+Imports CALNENIX.ExecutionEnvironment.Security
+Imports CALNENIX.Messaging
 Imports CALNENIX.Messaging.Delivery
-Imports CALNENIX.Messaging.Dispatching
-Imports CALNENIX.Messaging.RemotingContext
-Imports CALNENIX.Server.BusinessMessages.DataAccess
+Imports CALNENIX.Security.Network
 Imports CALNENIX.Server.DataAccess
+Imports CALNENIX.Server.ResourceStorage.InstallationDatabase
 Imports CALNENIX.SqlObjects
 
 Namespace Core
@@ -13,26 +20,35 @@ Namespace Core
   ''' database calnenix@localhost.
   ''' </summary>
   Public Class DataAccessTests
-    Private Shared _Context As BaseRemotingContext
+    Private Shared _Started As Boolean
 
     ''' <summary>
-    ''' What the start sets up for Global's data calls: the data-access processors registered for
-    ''' their messages on the CI database, and a remoting context holding the administrator's
-    ''' application context.
+    ''' The start's set-up, as the initializer (006) makes it from the start's settings and configuration
+    ''' (beside the tests, read after the tests' own Resources/Tests): every setup strategy the
+    ''' configuration lists (the in-process server, data access on the CI database
+    ''' calnenix@localhost, reporting, payments) and the remoting context of the settings' seat
+    ''' (ADMIN), through which Global and the services send.
     ''' </summary>
     Friend Shared Sub Connect()
       SyncLock GetType(DataAccessTests)
-        If _Context IsNot Nothing Then Return
-        DataAccessProcessor.ConnectionString = "Host=localhost;Port=5432;Username=calnenix;Password=calnenix;Database=calnenix"
-        With DictionaryBasedMessageDispatchingStrategy.Instance
-          .Associate(New GetNextNumberProcessor(), GetType(GetNextNumberRequest).FullName)
-          .Associate(New OldSaveDataProcessor(), GetType(OldSaveDataRequest).FullName)
-          .Associate(New OldGetDataProcessor(), GetType(OldGetDataRequest).FullName)
-          .Associate(New QueryRequestExecutionProcessor(), GetType(QueryRequestExecutionRequest).FullName)
-        End With
-        _Context = New BaseRemotingContext With {.MessageProcessor = GlobalMessageDeliveryStrategyContainer.MessageProcessor}
-        _Context.Contexts("PersonifyApplicationContext") = New CALNENIX.Common.ApplicationContext("ADMIN")
-        [Global].BaseRemotingContext = _Context
+        If _Started Then Return
+        For Each folder As String In {"Tests", "Config"}
+          Configuration.Manager.Instance.AddSource(folder, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources", folder), ConfigurationSourceType.FileSystem, ConfigurationLayerType.Application)
+        Next
+        Call New CALNENIXConfigurationSettingsSetupStrategy().SetUp()
+        SecureAssemblyLoadingUtility.SecureAssemblyLoadingStrategy = New DummyAssemblyLoadingStrategy
+        SetUpEnvironmentUtility.SetUp()
+
+        Dim settings As Specialized.NameValueCollection = System.Configuration.ConfigurationManager.AppSettings
+        Dim seat As New SeatInformation With {.AssociationName = settings("AssociationName"), .EnvironmentName = settings("EnvironmentName"),
+          .AppTypeName = settings("AppTypeName"), .VersionName = settings("VersionName"), .Login = settings("Login")}
+        Dim installation As New ClientInstallationInfoRequest With {.AssociationName = seat.AssociationName, .EnvironmentName = seat.EnvironmentName,
+          .AppTypeName = seat.AppTypeName, .VersionName = seat.VersionName}
+        Dim server As IMessageProcessor = GlobalMessageDeliveryStrategyContainer.MessageProcessor
+        GlobalSeatInformationProviderContainer.SeatInformationProvider = New SeatInformationProvider(seat)
+        [Global].BaseRemotingContext = New PersonifyClientRemotingContextFactory().ConstructClientRemotingContext(server,
+          CType(server.ProcessSync(installation), ClientInstallationInfoResponse).InstallationInfo, GlobalSeatInformationProviderContainer.SeatInformationProvider, ApplicationName.DesktopClient)
+        _Started = True
       End SyncLock
     End Sub
 
