@@ -97,7 +97,7 @@ Namespace CommitteeInfo
             End Set
         End Property
 
-        Public Property CommitteeMasterCustomer As String Implements ICommitteeMember.CommitteeMasterCustomer
+        Public Overridable Property CommitteeMasterCustomer As String Implements ICommitteeMember.CommitteeMasterCustomer
             Get
                 Return CType(Me.Getter("CommitteeMasterCustomer"), String)
             End Get
@@ -115,7 +115,7 @@ Namespace CommitteeInfo
             End Set
         End Property
 
-        Public Property MemberMasterCustomer As String Implements ICommitteeMember.MemberMasterCustomer
+        Public Overridable Property MemberMasterCustomer As String Implements ICommitteeMember.MemberMasterCustomer
             Get
                 Return CType(Me.Getter("MemberMasterCustomer"), String)
             End Get
@@ -124,7 +124,7 @@ Namespace CommitteeInfo
             End Set
         End Property
 
-        Public Property MemberSubCustomer As Integer Implements ICommitteeMember.MemberSubCustomer
+        Public Overridable Property MemberSubCustomer As Integer Implements ICommitteeMember.MemberSubCustomer
             Get
                 Return CType(Me.Getter("MemberSubCustomer"), Integer)
             End Get
@@ -133,7 +133,7 @@ Namespace CommitteeInfo
             End Set
         End Property
 
-        Public Property PositionCode As CALNENIX.API.Core.ICode Implements ICommitteeMember.PositionCode
+        Public Overridable Property PositionCode As CALNENIX.API.Core.ICode Implements ICommitteeMember.PositionCode
             Get
                 Return DirectCast(Me.Getter("PositionCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -158,7 +158,7 @@ Namespace CommitteeInfo
             End Set
         End Property
 
-        Public Property BeginDate As Date Implements ICommitteeMember.BeginDate
+        Public Overridable Property BeginDate As Date Implements ICommitteeMember.BeginDate
             Get
                 ' A Nothing result becomes Date.MinValue through CType, so an unset date reads as
                 ' that value rather than failing.
@@ -169,7 +169,7 @@ Namespace CommitteeInfo
             End Set
         End Property
 
-        Public Property EndDate As Date Implements ICommitteeMember.EndDate
+        Public Overridable Property EndDate As Date Implements ICommitteeMember.EndDate
             Get
                 Return CType(Me.Getter("EndDate"), Date)
             End Get
@@ -359,7 +359,7 @@ Namespace CommitteeInfo
             End Set
         End Property
 
-        Public Property MemberAddressId As Long Implements ICommitteeMember.MemberAddressId
+        Public Overridable Property MemberAddressId As Long Implements ICommitteeMember.MemberAddressId
             Get
                 Return CType(Me.Getter("MemberAddressId"), Long)
             End Get
@@ -378,7 +378,7 @@ Namespace CommitteeInfo
 
         '' Committee Member Schedule ''
         '----------------------------------
-        Public ReadOnly Property CommitteeMemberLabelName As String Implements ICommitteeMember.CommitteeMemberLabelName
+        Public Overridable ReadOnly Property CommitteeMemberLabelName As String Implements ICommitteeMember.CommitteeMemberLabelName
             Get
                 ' The schedule fields below are held in Friend fields, not read through Getter, so
                 ' Setter never sees them and only code in the same assembly can fill the read-only
@@ -398,7 +398,7 @@ Namespace CommitteeInfo
         ''' Unlike the other schedule fields, this one is writable from outside, for example by a
         ''' grid selection column.
         ''' </summary>
-        Public Property SelectMember As Boolean Implements ICommitteeMember.SelectMember
+        Public Overridable Property SelectMember As Boolean Implements ICommitteeMember.SelectMember
             Get
                 Return _SelectMember
             End Get
@@ -408,7 +408,7 @@ Namespace CommitteeInfo
         End Property
         Friend _SelectMember As Boolean
 
-        Public ReadOnly Property CommitteeMemberLastFirstName As String Implements ICommitteeMember.CommitteeMemberLastFirstName
+        Public Overridable ReadOnly Property CommitteeMemberLastFirstName As String Implements ICommitteeMember.CommitteeMemberLastFirstName
             Get
                 Return _CommitteeMemberLastFirstName
             End Get
@@ -416,7 +416,7 @@ Namespace CommitteeInfo
         End Property
         Friend _CommitteeMemberLastFirstName As String = String.Empty
 
-        Public ReadOnly Property PositionCodeDescriptionDisplay As String Implements ICommitteeMember.PositionCodeDescriptionDisplay
+        Public Overridable ReadOnly Property PositionCodeDescriptionDisplay As String Implements ICommitteeMember.PositionCodeDescriptionDisplay
             Get
                 Return _PositionCodeDescriptionDisplay
             End Get
@@ -424,7 +424,7 @@ Namespace CommitteeInfo
         End Property
         Friend _PositionCodeDescriptionDisplay As String = String.Empty
 
-        Public ReadOnly Property PositionCodeDisplayList As ICodeList Implements ICommitteeMember.PositionCodeDisplayList
+        Public Overridable ReadOnly Property PositionCodeDisplayList As ICodeList Implements ICommitteeMember.PositionCodeDisplayList
             Get
                 Return _PositionCodeDisplayList
             End Get
@@ -437,7 +437,7 @@ Namespace CommitteeInfo
         ''' </summary>
         Friend _PositionCodeDisplayList As ICodeList
 
-        Public ReadOnly Property PrimaryPhone As String Implements ICommitteeMember.PrimaryPhone
+        Public Overridable ReadOnly Property PrimaryPhone As String Implements ICommitteeMember.PrimaryPhone
             Get
                 Return _PrimaryPhone
             End Get
@@ -445,7 +445,7 @@ Namespace CommitteeInfo
         End Property
         Friend _PrimaryPhone As String = String.Empty
 
-        Public ReadOnly Property PrimaryEmail As String Implements ICommitteeMember.PrimaryEmail
+        Public Overridable ReadOnly Property PrimaryEmail As String Implements ICommitteeMember.PrimaryEmail
             Get
                 Return _PrimaryEmail
             End Get
@@ -453,7 +453,7 @@ Namespace CommitteeInfo
         End Property
         Friend _PrimaryEmail As String = String.Empty
 
-        Public ReadOnly Property PositionDisplayOrder As Integer Implements ICommitteeMember.PositionDisplayOrder
+        Public Overridable ReadOnly Property PositionDisplayOrder As Integer Implements ICommitteeMember.PositionDisplayOrder
             Get
                 Return _PositionDisplayOrder
             End Get
