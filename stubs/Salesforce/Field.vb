@@ -1,0 +1,18 @@
+' Stand-in for the Salesforce connector library's field description (SFBulkAPIConnector); see
+' Connection.BulkApiClient.
+Namespace SFBulkAPIConnector.BulkAPIConnector
+  ''' <summary>A field of a described object: API name, label, Salesforce type and text length.</summary>
+  <Serializable()>
+  Public Class Field
+    Public Property name As String
+    Public Property label As String
+    Public Property type As fieldType
+    Public Property length As Integer
+
+    ''' <summary>The fieldType of a Salesforce type name; names not listed are anyType.</summary>
+    Public Shared Function ParseType(typeName As String) As fieldType
+      Dim value As fieldType
+      Return If([Enum].TryParse(typeName, True, value), value, fieldType.anyType)
+    End Function
+  End Class
+End Namespace
