@@ -35,18 +35,18 @@ Public Class ApplicationCountry
 
 #Region "Methods"
 
-  Private Shared AllContryPhoneStructures As CustomerInfo.ICustomerPhoneStructures
+  Private Shared AllContryPhoneStructures As API.CustomerInfo.ICustomerPhoneStructures
 
   ''' <summary>
   ''' Country-specific structures win. When this country has none, every country shares one
   ''' process-wide collection of "[ALL]" structures, loaded from the database only once.
   ''' </summary>
-  Public Overrides Function GetPhoneStructures() As CustomerInfo.ICustomerPhoneStructures
+  Public Overrides Function GetPhoneStructures() As API.CustomerInfo.ICustomerPhoneStructures
     If Me.PhoneStructures.Count > 0 Then
       Return PhoneStructures
     Else
       If AllContryPhoneStructures Is Nothing Then
-        AllContryPhoneStructures = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "CustomerPhoneStructures"), CustomerInfo.ICustomerPhoneStructures)
+        AllContryPhoneStructures = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "CustomerPhoneStructures"), API.CustomerInfo.ICustomerPhoneStructures)
       End If
 
       ' IsFilled is set after Fill so that later calls from any instance reuse the shared rows
@@ -74,7 +74,7 @@ Public Class ApplicationCountry
     AddressSortList(1).SortDirection = CALNENIX.Enumerations.SortDirection.Ascending
     AddressStructureList = AddressStructures.GetSortedList(AddressSortList)
 
-    For Each AddressStructure As CustomerInfo.ICustomerAddressStructure In AddressStructureList
+    For Each AddressStructure As API.CustomerInfo.ICustomerAddressStructure In AddressStructureList
       If AddressStructure.LabelFlag AndAlso AddressStructure.FieldName.Trim.Length > 0 Then
         ' The first field never gets a leading line break, even if its line number is above zero.
         If AddressFormat.Length > 0 AndAlso AddressStructure.LineNumber > LineNumber Then
@@ -102,8 +102,8 @@ Public Class ApplicationCountry
   End Function
 
   Private Function GetPhoneFormat(ByVal FieldName As String) As String
-    Dim PhoneStructureElement As CustomerInfo.ICustomerPhoneStructure
-    PhoneStructureElement = CType(PhoneStructures.FindObject("FieldName", FieldName), CustomerInfo.ICustomerPhoneStructure)
+    Dim PhoneStructureElement As API.CustomerInfo.ICustomerPhoneStructure
+    PhoneStructureElement = CType(PhoneStructures.FindObject("FieldName", FieldName), API.CustomerInfo.ICustomerPhoneStructure)
     ' An element counts only if it exists, is available and has a non-blank format. Its prefix and
     ' suffix are dropped along with it.
     If PhoneStructureElement IsNot Nothing AndAlso PhoneStructureElement.AvailableFlag AndAlso _

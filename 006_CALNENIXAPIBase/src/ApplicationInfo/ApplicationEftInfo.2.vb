@@ -42,17 +42,17 @@ Public Class ApplicationEftInfo
     If pstrCountryCode.Trim <> "" Then
       Return True
     End If
-    Dim colAppCountries As ApplicationInfo.IApplicationCountries
-    colAppCountries = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCountries"), ApplicationInfo.IApplicationCountries)
+    Dim colAppCountries As API.ApplicationInfo.IApplicationCountries
+    colAppCountries = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCountries"), API.ApplicationInfo.IApplicationCountries)
     colAppCountries.Filter.Add("CountryCode", pstrCountryCode)
     colAppCountries.Fill()
     If colAppCountries.Count > 0 AndAlso colAppCountries(0).ValidateStateFlag = False Then
       Return True
     End If
     'determine if state is available as an valid option
-    Dim colAppStates As ApplicationInfo.IApplicationStates
+    Dim colAppStates As API.ApplicationInfo.IApplicationStates
 
-    colAppStates = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationStates"), ApplicationInfo.IApplicationStates)
+    colAppStates = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationStates"), API.ApplicationInfo.IApplicationStates)
 
     colAppStates.Filter.Add("State", pstrStateCode)
     colAppStates.Fill()
@@ -70,17 +70,17 @@ Public Class ApplicationEftInfo
     If pstrCountryCode.ToUpper <> "USA" Then
       Return True
     End If
-    Dim colAppCountries As ApplicationInfo.IApplicationCountries
-    colAppCountries = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCountries"), ApplicationInfo.IApplicationCountries)
+    Dim colAppCountries As API.ApplicationInfo.IApplicationCountries
+    colAppCountries = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCountries"), API.ApplicationInfo.IApplicationCountries)
     colAppCountries.Filter.Add("CountryCode", pstrCountryCode)
     colAppCountries.Fill()
     If colAppCountries.Count > 0 AndAlso colAppCountries(0).ValidatePostalCodeFlag = False Then
       Return True
     End If
     'determine if city is available as an valid option
-    Dim colAppPostalCodes As ApplicationInfo.IApplicationPostalCodes
+    Dim colAppPostalCodes As API.ApplicationInfo.IApplicationPostalCodes
 
-    colAppPostalCodes = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationPostalCodes"), ApplicationInfo.IApplicationPostalCodes)
+    colAppPostalCodes = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationPostalCodes"), API.ApplicationInfo.IApplicationPostalCodes)
 
     colAppPostalCodes.Filter.Add("City", pstrCity)
     colAppPostalCodes.Fill()
@@ -98,17 +98,17 @@ Public Class ApplicationEftInfo
     If pstrCountryCode.ToUpper <> "USA" Then
       Return True
     End If
-    Dim colAppCountries As ApplicationInfo.IApplicationCountries
-    colAppCountries = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCountries"), ApplicationInfo.IApplicationCountries)
+    Dim colAppCountries As API.ApplicationInfo.IApplicationCountries
+    colAppCountries = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCountries"), API.ApplicationInfo.IApplicationCountries)
     colAppCountries.Filter.Add("CountryCode", pstrCountryCode)
     colAppCountries.Fill()
     If colAppCountries.Count > 0 AndAlso colAppCountries(0).ValidatePostalCodeFlag = False Then
       Return True
     End If
     'determine if postalcode is available as an valid option
-    Dim colAppPostalCodes As ApplicationInfo.IApplicationPostalCodes
+    Dim colAppPostalCodes As API.ApplicationInfo.IApplicationPostalCodes
 
-    colAppPostalCodes = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationPostalCodes"), ApplicationInfo.IApplicationPostalCodes)
+    colAppPostalCodes = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationPostalCodes"), API.ApplicationInfo.IApplicationPostalCodes)
 
     colAppPostalCodes.Filter.Add("PostalCode", pstrPostalCode)
     colAppPostalCodes.Fill()

@@ -230,7 +230,7 @@ Public Class ApplicationEventControl
   ''' </summary>
   Private Function CreateAppEventColumnList() As ICodeList
     Dim MyList As ICodeList
-    Dim EventColumns As ApplicationInfo.IApplicationEventColumns
+    Dim EventColumns As API.ApplicationInfo.IApplicationEventColumns
 
 
     If Global.App.CodeCache.Contains(TestDataListHashKey) Then
@@ -239,7 +239,7 @@ Public Class ApplicationEventControl
 
     MyList = New CodeList
 
-    EventColumns = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationEventColumns"), ApplicationInfo.IApplicationEventColumns)
+    EventColumns = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationEventColumns"), API.ApplicationInfo.IApplicationEventColumns)
 
     With EventColumns
       .FillMode = CollectionFillModeEnum.LoadAll
@@ -248,7 +248,7 @@ Public Class ApplicationEventControl
       .Fill()
     End With
 
-    For Each EventColumn As ApplicationInfo.IApplicationEventColumn In EventColumns
+    For Each EventColumn As API.ApplicationInfo.IApplicationEventColumn In EventColumns
       MyList.Add(EventColumn.ColumnKey, EventColumn.TestData)
     Next
 

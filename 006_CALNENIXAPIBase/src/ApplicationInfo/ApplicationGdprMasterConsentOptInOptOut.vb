@@ -49,7 +49,7 @@ Public Class ApplicationGdprMasterConsentOptInOptOut
     If App.ApplicationRuntimeParameters.GDPREnable Then
       If Me.ObjectState = BusinessObjectState.IsExisting Then
 
-        Dim appGDPRconsentoptcodes As ApplicationInfo.IApplicationCodes
+        Dim appGDPRconsentoptcodes As API.ApplicationInfo.IApplicationCodes
         appGDPRconsentoptcodes = CachedApplicationData.ApplicationDataCache.ApplicationCodes("CUS", "GDPR_DATA_CATEGORY")
         Dim CodeToFind As IApplicationCode = CType(appGDPRconsentoptcodes.FindObject("Code", DataCategoryString), IApplicationCode)
         If CodeToFind IsNot Nothing Then
@@ -70,7 +70,7 @@ Public Class ApplicationGdprMasterConsentOptInOptOut
     Get
       Dim strCodeDescription As String = String.Empty
 
-      Dim appGDPRconsentoptcodes As ApplicationInfo.IApplicationCodes
+      Dim appGDPRconsentoptcodes As API.ApplicationInfo.IApplicationCodes
       appGDPRconsentoptcodes = CachedApplicationData.ApplicationDataCache.ApplicationCodes("CUS", "GDPR_DATA_CATEGORY")
       Dim CodeToFind As IApplicationCode = CType(appGDPRconsentoptcodes.FindObject("Code", DataCategoryString), IApplicationCode)
       If CodeToFind IsNot Nothing Then

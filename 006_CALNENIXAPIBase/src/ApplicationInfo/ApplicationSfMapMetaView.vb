@@ -87,7 +87,7 @@ Namespace ApplicationInfo
         Private Function GetConnectionParameters() As SFBulkAPIConnector.Helper.ConnectionParameter
 
 
-            Dim oApplicationInterfaceParameters As ApplicationInfo.IApplicationInterfaceParameters = Me.GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationInterfaceParameters")
+            Dim oApplicationInterfaceParameters As API.ApplicationInfo.IApplicationInterfaceParameters = Me.GetCollectionReadOnly(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationInterfaceParameters")
 
             oApplicationInterfaceParameters.Filter.Add("Interface", "SALESFORCE")
             oApplicationInterfaceParameters.Fill()
@@ -110,8 +110,8 @@ Namespace ApplicationInfo
         ''' <summary>
         ''' A parameter that is not present yields an empty string rather than an error.
         ''' </summary>
-        Private Function GetParameterValue(oApplicationInterfaceParameters As ApplicationInfo.IApplicationInterfaceParameters, Key As String) As String
-            Dim oParameter As ApplicationInfo.IApplicationInterfaceParameter = oApplicationInterfaceParameters.FindObject("ParameterName", Key)
+        Private Function GetParameterValue(oApplicationInterfaceParameters As API.ApplicationInfo.IApplicationInterfaceParameters, Key As String) As String
+            Dim oParameter As API.ApplicationInfo.IApplicationInterfaceParameter = oApplicationInterfaceParameters.FindObject("ParameterName", Key)
             If oParameter IsNot Nothing Then
                 Return oParameter.ParameterValue
             Else

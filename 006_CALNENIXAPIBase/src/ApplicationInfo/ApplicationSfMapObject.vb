@@ -46,13 +46,13 @@ Namespace ApplicationInfo
         ''' <summary>
         ''' Nothing when no rule with this location code exists.
         ''' </summary>
-        Public Overrides ReadOnly Property PersonifyDeleteRule As ApplicationInfo.IApplicationSfMapObjectDelete
+        Public Overrides ReadOnly Property PersonifyDeleteRule As API.ApplicationInfo.IApplicationSfMapObjectDelete
             Get
                 Return Me.DeleteRules.FindObject("ObjectLocationTypeCode", "PERSONIFY")
             End Get
         End Property
 
-        Public Overrides ReadOnly Property SalesforceDeleteRule As ApplicationInfo.IApplicationSfMapObjectDelete
+        Public Overrides ReadOnly Property SalesforceDeleteRule As API.ApplicationInfo.IApplicationSfMapObjectDelete
             Get
                 Return Me.DeleteRules.FindObject("ObjectLocationTypeCode", "SF")
             End Get
@@ -64,7 +64,7 @@ Namespace ApplicationInfo
         ''' </summary>
         Private Function GetMaxSortOrder() As Integer
             If Me.Container IsNot Nothing AndAlso Me.Container.Count >= 1 Then
-                Return (From obj As ApplicationInfo.IApplicationSfMapObject In Me.Container
+                Return (From obj As API.ApplicationInfo.IApplicationSfMapObject In Me.Container
                         Where obj.ApplicationSfMapId = Me.ApplicationSfMapId
                         Select obj.DisplayOrder).Max()
             Else
@@ -78,7 +78,7 @@ Namespace ApplicationInfo
         ''' </summary>
         Private Function GetMinSortOrder() As Integer
             If Me.Container IsNot Nothing AndAlso Me.Container.Count >= 1 Then
-                Return (From obj As ApplicationInfo.IApplicationSfMapObject In Me.Container
+                Return (From obj As API.ApplicationInfo.IApplicationSfMapObject In Me.Container
                         Where obj.ApplicationSfMapId = Me.ApplicationSfMapId
                         Select obj.DisplayOrder).Min()
             End If
@@ -90,8 +90,8 @@ Namespace ApplicationInfo
         ''' If no object holds newSortOrder, nothing changes.
         ''' </summary>
         Private Sub SetNewSortOrder(newSortOrder As Integer)
-            Dim objects As ApplicationInfo.IApplicationSfMapObjects = Me.Container
-            Dim obj As ApplicationInfo.IApplicationSfMapObject = objects.FindObject("DisplayOrder", newSortOrder)
+            Dim objects As API.ApplicationInfo.IApplicationSfMapObjects = Me.Container
+            Dim obj As API.ApplicationInfo.IApplicationSfMapObject = objects.FindObject("DisplayOrder", newSortOrder)
             If obj IsNot Nothing Then
                 obj.DisplayOrder = Me.DisplayOrder
                 Me.DisplayOrder = newSortOrder
@@ -122,7 +122,7 @@ Namespace ApplicationInfo
         ''' </summary>
         Public Overrides Sub MoveSortOrderDown()
             If Me.DisplayOrder <> Me.GetMaxSortOrder() Then
-                Dim newSortOrder As Integer = (From obj As ApplicationInfo.IApplicationSfMapObject In Me.Container Where obj.DisplayOrder > Me.DisplayOrder AndAlso obj.ApplicationSfMapId = Me.ApplicationSfMapId
+                Dim newSortOrder As Integer = (From obj As API.ApplicationInfo.IApplicationSfMapObject In Me.Container Where obj.DisplayOrder > Me.DisplayOrder AndAlso obj.ApplicationSfMapId = Me.ApplicationSfMapId
                                                Select obj.DisplayOrder).Min
                 SetNewSortOrder(newSortOrder)
             End If
@@ -136,7 +136,7 @@ Namespace ApplicationInfo
         ''' </summary>
         Public Overrides Sub MoveSortOrderUp()
             If Me.DisplayOrder <> Me.GetMinSortOrder() Then
-                Dim newSortOrder As Integer = (From obj As ApplicationInfo.IApplicationSfMapObject In Me.Container Where obj.DisplayOrder < Me.DisplayOrder AndAlso obj.ApplicationSfMapId = Me.ApplicationSfMapId
+                Dim newSortOrder As Integer = (From obj As API.ApplicationInfo.IApplicationSfMapObject In Me.Container Where obj.DisplayOrder < Me.DisplayOrder AndAlso obj.ApplicationSfMapId = Me.ApplicationSfMapId
                                                Select obj.DisplayOrder).Max
                 SetNewSortOrder(newSortOrder)
             End If

@@ -116,8 +116,8 @@ Namespace CommitteeInfo
             Get
                 ' All COM/POSITION codes load once here, and each detail's description is then
                 ' looked up in memory.
-                Dim pCodes As ApplicationInfo.IApplicationCodes = _
-    CType(GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes"), ApplicationInfo.IApplicationCodes)
+                Dim pCodes As API.ApplicationInfo.IApplicationCodes = _
+    CType(GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes"), API.ApplicationInfo.IApplicationCodes)
 
                 pCodes.FillMode = Enumerations.CollectionFillModeEnum.IncludeRelated
                 pCodes.Filter.Add("Subsystem", "COM")

@@ -41,9 +41,9 @@ Public Class TranscriptProduct
 		If ParentObject IsNot Nothing Then
 			' The official transcript limit can be edited only for printed transcript and
 			' subscription products.
-			[ReadOnly]("OfficialTranscriptLimit") = Not StringInArr(CType(ParentObject, ProductInfo.IProduct).ProductTypeCodeString, "PRINTED TRANSCRIPT", "SUBSCRIPTION")
+			[ReadOnly]("OfficialTranscriptLimit") = Not StringInArr(CType(ParentObject, API.ProductInfo.IProduct).ProductTypeCodeString, "PRINTED TRANSCRIPT", "SUBSCRIPTION")
 			' Subscription products get an editable service time limit, set to 12 on new rows.
-			If StringsEqual(CType(ParentObject, ProductInfo.IProduct).ProductTypeCodeString, "SUBSCRIPTION") Then
+			If StringsEqual(CType(ParentObject, API.ProductInfo.IProduct).ProductTypeCodeString, "SUBSCRIPTION") Then
 				[ReadOnly]("TimeLimitOnService") = False
 				TimeLimitOnService = 12
 			End If
@@ -55,8 +55,8 @@ Public Class TranscriptProduct
     ' The read-only rules are applied again after a fill. TimeLimitOnService is also locked for
     ' every non-subscription product, and no value is set.
     If ParentObject IsNot Nothing Then
-      [ReadOnly]("OfficialTranscriptLimit") = Not StringInArr(CType(ParentObject, ProductInfo.IProduct).ProductTypeCodeString, "PRINTED TRANSCRIPT", "SUBSCRIPTION")
-      [ReadOnly]("TimeLimitOnService") = Not StringsEqual(CType(ParentObject, ProductInfo.IProduct).ProductTypeCodeString, "SUBSCRIPTION")
+      [ReadOnly]("OfficialTranscriptLimit") = Not StringInArr(CType(ParentObject, API.ProductInfo.IProduct).ProductTypeCodeString, "PRINTED TRANSCRIPT", "SUBSCRIPTION")
+      [ReadOnly]("TimeLimitOnService") = Not StringsEqual(CType(ParentObject, API.ProductInfo.IProduct).ProductTypeCodeString, "SUBSCRIPTION")
     End If
   End Sub
 
