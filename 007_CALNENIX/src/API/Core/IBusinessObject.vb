@@ -288,6 +288,8 @@ Namespace API.Core
 
         Sub AddAppServerResourceToBeDeleted(ByVal ResourceType As UploadResourceType, ByVal Subfolder As String, ByVal FileName As String)
 
+        Property [ReadOnly](ByVal PropertyName As String) As Boolean
+
         ''' <summary>
         ''' Takes a property name as a string, like the other name-keyed members.
         ''' </summary>
