@@ -152,7 +152,7 @@ Namespace AbstractInfo
             End Set
         End Property
 
-        Public Overridable Property QuestionText() As String
+        Public Overridable Property QuestionText() As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControl.QuestionText
             Get
                 Return CStr(Getter("QuestionText"))
             End Get
@@ -163,7 +163,7 @@ Namespace AbstractInfo
         End Property
 
 
-        Public Overridable Property ActiveFlag As Boolean
+        Public Overridable Property ActiveFlag As Boolean Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControl.ActiveFlag
             Get
                 ' CBool turns a Nothing value into False.
                 Return CBool(Getter("ActiveFlag"))
@@ -216,7 +216,7 @@ Namespace AbstractInfo
         End Property
 
 
-        Public Overridable Property QuestionSequence() As Integer
+        Public Overridable Property QuestionSequence() As Integer Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControl.QuestionSequence
             Get
                 ' Ordering position of the question within its call and submission type. CInt
                 ' turns Nothing into 0.
@@ -229,7 +229,7 @@ Namespace AbstractInfo
         End Property
 
 
-        Public Overridable Property AnswerTypeCode() As ICode
+        Public Overridable Property AnswerTypeCode() As ICode Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControl.AnswerTypeCode
             Get
                 Return CType(Getter("AnswerTypeCode"), ICode)
             End Get
@@ -254,7 +254,7 @@ Namespace AbstractInfo
             End Set
         End Property
 
-        Public Overridable Property AnswerRequiredFlag() As Boolean
+        Public Overridable Property AnswerRequiredFlag() As Boolean Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControl.AnswerRequiredFlag
             Get
                 Return CBool(Getter("AnswerRequiredFlag"))
             End Get
@@ -304,7 +304,7 @@ Namespace AbstractInfo
         ''' <summary>
         ''' Stored as Long. CLng turns a Nothing value into 0.
         ''' </summary>
-        Public Overridable Property MaxCharacterCount() As Long
+        Public Overridable Property MaxCharacterCount() As Long Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControl.MaxCharacterCount
             Get
                 Return CLng(Getter("MaxCharacterCount"))
             End Get
@@ -356,7 +356,7 @@ Namespace AbstractInfo
         ''' Read-only reference to the related submission type record, obtained through the same
         ''' Getter as the plain fields.
         ''' </summary>
-        Public Overridable ReadOnly Property AbstractCallSubmissionTypeInfo() As IAbstractCallSubmissionType
+        Public Overridable ReadOnly Property AbstractCallSubmissionTypeInfo() As IAbstractCallSubmissionType Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeAuthorDisclosureControl.AbstractCallSubmissionTypeInfo
             Get
                 Return CType(Getter("AbstractCallSubmissionTypeInfo"), IAbstractCallSubmissionType)
             End Get

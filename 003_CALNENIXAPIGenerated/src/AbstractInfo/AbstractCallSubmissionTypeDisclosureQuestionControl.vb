@@ -214,7 +214,7 @@ Namespace AbstractInfo
         Setter("RejectionDisclosureAnswerSubcode", Value)
       End Set
     End Property
-    Public Property RejectionDisclosureAnswerSubcodeString() As String
+    Public Property RejectionDisclosureAnswerSubcodeString() As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeDisclosureQuestionControl.RejectionDisclosureAnswerSubcodeString
       Get
         Return CType(Getter("RejectionDisclosureAnswerSubcode", True), String)
       End Get
@@ -233,7 +233,7 @@ Namespace AbstractInfo
         Setter("AnswerTypeCode", Value)
       End Set
     End Property
-    Public Property AnswerTypeCodeString() As String
+    Public Property AnswerTypeCodeString() As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeDisclosureQuestionControl.AnswerTypeCodeString
       Get
         Return CType(Getter("AnswerTypeCode", True), String)
       End Get

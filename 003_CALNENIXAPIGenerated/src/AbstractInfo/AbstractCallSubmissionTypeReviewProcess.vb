@@ -228,7 +228,7 @@ End Property
 		End Set
 	End Property
 
-	Public Property ReviewProcessEventCodeString() As String
+	Public Property ReviewProcessEventCodeString() As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewProcess.ReviewProcessEventCodeString
 		Get
 			' Reads the same stored field as ReviewProcessEventCode through the Getter overload
 			' taking True. The two forms therefore never hold separate values.
@@ -253,7 +253,7 @@ End Property
 		End Set
 	End Property
 
-	Public Property ResultingExternalStatusCodeString() As String
+	Public Property ResultingExternalStatusCodeString() As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewProcess.ResultingExternalStatusCodeString
 		Get
 			' Shares its stored field with ResultingExternalStatusCode, so setting either form
 			' changes both.
@@ -277,7 +277,7 @@ End Property
 		End Set
 	End Property
 
-	Public Property ResultingInternalStatusCodeString() As String
+	Public Property ResultingInternalStatusCodeString() As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewProcess.ResultingInternalStatusCodeString
 		Get
 			' Shares its stored field with ResultingInternalStatusCode.
 			Return CType(Getter("ResultingInternalStatusCode", True), String)
@@ -533,7 +533,7 @@ End Property
 		End Set
 	End Property
 
-	Public Property ResultingAssignmentStatusCodeString() As String
+	Public Property ResultingAssignmentStatusCodeString() As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewProcess.ResultingAssignmentStatusCodeString
 		Get
 			' Shares its stored field with ResultingAssignmentStatusCode.
 			Return CType(Getter("ResultingAssignmentStatusCode", True), String)

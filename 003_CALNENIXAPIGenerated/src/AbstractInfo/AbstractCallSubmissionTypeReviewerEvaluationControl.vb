@@ -107,7 +107,7 @@ Namespace AbstractInfo
 				Setter("ReviewerEvaluationCriterionCode", Value)
 			End Set
 		End Property
-		Public Property ReviewerEvaluationCriterionCodeString() As String
+		Public Property ReviewerEvaluationCriterionCodeString() As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeReviewerEvaluationControl.ReviewerEvaluationCriterionCodeString
 			Get
 				' Reads the same field as ReviewerEvaluationCriterionCode, but through the
 				' two-argument Getter overload and cast to String.

@@ -105,7 +105,7 @@ Namespace AbstractInfo
 			End Set
 		End Property
 		'**Companion Code Property
-		Public Property BlockTypeCodeString As String
+		Public Property BlockTypeCodeString As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeTextBlockControl.BlockTypeCodeString
 			Get
 				' This reads the same field as BlockTypeCode, with the True argument selecting the
 				' text form, so the two properties cannot drift apart.
@@ -250,7 +250,7 @@ Namespace AbstractInfo
 			End Set
 		End Property
 		'**Companion Code Property
-		Public Property AnswerTypeCodeString As String
+		Public Property AnswerTypeCodeString As String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeTextBlockControl.AnswerTypeCodeString
 			Get
 				Return Getter("AnswerTypeCode", True)
 			End Get

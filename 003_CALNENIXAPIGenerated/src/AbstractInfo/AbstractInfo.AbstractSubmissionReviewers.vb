@@ -57,7 +57,7 @@ Public Class AbstractSubmissionReviewers
 #End Region
 #Region " Collection Properties "
 
-	Public Default Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AbstractInfo.IAbstractSubmissionReviewer
+	Public Default Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AbstractInfo.IAbstractSubmissionReviewer Implements CALNENIX.API.AbstractInfo.IAbstractSubmissionReviewers.Item
 		Get
 			' Any index below 0, or at or past Count, yields Nothing instead of an exception, so
 			' callers must check the result. With 3 items, indexes 0 to 2 return items and 3

@@ -124,7 +124,7 @@ Namespace AbstractInfo
             Setter("ReviewerApprovedForCode", Value)
         End Set
     End Property
-    Public Property ReviewerApprovedForCodeString As String
+    Public Property ReviewerApprovedForCodeString As String Implements CALNENIX.API.AbstractInfo.IAbstractReviewerTerm.ReviewerApprovedForCodeString
         Get
             ' This reads the same field as ReviewerApprovedForCode, with the extra True argument,
             ' and returns the result as text.
@@ -265,7 +265,7 @@ Namespace AbstractInfo
             Setter("ReviewerRoleCode", Value)
         End Set
     End Property
-    Public Property ReviewerRoleCodeString As String
+    Public Property ReviewerRoleCodeString As String Implements CALNENIX.API.AbstractInfo.IAbstractReviewerTerm.ReviewerRoleCodeString
         Get
             Return CStr(Getter("ReviewerRoleCode", True))
         End Get

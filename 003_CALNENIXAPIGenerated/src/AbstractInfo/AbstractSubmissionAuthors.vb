@@ -84,7 +84,7 @@ Namespace AbstractInfo
       ''' </summary>
       ''' <param name="nIndex">The ordinal index of the item to be returned in this collection.</param>
       ''' <returns>The item in the collection at the specified index.</returns>
-      Public ReadOnly Property Item(ByVal nIndex As Integer) As API.AbstractInfo.IAbstractSubmissionAuthor
+      Default Public ReadOnly Property Item(ByVal nIndex As Integer) As API.AbstractInfo.IAbstractSubmissionAuthor Implements CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthors.Item
         Get
           ' An out-of-range index returns Nothing instead of throwing, so callers must check the
           ' result.

@@ -105,7 +105,7 @@ Partial Public Class AbstractCallSubmissionType
 	End Set
 	End Property
 
-	Public Property ReviewTypeCodeString As System.String
+	Public Property ReviewTypeCodeString As System.String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType.ReviewTypeCodeString
 		Get
 			' Uses the same store key as ReviewTypeCode, but through the Getter overload that
 			' takes True, and casts the result to String.
@@ -160,7 +160,7 @@ Partial Public Class AbstractCallSubmissionType
 	End Set
 	End Property
 
-	Public Property ReviewerApprovedForCodeString As System.String
+	Public Property ReviewerApprovedForCodeString As System.String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType.ReviewerApprovedForCodeString
 		Get
 			Return CType(Getter("ReviewerApprovedForCode",True),System.String)
 		End Get
@@ -434,7 +434,7 @@ Partial Public Class AbstractCallSubmissionType
 	End Set
 	End Property
 
-	Public Property ValidateTopicControlCodeString As System.String
+	Public Property ValidateTopicControlCodeString As System.String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType.ValidateTopicControlCodeString
 		Get
 			Return CType(Getter("ValidateTopicControlCode",True),System.String)
 		End Get
@@ -459,7 +459,7 @@ Partial Public Class AbstractCallSubmissionType
 	End Set
 	End Property
 
-	Public Property ValidationTopicCodeString As System.String
+	Public Property ValidationTopicCodeString As System.String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType.ValidationTopicCodeString
 		Get
 			Return CType(Getter("ValidationTopicCode",True),System.String)
 		End Get
@@ -484,7 +484,7 @@ Partial Public Class AbstractCallSubmissionType
 	End Set
 	End Property
 
-	Public Property ValidateKeywordControlCodeString As System.String
+	Public Property ValidateKeywordControlCodeString As System.String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType.ValidateKeywordControlCodeString
 		Get
 			Return CType(Getter("ValidateKeywordControlCode",True),System.String)
 		End Get
@@ -509,7 +509,7 @@ Partial Public Class AbstractCallSubmissionType
 	End Set
 	End Property
 
-	Public Property ValidationKeywordCodeString As System.String
+	Public Property ValidationKeywordCodeString As System.String Implements CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType.ValidationKeywordCodeString
 		Get
 			Return CType(Getter("ValidationKeywordCode",True),System.String)
 		End Get

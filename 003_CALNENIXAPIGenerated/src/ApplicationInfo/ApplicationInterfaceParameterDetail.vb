@@ -88,7 +88,7 @@ Namespace ApplicationInfo
             End Set
         End Property
 
-        Public Overridable Property ParameterName() As System.String
+        Public Overridable Property ParameterName() As System.String Implements CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterDetail.ParameterName
             Get
                 Return Getter(Of String)("ParameterName")
             End Get
@@ -97,7 +97,7 @@ Namespace ApplicationInfo
             End Set
         End Property
 
-        Public Overridable Property ParameterValue() As System.String
+        Public Overridable Property ParameterValue() As System.String Implements CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterDetail.ParameterValue
             Get
                 Return Getter(Of String)("ParameterValue")
             End Get
@@ -106,7 +106,7 @@ Namespace ApplicationInfo
             End Set
         End Property
 
-        Public Overridable Property DisplaySequence() As System.String
+        Public Overridable Property DisplaySequence() As System.String Implements CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterDetail.DisplaySequence
             Get
                 Return Getter(Of String)("DisplaySequence")
             End Get
@@ -188,7 +188,7 @@ Namespace ApplicationInfo
 
 #Region " PROPERTIES - CODE "
 
-        Public Overridable Property RecordType() As System.String
+        Public Overridable Property RecordType() As System.String Implements CALNENIX.API.ApplicationInfo.IApplicationInterfaceParameterDetail.RecordType
             Get
                 Return Getter(Of String)("RecordType")
             End Get

@@ -114,7 +114,7 @@ Namespace ApplicationInfo
 		''' Generate "Property" "AccountingMethodCode" "CALNENIX.API.Core.ICode" ""
     ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
 		''' </CodeFluent>
-		Public Overridable Property AccountingMethodCode() As CALNENIX.API.Core.ICode
+		Public Overridable Property AccountingMethodCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.AccountingMethodCode
     	Get
       		Return CType(Getter("AccountingMethodCode"), CALNENIX.API.Core.ICode)
     	End Get
@@ -207,7 +207,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "DefaultCreditTerms" "CALNENIX.API.Core.ICode" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property DefaultCreditTerms() As CALNENIX.API.Core.ICode
+        Public Overridable Property DefaultCreditTerms() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.DefaultCreditTerms
             Get
                 Return CType(Getter("DefaultCreditTerms"), CALNENIX.API.Core.ICode)
             End Get
@@ -320,7 +320,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLAccountSeparator" "string" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property GLAccountSeparator() As String
+        Public Overridable Property GLAccountSeparator() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLAccountSeparator
             Get
                 Return CType(Getter("GLAccountSeparator"), String)
             End Get
@@ -335,7 +335,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLAccountMask" "string" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property GLAccountMask() As String
+        Public Overridable Property GLAccountMask() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLAccountMask
             Get
                 Return CType(Getter("GLAccountMask"), String)
             End Get
@@ -416,7 +416,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "OrganizationUnits" "CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnits" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable ReadOnly Property OrganizationUnits() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnits
+        Public Overridable ReadOnly Property OrganizationUnits() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnits Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.OrganizationUnits
             Get
                 ' Read-only: callers work with the returned collection but cannot replace it on
                 ' the organization.
@@ -442,7 +442,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLAccountStructures" "CALNENIX.API.GeneralLedgerInfo.IGLAccountStructures" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable ReadOnly Property GLAccountStructures() As CALNENIX.API.GeneralLedgerInfo.IGLAccountStructures
+        Public Overridable ReadOnly Property GLAccountStructures() As CALNENIX.API.GeneralLedgerInfo.IGLAccountStructures Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLAccountStructures
             Get
                 Return CType(Getter("GLAccountStructures"), CALNENIX.API.GeneralLedgerInfo.IGLAccountStructures)
             End Get
@@ -466,7 +466,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "CurrencyCode" "CALNENIX.API.Core.ICode" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property CurrencyCode() As CALNENIX.API.Core.ICode
+        Public Overridable Property CurrencyCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.CurrencyCode
             Get
                 Return CType(Getter("CurrencyCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -493,7 +493,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "DefaultCountryCode" "CALNENIX.API.Core.ICode" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property DefaultCountryCode() As CALNENIX.API.Core.ICode
+        Public Overridable Property DefaultCountryCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.DefaultCountryCode
             Get
                 Return CType(Getter("DefaultCountryCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -503,7 +503,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'DefaultCountryCode' property.")>
-        Public Property DefaultCountryCodeString() As String
+        Public Property DefaultCountryCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.DefaultCountryCodeString
             Get
                 Return CType(Getter("DefaultCountryCode", True), String)
             End Get

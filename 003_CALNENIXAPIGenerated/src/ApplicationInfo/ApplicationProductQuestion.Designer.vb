@@ -195,7 +195,7 @@ Public Class ApplicationProductQuestion
 	End Property
 
 	<System.ComponentModel.Browsable(False), System.ComponentModel.ReadOnly(True)>
-	Public Property AnswerTypeCodeString() As String
+	Public Property AnswerTypeCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationProductQuestion.AnswerTypeCodeString
 		Get
 			 Return CType(Getter("AnswerTypeCode", True),String)
 		End Get
@@ -213,7 +213,7 @@ Public Class ApplicationProductQuestion
 	End Property
 
 	<System.ComponentModel.Browsable(False), System.ComponentModel.ReadOnly(True)>
-	Public Property AnswerValidationCodeString() As String
+	Public Property AnswerValidationCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationProductQuestion.AnswerValidationCodeString
 		Get
 			 Return CType(Getter("AnswerValidationCode", True),String)
 		End Get

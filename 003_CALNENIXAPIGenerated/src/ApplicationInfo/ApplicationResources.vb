@@ -55,7 +55,7 @@ Public Class ApplicationResources
         MyBase._ItemType = [Global].App.GetAPITypeForInterface(MyBase._ItemInterface)
     End Sub
 
-    Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IApplicationResource Implements IApplicationResources.Item
+    Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IApplicationResource Implements IApplicationResources.Item
         Get
             ' Out-of-range indexes, including negative ones, return Nothing instead of raising an
             ' error, so callers must check the result.

@@ -244,7 +244,7 @@ Namespace ApplicationInfo
         Setter("DatatypeCode", Value)
       End Set
     End Property
-    Public Property DatatypeCodeString() As String
+    Public Property DatatypeCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationSfMapMetaViewColumn.DatatypeCodeString
       Get
         ' Reads the same DatatypeCode field, returning the code as a String.
         Return Getter("DatatypeCode", True)

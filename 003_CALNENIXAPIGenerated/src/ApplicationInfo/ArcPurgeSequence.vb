@@ -65,7 +65,7 @@ Public Class ArcPurgeSequence
 		End Set
 	End Property
 	<XmlIgnore()>
-	Public Overridable Property TableSeqNumber As Long
+	Public Overridable Property TableSeqNumber As Long Implements CALNENIX.API.ApplicationInfo.IArcPurgeSequence.TableSeqNumber
 		Get
 			Return CLng(Getter("TableSeqNumber"))
 		End Get

@@ -141,7 +141,7 @@ Namespace CertificationInfo
 
 
         '********************************
-        Public Property [CertificationTypeCodeString]() As String
+        Public Property [CertificationTypeCodeString]() As String Implements CALNENIX.API.CertificationInfo.ICertification.CertificationTypeCodeString
             Get
                 ' Passes True as the second Getter argument for "CertificationTypeCode", unlike
                 ' the typed property, which uses the one-argument form.
@@ -167,7 +167,7 @@ Namespace CertificationInfo
 
 
         '********************************
-        Public Property [CustomerTypeCodeString]() As String
+        Public Property [CustomerTypeCodeString]() As String Implements CALNENIX.API.CertificationInfo.ICertification.CustomerTypeCodeString
             Get
                 ' Same two-argument Getter form, for "CustomerTypeCode".
                 Return Getter("CustomerTypeCode", True)
@@ -279,7 +279,7 @@ Namespace CertificationInfo
 
 
         '********************************
-        Public Property [CompletionOptionCodeString]() As String
+        Public Property [CompletionOptionCodeString]() As String Implements CALNENIX.API.CertificationInfo.ICertification.CompletionOptionCodeString
             Get
                 ' Same two-argument Getter form, for "CompletionOptionCode".
                 Return Getter("CompletionOptionCode", True)

@@ -124,7 +124,7 @@ Public Class CertificationRequirementDetail
     ''' String form of RequirementTypeCode for callers that bind or assign raw code values; it is
     ''' not part of ICertificationRequirementDetail and is not Overridable.
     ''' </summary>
-    Public Property RequirementTypeCodeString As String
+    Public Property RequirementTypeCodeString As String Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetail.RequirementTypeCodeString
         Get
             ' The second argument True makes Getter return the stored code string, which is cast
             ' to String here, while the one-argument call is cast to ICode.
@@ -157,7 +157,7 @@ Public Class CertificationRequirementDetail
     ''' <summary>
     ''' Same string pattern as RequirementTypeCodeString, applied to CourseTypeCode.
     ''' </summary>
-    Public Property CourseTypeCodeString As String
+    Public Property CourseTypeCodeString As String Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetail.CourseTypeCodeString
         Get
             Return CType(Getter("CourseTypeCode", True), String)
         End Get
@@ -234,7 +234,7 @@ Public Class CertificationRequirementDetail
         End Set
     End Property
 
-    Public Property CECreditTypeCodeString As String
+    Public Property CECreditTypeCodeString As String Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetail.CECreditTypeCodeString
         Get
             Return CType(Getter("CECreditTypeCode", True), String)
         End Get
@@ -293,7 +293,7 @@ Public Class CertificationRequirementDetail
         End Set
     End Property
 
-    Public Property RequirementMetCodeString As String
+    Public Property RequirementMetCodeString As String Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetail.RequirementMetCodeString
         Get
             Return CType(Getter("RequirementMetCode", True), String)
         End Get
@@ -403,7 +403,7 @@ Public Class CertificationRequirementDetail
         End Set
     End Property
 
-    Public Property PreviousCertificationString As String
+    Public Property PreviousCertificationString As String Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetail.PreviousCertificationString
         Get
             Return CType(Getter("PreviousCertification", True), String)
         End Get
@@ -474,7 +474,7 @@ Public Class CertificationRequirementDetail
         End Set
     End Property
 
-    Public Property PassingGradeCodeString As String
+    Public Property PassingGradeCodeString As String Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetail.PassingGradeCodeString
         Get
             Return CType(Getter("PassingGradeCode", True), String)
         End Get

@@ -143,7 +143,7 @@ Namespace CommitteeInfo
         End Property
 
 
-        Public Property PositionCodeString As String
+        Public Property PositionCodeString As String Implements CALNENIX.API.CommitteeInfo.ICommitteeMember.PositionCodeString
             Get
                 ' The True argument asks Getter for the value that this property returns as a
                 ' string instead of the ICode object.
@@ -204,7 +204,7 @@ Namespace CommitteeInfo
                 Me.Setter("ParticipationStatusCode", Value)
             End Set
         End Property
-        Public Property ParticipationStatusCodeString As String
+        Public Property ParticipationStatusCodeString As String Implements CALNENIX.API.CommitteeInfo.ICommitteeMember.ParticipationStatusCodeString
             Get
                 Return CType(Me.Getter("ParticipationStatusCode", True), String)
             End Get
@@ -223,7 +223,7 @@ Namespace CommitteeInfo
                 Me.Setter("VotingStatusCode", Value)
             End Set
         End Property
-        Public Property VotingStatusCodeString As String
+        Public Property VotingStatusCodeString As String Implements CALNENIX.API.CommitteeInfo.ICommitteeMember.VotingStatusCodeString
             Get
                 Return CType(Me.Getter("VotingStatusCode", True), String)
             End Get

@@ -78,7 +78,7 @@ Namespace CommitteeInfo
         ''' <summary>
         ''' Returns a reference to the indexed ICommitteeNomination object in this collection.
         ''' </summary>
-        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As ICommitteeNomination
+        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As ICommitteeNomination Implements CALNENIX.API.CommitteeInfo.ICommitteeNominations.Item
             Get
                 ' An index outside 0 to Count - 1 returns Nothing instead of raising an error, so
                 ' callers must test the result. For a collection of 3 items, Item(3) and Item(-1)

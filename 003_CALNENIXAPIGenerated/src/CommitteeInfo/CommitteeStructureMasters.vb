@@ -59,7 +59,7 @@ Public Class CommitteeStructureMasters
 
 #End Region
 
-	Default Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster
+	Default Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster Implements CALNENIX.API.CommitteeInfo.ICommitteeStructureMasters.Item
 		Get
 			' An index below zero or at Count or above returns Nothing rather than throwing. With
 			' 3 items, an index of 3 gives Nothing.
@@ -103,12 +103,12 @@ Public Class CommitteeStructureMasters
 		MyBase.Remove(Item)
 	End Sub
 
-	Public Overridable Function GetCurrentCommitteeStructure(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Int32, ByVal BeginDate As System.DateTime) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster
+	Public Overridable Function GetCurrentCommitteeStructure(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Int32, ByVal BeginDate As System.DateTime) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster Implements CALNENIX.API.CommitteeInfo.ICommitteeStructureMasters.GetCurrentCommitteeStructure
 		' Always throws at this level. Callers need a derived type that overrides it.
 		Throw (New NotImplementedException(" GetCurrentCommitteeStructure is not implemeted in the generated layer.  Please use the base layer method."))
 	End Function
 
-	Public Overridable Function GetCurrentCommitteeStructure(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Int32) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster
+	Public Overridable Function GetCurrentCommitteeStructure(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Int32) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster Implements CALNENIX.API.CommitteeInfo.ICommitteeStructureMasters.GetCurrentCommitteeStructure
 		' Same as the overload above. It always throws here.
 		Throw (New NotImplementedException(" GetCurrentCommitteeStructure is not implemeted in the generated layer.  Please use the base layer method."))
 	End Function

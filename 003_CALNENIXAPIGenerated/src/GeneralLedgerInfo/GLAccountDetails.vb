@@ -60,7 +60,7 @@ Public Class GLAccountDetails
 
 
   ' Default item property
-  Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IGLAccountDetail
+  Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IGLAccountDetail Implements CALNENIX.API.GeneralLedgerInfo.IGLAccountDetails.Item
     Get
       ' An index below 0, or at or past Count, returns Nothing instead of throwing, so callers
       ' must check the result.

@@ -311,7 +311,7 @@ Namespace OrderInfo
 
 #Region "OrderNumber"
 
-        Public Overridable Property OrderNumber As String
+        Public Overridable Property OrderNumber As String Implements CALNENIX.API.OrderInfo.IOrderDetail.OrderNumber
             Get
                 ' CStr turns Nothing into Nothing, not String.Empty, and throws
                 ' InvalidCastException on DBNull.Value. Test with String.IsNullOrEmpty when the
@@ -329,7 +329,7 @@ Namespace OrderInfo
 
 #Region "OrderLineNumber"
 
-        Public Overridable Property OrderLineNumber As Integer
+        Public Overridable Property OrderLineNumber As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.OrderLineNumber
             Get
                 ' CInt turns Nothing into 0, so an unset line number reads as 0, and it throws
                 ' InvalidCastException on DBNull.Value.
@@ -359,7 +359,7 @@ Namespace OrderInfo
 
 #Region "ProductId"
 
-        Public Overridable Property ProductId As Long
+        Public Overridable Property ProductId As Long Implements CALNENIX.API.OrderInfo.IOrderDetail.ProductId
             Get
                 ' CLng turns Nothing into 0, so an unset ProductId cannot be told apart from an
                 ' explicit 0.
@@ -374,7 +374,7 @@ Namespace OrderInfo
 
 #Region "OrganizationId"
 
-        Public Overridable Property OrganizationId As String
+        Public Overridable Property OrganizationId As String Implements CALNENIX.API.OrderInfo.IOrderDetail.OrganizationId
             Get
                 Return CStr(Getter("OrganizationId"))
             End Get
@@ -387,7 +387,7 @@ Namespace OrderInfo
 
 #Region "OrganizationUnitId"
 
-        Public Overridable Property OrganizationUnitId As String
+        Public Overridable Property OrganizationUnitId As String Implements CALNENIX.API.OrderInfo.IOrderDetail.OrganizationUnitId
             Get
                 Return CStr(Getter("OrganizationUnitId"))
             End Get
@@ -400,7 +400,7 @@ Namespace OrderInfo
 
 #Region "ParentProduct"
 
-        Public Overridable Property ParentProduct As String
+        Public Overridable Property ParentProduct As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ParentProduct
             Get
                 Return CStr(Getter("ParentProduct"))
             End Get
@@ -426,7 +426,7 @@ Namespace OrderInfo
 
 #Region "Subsystem"
 
-        Public Overridable Property Subsystem As String
+        Public Overridable Property Subsystem As String Implements CALNENIX.API.OrderInfo.IOrderDetail.Subsystem
             Get
                 Return CStr(Getter("Subsystem"))
             End Get
@@ -624,7 +624,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property LineStatusCodeString As String
+        Public Property LineStatusCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusCodeString
             Get
                 Return Getter("LineStatusCode", True)
             End Get
@@ -639,7 +639,7 @@ Namespace OrderInfo
 
 #Region "LineStatusDate"
 
-        Public Overridable Property LineStatusDate As Date
+        Public Overridable Property LineStatusDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusDate
             Get
                 Return CDate(Getter("LineStatusDate"))
             End Get
@@ -689,7 +689,7 @@ Namespace OrderInfo
 
 #Region "ShipMasterCustomerId"
 
-        Public Overridable Property ShipMasterCustomerId As String
+        Public Overridable Property ShipMasterCustomerId As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipMasterCustomerId
             Get
                 Return CStr(Getter("ShipMasterCustomerId"))
             End Get
@@ -702,7 +702,7 @@ Namespace OrderInfo
 
 #Region "ShipSubCustomerId"
 
-        Public Overridable Property ShipSubCustomerId As Integer
+        Public Overridable Property ShipSubCustomerId As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipSubCustomerId
             Get
                 Return CInt(Getter("ShipSubCustomerId"))
             End Get

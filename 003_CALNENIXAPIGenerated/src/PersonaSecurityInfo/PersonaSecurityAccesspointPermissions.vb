@@ -72,7 +72,7 @@ Namespace PersonaSecurityInfo
 		''' <returns></returns>
 		''' <remarks></remarks>
 		<System.Runtime.CompilerServices.IndexerName("Item")> _
-		Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IPersonaSecurityAccesspointPermission
+		Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IPersonaSecurityAccesspointPermission Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityAccesspointPermissions.Item
 			Get
 				' An out-of-range index gives Nothing instead of an exception. With 3 items,
 				' indexes 0 to 2 return objects, while -1 or 3 return Nothing. And does not

@@ -48,7 +48,7 @@ Public Class PersonaSecurityApplicationPermission
         End Get
     End Property
 
-    Public Overridable Property Application As String
+    Public Overridable Property Application As String Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplicationPermission.Application
         Get
             ' CStr returns Nothing for a Nothing value rather than an empty string.
             Return CStr(Getter("Application"))
@@ -119,7 +119,7 @@ Public Class PersonaSecurityApplicationPermission
         End Get
 
     End Property '.ApplicationDescription
-    Public Overridable Property GroupId As String
+    Public Overridable Property GroupId As String Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplicationPermission.GroupId
         Get
             Return CStr(Getter("GroupId"))
         End Get
@@ -176,7 +176,7 @@ Public Class PersonaSecurityApplicationPermission
             Setter("OrganizationUnitId", Value)
         End Set
     End Property 'OrganizationUnitId
-    Public Overridable Property PermissionCode As String
+    Public Overridable Property PermissionCode As String Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplicationPermission.PermissionCode
         Get
             Return CStr(Getter("PermissionCode"))
         End Get

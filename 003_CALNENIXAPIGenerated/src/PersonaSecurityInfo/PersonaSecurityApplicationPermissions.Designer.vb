@@ -77,7 +77,7 @@ Public Class PersonaSecurityApplicationPermissions
     ''' 	Returns the item typed 
     ''' 	</summary>
 	Public Shadows Default ReadOnly Property Item(
-		nIndex As Integer) As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplicationPermission
+		nIndex As Integer) As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplicationPermission Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityApplicationPermissions.Item
 		Get
 			If nIndex >= 0 And nIndex < Items.Count Then
 				Return MyBase.Item(nIndex)

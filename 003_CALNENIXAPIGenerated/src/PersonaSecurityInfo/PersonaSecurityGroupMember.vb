@@ -68,7 +68,7 @@ Namespace PersonaSecurityInfo
         ''' <summary>
         ''' U_GROUP_MEMBERS.group_id
         ''' </summary>
-        Public Overridable Property GroupId() As String
+        Public Overridable Property GroupId() As String Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityGroupMember.GroupId
             Get
                 Return CType(Getter("GroupId"), String)
             End Get
@@ -81,7 +81,7 @@ Namespace PersonaSecurityInfo
         ''' <summary>
         ''' U_GROUP_MEMBERS.user_id
         ''' </summary>
-        Public Overridable Property UserId() As String
+        Public Overridable Property UserId() As String Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityGroupMember.UserId
             Get
                 Return CType(Getter("UserId"), String)
             End Get
@@ -94,7 +94,7 @@ Namespace PersonaSecurityInfo
         ''' <summary>
         ''' U_GROUP_MEMBERS.org_id
         ''' </summary>
-        Public Overridable Property OrganizationId() As String
+        Public Overridable Property OrganizationId() As String Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityGroupMember.OrganizationId
             Get
                 Return CType(Getter("OrganizationId"), String)
             End Get
@@ -107,7 +107,7 @@ Namespace PersonaSecurityInfo
         ''' <summary>
         ''' U_GROUP_MEMBERS.org_unit_id
         ''' </summary>
-        Public Overridable Property OrganizationUnitId() As String
+        Public Overridable Property OrganizationUnitId() As String Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityGroupMember.OrganizationUnitId
             Get
                 Return CType(Getter("OrganizationUnitId"), String)
             End Get

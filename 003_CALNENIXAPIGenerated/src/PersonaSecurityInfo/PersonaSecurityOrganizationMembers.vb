@@ -106,7 +106,7 @@ Public Class PersonaSecurityOrganizationMembers
 	''' Builds an item through BaseCreateNew and flags it new. Unlike Add and AddNew, nothing here
 	''' places it in this collection.
 	''' </summary>
-	Public Overloads Function CreateNew() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityOrganizationMember
+	Public Overloads Function CreateNew() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityOrganizationMember Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityOrganizationMembers.CreateNew
 		Dim o As CALNENIX.API.Core.IBusinessObject = BaseCreateNew()
 		o.IsNewObjectFlag = True
 		Return CType(o, CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityOrganizationMember)

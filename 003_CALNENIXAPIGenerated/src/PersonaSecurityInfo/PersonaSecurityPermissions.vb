@@ -44,7 +44,7 @@ Namespace PersonaSecurityInfo
       _ItemType = App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
-    Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPermission
+    Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPermission Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPermissions.Item
       Get
         ' An out-of-range index returns Nothing instead of throwing, so callers must check the
         ' result.

@@ -89,7 +89,7 @@ Namespace PersonaSecurityInfo
         ''' No access modifier is given. In a VB class, a Sub or Function declared this way is
         ''' Public, the same as the methods above.
         ''' </summary>
-        Overridable Sub CreateDefaultPassword(NewPassword As String)
+        Overridable Sub CreateDefaultPassword(NewPassword As String) Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityUser.CreateDefaultPassword
             Throw New NotImplementedException(" CreateDefaultPassword is not implemeted in the generated layer.  Please use the base layer method.")
         End Sub
         Overridable Sub ResetPassword(NewPassword As String)
@@ -111,7 +111,7 @@ Namespace PersonaSecurityInfo
         Overridable Sub ResetPassword()
             Throw New NotImplementedException(" ResetPassword is not implemeted in the generated layer.  Please use the base layer method.")
         End Sub
-        Overridable Sub CreateDefaultPassword()
+        Overridable Sub CreateDefaultPassword() Implements CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityUser.CreateDefaultPassword
             Throw New NotImplementedException(" CreateDefaultPassword is not implemeted in the generated layer.  Please use the base layer method.")
         End Sub
         Overridable Sub RefreshUser()

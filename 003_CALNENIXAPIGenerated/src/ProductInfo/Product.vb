@@ -282,7 +282,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductTypeCodeString() As String
+        Public Property ProductTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.ProductTypeCodeString
             Get
                 ' Passing True to Getter reads the same stored field as ProductTypeCode, but cast
                 ' to String instead of ICode. This property and the ICode property must use the
@@ -359,7 +359,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductStatusCodeString() As String
+        Public Property ProductStatusCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.ProductStatusCodeString
             Get
                 Return CType(Me.Getter("ProductStatusCode", True), String)
             End Get
@@ -1112,7 +1112,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property SubsystemString() As String
+        Public Property SubsystemString() As String Implements CALNENIX.API.ProductInfo.IProduct.SubsystemString
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("Subsystem", True), String)

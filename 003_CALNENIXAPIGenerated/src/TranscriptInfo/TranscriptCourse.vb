@@ -43,7 +43,7 @@ Namespace TranscriptInfo
         End Set
     End Property
 
-    Public Overridable Property Description() As String
+    Public Overridable Property Description() As String Implements CALNENIX.API.TranscriptInfo.ITranscriptCourse.Description
         Get
             Return CType(Getter("Description"), String)
         End Get
@@ -65,7 +65,7 @@ Namespace TranscriptInfo
     ''' String form of CourseTypeCode. It reads the same field as CourseTypeCode but through the
     ''' Getter overload that returns a string.
     ''' </summary>
-    Public Property CourseTypeCodeString() As String
+    Public Property CourseTypeCodeString() As String Implements CALNENIX.API.TranscriptInfo.ITranscriptCourse.CourseTypeCodeString
         Get
             Return CType(Getter("CourseTypeCode", True), String)
         End Get
@@ -164,7 +164,7 @@ Namespace TranscriptInfo
         End Get
     End Property
 
-    Public Overridable Property CourseCode() As String
+    Public Overridable Property CourseCode() As String Implements CALNENIX.API.TranscriptInfo.ITranscriptCourse.CourseCode
         Get
             Return CType(Getter("CourseCode"), String)
         End Get

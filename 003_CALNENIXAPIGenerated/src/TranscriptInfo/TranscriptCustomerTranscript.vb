@@ -625,7 +625,7 @@ Public Class TranscriptCustomerTranscript
     ''' <summary>
     ''' Resolves text through the current PassFailCode's list before storing it as a code object.
     ''' </summary>
-    Public Property PassFailCodeString As String
+    Public Property PassFailCodeString As String Implements CALNENIX.API.TranscriptInfo.ITranscriptCustomerTranscript.PassFailCodeString
         Get
             Return Getter("PassFailCode", True)
         End Get
@@ -646,7 +646,7 @@ Public Class TranscriptCustomerTranscript
     ''' Resolves text through the current TranscriptStatusCode's list, then assigns through the
     ''' typed setter.
     ''' </summary>
-    Public Property TranscriptStatusCodeString As String
+    Public Property TranscriptStatusCodeString As String Implements CALNENIX.API.TranscriptInfo.ITranscriptCustomerTranscript.TranscriptStatusCodeString
         Get
             Return Getter("TranscriptStatusCode", True)
         End Get

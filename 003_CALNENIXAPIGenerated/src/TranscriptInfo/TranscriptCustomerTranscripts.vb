@@ -81,7 +81,7 @@ Namespace TranscriptInfo
 #End Region
 
 #Region " Accessors "
-        Public ReadOnly Overloads Property Item(ByVal nIndex As Integer) As CALNENIX.API.TranscriptInfo.ITranscriptCustomerTranscript Implements CALNENIX.API.TranscriptInfo.ITranscriptCustomerTranscripts.Item
+        Default Public ReadOnly Overloads Property Item(ByVal nIndex As Integer) As CALNENIX.API.TranscriptInfo.ITranscriptCustomerTranscript Implements CALNENIX.API.TranscriptInfo.ITranscriptCustomerTranscripts.Item
             Get
                 ' An index below zero, or at or past Count, returns Nothing instead of throwing,
                 ' so callers must test the result for Nothing. With 3 items, indexes 0 to 2 return

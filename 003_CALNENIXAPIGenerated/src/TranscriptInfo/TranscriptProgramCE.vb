@@ -580,7 +580,7 @@ listpropinfo = New ListPropertyInfo
 		''' <summary>
 		''' Represents the string equivalent of the CECreditTypeCode property.
 		''' </summary>
-		Public Property CECreditTypeCodeString() As String
+		Public Property CECreditTypeCodeString() As String Implements CALNENIX.API.TranscriptInfo.ITranscriptProgramCE.CECreditTypeCodeString
 			Get
 				Return CType(Getter("CECreditTypeCode", true),String)
 			End Get

@@ -69,7 +69,7 @@ Namespace TranscriptInfo
 
     End Sub
 
-    Public ReadOnly Property Item(ByVal nIndex As Integer) As ITranscriptUpload _
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As ITranscriptUpload _
                              Implements ITranscriptUploads.Item
       Get
         ' Any index outside 0 to Count - 1, negative ones included, yields Nothing instead of an

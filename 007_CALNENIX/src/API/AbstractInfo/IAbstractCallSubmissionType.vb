@@ -98,5 +98,11 @@ Namespace API.AbstractInfo
     Function DeclineReviewersFromSubTypeAssignment(AbsCallSubTypeReviewerIds As String, DeclineReason As String, Comments As String) As Boolean
     Function WithdrawReviewersFromSubTypeAssignment(CancelCurrentReviewAssignments As Boolean, AbsCallSubTypeReviewerIds As String, WithdrawalReason As String, Comments As String) As Boolean
     Function ReactivateReviewersFromSubTypeAssignment(AbsCallSubTypeReviewerIds As String) As Boolean
+    Property ReviewTypeCodeString() As System.String
+    Property ReviewerApprovedForCodeString() As System.String
+    Property ValidateKeywordControlCodeString() As System.String
+    Property ValidateTopicControlCodeString() As System.String
+    Property ValidationKeywordCodeString() As System.String
+    Property ValidationTopicCodeString() As System.String
   End Interface
 End Namespace

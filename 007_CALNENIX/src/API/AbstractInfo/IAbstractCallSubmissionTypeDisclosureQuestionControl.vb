@@ -28,5 +28,7 @@ Namespace API.AbstractInfo
     Property AllowMultipleAnswersFlag() As Boolean
     Property DefaultSubmissionDisclosureAnswerCode() As CALNENIX.API.Core.ICode
     ReadOnly Property AbstractCallSubmissionTypeInfo() As CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType
+    Property AnswerTypeCodeString() As String
+    Property RejectionDisclosureAnswerSubcodeString() As String
   End Interface
 End Namespace

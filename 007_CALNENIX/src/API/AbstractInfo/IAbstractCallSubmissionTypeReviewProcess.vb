@@ -41,5 +41,9 @@ Namespace API.AbstractInfo
     Property RequiresMinimumReviewsCompletedFlag() As Boolean
     ReadOnly Property AbstractReviewProcessBaseInfo() As CALNENIX.API.AbstractInfo.IAbstractReviewProcessBase
     ReadOnly Property AbstractCallSubmissionTypeInfo() As CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType
+    Property ResultingAssignmentStatusCodeString() As String
+    Property ResultingExternalStatusCodeString() As String
+    Property ResultingInternalStatusCodeString() As String
+    Property ReviewProcessEventCodeString() As String
   End Interface
 End Namespace

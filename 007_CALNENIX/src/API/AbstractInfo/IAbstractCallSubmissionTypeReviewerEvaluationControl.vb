@@ -18,5 +18,6 @@ Namespace API.AbstractInfo
     ReadOnly Property ChangedOn() As DateTime
     ReadOnly Property ChangedBy() As String
     ReadOnly Property ConcurrencyId() As Long
+    Property ReviewerEvaluationCriterionCodeString() As String
   End Interface
 End Namespace

@@ -31,5 +31,7 @@ Namespace API.AbstractInfo
     Property AllowMultipleAnswerFlag() As Boolean
     Property DefaultTextBlockAnswerCode() As CALNENIX.API.Core.ICode
     ReadOnly Property AbstractCallSubmissionTypeInfo() As CALNENIX.API.AbstractInfo.IAbstractCallSubmissionType
+    Property AnswerTypeCodeString() As String
+    Property BlockTypeCodeString() As String
   End Interface
 End Namespace

@@ -25,5 +25,7 @@ Namespace API.AbstractInfo
     ReadOnly Property IsCurrent() As Boolean
     ReadOnly Property CustomerInfo() As CALNENIX.API.CustomerInfo.ICustomer
     ReadOnly Property CustomerLastFirstName() As String
+    Property ReviewerApprovedForCodeString() As String
+    Property ReviewerRoleCodeString() As String
   End Interface
 End Namespace

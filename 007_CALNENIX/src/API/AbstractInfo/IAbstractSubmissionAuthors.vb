@@ -8,5 +8,6 @@ Namespace API.AbstractInfo
     Overloads Function AddNew() As CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthor
     Function CreateNew() As CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthor
     Overloads Sub Remove(ByVal Item As CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthor)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AbstractInfo.IAbstractSubmissionAuthor
   End Interface
 End Namespace

@@ -5,5 +5,9 @@ Namespace API.ApplicationInfo
   Public Interface IApplicationInterfaceParameterDetail
     Inherits CALNENIX.API.Core.IBusinessObject
     ReadOnly Property ParameterValueDecrypted() As String
+    Property DisplaySequence() As System.String
+    Property ParameterName() As System.String
+    Property ParameterValue() As System.String
+    Property RecordType() As System.String
   End Interface
 End Namespace

@@ -4,5 +4,14 @@ Namespace API.ApplicationInfo
   ''' </summary>
   Public Interface IApplicationOrganization
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property AccountingMethodCode() As CALNENIX.API.Core.ICode
+    Property CurrencyCode() As CALNENIX.API.Core.ICode
+    Property DefaultCountryCode() As CALNENIX.API.Core.ICode
+    Property DefaultCountryCodeString() As String
+    Property DefaultCreditTerms() As CALNENIX.API.Core.ICode
+    Property GLAccountMask() As String
+    Property GLAccountSeparator() As String
+    ReadOnly Property GLAccountStructures() As CALNENIX.API.GeneralLedgerInfo.IGLAccountStructures
+    ReadOnly Property OrganizationUnits() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnits
   End Interface
 End Namespace

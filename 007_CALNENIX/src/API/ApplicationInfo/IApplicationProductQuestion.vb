@@ -30,5 +30,7 @@ Namespace API.ApplicationInfo
     ReadOnly Property ProductInfo() As CALNENIX.API.ProductInfo.IProduct
     ReadOnly Property IsValidationCodesRequired() As Boolean
     Property RateStructure() As CALNENIX.API.Core.ICode
+    Property AnswerTypeCodeString() As String
+    Property AnswerValidationCodeString() As String
   End Interface
 End Namespace

@@ -20,5 +20,6 @@ Namespace API.ApplicationInfo
     ReadOnly Property ApplicationSfMapMetaViews() As CALNENIX.API.ApplicationInfo.IApplicationSfMapMetaView
     Property DatatypeCode() As CALNENIX.API.Core.ICode
     Property ColumnLength() As Integer
+    Property DatatypeCodeString() As String
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.ApplicationInfo
   ''' </summary>
   Public Interface IArcPurgeSequence
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property TableSeqNumber() As Long
   End Interface
 End Namespace

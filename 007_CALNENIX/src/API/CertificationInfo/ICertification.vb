@@ -53,5 +53,8 @@ Namespace API.CertificationInfo
     Property LargeImageFullPath() As String
     Function CopyCertification(ByVal CertCode As String, ByVal CertDesc As String, ByVal EffectiveBeginDate As Date, Optional ByVal ExpirationDate As String = Nothing) As Boolean
     Function IsCertificationProductExist() As Boolean
+    Property [CertificationTypeCodeString]() As String
+    Property [CompletionOptionCodeString]() As String
+    Property [CustomerTypeCodeString]() As String
   End Interface
 End Namespace

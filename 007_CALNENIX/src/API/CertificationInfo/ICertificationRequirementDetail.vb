@@ -35,5 +35,11 @@ Namespace API.CertificationInfo
     ReadOnly Property ProgramInfo() As CALNENIX.API.TranscriptInfo.ITranscriptProgram
     ReadOnly Property ProductInfo() As CALNENIX.API.ProductInfo.IProduct
     Property Comments() As String
+    Property CECreditTypeCodeString() As String
+    Property CourseTypeCodeString() As String
+    Property PassingGradeCodeString() As String
+    Property PreviousCertificationString() As String
+    Property RequirementMetCodeString() As String
+    Property RequirementTypeCodeString() As String
   End Interface
 End Namespace

@@ -41,5 +41,8 @@ Namespace API.CommitteeInfo
     ReadOnly Property EmployerMasterCustomerId() As String
     ReadOnly Property EmployerSubCustomerId() As Integer
     Function IsCommitteeMemberAlreadyExist() As Boolean
+    Property ParticipationStatusCodeString() As String
+    Property PositionCodeString() As String
+    Property VotingStatusCodeString() As String
   End Interface
 End Namespace

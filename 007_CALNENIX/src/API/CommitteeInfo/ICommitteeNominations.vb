@@ -4,5 +4,6 @@ Namespace API.CommitteeInfo
   ''' </summary>
   Public Interface ICommitteeNominations
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CommitteeInfo.ICommitteeNomination
   End Interface
 End Namespace

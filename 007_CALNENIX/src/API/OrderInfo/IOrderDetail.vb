@@ -584,5 +584,16 @@ Namespace API.OrderInfo
     Sub RemoveCCInfo()
     Sub RemoveDDInfo()
     Function OnAutoPayMethodCodeChange() As Boolean
+    Property LineStatusCodeString() As String
+    Property LineStatusDate() As Date
+    Property OrderLineNumber() As Integer
+    Property OrderNumber() As String
+    Property OrganizationId() As String
+    Property OrganizationUnitId() As String
+    Property ParentProduct() As String
+    Property ProductId() As Long
+    Property ShipMasterCustomerId() As String
+    Property ShipSubCustomerId() As Integer
+    Property Subsystem() As String
   End Interface
 End Namespace

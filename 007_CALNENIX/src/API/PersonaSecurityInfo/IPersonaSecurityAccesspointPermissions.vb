@@ -8,5 +8,6 @@ Namespace API.PersonaSecurityInfo
     Overloads Function AddNew() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityAccesspointPermission
     Function CreateNew() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityAccesspointPermission
     Overloads Sub Remove(ByVal Item As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityAccesspointPermission)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityAccesspointPermission
   End Interface
 End Namespace

@@ -8,5 +8,8 @@ Namespace API.PersonaSecurityInfo
     ReadOnly Property ApplicationDescription() As String
     ReadOnly Property GroupName() As String
     ReadOnly Property IsObjectStateAdded() As Boolean
+    Property Application() As String
+    Property GroupId() As String
+    Property PermissionCode() As String
   End Interface
 End Namespace

@@ -7,5 +7,9 @@ Namespace API.PersonaSecurityInfo
     ReadOnly Property UserName() As String
     ReadOnly Property GroupName() As String
     ReadOnly Property IsObjectStateAdded() As Boolean
+    Property GroupId() As String
+    Property OrganizationId() As String
+    Property OrganizationUnitId() As String
+    Property UserId() As String
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.PersonaSecurityInfo
   ''' </summary>
   Public Interface IPersonaSecurityOrganizationMembers
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Function CreateNew() As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityOrganizationMember
   End Interface
 End Namespace

@@ -58,5 +58,7 @@ Namespace API.PersonaSecurityInfo
     ReadOnly Property AvailableFarBatches() As CALNENIX.API.AccountingInfo.IARBatches
     Property ContactTrackingStaffFlag() As Boolean
     Property AutoCreateBatchFlag() As Boolean
+    Overloads Sub CreateDefaultPassword(NewPassword As String)
+    Overloads Sub CreateDefaultPassword()
   End Interface
 End Namespace

@@ -4,5 +4,8 @@ Namespace API.TranscriptInfo
   ''' </summary>
   Public Interface ITranscriptCourse
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property CourseCode() As String
+    Property CourseTypeCodeString() As String
+    Property Description() As String
   End Interface
 End Namespace

@@ -66,5 +66,7 @@ Namespace API.TranscriptInfo
     ReadOnly Property CertificationCodeList() As CALNENIX.API.Core.ICodeList
     Sub GetCECredits()
     Function IsTranscriptUnique() As Boolean
+    Property PassFailCodeString() As String
+    Property TranscriptStatusCodeString() As String
   End Interface
 End Namespace

@@ -16,5 +16,6 @@ Namespace API.TranscriptInfo
     ReadOnly Property ChangedOn() As DateTime
     ReadOnly Property ConcurrencyId() As long
     ReadOnly Property ProgramInfo() As CALNENIX.API.TranscriptInfo.ITranscriptProgram
+    Property CECreditTypeCodeString() As String
   End Interface
 End Namespace
