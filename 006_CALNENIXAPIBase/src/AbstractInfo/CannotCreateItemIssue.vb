@@ -10,7 +10,7 @@ Namespace AbstractInfo
             ' Not tied to a business object; the issue is added to the collection's issue list.
             MyBase.New(CType(Nothing, IBusinessObject), Type)
             ' Info severity, and no response is required.
-            Severity = IssueSeverityEnum.Info
+            Severity = IssueSeverityEnum.Information
             ResponseRequired = False
             Caption = "Cannot Create Item Issue"
             Select Case Type

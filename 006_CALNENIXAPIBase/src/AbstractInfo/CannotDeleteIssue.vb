@@ -10,7 +10,7 @@ Namespace AbstractInfo
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
 			MyBase.New(BusinessObject)
 			' Info severity.
-			Severity = IssueSeverityEnum.Info
+			Severity = IssueSeverityEnum.Information
 			Caption = "Cannot Delete Issue"
 			' The message is chosen by container type name. Any other container leaves Message
 			' unset.

@@ -11,7 +11,7 @@ Namespace AbstractInfo
         Inherits IssueBase
         Public Sub New(ByVal BusinessObject As IBusinessObject)
             ' Prevent severity with a fixed message and no property name.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Prevent, Nothing, True, "Selected Call Code is not a valid Abstract Call Code.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, True, "Selected Call Code is not a valid Abstract Call Code.")
         End Sub
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             ' Same key format as the one Assert removes by, so the two must stay in step.

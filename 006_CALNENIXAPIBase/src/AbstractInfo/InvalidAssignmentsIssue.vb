@@ -10,7 +10,7 @@ Namespace AbstractInfo
             ' AssignmentType selects the message and is also the key suffix. An unlisted value
             ' leaves Message unset.
             MyBase.New(BusinessObject, AssignmentType)
-            Severity = IssueSeverityEnum.Prevent
+            Severity = IssueSeverityEnum.Error
             ResponseRequired = False
             Caption = "Invalid Assignments Issue"
             Select Case AssignmentType

@@ -12,7 +12,7 @@ Namespace AbstractInfo
         ''' </summary>
         Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal AttachmentType As String)
             MyBase.New(BusinessObject, AttachmentType)
-            Severity = IssueSeverityEnum.Prevent
+            Severity = IssueSeverityEnum.Error
             ResponseRequired = False
             Caption = "Invalid Attachments Issue"
             Select Case AttachmentType

@@ -12,7 +12,7 @@ Namespace AbstractInfo
         ''' </summary>
         Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal DateIssueType As String)
             MyBase.New(BusinessObject, DateIssueType)
-            Severity = IssueSeverityEnum.Prevent
+            Severity = IssueSeverityEnum.Error
             ResponseRequired = False
             Caption = "Invalid Date Issue"
             ' Callers must pass these strings exactly as written here.

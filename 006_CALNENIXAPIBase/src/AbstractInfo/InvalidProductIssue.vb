@@ -11,7 +11,7 @@ Namespace AbstractInfo
         Inherits IssueBase
         Public Sub New(ByVal BusinessObject As IBusinessObject)
             ' Prevent severity with a fixed message and no property name.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Prevent, Nothing, True, "Invalid Product selected.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, True, "Invalid Product selected.")
         End Sub
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             ' Assert removes the issue by this key, so it must match the key the issue is created

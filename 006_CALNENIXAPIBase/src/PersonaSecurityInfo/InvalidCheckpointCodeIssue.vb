@@ -14,7 +14,7 @@ Namespace PersonaSecurityInfo
 		''' lookup itself.
 		''' </summary>
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , "The Checkpoint you have entered does not exist in the database.")
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , "The Checkpoint you have entered does not exist in the database.")
 		End Sub
 
 #Region "Methods..."

@@ -13,7 +13,7 @@ Namespace PersonaSecurityInfo
 		''' Error-severity issue for a user with no persona assigned.
 		''' </summary>
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , "Persona has not been assigned.")
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , "Persona has not been assigned.")
 		End Sub
 
 #Region "Methods..."

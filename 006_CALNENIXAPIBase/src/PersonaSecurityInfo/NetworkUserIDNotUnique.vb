@@ -43,7 +43,7 @@ Namespace PersonaSecurityInfo
 
 		Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal UserId As String)
 			' YesNo severity asks the user to confirm the link instead of rejecting it outright.
-			MyBase.New(BusinessObject, , IssueSeverityEnum.YesNo, , , String.Format( _
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Question, , , String.Format( _
 				"{0} is already associated with a different Customer, Do you want " & _
 				"to proceed with this association?", UserId))
 

@@ -13,7 +13,7 @@ Namespace PersonaSecurityInfo
 		''' Error-severity issue for a customer with no organization assigned.
 		''' </summary>
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , "At least one Organization should be assigned.")
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , "At least one Organization should be assigned.")
 		End Sub
 
 #Region "Methods..."

@@ -14,7 +14,7 @@ Namespace PersonaSecurityInfo
 		''' has no Assert, so callers add and remove it themselves.
 		''' </summary>
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , "The new password that you have entered does not match with the password that you have confirmed.")
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , "The new password that you have entered does not match with the password that you have confirmed.")
 		End Sub
 
 #Region "Methods..."

@@ -12,7 +12,7 @@ Namespace PersonaSecurityInfo
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
 			' PasswordRepeatLimit is read when the issue is built. A later change to the limit
 			' does not alter the text of issues already raised.
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , String.Format("Association's security policy does not allow users to have the new password same as the previous {0} passwords", Global.App.ApplicationRuntimeParameters.PasswordRepeatLimit))
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , String.Format("Association's security policy does not allow users to have the new password same as the previous {0} passwords", Global.App.ApplicationRuntimeParameters.PasswordRepeatLimit))
 		End Sub
 
 #Region "Methods..."

@@ -13,7 +13,7 @@ Namespace PersonaSecurityInfo
 		''' One issue covers all password fields; it does not say which field is blank.
 		''' </summary>
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , "The password fields must not be blank.")
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , "The password fields must not be blank.")
 		End Sub
 
 #Region "Methods..."

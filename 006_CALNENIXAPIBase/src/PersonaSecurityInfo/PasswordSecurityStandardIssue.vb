@@ -13,7 +13,7 @@ Namespace PersonaSecurityInfo
 		''' Uses the default security-standard message.
 		''' </summary>
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , "The new password that you have entered does not pass your Organization's security standards.")
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , "The new password that you have entered does not pass your Organization's security standards.")
 			' Nop
 		End Sub	'New
 
@@ -22,7 +22,7 @@ Namespace PersonaSecurityInfo
 		''' message.
 		''' </summary>
 		Public Sub New(ByVal BusinessObject As IBusinessObject, Message As String)
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , Message)
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , Message)
 			' Nop
 		End Sub	'New
 

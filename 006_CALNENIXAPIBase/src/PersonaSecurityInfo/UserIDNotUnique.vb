@@ -13,7 +13,7 @@ Namespace PersonaSecurityInfo
 		''' Error-severity issue for a user ID already held by another user.
 		''' </summary>
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Err, , , "Customer ID already used for another user.")
+			MyBase.New(BusinessObject, , IssueSeverityEnum.Error, , , "Customer ID already used for another user.")
 		End Sub
 
 #Region "Methods..."
