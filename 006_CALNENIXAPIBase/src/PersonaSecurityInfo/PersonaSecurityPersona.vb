@@ -376,7 +376,7 @@ Namespace PersonaSecurityInfo
     Private Sub SetEditability()
       ' Looks at the persona of the current business context's organization and unit, not this
       ' object, so the editing user decides whether both fields are settable on insert.
-      If CType([Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId), CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityPersona).IsSuperUser = False Then
+      If [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).IsSuperUser = False Then
         Schema.Item("OrganizationId").IsReadOnly.OnInsert = True
         Schema.Item("OrganizationUnitId").IsReadOnly.OnInsert = True
       End If
