@@ -122,7 +122,7 @@ Namespace AbstractInfo
         End Set
     End Property
 
-    Public Property AssignmentStatusCodeString As String
+    Public Property AssignmentStatusCodeString As String Implements CALNENIX.API.AbstractInfo.IAbstractSubmissionReviewer.AssignmentStatusCodeString
         Get
             ' Reads the same AssignmentStatusCode value as the code property, passing True to
             ' Getter. Both properties are views of one stored value, so setting either one changes

@@ -69,7 +69,7 @@ Public Class GLAccountStructures
 #End Region
 
 #Region " Public Methods "
-    Default Public Overloads ReadOnly Property Item(nIndex As Integer) As IGLAccountStructure
+    Default Public Overloads ReadOnly Property Item(nIndex As Integer) As IGLAccountStructure Implements CALNENIX.API.GeneralLedgerInfo.IGLAccountStructures.Item
         Get
             ' The non-short-circuit And is harmless here because both tests only read values. An
             ' out-of-range index returns Nothing rather than throwing: with 3 items, index 3 or -1

@@ -73,7 +73,7 @@ Public Class ProductEducationList
     ''' <summary>
     ''' Loads the records for one product, replacing any earlier filter.
     ''' </summary>
-    Public Overridable Overloads Sub Fill(ByVal ProductId As Long)
+    Public Overridable Overloads Sub Fill(ByVal ProductId As Long) Implements CALNENIX.API.ProductInfo.IProductEducationList.Fill
         ' Reset clears earlier criteria before the ProductId filter is added. Without it, a second
         ' Fill on the same list would combine both products' filters.
         Me.Filter.Reset()
@@ -92,7 +92,7 @@ Public Class ProductEducationList
         Return Me.Count - 1
     End Function
 
-    Public Overloads Function AddNew() As IProductEducation
+    Public Overloads Function AddNew() As IProductEducation Implements CALNENIX.API.ProductInfo.IProductEducationList.AddNew
         ' The base AddNew result is cast to IProductEducation. CType throws InvalidCastException
         ' if the object does not implement that interface.
         Return CType(MyBase.AddNew(), IProductEducation)

@@ -38,5 +38,6 @@ Namespace API.AbstractInfo
     Property ReviewerAverageScore() As Decimal
     ReadOnly Property EmployerMasterCustomerId() As String
     ReadOnly Property EmployerSubCustomerId() As Integer
+    Property AssignmentStatusCodeString() As String
   End Interface
 End Namespace

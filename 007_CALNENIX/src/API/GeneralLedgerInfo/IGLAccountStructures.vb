@@ -4,5 +4,6 @@ Namespace API.GeneralLedgerInfo
   ''' </summary>
   Public Interface IGLAccountStructures
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.GeneralLedgerInfo.IGLAccountStructure
   End Interface
 End Namespace
