@@ -15,6 +15,7 @@ Namespace API.Core
 #Region " Properties "
 
         Property Schema() As ISchema
+        Default ReadOnly Property Item(ByVal Index As Integer) As IFilterItem
 
 #End Region
 
