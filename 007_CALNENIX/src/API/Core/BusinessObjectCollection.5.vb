@@ -644,7 +644,7 @@ Namespace API.Core
             Return FindAll(PropertyName, Value)
         End Function
 
-        Protected Function IndexOf(ByVal oProperty As System.ComponentModel.PropertyDescriptor, ByVal Value As Object) As Integer
+        Protected Overloads Function IndexOf(ByVal oProperty As System.ComponentModel.PropertyDescriptor, ByVal Value As Object) As Integer
             Return IndexOf(Me.Items, oProperty, Value)
         End Function
 
@@ -652,7 +652,7 @@ Namespace API.Core
             Return IndexOf(oProperty, Value)
         End Function
 
-        Protected Function IndexOf(ByVal PropertyName As String, ByVal Value As Object) As Integer
+        Protected Overloads Function IndexOf(ByVal PropertyName As String, ByVal Value As Object) As Integer
             Return IndexOf([Global].App.TypeCache.GetProperties(Me._ItemType).Find(PropertyName, True), Value)
         End Function
 
@@ -686,7 +686,7 @@ Namespace API.Core
             Return -1
         End Function
 
-        Protected Function IndexOf(ByVal Source As System.Collections.IList, ByVal oProperty As System.ComponentModel.PropertyDescriptor, ByVal Value As Object) As Integer
+        Protected Overloads Function IndexOf(ByVal Source As System.Collections.IList, ByVal oProperty As System.ComponentModel.PropertyDescriptor, ByVal Value As Object) As Integer
             Dim iComparer As System.Collections.CaseInsensitiveComparer
 
             ' An unknown property gives -1, the same as no match.
