@@ -446,7 +446,7 @@ Namespace API.Core
       Sort(strSortText)
     End Sub
 
-    Public Sub Sort(ByVal SortPropertyInfo() As ISortPropertyInfo) Implements [IBusinessObjectCollection].Sort
+    Public Sub Sort(ByVal ParamArray SortPropertyInfo() As ISortPropertyInfo) Implements [IBusinessObjectCollection].Sort
       SortProperties.Clear()
       SortProperties.AddRange(SortPropertyInfo)
       SortList()

@@ -369,7 +369,7 @@ Namespace API.Core
         ''' <param name="SortPropertyInfo">Array of sort property</param>
         ''' <remarks></remarks>
         '''
-        Sub Sort(ByVal SortPropertyInfo() As ISortPropertyInfo)
+        Sub Sort(ByVal ParamArray SortPropertyInfo() As ISortPropertyInfo)
         ''' <summary>
         ''' Takes names only, with no direction. A call with one name and a ListSortDirection goes
         ''' to the two-argument overload instead.
