@@ -581,6 +581,15 @@ Partial Public Class SubmissionAuthorIssue
     Inherits Core.Validation.YesNoIssue
 
     ''' <summary>
+    ''' Type, the flag property, is the additional key, so each flag has its own question. Yes moves
+    ''' the flag to this row and clears it on the others; No clears it here.
+    ''' </summary>
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal Type As String)
+        MyBase.New(BusinessObject, Type)
+        Message = String.Format("{0} is already set on another row. Set it on this row and clear it on the others?", Type)
+    End Sub
+
+    ''' <summary>
     ''' The key has the form "Guid:FullTypeName:Type", one per object and Type. This class derives
     ''' from YesNoIssue rather than IssueBase.
     ''' </summary>

@@ -7,6 +7,17 @@ Namespace AbstractInfo
     Partial Public Class DetailsExistIssue
         Inherits YesNoIssue
 
+        ''' <summary>
+        ''' Asks before a record that has details is deleted; Delete allows it, Cancel keeps the record.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Message = "Details exist for this record. Do you want to delete it with its details?"
+            Responses.Clear()
+            Responses.Add(New IssueResponse(StandardResponseEnum.Delete, Nothing, "Delete"))
+            Responses.Add(New IssueResponse(StandardResponseEnum.Cancel, Nothing, "Cancel"))
+        End Sub
+
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             ' One issue per object, keyed by Guid and type name.
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(DetailsExistIssue).FullName)

@@ -7,6 +7,10 @@ Namespace ApplicationInfo
 Public Class BeginDateLessThanEndDate
         Inherits Core.Validation.IssueBase
 
+        Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "End Date cannot be less than Begin Date.")
+        End Sub
+
         ''' <summary>
         ''' Returns a key to uniquelly identify this Issue when appling it to a BusinessObject's ValidationIssues property.
         ''' </summary>

@@ -309,6 +309,14 @@ Namespace ApplicationInfo
         Inherits YesNoIssue
         Implements IIssue
 
+        ''' <summary>
+        ''' The caller's message, answered Yes to go on uploading or No to stop.
+        ''' </summary>
+        Public Sub New(BusinessObject As IBusinessObject, Message As String)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = Message
+        End Sub
+
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(UploadFileIssue).FullName)
         End Function
@@ -447,6 +455,18 @@ Namespace ApplicationInfo
         Inherits YesNoIssue
         Implements IIssue
 
+        ''' <summary>
+        ''' Asked when an opt-in interest area code that customers have opted into is made inactive.
+        ''' ReactivateContinue goes on and expires those opt-ins as of today.
+        ''' </summary>
+        Public Sub New(BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Message = "Customer opt-in records exist for this interest area code. Continue and expire them as of today?"
+            Responses.Clear()
+            Responses.Add(New IssueResponse(StandardResponseEnum.ReactivateContinue, Nothing, "Continue"))
+            Responses.Add(New IssueResponse(StandardResponseEnum.Cancel, Nothing, "Cancel"))
+        End Sub
+
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(OptInInterestAreaCodeIssue).FullName)
         End Function
@@ -514,6 +534,16 @@ Namespace ApplicationInfo
     Partial Public Class CheckSystemFlag
         Inherits YesNoIssue
         Implements IIssue
+
+        ''' <summary>
+        ''' Tells that a system code can't be deleted; Continue acknowledges it.
+        ''' </summary>
+        Public Sub New(BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Message = "This is a system code and cannot be deleted."
+            Responses.Clear()
+            Responses.Add(New IssueResponse(StandardResponseEnum.Continue, Nothing, "OK"))
+        End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(CheckSystemFlag).FullName)

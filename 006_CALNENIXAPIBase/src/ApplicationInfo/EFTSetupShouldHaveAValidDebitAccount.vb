@@ -7,6 +7,10 @@ Namespace ApplicationInfo
     Public Class EFTSetupShouldHaveAValidDebitAccount
     Inherits CALNENIX.API.Core.Validation.IssueBase
 
+    Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "The debit account has no GL cash account set up. Select a valid debit account.")
+    End Sub
+
     ''' <summary>
     ''' Returns a key to uniquelly identify this Issue when appling it to a BusinessObject's ValidationIssues property.
     ''' </summary>

@@ -6,6 +6,10 @@ Namespace ApplicationInfo
 Public Class ImageMustExistInAppImageTable
         Inherits Core.Validation.IssueBase
 
+        Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "The image must exist in the application image table.")
+        End Sub
+
         ''' <summary>
         ''' Returns a key to uniquelly identify this Issue when appling it to a BusinessObject's ValidationIssues property.
         ''' </summary>

@@ -37,6 +37,13 @@ Namespace CertificationInfo
         Inherits Core.Validation.IssueBase
 
         ''' <summary>
+        ''' Added with no parent object, so its key is the one GetKey gives.
+        ''' </summary>
+        Public Sub New(BusinessObject As IBusinessObject, strMessage As String)
+            MyBase.New(Nothing, "Collection", Core.Validation.IssueSeverityEnum.Information, Nothing, False, strMessage)
+        End Sub
+
+        ''' <summary>
         ''' This key holds no object Guid, so it is the same for every business object.
         ''' </summary>
         Public Shared Function GetKey() As String

@@ -62,7 +62,7 @@ Public Class CommitteeMembers
                     ' Duplicate issues with no selected response are left in place.
                     If issue.Responses.SelectedResponse IsNot Nothing Then
 
-                        If issue.Responses.SelectedResponse.Value = issue.Responses(Core.Validation.StandardResponseEnum.RentAnother).Value Then
+                        If issue.Responses.SelectedResponse.Value = issue.Responses(Core.Validation.StandardResponseEnum.DuplicatesAllowed).Value Then
 
                             Dim oCommitteeMember As CommitteeMember
                             For Each oCommitteeMemberObject As Core.IBusinessObject In Me
@@ -77,9 +77,9 @@ Public Class CommitteeMembers
 
                             Next
 
-                        ElseIf issue.Responses.SelectedResponse.Value = issue.Responses(Core.Validation.StandardResponseEnum.Cancel).Value Then
+                        ElseIf issue.Responses.SelectedResponse.Value = issue.Responses(Core.Validation.StandardResponseEnum.No).Value Then
 
-                            ' Any duplicate issue answered with Cancel aborts the whole save.
+                            ' Any duplicate issue answered No aborts the whole save.
                             Cancel = True
 
                         End If

@@ -10,7 +10,7 @@ Namespace CommitteeInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, "Selected Customer, if it is a Committee or a Subgroup Cannot be from a different Organization Unit")
         End Sub
 
@@ -41,7 +41,7 @@ Namespace CommitteeInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, "Member Customer cannot be same as Committee")
         End Sub
 
@@ -63,7 +63,7 @@ Namespace CommitteeInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, "End Date of member must be greater than or equal to Begin Date.")
         End Sub
 
@@ -89,7 +89,7 @@ Namespace CommitteeInfo
         ''' just with a blank position.
         ''' </summary>
         Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal PositionCode As String)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, $"No new Committee Members can be added to the Position {PositionCode}.")
         End Sub
 
@@ -119,7 +119,7 @@ Namespace CommitteeInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, "Committee Members cannot be added to an Inactive Committee.")
         End Sub
 
@@ -145,7 +145,7 @@ Namespace CommitteeInfo
         ''' lacks the source position.
         ''' </summary>
         Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, "Committee Member is not a member of Source Committee or does not hold the Source Position.")
         End Sub
 
@@ -168,7 +168,7 @@ Namespace CommitteeInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByRef BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, "Invalid membership dates. They do not fall within the Term defined in the structure.")
         End Sub
 
@@ -191,6 +191,17 @@ Namespace CommitteeInfo
     <CALNENIX.API.Core.ValidationIssues.ValidationIssueOption(CALNENIX.API.Core.Validation.StandardResponseEnum.No, "Do not make the customer a committee member.")> _
     Partial Public Class DuplicateCommitteeMemberIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+
+        ''' <summary>
+        ''' Message and responses as the class's ValidationIssue attributes give them.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Message = "When a customer is added as a Committee Member, and he is found to be a duplicate, how do you want to proceed ?"
+            Responses.Clear()
+            Responses.Add(New CALNENIX.API.Core.Validation.IssueResponse(CALNENIX.API.Core.Validation.StandardResponseEnum.DuplicatesAllowed, Nothing, "Duplicates are allowed. Make him a committee member."))
+            Responses.Add(New CALNENIX.API.Core.Validation.IssueResponse(CALNENIX.API.Core.Validation.StandardResponseEnum.No, Nothing, "Do not make the customer a committee member."))
+        End Sub
         ''' <summary>
         ''' This issue asks the user a yes/no question instead of stating a plain error. The
         ''' attribute options let the user allow the duplicate or refuse the membership. Its key

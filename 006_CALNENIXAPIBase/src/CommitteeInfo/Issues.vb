@@ -136,6 +136,10 @@ End Class
 Partial Public Class CannotChangeFieldIfApptDateIsNull
     Inherits IssueBase
 
+    Public Sub New(ByRef BusinessObject As Core.IBusinessObject, ByVal pstrFieldName1 As String, ByVal pstrFieldName2 As String)
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Warning, Nothing, False, "Cannot Edit " & pstrFieldName1 & " until " & pstrFieldName2 & " is entered")
+    End Sub
+
     Public Shared Function GetKey(ByRef BusinessObject As Core.IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(CannotChangeFieldIfApptDateIsNull).FullName)
     End Function

@@ -7,6 +7,14 @@ Namespace TranscriptInfo
   Partial Public Class CheckIsTranscriptUniqueIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
 
+    ''' <summary>
+    ''' Yes repeats the test: the transcript's status becomes REPEAT.
+    ''' </summary>
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+      MyBase.New(BusinessObject, String.Empty)
+      Message = "Test for this course is repeated. Do you want to repeat test for this course ?"
+    End Sub
+
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
       Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(CheckIsTranscriptUniqueIssue).FullName)
     End Function

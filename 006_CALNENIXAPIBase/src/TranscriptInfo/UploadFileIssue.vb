@@ -6,6 +6,17 @@ Partial Public Class UploadFileIssue
     Inherits YesNoIssue
 
     ''' <summary>
+    ''' The caller's message, answered OK to go on uploading or Cancel to stop.
+    ''' </summary>
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = Message
+        Responses.Clear()
+        Responses.Add(New IssueResponse(StandardResponseEnum.OK, Nothing, "OK"))
+        Responses.Add(New IssueResponse(StandardResponseEnum.Cancel, Nothing, "Cancel"))
+    End Sub
+
+    ''' <summary>
     ''' The key is the object's Guid plus this type's full name, so an object holds at most one
     ''' upload-file issue.
     ''' </summary>
