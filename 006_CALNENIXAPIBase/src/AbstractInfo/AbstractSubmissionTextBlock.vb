@@ -72,6 +72,14 @@ Namespace AbstractInfo
 		End Property
 
 		''' <summary>
+		''' The number of words in Text: runs of characters between white space.
+		''' </summary>
+		Private Shared Function CountWords(ByVal Text As String) As Integer
+			If String.IsNullOrWhiteSpace(Text) Then Return 0
+			Return Text.Split(CType(Nothing, Char()), StringSplitOptions.RemoveEmptyEntries).Length
+		End Function
+
+		''' <summary>
 		''' Gives the answer as a string whatever the answer type: text, date or subcode. A missing
 		''' control, or any other answer type such as HEADING, gives an empty string.
 		''' </summary>

@@ -135,6 +135,23 @@ Namespace ApplicationInfo
 
         End Property
 
+        ''' <summary>
+        ''' The size the resize code names as &lt;width&gt;X&lt;height&gt; (e.g. 250X250); NONE, an empty
+        ''' code or other text names none.
+        ''' </summary>
+        Private ReadOnly Property ImageSize As Drawing.Size
+            Get
+                If _ImageSize = Nothing Then
+                    Dim parts() As String = If(ImageResizeCodeString, String.Empty).ToUpperInvariant().Split("X"c)
+                    Dim width, height As Integer
+                    If parts.Length = 2 AndAlso Integer.TryParse(parts(0), width) AndAlso Integer.TryParse(parts(1), height) Then
+                        _ImageSize = New Drawing.Size(width, height)
+                    End If
+                End If
+                Return _ImageSize
+            End Get
+        End Property
+
         Public Overrides ReadOnly Property ImageHeight() As Integer
             Get
                 ' Nothing for a Size structure is 0 by 0, so an unset size reports 0.
@@ -432,14 +449,14 @@ Namespace ApplicationInfo
                Not String.IsNullOrEmpty(FileName) AndAlso
                ImageHeight > 0 AndAlso
                ImageWidth > 0 Then
-                _ImageBytes = ResizeImage(_OriginalImageBytes, ImageHeight, ImageWidth, FileName)
+                _ImageBytes = [Global].ResizeImage(_OriginalImageBytes, ImageHeight, ImageWidth, FileName)
             ElseIf _OriginalImageBytes IsNot Nothing AndAlso
                    _OriginalImageBytes.Length > 0 AndAlso
                    Not String.IsNullOrEmpty(FileName) AndAlso
                    Path.GetExtension(ImagePath) <> Path.GetExtension(FileName) AndAlso
                    _OriginalHeight > 0 AndAlso
                    _OriginalWidth > 0 Then
-                _ImageBytes = ResizeImage(_OriginalImageBytes, _OriginalHeight, _OriginalWidth, FileName)
+                _ImageBytes = [Global].ResizeImage(_OriginalImageBytes, _OriginalHeight, _OriginalWidth, FileName)
             Else
                 _ImageBytes = _OriginalImageBytes
             End If
