@@ -79,10 +79,10 @@ Public Class AbstractCallSubmissionTypeTextBlockControl
 	''' </summary>
 	Private Function GetNextBlockSequence() As Int32
 		Dim oList As List(Of IBusinessObject)
-		Dim oSorts(1) As SharedInterfaces.ISortPropertyInfo
+		Dim oSorts(1) As ISortPropertyInfo
 
-		oSorts(1) = New [Shared].SortPropertyInfo("BlockTypeCode", CALNENIX.Enumerations.SortDirection.Ascending)
-		oSorts(0) = New [Shared].SortPropertyInfo("BlockSequence", CALNENIX.Enumerations.SortDirection.Ascending)
+		oSorts(1) = New SortPropertyInfo("BlockTypeCode", CALNENIX.Enumerations.SortDirection.Ascending)
+		oSorts(0) = New SortPropertyInfo("BlockSequence", CALNENIX.Enumerations.SortDirection.Ascending)
 
 		oList = Container.GetSortedList(oSorts)
 		If (oList IsNot Nothing) AndAlso (oList.Count > 1) AndAlso (BlockTypeCodeString.Length > 0) Then

@@ -225,7 +225,7 @@ Namespace AbstractInfo
 
             End With
 
-            lRequest = New DataAccess.SimpleRequest(RequestName:="CONFLICTINFO", Parameters:=oStringBuilder.ToString, filter:=Nothing)
+            lRequest = New DataAccess.SimpleRequest("CONFLICTINFO", oStringBuilder.ToString, Nothing)
             result = [Global].App.GetData(lRequest)
             TheDataSet = result.Unpack
             Return TheDataSet

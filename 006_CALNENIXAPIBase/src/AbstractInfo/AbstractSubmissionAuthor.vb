@@ -315,7 +315,7 @@ Namespace AbstractInfo
 		''' <summary>
 		''' Runs for one flag property at a time, and only when this author holds the flag, is new
 		''' or changed it, and more than one author in the container holds it. On the first pass it
-		''' raises an issue. Once the issue is answered, ResetToPreviousValue keeps the flag here
+		''' raises an issue. Once the issue is answered, Yes keeps the flag here
 		''' and clears it on the other authors; any other answer clears it on this author. The issue
 		''' is then removed. An unanswered issue stays in place. When fewer than two authors hold
 		''' the flag, the issue is cleared.
@@ -332,7 +332,7 @@ Namespace AbstractInfo
 					Dim oIssue As IIssue = ValidationIssues(SubmissionAuthorIssue.GetKey(Me, oProperty))
 					If oIssue IsNot Nothing Then
 						If oIssue.Responded Then
-							If oIssue.Response.StandardResponseValue = ResetToPreviousValue Then
+							If oIssue.Response.StandardResponseValue = Yes Then
 								UpdateSubmissionAuthor(oProperty)
 							Else
 								SetPropertyValue(Schema(oProperty), False, ValuePropogationFlags.None)

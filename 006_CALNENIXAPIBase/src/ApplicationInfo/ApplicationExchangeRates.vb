@@ -125,7 +125,7 @@ Public Class ApplicationExchangeRates
                         ' dates and issue state until the duplicate is resolved.
                         haveSameDateRecord = haveSameCurrencyRecord AndAlso (prevStartDate.Date = .XrateDate.Date)
                         ' XrateDateIssue (boolean expression, object to be saved, rate)
-                        Validation.XRateDateIssue.Assert(haveSameDateRecord, currXrate, currXrate.XrateDate.ToShortDateString)
+                        XRateDateIssue.Assert(haveSameDateRecord, currXrate, currXrate.XrateDate.ToShortDateString)
                         If haveSameDateRecord Then
                             Exit Sub
                         End If

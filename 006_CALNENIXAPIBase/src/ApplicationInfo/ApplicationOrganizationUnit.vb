@@ -535,7 +535,7 @@ Namespace ApplicationInfo
             Get
                 ' This returns 0 when no badge is flagged as default. If several are flagged, the
                 ' first in collection order wins.
-                Return (From bc In Me.Badges Where bc.DefaultFlag = True Select bc.MeetingBadgeConfigMasterId).FirstOrDefault()
+                Return (From bc As API.MeetingInfo.IMeetingBadgeConfigMaster In Me.Badges Where bc.DefaultFlag = True Select bc.MeetingBadgeConfigMasterId).FirstOrDefault()
             End Get
         End Property
 
@@ -574,7 +574,7 @@ Namespace ApplicationInfo
 
         Public Overrides Sub AddMeetingGenericCalenderImage(ByVal FilePath As String)
             ' Nothing happens when the MTG PRODUCT_CLASS application type is not cached.
-            Dim applicationType As CALNENIX.API.ApplicationInfo.IApplicationType = CALNENIX.API.Base.CachedApplicationData.ApplicationDataCache.ApplicationType("MTG", "PRODUCT_CLASS")
+            Dim applicationType As CALNENIX.API.ApplicationInfo.IApplicationType = CALNENIX.API.CachedApplicationData.ApplicationDataCache.ApplicationType("MTG", "PRODUCT_CLASS")
             If applicationType IsNot Nothing Then
                 Dim appResource As CALNENIX.API.ApplicationInfo.IApplicationResource
 

@@ -184,11 +184,11 @@ Namespace ApplicationInfo
                         ' Each missing setting goes on its own line after the heading.
                         sMessage.Append(Environment.NewLine & _sItem)
                     Next
-                    Me.SalesforceMatchingFieldsMissingIssue.Assert(True, Me, sMessage.ToString)
+                    SalesforceMatchingFieldsMissingIssue.Assert(True, Me, sMessage.ToString)
 
                 Else
                     ' Asserting False clears the issue once every setting is filled.
-                    Me.SalesforceMatchingFieldsMissingIssue.Assert(False, Me, "")
+                    SalesforceMatchingFieldsMissingIssue.Assert(False, Me, "")
 
                 End If
 

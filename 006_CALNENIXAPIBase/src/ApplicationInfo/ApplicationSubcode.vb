@@ -147,9 +147,7 @@ Namespace ApplicationInfo
                 If Utilities.StringsEqual(Me.Subsystem, "ORD") AndAlso Utilities.StringsEqual(Me.Type, "PRODUCT_OPTIONS") Then
 
                     bReturnValue = DoProductOptionsExist(Me.Code, Me.Subcode)
-                    With CannotDeleteAppCodeIssue
-                        .Assert(bReturnValue, Me, "PRODUCT_OPTIONS")
-                    End With
+                    CannotDeleteAppCodeIssue.Assert(bReturnValue, Me, "PRODUCT_OPTIONS")
 
                 End If
 

@@ -640,8 +640,8 @@ Namespace CertificationInfo
                 MyBase.RegistrationDate = cert.RegistrationDate
                 ' An open financial batch for this organization and unit supplies the activity
                 ' date. Without one, the server's current time is used.
-                If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
-                    Me.CertificationActivityDate = FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
+                If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+                    Me.CertificationActivityDate = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
                 Else
                     Me.CertificationActivityDate = App.ServerDateTime
                 End If

@@ -59,8 +59,8 @@ Namespace CommitteeInfo
                     bobjIsMemberValid = Me.MemberCustomer.OrganizationId = Me.CommitteeCustomer.OrganizationId AndAlso Me.MemberCustomer.OrganizationUnitId = Me.CommitteeCustomer.OrganizationUnitId
                 End If
 
-                Call CommitteeNomination.CustomerCannotBeFromDifferentOrgUnit.Assert(Not (bobjIsMemberValid), Me)
-                Call CommitteeNomination.MemberCustomerCannotBeSameAsCommittee.Assert(Me.MemberMasterCustomer = Me.CommitteeMasterCustomer And Me.MemberSubCustomer = Me.CommitteeSubCustomer, Me)
+                Call CustomerCannotBeFromDifferentOrgUnit.Assert(Not (bobjIsMemberValid), Me)
+                Call MemberCustomerCannotBeSameAsCommittee.Assert(Me.MemberMasterCustomer = Me.CommitteeMasterCustomer And Me.MemberSubCustomer = Me.CommitteeSubCustomer, Me)
             Else
                 bobjIsMemberValid = False
             End If
@@ -68,20 +68,20 @@ Namespace CommitteeInfo
             ' This is skipped until a term begin date exists or when the committee does not
             ' enforce its structure. Otherwise a missing structure counts as an invalid position,
             ' just like a position that is not listed.
-            Call CommitteeNomination.InvalidCommitteePositionCode.Assert(Me.TermBeginDate <> #12:00:00 AM# AndAlso Me.CommitteeCustomer.EnforceCommitteeStructureFlag = True AndAlso (oCommitteeStructureMaster Is Nothing OrElse oCommitteeStructureMaster.PositionListForCommittee.Contains(Me.PositionCodeString) = False), Me)
+            Call InvalidCommitteePositionCode.Assert(Me.TermBeginDate <> #12:00:00 AM# AndAlso Me.CommitteeCustomer.EnforceCommitteeStructureFlag = True AndAlso (oCommitteeStructureMaster Is Nothing OrElse oCommitteeStructureMaster.PositionListForCommittee.Contains(Me.PositionCodeString) = False), Me)
 
             ' The position description is passed so the message names the position that is full.
-            Call CommitteeNomination.CannotAddMemberToTheCommittee.Assert(Me.TermBeginDate <> #12:00:00 AM# AndAlso AreNumberOfMembersByPositionCorrect() = False, Me.PositionCode.Description, Me)
+            Call CannotAddMemberToTheCommittee.Assert(Me.TermBeginDate <> #12:00:00 AM# AndAlso AreNumberOfMembersByPositionCorrect() = False, Me.PositionCode.Description, Me)
 
             ' A term may not start before the structure it is validated against.
-            Call CommitteeNomination.InvalidTermDate.Assert(CommitteeCustomer.EnforceCommitteeStructureFlag AndAlso oCommitteeStructureMaster IsNot Nothing AndAlso Me.TermBeginDate <> #12:00:00 AM# AndAlso Me.TermBeginDate < oCommitteeStructureMaster.BeginDate, Me)
+            Call InvalidTermDate.Assert(CommitteeCustomer.EnforceCommitteeStructureFlag AndAlso oCommitteeStructureMaster IsNot Nothing AndAlso Me.TermBeginDate <> #12:00:00 AM# AndAlso Me.TermBeginDate < oCommitteeStructureMaster.BeginDate, Me)
 
             ' GetTermEndDate gives the blank date when no end can be derived. In that case any
             ' entered end date is later than it and raises this issue while the structure is
             ' enforced.
-            Call CommitteeNomination.InvalidTermEndDate.Assert(CommitteeCustomer.EnforceCommitteeStructureFlag AndAlso Me.TermEndDate > GetTermEndDate(), Me)
+            Call InvalidTermEndDate.Assert(CommitteeCustomer.EnforceCommitteeStructureFlag AndAlso Me.TermEndDate > GetTermEndDate(), Me)
             ' A blank end date is allowed. Only an entered end date before the begin date fails.
-            Call CommitteeNomination.TermEndDateLessThanTermBeginDateIssue.Assert(Me.TermEndDate <> #12:00:00 AM# AndAlso Me.TermEndDate < Me.TermBeginDate, Me)
+            Call TermEndDateLessThanTermBeginDateIssue.Assert(Me.TermEndDate <> #12:00:00 AM# AndAlso Me.TermEndDate < Me.TermBeginDate, Me)
 
             objIssue = Me
             ' At least one of Suggested By or Nominated By is needed.
@@ -257,7 +257,7 @@ Namespace CommitteeInfo
         Private Function CanEditFieldsBasedOnAppointedDate(pstrFieldName As String) As Boolean
             Dim blnFieldIsReadOnly As Boolean = (Me.GetOriginalPropertyValue("AppointedDate") IsNot DBNull.Value AndAlso Me.GetOriginalPropertyValue("AppointedDate") <> #12:00:00 AM#)
 
-            Call CommitteeNomination.CannotChangeFieldIfApptDateIsNotNull.Assert(blnFieldIsReadOnly, Me, pstrFieldName)
+            Call CannotChangeFieldIfApptDateIsNotNull.Assert(blnFieldIsReadOnly, Me, pstrFieldName)
 
             Return Not (blnFieldIsReadOnly)
         End Function
@@ -426,7 +426,7 @@ Namespace CommitteeInfo
 
                 Dim blnFieldIsReadOnly As Boolean = (blnSuggestedByIsNotEntered AndAlso blnNominatedByIsNotEntered)
 
-                Call CommitteeNomination.CannotChangeFieldIfApptDateIsNull.Assert(blnFieldIsReadOnly, Me, "Term Begin Date", "Suggested By and Suggested On or Nominated By and Nominated On")
+                Call CannotChangeFieldIfApptDateIsNull.Assert(blnFieldIsReadOnly, Me, "Term Begin Date", "Suggested By and Suggested On or Nominated By and Nominated On")
 
                 If Not blnFieldIsReadOnly Then
                     ' Any previously entered end date is replaced by the derived one. That may be
@@ -448,7 +448,7 @@ Namespace CommitteeInfo
                 ' An end date is accepted only after a term begin exists. Otherwise the value is
                 ' dropped.
                 blnFieldIsReadOnly = (Me.TermBeginDate = #12:00:00 AM#)
-                Call CommitteeNomination.CannotChangeFieldIfApptDateIsNull.Assert(blnFieldIsReadOnly, Me, "Term End Date", "Term Begin Date")
+                Call CannotChangeFieldIfApptDateIsNull.Assert(blnFieldIsReadOnly, Me, "Term End Date", "Term Begin Date")
 
                 If Not blnFieldIsReadOnly Then
                     MyBase.TermEndDate = value

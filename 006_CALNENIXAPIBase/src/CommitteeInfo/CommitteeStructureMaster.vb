@@ -129,7 +129,7 @@ Namespace CommitteeInfo
                 Dim plist As ICodeList = New CodeList
                 ' The list has one entry per detail, in Details order, keyed by position code.
                 For Each pitem In Me.Details
-                    description = CType(pCodes.FindObject("Code", pitem.PositionCodeString), ApplicationCode).Description
+                    description = CType(pCodes.FindObject("Code", pitem.PositionCodeString), IApplicationCode).Description
 
                     plist.Add(pitem.PositionCodeString, description)
                 Next

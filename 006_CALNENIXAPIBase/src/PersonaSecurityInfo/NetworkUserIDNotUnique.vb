@@ -42,10 +42,11 @@ Namespace PersonaSecurityInfo
 
 
 		Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal UserId As String)
-			' YesNo severity asks the user to confirm the link instead of rejecting it outright.
-			MyBase.New(BusinessObject, , IssueSeverityEnum.Question, , , String.Format( _
+			' A yes/no question asks the user to confirm the link instead of rejecting it outright.
+			MyBase.New(BusinessObject, String.Empty)
+			Message = String.Format( _
 				"{0} is already associated with a different Customer, Do you want " & _
-				"to proceed with this association?", UserId))
+				"to proceed with this association?", UserId)
 
 		End Sub
 

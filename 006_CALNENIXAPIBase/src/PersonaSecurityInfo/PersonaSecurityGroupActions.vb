@@ -378,7 +378,7 @@ Namespace PersonaSecurityInfo
 				If _NonMembers Is Nothing Then
 					Dim oMember As IPersonaSecurityGroupMember
 					Dim oNonMember As IPersonaSecurityUser
-					_NonMembers = Me.GetCollection(BusinessNamespaces.Base, "PersonaSecurityUsers")
+					_NonMembers = Me.GetCollection(CALNENIX.Enumerations.NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers")
 					_NonMembers.Fill()
 					For Each oMember In Me.Members
 						oNonMember = CType(_NonMembers.FindObject("UserId", oMember.UserId), IPersonaSecurityUser)
@@ -400,7 +400,7 @@ Namespace PersonaSecurityInfo
 				If _NonMemberAccesspoints Is Nothing Then
 					Dim oMember As IPersonaSecurityAccesspointPermission
 					Dim oNonMember As IPersonaSecurityAccesspoint
-					_NonMemberAccesspoints = Me.GetCollection(BusinessNamespaces.Base, "PersonaSecurityAccesspoints")
+					_NonMemberAccesspoints = Me.GetCollection(CALNENIX.Enumerations.NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityAccesspoints")
 					_NonMemberAccesspoints.Fill()
 					For Each oMember In Me.MemberAccesspoints
 						oNonMember = CType(_NonMemberAccesspoints.FindObject("AccesspointCode", oMember.AccesspointCode), IPersonaSecurityAccesspoint)

@@ -41,7 +41,7 @@ Public Class PersonaSecurityUsers
     ' This runs only after a successful save. Organizations are refreshed first, then every user
     ' in this collection gets CreateDefaultPassword, not only the users that were newly added.
     If SaveSuccessful Then
-      Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).RefreshOrganizations()
+      [Global].Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).RefreshOrganizations()
 
       'Auto create the default password for the users
       For Each oUser As CALNENIX.API.PersonaSecurityInfo.IPersonaSecurityUser In Me
