@@ -116,8 +116,8 @@ Namespace CommitteeInfo
             Get
                 ' All COM/POSITION codes load once here, and each detail's description is then
                 ' looked up in memory.
-                Dim pCodes As ApplicationInfo.IApplicationCodes = _
-    CType(GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes"), ApplicationInfo.IApplicationCodes)
+                Dim pCodes As API.ApplicationInfo.IApplicationCodes = _
+    CType(GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes"), API.ApplicationInfo.IApplicationCodes)
 
                 pCodes.FillMode = Enumerations.CollectionFillModeEnum.IncludeRelated
                 pCodes.Filter.Add("Subsystem", "COM")
@@ -129,7 +129,7 @@ Namespace CommitteeInfo
                 Dim plist As ICodeList = New CodeList
                 ' The list has one entry per detail, in Details order, keyed by position code.
                 For Each pitem In Me.Details
-                    description = CType(pCodes.FindObject("Code", pitem.PositionCodeString), ApplicationCode).Description
+                    description = CType(pCodes.FindObject("Code", pitem.PositionCodeString), IApplicationCode).Description
 
                     plist.Add(pitem.PositionCodeString, description)
                 Next
