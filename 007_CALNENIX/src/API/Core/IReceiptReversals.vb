@@ -13,6 +13,7 @@ Public Interface IReceiptReversals
     ''' </summary>
     Function Add(ByVal oReceiptReversal As IReceiptReversal) As Integer
     Function CreateNew() As IReceiptReversal
+    Sub Fill(ByVal ReceiptNumber As Long, ByVal oTransactions As BusinessObjectCollection)
     ''' <summary>
     ''' Both totals are read-write properties in this contract.
     ''' </summary>
