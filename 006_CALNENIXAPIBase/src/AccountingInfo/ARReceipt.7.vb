@@ -3,7 +3,7 @@ Option Strict On
 Option Infer Off
 
 Imports CALNENIX.API.AccountingInfo
-Imports CALNENIX.API.AccountingInfo.IARReceipt
+Imports IARReceipt = CALNENIX.API.AccountingInfo.IARReceipt
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Generated
 Imports CALNENIX.API.OrderInfo

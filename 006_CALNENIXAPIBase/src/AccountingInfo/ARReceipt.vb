@@ -159,7 +159,7 @@ Namespace AccountingInfo
 		''' </summary>
 		''' <value>List of OrderBalanceView collection filters by BillMasterCustomerId, BillSubCustomerId, OrderNumber</value>
 		''' <returns>List of OrderBalanceView collection</returns>
-		Default Private ReadOnly Property CurrentOrderBalanceList(ByVal pOrderNumber As String, ByVal pOrderLineNumber As Integer) As IOrderBalanceViewList
+		Private ReadOnly Property CurrentOrderBalanceList(ByVal pOrderNumber As String, ByVal pOrderLineNumber As Integer) As IOrderBalanceViewList
 			Get
 				' The cached list is reused only if it is non-empty and its first row belongs to
 				' the current bill customer. An empty result is therefore fetched again on every

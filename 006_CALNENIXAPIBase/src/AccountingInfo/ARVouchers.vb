@@ -1,5 +1,5 @@
 Imports CALNENIX.API.Core
-Imports CALNENIX.API.Core.ICCProcessingInterface
+Imports ICreditCard = CALNENIX.API.Core.ICCProcessingInterface.ICreditCard
 Imports CALNENIX.Common
 Imports CALNENIX.Constants
 Imports CALNENIX.Enumerations

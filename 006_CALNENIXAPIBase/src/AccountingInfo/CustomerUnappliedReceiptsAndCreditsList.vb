@@ -330,7 +330,7 @@ Namespace AccountingInfo
         ''' <summary>
         ''' Lets outside code raise ListChanged after changing an item's properties in place.
         ''' </summary>
-        Public Sub RaiseListChangedEvenet(e As System.ComponentModel.ListChangedEventArgs) Implements ICustomerUnappliedReceiptsAndCreditsList.RaiseListChangedEvenet
+        Public Sub RaiseListChangedEvenet(e As System.ComponentModel.ListChangedEventArgs)
             OnListChanged(e)
         End Sub
 #End Region
@@ -538,7 +538,7 @@ Namespace AccountingInfo
         Public Sub New(OrgId As String, OrgUnitId As String)
             _BusinessContext = New BusinessContext(OrgId, OrgUnitId)
         End Sub
-        Public ReadOnly Property BusinessContext As BusinessContext Implements IBusinessContext.BusinessContext
+        Public ReadOnly Property BusinessContext As BusinessContext Implements ICustomerUnappliedReceiptsAndCreditsList.BusinessContext
             Get
                 Return _BusinessContext
             End Get

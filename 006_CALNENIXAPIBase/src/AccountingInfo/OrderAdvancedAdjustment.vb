@@ -22,8 +22,8 @@ Public Class OrderAdvancedAdjustment
     Dim _TransactionFunctionCode As String = String.Empty
     Dim _Container As Core.IOrderAdvancedAdjustmentInfoList
 
-    Private Function GetAccountInfo(ByVal accountNo As String) As GeneralLedgerInfo.IGLAccountMasters
-        Dim GLAccounts As GeneralLedgerInfo.IGLAccountMasters = Nothing
+    Private Function GetAccountInfo(ByVal accountNo As String) As API.GeneralLedgerInfo.IGLAccountMasters
+        Dim GLAccounts As API.GeneralLedgerInfo.IGLAccountMasters = Nothing
         GLAccounts = Me.GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters")
         With GLAccounts
             .Filter.Add("Account", accountNo)
@@ -66,7 +66,7 @@ Public Class OrderAdvancedAdjustment
         End Get
         Set(ByVal Value As String)
             'Get Account Information
-            Dim accountInfo As GeneralLedgerInfo.IGLAccountMasters = GetAccountInfo(Value)
+            Dim accountInfo As API.GeneralLedgerInfo.IGLAccountMasters = GetAccountInfo(Value)
             ' The lookup runs before the field changes, so if it fails the previous account is
             ' kept.
             _Account = Value

@@ -51,12 +51,12 @@ Namespace AccountingInfo
         Public Sub New(OrgId As String, OrgUnitId As String)
             _BusinessContext = New BusinessContext(OrgId, OrgUnitId)
         End Sub
-        Public ReadOnly Property BusinessContext As BusinessContext Implements IBusinessObjectCollection.BusinessContext
+        Public ReadOnly Property BusinessContext As BusinessContext Implements IOrderAdvancedAdjustmentInfoList.BusinessContext
             Get
                 Return _BusinessContext
             End Get
         End Property
-        Public Sub RaiseListChangedEvenet(e As ListChangedEventArgs) Implements IBusinessObjectCollection.RaiseListChangedEvenet
+        Public Sub RaiseListChangedEvenet(e As ListChangedEventArgs)
             OnListChanged(e)
         End Sub
         ''' <summary>
@@ -125,7 +125,7 @@ Namespace AccountingInfo
         ''' The order, its line and both balance caches are loaded only on the first call. Later
         ''' calls reuse them whatever OrderNumber is passed, and only change which list is shown.
         ''' </summary>
-        Public Sub Fill(OrderNumber As String, OrderLineNumber As Integer, CurrentAdjustmentOption As String)
+        Public Sub Fill(OrderNumber As String, OrderLineNumber As Integer, CurrentAdjustmentOption As String) Implements IOrderAdvancedAdjustmentInfoList.Fill
             Me.Clear()
             If (_OrderMasters Is Nothing) Then
                 _OrderMasters = DirectCast([Global].GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
@@ -757,7 +757,7 @@ Namespace AccountingInfo
                 Return _OrderDetailToAdjust.LineBalanceAmount
             End Get
         End Property
-        Public ReadOnly Property ResultingBalance As Decimal
+        Public ReadOnly Property ResultingBalance As Decimal Implements IOrderAdvancedAdjustmentInfoList.ResultingBalance
             Get
                 ' Revenue adjustments leave the line balance unchanged. Receivable adjustments
                 ' reduce it, so a balance of 200 with a total adjustment of 50 gives 150.
@@ -769,7 +769,7 @@ Namespace AccountingInfo
 
             End Get
         End Property
-        Public Property Comments As String
+        Public Property Comments As String Implements IOrderAdvancedAdjustmentInfoList.Comments
             Get
                 Return _Comments.ToString
             End Get

@@ -559,7 +559,7 @@ Namespace AccountingInfo
         ''' If false then it is invoiced order.
         ''' </summary>
         ''' <returns>True / False</returns>
-        Public ReadOnly Property IsUnAppliedReceipt As Boolean
+        Public ReadOnly Property IsUnAppliedReceipt As Boolean Implements IOrderBalanceWriteoff.IsUnAppliedReceipt
             Get
                 Return _IsUnAppliedReceipt
             End Get
@@ -630,7 +630,7 @@ Namespace AccountingInfo
         ''' <remarks>
         ''' Order Number should not be empty and can not be less than 2 digit
         ''' </remarks>
-        Public Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer)
+        Public Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer) Implements IOrderBalanceWriteoff.Fill
 
             ' Database path. Of the two Fill overloads, only this one sets the line status that
             ' Validate checks.

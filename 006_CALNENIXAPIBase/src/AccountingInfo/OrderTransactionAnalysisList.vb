@@ -477,7 +477,7 @@ EndLoop:
 
 #Region "Properties"
 
-        Public Property SelectFromDate() As Date
+        Public Property SelectFromDate() As Date Implements IOrderTransactionAnalysisList.SelectFromDate
             Get
                 Return _SelectFromDate
             End Get
@@ -486,7 +486,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property SubTotalBilledAmount() As Decimal
+        Public Property SubTotalBilledAmount() As Decimal Implements IOrderTransactionAnalysisList.SubTotalBilledAmount
             Get
                 Return _SubTotalBilledAmount
             End Get
@@ -495,7 +495,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property SubTotalPaidAmount() As Decimal
+        Public Property SubTotalPaidAmount() As Decimal Implements IOrderTransactionAnalysisList.SubTotalPaidAmount
             Get
                 Return _SubTotalPaidAmount
             End Get
@@ -504,7 +504,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property SubTotalAdjustment() As Decimal
+        Public Property SubTotalAdjustment() As Decimal Implements IOrderTransactionAnalysisList.SubTotalAdjustment
             Get
                 Return _SubTotalAdjustment
             End Get
@@ -513,7 +513,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property SubTotalWriteoff() As Decimal
+        Public Property SubTotalWriteoff() As Decimal Implements IOrderTransactionAnalysisList.SubTotalWriteoff
             Get
                 Return _SubTotalWriteoff
             End Get
@@ -522,7 +522,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property SubTotalRefundAmount() As Decimal
+        Public Property SubTotalRefundAmount() As Decimal Implements IOrderTransactionAnalysisList.SubTotalRefundAmount
             Get
                 Return _SubTotalRefundAmount
             End Get
@@ -531,7 +531,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property SubTotalScheduledAmount() As Decimal
+        Public Property SubTotalScheduledAmount() As Decimal Implements IOrderTransactionAnalysisList.SubTotalScheduledAmount
             Get
                 Return _SubTotalScheduledAmount
             End Get
@@ -543,13 +543,13 @@ EndLoop:
         ''' <summary>
         ''' Returns the scheduled subtotal with its sign reversed; for example, 30 is shown as -30.
         ''' </summary>
-        Public ReadOnly Property SubTotalScheduledAmountDisplay() As Decimal
+        Public ReadOnly Property SubTotalScheduledAmountDisplay() As Decimal Implements IOrderTransactionAnalysisList.SubTotalScheduledAmountDisplay
             Get
                 Return _SubTotalScheduledAmount * -1
             End Get
         End Property
 
-        Public Property SubTotalBalanceAmount() As Decimal
+        Public Property SubTotalBalanceAmount() As Decimal Implements IOrderTransactionAnalysisList.SubTotalBalanceAmount
             Get
                 Return _SubTotalBalanceAmount
             End Get
@@ -558,7 +558,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property SubTotalUnappliedAmount() As Decimal
+        Public Property SubTotalUnappliedAmount() As Decimal Implements IOrderTransactionAnalysisList.SubTotalUnappliedAmount
             Get
                 Return _SubTotalUnappliedAmount
             End Get
@@ -567,7 +567,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property SubTotalNetBalanceAmount() As Decimal
+        Public Property SubTotalNetBalanceAmount() As Decimal Implements IOrderTransactionAnalysisList.SubTotalNetBalanceAmount
             Get
                 ' Recomputed on every read from balance plus scheduled, so a value assigned
                 ' through the setter is overwritten. For example, balance 200 and scheduled -50
@@ -580,7 +580,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property TotalBilledAmount() As Decimal
+        Public Property TotalBilledAmount() As Decimal Implements IOrderTransactionAnalysisList.TotalBilledAmount
             Get
                 Return _TotalBilledAmount
             End Get
@@ -589,7 +589,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property TotalPaidAmount() As Decimal
+        Public Property TotalPaidAmount() As Decimal Implements IOrderTransactionAnalysisList.TotalPaidAmount
             Get
                 Return _TotalPaidAmount
             End Get
@@ -598,7 +598,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property TotalAdjustment() As Decimal
+        Public Property TotalAdjustment() As Decimal Implements IOrderTransactionAnalysisList.TotalAdjustment
             Get
                 Return _TotalAdjustment
             End Get
@@ -607,7 +607,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property TotalWriteoff() As Decimal
+        Public Property TotalWriteoff() As Decimal Implements IOrderTransactionAnalysisList.TotalWriteoff
             Get
                 Return _TotalWriteoff
             End Get
@@ -616,7 +616,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property TotalRefundAmount() As Decimal
+        Public Property TotalRefundAmount() As Decimal Implements IOrderTransactionAnalysisList.TotalRefundAmount
             Get
                 Return _TotalRefundAmount
             End Get
@@ -625,7 +625,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property TotalScheduledAmount() As Decimal
+        Public Property TotalScheduledAmount() As Decimal Implements IOrderTransactionAnalysisList.TotalScheduledAmount
             Get
                 Return _TotalScheduledAmount
             End Get
@@ -637,13 +637,13 @@ EndLoop:
         ''' <summary>
         ''' Returns the scheduled total with its sign reversed for display.
         ''' </summary>
-        Public ReadOnly Property TotalScheduledAmountDisplay() As Decimal
+        Public ReadOnly Property TotalScheduledAmountDisplay() As Decimal Implements IOrderTransactionAnalysisList.TotalScheduledAmountDisplay
             Get
                 Return _TotalScheduledAmount * -1
             End Get
         End Property
 
-        Public Property TotalBalanceAmount() As Decimal
+        Public Property TotalBalanceAmount() As Decimal Implements IOrderTransactionAnalysisList.TotalBalanceAmount
             Get
                 Return _TotalBalanceAmount
             End Get
@@ -652,7 +652,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property TotalUnappliedAmount() As Decimal
+        Public Property TotalUnappliedAmount() As Decimal Implements IOrderTransactionAnalysisList.TotalUnappliedAmount
             Get
                 Return _TotalUnappliedAmount
             End Get
@@ -661,7 +661,7 @@ EndLoop:
             End Set
         End Property
 
-        Public Property TotalNetBalanceAmount() As Decimal
+        Public Property TotalNetBalanceAmount() As Decimal Implements IOrderTransactionAnalysisList.TotalNetBalanceAmount
             Get
                 ' Recomputed on every read as balance plus scheduled, so the setter's value does
                 ' not persist.

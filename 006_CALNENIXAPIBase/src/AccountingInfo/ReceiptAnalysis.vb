@@ -266,7 +266,7 @@ Namespace AccountingInfo
     ''' This exposes the protected OnListChanged so holders of the interface can push change
     ''' notifications to bound controls.
     ''' </summary>
-    Public Sub RaiseListChangedEvenet(e As ListChangedEventArgs) Implements IReceiptAnalysisList.RaiseListChangedEvenet
+    Public Sub RaiseListChangedEvenet(e As ListChangedEventArgs)
       OnListChanged(e)
     End Sub
 

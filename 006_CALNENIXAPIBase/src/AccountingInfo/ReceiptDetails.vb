@@ -46,10 +46,9 @@ Namespace AccountingInfo
 
     ''' <summary>
     ''' Each item is cast to the concrete ReceiptDetail, so an item of any other IReceiptDetail type
-    ''' throws. Because this is Shadows, it is reached only through a ReceiptDetails-typed
-    ''' reference.
+    ''' throws.
     ''' </summary>
-    Public Shadows Sub Dispose()
+    Public Shadows Sub Dispose() Implements IDisposable.Dispose
       For Each oReceiptDetail As ReceiptDetail In Items
         If Not oReceiptDetail Is Nothing Then
           oReceiptDetail.Dispose()

@@ -43,7 +43,7 @@ Namespace AccountingInfo
         ''' Hides the base indexer. An index outside 0 to Count-1 throws CalnenixException instead of
         ''' the framework's out-of-range exception.
         ''' </summary>
-        Public Shadows ReadOnly Property Item(ByVal Index As Integer) As IRefundAnalysis
+        Public Shadows ReadOnly Property Item(ByVal Index As Integer) As IRefundAnalysis Implements IRefundAnalysisList.Item
             Get
                 If Index >= 0 AndAlso Index < Count Then
                     Return Items.Item(Index)

@@ -141,7 +141,7 @@ Namespace AccountingInfo
         ''' cannot reach it.
         ''' </summary>
         <ComponentModel.Bindable(True)>
-        Public Property ActualAmount() As Decimal
+        Public Property ActualAmount() As Decimal Implements IUnappliedReceipt.ActualAmount
             Get
                 Return _ActualAmount
             End Get

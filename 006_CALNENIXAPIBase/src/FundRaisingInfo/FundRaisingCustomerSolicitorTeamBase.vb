@@ -16,7 +16,7 @@ Namespace FundRaisingInfo
 
 #Region "FundRaisingCustomerSolicitorTeam"
 
-    <Serializable()> Partial Public Class FundRaisingCustomerSolicitorTeam
+    Partial Public Class FundRaisingCustomerSolicitorTeam
         Inherits CALNENIX.API.Generated.FundRaisingInfo.FundRaisingCustomerSolicitorTeam
 
     End Class

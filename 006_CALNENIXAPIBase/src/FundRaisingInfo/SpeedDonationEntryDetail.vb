@@ -660,7 +660,7 @@ Namespace FundRaisingInfo
         Return _MissingRequiredValues
       End Get
     End Property
-    ReadOnly Property IsPledgeProduct() As Boolean
+    ReadOnly Property IsPledgeProduct() As Boolean Implements ISpeedDonationEntryDetail.IsPledgeProduct
       Get
         If ProductInfo Is Nothing Then Return False
         If ProductInfo.ProductTypeCodeString <> "PLEDGE" Then
@@ -670,7 +670,7 @@ Namespace FundRaisingInfo
         Return True
       End Get
     End Property
-    ReadOnly Property IsRecurringProduct() As Boolean
+    ReadOnly Property IsRecurringProduct() As Boolean Implements ISpeedDonationEntryDetail.IsRecurringProduct
       Get
         If ProductInfo Is Nothing Then Return False
         If ProductInfo.FundRaisingProduct Is Nothing OrElse Not ProductInfo.FundRaisingProduct.AllowRecurringGiftFlag Then

@@ -2,6 +2,7 @@ Imports System.Runtime.Serialization
 Imports CALNENIX.API.Base.LockBoxInfo
 Imports CALNENIX.API.Base.OrderInfo
 Imports CALNENIX.API.OrderInfo
+Imports CALNENIX.API.LockBoxInfo
 
 Namespace LockBoxInfo
 ''' <summary>
