@@ -266,7 +266,7 @@ Namespace AccountingInfo
     ''' This exposes the protected OnListChanged so holders of the interface can push change
     ''' notifications to bound controls.
     ''' </summary>
-    Public Sub RaiseListChangedEvenet(e As ListChangedEventArgs)
+    Public Sub RaiseListChangedEvenet(e As ListChangedEventArgs) Implements IReceiptAnalysisList.RaiseListChangedEvenet
       OnListChanged(e)
     End Sub
 

@@ -220,7 +220,7 @@ Public Class ReceiptDetail
     ''' Stores the amount with none of the recalculation done by the ReceiptAmount setter, so
     ''' nothing on the transaction or the receipt changes.
     ''' </summary>
-    Public Sub SetReceiptInfo(ByVal Amount As Decimal)
+    Public Sub SetReceiptInfo(ByVal Amount As Decimal) Implements IReceiptDetail.SetReceiptInfo
         _ReceiptAmount = Amount
     End Sub
 

@@ -23,7 +23,7 @@ Namespace AccountingInfo
 		''' <summary>
 		''' Lets code outside the list raise ListChanged so bound controls refresh.
 		''' </summary>
-		Public Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
+		Public Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs) Implements Core.IUnappliedReceiptList.RaiseListChangedEvenet
 			MyBase.OnListChanged(e)
 		End Sub
 

@@ -8,7 +8,7 @@ Namespace FundRaisingInfo
         Inherits Global.System.ComponentModel.BindingList(Of CALNENIX.API.Core.ISpeedDonationEntryDetail)
         Implements CALNENIX.API.Core.ISpeedDonationEntryDetails
 
-        Public Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
+        Public Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs) Implements CALNENIX.API.Core.ISpeedDonationEntryDetails.RaiseListChangedEvenet
             Me.OnListChanged(e)
         End Sub
 

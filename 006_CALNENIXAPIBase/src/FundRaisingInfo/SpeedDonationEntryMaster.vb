@@ -349,7 +349,7 @@ Namespace FundRaisingInfo
             End Get
         End Property
 
-        Public Sub NotifyPropertyChanged(ByVal propertyName As String)
+        Public Sub NotifyPropertyChanged(ByVal propertyName As String) Implements ISpeedDonationEntryMaster.NotifyPropertyChanged
             Try
                 RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propertyName))
             Catch ex As Exception

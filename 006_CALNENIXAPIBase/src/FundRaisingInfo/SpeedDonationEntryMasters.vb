@@ -8,7 +8,7 @@ Namespace FundRaisingInfo
         Inherits Global.System.ComponentModel.BindingList(Of CALNENIX.API.Core.ISpeedDonationEntryMaster)
         Implements CALNENIX.API.Core.ISpeedDonationEntryMasters
 
-        Public Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
+        Public Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs) Implements CALNENIX.API.Core.ISpeedDonationEntryMasters.RaiseListChangedEvenet
             Me.OnListChanged(e)
         End Sub
 

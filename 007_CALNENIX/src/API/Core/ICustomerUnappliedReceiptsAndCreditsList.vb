@@ -38,6 +38,7 @@ Namespace API.Core
         ReadOnly Property BusinessContext As BusinessContext
 
         Property ApplyCreditsDeferredAmount As Boolean
+        Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
 #End Region
 
     End Interface

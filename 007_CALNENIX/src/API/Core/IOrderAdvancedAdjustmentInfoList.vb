@@ -49,6 +49,7 @@ Namespace API.Core
         ReadOnly Property OrderDetailToAdjust As IBusinessObject
         ReadOnly Property OrderMasterToAdjust As IBusinessObject
         ReadOnly Property BusinessContext As BusinessContext
+        Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
 
 #End Region
 

@@ -19,6 +19,7 @@ Public Interface IReceiptAnalysisList
     Function CreateNew() As IReceiptAnalysis
     Sub Reset()
     ReadOnly Property BusinessContext() As BusinessContext
+    Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
 
 End Interface
 End Namespace

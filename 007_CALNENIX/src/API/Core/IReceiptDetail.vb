@@ -34,5 +34,6 @@ Public Interface IReceiptDetail
     Property CCPhoneBillingDescription As String
     Property CCURLBillingDescription As String
     Property CCCityBillingDescription As String
+    Sub SetReceiptInfo(ByVal Amount As Decimal)
 End Interface
 End Namespace

@@ -26,6 +26,7 @@ Public Interface ISpeedDonationEntryDetails
 #End Region
 
     ReadOnly Property BusinessContext() As BusinessContext
+    Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
 
 End Interface
 End Namespace

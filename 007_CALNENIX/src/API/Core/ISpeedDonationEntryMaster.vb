@@ -93,6 +93,7 @@ Public Interface ISpeedDonationEntryMaster
     Function ClearSpeedEntryInfo() As Boolean
 
     ReadOnly Property UnprocessedRecordsExists() As Boolean
+    Sub NotifyPropertyChanged(ByVal propertyName As String)
 
 
 #End Region

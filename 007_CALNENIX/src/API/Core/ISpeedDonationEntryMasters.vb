@@ -32,6 +32,7 @@ Public Interface ISpeedDonationEntryMasters
     ''' collection rather than one per batch.
     ''' </summary>
     Property AddModOperatorAlias() As String
+    Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
 
 #End Region
 

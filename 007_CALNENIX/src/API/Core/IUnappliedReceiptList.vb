@@ -27,6 +27,7 @@ Public Interface IUnappliedReceiptList
 #End Region
 
     ReadOnly Property BusinessContext() As BusinessContext
+    Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
 
 End Interface
 End Namespace
