@@ -330,7 +330,7 @@ Namespace AccountingInfo
         ''' <summary>
         ''' Lets outside code raise ListChanged after changing an item's properties in place.
         ''' </summary>
-        Public Sub RaiseListChangedEvenet(e As System.ComponentModel.ListChangedEventArgs)
+        Public Sub RaiseListChangedEvenet(e As System.ComponentModel.ListChangedEventArgs) Implements ICustomerUnappliedReceiptsAndCreditsList.RaiseListChangedEvenet
             OnListChanged(e)
         End Sub
 #End Region

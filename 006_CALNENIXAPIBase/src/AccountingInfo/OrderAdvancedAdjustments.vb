@@ -56,7 +56,7 @@ Namespace AccountingInfo
                 Return _BusinessContext
             End Get
         End Property
-        Public Sub RaiseListChangedEvenet(e As ListChangedEventArgs)
+        Public Sub RaiseListChangedEvenet(e As ListChangedEventArgs) Implements IOrderAdvancedAdjustmentInfoList.RaiseListChangedEvenet
             OnListChanged(e)
         End Sub
         ''' <summary>
