@@ -292,7 +292,7 @@ Namespace AccountingInfo
             Dim IsDirectOrRapidBatch As Boolean
 
             If Not lsGel Is Nothing AndAlso lsGel.Count > 0 Then
-                IsDirectOrRapidBatch = (Me.BatchType = AccountingInfo.BatchType.Direct_posting OrElse Me.BatchType = AccountingInfo.BatchType.Rapid_Direct)
+                IsDirectOrRapidBatch = (Me.BatchType = Enumerations.AccountingInfo.BatchType.Direct_posting OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.Rapid_Direct)
                 For Each oReceiptType As IARReceiptType In lsGel
                     oNewBatchDetail = Me.Details.CreateNew()
                     ' The detail is added to the collection before its receipt type is set.
@@ -382,7 +382,7 @@ Namespace AccountingInfo
                     Me.SetSettledCreditCardFlag()
                     Me.SetBatchDetailsReadOnlyProperties()
                     Me.Details().RemoveAll()
-                    If Me.Details.Count = 0 AndAlso Me.Batch.Length > 0 AndAlso Me.BatchType <> AccountingInfo.BatchType.Adjustment AndAlso Me.BatchType <> AccountingInfo.BatchType.Refund Then
+                    If Me.Details.Count = 0 AndAlso Me.Batch.Length > 0 AndAlso Me.BatchType <> Enumerations.AccountingInfo.BatchType.Adjustment AndAlso Me.BatchType <> Enumerations.AccountingInfo.BatchType.Refund Then
                         ' do not create batch detail records for ADJUSTMENT or REFUND batch type
                         CreateDefaultBatchDetailRecords()
                         isDetailcreated = True
@@ -393,7 +393,7 @@ Namespace AccountingInfo
                 ' direct types, or unlocked otherwise. This includes a posted batch, whose lines
                 ' were not removed.
                 If Not isDetailcreated Then
-                    Dim IsDirectOrRapidBatch = (Me.BatchType = AccountingInfo.BatchType.Direct_posting OrElse Me.BatchType = AccountingInfo.BatchType.Rapid_Direct)
+                    Dim IsDirectOrRapidBatch = (Me.BatchType = Enumerations.AccountingInfo.BatchType.Direct_posting OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.Rapid_Direct)
                     For Each oARBatchDetail As IARBatchDetail In MyBase.Details
                         SetControlValues(oARBatchDetail, IsDirectOrRapidBatch)
                     Next
@@ -406,25 +406,25 @@ Namespace AccountingInfo
             Get
                 Select Case Me.BatchTypeCodeString.ToUpper
                     Case "ADJUSTMENT"
-                        Return AccountingInfo.BatchType.Adjustment
+                        Return Enumerations.AccountingInfo.BatchType.Adjustment
                     Case "DEFERRED_POSTING"
-                        Return AccountingInfo.BatchType.Deferred_posting
+                        Return Enumerations.AccountingInfo.BatchType.Deferred_posting
                     Case "DIRECT_POSTING"
-                        Return AccountingInfo.BatchType.Direct_posting
+                        Return Enumerations.AccountingInfo.BatchType.Direct_posting
                     Case "ECOMMERCE"
-                        Return AccountingInfo.BatchType.eCommerce
+                        Return Enumerations.AccountingInfo.BatchType.eCommerce
                     Case "EFT"
-                        Return AccountingInfo.BatchType.EFT
+                        Return Enumerations.AccountingInfo.BatchType.EFT
                     Case "LOCKBOX"
-                        Return AccountingInfo.BatchType.LockBox
+                        Return Enumerations.AccountingInfo.BatchType.LockBox
                     Case "RAPID_DEFERRED"
-                        Return AccountingInfo.BatchType.Rapid_Deferred
+                        Return Enumerations.AccountingInfo.BatchType.Rapid_Deferred
                     Case "RAPID_DIRECT"
-                        Return AccountingInfo.BatchType.Rapid_Direct
+                        Return Enumerations.AccountingInfo.BatchType.Rapid_Direct
                     Case "REFUND"
-                        Return AccountingInfo.BatchType.Refund
+                        Return Enumerations.AccountingInfo.BatchType.Refund
                     Case Else
-                        Return AccountingInfo.BatchType.Undefined
+                        Return Enumerations.AccountingInfo.BatchType.Undefined
                 End Select
             End Get
         End Property
@@ -444,17 +444,17 @@ Namespace AccountingInfo
 
             Select Case BatchStatusCode
                 Case "AVAILABLE"
-                    Return AccountingInfo.BatchStatus.Available
+                    Return Enumerations.AccountingInfo.BatchStatus.Available
                 Case "CLOSED"
-                    Return AccountingInfo.BatchStatus.Closed
+                    Return Enumerations.AccountingInfo.BatchStatus.Closed
                 Case "EDITING"
-                    Return AccountingInfo.BatchStatus.Editing
+                    Return Enumerations.AccountingInfo.BatchStatus.Editing
                 Case "LOCKBOX"
-                    Return AccountingInfo.BatchStatus.LockBox
+                    Return Enumerations.AccountingInfo.BatchStatus.LockBox
                 Case "MARKED_FOR_POSTING"
-                    Return AccountingInfo.BatchStatus.MarkedForPosting
+                    Return Enumerations.AccountingInfo.BatchStatus.MarkedForPosting
                 Case "POSTED"
-                    Return AccountingInfo.BatchStatus.Posted
+                    Return Enumerations.AccountingInfo.BatchStatus.Posted
             End Select
 
         End Function
@@ -586,12 +586,12 @@ Namespace AccountingInfo
                     '6617 - Allowing this as when the user cancels on the prompt when trying to open batch when having unsaved changes in Customer dialog, we used to change the batch status to close.
                     MyBase.BatchStatusCode = Value
                     Exit Property
-                ElseIf (oBatchStatus = AccountingInfo.BatchStatus.Editing OrElse oBatchStatus = AccountingInfo.BatchStatus.Posted) AndAlso Not GLCloseDateNotDefinedIssue.IsValid(Me) Then
+                ElseIf (oBatchStatus = Enumerations.AccountingInfo.BatchStatus.Editing OrElse oBatchStatus = Enumerations.AccountingInfo.BatchStatus.Posted) AndAlso Not GLCloseDateNotDefinedIssue.IsValid(Me) Then
                     Exit Property
                 End If
 
                 ' Order 3723 The user cannot open batches with Type EFT Batches.
-                bAllow = (oBatchStatus = AccountingInfo.BatchStatus.Editing AndAlso Utilities.StringsEqual(BatchTypeCodeString, "EFT"))
+                bAllow = (oBatchStatus = Enumerations.AccountingInfo.BatchStatus.Editing AndAlso Utilities.StringsEqual(BatchTypeCodeString, "EFT"))
 
                 CanNotOpenEFTBatchIssue.Assert(bAllow, Me)
 
@@ -604,27 +604,27 @@ Namespace AccountingInfo
                 Me.SetCurrentEditingOperator(True)
 
                 Select Case oBatchStatus
-                    Case AccountingInfo.BatchStatus.Available
-                        If Me.BatchStatus = AccountingInfo.BatchStatus.Available Then
+                    Case Enumerations.AccountingInfo.BatchStatus.Available
+                        If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Available Then
                             Exit Property
                         End If
                         ' A batch can be made Available only from Editing or MarkedForPosting.
-                        If (Me.BatchStatus <> AccountingInfo.BatchStatus.Editing) AndAlso (Me.BatchStatus <> AccountingInfo.BatchStatus.MarkedForPosting) Then
+                        If (Me.BatchStatus <> Enumerations.AccountingInfo.BatchStatus.Editing) AndAlso (Me.BatchStatus <> Enumerations.AccountingInfo.BatchStatus.MarkedForPosting) Then
                             BatchCanBeMadeAvailableOnlyIfInEditStateIssue.Assert(True, Me)
                             Exit Property
                         End If
-                    Case AccountingInfo.BatchStatus.Editing
+                    Case Enumerations.AccountingInfo.BatchStatus.Editing
                         Dim CloseCurrentBatchIssue As IIssue
                         CloseCurrentBatchIssue = Me.ValidationIssues.Item(CloseCurrentBatchAndOpenAnother.GetKey(Me))
                         ' A batch can be opened only from Available. The FinancialBatches entry
                         ' for this org and unit is then pointed at this batch, and the current
                         ' user becomes the editing operator.
-                        If Me.BatchStatus <> AccountingInfo.BatchStatus.Available Then
+                        If Me.BatchStatus <> Enumerations.AccountingInfo.BatchStatus.Available Then
                             BatchCanBeEditedOnlyIfAvailableIssue.Assert(True, Me)
                             Exit Property
                         End If
                         Dim oOpenBatchInfo As OpenBatchInformation
-                        oOpenBatchInfo = FinancialBatches.Add(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, Me.Batch, Me.BatchTypeCodeString, Me.BatchDate)
+                        oOpenBatchInfo = [Global].FinancialBatches.Add(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, Me.Batch, Me.BatchTypeCodeString, Me.BatchDate)
                         Me.SetCurrentEditingOperator(False)
                         If Me.PosFlag Then
                             With oOpenBatchInfo
@@ -637,14 +637,14 @@ Namespace AccountingInfo
                                 .PosWarehouseID = Me.PosWarehouseIDString
                             End With
                         End If
-                    Case AccountingInfo.BatchStatus.MarkedForPosting
-                        If Me.BatchStatus <> AccountingInfo.BatchStatus.Available Then
+                    Case Enumerations.AccountingInfo.BatchStatus.MarkedForPosting
+                        If Me.BatchStatus <> Enumerations.AccountingInfo.BatchStatus.Available Then
                             BatchCanMarkedForPostingOnlyIfAvailableIssue.Assert(True, Me)
                             Exit Property
                         End If
                         ' Only Deferred_posting and Rapid_Deferred batches can be marked, and only
                         ' from Available.
-                        If Me.BatchType <> AccountingInfo.BatchType.Deferred_posting AndAlso Me.BatchType <> AccountingInfo.BatchType.Rapid_Deferred Then
+                        If Me.BatchType <> Enumerations.AccountingInfo.BatchType.Deferred_posting AndAlso Me.BatchType <> Enumerations.AccountingInfo.BatchType.Rapid_Deferred Then
                             BatchTypeHasToBeDeferredForMarkedForPostingIssue.Assert(True, Me)
                             Exit Property
                         Else
@@ -665,21 +665,21 @@ Namespace AccountingInfo
                                 Exit Property
                             End If
                         End If
-                    Case AccountingInfo.BatchStatus.Posted
+                    Case Enumerations.AccountingInfo.BatchStatus.Posted
                         ' Posting is allowed from Available or MarkedForPosting. Adjustment and
                         ' Refund batches may post with no detail lines. Deferred, rapid deferred
                         ' and lockbox batches must also balance. Direct posting types skip the
                         ' balance check.
-                        If Me.BatchStatus <> AccountingInfo.BatchStatus.Available AndAlso Me.BatchStatus <> AccountingInfo.BatchStatus.MarkedForPosting Then
+                        If Me.BatchStatus <> Enumerations.AccountingInfo.BatchStatus.Available AndAlso Me.BatchStatus <> Enumerations.AccountingInfo.BatchStatus.MarkedForPosting Then
                             BatchCanBePostedOnlyIfAvailableIssue.Assert(True, Me)
                             Exit Property
                         Else
-                            If Me.BatchType() <> AccountingInfo.BatchType.Adjustment AndAlso Me.BatchType() <> AccountingInfo.BatchType.Refund AndAlso Me.Details.Count = 0 Then
+                            If Me.BatchType() <> Enumerations.AccountingInfo.BatchType.Adjustment AndAlso Me.BatchType() <> Enumerations.AccountingInfo.BatchType.Refund AndAlso Me.Details.Count = 0 Then
                                 NoBatchDetailsAvailableForPostingIssue.Assert(True, Me)
                                 Exit Property
                             End If
 
-                            If Me.BatchType = AccountingInfo.BatchType.Deferred_posting OrElse Me.BatchType = AccountingInfo.BatchType.Rapid_Deferred OrElse Me.BatchType = AccountingInfo.BatchType.LockBox Then
+                            If Me.BatchType = Enumerations.AccountingInfo.BatchType.Deferred_posting OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.Rapid_Deferred OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.LockBox Then
                                 If Not Me.DoesBatchBalance Then
                                     If _boolAmountMatch Then
                                         BatchToBePostedHasUnequalAmountsIssue.Assert(True, Me)
@@ -749,7 +749,7 @@ Namespace AccountingInfo
                 _boolAmountMatch = False
                 _boolCountMatch = False
                 Dim boolRetVal As Boolean = True
-                If Me.BatchType = AccountingInfo.BatchType.Deferred_posting OrElse Me.BatchType = AccountingInfo.BatchType.Rapid_Deferred OrElse Me.BatchType = AccountingInfo.BatchType.LockBox Then
+                If Me.BatchType = Enumerations.AccountingInfo.BatchType.Deferred_posting OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.Rapid_Deferred OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.LockBox Then
                     For Each oARBatchDetail As IARBatchDetail In MyBase.Details
                         With oARBatchDetail
                             'Amounts Must be checked first as counts may balance but not Amounts
@@ -764,7 +764,7 @@ Namespace AccountingInfo
                             End If
                         End With
                     Next
-                ElseIf Me.BatchType = AccountingInfo.BatchType.Direct_posting OrElse Me.BatchType = AccountingInfo.BatchType.Rapid_Direct Then
+                ElseIf Me.BatchType = Enumerations.AccountingInfo.BatchType.Direct_posting OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.Rapid_Direct Then
                     boolRetVal = True
                 Else
                     boolRetVal = False
@@ -830,7 +830,7 @@ Namespace AccountingInfo
         ''' </summary>
         Public Overrides ReadOnly Property IsBatchOpenedInCurrentInstanceForUser As Boolean
             Get
-                If Utilities.StringsEqual(MyBase.BatchStatusCodeString, "EDITING") AndAlso FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso Utilities.StringsEqual(FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, Me.Batch) Then
+                If Utilities.StringsEqual(MyBase.BatchStatusCodeString, "EDITING") AndAlso [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso Utilities.StringsEqual([Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, Me.Batch) Then
                     Return True
                 Else
                     Return False
@@ -973,7 +973,7 @@ Namespace AccountingInfo
         Private Sub SetBatchReadOnlyProperties()
             Me.DisableNotifyPropertyChange = True
 
-            If Me.BatchStatus = AccountingInfo.BatchStatus.Posted OrElse Me.BatchStatus = AccountingInfo.BatchStatus.Editing Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Posted OrElse Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Editing Then
                 Me.ReadOnly("Batch") = True
                 Me.ReadOnly("BatchDate") = True
                 Me.ReadOnly("BatchTypeCode") = True
@@ -1029,11 +1029,11 @@ Namespace AccountingInfo
 
             Me.DisableNotifyPropertyChange = False
 
-            If Me.BatchType = AccountingInfo.BatchType.Direct_posting OrElse Me.BatchType = AccountingInfo.BatchType.Rapid_Direct OrElse Me.BatchStatus = AccountingInfo.BatchStatus.Posted OrElse Me.BatchStatus = AccountingInfo.BatchStatus.Editing OrElse Me.BatchStatus = AccountingInfo.BatchStatus.Closed Then
+            If Me.BatchType = Enumerations.AccountingInfo.BatchType.Direct_posting OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.Rapid_Direct OrElse Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Posted OrElse Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Editing OrElse Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Closed Then
                 For Each oARBatchDetail As IARBatchDetail In MyBase.Details
                     oARBatchDetail.ReadOnly("ControlCount") = True
                     oARBatchDetail.ReadOnly("ActualControlAmount") = True
-                    If Me.BatchStatus = AccountingInfo.BatchStatus.Posted OrElse Me.BatchStatus = AccountingInfo.BatchStatus.Editing OrElse Me.BatchStatus = AccountingInfo.BatchStatus.Closed Then
+                    If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Posted OrElse Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Editing OrElse Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Closed Then
                         oARBatchDetail.ReadOnly("DebitAccount") = True
                         oARBatchDetail.ReadOnly("CurrencyCode") = True
                         oARBatchDetail.ReadOnly("Xrate") = True
@@ -1049,7 +1049,7 @@ Namespace AccountingInfo
 
             For Each oARBatchDetail As IARBatchDetail In MyBase.Details
 
-                If Me.BatchType = AccountingInfo.BatchType.Adjustment OrElse Me.BatchType = AccountingInfo.BatchType.Refund Then
+                If Me.BatchType = Enumerations.AccountingInfo.BatchType.Adjustment OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.Refund Then
                     blnValueControlRequired = False
                 Else
                     blnValueControlRequired = True
@@ -1119,7 +1119,7 @@ Namespace AccountingInfo
         Public Overrides ReadOnly Property HasPermissionToOpenAndCloseBatch As Boolean
             Get
                 If Not _PermissionRetrieved Then
-                    _HasPermissionToOpenAndCloseBatch = (Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).HasApplicationPermission("FAR001", "EDIT") OrElse Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).HasAccesspointPermission("EDITBATCH"))
+                    _HasPermissionToOpenAndCloseBatch = ([Global].Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).HasApplicationPermission("FAR001", "EDIT") OrElse [Global].Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).HasAccesspointPermission("EDITBATCH"))
                     _PermissionRetrieved = True
                 End If
                 Return _HasPermissionToOpenAndCloseBatch
@@ -1207,9 +1207,9 @@ Namespace AccountingInfo
 
             ' Adjustment and Refund batches must have no lines, and every other type needs at
             ' least one.
-            BatchDetailsShouldNotBeDefinedIssue.Assert((Me.BatchType() = AccountingInfo.BatchType.Adjustment OrElse Me.BatchType() = AccountingInfo.BatchType.Refund) AndAlso Me.Details.Count > 0, Me)
+            BatchDetailsShouldNotBeDefinedIssue.Assert((Me.BatchType() = Enumerations.AccountingInfo.BatchType.Adjustment OrElse Me.BatchType() = Enumerations.AccountingInfo.BatchType.Refund) AndAlso Me.Details.Count > 0, Me)
 
-            AtLeastOneBatchDetailNeedToBeDefinedIssue.Assert(Me.BatchType() <> AccountingInfo.BatchType.Adjustment AndAlso Me.BatchType() <> AccountingInfo.BatchType.Refund AndAlso Me.Details.Count = 0, Me)
+            AtLeastOneBatchDetailNeedToBeDefinedIssue.Assert(Me.BatchType() <> Enumerations.AccountingInfo.BatchType.Adjustment AndAlso Me.BatchType() <> Enumerations.AccountingInfo.BatchType.Refund AndAlso Me.Details.Count = 0, Me)
 
             BatchDateShouldBeAfterGLCloseDateIssue.Assert(Me.BatchDate, Me)
 
@@ -1226,7 +1226,7 @@ Namespace AccountingInfo
             For Each oARBatchDetail As IARBatchDetail In Me.Details
 
                 Select Case Me.BatchType
-                    Case AccountingInfo.BatchType.Deferred_posting, AccountingInfo.BatchType.LockBox, AccountingInfo.BatchType.Rapid_Deferred
+                    Case Enumerations.AccountingInfo.BatchType.Deferred_posting, Enumerations.AccountingInfo.BatchType.LockBox, Enumerations.AccountingInfo.BatchType.Rapid_Deferred
                         With oARBatchDetail
                             ' On deferred and lockbox types, control count and amount must both be
                             ' zero or both be non-zero. For example, count 3 with amount 0 fails.
@@ -1281,12 +1281,12 @@ Namespace AccountingInfo
 
             Dim status As Boolean
 
-            If Me.BatchStatus = AccountingInfo.BatchStatus.Editing Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Editing Then
                 status = Me.Container.Save()
                 If Not status Then
-                    If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
-                       Utilities.StringsEqual(FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, Me.Batch) Then
-                        FinancialBatches.Clear(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
+                    If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
+                       Utilities.StringsEqual([Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, Me.Batch) Then
+                        [Global].FinancialBatches.Clear(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
                     End If
                 End If
             Else
@@ -1310,11 +1310,11 @@ Namespace AccountingInfo
 
             Me.BatchStatusCode = Me.BatchStatusCode.List("AVAILABLE").ToCodeObject
 
-            If Me.BatchStatus = AccountingInfo.BatchStatus.Available Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Available Then
 
-                If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
-                   Utilities.StringsEqual(FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, Me.Batch) Then
-                    FinancialBatches.Clear(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
+                If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
+                   Utilities.StringsEqual([Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, Me.Batch) Then
+                    [Global].FinancialBatches.Clear(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
                 End If
 
                 Return Me.Container.Save()
@@ -1337,12 +1337,12 @@ Namespace AccountingInfo
 
             Me.BatchStatusCode = Me.BatchStatusCode.List("AVAILABLE").ToCodeObject
 
-            If Me.BatchStatus = AccountingInfo.BatchStatus.Available Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Available Then
 
-                If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
-                   Utilities.StringsEqual(FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, Me.Batch) Then
+                If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
+                   Utilities.StringsEqual([Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, Me.Batch) Then
 
-                    FinancialBatches.Clear(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
+                    [Global].FinancialBatches.Clear(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
                 End If
 
                 Return Me.Container.Save()
@@ -1377,10 +1377,10 @@ Namespace AccountingInfo
 
             oClosingBatch.BatchStatusCode = oClosingBatch.BatchStatusCode.List("AVAILABLE").ToCodeObject
 
-            If oClosingBatch.BatchStatus = AccountingInfo.BatchStatus.Available Then
-                If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
-                    Utilities.StringsEqual(FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, oClosingBatch.Batch) Then
-                    FinancialBatches.Clear(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
+            If oClosingBatch.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Available Then
+                If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
+                    Utilities.StringsEqual([Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId, oClosingBatch.Batch) Then
+                    [Global].FinancialBatches.Clear(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
                 End If
                 Return CType(oCol, IBusinessObjectCollection).Save()
             Else
@@ -1401,7 +1401,7 @@ Namespace AccountingInfo
 
             Me.BatchStatusCode = Me.BatchStatusCode.List("MARKED_FOR_POSTING").ToCodeObject
 
-            If Me.BatchStatus = AccountingInfo.BatchStatus.MarkedForPosting Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.MarkedForPosting Then
                 Return True
             Else
                 Return False
@@ -1421,7 +1421,7 @@ Namespace AccountingInfo
 
             Me.BatchStatusCode = Me.BatchStatusCode.List("AVAILABLE").ToCodeObject
 
-            If Me.BatchStatus = AccountingInfo.BatchStatus.Available Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Available Then
                 Return True
             Else
                 Return False
@@ -1441,7 +1441,7 @@ Namespace AccountingInfo
 
             Me.BatchStatusCode = Me.BatchStatusCode.List("POSTED").ToCodeObject
 
-            If Me.BatchStatus = AccountingInfo.BatchStatus.Posted Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Posted Then
                 Return Me.Container.Save()
             Else
                 Return False
@@ -1450,7 +1450,7 @@ Namespace AccountingInfo
 
         Public Overrides Function HasPermissionToMakeBatchAvailable() As Boolean
 
-            If Not Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).IsSuperUser Then
+            If Not [Global].Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).IsSuperUser Then
                 If Not Utilities.StringsEqual(Me.CurrentEditingOperatorString, App.Context.UserId) Then
                     If Not Me.CheckPrevilegeForOperation("MAKE_BATCH_AVAILABLE") Then
                         Return False
@@ -1464,7 +1464,7 @@ Namespace AccountingInfo
 
         Public Overrides ReadOnly Property HasPermissionToPostBatch() As Boolean
             Get
-                If Not Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).IsSuperUser Then
+                If Not [Global].Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).IsSuperUser Then
                     If Not Utilities.StringsEqual(Me.CurrentEditingOperatorString, App.Context.UserId) Then
                         If Not Me.CheckPrevilegeForOperation("POSTBATCH") Then
                             Return False
@@ -1486,7 +1486,7 @@ Namespace AccountingInfo
         ''' </summary>
         Public Overrides Function CanAccessCurrentBatch(ByVal Privilege As String) As Boolean
 
-            If Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).IsSuperUser Then
+            If [Global].Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).IsSuperUser Then
                 Return True
             End If
 
@@ -1546,7 +1546,7 @@ Namespace AccountingInfo
 
         Private Function CheckPrevilegeForOperation(ByVal Privilege As String) As Boolean
 
-            If Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).HasAccesspointPermission(Privilege) Then
+            If [Global].Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).HasAccesspointPermission(Privilege) Then
                 Return True
             End If
 
@@ -1571,7 +1571,7 @@ Namespace AccountingInfo
             Dim oRequestSet As CALNENIX.DataAccess.RequestSet = MyBase.GetCommands()
 
             If Me.ObjectState = BusinessObjectState.Changed _
-                        AndAlso Me.BatchStatus = AccountingInfo.BatchStatus.Posted _
+                        AndAlso Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Posted _
                         AndAlso (Me.BatchStatusCodeString.ToUpper <> Me.SourceRow("BATCH_STATUS_CODE", DataRowVersion.Original)) Then
                 AddBatchPostingRequest(oRequestSet)
             End If
@@ -1586,13 +1586,13 @@ Namespace AccountingInfo
             ' date, the modify fields and CONCURRENCY_ID + 1. It then runs
             ' usp_PostAccountingBatch, as deferred and rapid deferred batches do. Direct posting
             ' types queue nothing extra.
-            If Me.BatchStatus = AccountingInfo.BatchStatus.Posted AndAlso Me.BatchType = AccountingInfo.BatchType.LockBox Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Posted AndAlso Me.BatchType = Enumerations.AccountingInfo.BatchType.LockBox Then
                 Dim customUpdate = New SimpleRequest("Update Batch", Me.CommandToUpdateBatchStatus, Nothing)
                 oRequestSet.Add(customUpdate)
             End If
 
-            If Me.BatchStatus = AccountingInfo.BatchStatus.Posted Then
-                If Me.BatchType = AccountingInfo.BatchType.Deferred_posting OrElse Me.BatchType = AccountingInfo.BatchType.Rapid_Deferred OrElse Me.BatchType = AccountingInfo.BatchType.LockBox Then
+            If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Posted Then
+                If Me.BatchType = Enumerations.AccountingInfo.BatchType.Deferred_posting OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.Rapid_Deferred OrElse Me.BatchType = Enumerations.AccountingInfo.BatchType.LockBox Then
                     Dim simpleReqToPostABatch = New SimpleRequest("Post Receipt", Me.CommandForPostAccountingBatch, Nothing)
                     oRequestSet.Add(simpleReqToPostABatch)
                 End If
@@ -1638,7 +1638,7 @@ Namespace AccountingInfo
                 .Append("Update FAR_BATCH set BATCH_STATUS_CODE = 'POSTED', POST_DATE = ")
                 .Append(Functions.QuoteString(Functions.InvariantDateFormat(App.ServerDateTime.Date)))
                 .Append(", MODOPER = ")
-                .Append(Functions.QuoteString(Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).UserId.ToUpper))
+                .Append(Functions.QuoteString([Global].Personas(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).UserId.ToUpper))
                 .Append(", MODDATE = ")
                 .Append(Functions.QuoteString(Functions.InvariantDateFormat(App.ServerDateTime)))
                 .Append(", CONCURRENCY_ID = CONCURRENCY_ID + 1 ")

@@ -173,38 +173,38 @@ Namespace AccountingInfo
                     sBatchStatus = 5 OrElse
                     sBatchStatus = 2 OrElse
                     sBatchStatus = 1) Then
-                    Me.set_ReadOnly("ControlCount", True)
-                    Me.set_ReadOnly("ActualControlAmount", True)
+                    Me.ReadOnly("ControlCount") = True
+                    Me.ReadOnly("ActualControlAmount") = True
                     If (sBatchStatus = 5 OrElse
                         sBatchStatus = 2 OrElse
                         sBatchStatus = 1) Then
-                        Me.set_ReadOnly("DebitAccount", True)
-                        Me.set_ReadOnly("Xrate", True)
+                        Me.ReadOnly("DebitAccount") = True
+                        Me.ReadOnly("Xrate") = True
                     Else
-                        Me.set_ReadOnly("DebitAccount", False)
+                        Me.ReadOnly("DebitAccount") = False
                         ' Xrate can be edited only while no detail items have been counted and the
                         ' line's currency differs from the base currency.
                         If (Me.CalculatedCount = 0) AndAlso (Me.CurrencyCodeString <> Me.BaseCurrency) Then
-                            Me.set_ReadOnly("Xrate", False)
+                            Me.ReadOnly("Xrate") = False
                         Else
-                            Me.set_ReadOnly("Xrate", True)
+                            Me.ReadOnly("Xrate") = True
                         End If
                     End If
                 Else
-                    Me.set_ReadOnly("ControlCount", False)
-                    Me.set_ReadOnly("ActualControlAmount", False)
-                    Me.set_ReadOnly("DebitAccount", False)
+                    Me.ReadOnly("ControlCount") = False
+                    Me.ReadOnly("ActualControlAmount") = False
+                    Me.ReadOnly("DebitAccount") = False
                     If Me.CalculatedCount = 0 AndAlso (Me.CurrencyCodeString <> Me.BaseCurrency) Then
-                        Me.set_ReadOnly("Xrate", False)
+                        Me.ReadOnly("Xrate") = False
                     Else
-                        Me.set_ReadOnly("Xrate", True)
+                        Me.ReadOnly("Xrate") = True
                     End If
                 End If
             End If
             ' The currency code and its list are always read-only to the user. The CurrencyCode
             ' setter lifts these flags briefly to write.
-            Me.set_ReadOnly("CurrencyCode", True)
-            Me.set_ReadOnly("CurrencyCodeList", True)
+            Me.ReadOnly("CurrencyCode") = True
+            Me.ReadOnly("CurrencyCodeList") = True
 
             Me.DisableNotifyPropertyChange = False
         End Sub
@@ -424,11 +424,11 @@ Namespace AccountingInfo
                     ' The user-facing read-only flag is lifted just for this write and then
                     ' restored. Me.Xrate still goes through the overridden setter, which can
                     ' refuse the value on DEFERRED_POSTING batches.
-                    bReadOnly = Me.get_ReadOnly("Xrate")
-                    Me.set_ReadOnly("Xrate", False)
+                    bReadOnly = Me.ReadOnly("Xrate")
+                    Me.ReadOnly("Xrate") = False
 
                     Me.Xrate = oExchangeRates(0).Xrate
-                    Me.set_ReadOnly("Xrate", bReadOnly)
+                    Me.ReadOnly("Xrate") = bReadOnly
 
                     Dim dXrateDate As Date
 
@@ -448,12 +448,12 @@ Namespace AccountingInfo
 
                     oExchangeRates = Nothing
                 Else
-                    bReadOnly = Me.get_ReadOnly("Xrate")
-                    Me.set_ReadOnly("Xrate", False)
+                    bReadOnly = Me.ReadOnly("Xrate")
+                    Me.ReadOnly("Xrate") = False
 
                     ' The base currency always gets rate 1, dated today on the server.
                     Me.Xrate = 1
-                    Me.set_ReadOnly("Xrate", bReadOnly)
+                    Me.ReadOnly("Xrate") = bReadOnly
 
                     Me.Schema.Item("XrateDate").IsReadOnly.OnInsert = False
                     Me.Schema.Item("XrateDate").IsReadOnly.OnUpdate = False
@@ -463,11 +463,11 @@ Namespace AccountingInfo
                 End If
                 'Set the Business Rules again on basecontrolamount property change.
                 'This is needed in case the Currencycode is changed later on
-                Me.set_ReadOnly("CurrencyCode", False)
-                Me.set_ReadOnly("CurrencyCodeList", False)
+                Me.ReadOnly("CurrencyCode") = False
+                Me.ReadOnly("CurrencyCodeList") = False
                 MyBase.CurrencyCode = value
-                Me.set_ReadOnly("CurrencyCode", True)
-                Me.set_ReadOnly("CurrencyCodeList", True)
+                Me.ReadOnly("CurrencyCode") = True
+                Me.ReadOnly("CurrencyCodeList") = True
 
                 ' This sends BaseControlAmount through its own setter so the actual amount is
                 ' recalculated with the new Xrate. It only runs when both amounts are nonzero. The
@@ -560,14 +560,14 @@ Namespace AccountingInfo
                                                                                   Where CALNENIX.Common.Utilities.StringsEqual(oQualifiedGLCashAccount.ReceiptTypeCodeString, Me.ReceiptTypeCodeString)
                                                                                   Select oQualifiedGLCashAccount).ToArray()
                         If (oQualifiedGLCashAccounts IsNot Nothing) AndAlso (oQualifiedGLCashAccounts.Length > 0) Then
-                            Me.set_ReadOnly("CurrencyCodeList", False)
+                            Me.ReadOnly("CurrencyCodeList") = False
 
                             For Each oCashAccount As CALNENIX.API.GeneralLedgerInfo.IGLCashAccount In oQualifiedGLCashAccounts
                                 If oCashAccount.CurrencyCodeString.Length > 0 Then
                                     _oCurrencyCodeList.Add(oCashAccount.CurrencyCodeString, oCashAccount.CurrencyCode.Description)
                                 End If
                             Next
-                            Me.set_ReadOnly("CurrencyCodeList", True)
+                            Me.ReadOnly("CurrencyCodeList") = True
                         End If
                     End If
                 End If
@@ -598,13 +598,13 @@ Namespace AccountingInfo
                         If (oCurrencies.Success = True AndAlso
                             oCurrencies.DataSet.Tables(0).Rows.Count > 0 AndAlso
                             oCurrencies.DataSet.Tables(0).Rows(0).Item(0).ToString().Length > 0) Then
-                            Me.set_ReadOnly("CurrencyCodeList", False)
+                            Me.ReadOnly("CurrencyCodeList") = False
                             For iCtr As Integer = 0 To oCurrencies.DataSet.Tables(0).Rows.Count - 1
                                 With oCurrencies.DataSet.Tables(0).Rows(iCtr)
                                     _oCurrencyCodeList.Add(.Item(0).ToString(), .Item(1).ToString())
                                 End With
                             Next
-                            Me.set_ReadOnly("CurrencyCodeList", True)
+                            Me.ReadOnly("CurrencyCodeList") = True
 
                         End If
 

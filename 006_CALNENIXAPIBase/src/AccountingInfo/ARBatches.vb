@@ -176,10 +176,10 @@ Namespace AccountingInfo
         ''' assumes the fill found that batch.
         ''' </summary>
         Public Overrides Function CurrentOpenBatch() As CALNENIX.API.AccountingInfo.IARBatch
-            If Not FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+            If Not [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
                 Return Nothing
             End If
-            Dim FinancialBatch As CALNENIX.API.AccountingInfo.IFinancialBatch = FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
+            Dim FinancialBatch As OpenBatchInformation = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
             Me.Fill(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, FinancialBatch.BatchId)
             Return Me.Item(0)
         End Function

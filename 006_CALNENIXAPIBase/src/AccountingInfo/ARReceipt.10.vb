@@ -129,8 +129,8 @@ Namespace AccountingInfo
         ''' Get the Max of CreditCardReqAnswerId from the Collection
         ''' </summary>
         Private Function MaxRequestAnswerId() As Long
-            If FinancialBatches.Exists(OrganizationId, OrganizationUnitId) Then
-                Return FinancialBatches.Item(OrganizationId, OrganizationUnitId).MaxCreditCardReqAnswerId
+            If [Global].FinancialBatches.Exists(OrganizationId, OrganizationUnitId) Then
+                Return [Global].FinancialBatches.Item(OrganizationId, OrganizationUnitId).MaxCreditCardReqAnswerId
             End If
             Return (0)
         End Function

@@ -368,8 +368,8 @@ Namespace AccountingInfo
                 .Append(sDelimiter)
                 ' With no financial batch for this org and unit, an empty quoted string is sent as
                 ' the batch id.
-                If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
-                    .Append(Common.Functions.QuoteString(FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId))
+                If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+                    .Append(Common.Functions.QuoteString([Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId))
                 Else
                     .Append(Common.Functions.QuoteString(String.Empty))
                 End If

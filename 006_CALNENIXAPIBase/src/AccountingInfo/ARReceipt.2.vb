@@ -507,8 +507,8 @@ Partial Public Class ARReceipt
 
             ' The date comes from the context's financial batch if there is one, otherwise from
             ' the receipt's batch. With neither, it is left unset.
-            If FinancialBatches.Exists(MyBase.BusinessContext.OrgId, MyBase.BusinessContext.OrgUnitId) Then
-                .TransactionDate = FinancialBatches(MyBase.BusinessContext.OrgId, MyBase.BusinessContext.OrgUnitId).BatchDate
+            If [Global].FinancialBatches.Exists(MyBase.BusinessContext.OrgId, MyBase.BusinessContext.OrgUnitId) Then
+                .TransactionDate = [Global].FinancialBatches(MyBase.BusinessContext.OrgId, MyBase.BusinessContext.OrgUnitId).BatchDate
             ElseIf Me.Batch.Length > 0 Then
                 .TransactionDate = Me.BatchInfo.BatchDate
             End If

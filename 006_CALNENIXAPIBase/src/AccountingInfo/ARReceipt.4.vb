@@ -94,8 +94,8 @@ Partial Public Class ARReceipt
 
         With Me
 
-            Dim objOrderMaster As OrderInfo.IOrderBalanceViewList
-            objOrderMaster = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderBalanceViewList"), OrderInfo.IOrderBalanceViewList)
+            Dim objOrderMaster As API.OrderInfo.IOrderBalanceViewList
+            objOrderMaster = DirectCast(GetCollection(NamespaceEnum.OrderInfo, "OrderBalanceViewList"), API.OrderInfo.IOrderBalanceViewList)
 
             With objOrderMaster
                 .Filter.Add("OrderNumber", Me.XferOrderNumberTo)
@@ -267,7 +267,7 @@ Partial Public Class ARReceipt
                 ' emptied when there is none. Other codes are kept.
                 Select Case Me.CheckTypeCodeString
                     Case "P", "C", String.Empty
-                        Dim objAppType As ApplicationInfo.IApplicationType
+                        Dim objAppType As API.ApplicationInfo.IApplicationType
                         objAppType = CachedApplicationData.ApplicationDataCache.ApplicationType("FAR", "CHECK_TYPE")
                         If objAppType IsNot Nothing AndAlso String.IsNullOrEmpty(objAppType.PrimaryCode) = False Then
                             Me.CheckTypeCodeString = objAppType.PrimaryCode

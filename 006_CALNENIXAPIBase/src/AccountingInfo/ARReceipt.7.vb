@@ -179,10 +179,10 @@ Namespace AccountingInfo
         ''' <returns></returns>
         ''' <remarks></remarks>
         Public Overrides Function ShowOpenOrder(OrderNumber As String) As Boolean
-            Dim _OrderMaster As OrderInfo.IOrderMaster
-            Dim _OrderMasters As OrderInfo.IOrderMasters = Nothing
+            Dim _OrderMaster As API.OrderInfo.IOrderMaster
+            Dim _OrderMasters As API.OrderInfo.IOrderMasters = Nothing
 
-            _OrderMasters = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), OrderInfo.IOrderMasters)
+            _OrderMasters = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), API.OrderInfo.IOrderMasters)
             _OrderMasters.Fill(OrderNumber)
             ' When no order has this number the function falls through and returns False, its
             ' default value.
@@ -216,10 +216,10 @@ Namespace AccountingInfo
             End If
 
 
-            Dim OrderBalanceViewList As OrderInfo.IOrderBalanceViewList = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderBalanceViewList"), OrderInfo.IOrderBalanceViewList)
+            Dim OrderBalanceViewList As API.OrderInfo.IOrderBalanceViewList = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderBalanceViewList"), API.OrderInfo.IOrderBalanceViewList)
             Dim ActualOrderBalance As Decimal
-            Dim OrderBalanceView As OrderInfo.IOrderBalanceView
-            Dim OrderBalanceDetail As OrderInfo.IOrderBalanceView
+            Dim OrderBalanceView As API.OrderInfo.IOrderBalanceView
+            Dim OrderBalanceDetail As API.OrderInfo.IOrderBalanceView
             Dim OrderDetail As IOrderDetail
 
             With OrderBalanceViewList
@@ -359,10 +359,10 @@ Namespace AccountingInfo
         ''' <remarks></remarks>
         Public Overloads Overrides Function ShowOpenOrder(OrderNumber As String, ShowZeroDollorLines As Boolean) As Boolean
 
-            Dim _OrderMaster As OrderInfo.IOrderMaster
-            Dim _OrderMasters As OrderInfo.IOrderMasters = Nothing
+            Dim _OrderMaster As API.OrderInfo.IOrderMaster
+            Dim _OrderMasters As API.OrderInfo.IOrderMasters = Nothing
 
-            _OrderMasters = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), OrderInfo.IOrderMasters)
+            _OrderMasters = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), API.OrderInfo.IOrderMasters)
             _OrderMasters.Fill(OrderNumber)
             If _OrderMasters.Count > 0 Then
                 _OrderMaster = _OrderMasters(0)
@@ -411,7 +411,7 @@ Namespace AccountingInfo
                     ' _OrderMasters is always Nothing here, so only an empty PO reference gates
                     ' the lookup; the PO comes from the order of the first line.
                     If POReference.Length = 0 AndAlso _OrderMasters Is Nothing Then
-                        _OrderMasters = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), OrderInfo.IOrderMasters)
+                        _OrderMasters = CType(GetCollection(NamespaceEnum.OrderInfo, "OrderMasters"), API.OrderInfo.IOrderMasters)
                         _OrderMasters.Fill(OrderBalanceViewList.Item(0).OrderNumber)
 
                         If _OrderMasters.Count > 0 AndAlso _OrderMasters.Item(0).PONumber.Length > 0 AndAlso POReference.Length = 0 Then
@@ -508,7 +508,7 @@ Namespace AccountingInfo
             Dim NewActualAmount As Decimal 'ActualCurrency ignore the parameter amount
             Dim NewDeferredBaseAmount As Decimal 'Domestic Currency
             Dim NewDeferredActualAmount As Decimal 'Actual Currency
-            Dim OrderBalanceDetail As OrderInfo.IOrderBalanceView = Nothing
+            Dim OrderBalanceDetail As API.OrderInfo.IOrderBalanceView = Nothing
             Dim ReceiptDetailLoop As IReceiptDetail
             Dim ListDic As Specialized.ListDictionary
             Dim firstTimeFlag As Boolean

@@ -121,9 +121,9 @@ Namespace AccountingInfo
                             .Batch = Batch
                         ElseIf Me.ReceiptDate.Date = Nothing OrElse TransactionDate.Date = Nothing Then
                         ElseIf Me.ReceiptDate.Date <> TransactionDate.Date Then
-                            If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
-                            FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode.ToString = BatchType.Adjustment.ToString Then
-                                .Batch = FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId
+                            If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso _
+                            [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode.ToString = BatchType.Adjustment.ToString Then
+                                .Batch = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId
                             Else
                                 .SetNull("Batch")
                             End If
@@ -185,9 +185,9 @@ Namespace AccountingInfo
         ''' </summary>
         Public Overrides Function IsTransferDateValid() As Boolean
             Dim currentDate As Date
-            If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) _
-            AndAlso FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
-                currentDate = FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
+            If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) _
+            AndAlso [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
+                currentDate = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
             Else
                 If Global.CALNENIX.API.CoreFunctionality.App.ServerDateTime.Date < ReceiptDate Then
                     currentDate = ReceiptDate
@@ -214,8 +214,8 @@ Namespace AccountingInfo
         ''' </summary>
         Private Sub UpdateBatchDetailCountAndAmount()
             Dim currentBatch As String = String.Empty
-            If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
-                currentBatch = FinancialBatches.Item(Me.BusinessContext.OrgId,
+            If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+                currentBatch = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId,
                                                          Me.BusinessContext.OrgUnitId).BatchId
             End If
             If Batch <> currentBatch Then Return

@@ -408,8 +408,8 @@ Partial Public Class ARReceipt
                 End If
 
                 ValidateCreditCard()
-                Me.set_ReadOnly("CCManualAuthorizationCode", String.IsNullOrEmpty(value) OrElse Not Utilities.StringsEqual(CCReference, value))
-                Me.set_ReadOnly("CCExpirationDate", value.Length > 0 AndAlso Not IsNumeric(value) AndAlso Not IsPreSettled)
+                Me.ReadOnly("CCManualAuthorizationCode") = String.IsNullOrEmpty(value) OrElse Not Utilities.StringsEqual(CCReference, value)
+                Me.ReadOnly("CCExpirationDate") = value.Length > 0 AndAlso Not IsNumeric(value) AndAlso Not IsPreSettled
                 Me.SetAutoRenewToCCFlagReadOnly()
             End If
 
@@ -748,7 +748,7 @@ Partial Public Class ARReceipt
 
             End If
 
-            Me.set_ReadOnly("PayorCanMakeThisCreditCardOfRecord", Not makeCardOfRecord)
+            Me.ReadOnly("PayorCanMakeThisCreditCardOfRecord") = Not makeCardOfRecord
             Return makeCardOfRecord
         End Get
         Set(value As Boolean)
@@ -774,10 +774,10 @@ Partial Public Class ARReceipt
             ''############ Only change the required flags if more than one choice exists
             'Here TIN is applicable when customer account card type is commercial or nothing is selected in type
             'Use / or metion around Personal Identifier Code for this.
-            Me.set_Required("FederalTaxId", (IsEcheckReceipt AndAlso (StringsEqual(CheckTypeCodeString, "C") OrElse StringsEqual(Identifier, "SSN"))))
+            Me.Required("FederalTaxId") = (IsEcheckReceipt AndAlso (StringsEqual(CheckTypeCodeString, "C") OrElse StringsEqual(Identifier, "SSN")))
 
-            Me.set_Required("DriversLicenseNumber", (IsEcheckReceipt AndAlso StringsEqual(Identifier, "DL")))
-            Me.set_Required("DriversLicenseStateCode", (IsEcheckReceipt AndAlso StringsEqual(Identifier, "DL")))
+            Me.Required("DriversLicenseNumber") = (IsEcheckReceipt AndAlso StringsEqual(Identifier, "DL"))
+            Me.Required("DriversLicenseStateCode") = (IsEcheckReceipt AndAlso StringsEqual(Identifier, "DL"))
 
             ' Selecting SSN clears the license fields, and selecting DL clears the tax id and
             ' birth date. Clearing DriversLicenseNumber through its setter also clears the state
@@ -790,17 +790,17 @@ Partial Public Class ARReceipt
                 BirthDate = Nothing
             End If
 
-            Me.set_ReadOnly("DriversLicenseNumber", String.IsNullOrEmpty(Identifier) OrElse Not StringsEqual(Identifier, "DL"))
-            Me.set_ReadOnly("DriversLicenseStateCode", String.IsNullOrEmpty(Identifier) OrElse Not StringsEqual(Identifier, "DL"))
+            Me.ReadOnly("DriversLicenseNumber") = String.IsNullOrEmpty(Identifier) OrElse Not StringsEqual(Identifier, "DL")
+            Me.ReadOnly("DriversLicenseStateCode") = String.IsNullOrEmpty(Identifier) OrElse Not StringsEqual(Identifier, "DL")
             ' The tax id stays editable for SSN, TIN or no selection.
-            Me.set_ReadOnly("FederalTaxId", Not (StringsEqual(Identifier, "SSN") OrElse String.IsNullOrEmpty(Identifier) Or StringsEqual(Identifier, "TIN")))
-            Me.set_ReadOnly("BirthDate", Not StringsEqual(Identifier, "SSN"))
+            Me.ReadOnly("FederalTaxId") = Not (StringsEqual(Identifier, "SSN") OrElse String.IsNullOrEmpty(Identifier) Or StringsEqual(Identifier, "TIN"))
+            Me.ReadOnly("BirthDate") = Not StringsEqual(Identifier, "SSN")
         Else
             ' Outside VERISIGN e-checks only the required flags are reset, and the read-only flags
             ' keep their previous state.
-            Me.set_Required("FederalTaxId", False)
-            Me.set_Required("DriversLicenseNumber", False)
-            Me.set_Required("DriversLicenseStateCode", False)
+            Me.Required("FederalTaxId") = False
+            Me.Required("DriversLicenseNumber") = False
+            Me.Required("DriversLicenseStateCode") = False
         End If
     End Sub
 

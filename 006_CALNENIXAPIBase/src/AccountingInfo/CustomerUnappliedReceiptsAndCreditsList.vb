@@ -255,9 +255,9 @@ Namespace AccountingInfo
                                 ' When the current financial batch for this org and unit is an
                                 ' adjustment batch, its batch date replaces the server date as the
                                 ' transfer date.
-                                If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso
-                                FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
-                                    transferDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                                If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso
+                                [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
+                                    transferDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                                 End If
                                 ' changes for user story '340755.AR_CREDITTRANSFER.OP.ADV.CCADV.12: Add validation for date into the Transfer Complete button.'
                                 If receipts(i).ReceiptDate > transferDate Then

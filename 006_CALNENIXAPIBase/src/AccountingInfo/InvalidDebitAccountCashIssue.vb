@@ -24,8 +24,8 @@ Public Class InvalidDebitAccountCashIssue
         ' An empty or missing receipt type code skips the lookup and adds the issue.
         If Not String.IsNullOrEmpty(BusinessObject.ReceiptTypeCodeString) Then
             ' Cash accounts come from the cache for the detail's organization and org unit.
-            Dim collApplicationCashAccounts As GeneralLedgerInfo.IGLCashAccounts = CachedApplicationData.ApplicationDataCache.GLCashAccounts(CType(BusinessObject, IBusinessObject).BusinessContext.OrgId, CType(BusinessObject, IBusinessObject).BusinessContext.OrgUnitId)
-            Dim objMatchingCashAccounts = From cashAccount As GeneralLedgerInfo.IGLCashAccount In collApplicationCashAccounts
+            Dim collApplicationCashAccounts As API.GeneralLedgerInfo.IGLCashAccounts = CachedApplicationData.ApplicationDataCache.GLCashAccounts(CType(BusinessObject, IBusinessObject).BusinessContext.OrgId, CType(BusinessObject, IBusinessObject).BusinessContext.OrgUnitId)
+            Dim objMatchingCashAccounts = From cashAccount As API.GeneralLedgerInfo.IGLCashAccount In collApplicationCashAccounts
                                           Where (cashAccount.ReceiptTypeCodeString = BusinessObject.ReceiptTypeCodeString AndAlso cashAccount.DebitAccountString = BusinessObject.DebitAccount)
                                           Select cashAccount
             ' Valid only when one cash account has both this receipt type and this debit account.

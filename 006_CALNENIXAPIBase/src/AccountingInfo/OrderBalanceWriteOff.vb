@@ -473,14 +473,14 @@ Namespace AccountingInfo
         Public Property TransactionDate As DateTime Implements IOrderBalanceWriteoff.TransactionDate
             Get
                 'Return Transaction Date of Batch If the TransactionDate is not set by the Property User and Batch Type is Adjustment
-                If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso
-                    FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.
+                If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso
+                    [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.
                     ToString = "ADJUSTMENT" Then
 
                     ' When an ADJUSTMENT batch exists for the org and unit, its date wins over any
                     ' value given to the setter. The server date is used only when there is no
                     ' such batch and no date was set.
-                    Return FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                    Return [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
 
                 End If
 
@@ -505,10 +505,10 @@ Namespace AccountingInfo
         Public ReadOnly Property Batch As String Implements IOrderBalanceWriteoff.Batch
             Get
                 'Return Batch Id
-                If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) _
-                AndAlso FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToString = "ADJUSTMENT" Then
+                If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) _
+                AndAlso [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToString = "ADJUSTMENT" Then
 
-                    Return FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
+                    Return [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
                 End If
 
                 ' Empty unless an ADJUSTMENT batch exists for the org and unit.

@@ -131,7 +131,7 @@ Namespace CreditCardInfo
         ''' "Platinum". An empty code gives an empty string.
         ''' </summary>
         Private Function GetCodeDescription(ByVal Subsystem As String, ByVal AppType As String, ByVal AppCode As String) As String
-            Dim oAppCode As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode(Subsystem, AppType, AppCode)
+            Dim oAppCode As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode(Subsystem, AppType, AppCode)
             If oAppCode IsNot Nothing Then Return oAppCode.Description
             If Not String.IsNullOrEmpty(AppCode) Then Return Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(AppCode.ToLower())
             Return String.Empty

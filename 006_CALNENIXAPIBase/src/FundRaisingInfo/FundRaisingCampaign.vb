@@ -277,8 +277,8 @@ Namespace FundRaisingInfo
 
     Private Sub SetAddressIDReadOnly()
       ' Address fields stay read-only until a master customer is set.
-      set_ReadOnly("TributePrimaryContactAddressId", TributePrimaryContactMasterCustomer.Length = 0)
-      set_ReadOnly("TributePrimaryContactAddressTypeCode", TributePrimaryContactMasterCustomer.Length = 0)
+      [ReadOnly]("TributePrimaryContactAddressId") = TributePrimaryContactMasterCustomer.Length = 0
+      [ReadOnly]("TributePrimaryContactAddressTypeCode") = TributePrimaryContactMasterCustomer.Length = 0
     End Sub
 
     ''' <summary>
@@ -290,10 +290,10 @@ Namespace FundRaisingInfo
       ' True when no tribute type is set. The tribute customer fields are then read-only.
       Dim bIsRequired = String.IsNullOrEmpty(sTributeTypeCodeId)
 
-      set_ReadOnly("InTributeToMasterCustomer", bIsRequired)
-      set_ReadOnly("InTributeToSubCustomer", bIsRequired)
-      set_ReadOnly("TributePrimaryContactMasterCustomer", bIsRequired)
-      set_ReadOnly("TributePrimaryContactSubCustomer", bIsRequired)
+      [ReadOnly]("InTributeToMasterCustomer") = bIsRequired
+      [ReadOnly]("InTributeToSubCustomer") = bIsRequired
+      [ReadOnly]("TributePrimaryContactMasterCustomer") = bIsRequired
+      [ReadOnly]("TributePrimaryContactSubCustomer") = bIsRequired
 
       SetAddressIDReadOnly()
     End Sub

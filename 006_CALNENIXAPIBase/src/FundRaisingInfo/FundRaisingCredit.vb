@@ -124,8 +124,8 @@ Namespace FundRaisingInfo
 
         ' Customer ids are required only for MANUAL credits. FillCompleted applies the same rule
         ' after loading.
-        Me.set_Required("MasterCustomerId", Equals(Me.CreditTypeCodeString, "MANUAL"))
-        Me.set_Required("SubCustomerId", Equals(Me.CreditTypeCodeString, "MANUAL"))
+        Me.Required("MasterCustomerId") = Equals(Me.CreditTypeCodeString, "MANUAL")
+        Me.Required("SubCustomerId") = Equals(Me.CreditTypeCodeString, "MANUAL")
       End Set
 
     End Property
@@ -255,11 +255,11 @@ Namespace FundRaisingInfo
 
       ' A credit under an order line copies donor, appeal, fund, campaign and amount from it. The
       ' amount equals the line total, so the greater-amount issue is not raised.
-      If Not Me.Container Is Nothing AndAlso Not Me.Container.ParentObject Is Nothing AndAlso TypeOf Me.Container.ParentObject Is OrderInfo.IOrderDetail Then
+      If Not Me.Container Is Nothing AndAlso Not Me.Container.ParentObject Is Nothing AndAlso TypeOf Me.Container.ParentObject Is API.OrderInfo.IOrderDetail Then
 
-        Dim rOrderDetail As OrderInfo.IOrderDetail
+        Dim rOrderDetail As API.OrderInfo.IOrderDetail
 
-        rOrderDetail = CType(Me.Container.ParentObject, OrderInfo.IOrderDetail)
+        rOrderDetail = CType(Me.Container.ParentObject, API.OrderInfo.IOrderDetail)
 
         Me.DonorName = rOrderDetail.ShipCustomer.LabelName
 
@@ -290,22 +290,22 @@ Namespace FundRaisingInfo
 
       ' Set defined attributes as readonly for sales order credits.
       If Not Me.IsNewObjectFlag AndAlso Me.OrderNumber.Length > 0 Then
-        Me.set_ReadOnly("AppealActivityCode", True)
-        Me.set_ReadOnly("Appeal", True)
-        Me.set_ReadOnly("TransactionDate", True)
-        Me.set_ReadOnly("ProductTypeCode", True)
-        Me.set_ReadOnly("Description", True)
-        Me.set_ReadOnly("Campaign", True)
-        Me.set_ReadOnly("Fund", True)
-        Me.set_ReadOnly("SoftCreditFlag", True)
-        Me.set_ReadOnly("CreditAmount", True)
-        Me.set_ReadOnly("DonorName", True)
+        Me.ReadOnly("AppealActivityCode") = True
+        Me.ReadOnly("Appeal") = True
+        Me.ReadOnly("TransactionDate") = True
+        Me.ReadOnly("ProductTypeCode") = True
+        Me.ReadOnly("Description") = True
+        Me.ReadOnly("Campaign") = True
+        Me.ReadOnly("Fund") = True
+        Me.ReadOnly("SoftCreditFlag") = True
+        Me.ReadOnly("CreditAmount") = True
+        Me.ReadOnly("DonorName") = True
       End If
 
       ' Same rule as the CreditTypeCode setter, reapplied because required flags are set per
       ' loaded object.
-      Me.set_Required("MasterCustomerId", Equals(Me.CreditTypeCodeString, "MANUAL"))
-      Me.set_Required("SubCustomerId", Equals(Me.CreditTypeCodeString, "MANUAL"))
+      Me.Required("MasterCustomerId") = Equals(Me.CreditTypeCodeString, "MANUAL")
+      Me.Required("SubCustomerId") = Equals(Me.CreditTypeCodeString, "MANUAL")
     End Sub
 
     ''' <summary>

@@ -164,8 +164,8 @@ Public Class FundRaisingHouseholdCredit
         MyBase.SetDefaults()
         ' The open financial batch for this organization and unit supplies the date when one
         ' exists. Otherwise the server date is used.
-        If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-            TransactionDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+        If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+            TransactionDate = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
         Else
             TransactionDate = App.ServerDateTime.Date
         End If

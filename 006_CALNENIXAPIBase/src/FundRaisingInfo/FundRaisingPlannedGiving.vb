@@ -226,10 +226,10 @@ Namespace FundRaisingInfo
             MyBase.SetDefaults()
 
             'Set the record creation date/time
-            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
                 ' A financial batch for the current organization and unit supplies its batch date
                 ' as the creation date. Without one, the server date is used.
-                Me.RecordCreationDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                Me.RecordCreationDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
             Else
                 Me.RecordCreationDate = [Global].App.ServerDateTime.Date
             End If

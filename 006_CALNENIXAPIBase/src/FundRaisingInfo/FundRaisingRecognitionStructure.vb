@@ -37,7 +37,7 @@ Namespace FundRaisingInfo
         Public Overrides Sub OnFillComplete()
             MyBase.OnFillComplete()
             ' After a fill, the lock on QualifyingMonths follows the loaded LifetimeFlag.
-            set_ReadOnly("QualifyingMonths", LifetimeFlag)
+            [ReadOnly]("QualifyingMonths") = LifetimeFlag
         End Sub
 
         Public Overrides Property LifetimeFlag() As Boolean
@@ -49,7 +49,7 @@ Namespace FundRaisingInfo
                 ' A lifetime structure keeps no qualifying months. The value is cleared before the
                 ' field is locked.
                 If value Then QualifyingMonths = Nothing
-                set_ReadOnly("QualifyingMonths", value)
+                [ReadOnly]("QualifyingMonths") = value
             End Set
         End Property
 

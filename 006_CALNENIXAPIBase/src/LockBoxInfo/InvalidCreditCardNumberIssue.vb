@@ -221,7 +221,7 @@ Namespace LockBoxInfo
             Else
                 ' Order details are looked up within the current organization and unit, so an
                 ' order from another unit counts as not found.
-                Dim oOrderDetailsColl As OrderInfo.IOrderDetails = BusinessObject.GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderDetails")
+                Dim oOrderDetailsColl As API.OrderInfo.IOrderDetails = BusinessObject.GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderDetails")
                 With oOrderDetailsColl
                     .Filter.Add("OrganizationId", BusinessObject.BusinessContext.OrgId)
                     .Filter.Add("OrganizationUnitId", BusinessObject.BusinessContext.OrgUnitId)
@@ -266,7 +266,7 @@ Namespace LockBoxInfo
             If InvoiceNumber.Length = 0 Then
                 bFound = True
             Else
-                Dim oOrderDetailsColl As OrderInfo.IOrderDetails = oBusinessObject.GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderDetails")
+                Dim oOrderDetailsColl As API.OrderInfo.IOrderDetails = oBusinessObject.GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderDetails")
                 With oOrderDetailsColl
                     .Filter.Add("OrganizationId", oBusinessObject.BusinessContext.OrgId)
                     .Filter.Add("OrganizationUnitId", oBusinessObject.BusinessContext.OrgUnitId)
@@ -302,7 +302,7 @@ Namespace LockBoxInfo
                 bFound = True
             Else
 
-                Dim oOrderDetailsColl As OrderInfo.IOrderDetails = BusinessObject.GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderDetails")
+                Dim oOrderDetailsColl As API.OrderInfo.IOrderDetails = BusinessObject.GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderDetails")
                 With oOrderDetailsColl
                     .Filter.Add("OrganizationId", BusinessObject.BusinessContext.OrgId)
                     .Filter.Add("OrganizationUnitId", BusinessObject.BusinessContext.OrgUnitId)

@@ -32,12 +32,12 @@ Public Class LockBoxMapDetail
     ''' the constant value, COLUMN requires both positions and CONSTANT requires the value.
     ''' </summary>
     Private Sub SetReadOnlyProperties()
-        set_ReadOnly("StartPosition", (Common.Utilities.StringsEqual(MapTypeCodeString, "SEQUENCE")))
-        set_ReadOnly("EndPosition", (Common.Utilities.StringsEqual(MapTypeCodeString, "SEQUENCE")))
-        set_ReadOnly("ConstantValue", (Not Common.Utilities.StringsEqual(MapTypeCodeString, "CONSTANT")))
-        set_Required("StartPosition", (Common.Utilities.StringsEqual(MapTypeCodeString, "COLUMN")))
-        set_Required("EndPosition", (Common.Utilities.StringsEqual(MapTypeCodeString, "COLUMN")))
-        set_Required("ConstantValue", (Common.Utilities.StringsEqual(MapTypeCodeString, "CONSTANT")))
+        [ReadOnly]("StartPosition") = (Common.Utilities.StringsEqual(MapTypeCodeString, "SEQUENCE"))
+        [ReadOnly]("EndPosition") = (Common.Utilities.StringsEqual(MapTypeCodeString, "SEQUENCE"))
+        [ReadOnly]("ConstantValue") = (Not Common.Utilities.StringsEqual(MapTypeCodeString, "CONSTANT"))
+        Required("StartPosition") = (Common.Utilities.StringsEqual(MapTypeCodeString, "COLUMN"))
+        Required("EndPosition") = (Common.Utilities.StringsEqual(MapTypeCodeString, "COLUMN"))
+        Required("ConstantValue") = (Common.Utilities.StringsEqual(MapTypeCodeString, "CONSTANT"))
     End Sub
     ''' <summary>
     ''' Clears values the new map type does not use; CONSTANT keeps any stored positions, and an

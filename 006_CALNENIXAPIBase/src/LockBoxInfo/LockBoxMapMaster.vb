@@ -50,15 +50,15 @@ Public Class LockBoxMapMaster
     ''' </summary>
     Private Sub SetReadOnlyProperties()
         If ComplexFileFlag Then
-            set_ReadOnly("RecordTypeCode", False)
-            set_ReadOnly("Identifier", False)
-            set_ReadOnly("StartPosition", False)
-            set_ReadOnly("EndPosition", False)
+            [ReadOnly]("RecordTypeCode") = False
+            [ReadOnly]("Identifier") = False
+            [ReadOnly]("StartPosition") = False
+            [ReadOnly]("EndPosition") = False
         Else
-            set_ReadOnly("RecordTypeCode", True)
-            set_ReadOnly("Identifier", True)
-            set_ReadOnly("StartPosition", True)
-            set_ReadOnly("EndPosition", True)
+            [ReadOnly]("RecordTypeCode") = True
+            [ReadOnly]("Identifier") = True
+            [ReadOnly]("StartPosition") = True
+            [ReadOnly]("EndPosition") = True
         End If
     End Sub
 #End Region

@@ -162,13 +162,13 @@ Public Class LockBoxReceiptDist
         MyBase.OnFillComplete()
         ' Receipt amount is locked while the parent holding detail has status P; with no such
         ' parent the status is empty and the amount stays editable.
-        set_ReadOnly("ReceiptAmount", Common.Utilities.StringsEqual(GetStatusOfHoldingDetail, "P", True))
+        [ReadOnly]("ReceiptAmount") = Common.Utilities.StringsEqual(GetStatusOfHoldingDetail, "P", True)
     End Sub
 
     Public Overrides Sub FillCompleted()
         MyBase.FillCompleted()
         ' Setting ReceiptAmount property readonly if main record's status is "P"
-        set_ReadOnly("ReceiptAmount", Common.Utilities.StringsEqual(GetStatusOfHoldingDetail, "P", True))
+        [ReadOnly]("ReceiptAmount") = Common.Utilities.StringsEqual(GetStatusOfHoldingDetail, "P", True)
     End Sub
 #End Region
 

@@ -888,10 +888,10 @@ Public Class NotificationserviceNotificationSentMessage
     Public Overridable Function ResendEmail() As String
         Dim sResult As String = String.Empty
 
-        Dim businessObject As MiscellaneousInfo.INotifyResendChronicle
+        Dim businessObject As API.MiscellaneousInfo.INotifyResendChronicle
         ' The chronicle goes into the collection for the organization and unit of the current
         ' business context.
-        Dim businessObjects As MiscellaneousInfo.INotifyResendChronicles = DirectCast(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.MiscellaneousInfo, "NotifyResendChronicles"), MiscellaneousInfo.INotifyResendChronicles)
+        Dim businessObjects As API.MiscellaneousInfo.INotifyResendChronicles = DirectCast(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.MiscellaneousInfo, "NotifyResendChronicles"), API.MiscellaneousInfo.INotifyResendChronicles)
 
         ' Create a new NotifyResendChronicle passing in data for broken-down message
         businessObject = businessObjects.AddNew()

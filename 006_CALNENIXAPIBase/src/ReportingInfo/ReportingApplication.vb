@@ -330,7 +330,7 @@ Namespace ReportingInfo
         Public Overrides ReadOnly Property HasRunPermission As Boolean
             Get
                 ' The permission is looked up in the persona for the current org and org unit.
-                Return Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Application, "RUN")
+                Return [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Application, "RUN")
             End Get
         End Property
 
@@ -340,7 +340,7 @@ Namespace ReportingInfo
         ''' <value>True or False</value>
         Public Overrides ReadOnly Property HasViewPermission As Boolean
             Get
-                Return Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Application, "VIEW")
+                Return [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Application, "VIEW")
             End Get
         End Property
 

@@ -85,7 +85,7 @@ Namespace ReportingInfo
                 ' Links check only VIEW permission, on the link's Application, in the persona for
                 ' the current org and org unit. Unlike ReportingApplication, there is no RUN
                 ' check.
-                Return Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Me.Application, "VIEW")
+                Return [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Me.Application, "VIEW")
             End Get
         End Property
 #End Region

@@ -69,7 +69,7 @@ Namespace ReportingInfo
         Public Overrides ReadOnly Property HasRunPermission() As Boolean
             Get
                 ' The same persona lookup as ReportingApplication, on the job's Application.
-                Return Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Application, "RUN")
+                Return [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Application, "RUN")
             End Get
         End Property
 
@@ -79,7 +79,7 @@ Namespace ReportingInfo
         ''' <value>True or False</value>
         Public Overrides ReadOnly Property HasViewPermission() As Boolean
             Get
-                Return Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Application, "VIEW")
+                Return [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasApplicationPermission(Application, "VIEW")
             End Get
         End Property
 
