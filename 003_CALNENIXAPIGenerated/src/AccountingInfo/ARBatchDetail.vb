@@ -99,7 +99,7 @@ Namespace AccountingInfo
             End Set
         End Property
 
-        Public Property ReceiptTypeCodeString() As String
+        Public Property ReceiptTypeCodeString() As String Implements CALNENIX.API.AccountingInfo.IARBatchDetail.ReceiptTypeCodeString
             Get
                 ' This reads the same ReceiptTypeCode field as the typed property, so the two
                 ' never disagree. It carries no CoreField attribute and is absent from the
@@ -310,7 +310,7 @@ Namespace AccountingInfo
             End Set
         End Property
 
-        Public Property CurrencyCodeString() As String
+        Public Property CurrencyCodeString() As String Implements CALNENIX.API.AccountingInfo.IARBatchDetail.CurrencyCodeString
             Get
                 ' This shares the CurrencyCode field with the typed property. It is not listed
                 ' among the bindable names.
@@ -467,7 +467,7 @@ Namespace AccountingInfo
             End Set
         End Property
 
-        Public Property PaymentHandlerString() As String
+        Public Property PaymentHandlerString() As String Implements CALNENIX.API.AccountingInfo.IARBatchDetail.PaymentHandlerString
             Get
                 Return Getter("PaymentHandler", True)
             End Get

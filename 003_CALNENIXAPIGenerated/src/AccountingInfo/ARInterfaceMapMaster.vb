@@ -106,7 +106,7 @@ Namespace AccountingInfo
     End Property
 
 
-    Public Property [InterfaceTypeCodeString]() As String
+    Public Property [InterfaceTypeCodeString]() As String Implements CALNENIX.API.AccountingInfo.IARInterfaceMapMaster.InterfaceTypeCodeString
         Get
             ' The second argument asks Getter for the string form of the code, so reading and
             ' writing here use text while the row keeps the code field.
@@ -135,7 +135,7 @@ Namespace AccountingInfo
     End Property
 
 
-    Public Property [FileFormatCodeString]() As String
+    Public Property [FileFormatCodeString]() As String Implements CALNENIX.API.AccountingInfo.IARInterfaceMapMaster.FileFormatCodeString
         Get
             Return Getter("FileFormatCode", _
             True)
@@ -213,7 +213,7 @@ Namespace AccountingInfo
     End Property
 
 
-    Public Property [MasterDetailFileCodeString]() As String
+    Public Property [MasterDetailFileCodeString]() As String Implements CALNENIX.API.AccountingInfo.IARInterfaceMapMaster.MasterDetailFileCodeString
         Get
             Return Getter("MasterDetailFileCode", _
             True)

@@ -677,7 +677,7 @@ Namespace FundRaisingInfo
     ''' </summary>
     ''' <value></value>
     ''' <remarks></remarks>
-    Public Property DefaultSoftCreditAckStandardLetterIdString() As String
+    Public Property DefaultSoftCreditAckStandardLetterIdString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingCampaign.DefaultSoftCreditAckStandardLetterIdString
       Get
         Return Getter("DefaultSoftCreditAckStandardLetterId", True)
       End Get
@@ -707,7 +707,7 @@ Namespace FundRaisingInfo
     ''' </summary>
     ''' <value></value>
     ''' <remarks></remarks>
-    Public Property DefaultHardCreditAckStandardLetterIdString() As String
+    Public Property DefaultHardCreditAckStandardLetterIdString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingCampaign.DefaultHardCreditAckStandardLetterIdString
       Get
         Return Getter("DefaultHardCreditAckStandardLetterId", True)
       End Get
@@ -737,7 +737,7 @@ Namespace FundRaisingInfo
     ''' </summary>
     ''' <value></value>
     ''' <remarks></remarks>
-    Public Property DefaultSalutationCodeString() As String
+    Public Property DefaultSalutationCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingCampaign.DefaultSalutationCodeString
       Get
         Return Getter("DefaultSalutationCode", True)
       End Get
@@ -767,7 +767,7 @@ Namespace FundRaisingInfo
     ''' </summary>
     ''' <value></value>
     ''' <remarks></remarks>
-    Public Property DefaultAckLetterSignorCodeString() As String
+    Public Property DefaultAckLetterSignorCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingCampaign.DefaultAckLetterSignorCodeString
       Get
         Return Getter("DefaultAckLetterSignorCode", True)
       End Get

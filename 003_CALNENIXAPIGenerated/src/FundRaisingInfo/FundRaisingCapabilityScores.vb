@@ -166,7 +166,7 @@ Namespace FundRaisingInfo
     ''' <summary>
     ''' End date all fund raising capability records that still have an open end date.
     ''' </summary>
-    Public Overridable Overloads Sub UpdateEndDates() 
+    Public Overridable Overloads Sub UpdateEndDates()  Implements CALNENIX.API.FundRaisingInfo.IFundRaisingCapabilityScores.UpdateEndDates
       Throw New NotImplementedException(" UpdateEndDates is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 

@@ -358,7 +358,7 @@ Namespace FundRaisingInfo
             End Set
         End Property
 
-        Public Property CreditRoleCodeString() As String
+        Public Property CreditRoleCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingCredit.CreditRoleCodeString
             Get
                 Return CType(Getter("CreditRoleCode", True), String)
             End Get

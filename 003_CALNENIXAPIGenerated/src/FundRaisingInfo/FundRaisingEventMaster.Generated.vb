@@ -116,7 +116,7 @@ Namespace FundRaisingInfo
         End Property
 
         <Bindable(True)>
-        Public Property EventTypeCodeString() As String
+        Public Property EventTypeCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventMaster.EventTypeCodeString
             Get
                 ' Reads the same stored "EventTypeCode" entry as EventTypeCode, so the string and
                 ' object views cannot drift apart.

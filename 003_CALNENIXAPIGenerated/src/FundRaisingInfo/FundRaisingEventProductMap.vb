@@ -139,7 +139,7 @@ Namespace FundRaisingInfo
             End Set
         End Property
 
-        Public Property MapCategoryCodeString() As String
+        Public Property MapCategoryCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventProductMap.MapCategoryCodeString
             Get
                 ' Reads the same field as MapCategoryCode, but returns it as a string.
                 Return CStr(Getter("MapCategoryCode", True))
@@ -161,7 +161,7 @@ Namespace FundRaisingInfo
             End Set
         End Property
 
-        Public Property MapTypeCodeString() As String
+        Public Property MapTypeCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventProductMap.MapTypeCodeString
             Get
                 Return CStr(Getter("MapTypeCode", True))
             End Get

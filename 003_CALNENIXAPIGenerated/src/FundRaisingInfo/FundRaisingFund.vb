@@ -489,7 +489,7 @@ Namespace FundRaisingInfo
             End Set
         End Property
         <Global.System.ComponentModel.Browsable(False)>
-        Public Property DefaultSoftCreditAckStandardLetterIdString() As String
+        Public Property DefaultSoftCreditAckStandardLetterIdString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingFund.DefaultSoftCreditAckStandardLetterIdString
             Get
                 Return CStr(Me.Getter("DefaultSoftCreditAckStandardLetterId", True))
             End Get
@@ -510,7 +510,7 @@ Namespace FundRaisingInfo
             End Set
         End Property
         <Global.System.ComponentModel.Browsable(False)>
-        Public Property DefaultHardCreditAckStandardLetterIdString() As String
+        Public Property DefaultHardCreditAckStandardLetterIdString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingFund.DefaultHardCreditAckStandardLetterIdString
             Get
                 Return CStr(Me.Getter("DefaultHardCreditAckStandardLetterId", True))
             End Get
@@ -531,7 +531,7 @@ Namespace FundRaisingInfo
             End Set
         End Property
         <Global.System.ComponentModel.Browsable(False)>
-        Public Property DefaultSalutationCodeString() As String
+        Public Property DefaultSalutationCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingFund.DefaultSalutationCodeString
             Get
                 Return CStr(Me.Getter("DefaultSalutationCode", True))
             End Get
@@ -552,7 +552,7 @@ Namespace FundRaisingInfo
             End Set
         End Property
         <Global.System.ComponentModel.Browsable(False)>
-        Public Property DefaultAckLetterSignorCodeString() As String
+        Public Property DefaultAckLetterSignorCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingFund.DefaultAckLetterSignorCodeString
             Get
                 Return CStr(Me.Getter("DefaultAckLetterSignorCode", True))
             End Get

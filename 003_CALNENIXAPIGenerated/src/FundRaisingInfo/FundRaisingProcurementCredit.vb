@@ -152,7 +152,7 @@ Implements IFundRaisingProcurementCredit
 	''' CustomerAddressTypeCode
 	''' </summary>
 	<Browsable(False)> _
-	Public Property CustomerAddressTypeCodeString() As String
+	Public Property CustomerAddressTypeCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingProcurementCredit.CustomerAddressTypeCodeString
 		Get
 			' This reads the same field as CustomerAddressTypeCode, passing True, and converts the
 			' result with CStr. Browsable(False) keeps this text form out of designers, leaving

@@ -70,7 +70,7 @@ Namespace FundRaisingInfo
         System.ComponentModel.Browsable(True), _
         System.ComponentModel.ReadOnly(True), _
         Category("Data")> _
-        Public Overridable Property FundRaisingProcurementLocationId As Long
+        Public Overridable Property FundRaisingProcurementLocationId As Long Implements CALNENIX.API.FundRaisingInfo.IFundRaisingProcurementLocation.FundRaisingProcurementLocationId
             Get
                 ' With Option Strict Off, CType converts whatever Getter returns. A Nothing value
                 ' becomes 0, and a value that cannot convert to Long raises InvalidCastException.
@@ -84,7 +84,7 @@ Namespace FundRaisingInfo
         System.ComponentModel.DesignOnly(True), _
         System.ComponentModel.Browsable(True), _
         Category("Business")> _
-        Public Overridable Property LocationName As String
+        Public Overridable Property LocationName As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingProcurementLocation.LocationName
             Get
                 Return CType(Getter("LocationName"), String)
             End Get

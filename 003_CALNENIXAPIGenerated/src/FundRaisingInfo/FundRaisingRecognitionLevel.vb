@@ -96,7 +96,7 @@ Public Class FundRaisingRecognitionLevel
             Setter("CustomerTypeCode", Value)
         End Set
     End Property
-    Public Property CustomerTypeCodeString() As String
+    Public Property CustomerTypeCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingRecognitionLevel.CustomerTypeCodeString
         Get
             ' The True overload returns the code's string form rather than the ICode object, which
             ' the cast to String relies on.

@@ -137,7 +137,7 @@ Public Class GLAccountStructures
 
     ''' <summary> Loops through all Account Structures in list and sets Company Segment flag to False if not the passed object.</summary>
     ''' <param name="oAccStructure">The account structure actual object.</param>
-    Public Overridable Sub ResetCompanySegmentFlagOnOtherAccountStructures(ByVal oAccStructure As IGLAccountStructure)
+    Public Overridable Sub ResetCompanySegmentFlagOnOtherAccountStructures(ByVal oAccStructure As IGLAccountStructure) Implements CALNENIX.API.GeneralLedgerInfo.IGLAccountStructures.ResetCompanySegmentFlagOnOtherAccountStructures
         Throw New NotImplementedException(" ResetCompanySegmentFlagOnOtherAccountStructures is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 #End Region

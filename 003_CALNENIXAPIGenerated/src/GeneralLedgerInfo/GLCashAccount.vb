@@ -200,7 +200,7 @@ Public Class GLCashAccount
 			Setter("DebitAccount", Value)
 		End Set
 	End Property
-	Public Property DebitAccountString() As String
+	Public Property DebitAccountString() As String Implements CALNENIX.API.GeneralLedgerInfo.IGLCashAccount.DebitAccountString
 		Get
 			Return CType(Getter("DebitAccount", True), String)
 		End Get
@@ -229,7 +229,7 @@ Public Class GLCashAccount
 			Setter("CurrencyCode", Value)
 		End Set
 	End Property
-	Public Property CurrencyCodeString() As String
+	Public Property CurrencyCodeString() As String Implements CALNENIX.API.GeneralLedgerInfo.IGLCashAccount.CurrencyCodeString
 		Get
 			Return CType(Getter("CurrencyCode", True), String)
 		End Get
@@ -257,7 +257,7 @@ Public Class GLCashAccount
 			Setter("ReceiptTypeCode", Value)
 		End Set
 	End Property
-	Public Property ReceiptTypeCodeString() As String
+	Public Property ReceiptTypeCodeString() As String Implements CALNENIX.API.GeneralLedgerInfo.IGLCashAccount.ReceiptTypeCodeString
 		Get
 			Return CType(Getter("ReceiptTypeCode", True), String)
 		End Get

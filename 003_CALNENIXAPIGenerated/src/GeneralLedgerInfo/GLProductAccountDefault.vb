@@ -304,7 +304,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property AgencyDeferredDiscAccountString As String
+    Public Property AgencyDeferredDiscAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.AgencyDeferredDiscAccountString
       Get
         Return CType(Getter("AgencyDeferredDiscAccount", True), String)
       End Get
@@ -323,7 +323,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property AgencyDiscAccountString As String
+    Public Property AgencyDiscAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.AgencyDiscAccountString
       Get
         Return CType(Getter("AgencyDiscAccount", True), String)
       End Get
@@ -342,7 +342,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property ARAccountString As String
+    Public Property ARAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.ARAccountString
       Get
         Return CType(Getter("ARAccount", True), String)
       End Get
@@ -361,7 +361,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property PPLAccountString As String
+    Public Property PPLAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.PPLAccountString
       Get
         Return CType(Getter("PPLAccount", True), String)
       End Get
@@ -380,7 +380,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property WriteoffAccountString As String
+    Public Property WriteoffAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.WriteoffAccountString
       Get
         Return CType(Getter("WriteoffAccount", True), String)
       End Get

@@ -91,7 +91,7 @@ Public Class LockBoxMapDetail
             Setter("RecordTypeCode", Value)
         End Set
     End Property
-    Public Property RecordTypeCodeString() As String
+    Public Property RecordTypeCodeString() As String Implements CALNENIX.API.LockBoxInfo.ILockBoxMapDetail.RecordTypeCodeString
         Get
             ' This reads the same RecordTypeCode field as the ICode property, so the string and
             ' object views share one store and cannot drift apart.
@@ -174,7 +174,7 @@ Public Class LockBoxMapDetail
             Setter("MapTypeCode", Value)
         End Set
     End Property
-    Public Property MapTypeCodeString() As String
+    Public Property MapTypeCodeString() As String Implements CALNENIX.API.LockBoxInfo.ILockBoxMapDetail.MapTypeCodeString
         Get
             Return Getter(Of String)("MapTypeCode", True)
         End Get
@@ -220,7 +220,7 @@ Public Class LockBoxMapDetail
             Setter("TargetColumn", Value)
         End Set
     End Property
-    Public Property TargetColumnString() As String
+    Public Property TargetColumnString() As String Implements CALNENIX.API.LockBoxInfo.ILockBoxMapDetail.TargetColumnString
         Get
             Return Getter(Of String)("TargetColumn", True)
         End Get

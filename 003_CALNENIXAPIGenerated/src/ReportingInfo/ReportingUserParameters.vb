@@ -192,7 +192,7 @@ Namespace ReportingInfo
     ''' This is Overridable so a derived class can supply the list SQL; on this class every call
     ''' throws.
     ''' </summary>
-    Public Overridable Function GetProcessedListSQL(SQLString As String) As String
+    Public Overridable Function GetProcessedListSQL(SQLString As String) As String Implements CALNENIX.API.ReportingInfo.IReportingUserParameters.GetProcessedListSQL
     Throw New System.NotImplementedException(" GetProcessedListSQL is not implemeted in the generated layer.  Please use the base layer method.")
     End Function
 

@@ -152,7 +152,7 @@ Namespace SalesForceAutomationInfo
             End Set
         End Property
 
-        Public Property SalesRepStatusCodeString As String
+        Public Property SalesRepStatusCodeString As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRep.SalesRepStatusCodeString
             Get
                 Return CType(Getter("SalesRepStatusCode", True), String)
             End Get

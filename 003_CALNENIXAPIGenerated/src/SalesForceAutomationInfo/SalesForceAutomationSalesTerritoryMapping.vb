@@ -152,7 +152,7 @@ Public Class SalesForceAutomationSalesTerritoryMapping
 			Setter( "AddressLevelMappingCode", Value)
         End Set
     End Property
-    Public Property AddressLevelMappingCodeString As String
+    Public Property AddressLevelMappingCodeString As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritoryMapping.AddressLevelMappingCodeString
         Get
 			Return Getter( "AddressLevelMappingCode", True)
         End Get

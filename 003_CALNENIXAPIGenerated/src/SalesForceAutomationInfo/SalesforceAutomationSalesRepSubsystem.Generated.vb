@@ -80,7 +80,7 @@ Public Class SalesForceAutomationSalesRepSubsystem
       Setter("BeginDate", Value)
     End Set
   End Property
-  Public Overridable Property EndDate() As Date
+  Public Overridable Property EndDate() As Date Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRepSubsystem.EndDate
     Get
       return Getter("EndDate")
     End Get
@@ -173,7 +173,7 @@ Public Class SalesForceAutomationSalesRepSubsystem
       Setter("Subsystem", Value)
     End Set
   End Property
-  Public Property SubsystemString() As String
+  Public Property SubsystemString() As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRepSubsystem.SubsystemString
     Get
       Return CType(Getter("Subsystem", True), String)
     End Get

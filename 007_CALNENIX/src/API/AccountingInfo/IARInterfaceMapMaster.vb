@@ -25,5 +25,8 @@ Namespace API.AccountingInfo
     Property CrDrDisplayCode() As CALNENIX.API.Core.ICode
     Property SplitExportFileFlag() As Boolean
     Function ValidateSetup(Optional AddValidationIssue As Boolean = True) As Boolean
+    Property FileFormatCodeString() As String
+    Property InterfaceTypeCodeString() As String
+    Property MasterDetailFileCodeString() As String
   End Interface
 End Namespace

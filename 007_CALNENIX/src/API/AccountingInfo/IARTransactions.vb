@@ -4,5 +4,6 @@ Namespace API.AccountingInfo
   ''' </summary>
   Public Interface IARTransactions
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Function CreateNew() As IARTransaction
   End Interface
 End Namespace

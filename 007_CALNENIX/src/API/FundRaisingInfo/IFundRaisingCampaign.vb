@@ -46,5 +46,9 @@ Namespace API.FundRaisingInfo
     Property DefaultHardCreditAckStandardLetterId() As CALNENIX.API.Core.ICode
     Property DefaultSalutationCode() As CALNENIX.API.Core.ICode
     Property DefaultAckLetterSignorCode() As CALNENIX.API.Core.ICode
+    Property DefaultAckLetterSignorCodeString() As String
+    Property DefaultHardCreditAckStandardLetterIdString() As String
+    Property DefaultSalutationCodeString() As String
+    Property DefaultSoftCreditAckStandardLetterIdString() As String
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.FundRaisingInfo
   ''' </summary>
   Public Interface IFundRaisingCapabilityScores
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Sub UpdateEndDates()
   End Interface
 End Namespace

@@ -52,5 +52,6 @@ Namespace API.FundRaisingInfo
     ReadOnly Property CampaignInfo() As CALNENIX.API.FundRaisingInfo.IFundRaisingCampaign
     ReadOnly Property FundInfo() As CALNENIX.API.FundRaisingInfo.IFundRaisingFund
     ReadOnly Property FndProductInfo() As CALNENIX.API.FundRaisingInfo.IFundRaisingProduct
+    Property CreditRoleCodeString() As String
   End Interface
 End Namespace

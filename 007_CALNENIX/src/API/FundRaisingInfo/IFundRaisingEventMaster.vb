@@ -63,5 +63,6 @@ Namespace API.FundRaisingInfo
     Function CopyEvent() As Long
     Function AddNewWalk() As CALNENIX.API.FundRaisingInfo.IFundRaisingEventDetail
     Function MakeCaptain(RegistrantID As Long) As Boolean
+    Property EventTypeCodeString() As String
   End Interface
 End Namespace

@@ -26,5 +26,7 @@ Namespace API.FundRaisingInfo
     Property WebDefaultDonationFlag() As Boolean
     Property WebEnabledFlag() As Boolean
     Property MapCategorySubcode() As CALNENIX.API.Core.ICode
+    Property MapCategoryCodeString() As String
+    Property MapTypeCodeString() As String
   End Interface
 End Namespace

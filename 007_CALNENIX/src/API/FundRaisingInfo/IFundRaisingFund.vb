@@ -45,5 +45,9 @@ Namespace API.FundRaisingInfo
     Property DefaultSalutationCode() As CALNENIX.API.Core.ICode
     Property DefaultAckLetterSignorCode() As CALNENIX.API.Core.ICode
     Function CreateGiftProduct(ByVal ProductCode As String, ByVal Description As String, ByVal GiftType As String, ByVal AvailableDate As Date, ByVal Amount As Decimal, ByVal Campaign As String, ByVal CampaignExclusiveFlag As Boolean, ByVal Appeal As String, ByVal AppealExclusiveFlag As Boolean, ByVal CreateMatchingGift As Boolean) As String
+    Property DefaultAckLetterSignorCodeString() As String
+    Property DefaultHardCreditAckStandardLetterIdString() As String
+    Property DefaultSalutationCodeString() As String
+    Property DefaultSoftCreditAckStandardLetterIdString() As String
   End Interface
 End Namespace

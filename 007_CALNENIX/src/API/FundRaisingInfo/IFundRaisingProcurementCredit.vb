@@ -23,5 +23,6 @@ Namespace API.FundRaisingInfo
     ReadOnly Property CreditCustomerInfo() As CALNENIX.API.CustomerInfo.ICustomer
     ReadOnly Property CreditCustomerAddressInfo() As CALNENIX.API.CustomerInfo.ICustomerAddressDetail
     ReadOnly Property CreditCustomerName() As String
+    Property CustomerAddressTypeCodeString() As String
   End Interface
 End Namespace

@@ -4,5 +4,7 @@ Namespace API.FundRaisingInfo
   ''' </summary>
   Public Interface IFundRaisingProcurementLocation
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property FundRaisingProcurementLocationId As Long
+    Property LocationName As String
   End Interface
 End Namespace

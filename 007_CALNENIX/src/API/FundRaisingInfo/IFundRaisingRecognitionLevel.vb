@@ -18,5 +18,6 @@ Namespace API.FundRaisingInfo
     ReadOnly Property CustomerRecognitions() As CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerRecognitions
     Property RecognitionStructure() As String
     Property RecognitionLevelCode() As String
+    Property CustomerTypeCodeString() As String
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.GeneralLedgerInfo
   ''' </summary>
   Public Interface IGLAccountStructures
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Sub ResetCompanySegmentFlagOnOtherAccountStructures(ByVal oAccStructure As IGLAccountStructure)
   End Interface
 End Namespace

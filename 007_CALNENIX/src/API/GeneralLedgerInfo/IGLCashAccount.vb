@@ -23,5 +23,8 @@ Namespace API.GeneralLedgerInfo
     ReadOnly Property ReceiptTypeInfo() As CALNENIX.API.AccountingInfo.IARReceiptType
     Property ReceiptTypeCode() As CALNENIX.API.Core.ICode
     Property Vendor() As String
+    Property CurrencyCodeString() As String
+    Property DebitAccountString() As String
+    Property ReceiptTypeCodeString() As String
   End Interface
 End Namespace

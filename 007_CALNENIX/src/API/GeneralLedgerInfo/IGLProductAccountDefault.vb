@@ -38,5 +38,10 @@ Namespace API.GeneralLedgerInfo
     ReadOnly Property SpaceCreditAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     ReadOnly Property FndAssetAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     ReadOnly Property InKindExpenseAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
+    Property ARAccountString As String
+    Property AgencyDeferredDiscAccountString As String
+    Property AgencyDiscAccountString As String
+    Property PPLAccountString As String
+    Property WriteoffAccountString As String
   End Interface
 End Namespace

@@ -18,5 +18,8 @@ Namespace API.LockBoxInfo
     Property ConstantValue() As String
     Property TargetTable() As CALNENIX.API.Core.ICode
     Property TargetColumn() As CALNENIX.API.Core.ICode
+    Property MapTypeCodeString() As String
+    Property RecordTypeCodeString() As String
+    Property TargetColumnString() As String
   End Interface
 End Namespace

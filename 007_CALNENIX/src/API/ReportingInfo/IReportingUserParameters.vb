@@ -4,5 +4,6 @@ Namespace API.ReportingInfo
   ''' </summary>
   Public Interface IReportingUserParameters
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Function GetProcessedListSQL(SQLString As String) As String
   End Interface
 End Namespace

@@ -24,5 +24,6 @@ Namespace API.SalesForceAutomationInfo
     ReadOnly Property SalesRepGoals() As CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRepGoals
     ReadOnly Property CustomerInfo() As CALNENIX.API.CustomerInfo.ICustomer
     ReadOnly Property SalesTerritories() As CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritorySalesReps
+    Property SalesRepStatusCodeString As String
   End Interface
 End Namespace

@@ -4,5 +4,7 @@ Namespace API.SalesForceAutomationInfo
   ''' </summary>
   Public Interface ISalesForceAutomationSalesRepSubsystem
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property EndDate() As Date
+    Property SubsystemString() As String
   End Interface
 End Namespace

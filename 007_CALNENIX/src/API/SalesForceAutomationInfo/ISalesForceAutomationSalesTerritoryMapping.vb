@@ -43,5 +43,6 @@ Namespace API.SalesForceAutomationInfo
     ReadOnly Property OrderMasterBillSalesTerritory() As CALNENIX.API.OrderInfo.IOrderMaster
     ReadOnly Property OrderMasterShipSalesTerritory() As CALNENIX.API.OrderInfo.IOrderMaster
     ReadOnly Property OrderDetailShipSalesTerritory() As CALNENIX.API.OrderInfo.IOrderDetail
+    Property AddressLevelMappingCodeString As String
   End Interface
 End Namespace
