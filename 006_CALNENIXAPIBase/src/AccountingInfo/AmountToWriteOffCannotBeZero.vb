@@ -6,7 +6,7 @@ Public Class AmountToWriteOffCannotBeZero
     Inherits Validation.IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, "Amount To WriteOff cannot be zero")
+        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, "Amount To WriteOff cannot be zero")
     End Sub
 
     ''' <summary>

@@ -8,7 +8,7 @@ Public Class BatchEditingUserAndUserGroupAreBothNull
     Public Sub New(ByVal BusinessObject As IBusinessObject)
         ' Critical issue, so a missing editor blocks the object like the other critical accounting
         ' issues.
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, "Either Editing Operator Or Editing User Group must be entered.")
+        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, "Either Editing Operator Or Editing User Group must be entered.")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -7,11 +7,10 @@ Public Class CannotAccessCurrentBatchIssue
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        ' Fatal severity, unlike the Error and Warning issues elsewhere in this module.
-        MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Fatal, Nothing, False, "Cannot access this batch.")
+        MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Error, Nothing, False, "Cannot access this batch.")
     End Sub
     Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Privilege As String)
-        MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Fatal, Nothing, False, "Cannot access this batch.")
+        MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Error, Nothing, False, "Cannot access this batch.")
         ' This is an exact, case-sensitive match. Any other privilege, including the empty
         ' default, keeps the generic message.
         If Equals(Privilege, "POSTBATCH") Then

@@ -8,7 +8,7 @@ Public Class CouldNotFindUnappliedReceiptAccountIssue
     Public Sub New(ByVal BusinessObject As IBusinessObject)
         ' This base call passes an empty string array after the message, like the write-off
         ' account issue.
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, "Could not find unapplied receipt account", New String() {})
+        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, "Could not find unapplied receipt account", New String() {})
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -7,7 +7,7 @@ Public Class CouldNotFindWriteOffAccountForUnappliedReceiptIssue
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
         ' This base call also passes an empty string array after the message.
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, "Could not find write-off account for unapplied receipt", New String() {})
+        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, "Could not find write-off account for unapplied receipt", New String() {})
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

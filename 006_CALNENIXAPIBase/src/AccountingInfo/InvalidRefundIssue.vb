@@ -11,7 +11,7 @@ Public Class InvalidRefundIssue
     Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal ErrorMessage As String)
         MyBase.New(BusinessObject)
 
-        Me.Severity = Validation.IssueSeverityEnum.Critical
+        Me.Severity = Validation.IssueSeverityEnum.Error
         Me.ResponseRequired = False
         Me.Caption = "Invalid refund issue"
         Me.Message = ErrorMessage

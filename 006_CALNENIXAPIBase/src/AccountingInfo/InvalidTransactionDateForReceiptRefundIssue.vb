@@ -12,7 +12,7 @@ Public Class InvalidTransactionDateForReceiptRefundIssue
     Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal ErrorMessage As String)
         MyBase.New(BusinessObject)
 
-        Me.Severity = Validation.IssueSeverityEnum.Critical
+        Me.Severity = Validation.IssueSeverityEnum.Error
         Me.ResponseRequired = False
         Me.Caption = "Invalid transaction date issue"
         Me.Message = ErrorMessage

@@ -6,7 +6,7 @@ Public Class InvalidTransactionDateForReceiptReversalIssue
     Inherits Validation.IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal ErrorMessage As String)
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, ErrorMessage)
+        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, ErrorMessage)
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

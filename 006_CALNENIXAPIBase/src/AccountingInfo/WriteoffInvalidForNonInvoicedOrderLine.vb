@@ -6,7 +6,7 @@ Public Class WriteoffInvalidForNonInvoicedOrderLine
     Inherits Validation.IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, "Write-off is invalid for non invoiced order.")
+        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, "Write-off is invalid for non invoiced order.")
     End Sub
 
     ''' <summary>

@@ -6,7 +6,7 @@ Public Class WriteoffInvalidInvoiceNotPostedForOrderLine
     Inherits Validation.IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, "Write-off is invalid for order line where invoice is not posted.")
+        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, "Write-off is invalid for order line where invoice is not posted.")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

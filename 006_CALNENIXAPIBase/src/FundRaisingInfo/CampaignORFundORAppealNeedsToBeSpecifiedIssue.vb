@@ -11,7 +11,7 @@ Public Class CampaignORFundORAppealNeedsToBeSpecifiedIssue
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
         ' Uses the module code and number overload rather than literal message text.
-        MyBase.New(BusinessObject, "", IssueSeverityEnum.Invalid, Nothing, False, "FND", 52)
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "FND", 52)
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -484,7 +484,7 @@ Namespace FundRaisingInfo
             MyBase.New(BusinessObject)
             ' With Confirmation severity and ResponseRequired set, this issue asks the user to
             ' pick one of the responses added below instead of only reporting an error.
-            Me.Severity = Validation.IssueSeverityEnum.Confirmation
+            Me.Severity = Validation.IssueSeverityEnum.Question
             Me.ResponseRequired = True
             Me.Caption = "Template Already Assigned Issue"
             Me.Message = "An assigned solictior for this prospect is being changed. What do you want to do?"
@@ -560,7 +560,7 @@ Namespace FundRaisingInfo
         ''' <remarks></remarks>
         Public Sub New(BusinessObject As IBusinessObject)
             MyBase.New(BusinessObject)
-            Me.Severity = Validation.IssueSeverityEnum.Confirmation
+            Me.Severity = Validation.IssueSeverityEnum.Question
             Me.ResponseRequired = True
             Me.Caption = "Template Already Assigned Issue"
             Me.Message = "Template has already been assigned to this prospect and tasks have been created. What do you want to do?"

@@ -10,7 +10,7 @@ Public Class InvalidActivityDateIssue
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", IssueSeverityEnum.Invalid, Nothing, False, "Activity Date must be greater than or equal to Appeal Begin Date.")
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Activity Date must be greater than or equal to Appeal Begin Date.")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

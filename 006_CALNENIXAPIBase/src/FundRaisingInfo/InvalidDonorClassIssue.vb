@@ -10,7 +10,7 @@ Public Class InvalidDonorClassIssue
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", IssueSeverityEnum.Invalid, Nothing, False, "Invalid Donor Class Code.")
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Donor Class Code.")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

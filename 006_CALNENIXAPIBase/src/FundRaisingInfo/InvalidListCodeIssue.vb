@@ -10,7 +10,7 @@ Public Class InvalidListCodeIssue
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", IssueSeverityEnum.Invalid, Nothing, False, "List code can only be defined if Key Code is defined")
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "List code can only be defined if Key Code is defined")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

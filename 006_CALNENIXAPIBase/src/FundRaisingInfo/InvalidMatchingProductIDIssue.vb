@@ -10,7 +10,7 @@ Public Class InvalidMatchingProductIDIssue
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", IssueSeverityEnum.Invalid, Nothing, False, "Associated Matching Product is invalid.")
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Associated Matching Product is invalid.")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -10,7 +10,7 @@ Public Class InvalidProductIssue
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", IssueSeverityEnum.Invalid, Nothing, False, "Invalid Product.")
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Product.")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -11,7 +11,7 @@ Public Class InvalidRateIssue
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", IssueSeverityEnum.Invalid, Nothing, False, "Combination of Rate Structure and Rate Code does not exists for this Product.")
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Combination of Rate Structure and Rate Code does not exists for this Product.")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -10,7 +10,7 @@ Public Class InvalidTeamMemberIssue
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", IssueSeverityEnum.Invalid, Nothing, False, "Invalid Team Member.")
+        MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Team Member.")
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

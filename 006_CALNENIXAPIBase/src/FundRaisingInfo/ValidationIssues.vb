@@ -15,7 +15,7 @@ Public Class DefaultLocationNotDefinedIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, strMessage As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, strMessage)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, strMessage)
     End Sub
 
     ''' <summary>
@@ -54,7 +54,7 @@ Public Class InvalidProcurementDetailIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Either Storage Location or Procurement Item is not entered.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Either Storage Location or Procurement Item is not entered.")
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -80,7 +80,7 @@ Public Class QuantityInsufficientIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, strMessage As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, strMessage)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, strMessage)
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -108,7 +108,7 @@ Public Class QuantityRequiredIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Quantity must be greater than 0")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Quantity must be greater than 0")
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -131,7 +131,7 @@ Public Class InvalidProcurementToCopyIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Source Procurement Item is invalid.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Source Procurement Item is invalid.")
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -154,7 +154,7 @@ Public Class InvalidLocationIssuse
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, pStr As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, pStr)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, pStr)
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -181,7 +181,7 @@ Public Class AdjustmentReasonCodeRequiredIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, pStr As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, pStr)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, pStr)
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -208,7 +208,7 @@ Public Class AdjustmentCommentRequiredIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, pStr As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, pStr)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, pStr)
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -231,7 +231,7 @@ Public Class InvalidSourceLocationIssuse
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, pStr As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, pStr)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, pStr)
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -262,7 +262,7 @@ Public Class QuantityCanNotBeZeroIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, pStr As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, pStr)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, pStr)
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -289,7 +289,7 @@ Public Class DateCanNotBeNullIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, pStr As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, pStr)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, pStr)
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -312,7 +312,7 @@ Public Class AvailableQuantityRequiredIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Available Quantity should be greater than 0.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Available Quantity should be greater than 0.")
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -366,7 +366,7 @@ Public Class DuplicateProcurementFoundIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, strMessge As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, strMessge)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, strMessge)
     End Sub
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -394,7 +394,7 @@ Public Class InvalidCreditPercentIssue
 
     Public Sub New(ByRef BusinessObject As IBusinessObject, strMessge As String)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, strMessge)
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, strMessge)
 
     End Sub
 
@@ -478,7 +478,7 @@ Public Class CompletedDateCannotBeLessThenAssignedDate
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Task Completed Date Cannot be Less Then Task Assigned Date/Start Date.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Task Completed Date Cannot be Less Then Task Assigned Date/Start Date.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -504,7 +504,7 @@ Public Class StartDateCannotBeLessThenAssignedDate
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Task Start Date Cannot be Less Then Task Assigned Date.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Task Start Date Cannot be Less Then Task Assigned Date.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -526,7 +526,7 @@ Public Class NeedDateCannotBeLessThenAssignedDate
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Task Needed By Date Cannot be Less Then Task Assigned Date.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Task Needed By Date Cannot be Less Then Task Assigned Date.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -548,7 +548,7 @@ Public Class ActivityCannotBeLessThenTaskAssignedDate
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Activity Date Cannot be Less Then Task Assigned Date.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Activity Date Cannot be Less Then Task Assigned Date.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -573,7 +573,7 @@ Public Class EventNameCanNotbeBlank
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Event Name requies a Valid Event Name.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Event Name requies a Valid Event Name.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -599,7 +599,7 @@ Public Class DuplicateCommitteeMemberIssue
     Inherits IssueBase
 
     Public Sub New(BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "This customer already exists in the committee.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "This customer already exists in the committee.")
     End Sub
 
     Public Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -624,7 +624,7 @@ Public Class DeleteEventBudgetDetail
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Budget account can not be deleted as it is required with the template.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Budget account can not be deleted as it is required with the template.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -650,7 +650,7 @@ Public Class LinkEventtoBudget
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Event is already linked to another budget.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Event is already linked to another budget.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -676,7 +676,7 @@ Public Class InvalidTime
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Invalid Time.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Invalid Time.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -701,7 +701,7 @@ Public Class DuplicateRelationIssue
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "This relation already exists for this Event.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "This relation already exists for this Event.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -727,7 +727,7 @@ Public Class CompletedDateCannotBeGreaterThenCurrentDate
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Task Completed Date Cannot be Greater then the current Date.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Task Completed Date Cannot be Greater then the current Date.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -752,7 +752,7 @@ Public Class RelatedTaskCannotbeSameTask
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Related Task Cannot be same Task.")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Related Task Cannot be same Task.")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String
@@ -774,7 +774,7 @@ Public Class InvalidEndDateValidationIssue
     Inherits IssueBase
     Public Sub New(ByRef BusinessObject As IBusinessObject)
 
-        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "Invalid End Date. End Date cannot be ")
+        MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Invalid End Date. End Date cannot be ")
 
     End Sub
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String

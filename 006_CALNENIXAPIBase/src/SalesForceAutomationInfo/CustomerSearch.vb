@@ -182,7 +182,7 @@ Namespace SalesForceAutomationInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "End Date must be greater than the Begin Date.")
+            MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Error, Nothing, False, "End Date must be greater than the Begin Date.")
         End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
@@ -214,7 +214,7 @@ Namespace SalesForceAutomationInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal strMessage As String)
-            MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Critical, Nothing, False, strMessage)
+            MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Error, Nothing, False, strMessage)
         End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
@@ -276,7 +276,7 @@ Namespace SalesForceAutomationInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal strMessage As String)
-            MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Critical, Nothing, False, strMessage)
+            MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Error, Nothing, False, strMessage)
         End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
@@ -338,7 +338,7 @@ Namespace SalesForceAutomationInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Critical, Nothing, False, "An active record exists for this sales rep with the specified subsystem. Duplicate entries are not allowed")
+            MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Error, Nothing, False, "An active record exists for this sales rep with the specified subsystem. Duplicate entries are not allowed")
         End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
