@@ -54,9 +54,9 @@ Namespace API.Core.Validation
         Public Sub New(ByVal BusinessObject As IBusinessObject, _
                        ByVal AdditionalKey As String, _
                        ByVal Severity As IssueSeverityEnum, _
-                       ByVal Reference As Object, _
-                       ByVal ResponseRequired As Boolean, _
-                       ByVal Message As String)
+                       Optional ByVal Reference As Object = Nothing, _
+                       Optional ByVal ResponseRequired As Boolean = False, _
+                       Optional ByVal Message As String = "")
             If BusinessObject Is Nothing = False Then
                 _ParentGuid = BusinessObject.Guid
             End If
