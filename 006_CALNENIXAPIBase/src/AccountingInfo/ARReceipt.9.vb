@@ -31,11 +31,11 @@ Namespace AccountingInfo
 
 
             If IsChargeBack Then
-                Dim chargeBackIssueKey As String = CALNENIX.API.Base.ChargeBackSettledCreditCardReceiptIssue.GetKey(Me)
+                Dim chargeBackIssueKey As String = CALNENIX.API.Base.AccountingInfo.ChargeBackSettledCreditCardReceiptIssue.GetKey(Me)
                 ' The chargeback issue is raised only once. On a repeat call it already exists, so
                 ' its recorded response is read instead of asking again.
                 If Me.ValidationIssues.IndexOf(chargeBackIssueKey) < 0 Then
-                    CALNENIX.API.Base.ChargeBackSettledCreditCardReceiptIssue.Assert(True, Me, IIf(IsCreditCardReceipt, "Credit Card", "Paypal"))
+                    CALNENIX.API.Base.AccountingInfo.ChargeBackSettledCreditCardReceiptIssue.Assert(True, Me, IIf(IsCreditCardReceipt, "Credit Card", "Paypal"))
                 End If
 
                 If Me.ValidationIssues.IndexOf(chargeBackIssueKey) >= 0 Then
@@ -48,7 +48,7 @@ Namespace AccountingInfo
 
                         If Me.ValidationIssues(chargeBackIssueKey).Response.StandardResponseValue = CALNENIX.API.Core.Validation.StandardResponseEnum.NO Then
                             ' On NO the issue is cleared, so the next attempt asks again.
-                            CALNENIX.API.Base.ChargeBackSettledCreditCardReceiptIssue.Assert(False, Me, IIf(IsCreditCardReceipt, "Credit Card", "Paypal"))
+                            CALNENIX.API.Base.AccountingInfo.ChargeBackSettledCreditCardReceiptIssue.Assert(False, Me, IIf(IsCreditCardReceipt, "Credit Card", "Paypal"))
                             Return False
                         Else
                             'YES
@@ -69,7 +69,7 @@ Namespace AccountingInfo
                         ' skips this loop.
                         Me.AuthorizationRecyclingEndDate = Nothing
                     Else
-                        Global.CALNENIX.API.ControlInfo.PendingRecyclingResponseIssue.Assert(True, Me, "receipt", "reversed")
+                        Global.CALNENIX.API.Base.AccountingInfo.PendingRecyclingResponseIssue.Assert(True, Me, "receipt", "reversed")
                         Return False
 
                     End If
@@ -189,15 +189,15 @@ Namespace AccountingInfo
             AndAlso [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
                 currentDate = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
             Else
-                If Global.CALNENIX.API.CoreFunctionality.App.ServerDateTime.Date < ReceiptDate Then
+                If Global.App.ServerDateTime.Date < ReceiptDate Then
                     currentDate = ReceiptDate
                 Else
-                    currentDate = Global.CALNENIX.API.CoreFunctionality.App.ServerDateTime.Date
+                    currentDate = Global.App.ServerDateTime.Date
                 End If
             End If
             ' Returns True only when the issue is not raised for this date against the
             ' organization's GL close date.
-            Return Not Global.CALNENIX.API.Base.Validation.InvalidTransactionDateForReceiptTransferIssue.Assert(Me, currentDate, CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).GLCloseDate, ReceiptDate)
+            Return Not Global.CALNENIX.API.Base.AccountingInfo.InvalidTransactionDateForReceiptTransferIssue.Assert(Me, currentDate, CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).GLCloseDate, ReceiptDate)
         End Function
 
         ''' <summary>
@@ -205,7 +205,7 @@ Namespace AccountingInfo
         ''' the receipt date.
         ''' </summary>
         Public Overrides Function IsReversalDateValid(ByVal ReversalDate As Date) As Boolean
-            Return Not Global.CALNENIX.API.Base.Validation.InvalidTransactionDateForReceiptReversalIssue.Assert(Me, ReversalDate, CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).GLCloseDate, ReceiptDate)
+            Return Not Global.CALNENIX.API.Base.AccountingInfo.InvalidTransactionDateForReceiptReversalIssue.Assert(Me, ReversalDate, CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).GLCloseDate, ReceiptDate)
         End Function
         ''' <summary>
         ''' Adjusts batch detail totals only when the receipt is in the current financial batch for
@@ -320,7 +320,7 @@ Namespace AccountingInfo
                             For Each cardProfile As CALNENIX.API.CustomerInfo.ICustomerCreditCardProfile In ccard.CustomerCreditCardProfiles
                                 ' When multiple profiles are not allowed, every profile of the
                                 ' card is tried. Otherwise only the card's own profile is tried.
-                                If Not Global.CALNENIX.API.CoreFunctionality.App.ApplicationRuntimeParameters.AllowMultipleCreditCardProfiles OrElse cardProfile.CustomerCreditCardProfileId = ccard.CustomerCreditCardProfileId Then
+                                If Not Global.App.ApplicationRuntimeParameters.AllowMultipleCreditCardProfiles OrElse cardProfile.CustomerCreditCardProfileId = ccard.CustomerCreditCardProfileId Then
 
                                     For Each batchDetailCh As CALNENIX.API.AccountingInfo.IARBatchDetail In Me.BatchInfo.Details
                                         If StringsEqual(cardProfile.PaymentHandlerString, batchDetailCh.PaymentHandlerString) AndAlso
@@ -340,7 +340,7 @@ Namespace AccountingInfo
                             ' pass found nothing for this card.
                             If String.IsNullOrEmpty(NewCustomerCCReceiptTypeCoade) Then
                                 For Each cardProfile As CALNENIX.API.CustomerInfo.ICustomerCreditCardProfile In ccard.CustomerCreditCardProfiles
-                                    If Not Global.CALNENIX.API.CoreFunctionality.App.ApplicationRuntimeParameters.AllowMultipleCreditCardProfiles OrElse cardProfile.CustomerCreditCardProfileId = ccard.CustomerCreditCardProfileId Then
+                                    If Not Global.App.ApplicationRuntimeParameters.AllowMultipleCreditCardProfiles OrElse cardProfile.CustomerCreditCardProfileId = ccard.CustomerCreditCardProfileId Then
                                         For Each batchDetailCh As CALNENIX.API.AccountingInfo.IARBatchDetail In Me.BatchInfo.Details
                                             If StringsEqual(cardProfile.PaymentHandlerString, batchDetailCh.PaymentHandlerString) AndAlso
                                                 StringsEqual(cardProfile.MerchantId, batchDetailCh.Vendor) AndAlso

@@ -18,5 +18,12 @@ Public Class AccountingYesNoIssueBase : Inherits YesNoIssue
         MyBase.New(BusinessObject, String.Empty, Reference, Subsystem, MessageId, Parameters)
     End Sub
 
+    ''' <summary>
+    ''' Yes/No issue whose message the derived class sets.
+    ''' </summary>
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Reference As Object)
+        MyBase.New(BusinessObject, String.Empty, Reference)
+    End Sub
+
 End Class
 End Namespace

@@ -4,6 +4,9 @@ Namespace AccountingInfo
 <Serializable()>
 Partial Public Class CouldNotFindProductAccountForDateIssue
     Inherits Validation.IssueBase
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal TransactionDate As Date)
+        MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("No product account is in effect on {0:d}.", TransactionDate))
+    End Sub
 
     ''' <summary>
     ''' Key is the object Guid plus this type's full name; the transaction date is not part of it.

@@ -8,6 +8,9 @@ Namespace AccountingInfo
 ''' <remarks></remarks>
 <Serializable()> _
 Partial Public Class InvalidStateCode : Inherits IssueBase
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, "Invalid state code for this country.")
+    End Sub
     ''' <summary>
     ''' The key pairs the object's Guid with this type, so Remove clears only this issue on this
     ''' object.

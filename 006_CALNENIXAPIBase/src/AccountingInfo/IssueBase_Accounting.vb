@@ -255,6 +255,9 @@ End Class
 <Serializable()> _
 Partial Public Class OnlineCreditCardRefundIsNotAllowedIssue
     Inherits IssueBase
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal ReceiptNumber As Long)
+        MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("An online credit card refund is not allowed for receipt {0}.", ReceiptNumber))
+    End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(OnlineCreditCardRefundIsNotAllowedIssue).FullName)
@@ -658,6 +661,10 @@ End Class
 <Serializable()> _
 Partial Public Class AllowRefundAfterLastDateConfirmationIssue
     Inherits YesNoIssue
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = Message
+    End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(AllowRefundAfterLastDateConfirmationIssue).FullName)
@@ -768,6 +775,9 @@ End Class
 <Serializable()> _
 Partial Public Class EFTReceiptIssue
     Inherits IssueBase
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal MsgText1 As String, ByVal MsgText2 As String, ByVal Adddate As DateTime, ByVal UntilDate As DateTime)
+        MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("Cannot {0} this EFT receipt: a receipt added on {1:d} cannot be {2} before {3:d}.", MsgText1, Adddate, MsgText2, UntilDate))
+    End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(EFTReceiptIssue).FullName)

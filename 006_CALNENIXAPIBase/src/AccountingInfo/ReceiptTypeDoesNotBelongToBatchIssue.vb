@@ -6,6 +6,9 @@ Namespace AccountingInfo
     <Serializable()>
     Partial Public Class ReceiptTypeDoesNotBelongToBatchIssue
         Inherits CALNENIX.API.Core.Validation.IssueBase
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal InvalidReceiptType As String)
+            MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("Receipt type {0} does not belong to this batch.", InvalidReceiptType))
+        End Sub
 
         ''' <summary>
         ''' The invalid receipt type is not part of the key. Issues for different types on one

@@ -337,6 +337,10 @@ Namespace CreditCardInfo
     <Serializable()> _
     Partial Public Class ChangeReceiptTypeToCreditCardOfRecordIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal ReceiptType As String)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = String.Format("The credit card of record is on file under receipt type {0}. Change the receipt type to {0}?", ReceiptType)
+        End Sub
 
         Public Shared Function [GetKey](ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ChangeReceiptTypeToCreditCardOfRecordIssue).FullName)

@@ -5,6 +5,10 @@ Namespace FundRaisingInfo
 <System.Serializable()>
 Partial Public Class DeleteEvent
     Inherits YesNoIssue
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = Message
+    End Sub
 
     ''' <summary>
     ''' The key is the Guid, a colon, the type's full name and a colon. The message is not part of

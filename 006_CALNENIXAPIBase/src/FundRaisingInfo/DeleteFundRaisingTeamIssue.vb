@@ -10,6 +10,10 @@ Namespace FundRaisingInfo
 <Serializable()> _
 Partial Public Class DeleteFundRaisingTeamIssue
     Inherits YesNoIssue
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = Message
+    End Sub
 
     ''' <summary>
     ''' The key depends only on the record and this type, not on the Message shown.

@@ -10,6 +10,10 @@ Namespace FundRaisingInfo
 <Serializable()> _
 Partial Public Class DeleteRecognitionIssue
     Inherits YesNoIssue
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = Message
+    End Sub
 
     ''' <summary>
     ''' Key is "{Guid}:{type full name}:". It does not depend on the Message text.

@@ -5,6 +5,10 @@ Namespace FundRaisingInfo
 <System.Serializable()>
 Partial Public Class DeleteWalkerConfirmationIssue
     Inherits YesNoIssue
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = Message
+    End Sub
 
     ''' <summary>
     ''' The key is the Guid and this type's full name, each followed by a colon. The message is left

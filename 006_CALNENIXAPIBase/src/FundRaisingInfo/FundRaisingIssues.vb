@@ -306,6 +306,10 @@ Namespace FundRaisingInfo
     <Serializable()> _
     Partial Public Class TaskAlreadyReferencedIssue
         Inherits Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "This task is already used in the template for other plan types. Do you want to continue?"
+        End Sub
 
         ''' <summary>
         ''' Generates the error key string based on the BusinessObject.
@@ -346,6 +350,10 @@ Namespace FundRaisingInfo
     <Serializable()> _
     Partial Public Class TaskActivitiesExistIssue
         Inherits Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "This task is used in the template and activities exist for it. Do you want to continue?"
+        End Sub
 
         ''' <summary>
         ''' Generates the error key string based on the BusinessObject.
@@ -383,6 +391,10 @@ Namespace FundRaisingInfo
     <Serializable()> _
     Partial Public Class ProjectedCompletionDateExistsIssue
         Inherits Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "A projected completion date already exists for this plan. Do you want to continue?"
+        End Sub
 
         ''' <summary>
         ''' Generates the error key string based on the BusinessObject.
@@ -1078,6 +1090,9 @@ Namespace FundRaisingInfo
     <Serializable()> _
     Partial Public Class CannotChangeFieldIfApptDateIsNull
         Inherits Validation.IssueBase
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal pstrFieldName1 As String, ByVal pstrFieldName2 As String)
+            MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("{0} cannot be entered until {1} is entered.", pstrFieldName1, pstrFieldName2))
+        End Sub
 
         ''' <summary>
         ''' Generates the error key string based on the BusinessObject.

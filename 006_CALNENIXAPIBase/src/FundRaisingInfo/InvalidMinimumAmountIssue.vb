@@ -10,6 +10,9 @@ Namespace FundRaisingInfo
 <Serializable()> _
 Partial Public Class InvalidMinimumAmountIssue
     Inherits IssueBase
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal MinimumAmount As Decimal, ByVal RecognitionStructure As String, ByVal CustomerTypeCode As String, ByVal RecognitionLevelCode As String)
+        MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("Invalid minimum amount {0}: it overlaps another level of recognition structure {1} for customer type {2} (level {3}).", MinimumAmount, RecognitionStructure, CustomerTypeCode, RecognitionLevelCode))
+    End Sub
 
     ''' <summary>
     ''' The key includes none of the amount, structure, customer type or level code, so one key

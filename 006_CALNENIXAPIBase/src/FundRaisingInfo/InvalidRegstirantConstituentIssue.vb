@@ -6,6 +6,9 @@ Namespace FundRaisingInfo
 <Serializable()>
 Partial Public Class InvalidRegstirantConstituentIssue
     Inherits IssueBase
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal RegistrantName As String, ByVal RecordType As String)
+        MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("Registrant {0} is not a valid constituent of record type {1}.", RegistrantName, RecordType))
+    End Sub
 
     ''' <summary>
     ''' Returns a key for this issue type

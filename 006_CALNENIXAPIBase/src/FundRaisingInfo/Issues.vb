@@ -227,6 +227,10 @@ Namespace FundRaisingInfo
   <Serializable()>
   Partial Public Class AnotherHeadOfHouseholdExistsIssue
     Inherits Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As Core.IBusinessObject, ByVal Message As String)
+      MyBase.New(BusinessObject, String.Empty)
+      Me.Message = Message
+    End Sub
 
     ''' <summary>
     ''' This method returns the key string for the Issue. This can be used to remove the Issues form the BusinessObject
@@ -270,6 +274,10 @@ Namespace FundRaisingInfo
   <Serializable()>
   Partial Public Class ChangeCompanyForecastTeamRollupFlagIssue
     Inherits Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As Core.IBusinessObject)
+      MyBase.New(BusinessObject, String.Empty)
+      Me.Message = "The company has forecasts for the year. Do you want to change the team roll-up flag?"
+    End Sub
 
     ''' <summary>
     ''' This method returns the key string for the Issue. This can be used to remove the Issues form the BusinessObject
@@ -313,6 +321,10 @@ Namespace FundRaisingInfo
   <Serializable()>
   Partial Public Class EndRelationshipIssue
     Inherits Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As Core.IBusinessObject, ByVal Message As String)
+      MyBase.New(BusinessObject, String.Empty)
+      Me.Message = Message
+    End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String
       ' No Nothing check here, so Nothing throws when Guid is read.
@@ -336,6 +348,10 @@ Namespace FundRaisingInfo
   <Serializable()>
   Partial Public Class GreaterCreditAmountIssue
     Inherits Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As Core.IBusinessObject)
+      MyBase.New(BusinessObject, String.Empty)
+      Me.Message = "The credit amount is greater than the invoice amount. Do you want to continue?"
+    End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String
       ' No Nothing check in GetKey. Assert below checks for Nothing before it calls this.

@@ -331,6 +331,10 @@ End Class
 <Serializable()>
 Partial Public Class UndefaultOtherLocationIssue
     Inherits YesNoIssue
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = Message
+    End Sub
 
 
     Public Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -415,6 +419,10 @@ End Class
 <Serializable()>
 Partial Public Class ProcurementDeleteIssue
     Inherits YesNoIssue
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = "Do you want to delete this procurement?"
+    End Sub
 
     ''' <summary>
     ''' There is no Nothing guard here, unlike UndefaultOtherLocationIssue and DeleteCommittee, so
@@ -794,6 +802,10 @@ End Class
 <Serializable()>
 Partial Public Class DeleteCommittee
     Inherits YesNoIssue
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = Message
+    End Sub
 
 
     Public Shared Function GetKey(BusinessObject As IBusinessObject) As String

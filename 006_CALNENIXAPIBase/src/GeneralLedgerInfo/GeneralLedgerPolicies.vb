@@ -155,6 +155,9 @@ Namespace GeneralLedgerInfo
     <Serializable>
     Partial Public Class AccountHasBeenReferencedCannotDeleteIssue
         Inherits Validation.IssueBase
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strAccount As String, ByVal strTable As String)
+            MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("Account {0} cannot be deleted: it is referenced in {1}.", strAccount, strTable))
+        End Sub
         ''' <summary>
         ''' The key has no account or table, so clearing after one reference check also clears an
         ''' issue raised for another table.

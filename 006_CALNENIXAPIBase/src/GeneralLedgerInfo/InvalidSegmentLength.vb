@@ -4,6 +4,9 @@ Namespace GeneralLedgerInfo
 <Serializable()>
 Partial Public Class InvalidSegmentLength
     Inherits CALNENIX.API.Core.Validation.IssueBase
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal ActualSegmentLength As Integer)
+        MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("Invalid segment length: the segment must be {0} characters long.", ActualSegmentLength))
+    End Sub
 
 
     Public Shared Function GetKey(ByRef BusinessObject As IBusinessObject) As String

@@ -5,6 +5,9 @@ Namespace LockBoxInfo
 <Serializable()>
 Partial Public Class InvalidStateCode
     Inherits CALNENIX.API.Core.Validation.IssueBase
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, "Invalid state code for this country.")
+    End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
         ' Key joins the object's Guid and this issue type's full name, so Remove finds the issue
         ' added for the same object.

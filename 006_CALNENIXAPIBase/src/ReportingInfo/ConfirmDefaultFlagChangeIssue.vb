@@ -9,6 +9,10 @@ Namespace ReportingInfo
     <Serializable()> _
     Partial Public Class ConfirmDefaultFlagChangeIssue
         Inherits YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal SetUpCode As String)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = String.Format("{0} is the default setup. Do you want to make this setup the default instead?", SetUpCode)
+        End Sub
 
 #Region " Shared Methods "
 
