@@ -42,7 +42,7 @@ Public Class GLCompanies
 
 #End Region
 #Region " Indexed Object Accessor "
-  Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.GeneralLedgerInfo.IGLCompany Implements CALNENIX.API.GeneralLedgerInfo.IGLCompanies.Item
+  Default Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.GeneralLedgerInfo.IGLCompany Implements CALNENIX.API.GeneralLedgerInfo.IGLCompanies.Item
     Get
       ' Out-of-range indexes, negative ones included, return Nothing instead of throwing. Callers
       ' must check for Nothing. And evaluates both comparisons, which is harmless here.

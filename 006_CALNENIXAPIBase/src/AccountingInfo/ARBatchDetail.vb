@@ -434,7 +434,7 @@ Namespace AccountingInfo
 
                     ' A rate row with no xrate_date falls back to today's server date.
                     If oExchangeRates(0).SourceRow.IsNull("xrate_date") = True Then
-                        dXrateDate = Global.CALNENIX.API.Core.App.ServerDateTime.Date
+                        dXrateDate = Global.App.ServerDateTime.Date
                     Else
                         dXrateDate = oExchangeRates(0).XrateDate()
                     End If
@@ -457,7 +457,7 @@ Namespace AccountingInfo
 
                     Me.Schema.Item("XrateDate").IsReadOnly.OnInsert = False
                     Me.Schema.Item("XrateDate").IsReadOnly.OnUpdate = False
-                    Me.XrateDate = Global.CALNENIX.API.Core.App.ServerDateTime.Date
+                    Me.XrateDate = Global.App.ServerDateTime.Date
                     Me.Schema.Item("XrateDate").IsReadOnly.OnInsert = True
                     Me.Schema.Item("XrateDate").IsReadOnly.OnUpdate = True
                 End If

@@ -426,9 +426,9 @@ Partial Public Class ARReceipt
         Next
 
         ' ModifyUnappliedAmount
-        Dim validationKey As String = Me.CreateUnappliedReceiptTransactionIssue.GetKey(Me)
+        Dim validationKey As String = CreateUnappliedReceiptTransactionIssue.GetKey(Me)
         ' This is cleared on every run, so a stale issue from an earlier check never stays.
-        Me.CannotCreateReceiptForTheOrderIssue.Assert(False, Me)
+        CannotCreateReceiptForTheOrderIssue.Assert(False, Me)
 
         ' On an overpayment with no unapplied line, the question is raised once. The line is only
         ' created after a Yes response. The method returns False while the question is pending or
@@ -437,7 +437,7 @@ Partial Public Class ARReceipt
             If unappliedTransaction Is Nothing Then
                 If Me.ValidationIssues(validationKey) Is Nothing Then
 
-                    Me.CreateUnappliedReceiptTransactionIssue.Assert(True, Me, unapplied)
+                    CreateUnappliedReceiptTransactionIssue.Assert(True, Me, unapplied)
                     recordExists = False
                     EnteredCreditExists = True
                 End If
@@ -451,12 +451,12 @@ Partial Public Class ARReceipt
                         unappliedTransaction.ActualAmount = Currency.Round((Me.ActualAmount - totalAmount) * -1, unappliedTransaction.PaymentCurrencyCode)
                         unappliedTransaction.PaymentAmount = Currency.Round((Me.ActualAmount - totalAmount) * -1, unappliedTransaction.PaymentCurrencyCode)
                         unappliedTransaction.BaseAmount = Currency.Round(unappliedTransaction.ActualAmount / unappliedTransaction.Xrate, Me.BaseCurrency)
-                        Me.CreateUnappliedReceiptTransactionIssue.Assert(False, Me, unapplied)
+                        CreateUnappliedReceiptTransactionIssue.Assert(False, Me, unapplied)
                         recordExists = True
                     Else
                         recordExists = False
                         If Not EnteredCreditExists Then
-                            Me.CreateUnappliedReceiptTransactionIssue.Assert(True, Me, unapplied)
+                            CreateUnappliedReceiptTransactionIssue.Assert(True, Me, unapplied)
                         End If
 
                     End If

@@ -609,8 +609,8 @@ Namespace AccountingInfo
                         Else
                             ' The cached rows are used only when exactly one matches; none or
                             ' several fall back to a fresh query.
-                            If Me.Item(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber).Count = 1 Then
-                                OrderBalanceDetail = Me.Item(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber).Item(0)
+                            If Me.CurrentOrderBalanceList(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber).Count = 1 Then
+                                OrderBalanceDetail = Me.CurrentOrderBalanceList(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber).Item(0)
                             End If
                             If OrderBalanceDetail Is Nothing Then
                                 Dim orderBalanceList As IOrderBalanceViewList = get_OrderBalanceListForOrderLine(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber)

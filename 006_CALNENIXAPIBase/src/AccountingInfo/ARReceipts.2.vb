@@ -84,7 +84,7 @@ Partial Public Class ARReceipt
         Get
             If BillToCustomer IsNot Nothing AndAlso ReceiptDetails IsNot Nothing AndAlso ReceiptDetails.Count > 0 Then
                 _OrderBalanceAmount = (From oOrderItem In ReceiptDetails
-                                      Select CType(oOrderItem, IReceiptDetail)).Sum(Function(x) x.ActualAmount)
+                                      Select CType(oOrderItem, IReceiptDetail)).Sum(Function(x) x.BalanceAmount)
                 _OrderBalanceAmount = Currency.Round(_OrderBalanceAmount * Xrate, CurrencyCode)
             ElseIf BillToCustomer IsNot Nothing AndAlso ReceiptDetails IsNot Nothing AndAlso ReceiptDetails.Count = 0 Then
                 _OrderBalanceAmount = 0

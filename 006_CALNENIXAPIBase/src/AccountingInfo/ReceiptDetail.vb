@@ -296,5 +296,15 @@ Public Class ReceiptDetail
             _CCCityBillingDescription = Value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Lets go of the receipt, transaction and container; ReceiptDetails.Dispose calls it for
+    ''' each item.
+    ''' </summary>
+    Public Sub Dispose()
+        _FarTxn = Nothing
+        _FarReceipt = Nothing
+        _Container = Nothing
+    End Sub
 End Class
 End Namespace

@@ -320,5 +320,14 @@ Namespace AccountingInfo
         ''' Defaults to False, like CreditCardFlag.
         ''' </summary>
         Public Property PayPalFlag As Boolean Implements IRefundAnalysis.PayPalFlag
+
+        ''' <summary>
+        ''' Lets go of the loaded transactions and the container; RefundAnalysisList.Dispose calls it
+        ''' for each item.
+        ''' </summary>
+        Public Sub Dispose()
+            _ARTransactions = Nothing
+            _Container = Nothing
+        End Sub
     End Class
 End Namespace

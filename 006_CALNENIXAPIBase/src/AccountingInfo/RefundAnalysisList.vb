@@ -151,7 +151,7 @@ Namespace AccountingInfo
                 ' or a negative setting starts the range today.
                 If FromDate = "" Then
                     FromDate = App.ServerDateTime.Date.ToShortDateString
-                    NumberMonths = CachedApplicationData.ApplicationOrganizationUnit(BusinessContext.OrgId, BusinessContext.OrgUnitId).DefaultFinancialAnalysis
+                    NumberMonths = CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(BusinessContext.OrgId, BusinessContext.OrgUnitId).DefaultFinancialAnalysis
                     If NumberMonths > 0 Then
                         FromDate = CDate(FromDate).AddMonths(-NumberMonths).ToShortDateString
                     End If

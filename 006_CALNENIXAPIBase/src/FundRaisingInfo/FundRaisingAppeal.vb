@@ -60,7 +60,7 @@ Namespace FundRaisingInfo
             ' or later than it. For example, begin on day 10 and end on day 1 is flagged. No end
             ' date at all always passes.
             Dim test As Boolean = (EndDate = Date.MinValue) OrElse (BeginDate <> Date.MinValue AndAlso BeginDate <= EndDate)
-            Me.InvalidStartDateIssue.Assert(Not test, Me)
+            InvalidStartDateIssue.Assert(Not test, Me)
         End Sub
 
 #End Region

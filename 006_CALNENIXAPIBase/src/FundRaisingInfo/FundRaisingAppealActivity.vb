@@ -81,7 +81,7 @@ Namespace FundRaisingInfo
                 Dim CurrValue As String = MyBase.Appeal    'current 
                 MyBase.Appeal = value          'new value
                 Dim test As Boolean = MyBase.Appeal.Length > 0 AndAlso (AppealInfo Is Nothing)
-                Me.InvalidAppealIssue.Assert(test, Me)
+                InvalidAppealIssue.Assert(test, Me)
                 'if appeal changed then reset campaign
                 Changed = (Not test)           'if no rule violation then appeal rule has changed
                 ' The cache is cleared only for a valid appeal that actually changed. An invalid
@@ -165,7 +165,7 @@ Namespace FundRaisingInfo
             ' the appeal is missing or has no begin date.
             Dim test As Boolean = Not Me.AppealInfo Is Nothing AndAlso Me.AppealInfo.BeginDate <> Date.MinValue AndAlso Me.AppealInfo.BeginDate > Me.ActivityDate
 
-            Me.InvalidActivityDateIssue.Assert(test, Me)
+            InvalidActivityDateIssue.Assert(test, Me)
             ' Empty market or list codes pass. Only non-empty codes that do not resolve are
             ' flagged.
             InvalidMarketCodeIssue.Assert(MarketCode.Length > 0 AndAlso MarketingMarketMasterInfo Is Nothing, Me)

@@ -56,7 +56,7 @@ Namespace FundRaisingInfo
                 ' CStr of a Long never returns an empty string, so this condition depends only on
                 ' whether ProductInfo resolves.
                 Dim test As Boolean = Not String.IsNullOrEmpty(CStr(value)) AndAlso ProductInfo Is Nothing
-                Me.InvalidPremiumProductIssue.Assert(test, Me, String.Empty)
+                InvalidPremiumProductIssue.Assert(test, Me, String.Empty)
             End Set
         End Property
 

@@ -183,7 +183,7 @@ Namespace FundRaisingInfo
 
                 'If plan status code is changed, then update the PlanStatusDate
                 If IsNewObjectFlag OrElse
-                PlanStatusCodeString.EqualsIgnoreCase(Me.GetOriginalPropertyValue("PlanStatusCode")) = False Then
+                PlanStatusCodeString.StringsEqual(Me.GetOriginalPropertyValue("PlanStatusCode"), True) = False Then
                     PlanStatusDate = [Global].App.ServerDateTime.Date
                 End If
             End Set

@@ -4,6 +4,7 @@ Namespace API.AccountingInfo
   ''' </summary>
   Public Interface IARTransactions
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IARTransaction
     Function CreateNew() As IARTransaction
   End Interface
 End Namespace
