@@ -77,6 +77,11 @@ Namespace AccountingInfo
             End Get
         End Property
 
+        ''' <summary>
+        ''' The security group (PSM_GROUP) whose active members count as accounting managers.
+        ''' </summary>
+        Private Const AccountingManagerCodeString As String = "ACCOUNTING_MANAGER"
+
         Private ReadOnly Property IsMemberOfAccountingManager As Boolean?
             Get
                 ' The query runs once per instance. After that the cached answer is returned, so a

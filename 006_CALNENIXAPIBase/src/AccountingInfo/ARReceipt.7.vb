@@ -596,7 +596,7 @@ Namespace AccountingInfo
                         ' reused.
                         OrderBalanceDetail = Nothing
                         If Not IsCurrentOrderExistsforBillCustomer Then
-                            Dim orderBalanceList As IOrderBalanceViewList = get_OrderBalanceListForOrderLine(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber)
+                            Dim orderBalanceList As IOrderBalanceViewList = OrderBalanceListForOrderLine(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber)
                             ' No balance row for this line ends the whole call: later details and
                             ' passes get nothing, and neither the FND cash step nor the card
                             ' description below runs.
@@ -613,7 +613,7 @@ Namespace AccountingInfo
                                 OrderBalanceDetail = Me.CurrentOrderBalanceList(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber).Item(0)
                             End If
                             If OrderBalanceDetail Is Nothing Then
-                                Dim orderBalanceList As IOrderBalanceViewList = get_OrderBalanceListForOrderLine(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber)
+                                Dim orderBalanceList As IOrderBalanceViewList = OrderBalanceListForOrderLine(reciptDetailLoopVar.OrderNumber, reciptDetailLoopVar.OrderLineNumber)
                                 If orderBalanceList.Count = 0 Then
                                     'No OrderBalance Details return
                                     Return Amount

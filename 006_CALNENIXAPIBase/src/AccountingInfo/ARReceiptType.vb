@@ -409,7 +409,7 @@ Namespace AccountingInfo
                 ' With NONE or the other listed code, DefaultForWebFlag is cleared and locked in
                 ' the same way.
                 If StringsEqual(AvailabilityCode, AvailabilityCodeStrings.NONE) OrElse _
-                    StringsEqual(AvailabilityCode, AvailabilityCodeStrings.PERSONIFY) Then
+                    StringsEqual(AvailabilityCode, AvailabilityCodeStrings.CALNENIX) Then
                     If glCashAcct.DefaultForWebFlag Then
                         glCashAcct.DefaultForWebFlag = False
                     End If

@@ -119,7 +119,7 @@ Partial Public Class ARReceipt
             ' ActualAmount follows PaymentAmount only under the FAR010 payment application. That
             ' assignment in turn recomputes BaseAmount and UnappliedAmount. The parameter is
             ' looked up on every assignment.
-            If Lookups.GetApplicationParamValue("PaymentApplication").ToUpper = PaymentAppTypeEnum.FAR010.ToString Then ActualAmount = value
+            If [Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper = PaymentAppTypeEnum.FAR010.ToString Then ActualAmount = value
         End Set
     End Property
 
@@ -601,7 +601,7 @@ Partial Public Class ARReceipt
         ' Billing address parts are checked only when the payment handler requires an address, and
         ' then only the parts that are marked required.
         If BatchDetailInfo IsNot Nothing _
-                AndAlso Lookups.GetParamValue(BatchDetailInfo.PaymentHandlerString, "BILLING_ADDRESS_REQUIRED") = "Y" Then
+                AndAlso [Global].InterfaceParameters.GetParamValue(BatchDetailInfo.PaymentHandlerString, "BILLING_ADDRESS_REQUIRED") = "Y" Then
             hasAllRequiredInfo = hasAllRequiredInfo AndAlso Not ((String.IsNullOrEmpty(CCAddress1) AndAlso IsAddressPartRequired("CCAddress1")) _
                     OrElse (String.IsNullOrEmpty(CCCity) AndAlso IsAddressPartRequired("CCCity")) _
                     OrElse (String.IsNullOrEmpty(CCState) AndAlso IsAddressPartRequired("CCState")) _

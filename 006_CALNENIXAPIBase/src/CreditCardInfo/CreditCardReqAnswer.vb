@@ -191,7 +191,7 @@ Namespace CreditCardInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                         False, "APP", 64)
         End Sub
 
@@ -217,7 +217,7 @@ Namespace CreditCardInfo
     Public Class InvalidRoutingNumberIssue
         Inherits CALNENIX.API.Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, String.Empty, ValidationIssues.IssueSeverityEnum.Error, Nothing, False, "Invalid Routing Number")
+            MyBase.New(BusinessObject, String.Empty, Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Invalid Routing Number")
         End Sub
 
         Public Shared Function [GetKey](ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
@@ -239,7 +239,7 @@ Namespace CreditCardInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                         False, "CCP", 10)
         End Sub
 
@@ -260,7 +260,7 @@ Namespace CreditCardInfo
     Public Class InvalidCVVIssue
         Inherits CALNENIX.API.Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, "APP",
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, "APP",
                        False, "Invalid credit card security (CVV) number")
         End Sub
 
@@ -282,7 +282,7 @@ Namespace CreditCardInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal Message As String)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, Message)
         End Sub
 
@@ -316,7 +316,7 @@ Namespace CreditCardInfo
     Public Class CreditCardOfRecordDoesNotMatchReceiptTypesIssue
         Inherits CALNENIX.API.Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Information, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Information, Nothing,
            False, "FAR", 109)
         End Sub
 
@@ -364,7 +364,7 @@ Namespace CreditCardInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal ParamArrary() As String)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Information, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Information, Nothing,
                         False, "FAR", 53, ParamArrary)
         End Sub
 
@@ -375,7 +375,7 @@ Namespace CreditCardInfo
         ''' <summary>
         ''' ParamArrary is handed to the issue unchanged; a False Assert ignores it.
         ''' </summary>
-        Public Shared Sub [Assert](ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal ParamArrary() As String)
+        Public Shared Sub [Assert](ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal ParamArray ParamArrary() As String)
             If Expression Then
                 BusinessObject.ValidationIssues.Add(New CreditCardAuthorizationSucessful(BusinessObject, ParamArrary))
             Else

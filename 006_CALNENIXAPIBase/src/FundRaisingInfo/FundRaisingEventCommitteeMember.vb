@@ -117,7 +117,7 @@ Public Class FundRaisingEventCommitteeMember
         _Conditions.Add("MASTER_CUSTOMER_ID", Me.MasterCustomerId)
         _Conditions.Add("SUB_CUSTOMER_ID", Me.SubCustomerId)
 
-        Return IsRecordExist("FND_EVENT_COMMITTEE_MEMBER", _Conditions, Nothing)
+        Return FundRaisingCommon.IsRecordExist("FND_EVENT_COMMITTEE_MEMBER", _Conditions, Nothing)
 
     End Function
 

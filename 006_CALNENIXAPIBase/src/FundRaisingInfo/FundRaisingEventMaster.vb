@@ -431,7 +431,7 @@ Namespace FundRaisingInfo
 
                 ' Uses the same filter as AddSubEvents (active subcodes with Option1 "Y"), so
                 ' exactly the sub-events added for the old type are removed.
-                objAppSubcodes = CachedApplicationData.ApplicationDataCache.ApplicationSubCodes(ModuleSystemCode:="FND", BOCode:="EVENT_TYPE", AttributeCode:=strCode)
+                objAppSubcodes = CachedApplicationData.ApplicationDataCache.ApplicationSubCodes("FND", "EVENT_TYPE", strCode)
                 listDictSearchCriteria.Add(Key:="Option1", Value:="Y")
                 listDictSearchCriteria.Add(Key:="ActiveFlag", Value:=True)
                 objDetailEvents = objAppSubcodes.FindAll(listDictSearchCriteria)
@@ -453,7 +453,7 @@ Namespace FundRaisingInfo
             Dim listDictSearchCriteria As New System.Collections.Specialized.ListDictionary
             ' Each active subcode of the current type with Option1 "Y" becomes a sub-event named
             ' and described after the subcode.
-            objAppSubcodes = CachedApplicationData.ApplicationDataCache.ApplicationSubCodes(ModuleSystemCode:="FND", BOCode:="EVENT_TYPE", AttributeCode:=Me.EventTypeCodeString)
+            objAppSubcodes = CachedApplicationData.ApplicationDataCache.ApplicationSubCodes("FND", "EVENT_TYPE", Me.EventTypeCodeString)
             listDictSearchCriteria.Add(Key:="Option1", Value:="Y")
             listDictSearchCriteria.Add(Key:="ActiveFlag", Value:=True)
             objDetailEvents = objAppSubcodes.FindAll(listDictSearchCriteria)

@@ -44,6 +44,8 @@ Namespace FundRaisingInfo
         End Property
 
 
+        Private _BusinessContext As BusinessContext
+
 #Region "Constructor/Destuctor"
 
         ''' <summary>

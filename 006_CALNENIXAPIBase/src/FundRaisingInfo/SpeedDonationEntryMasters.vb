@@ -49,6 +49,9 @@ Namespace FundRaisingInfo
         End Property
 
 
+        Private _BusinessContext As BusinessContext
+        Private _WebUserId As String
+
 #Region "Constructor/Destuctor"
 
         ''' <summary>
