@@ -364,7 +364,7 @@ Namespace AccountingInfo
                 .Append(sDelimiter)
                 .Append(Common.Functions.QuoteString(AddModOperatorAlias.ToUpper))
                 .Append(sDelimiter)
-                .Append(Common.Functions.QuoteString(GlobalPlaceholder.Fetch("PaymentApplication").ToUpper))
+                .Append(Common.Functions.QuoteString([Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper))
                 .Append(sDelimiter)
                 ' With no financial batch for this org and unit, an empty quoted string is sent as
                 ' the batch id.

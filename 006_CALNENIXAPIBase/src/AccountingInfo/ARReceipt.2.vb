@@ -503,7 +503,7 @@ Partial Public Class ARReceipt
             .TransactionTypeCode = .TransactionTypeCode.List.Item("1").ToCodeObject
 
             'pdb 15625
-            .Application = GlobalPlaceholder.Fetch("PaymentApplication").ToUpper
+            .Application = [Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper
 
             ' The date comes from the context's financial batch if there is one, otherwise from
             ' the receipt's batch. With neither, it is left unset.

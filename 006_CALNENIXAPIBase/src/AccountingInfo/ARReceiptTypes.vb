@@ -49,8 +49,8 @@ Public Class ARReceiptTypes
             ' Walks the issues from last to first, so removing one never shifts the index of an
             ' issue still to be checked.
             For intCount As Int16 = ValidationIssues.Count - 1 To 0 Step -1
-                If TypeOf (ValidationIssues(intCount)) Is CALNENIX.API.Core.DefaultFlagAlreadyExistIssue OrElse
-                TypeOf (ValidationIssues(intCount)) Is CALNENIX.API.Core.DefaultForWebFlagAlreadyExistIssue Then
+                If TypeOf (ValidationIssues(intCount)) Is DefaultFlagAlreadyExistIssue OrElse
+                TypeOf (ValidationIssues(intCount)) Is DefaultForWebFlagAlreadyExistIssue Then
                     ValidationIssues.Remove(ValidationIssues(intCount).Key)
                 End If
             Next

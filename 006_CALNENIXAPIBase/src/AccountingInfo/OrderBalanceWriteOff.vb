@@ -731,7 +731,7 @@ Namespace AccountingInfo
                     .OrderLineNumber = Me.OrderLineNumber
                     .ProductId = Me.ProductId
                     .Subsystem = Me.Subsystem
-                    .Application = GlobalPlaceholder.Fetch("PaymentApplication")
+                    .Application = [Global].GlobalPlaceholder.Fetch("PaymentApplication")
                     .OrganizationId = Me.BusinessContext.OrgId
                     .OrganizationUnitId = Me.BusinessContext.OrgUnitId
                     .InvoiceNumber = Me.InvoiceNumber

@@ -46,8 +46,8 @@ Namespace FundRaisingInfo
     End Function
 
     Public Overrides Sub Fill(ByVal IgnoreContext As Boolean, ByVal ForceFromDatabase As Boolean, Optional ByVal Append As Boolean = False)
-      Dim sortInfo(0) As CALNENIX.API.ISortPropertyInfo
-      sortInfo(0) = New CALNENIX.API.SortPropertyInfo("TaskSortOrder", CALNENIX.Enumerations.SortDirection.Ascending)
+      Dim sortInfo(0) As CALNENIX.ISortPropertyInfo
+      sortInfo(0) = New CALNENIX.SortPropertyInfo("TaskSortOrder", CALNENIX.Enumerations.SortDirection.Ascending)
 
       ' The sort runs after the base fill so that loaded or appended rows are included. Existing
       ' sort properties are cleared so that only TaskSortOrder applies.

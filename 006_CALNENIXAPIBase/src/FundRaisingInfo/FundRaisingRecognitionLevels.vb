@@ -55,10 +55,10 @@ Namespace FundRaisingInfo
       Dim RecognitionLevel As CALNENIX.API.FundRaisingInfo.IFundRaisingRecognitionLevel
       Dim sortList As List(Of CALNENIX.API.Core.IBusinessObject)
 
-      Dim oSortList(2) As CALNENIX.API.ISortPropertyInfo
-      oSortList(0) = New CALNENIX.API.SortPropertyInfo("RecognitionStructure", CALNENIX.Enumerations.SortDirection.Ascending)
-      oSortList(1) = New CALNENIX.API.SortPropertyInfo("CustomerTypeCode", CALNENIX.Enumerations.SortDirection.Ascending)
-      oSortList(2) = New CALNENIX.API.SortPropertyInfo("MinimumAmount", CALNENIX.Enumerations.SortDirection.Ascending)
+      Dim oSortList(2) As CALNENIX.ISortPropertyInfo
+      oSortList(0) = New CALNENIX.SortPropertyInfo("RecognitionStructure", CALNENIX.Enumerations.SortDirection.Ascending)
+      oSortList(1) = New CALNENIX.SortPropertyInfo("CustomerTypeCode", CALNENIX.Enumerations.SortDirection.Ascending)
+      oSortList(2) = New CALNENIX.SortPropertyInfo("MinimumAmount", CALNENIX.Enumerations.SortDirection.Ascending)
       sortList = GetSortedList(oSortList)
       Dim [structure] As String
       Dim customerType As String
