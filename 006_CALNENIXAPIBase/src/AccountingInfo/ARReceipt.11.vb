@@ -364,12 +364,12 @@ Namespace AccountingInfo
                 .Append(sDelimiter)
                 .Append(Common.Functions.QuoteString(AddModOperatorAlias.ToUpper))
                 .Append(sDelimiter)
-                .Append(Common.Functions.QuoteString(GlobalPlaceholder.Fetch("PaymentApplication").ToUpper))
+                .Append(Common.Functions.QuoteString([Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper))
                 .Append(sDelimiter)
                 ' With no financial batch for this org and unit, an empty quoted string is sent as
                 ' the batch id.
-                If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
-                    .Append(Common.Functions.QuoteString(FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId))
+                If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+                    .Append(Common.Functions.QuoteString([Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchId))
                 Else
                     .Append(Common.Functions.QuoteString(String.Empty))
                 End If

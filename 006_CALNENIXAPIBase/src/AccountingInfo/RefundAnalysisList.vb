@@ -43,7 +43,7 @@ Namespace AccountingInfo
         ''' Hides the base indexer. An index outside 0 to Count-1 throws CalnenixException instead of
         ''' the framework's out-of-range exception.
         ''' </summary>
-        Public Shadows ReadOnly Property Item(ByVal Index As Integer) As IRefundAnalysis
+        Public Shadows ReadOnly Property Item(ByVal Index As Integer) As IRefundAnalysis Implements IRefundAnalysisList.Item
             Get
                 If Index >= 0 AndAlso Index < Count Then
                     Return Items.Item(Index)
@@ -151,7 +151,7 @@ Namespace AccountingInfo
                 ' or a negative setting starts the range today.
                 If FromDate = "" Then
                     FromDate = App.ServerDateTime.Date.ToShortDateString
-                    NumberMonths = CachedApplicationData.ApplicationOrganizationUnit(BusinessContext.OrgId, BusinessContext.OrgUnitId).DefaultFinancialAnalysis
+                    NumberMonths = CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(BusinessContext.OrgId, BusinessContext.OrgUnitId).DefaultFinancialAnalysis
                     If NumberMonths > 0 Then
                         FromDate = CDate(FromDate).AddMonths(-NumberMonths).ToShortDateString
                     End If

@@ -131,7 +131,7 @@ Namespace CreditCardInfo
         ''' "Platinum". An empty code gives an empty string.
         ''' </summary>
         Private Function GetCodeDescription(ByVal Subsystem As String, ByVal AppType As String, ByVal AppCode As String) As String
-            Dim oAppCode As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode(Subsystem, AppType, AppCode)
+            Dim oAppCode As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode(Subsystem, AppType, AppCode)
             If oAppCode IsNot Nothing Then Return oAppCode.Description
             If Not String.IsNullOrEmpty(AppCode) Then Return Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(AppCode.ToLower())
             Return String.Empty
@@ -191,7 +191,7 @@ Namespace CreditCardInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                         False, "APP", 64)
         End Sub
 
@@ -217,7 +217,7 @@ Namespace CreditCardInfo
     Public Class InvalidRoutingNumberIssue
         Inherits CALNENIX.API.Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, String.Empty, ValidationIssues.IssueSeverityEnum.Error, Nothing, False, "Invalid Routing Number")
+            MyBase.New(BusinessObject, String.Empty, Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Invalid Routing Number")
         End Sub
 
         Public Shared Function [GetKey](ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
@@ -239,7 +239,7 @@ Namespace CreditCardInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                         False, "CCP", 10)
         End Sub
 
@@ -260,7 +260,7 @@ Namespace CreditCardInfo
     Public Class InvalidCVVIssue
         Inherits CALNENIX.API.Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, "APP",
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, "APP",
                        False, "Invalid credit card security (CVV) number")
         End Sub
 
@@ -282,7 +282,7 @@ Namespace CreditCardInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal Message As String)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Error, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing,
                        False, Message)
         End Sub
 
@@ -316,7 +316,7 @@ Namespace CreditCardInfo
     Public Class CreditCardOfRecordDoesNotMatchReceiptTypesIssue
         Inherits CALNENIX.API.Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Information, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Information, Nothing,
            False, "FAR", 109)
         End Sub
 
@@ -337,6 +337,10 @@ Namespace CreditCardInfo
     <Serializable()> _
     Partial Public Class ChangeReceiptTypeToCreditCardOfRecordIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal ReceiptType As String)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = String.Format("The credit card of record is on file under receipt type {0}. Change the receipt type to {0}?", ReceiptType)
+        End Sub
 
         Public Shared Function [GetKey](ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ChangeReceiptTypeToCreditCardOfRecordIssue).FullName)
@@ -360,7 +364,7 @@ Namespace CreditCardInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal ParamArrary() As String)
-            MyBase.New(BusinessObject, "", ValidationIssues.IssueSeverityEnum.Information, Nothing,
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Information, Nothing,
                         False, "FAR", 53, ParamArrary)
         End Sub
 
@@ -371,7 +375,7 @@ Namespace CreditCardInfo
         ''' <summary>
         ''' ParamArrary is handed to the issue unchanged; a False Assert ignores it.
         ''' </summary>
-        Public Shared Sub [Assert](ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal ParamArrary() As String)
+        Public Shared Sub [Assert](ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal ParamArray ParamArrary() As String)
             If Expression Then
                 BusinessObject.ValidationIssues.Add(New CreditCardAuthorizationSucessful(BusinessObject, ParamArrary))
             Else

@@ -306,6 +306,10 @@ Namespace FundRaisingInfo
     <Serializable()> _
     Partial Public Class TaskAlreadyReferencedIssue
         Inherits Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "This task is already used in the template for other plan types. Do you want to continue?"
+        End Sub
 
         ''' <summary>
         ''' Generates the error key string based on the BusinessObject.
@@ -346,6 +350,10 @@ Namespace FundRaisingInfo
     <Serializable()> _
     Partial Public Class TaskActivitiesExistIssue
         Inherits Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "This task is used in the template and activities exist for it. Do you want to continue?"
+        End Sub
 
         ''' <summary>
         ''' Generates the error key string based on the BusinessObject.
@@ -383,6 +391,10 @@ Namespace FundRaisingInfo
     <Serializable()> _
     Partial Public Class ProjectedCompletionDateExistsIssue
         Inherits Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "A projected completion date already exists for this plan. Do you want to continue?"
+        End Sub
 
         ''' <summary>
         ''' Generates the error key string based on the BusinessObject.
@@ -484,7 +496,7 @@ Namespace FundRaisingInfo
             MyBase.New(BusinessObject)
             ' With Confirmation severity and ResponseRequired set, this issue asks the user to
             ' pick one of the responses added below instead of only reporting an error.
-            Me.Severity = Validation.IssueSeverityEnum.Confirmation
+            Me.Severity = Validation.IssueSeverityEnum.Question
             Me.ResponseRequired = True
             Me.Caption = "Template Already Assigned Issue"
             Me.Message = "An assigned solictior for this prospect is being changed. What do you want to do?"
@@ -560,7 +572,7 @@ Namespace FundRaisingInfo
         ''' <remarks></remarks>
         Public Sub New(BusinessObject As IBusinessObject)
             MyBase.New(BusinessObject)
-            Me.Severity = Validation.IssueSeverityEnum.Confirmation
+            Me.Severity = Validation.IssueSeverityEnum.Question
             Me.ResponseRequired = True
             Me.Caption = "Template Already Assigned Issue"
             Me.Message = "Template has already been assigned to this prospect and tasks have been created. What do you want to do?"
@@ -1078,6 +1090,9 @@ Namespace FundRaisingInfo
     <Serializable()> _
     Partial Public Class CannotChangeFieldIfApptDateIsNull
         Inherits Validation.IssueBase
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal pstrFieldName1 As String, ByVal pstrFieldName2 As String)
+            MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, String.Format("{0} cannot be entered until {1} is entered.", pstrFieldName1, pstrFieldName2))
+        End Sub
 
         ''' <summary>
         ''' Generates the error key string based on the BusinessObject.

@@ -183,7 +183,7 @@ Namespace FundRaisingInfo
 
                 'If plan status code is changed, then update the PlanStatusDate
                 If IsNewObjectFlag OrElse
-                PlanStatusCodeString.EqualsIgnoreCase(Me.GetOriginalPropertyValue("PlanStatusCode")) = False Then
+                PlanStatusCodeString.StringsEqual(Me.GetOriginalPropertyValue("PlanStatusCode"), True) = False Then
                     PlanStatusDate = [Global].App.ServerDateTime.Date
                 End If
             End Set
@@ -226,10 +226,10 @@ Namespace FundRaisingInfo
             MyBase.SetDefaults()
 
             'Set the record creation date/time
-            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
                 ' A financial batch for the current organization and unit supplies its batch date
                 ' as the creation date. Without one, the server date is used.
-                Me.RecordCreationDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                Me.RecordCreationDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
             Else
                 Me.RecordCreationDate = [Global].App.ServerDateTime.Date
             End If

@@ -118,6 +118,7 @@ Namespace API.Core
         ''' instance at run time.
         ''' </summary>
         Property Required(ByVal PropertyName As String) As Boolean
+        Property [ReadOnly](ByVal PropertyName As String) As Boolean
 
         ReadOnly Property RootObject() As IBusinessObject
 
@@ -287,8 +288,6 @@ Namespace API.Core
 #End Region
 
         Sub AddAppServerResourceToBeDeleted(ByVal ResourceType As UploadResourceType, ByVal Subfolder As String, ByVal FileName As String)
-
-        Property [ReadOnly](ByVal PropertyName As String) As Boolean
 
         ''' <summary>
         ''' Takes a property name as a string, like the other name-keyed members.
