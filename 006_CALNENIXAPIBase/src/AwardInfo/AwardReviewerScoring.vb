@@ -73,7 +73,7 @@ Namespace AwardInfo
         ''' </summary>
         Public Overrides Function GetScores() As Integer()
             Dim subCodes() As String = {}
-            Dim availableAnswers As ApplicationInfo.IApplicationSubcodes
+            Dim availableAnswers As API.ApplicationInfo.IApplicationSubcodes
             Dim answerScore As Decimal = 0
 
             Dim answerScores As New List(Of Integer)
@@ -96,7 +96,7 @@ Namespace AwardInfo
 
             If availableAnswers IsNot Nothing AndAlso availableAnswers.Count > 0 Then
                 For Each code In subCodes
-                    For Each answerCode As ApplicationInfo.IApplicationSubcode In availableAnswers
+                    For Each answerCode As API.ApplicationInfo.IApplicationSubcode In availableAnswers
                         ' Exact, case-sensitive comparison. Only the first matching subcode counts
                         ' for each chosen answer.
                         If String.Equals(answerCode.Subcode, code) Then

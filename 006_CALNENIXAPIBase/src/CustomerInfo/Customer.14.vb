@@ -315,7 +315,7 @@ Namespace CustomerInfo
         ''' from the cache is title-cased from the code itself, for example "MR" gives "Mr ".
         ''' </summary>
         Private Function GetCodeDescription(ByVal Subsystem As String, ByVal AppType As String, ByVal AppCode As String) As String
-            Dim oCode As ApplicationInfo.IApplicationCode
+            Dim oCode As API.ApplicationInfo.IApplicationCode
             oCode = CachedApplicationData.ApplicationDataCache.ApplicationCode(Subsystem, AppType, AppCode)
             If (oCode IsNot Nothing) Then
                 If InternalRecordType = InternalRecordTypeEnum.Company OrElse

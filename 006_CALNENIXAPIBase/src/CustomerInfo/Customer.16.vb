@@ -70,12 +70,12 @@ Namespace CustomerInfo
         ''' <summary>
         ''' Retrieved a list of restricted sub customers that pertain to a corporate/family group.
         ''' </summary>
-        Public Overrides ReadOnly Property SubCustomerList() As CustomerInfo.ICustomers
+        Public Overrides ReadOnly Property SubCustomerList() As API.CustomerInfo.ICustomers
             Get
                 ' Loaded only for a master record (SubCustomerId 0) and only once. For a sub
                 ' customer this returns Nothing, and later changes to the group are not picked up.
                 If Me.SubCustomerId = 0 AndAlso moSubCustomers Is Nothing Then
-                    moSubCustomers = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "Customers"), CustomerInfo.ICustomers)
+                    moSubCustomers = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "Customers"), API.CustomerInfo.ICustomers)
                     moSubCustomers.Filter.Add("MasterCustomerId", Me.MasterCustomerId)
                     ' Excludes the master record itself, whose sub id is 0.
                     moSubCustomers.Filter.Add("SubCustomerId", QueryOperatorEnum.NotEqual, CStr(0))
@@ -87,12 +87,12 @@ Namespace CustomerInfo
 #End Region
 
 #Region "Contact Tracking"
-        Public Overrides ReadOnly Property ActivitiesContactTracking() As CustomerInfo.ICustomerActivities
+        Public Overrides ReadOnly Property ActivitiesContactTracking() As API.CustomerInfo.ICustomerActivities
             Get
                 ' Rebuilt whenever the cached collection has not been filled, not only when it is
                 ' Nothing.
                 If _ActivitiesContactTracking Is Nothing OrElse Not _ActivitiesContactTracking.IsFilled Then
-                    _ActivitiesContactTracking = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "CustomerActivities"), CustomerInfo.ICustomerActivities)
+                    _ActivitiesContactTracking = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "CustomerActivities"), API.CustomerInfo.ICustomerActivities)
 
                     With _ActivitiesContactTracking
                         ' The customer can appear as owner or as reference, so each id is matched
@@ -117,16 +117,16 @@ Namespace CustomerInfo
         ''' <summary>
         ''' Nothing until CreateActivityByUserID has found an activity.
         ''' </summary>
-        Public Overrides ReadOnly Property ActivityByUserID() As CustomerInfo.ICustomerActivity
+        Public Overrides ReadOnly Property ActivityByUserID() As API.CustomerInfo.ICustomerActivity
             Get
                 Return _ActivityByUserID
             End Get
         End Property
 
-        Public Overrides Function CreateActivityByUserID(ByVal CusActivityID As Long) As CustomerInfo.ICustomerActivity
+        Public Overrides Function CreateActivityByUserID(ByVal CusActivityID As Long) As API.CustomerInfo.ICustomerActivity
 
-            Dim moActivities As CustomerInfo.ICustomerActivities
-            moActivities = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "CustomerActivities"), CustomerInfo.ICustomerActivities)
+            Dim moActivities As API.CustomerInfo.ICustomerActivities
+            moActivities = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "CustomerActivities"), API.CustomerInfo.ICustomerActivities)
 
             With moActivities
                 .Filter.Add("CustomerActivityId", CusActivityID.ToString())
@@ -143,11 +143,11 @@ Namespace CustomerInfo
 #End Region
 
 #Region "Order/Transaction Analysis"
-        Public Overrides ReadOnly Property OrderTransactionAnalysisReceipts() As AccountingInfo.IARReceipts
+        Public Overrides ReadOnly Property OrderTransactionAnalysisReceipts() As API.AccountingInfo.IARReceipts
             Get
                 ' Created empty. The caller sets filters and fills it.
                 If _OrderTransactionAnalysisReceipts Is Nothing Then
-                    _OrderTransactionAnalysisReceipts = CType(Me.GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts"), AccountingInfo.IARReceipts)
+                    _OrderTransactionAnalysisReceipts = CType(Me.GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts"), API.AccountingInfo.IARReceipts)
                 End If
 
                 Return _OrderTransactionAnalysisReceipts
@@ -156,11 +156,11 @@ Namespace CustomerInfo
 #End Region
 
 #Region "Duplicate"
-        Public Overrides ReadOnly Property CustomerToDuplicate() As CustomerInfo.ICustomers
+        Public Overrides ReadOnly Property CustomerToDuplicate() As API.CustomerInfo.ICustomers
             Get
                 ' Created empty. The caller sets filters and fills it.
                 If _CustomerToDuplicate Is Nothing Then
-                    _CustomerToDuplicate = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "Customers"), CustomerInfo.ICustomers)
+                    _CustomerToDuplicate = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "Customers"), API.CustomerInfo.ICustomers)
                 End If
                 Return _CustomerToDuplicate
             End Get
@@ -366,7 +366,7 @@ Namespace CustomerInfo
         ''' <summary>
         ''' Nothing when this customer has no registrant for the current FundEventDetailID.
         ''' </summary>
-        Public Overrides ReadOnly Property GetAddedRegistrant() As FundRaisingInfo.IFundRaisingEventRegistrant
+        Public Overrides ReadOnly Property GetAddedRegistrant() As API.FundRaisingInfo.IFundRaisingEventRegistrant
             Get
                 Return MyBase.FundEventRegistrants.FindObject("FundRaisingEventDetailId", FundEventDetailID)
             End Get
@@ -411,7 +411,7 @@ Namespace CustomerInfo
         Public Overrides Property WebUserID() As String
             Get
                 Dim strCusID As String = String.Empty
-                Dim oCustomerComm As CustomerInfo.ICustomerCommunication
+                Dim oCustomerComm As API.CustomerInfo.ICustomerCommunication
                 oCustomerComm = Nothing
                 ' The first read of an empty WebUserID generates both the login name and a random
                 ' password. Reading this property therefore also overwrites WebPassword.
@@ -486,8 +486,8 @@ Namespace CustomerInfo
             End If
         End Sub
         Private Sub AddNewRegistrant()
-            Dim oFundRegistrant As FundRaisingInfo.IFundRaisingEventRegistrant
-            Dim oCustomerAddressDetail As CustomerInfo.ICustomerAddressDetail
+            Dim oFundRegistrant As API.FundRaisingInfo.IFundRaisingEventRegistrant
+            Dim oCustomerAddressDetail As API.CustomerInfo.ICustomerAddressDetail
 
             ' A FundEventDetailID of 0 means no event detail is chosen, and nothing is added.
             If FundEventDetailID <> 0 Then

@@ -960,8 +960,8 @@ Namespace CustomerInfo
 			Get
 				Dim sDPVFT As String = DPVFootnoteCode
 				Dim sCode As String = String.Empty
-				Dim oAppCode As ApplicationInfo.IApplicationCode
-				Dim oAppCodes As ApplicationInfo.IApplicationCodes
+				Dim oAppCode As API.ApplicationInfo.IApplicationCode
+				Dim oAppCodes As API.ApplicationInfo.IApplicationCodes
 
 				' The text is built once and kept, and recomputed only while it is still empty.
 				' Codes are read two characters at a time, for example "AABB" becomes the
@@ -978,7 +978,7 @@ Namespace CustomerInfo
 								_DPVFootnote = _DPVFootnote & "; "
 							End If
 							sCode = sDPVFT.Substring(0, 2)
-							oAppCode = CType(oAppCodes.FindObject("Code", sCode), ApplicationInfo.IApplicationCode)
+							oAppCode = CType(oAppCodes.FindObject("Code", sCode), API.ApplicationInfo.IApplicationCode)
 							If (oAppCode IsNot Nothing) Then
 								_DPVFootnote = _DPVFootnote & oAppCode.Description
 							End If

@@ -59,7 +59,7 @@ Public Class CustomerEducation
         If Institution.Length = 0 Then
             IsValid = True
         Else
-            Dim filteredCustomer As CustomerInfo.ICustomers = GetCollection(NamespaceEnum.CustomerInfo, "Customers")
+            Dim filteredCustomer As API.CustomerInfo.ICustomers = GetCollection(NamespaceEnum.CustomerInfo, "Customers")
             With filteredCustomer
                 .Filter.Add("MasterCustomerID", QueryOperatorEnum.Equals, Institution)
                 .Fill()

@@ -65,7 +65,7 @@ Public Class CustomerFundRaisingMatchingGiftPlan
     Public Overrides ReadOnly Property PerGiftLimitDescription As String
         Get
             Dim perGiftLimitDes As String = String.Empty
-            Dim orgCurrency As ApplicationInfo.IApplicationCurrency
+            Dim orgCurrency As API.ApplicationInfo.IApplicationCurrency
             Dim orgCurrencyCode As String
             orgCurrencyCode = CachedApplicationData.ApplicationDataCache.ApplicationOrganization(BusinessContext.OrgId).CurrencyCodeString
             orgCurrency = CachedApplicationData.ApplicationDataCache.Currency(orgCurrencyCode)
@@ -87,7 +87,7 @@ Public Class CustomerFundRaisingMatchingGiftPlan
     Public Overrides ReadOnly Property PlanDescriptionMessage As String
         Get
             Dim description = ""
-            Dim orgCurrency As ApplicationInfo.IApplicationCurrency
+            Dim orgCurrency As API.ApplicationInfo.IApplicationCurrency
             Dim orgCurrencyCode As String
             orgCurrencyCode = CachedApplicationData.ApplicationDataCache.ApplicationOrganization(BusinessContext.OrgId).CurrencyCodeString
             orgCurrency = CachedApplicationData.ApplicationDataCache.Currency(orgCurrencyCode)

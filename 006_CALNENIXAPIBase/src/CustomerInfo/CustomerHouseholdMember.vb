@@ -122,7 +122,7 @@ Namespace CustomerInfo
         If _CustomerInactiveStatusCodeDesc Is Nothing Then
           _CustomerInactiveStatusCodeDesc = ""
           If Not Me.CustomerInfo Is Nothing Then
-            Dim code As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("CUS", "CUSTOMER_STATUS", Me.CustomerInfo.CustomerStatusCodeString)
+            Dim code As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("CUS", "CUSTOMER_STATUS", Me.CustomerInfo.CustomerStatusCodeString)
             If Not code Is Nothing Then
               ' Only status codes whose Option2 is not ACTIVE (compared in upper case) yield a
               ' description.
@@ -143,7 +143,7 @@ Namespace CustomerInfo
         ' -1 marks "not yet looked up"; a role code missing from the cache is cached as 0.
         If _MemberRoleDisplayOrder = -1 Then
           _MemberRoleDisplayOrder = 0
-          Dim Code As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("CUS", "HOUSEHOLD_MEMBER_ROLE", Me.HouseholdRoleCodeString)
+          Dim Code As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("CUS", "HOUSEHOLD_MEMBER_ROLE", Me.HouseholdRoleCodeString)
           If Not Code Is Nothing Then
             _MemberRoleDisplayOrder = Code.DisplayOrder
           End If

@@ -217,8 +217,8 @@ Namespace MarketingInfo
     ''' not IMarketingListMaster are left untouched.
     ''' </summary>
     Private Sub UpdateListCounts(ByVal intAddCount As Integer)
-      If ParentObject IsNot Nothing AndAlso TypeOf (ParentObject) Is MarketingInfo.IMarketingListMaster Then
-        Dim objMarketingListMaster As MarketingInfo.IMarketingListMaster = CType(ParentObject, MarketingInfo.IMarketingListMaster)
+      If ParentObject IsNot Nothing AndAlso TypeOf (ParentObject) Is API.MarketingInfo.IMarketingListMaster Then
+        Dim objMarketingListMaster As API.MarketingInfo.IMarketingListMaster = CType(ParentObject, API.MarketingInfo.IMarketingListMaster)
         If MasterCustomerId.Length > 0 Then
           ' "H" is the type assigned to household members in the MasterCustomerId setter and in
           ' Validate.

@@ -17,7 +17,7 @@ Namespace MarketingInfo
 
     Protected Const consFIXED As String = "f"
     Protected Const consDELIMITED As String = "d"
-    Private _MarketingProspects As MarketingInfo.IMarketingProspects
+    Private _MarketingProspects As API.MarketingInfo.IMarketingProspects
 
 #Region "Constructors"
 
@@ -54,8 +54,8 @@ Namespace MarketingInfo
     Private ReadOnly Property FileFormatCode() As String
       Get
 
-        If ParentObject IsNot Nothing AndAlso TypeOf ParentObject Is MarketingInfo.IMarketingListMapMaster Then
-          Return CType(ParentObject, MarketingInfo.IMarketingListMapMaster).FileFormatCodeString
+        If ParentObject IsNot Nothing AndAlso TypeOf ParentObject Is API.MarketingInfo.IMarketingListMapMaster Then
+          Return CType(ParentObject, API.MarketingInfo.IMarketingListMapMaster).FileFormatCodeString
         Else
           Return ""
         End If
@@ -188,10 +188,10 @@ Namespace MarketingInfo
     Public Overrides ReadOnly Property Datatype() As String
       Get
         Dim strDatatype As String = String.Empty
-        Dim objMarketingListMaster As MarketingInfo.IMarketingListMapMaster
+        Dim objMarketingListMaster As API.MarketingInfo.IMarketingListMapMaster
 
-        If ParentObject IsNot Nothing AndAlso TypeOf ParentObject Is MarketingInfo.IMarketingListMapMaster Then
-          objMarketingListMaster = CType(ParentObject, MarketingInfo.IMarketingListMapMaster)
+        If ParentObject IsNot Nothing AndAlso TypeOf ParentObject Is API.MarketingInfo.IMarketingListMapMaster Then
+          objMarketingListMaster = CType(ParentObject, API.MarketingInfo.IMarketingListMapMaster)
           If Not String.IsNullOrEmpty(TargetColumnString) Then
             strDatatype = objMarketingListMaster.MarketingProspectSchema.Schema.Column(TargetColumnString).Type.ToString
             strDatatype = strDatatype.Replace("System.", "")

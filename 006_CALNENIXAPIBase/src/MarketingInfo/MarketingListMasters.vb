@@ -49,7 +49,7 @@ Namespace MarketingInfo
         ''' updated here. Only saved or modified lists with both a query name and SQL are touched.
         ''' </summary>
         Protected Overrides Function Validate() As Boolean
-            For Each oMarketingListMaster As MarketingInfo.IMarketingListMaster In Me
+            For Each oMarketingListMaster As API.MarketingInfo.IMarketingListMaster In Me
                 With oMarketingListMaster
                     If .ObjectState = Enumerations.BusinessObjectState.PreviouslySaved _
                         OrElse .ObjectState = Enumerations.BusinessObjectState.Modified _
@@ -69,7 +69,7 @@ Namespace MarketingInfo
                                     .GeneratedSql = oMarketingListMaster.ListQuerySql
                                 End With
                             Else
-                                Dim oMetaDataSavedQuery As MetaDataInfo.IMetadataSavedQuery = .MetaQueryInfo.AddNew()
+                                Dim oMetaDataSavedQuery As API.MetaDataInfo.IMetadataSavedQuery = .MetaQueryInfo.AddNew()
                                 With oMetaDataSavedQuery
 
                                     ' The category text is the Description of the code looked up

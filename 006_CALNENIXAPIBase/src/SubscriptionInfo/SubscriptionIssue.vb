@@ -543,10 +543,10 @@ Namespace SubscriptionInfo
                 ' The cancelled state is worked out once and kept for the object's lifetime. A
                 ' later change to the line status is not reflected.
                 If Not _IsLineCancelled.HasValue Then
-                    If Not IsNothing(Me.ParentObject) AndAlso TypeOf Me.ParentObject Is OrderInfo.IOrderDetail Then
+                    If Not IsNothing(Me.ParentObject) AndAlso TypeOf Me.ParentObject Is API.OrderInfo.IOrderDetail Then
                         ' When the parent order detail is loaded, its status code is used without
                         ' a database query.
-                        _IsLineCancelled = StringsEqual(DirectCast(Me.ParentObject, OrderInfo.IOrderDetail).LineStatusCodeString, "C")
+                        _IsLineCancelled = StringsEqual(DirectCast(Me.ParentObject, API.OrderInfo.IOrderDetail).LineStatusCodeString, "C")
                     Else
                         ColumnNameValue = New Hashtable()
                         ColumnNameValue.Add("ORDER_NO", Me.OrderNumber)

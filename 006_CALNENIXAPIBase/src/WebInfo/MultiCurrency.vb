@@ -75,7 +75,7 @@ Namespace WebInfo
 
                 If _CurrentBatch Is Nothing Then
                     If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) = True Then
-                        theARBatches = CType([Global].GetCollection(_OrgId, _OrgUnitId, Enumerations.NamespaceEnum.AccountingInfo, "ARBatches"), AccountingInfo.IARBatches)
+                        theARBatches = CType([Global].GetCollection(_OrgId, _OrgUnitId, Enumerations.NamespaceEnum.AccountingInfo, "ARBatches"), API.AccountingInfo.IARBatches)
                         _CurrentBatch = theARBatches.CurrentOpenBatch()
                     End If
                 End If
