@@ -3,7 +3,7 @@ Imports System.Text
 Imports CALNENIX.Common
 Imports CALNENIX.Interfaces
 Imports CALNENIX.API.Core
-Imports CALNENIX.API.Core.ICCProcessingInterface
+Imports ICreditCard = CALNENIX.API.Core.ICCProcessingInterface.ICreditCard
 Imports CALNENIX.Enumerations
 Imports CALNENIX.API.CustomerInfo
 Imports CALNENIX.API.GeneralLedgerInfo

@@ -60,7 +60,6 @@ Namespace CustomerInfo
         Private oPreferredCommMethodCodeList As ICodeList = Nothing
         Private _AddressIdString As String = ""
         Private _AddressTypeString As String = ""
-        Private _oCustomerArrayList As New System.Collections.ArrayList
         Private _TotalSubGroupCurrentActiveMemberCount As Integer = -1
         Private _TotalSubGroupProformaMemberCount As Integer = -1
         Private _arValidWorkAddressType As String() = Nothing

@@ -28,7 +28,7 @@ Namespace CustomerInfo
 #End Region
 
 
-        Public Overloads Overrides Function AddContactTrackingRecord() As CustomerInfo.ICustomerActivity
+        Public Overloads Overrides Function AddContactTrackingRecord() As API.CustomerInfo.ICustomerActivity
             ' A missing code and an inactive code are treated alike: the issue is raised and
             ' Nothing is returned, so callers must check for Nothing.
             Dim CheckContactTrackingCode As Boolean = CachedApplicationData.ApplicationDataCache.ApplicationCode("CUS", "ACTIVITY", "CONTACTTRACKING") Is Nothing OrElse _
@@ -36,9 +36,9 @@ Namespace CustomerInfo
             If CheckContactTrackingCode Then
                 Validation.ContactTrackingInactiveCodeIssue.Assert(CheckContactTrackingCode, Me)
             Else
-                Dim thisActivity As CustomerInfo.ICustomerActivity
+                Dim thisActivity As API.CustomerInfo.ICustomerActivity
                 thisActivity = AddNew()
-                thisActivity.Subsystem = CType(thisActivity.Subsystem.List("MRM"), ApplicationInfo.IApplicationCode).ToCodeObject
+                thisActivity.Subsystem = CType(thisActivity.Subsystem.List("MRM"), API.ApplicationInfo.IApplicationCode).ToCodeObject
                 Return thisActivity
             End If
             Return Nothing
@@ -46,7 +46,7 @@ Namespace CustomerInfo
 
         Public Overrides Function DeleteActivityAndSave(ByVal ActivityId As Long) As Boolean
             Dim blnReturn As Boolean = False
-            Dim Activity As CustomerInfo.ICustomerActivity
+            Dim Activity As API.CustomerInfo.ICustomerActivity
             ' Looks in the loaded items first and queries the database by id only when the
             ' activity is not already present.
             Activity = Me.FindObject("CustomerActivityId", ActivityId)
@@ -67,9 +67,8 @@ Namespace CustomerInfo
         End Function
 
         Protected Overrides Sub RemoveItem(ByVal index As Integer)
-            ' Me(...) is the default CanDelete property below; it is checked before the item's own
-            ' CanDelete.
-            If Me(Me.Item(index)) AndAlso Me.Item(index).CanDelete Then
+            ' The collection's CanDelete property below is checked before the item's own CanDelete.
+            If CanDelete(Me.Item(index)) AndAlso Me.Item(index).CanDelete Then
                 MyBase.RemoveItem(index)
             Else
                 Validation.DeleteOfSystemActivityNotAllowedIssue.Assert(True, ValidationIssues, Me.Item(index))
@@ -84,7 +83,7 @@ Namespace CustomerInfo
 
         Protected Overrides Sub OnInsertComplete(value As Core.IBusinessObject)
             MyBase.OnInsertComplete(value)
-            Dim Activity As CustomerInfo.ICustomerActivity = value
+            Dim Activity As API.CustomerInfo.ICustomerActivity = value
             ' Runs for root activities (ParentActivityId 0). It also runs for activities that are
             ' their own parent and have a MasterCustomerId but no ReferenceMasterCustomer.
             If Activity.ParentActivityId = 0 OrElse (Activity.ParentActivityId = Activity.CustomerActivityId AndAlso Activity.ReferenceMasterCustomer.Length = 0 AndAlso Activity.MasterCustomerId.Length > 0) Then
@@ -112,7 +111,7 @@ Namespace CustomerInfo
             End If
         End Sub
 
-        Default Private ReadOnly Property CanDelete(ByVal Item As CustomerInfo.ICustomerActivity) As Boolean
+        Private ReadOnly Property CanDelete(ByVal Item As API.CustomerInfo.ICustomerActivity) As Boolean
             Get
                 ' Saved activities added by "NOTIFY" cannot be removed; a NOTIFY activity still in
                 ' the Added state can.
@@ -164,7 +163,7 @@ Namespace CustomerInfo
             Dim Filter As Text.StringBuilder = New Text.StringBuilder()
             Dim FilterValue As Text.StringBuilder = New Text.StringBuilder()
             Dim CallTopics = CachedApplicationData.ApplicationDataCache.ApplicationCodes("MRM", "CALL_TOPIC")
-            For Each CallTopic As ApplicationInfo.IApplicationCode In CallTopics
+            For Each CallTopic As API.ApplicationInfo.IApplicationCode In CallTopics
                 If CallTopic.AccessPointCode.Length > 0 AndAlso Not [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(CallTopic.AccessPointCode) Then
                     If FilterValue.Length > 0 Then
                         FilterValue.Append(",")

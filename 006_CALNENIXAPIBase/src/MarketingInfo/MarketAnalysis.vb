@@ -55,7 +55,7 @@ Public Class MarketAnalysis
   Private _TotalAmount As Decimal
   Private _TotalOrders As Decimal
   Private _BusinessContext As BusinessContext
-  Public ReadOnly Property BusinessContext As BusinessContext
+  Public ReadOnly Property BusinessContext As BusinessContext Implements CALNENIX.API.Core.IMarketAnalysis.BusinessContext
     Get
       Return _BusinessContext
     End Get
