@@ -696,365 +696,233 @@ Namespace CustomerInfo
         ''' setting AbstractAuthoredScoreFytdDisplay leaves AbstractAuthoredScoreFytd unchanged, and
         ''' the reverse also holds. None of them is named in PropertyDescriptors.
         ''' </summary>
-        Public Overridable Property AbstractAuthoredScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AbstractAuthoredScoreFytdDisplay
+        Public Overridable ReadOnly Property AbstractAuthoredScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AbstractAuthoredScoreFytdDisplay
             Get
                 Return _AbstractAuthoredScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AbstractAuthoredScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property AbstractAuthoredScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AbstractAuthoredScoreLifetimeDisplay
+        Public Overridable ReadOnly Property AbstractAuthoredScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AbstractAuthoredScoreLifetimeDisplay
             Get
                 Return _AbstractAuthoredScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AbstractAuthoredScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property AbstractReviewedScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AbstractReviewedScoreFytdDisplay
+        Public Overridable ReadOnly Property AbstractReviewedScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AbstractReviewedScoreFytdDisplay
             Get
                 Return _AbstractReviewedScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AbstractReviewedScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property AbstractReviewedScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AbstractReviewedScoreLifetimeDisplay
+        Public Overridable ReadOnly Property AbstractReviewedScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AbstractReviewedScoreLifetimeDisplay
             Get
                 Return _AbstractReviewedScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AbstractReviewedScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property AdvertisingScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AdvertisingScoreFytdDisplay
+        Public Overridable ReadOnly Property AdvertisingScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AdvertisingScoreFytdDisplay
             Get
                 Return _AdvertisingScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AdvertisingScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property AdvertisingScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AdvertisingScoreLifetimeDisplay
+        Public Overridable ReadOnly Property AdvertisingScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AdvertisingScoreLifetimeDisplay
             Get
                 Return _AdvertisingScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AdvertisingScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property AwardNominationSubmittedScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AwardNominationSubmittedScoreFytdDisplay
+        Public Overridable ReadOnly Property AwardNominationSubmittedScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AwardNominationSubmittedScoreFytdDisplay
             Get
                 Return _AwardNominationSubmittedScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AwardNominationSubmittedScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property AwardNominationSubmittedScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AwardNominationSubmittedScoreLifetimeDisplay
+        Public Overridable ReadOnly Property AwardNominationSubmittedScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AwardNominationSubmittedScoreLifetimeDisplay
             Get
                 Return _AwardNominationSubmittedScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AwardNominationSubmittedScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property AwardNomineeScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AwardNomineeScoreFytdDisplay
+        Public Overridable ReadOnly Property AwardNomineeScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AwardNomineeScoreFytdDisplay
             Get
                 Return _AwardNomineeScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AwardNomineeScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property AwardNomineeScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AwardNomineeScoreLifetimeDisplay
+        Public Overridable ReadOnly Property AwardNomineeScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AwardNomineeScoreLifetimeDisplay
             Get
                 Return _AwardNomineeScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AwardNomineeScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property AwardReviewedScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AwardReviewedScoreFytdDisplay
+        Public Overridable ReadOnly Property AwardReviewedScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.AwardReviewedScoreFytdDisplay
             Get
                 Return _AwardReviewedScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AwardReviewedScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property AwardReviewedScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AwardReviewedScoreLifetimeDisplay
+        Public Overridable ReadOnly Property AwardReviewedScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.AwardReviewedScoreLifetimeDisplay
             Get
                 Return _AwardReviewedScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _AwardReviewedScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property CertificationScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.CertificationScoreFytdDisplay
+        Public Overridable ReadOnly Property CertificationScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.CertificationScoreFytdDisplay
             Get
                 Return _CertificationScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _CertificationScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property CertificationScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.CertificationScoreLifetimeDisplay
+        Public Overridable ReadOnly Property CertificationScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.CertificationScoreLifetimeDisplay
             Get
                 Return _CertificationScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _CertificationScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property CommitteeScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.CommitteeScoreFytdDisplay
+        Public Overridable ReadOnly Property CommitteeScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.CommitteeScoreFytdDisplay
             Get
                 Return _CommitteeScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _CommitteeScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property CommitteeScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.CommitteeScoreLifetimeDisplay
+        Public Overridable ReadOnly Property CommitteeScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.CommitteeScoreLifetimeDisplay
             Get
                 Return _CommitteeScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _CommitteeScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property ExhibitsScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.ExhibitsScoreFytdDisplay
+        Public Overridable ReadOnly Property ExhibitsScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.ExhibitsScoreFytdDisplay
             Get
                 Return _ExhibitsScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _ExhibitsScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property ExhibitsScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.ExhibitsScoreLifetimeDisplay
+        Public Overridable ReadOnly Property ExhibitsScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.ExhibitsScoreLifetimeDisplay
             Get
                 Return _ExhibitsScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _ExhibitsScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property GiftScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.GiftScoreFytdDisplay
+        Public Overridable ReadOnly Property GiftScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.GiftScoreFytdDisplay
             Get
                 Return _GiftScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _GiftScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property GiftScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.GiftScoreLifetimeDisplay
+        Public Overridable ReadOnly Property GiftScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.GiftScoreLifetimeDisplay
             Get
                 Return _GiftScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _GiftScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property InventoryProductScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.InventoryProductScoreFytdDisplay
+        Public Overridable ReadOnly Property InventoryProductScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.InventoryProductScoreFytdDisplay
             Get
                 Return _InventoryProductScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _InventoryProductScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property InventoryProductScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.InventoryProductScoreLifetimeDisplay
+        Public Overridable ReadOnly Property InventoryProductScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.InventoryProductScoreLifetimeDisplay
             Get
                 Return _InventoryProductScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _InventoryProductScoreLifetimeDisplay = value
-            End Set
         End Property
         ''' <summary>
         ''' The Fytd partner of this value, MeetingScoreFytdDisplay, is declared at the end of this
         ''' region rather than beside it.
         ''' </summary>
-        Public Overridable Property MeetingScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.MeetingScoreLifetimeDisplay
+        Public Overridable ReadOnly Property MeetingScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.MeetingScoreLifetimeDisplay
             Get
                 Return _MeetingScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _MeetingScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property MembershipDuesScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.MembershipDuesScoreFytdDisplay
+        Public Overridable ReadOnly Property MembershipDuesScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.MembershipDuesScoreFytdDisplay
             Get
                 Return _MembershipDuesScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _MembershipDuesScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property MembershipDuesScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.MembershipDuesScoreLifetimeDisplay
+        Public Overridable ReadOnly Property MembershipDuesScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.MembershipDuesScoreLifetimeDisplay
             Get
                 Return _MembershipDuesScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _MembershipDuesScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property MembershipScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.MembershipScoreFytdDisplay
+        Public Overridable ReadOnly Property MembershipScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.MembershipScoreFytdDisplay
             Get
                 Return _MembershipScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _MembershipScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property MembershipScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.MembershipScoreLifetimeDisplay
+        Public Overridable ReadOnly Property MembershipScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.MembershipScoreLifetimeDisplay
             Get
                 Return _MembershipScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _MembershipScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property OthertransactionsScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.OthertransactionsScoreFytdDisplay
+        Public Overridable ReadOnly Property OthertransactionsScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.OthertransactionsScoreFytdDisplay
             Get
                 Return _OthertransactionsScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _OthertransactionsScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property OthertransactionsScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.OthertransactionsScoreLifetimeDisplay
+        Public Overridable ReadOnly Property OthertransactionsScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.OthertransactionsScoreLifetimeDisplay
             Get
                 Return _OthertransactionsScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _OthertransactionsScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property PledgeScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.PledgeScoreFytdDisplay
+        Public Overridable ReadOnly Property PledgeScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.PledgeScoreFytdDisplay
             Get
                 Return _PledgeScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _PledgeScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property PledgeScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.PledgeScoreLifetimeDisplay
+        Public Overridable ReadOnly Property PledgeScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.PledgeScoreLifetimeDisplay
             Get
                 Return _PledgeScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _PledgeScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property SocialCommunityContributorScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SocialCommunityContributorScoreFytdDisplay
+        Public Overridable ReadOnly Property SocialCommunityContributorScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SocialCommunityContributorScoreFytdDisplay
             Get
                 Return _SocialCommunityContributorScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SocialCommunityContributorScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property SocialCommunityContributorScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SocialCommunityContributorScoreLifetimeDisplay
+        Public Overridable ReadOnly Property SocialCommunityContributorScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SocialCommunityContributorScoreLifetimeDisplay
             Get
                 Return _SocialCommunityContributorScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SocialCommunityContributorScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property SocialCommunityScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SocialCommunityScoreFytdDisplay
+        Public Overridable ReadOnly Property SocialCommunityScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SocialCommunityScoreFytdDisplay
             Get
                 Return _SocialCommunityScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SocialCommunityScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property SocialCommunityScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SocialCommunityScoreLifetimeDisplay
+        Public Overridable ReadOnly Property SocialCommunityScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SocialCommunityScoreLifetimeDisplay
             Get
                 Return _SocialCommunityScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SocialCommunityScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property SocialInfluencerScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SocialInfluencerScoreFytdDisplay
+        Public Overridable ReadOnly Property SocialInfluencerScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SocialInfluencerScoreFytdDisplay
             Get
                 Return _SocialInfluencerScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SocialInfluencerScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property SocialInfluencerScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SocialInfluencerScoreLifetimeDisplay
+        Public Overridable ReadOnly Property SocialInfluencerScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SocialInfluencerScoreLifetimeDisplay
             Get
                 Return _SocialInfluencerScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SocialInfluencerScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property SponsorshipsScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SponsorshipsScoreFytdDisplay
+        Public Overridable ReadOnly Property SponsorshipsScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SponsorshipsScoreFytdDisplay
             Get
                 Return _SponsorshipsScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SponsorshipsScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property SponsorshipsScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SponsorshipsScoreLifetimeDisplay
+        Public Overridable ReadOnly Property SponsorshipsScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SponsorshipsScoreLifetimeDisplay
             Get
                 Return _SponsorshipsScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SponsorshipsScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property SubscriptionsScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SubscriptionsScoreFytdDisplay
+        Public Overridable ReadOnly Property SubscriptionsScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.SubscriptionsScoreFytdDisplay
             Get
                 Return _SubscriptionsScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SubscriptionsScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property SubscriptionsScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SubscriptionsScoreLifetimeDisplay
+        Public Overridable ReadOnly Property SubscriptionsScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.SubscriptionsScoreLifetimeDisplay
             Get
                 Return _SubscriptionsScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _SubscriptionsScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property VolunteerJobAssignmentScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.VolunteerJobAssignmentScoreFytdDisplay
+        Public Overridable ReadOnly Property VolunteerJobAssignmentScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.VolunteerJobAssignmentScoreFytdDisplay
             Get
                 Return _VolunteerJobAssignmentScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _VolunteerJobAssignmentScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property VolunteerJobAssignmentScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.VolunteerJobAssignmentScoreLifetimeDisplay
+        Public Overridable ReadOnly Property VolunteerJobAssignmentScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.VolunteerJobAssignmentScoreLifetimeDisplay
             Get
                 Return _VolunteerJobAssignmentScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _VolunteerJobAssignmentScoreLifetimeDisplay = value
-            End Set
         End Property
         ''' <summary>
         ''' This pairs with MeetingScoreLifetimeDisplay above. It has its own field and is not
         ''' linked to it.
         ''' </summary>
-        Public Overridable Property MeetingScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.MeetingScoreFytdDisplay
+        Public Overridable ReadOnly Property MeetingScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.MeetingScoreFytdDisplay
             Get
                 Return _MeetingScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _MeetingScoreFytdDisplay = value
-            End Set
         End Property
 
         ''' <summary>
@@ -1152,69 +1020,45 @@ Namespace CustomerInfo
         ''' These display totals are settable, but they do not feed the data-backed totals above.
         ''' Their names use FYTD even where the source property, TotalInvolvementFytd, uses Fytd.
         ''' </summary>
-        Public Overridable Property TotalInvolvementLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.TotalInvolvementLifetimeDisplay
+        Public Overridable ReadOnly Property TotalInvolvementLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.TotalInvolvementLifetimeDisplay
             Get
                 Return _TotalInvolvementLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _TotalInvolvementLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property TotalInvolvementFYTDDisplay() As Decimal Implements ICustomerScoreInfo.TotalInvolvementFYTDDisplay
+        Public Overridable ReadOnly Property TotalInvolvementFYTDDisplay() As Decimal Implements ICustomerScoreInfo.TotalInvolvementFYTDDisplay
             Get
                 Return _TotalInvolvementFYTDDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _TotalInvolvementFYTDDisplay = value
-            End Set
         End Property
-        Public Overridable Property TotalTransactionLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.TotalTransactionLifetimeDisplay
+        Public Overridable ReadOnly Property TotalTransactionLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.TotalTransactionLifetimeDisplay
             Get
                 Return _TotalTransactionLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _TotalTransactionLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property TotalTransactionFYTDDisplay() As Decimal Implements ICustomerScoreInfo.TotalTransactionFYTDDisplay
+        Public Overridable ReadOnly Property TotalTransactionFYTDDisplay() As Decimal Implements ICustomerScoreInfo.TotalTransactionFYTDDisplay
             Get
                 Return _TotalTransactionFYTDDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _TotalTransactionFYTDDisplay = value
-            End Set
         End Property
-        Public Overridable Property TotalSocialLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.TotalSocialLifetimeDisplay
+        Public Overridable ReadOnly Property TotalSocialLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.TotalSocialLifetimeDisplay
             Get
                 Return _TotalSocialLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _TotalSocialLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property TotalSocialFYTDDisplay() As Decimal Implements ICustomerScoreInfo.TotalSocialFYTDDisplay
+        Public Overridable ReadOnly Property TotalSocialFYTDDisplay() As Decimal Implements ICustomerScoreInfo.TotalSocialFYTDDisplay
             Get
                 Return _TotalSocialFYTDDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _TotalSocialFYTDDisplay = value
-            End Set
         End Property
-        Public Overridable Property TotalScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.TotalScoreLifetimeDisplay
+        Public Overridable ReadOnly Property TotalScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.TotalScoreLifetimeDisplay
             Get
                 Return _TotalScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _TotalScoreLifetimeDisplay = value
-            End Set
         End Property
-        Public Overridable Property TotalScoreFYTDDisplay() As Decimal Implements ICustomerScoreInfo.TotalScoreFYTDDisplay
+        Public Overridable ReadOnly Property TotalScoreFYTDDisplay() As Decimal Implements ICustomerScoreInfo.TotalScoreFYTDDisplay
             Get
                 Return _TotalScoreFYTDDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _TotalScoreFYTDDisplay = value
-            End Set
         End Property
 #End Region
 #Region "   Lookup Properties   "
@@ -1261,21 +1105,15 @@ Namespace CustomerInfo
         ''' Nothing here derives these values from MeetingAttendanceScoreFytd or
         ''' MeetingAttendanceScoreLifetime. They hold only what a caller assigns.
         ''' </summary>
-        Public Overridable Property MeetingAttendanceScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.MeetingAttendanceScoreFytdDisplay
+        Public Overridable ReadOnly Property MeetingAttendanceScoreFytdDisplay() As Decimal Implements ICustomerScoreInfo.MeetingAttendanceScoreFytdDisplay
             Get
                 Return _MeetingAttendanceScoreFytdDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _MeetingAttendanceScoreFytdDisplay = value
-            End Set
         End Property
-        Public Overridable Property MeetingAttendanceScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.MeetingAttendanceScoreLifetimeDisplay
+        Public Overridable ReadOnly Property MeetingAttendanceScoreLifetimeDisplay() As Decimal Implements ICustomerScoreInfo.MeetingAttendanceScoreLifetimeDisplay
             Get
                 Return _MeetingAttendanceScoreLifetimeDisplay
             End Get
-            Set(ByVal value As Decimal)
-                _MeetingAttendanceScoreLifetimeDisplay = value
-            End Set
         End Property
 #End Region
 

@@ -52,50 +52,50 @@ Namespace API.CustomerInfo
     Property SocialCommunityScoreLifetime() As Decimal
     Property SocialCommunityContributorScoreLifetime() As Decimal
     Property SocialInfluencerScoreLifetime() As Decimal
-    Property AbstractAuthoredScoreFytdDisplay() As Decimal
-    Property AbstractAuthoredScoreLifetimeDisplay() As Decimal
-    Property AbstractReviewedScoreFytdDisplay() As Decimal
-    Property AbstractReviewedScoreLifetimeDisplay() As Decimal
-    Property AdvertisingScoreFytdDisplay() As Decimal
-    Property AdvertisingScoreLifetimeDisplay() As Decimal
-    Property AwardNominationSubmittedScoreFytdDisplay() As Decimal
-    Property AwardNominationSubmittedScoreLifetimeDisplay() As Decimal
-    Property AwardNomineeScoreFytdDisplay() As Decimal
-    Property AwardNomineeScoreLifetimeDisplay() As Decimal
-    Property AwardReviewedScoreFytdDisplay() As Decimal
-    Property AwardReviewedScoreLifetimeDisplay() As Decimal
-    Property CertificationScoreFytdDisplay() As Decimal
-    Property CertificationScoreLifetimeDisplay() As Decimal
-    Property CommitteeScoreFytdDisplay() As Decimal
-    Property CommitteeScoreLifetimeDisplay() As Decimal
-    Property ExhibitsScoreFytdDisplay() As Decimal
-    Property ExhibitsScoreLifetimeDisplay() As Decimal
-    Property GiftScoreFytdDisplay() As Decimal
-    Property GiftScoreLifetimeDisplay() As Decimal
-    Property InventoryProductScoreFytdDisplay() As Decimal
-    Property InventoryProductScoreLifetimeDisplay() As Decimal
-    Property MeetingScoreLifetimeDisplay() As Decimal
-    Property MembershipDuesScoreFytdDisplay() As Decimal
-    Property MembershipDuesScoreLifetimeDisplay() As Decimal
-    Property MembershipScoreFytdDisplay() As Decimal
-    Property MembershipScoreLifetimeDisplay() As Decimal
-    Property OthertransactionsScoreFytdDisplay() As Decimal
-    Property OthertransactionsScoreLifetimeDisplay() As Decimal
-    Property PledgeScoreFytdDisplay() As Decimal
-    Property PledgeScoreLifetimeDisplay() As Decimal
-    Property SocialCommunityContributorScoreFytdDisplay() As Decimal
-    Property SocialCommunityContributorScoreLifetimeDisplay() As Decimal
-    Property SocialCommunityScoreFytdDisplay() As Decimal
-    Property SocialCommunityScoreLifetimeDisplay() As Decimal
-    Property SocialInfluencerScoreFytdDisplay() As Decimal
-    Property SocialInfluencerScoreLifetimeDisplay() As Decimal
-    Property SponsorshipsScoreFytdDisplay() As Decimal
-    Property SponsorshipsScoreLifetimeDisplay() As Decimal
-    Property SubscriptionsScoreFytdDisplay() As Decimal
-    Property SubscriptionsScoreLifetimeDisplay() As Decimal
-    Property VolunteerJobAssignmentScoreFytdDisplay() As Decimal
-    Property VolunteerJobAssignmentScoreLifetimeDisplay() As Decimal
-    Property MeetingScoreFytdDisplay() As Decimal
+    ReadOnly Property AbstractAuthoredScoreFytdDisplay() As Decimal
+    ReadOnly Property AbstractAuthoredScoreLifetimeDisplay() As Decimal
+    ReadOnly Property AbstractReviewedScoreFytdDisplay() As Decimal
+    ReadOnly Property AbstractReviewedScoreLifetimeDisplay() As Decimal
+    ReadOnly Property AdvertisingScoreFytdDisplay() As Decimal
+    ReadOnly Property AdvertisingScoreLifetimeDisplay() As Decimal
+    ReadOnly Property AwardNominationSubmittedScoreFytdDisplay() As Decimal
+    ReadOnly Property AwardNominationSubmittedScoreLifetimeDisplay() As Decimal
+    ReadOnly Property AwardNomineeScoreFytdDisplay() As Decimal
+    ReadOnly Property AwardNomineeScoreLifetimeDisplay() As Decimal
+    ReadOnly Property AwardReviewedScoreFytdDisplay() As Decimal
+    ReadOnly Property AwardReviewedScoreLifetimeDisplay() As Decimal
+    ReadOnly Property CertificationScoreFytdDisplay() As Decimal
+    ReadOnly Property CertificationScoreLifetimeDisplay() As Decimal
+    ReadOnly Property CommitteeScoreFytdDisplay() As Decimal
+    ReadOnly Property CommitteeScoreLifetimeDisplay() As Decimal
+    ReadOnly Property ExhibitsScoreFytdDisplay() As Decimal
+    ReadOnly Property ExhibitsScoreLifetimeDisplay() As Decimal
+    ReadOnly Property GiftScoreFytdDisplay() As Decimal
+    ReadOnly Property GiftScoreLifetimeDisplay() As Decimal
+    ReadOnly Property InventoryProductScoreFytdDisplay() As Decimal
+    ReadOnly Property InventoryProductScoreLifetimeDisplay() As Decimal
+    ReadOnly Property MeetingScoreLifetimeDisplay() As Decimal
+    ReadOnly Property MembershipDuesScoreFytdDisplay() As Decimal
+    ReadOnly Property MembershipDuesScoreLifetimeDisplay() As Decimal
+    ReadOnly Property MembershipScoreFytdDisplay() As Decimal
+    ReadOnly Property MembershipScoreLifetimeDisplay() As Decimal
+    ReadOnly Property OthertransactionsScoreFytdDisplay() As Decimal
+    ReadOnly Property OthertransactionsScoreLifetimeDisplay() As Decimal
+    ReadOnly Property PledgeScoreFytdDisplay() As Decimal
+    ReadOnly Property PledgeScoreLifetimeDisplay() As Decimal
+    ReadOnly Property SocialCommunityContributorScoreFytdDisplay() As Decimal
+    ReadOnly Property SocialCommunityContributorScoreLifetimeDisplay() As Decimal
+    ReadOnly Property SocialCommunityScoreFytdDisplay() As Decimal
+    ReadOnly Property SocialCommunityScoreLifetimeDisplay() As Decimal
+    ReadOnly Property SocialInfluencerScoreFytdDisplay() As Decimal
+    ReadOnly Property SocialInfluencerScoreLifetimeDisplay() As Decimal
+    ReadOnly Property SponsorshipsScoreFytdDisplay() As Decimal
+    ReadOnly Property SponsorshipsScoreLifetimeDisplay() As Decimal
+    ReadOnly Property SubscriptionsScoreFytdDisplay() As Decimal
+    ReadOnly Property SubscriptionsScoreLifetimeDisplay() As Decimal
+    ReadOnly Property VolunteerJobAssignmentScoreFytdDisplay() As Decimal
+    ReadOnly Property VolunteerJobAssignmentScoreLifetimeDisplay() As Decimal
+    ReadOnly Property MeetingScoreFytdDisplay() As Decimal
     Property TotalInvolvementLifetime() As Decimal
     Property TotalInvolvementFytd() As Decimal
     Property TotalTransactionLifetime() As Decimal
@@ -104,18 +104,18 @@ Namespace API.CustomerInfo
     Property TotalSocialFYTD() As Decimal
     Property TotalScoreLifetime() As Decimal
     Property TotalScoreFYTD() As Decimal
-    Property TotalInvolvementLifetimeDisplay() As Decimal
-    Property TotalInvolvementFYTDDisplay() As Decimal
-    Property TotalTransactionLifetimeDisplay() As Decimal
-    Property TotalTransactionFYTDDisplay() As Decimal
-    Property TotalSocialLifetimeDisplay() As Decimal
-    Property TotalSocialFYTDDisplay() As Decimal
-    Property TotalScoreLifetimeDisplay() As Decimal
-    Property TotalScoreFYTDDisplay() As Decimal
+    ReadOnly Property TotalInvolvementLifetimeDisplay() As Decimal
+    ReadOnly Property TotalInvolvementFYTDDisplay() As Decimal
+    ReadOnly Property TotalTransactionLifetimeDisplay() As Decimal
+    ReadOnly Property TotalTransactionFYTDDisplay() As Decimal
+    ReadOnly Property TotalSocialLifetimeDisplay() As Decimal
+    ReadOnly Property TotalSocialFYTDDisplay() As Decimal
+    ReadOnly Property TotalScoreLifetimeDisplay() As Decimal
+    ReadOnly Property TotalScoreFYTDDisplay() As Decimal
     Property CustomerScoreInfoId() As Integer
     Property MeetingAttendanceScoreFytd() As Decimal
     Property MeetingAttendanceScoreLifetime() As Decimal
-    Property MeetingAttendanceScoreFytdDisplay() As Decimal
-    Property MeetingAttendanceScoreLifetimeDisplay() As Decimal
+    ReadOnly Property MeetingAttendanceScoreFytdDisplay() As Decimal
+    ReadOnly Property MeetingAttendanceScoreLifetimeDisplay() As Decimal
   End Interface
 End Namespace
