@@ -15,6 +15,8 @@ Public Interface IUnSubscribedOptionsList
 
     Sub Reset()
 
+    Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs)
+
     Sub Add(ByVal oUnSubscribedOption As IUnSubscribedOptions)
 
     Sub Fill(ByVal MasterCustomerId As String, ByVal Subscustomerid As Integer)
