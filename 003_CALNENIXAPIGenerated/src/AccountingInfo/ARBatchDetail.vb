@@ -310,7 +310,7 @@ Namespace AccountingInfo
             End Set
         End Property
 
-        Public Property CurrencyCodeString() As String
+        Public Property CurrencyCodeString() As String Implements CALNENIX.API.AccountingInfo.IARBatchDetail.CurrencyCodeString
             Get
                 ' This shares the CurrencyCode field with the typed property. It is not listed
                 ' among the bindable names.

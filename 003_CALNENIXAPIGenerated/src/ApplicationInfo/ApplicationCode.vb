@@ -283,7 +283,7 @@ Public Class ApplicationCode
 			Setter("Subsystem", Value)
 		End Set
     End Property
-    Public Property SubsystemString As string
+    Public Property SubsystemString As string Implements API.ApplicationInfo.IApplicationCode.SubsystemString
         Get
             ' This two-argument Getter call is cast to String. The one-argument call in Subsystem
             ' yields an ICode, so the two must not be swapped.

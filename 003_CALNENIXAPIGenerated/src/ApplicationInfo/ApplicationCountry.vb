@@ -341,7 +341,7 @@ Namespace ApplicationInfo
     ''' </summary>
     ''' 
     <DescriptionAttribute("Required. Max length 20. Default value: ADDRESS. This is a business property.Uses the description instead of the code.")>
-    Public Property AddressInterfaceString() As String
+    Public Property AddressInterfaceString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationCountry.AddressInterfaceString
         Get
             ' Per the summary, the True argument returns the description form of the code rather
             ' than the code itself.
@@ -455,7 +455,7 @@ Namespace ApplicationInfo
     ''' </summary>
     ''' 
     <DescriptionAttribute("Required. Max length 20. Default value: ADDRESS. This is a business property.Uses the description instead of the code.")>
-    Public Property AuditContinentCodeString() As String
+    Public Property AuditContinentCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationCountry.AuditContinentCodeString
         Get
             ' The True argument returns the description form of AuditContinentCode.
             Return Getter("AuditContinentCode", True)

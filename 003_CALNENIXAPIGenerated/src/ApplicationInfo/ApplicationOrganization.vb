@@ -217,7 +217,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'DefaultCreditTerms' property.")>
-        Public Property DefaultCreditTermsString() As String
+        Public Property DefaultCreditTermsString() As String Implements API.ApplicationInfo.IApplicationOrganization.DefaultCreditTermsString
             Get
                 Return CType(Getter("DefaultCreditTerms", True), String)
             End Get
@@ -476,7 +476,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'CurrencyCode' property.")>
-        Public Property CurrencyCodeString() As String
+        Public Property CurrencyCodeString() As String Implements API.ApplicationInfo.IApplicationOrganization.CurrencyCodeString
             Get
                 Return CType(Getter("CurrencyCode", True), String)
             End Get
@@ -503,7 +503,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'DefaultCountryCode' property.")>
-        Public Property DefaultCountryCodeString() As String
+        Public Property DefaultCountryCodeString() As String Implements API.ApplicationInfo.IApplicationOrganization.DefaultCountryCodeString
             Get
                 Return CType(Getter("DefaultCountryCode", True), String)
             End Get

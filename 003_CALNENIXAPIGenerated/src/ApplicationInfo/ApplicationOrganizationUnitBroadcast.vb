@@ -154,7 +154,7 @@ Public Class ApplicationOrganizationUnitBroadcast
             MyBase.Setter("BroadcastBillingCode", Value)
         End Set
     End Property
-    Public Overridable Overloads Property FaxCoverSheet() As String
+    Public Overridable Overloads Property FaxCoverSheet() As String Implements API.ApplicationInfo.IApplicationOrganizationUnitBroadcast.FaxCoverSheet
         Get
             Return MyBase.Getter("FaxCoverSheet")
         End Get
@@ -183,7 +183,7 @@ Public Class ApplicationOrganizationUnitBroadcast
             Me.FaxCoverSheetCode = Me.FaxCoverSheetCode.List(Value).ToCodeObject
         End Set
     End Property
-    Public Overridable Overloads Property FaxGlobalHeader() As String
+    Public Overridable Overloads Property FaxGlobalHeader() As String Implements API.ApplicationInfo.IApplicationOrganizationUnitBroadcast.FaxGlobalHeader
         Get
             Return MyBase.Getter("FaxGlobalHeader")
         End Get

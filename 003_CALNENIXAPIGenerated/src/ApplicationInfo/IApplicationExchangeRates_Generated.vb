@@ -598,7 +598,7 @@ Namespace ApplicationInfo
       ''' </summary>
       ''' <value>The Currency code.</value>
       ''' <returns>The Currency code.</returns>
-      Public Property CurrencyCodeString() As String
+      Public Property CurrencyCodeString() As String Implements API.ApplicationInfo.IApplicationExchangeRate.CurrencyCodeString
          Get
             ' This reads the same CurrencyCode value as the CurrencyCode property, but returns it
             ' as a string.

@@ -80,7 +80,7 @@ Public Class AwardNomineeDocument
         End Set
     End Property
 
-    Public Overridable Property AwardDocumentId() As Long
+    Public Overridable Property AwardDocumentId() As Long Implements CALNENIX.API.AwardInfo.IAwardNomineeDocument.AwardDocumentId
         Get
             Return CLng(Getter("AwardDocumentId"))
         End Get
@@ -107,7 +107,7 @@ Public Class AwardNomineeDocument
         End Set
     End Property
 
-    Public Overridable Property DocumentTypeCode() As CALNENIX.API.Core.ICode
+    Public Overridable Property DocumentTypeCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.AwardInfo.IAwardNomineeDocument.DocumentTypeCode
         Get
             Return CType(Getter("DocumentTypeCode"), CALNENIX.API.Core.ICode)
         End Get
@@ -136,7 +136,7 @@ Public Class AwardNomineeDocument
         End Set
     End Property
 
-    Public Overridable Property ActualFileName() As String
+    Public Overridable Property ActualFileName() As String Implements CALNENIX.API.AwardInfo.IAwardNomineeDocument.ActualFileName
         Get
             Return CStr(Getter("ActualFileName"))
         End Get

@@ -311,7 +311,7 @@ Namespace AwardInfo
       End Set
     End Property
 
-    Public Property NominationStatusCodeString As String
+    Public Property NominationStatusCodeString As String Implements IAwardNomineeNomination.NominationStatusCodeString
       Get
         ' The second argument asks Getter for a string form of the NominationStatusCode field. This
         ' property is not Overridable and not part of IAwardNomineeNomination, so callers that

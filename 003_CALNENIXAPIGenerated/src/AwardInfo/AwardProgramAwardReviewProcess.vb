@@ -89,7 +89,7 @@ Public Class AwardProgramAwardReviewProcess
         End Set
     End Property
     <System.ComponentModel.Bindable(True)>
-    Public Property ReviewStageCodeString As String
+    Public Property ReviewStageCodeString As String Implements IAwardProgramAwardReviewProcess.ReviewStageCodeString
         Get
             ' This reads the same field as ReviewStageCode through the two-argument Getter, so the
             ' object form and the string form never hold separate values.
@@ -134,7 +134,7 @@ Public Class AwardProgramAwardReviewProcess
         End Set
     End Property
     <System.ComponentModel.Bindable(True)>
-    Public Property ReviewerTypeCodeString As String
+    Public Property ReviewerTypeCodeString As String Implements IAwardProgramAwardReviewProcess.ReviewerTypeCodeString
         Get
             Return Getter("ReviewerTypeCode", True)
         End Get

@@ -200,7 +200,7 @@ Public Class AwardProgramAwardScoringQuestion
             Setter("AnswerTypeCode", Value)
         End Set
     End Property
-    Public Property AnswerTypeCodeString As String
+    Public Property AnswerTypeCodeString As String Implements CALNENIX.API.AwardInfo.IAwardProgramAwardScoringQuestion.AnswerTypeCodeString
         Get
             Return CStr(Getter("AnswerTypeCode", True))
         End Get
@@ -219,7 +219,7 @@ Public Class AwardProgramAwardScoringQuestion
             Setter("AnswerValidationCode", Value)
         End Set
     End Property
-    Public Property AnswerValidationCodeString As String
+    Public Property AnswerValidationCodeString As String Implements CALNENIX.API.AwardInfo.IAwardProgramAwardScoringQuestion.AnswerValidationCodeString
         Get
             Return CStr(Getter("AnswerValidationCode", True))
         End Get

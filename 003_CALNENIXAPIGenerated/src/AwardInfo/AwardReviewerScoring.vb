@@ -287,7 +287,7 @@ Namespace AwardInfo
 			Return CalculateScore()
 		End Function
 
-		Public Overridable Function GetScores() As Integer()
+		Public Overridable Function GetScores() As Integer() Implements CALNENIX.API.AwardInfo.IAwardReviewerScoring.GetScores
 			' Always throws here too; only an override returns scores.
 			Throw New NotImplementedException(" GetScores is not implemeted in the generated layer.  Please use the base layer method.")
 		End Function

@@ -127,7 +127,7 @@ Namespace CallCenterInfo
 
     ''' <exclude/>
     <Browsable(False)> _
-    Public Property CallTopicCodeString() As String
+    Public Property CallTopicCodeString() As String Implements API.CallCenterInfo.ICallCenterStaffAssignment.CallTopicCodeString
       Get
         Return CType(Getter("CallTopicCode", True), String)
       End Get
@@ -155,7 +155,7 @@ Namespace CallCenterInfo
 
     ''' <exclude/>
     <Browsable(False)> _
-    Public Property CallTopicSubcodeString() As String
+    Public Property CallTopicSubcodeString() As String Implements API.CallCenterInfo.ICallCenterStaffAssignment.CallTopicSubcodeString
       Get
         Return CType(Getter("CallTopicSubcode", True), String)
       End Get
@@ -246,7 +246,7 @@ Namespace CallCenterInfo
 
     ''' <exclude/>
     <Browsable(False)> _
-    Public Property StaffUserIDString() As String
+    Public Property StaffUserIDString() As String Implements API.CallCenterInfo.ICallCenterStaffAssignment.StaffUserIDString
       Get
         Return CType(Getter("StaffUserID", True), String)
       End Get

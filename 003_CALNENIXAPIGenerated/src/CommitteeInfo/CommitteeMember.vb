@@ -143,7 +143,7 @@ Namespace CommitteeInfo
         End Property
 
 
-        Public Property PositionCodeString As String
+        Public Property PositionCodeString As String Implements ICommitteeMember.PositionCodeString
             Get
                 ' The True argument asks Getter for the value that this property returns as a
                 ' string instead of the ICode object.

@@ -148,7 +148,7 @@ Namespace CustomerInfo
         ''' <summary>
         ''' This function is available in the Base layer.
         ''' </summary>
-        Public Overridable Sub SetFilesToDelete(ByVal FileName As String, ByVal FolderName As Long)
+        Public Overridable Sub SetFilesToDelete(ByVal FileName As String, ByVal FolderName As Long) Implements ICustomerActivities.SetFilesToDelete
             ' Always throws NotImplementedException here. Unlike the three members above, this one
             ' implements no interface member, so it is reachable only through this class or a
             ' subclass.

@@ -579,7 +579,7 @@ Public Class CustomerAddressDetail
     ''' Not part of the interface, so it is only reachable through this type or a subclass. It
     ''' throws unless overridden.
     ''' </summary>
-    Public Overridable Sub ImposeRequiredAndMaxLength()
+    Public Overridable Sub ImposeRequiredAndMaxLength() Implements API.CustomerInfo.ICustomerAddressDetail.ImposeRequiredAndMaxLength
         Throw New System.NotImplementedException(" ImposeRequiredAndMaxLength is not implemeted in the generated layer.  Please use the base layer method.")
     End Sub
 #End Region

@@ -66,7 +66,7 @@ Namespace CustomerInfo
 
     End Sub
 
-    Public Shadows ReadOnly Property Item(nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerAddressStructure
+    Public Shadows ReadOnly Property Item(nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerAddressStructure Implements API.CustomerInfo.ICustomerAddressStructures.Item
       Get
         ' Uses And rather than AndAlso, so both bounds are always checked; neither check can
         ' throw. A negative or too-large index gives Nothing instead of an exception, so callers

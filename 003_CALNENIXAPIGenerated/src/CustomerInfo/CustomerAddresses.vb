@@ -62,7 +62,7 @@ Public Class CustomerAddresses
 	''' Returns Nothing for an index below zero or at or past Items.Count instead of throwing. For
 	''' example, with 3 items, index 3 gives Nothing, so callers must check the result.
 	''' </summary>
-	Default Public ReadOnly Property Item(ByVal nIndex As Integer) As Global.CALNENIX.API.CustomerInfo.ICustomerAddress
+	Default Public ReadOnly Property Item(ByVal nIndex As Integer) As Global.CALNENIX.API.CustomerInfo.ICustomerAddress Implements Global.CALNENIX.API.CustomerInfo.ICustomerAddresses.Item
 		Get
 			If nIndex >= 0 And nIndex < Me.Items.Count Then
 				Return CType(MyBase.Item(nIndex), Global.CALNENIX.API.CustomerInfo.ICustomerAddress)

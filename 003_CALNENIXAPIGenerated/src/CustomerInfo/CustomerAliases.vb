@@ -61,7 +61,7 @@ Namespace CustomerInfo
 #Region "Exposed Methods"
 
     ''' <returns>Indexed value of CustomerAliases</returns>
-    Default Public ReadOnly Property Item(ByVal nIndex As Int32) As ICustomerAlias
+    Default Public ReadOnly Property Item(ByVal nIndex As Int32) As ICustomerAlias Implements API.CustomerInfo.ICustomerAliases.Item
       Get
         ' An index below zero or at or past Count returns Nothing instead of throwing. For
         ' example, with 3 items, index 3 gives Nothing.

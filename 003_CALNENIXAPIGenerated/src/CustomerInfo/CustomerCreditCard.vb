@@ -161,7 +161,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property ReceiptTypeCodeString As String
+        Public Property ReceiptTypeCodeString As String Implements ICustomerCreditCard.ReceiptTypeCodeString
             Get
                 ' Reads the same field as ReceiptTypeCode, but returns it as a string through the
                 ' second Getter argument.

@@ -50,7 +50,7 @@ Namespace CustomerInfo
 #Region " Public Properties "
 
         ' This property allows for a more natural means of accessing the item at a given index.
-        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As ICustomerCreditCardProfile
+        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As ICustomerCreditCardProfile Implements API.CustomerInfo.ICustomerCreditCardProfiles.Item
             Get
                 ' Any index outside 0 to Count - 1, including a negative one, returns Nothing
                 ' instead of throwing, so callers must test the result for Nothing.

@@ -434,7 +434,7 @@ Namespace CustomerInfo
             End Set
         End Property
         '''The  Matching Function as System.string. Use this if you don't need the code object.
-        Public Property MatchFunctionString As String
+        Public Property MatchFunctionString As String Implements ICustomerDuplicateMatchFunctionDetail.MatchFunctionString
             Get
                 Return CStr(Getter("MatchFunction", True))
             End Get
@@ -456,7 +456,7 @@ Namespace CustomerInfo
             End Set
         End Property
         '''The  Column Name as System.string. Use this if you don't need the code object.
-        Public Property ColumnNameString As String
+        Public Property ColumnNameString As String Implements ICustomerDuplicateMatchFunctionDetail.ColumnNameString
             Get
                 Return CStr(Getter("ColumnName", True))
             End Get

@@ -91,7 +91,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property RelatedDocumentCodeString() As String
+        Public Property RelatedDocumentCodeString() As String Implements ICustomerRelatedDocument.RelatedDocumentCodeString
             Get
                 Return Getter(Of String)("RelatedDocumentCode")
             End Get

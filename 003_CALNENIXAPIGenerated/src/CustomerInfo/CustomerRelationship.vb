@@ -182,7 +182,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property JobFunctionCodeString() As String
+        Public Property JobFunctionCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerRelationship.JobFunctionCodeString
             Get
                 ' Passing True reads the same "JobFunctionCode" value as the ICode property, but
                 ' in its string form.
@@ -309,7 +309,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property RelationshipCodeString() As String
+        Public Property RelationshipCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerRelationship.RelationshipCodeString
             Get
                 Return CType(Getter("RelationshipCode", True), String)
             End Get
@@ -329,7 +329,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property RelationshipTypeString() As String
+        Public Property RelationshipTypeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerRelationship.RelationshipTypeString
             Get
                 Return CType(Getter("RelationshipType", True), String)
             End Get
@@ -349,7 +349,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property ReciprocalCodeString() As String
+        Public Property ReciprocalCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerRelationship.ReciprocalCodeString
             Get
                 Return CType(Getter("ReciprocalCode", True), String)
             End Get

@@ -69,7 +69,7 @@ Namespace CustomerInfo
 #Region "Collection Methods"
 
         Public Overloads ReadOnly Property Item( _
-        ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerRelationship
+        ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerRelationship Implements ICustomerRelationships.Item
             Get
                 ' An index outside 0 to Count - 1, including a negative one, returns Nothing
                 ' instead of throwing, so callers must check for Nothing. VB's And evaluates both

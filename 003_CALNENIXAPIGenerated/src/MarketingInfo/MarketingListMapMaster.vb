@@ -95,7 +95,7 @@ End Sub
 				End Set
 		End Property
 		
-		Public Property FileFormatCodeString() As String
+		Public Property FileFormatCodeString() As String Implements CALNENIX.API.MarketingInfo.IMarketingListMapMaster.FileFormatCodeString
 			Get 
 				Return CType(Getter("FileFormatCode",True),String)
 			End Get
@@ -257,7 +257,7 @@ End Sub
 				End Set
 		End Property
 		
-		Public Property RelationshipTypeString() As String
+		Public Property RelationshipTypeString() As String Implements CALNENIX.API.MarketingInfo.IMarketingListMapMaster.RelationshipTypeString
 			Get 
 				Return CType(Getter("RelationshipType",True),String)
 			End Get
@@ -275,7 +275,7 @@ End Sub
 				End Set
 		End Property
 		
-		Public Property RelationshipCodeString() As String
+		Public Property RelationshipCodeString() As String Implements CALNENIX.API.MarketingInfo.IMarketingListMapMaster.RelationshipCodeString
 			Get 
 				Return CType(Getter("RelationshipCode",True),String)
 			End Get
@@ -293,7 +293,7 @@ End Sub
 				End Set
 		End Property
 		
-		Public Property ReciprocalCodeString() As String
+		Public Property ReciprocalCodeString() As String Implements CALNENIX.API.MarketingInfo.IMarketingListMapMaster.ReciprocalCodeString
 			Get 
 				Return CType(Getter("ReciprocalCode",True),String)
 			End Get

@@ -875,7 +875,7 @@ Namespace MarketingInfo
         ''' <summary>
         ''' Always throws here, like LoadList. Callers need an overriding type.
         ''' </summary>
-        Public Overridable Function UploadBlastEmailStandardLetterTemplate() As Boolean
+        Public Overridable Function UploadBlastEmailStandardLetterTemplate() As Boolean Implements CALNENIX.API.MarketingInfo.IMarketingMailMaster.UploadBlastEmailStandardLetterTemplate
             Throw New System.NotImplementedException(" UploadBlastEmailStandardLetterTemplate is not implemeted in the generated layer.  Please use the base layer method.")
         End Function
         

@@ -417,7 +417,7 @@ Namespace MarketingInfo
 			End Set
 		End Property
 		
-		Public Property MapFunctionTypeCodeString() As String
+		Public Property MapFunctionTypeCodeString() As String Implements IMarketingMapFunction.MapFunctionTypeCodeString
 			Get
 				' The True argument asks for the code's string form rather than the code object.
 				Return Getter("MapFunctionTypeCode", True)
@@ -478,7 +478,7 @@ Namespace MarketingInfo
 			End Set
 		End Property
 		
-		Public Property SubsystemString() As String
+		Public Property SubsystemString() As String Implements IMarketingMapFunction.SubsystemString
 			Get
 				Return Getter("Subsystem", True)
 			End Get
@@ -497,7 +497,7 @@ Namespace MarketingInfo
 			End Set
 		End Property
 		
-		Public Property TypeString() As String
+		Public Property TypeString() As String Implements IMarketingMapFunction.TypeString
 			Get
 				Return Getter("Type", True)
 			End Get

@@ -201,7 +201,7 @@ Namespace MarketingInfo
    End Set
   End Property
 
-  Public Property SubTopicString() As String
+  Public Property SubTopicString() As String Implements IMarketingProspectActivity.SubTopicString
    Get
     SubTopicString = CType(Getter("SubTopic", True), String)
    End Get
@@ -239,7 +239,7 @@ Namespace MarketingInfo
    End Set
   End Property
 
-  Public Property ListCodeString() As String
+  Public Property ListCodeString() As String Implements IMarketingProspectActivity.ListCodeString
    Get
     ListCodeString = CType(Getter("ListCode", True), String)
    End Get

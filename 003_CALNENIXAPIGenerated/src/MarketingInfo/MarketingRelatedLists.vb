@@ -61,7 +61,7 @@ Namespace MarketingInfo
     ' Strongly-typed Item property.  Overrides collection item
     ' accessor inherited from the .NET collection base class.
     '----------------------------------------------------------
-    Public Overloads Default ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.MarketingInfo.IMarketingRelatedList
+    Public Overloads Default ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.MarketingInfo.IMarketingRelatedList Implements CALNENIX.API.MarketingInfo.IMarketingRelatedLists.Item
       Get
         ' An index below zero, or at or past Count, yields Nothing instead of an exception, so
         ' callers must test the result. And does not short-circuit, so both comparisons are

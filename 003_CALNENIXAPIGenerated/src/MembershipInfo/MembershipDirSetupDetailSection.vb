@@ -62,7 +62,7 @@ Namespace MembershipInfo
 
     End Sub
 
-    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IMembershipDirSetupDetailSection
+    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IMembershipDirSetupDetailSection Implements API.MembershipInfo.IMembershipDirSetupDetailSections.Item
       Get
         ' Out-of-range indexes, negative or at least Count, return Nothing instead of throwing, so
         ' callers must check the result. With 3 items, indexes 0 to 2 return items and 3 returns

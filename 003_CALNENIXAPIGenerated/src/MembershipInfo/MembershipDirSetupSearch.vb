@@ -80,7 +80,7 @@ Namespace MembershipInfo
       End Set
     End Property
 
-    Public Overridable Property ParameterName() As String
+    Public Overridable Property ParameterName() As String Implements API.MembershipInfo.IMembershipDirSetupSearch.ParameterName
       Get
         Return CType(Getter("ParameterName"), String)
       End Get
@@ -210,7 +210,7 @@ Namespace MembershipInfo
       End Get
     End Property
 
-    Public Overridable Property SortOrder() As Integer
+    Public Overridable Property SortOrder() As Integer Implements API.MembershipInfo.IMembershipDirSetupSearch.SortOrder
       Get
         Return CType(Getter("SortOrder"), Integer)
       End Get

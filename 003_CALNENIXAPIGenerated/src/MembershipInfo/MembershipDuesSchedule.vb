@@ -156,7 +156,7 @@ Public Class MembershipDuesSchedule
             Setter("ScheduleApproachCode", Value)
         End Set
     End Property
-    Public Property ScheduleApproachCodeString As String
+    Public Property ScheduleApproachCodeString As String Implements CALNENIX.API.MembershipInfo.IMembershipDuesSchedule.ScheduleApproachCodeString
         Get
             Return CStr(Getter("ScheduleApproachCode", True))
         End Get

@@ -70,7 +70,7 @@ Public Class MembershipDuesScheduleDetails
     ''' <param name="nIndex">The index of the object in this collection</param>
     ''' <value>An MembershipDuesScheduleDetail object</value>
     ''' <returns>Returns an IMembershipDuesScheduleDetail object at index</returns>
-    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IMembershipDuesScheduleDetail
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IMembershipDuesScheduleDetail Implements API.MembershipInfo.IMembershipDuesScheduleDetails.Item
         Get
             ' VB And evaluates both tests, which is harmless here because neither has side
             ' effects. A negative or too-large index gives Nothing rather than an exception, so

@@ -398,7 +398,7 @@ Namespace MembershipInfo
         End Set
       End Property
 
-      Public Property AssociateClassCodeString As String
+      Public Property AssociateClassCodeString As String Implements CALNENIX.API.MembershipInfo.IMembershipProduct.AssociateClassCodeString
         Get
           Return Getter("AssociateClassCode", True)
         End Get

@@ -344,7 +344,7 @@ Partial Public Class OrderDetail
     ''' This property is neither Overridable nor part of IOrderDetail, so callers reach it only
     ''' through the concrete OrderDetail type.
     ''' </summary>
-    Public Property RateStructureString As String
+    Public Property RateStructureString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.RateStructureString
 
         Get
             ' Reads the "RateStructure" slot directly, passing True to Getter. An override of

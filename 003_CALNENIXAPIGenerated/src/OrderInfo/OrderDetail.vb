@@ -329,7 +329,7 @@ Namespace OrderInfo
 
 #Region "OrderLineNumber"
 
-        Public Overridable Property OrderLineNumber As Integer
+        Public Overridable Property OrderLineNumber As Integer Implements API.OrderInfo.IOrderDetail.OrderLineNumber
             Get
                 ' CInt turns Nothing into 0, so an unset line number reads as 0, and it throws
                 ' InvalidCastException on DBNull.Value.
@@ -359,7 +359,7 @@ Namespace OrderInfo
 
 #Region "ProductId"
 
-        Public Overridable Property ProductId As Long
+        Public Overridable Property ProductId As Long Implements API.OrderInfo.IOrderDetail.ProductId
             Get
                 ' CLng turns Nothing into 0, so an unset ProductId cannot be told apart from an
                 ' explicit 0.
@@ -426,7 +426,7 @@ Namespace OrderInfo
 
 #Region "Subsystem"
 
-        Public Overridable Property Subsystem As String
+        Public Overridable Property Subsystem As String Implements API.OrderInfo.IOrderDetail.Subsystem
             Get
                 Return CStr(Getter("Subsystem"))
             End Get
@@ -624,7 +624,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property LineStatusCodeString As String
+        Public Property LineStatusCodeString As String Implements API.OrderInfo.IOrderDetail.LineStatusCodeString
             Get
                 Return Getter("LineStatusCode", True)
             End Get

@@ -68,7 +68,7 @@ Public Class OrderMembershipInfoHouseholdMemberViewList
 	''' Typed indexer over the base list. An index outside 0 to Count - 1, including a negative one,
 	''' returns Nothing instead of throwing, so callers must check the result.
 	''' </summary>
-	Default Public Overloads ReadOnly Property Item(nIndex As Int32) As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView
+	Default Public Overloads ReadOnly Property Item(nIndex As Int32) As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView Implements API.OrderInfo.IOrderMembershipInfoHouseholdMemberViewList.Item
 		Get
 			' Uses And, not AndAlso, so both bounds are always evaluated. Both comparisons are
 			' side-effect free, so the result is the same.

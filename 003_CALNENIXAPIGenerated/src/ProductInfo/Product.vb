@@ -282,7 +282,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductTypeCodeString() As String
+        Public Property ProductTypeCodeString() As String Implements IProduct.ProductTypeCodeString
             Get
                 ' Passing True to Getter reads the same stored field as ProductTypeCode, but cast
                 ' to String instead of ICode. This property and the ICode property must use the
@@ -1048,7 +1048,7 @@ Namespace ProductInfo
         End Property
 
 
-        Public Overridable ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
+        Public Overridable ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup Implements IProduct.MemberGroup
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("MemberGroup"), CALNENIX.API.MembershipInfo.IMembershipGroup)
@@ -1112,7 +1112,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property SubsystemString() As String
+        Public Property SubsystemString() As String Implements IProduct.SubsystemString
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("Subsystem", True), String)

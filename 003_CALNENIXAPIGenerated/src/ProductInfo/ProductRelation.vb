@@ -184,7 +184,7 @@ Public Class ProductRelation
     ''' Gets and sets the RelationTypeCode for this ProductRelation as a string
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Property RelationTypeCodeString() As String
+    Public Property RelationTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProductRelation.RelationTypeCodeString
 
 
         Get
@@ -507,7 +507,7 @@ Public Class ProductRelation
     ''' <summary>
     ''' Gets and sets the Description for this ProductRelation
     ''' </summary>
-    Public Overridable Property Description() As String
+    Public Overridable Property Description() As String Implements CALNENIX.API.ProductInfo.IProductRelation.Description
 
 
         Get
@@ -570,7 +570,7 @@ Public Class ProductRelation
     ''' <summary>
     ''' Gets the IsActive for this ProductRelation
     ''' </summary>
-    Public Overridable ReadOnly Property IsActive() As Boolean
+    Public Overridable ReadOnly Property IsActive() As Boolean Implements CALNENIX.API.ProductInfo.IProductRelation.IsActive
 
 
         Get

@@ -118,7 +118,7 @@ Namespace ReportingInfo
       End Set
     End Property
 
-    Public Overridable Property AllowKillFlag() As Boolean
+    Public Overridable Property AllowKillFlag() As Boolean Implements IReportingApplication.AllowKillFlag
       Get
         Return Me.Getter(Of Boolean)("AllowKillFlag")
       End Get
@@ -224,7 +224,7 @@ Namespace ReportingInfo
       End Get
     End Property
 
-    Public Overridable Property AllowConcurrentRunsFlag() As Boolean
+    Public Overridable Property AllowConcurrentRunsFlag() As Boolean Implements IReportingApplication.AllowConcurrentRunsFlag
       Get
         Return Me.Getter(Of Boolean)("AllowConcurrentRunsFlag")
       End Get

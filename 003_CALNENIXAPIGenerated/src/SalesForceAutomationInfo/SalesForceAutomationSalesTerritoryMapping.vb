@@ -152,7 +152,7 @@ Public Class SalesForceAutomationSalesTerritoryMapping
 			Setter( "AddressLevelMappingCode", Value)
         End Set
     End Property
-    Public Property AddressLevelMappingCodeString As String
+    Public Property AddressLevelMappingCodeString As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritoryMapping.AddressLevelMappingCodeString
         Get
 			Return Getter( "AddressLevelMappingCode", True)
         End Get
@@ -329,7 +329,7 @@ Public Class SalesForceAutomationSalesTerritoryMapping
 			Setter( "CustomerClassCode", Value)
         End Set
     End Property
-    Public Property CustomerClassCodeString As String
+    Public Property CustomerClassCodeString As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritoryMapping.CustomerClassCodeString
         Get
 			Return Getter( "CustomerClassCode", True)
         End Get
@@ -348,7 +348,7 @@ Public Class SalesForceAutomationSalesTerritoryMapping
 			Setter( "CustomerDemographicCode", Value)
         End Set
     End Property
-    Public Property CustomerDemographicCodeString As String
+    Public Property CustomerDemographicCodeString As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritoryMapping.CustomerDemographicCodeString
         Get
 			Return Getter( "CustomerDemographicCode", True)
         End Get
@@ -367,7 +367,7 @@ Public Class SalesForceAutomationSalesTerritoryMapping
 			Setter( "CustomerDemographicSubcode", Value)
         End Set
     End Property
-    Public Property CustomerDemographicSubcodeString As String
+    Public Property CustomerDemographicSubcodeString As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritoryMapping.CustomerDemographicSubcodeString
         Get
 			Return Getter( "CustomerDemographicSubcode", True)
         End Get

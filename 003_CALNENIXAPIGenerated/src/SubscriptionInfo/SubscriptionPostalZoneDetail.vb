@@ -63,7 +63,7 @@ Namespace SubscriptionInfo
         ''' Reads the same ShipViaCode field as the typed property. The True flag selects the text
         ''' form returned here.
         ''' </summary>
-        Public Property ShipViaCodeString() As String
+        Public Property ShipViaCodeString() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionPostalZoneDetail.ShipViaCodeString
             Get
                 Return Getter("ShipViaCode", True)
             End Get
@@ -86,7 +86,7 @@ Namespace SubscriptionInfo
         ''' <summary>
         ''' Same pattern as ShipViaCodeString, for ShipLocationCode.
         ''' </summary>
-        Public Property ShipLocationCodeString() As String
+        Public Property ShipLocationCodeString() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionPostalZoneDetail.ShipLocationCodeString
             Get
                 Return Getter("ShipLocationCode", True)
             End Get
@@ -173,7 +173,7 @@ Namespace SubscriptionInfo
         ''' <summary>
         ''' Same pattern as ShipViaCodeString, for ShipCountryCode.
         ''' </summary>
-        Public Property ShipCountryCodeString() As String
+        Public Property ShipCountryCodeString() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionPostalZoneDetail.ShipCountryCodeString
             Get
                 Return Getter("ShipCountryCode", True)
             End Get
@@ -193,7 +193,7 @@ Namespace SubscriptionInfo
         ''' <summary>
         ''' Same pattern as ShipViaCodeString, for DestCountryCode.
         ''' </summary>
-        Public Property DestCountryCodeString() As String
+        Public Property DestCountryCodeString() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionPostalZoneDetail.DestCountryCodeString
             Get
                 Return Getter("DestCountryCode", True)
             End Get
@@ -222,7 +222,7 @@ Namespace SubscriptionInfo
         ''' <summary>
         ''' Same pattern as ShipViaCodeString, for StateCode.
         ''' </summary>
-        Public Property StateCodeString() As String
+        Public Property StateCodeString() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionPostalZoneDetail.StateCodeString
             Get
                 Return Getter("StateCode", True)
             End Get

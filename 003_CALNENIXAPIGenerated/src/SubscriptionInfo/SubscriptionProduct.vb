@@ -112,7 +112,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.FulfillmentTypeCode as String.</value>
 
-  Public Property [FulfillmentTypeCodeString]() As String
+  Public Property [FulfillmentTypeCodeString]() As String Implements ISubscriptionProduct.FulfillmentTypeCodeString
     Get
       ' Reads the same "FulfillmentTypeCode" key as the typed property, passing True to Getter,
       ' and casts the result to String. No separate string is stored.

@@ -196,7 +196,7 @@ Namespace SubscriptionInfo
 		End Get
 	End Property
 
-	Public Overridable Sub SetSubscriptionQualDetailTypeCode()
+	Public Overridable Sub SetSubscriptionQualDetailTypeCode() Implements API.SubscriptionInfo.ISubscriptionQualDetail.SetSubscriptionQualDetailTypeCode
 		' This always throws here, so a derived class must override it.
 		Throw New NotImplementedException(" SetSubscriptionQualDetailTypeCode is not implemeted in the generated layer.  Please use the base layer method.")
 	End Sub

@@ -103,7 +103,7 @@ Namespace WebInfo
             End Get
         End Property
 
-        Public ReadOnly Property ProductTypeCodeString As String
+        Public ReadOnly Property ProductTypeCodeString As String Implements CALNENIX.API.WebInfo.ICalmedorWebProductView.ProductTypeCodeString
             Get
                 ' Reads the same field as ProductTypeCode through the overload with True, returned
                 ' as String. It is not Overridable and not part of the interface, so it is only
@@ -811,7 +811,7 @@ Namespace WebInfo
             End Get
         End Property
 
-        Public ReadOnly Property PackageSelectionTypeCodeString As String
+        Public ReadOnly Property PackageSelectionTypeCodeString As String Implements CALNENIX.API.WebInfo.ICalmedorWebProductView.PackageSelectionTypeCodeString
             Get
                 ' Same key as PackageSelectionTypeCode, read as String. The ICode form above can
                 ' be Nothing, while this form depends on what the True overload returns.

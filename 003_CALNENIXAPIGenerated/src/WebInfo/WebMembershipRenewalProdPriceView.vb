@@ -52,7 +52,7 @@ Namespace WebInfo
     End Property
 
     <BrowsableAttribute(True), DataObjectField(False, False)> _
-    Public ReadOnly Property RateStructureString As String
+    Public ReadOnly Property RateStructureString As String Implements CALNENIX.API.WebInfo.IWebMembershipRenewalProdPriceView.RateStructureString
       Get
         ' Reads the same column as RateStructure, but with the extra True argument, and converts
         ' the result to String. This member is not part of the interface and cannot be overridden.
@@ -68,7 +68,7 @@ Namespace WebInfo
     End Property
 
     <BrowsableAttribute(True), DataObjectField(False, False)> _
-    Public ReadOnly Property RateCodeString As String
+    Public ReadOnly Property RateCodeString As String Implements CALNENIX.API.WebInfo.IWebMembershipRenewalProdPriceView.RateCodeString
       Get
         ' Same pattern as RateStructureString, reading the RateCode column as a String.
         Return CType(Getter("RateCode", True), String)

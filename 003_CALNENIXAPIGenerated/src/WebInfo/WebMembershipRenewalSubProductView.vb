@@ -47,7 +47,7 @@ Namespace WebInfo
 
 #End Region
 
-        Public Overridable ReadOnly Property ProductId As Long
+        Public Overridable ReadOnly Property ProductId As Long Implements API.WebInfo.IWebMembershipRenewalSubProductView.ProductId
             Get
                 Return Getter("ProductId")
             End Get
@@ -59,7 +59,7 @@ Namespace WebInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property ShortName As String
+        Public Overridable ReadOnly Property ShortName As String Implements API.WebInfo.IWebMembershipRenewalSubProductView.ShortName
             Get
                 Return Getter("ShortName")
             End Get
@@ -71,7 +71,7 @@ Namespace WebInfo
             End Get
         End Property
 
-        Public ReadOnly Property RateStructureString As String
+        Public ReadOnly Property RateStructureString As String Implements API.WebInfo.IWebMembershipRenewalSubProductView.RateStructureString
             Get
                 ' Reads the same column as RateStructure but passes True as the second argument,
                 ' so the value comes back as a String rather than an ICode.
@@ -85,7 +85,7 @@ Namespace WebInfo
             End Get
         End Property
 
-        Public ReadOnly Property RateCodeString As String
+        Public ReadOnly Property RateCodeString As String Implements API.WebInfo.IWebMembershipRenewalSubProductView.RateCodeString
             Get
                 Return Getter("RateCode", True)
             End Get
@@ -163,7 +163,7 @@ Namespace WebInfo
         End Property
 
         Friend _YourPriceFormatted As String = String.Empty
-        Public Overridable ReadOnly Property YourPriceFormatted As String
+        Public Overridable ReadOnly Property YourPriceFormatted As String Implements API.WebInfo.IWebMembershipRenewalSubProductView.YourPriceFormatted
             Get
                 Return _YourPriceFormatted
             End Get
@@ -174,7 +174,7 @@ Namespace WebInfo
         ''' This is the only writable property, and it is not backed by the row. The selection state
         ''' lives only on this object.
         ''' </summary>
-        Public Overridable Property IsSelected As Boolean
+        Public Overridable Property IsSelected As Boolean Implements API.WebInfo.IWebMembershipRenewalSubProductView.IsSelected
             Get
                 Return _IsSelected
             End Get
@@ -183,7 +183,7 @@ Namespace WebInfo
             End Set
         End Property
 
-        Public Overridable ReadOnly Property RecordTypeCode As CALNENIX.API.Core.ICode
+        Public Overridable ReadOnly Property RecordTypeCode As CALNENIX.API.Core.ICode Implements API.WebInfo.IWebMembershipRenewalSubProductView.RecordTypeCode
             Get
                 Return Getter("RecordTypeCode")
             End Get
@@ -206,7 +206,7 @@ Namespace WebInfo
         End Property
 
         Friend _OrderLineNo As Integer
-        Public Overridable ReadOnly Property OrderLineNo As Integer
+        Public Overridable ReadOnly Property OrderLineNo As Integer Implements API.WebInfo.IWebMembershipRenewalSubProductView.OrderLineNo
             Get
                 Return _OrderLineNo
             End Get

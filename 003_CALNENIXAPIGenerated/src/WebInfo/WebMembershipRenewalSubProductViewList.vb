@@ -74,7 +74,7 @@ Public Class WebMembershipRenewalSubProductViewList
     ''' Returns Nothing for an index outside 0 to Count - 1 instead of throwing, so callers must
     ''' check the result for Nothing before using it.
     ''' </summary>
-    Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IWebMembershipRenewalSubProductView
+    Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IWebMembershipRenewalSubProductView Implements API.WebInfo.IWebMembershipRenewalSubProductViewList.Item
         Get
             If nIndex >= 0 And nIndex < Items.Count Then
                 Return CType(MyBase.Item(nIndex), IWebMembershipRenewalSubProductView)

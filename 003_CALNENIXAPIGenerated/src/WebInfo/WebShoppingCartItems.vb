@@ -1516,7 +1516,7 @@ Namespace WebInfo
 
 #End Region
 
-        Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.WebInfo.IWebShoppingCartItem
+        Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.WebInfo.IWebShoppingCartItem Implements API.WebInfo.IWebShoppingCartItems.Item
             Get
                 ' An out-of-range index returns Nothing instead of throwing, so callers must check
                 ' the result. With 3 items, Item(3) and Item(-1) both return Nothing. And
@@ -1576,15 +1576,15 @@ Namespace WebInfo
             Throw New NotImplementedException(" GetProductInfo is not implemeted in the generated layer.  Please use the base layer method.")
         End Function
 
-        Public Overridable Shadows Function GetBaseCurrencyCode() As String
+        Public Overridable Shadows Function GetBaseCurrencyCode() As String Implements API.WebInfo.IWebShoppingCartItems.GetBaseCurrencyCode
             Throw New NotImplementedException(" GetBaseCurrencyCode is not implemeted in the generated layer.  Please use the base layer method.")
         End Function
 
-        Public Overridable Shadows Function GetRateStructureDescription(ByVal RateStructure As String) As String
+        Public Overridable Shadows Function GetRateStructureDescription(ByVal RateStructure As String) As String Implements API.WebInfo.IWebShoppingCartItems.GetRateStructureDescription
             Throw New NotImplementedException(" GetRateStructureDescription is not implemeted in the generated layer.  Please use the base layer method.")
         End Function
 
-        Public Overridable Shadows Function GetCurrencySymbol(ByVal CurrencyCode As String) As String
+        Public Overridable Shadows Function GetCurrencySymbol(ByVal CurrencyCode As String) As String Implements API.WebInfo.IWebShoppingCartItems.GetCurrencySymbol
             Throw New NotImplementedException(" GetCurrencySymbol is not implemeted in the generated layer.  Please use the base layer method.")
         End Function
 

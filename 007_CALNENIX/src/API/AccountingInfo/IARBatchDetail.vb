@@ -48,5 +48,6 @@ Namespace API.AccountingInfo
     Property CurrencyCodeList() As CALNENIX.API.Core.ICodeList
     ReadOnly Property ReceiptTypeCodeList() As CALNENIX.API.Core.ICodeList
     Sub CreateCurrencyCodeList()
+    Property CurrencyCodeString() As String
   End Interface
 End Namespace

@@ -51,5 +51,6 @@ Namespace API.ApplicationInfo
     ReadOnly Property ResourceInfo() As CALNENIX.API.ApplicationInfo.IApplicationResource
     Sub AddResource(FilePath As String)
     Sub DeleteResource()
+    Property SubsystemString() As string
   End Interface
 End Namespace

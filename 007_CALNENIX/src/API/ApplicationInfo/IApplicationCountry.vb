@@ -35,5 +35,7 @@ Namespace API.ApplicationInfo
     Function GetPhoneStructures() As CALNENIX.API.CustomerInfo.ICustomerPhoneStructures
     Function GetFormattedAddressStructure() As String
     Function GetFormattedPhoneStructure() As String
+    Property AddressInterfaceString() As String
+    Property AuditContinentCodeString() As String
   End Interface
 End Namespace

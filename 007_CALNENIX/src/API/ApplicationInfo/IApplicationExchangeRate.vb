@@ -18,5 +18,6 @@ Namespace API.ApplicationInfo
     Property BaseCurrencyCode() As String
     Overloads Function IsExchangeRateCurrent() As Boolean
     Overloads Function IsExchangeRateCurrent(ByVal ReferenceDate As Date) As Boolean
+    Property CurrencyCodeString() As String
   End Interface
 End Namespace

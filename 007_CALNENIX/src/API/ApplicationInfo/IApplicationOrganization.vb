@@ -4,5 +4,8 @@ Namespace API.ApplicationInfo
   ''' </summary>
   Public Interface IApplicationOrganization
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property CurrencyCodeString() As String
+    Property DefaultCountryCodeString() As String
+    Property DefaultCreditTermsString() As String
   End Interface
 End Namespace

@@ -4,5 +4,7 @@ Namespace API.ApplicationInfo
   ''' </summary>
   Public Interface IApplicationOrganizationUnitBroadcast
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property FaxCoverSheet() As String
+    Property FaxGlobalHeader() As String
   End Interface
 End Namespace

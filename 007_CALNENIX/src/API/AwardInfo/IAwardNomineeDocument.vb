@@ -13,5 +13,8 @@ Namespace API.AwardInfo
     ReadOnly Property WebDocumentType() As String
     Property FileUploadedFromWebFlag() As Boolean
     Property UploadSubFolder() As String
+    Property ActualFileName() As String
+    Property AwardDocumentId() As Long
+    Property DocumentTypeCode() As CALNENIX.API.Core.ICode
   End Interface
 End Namespace

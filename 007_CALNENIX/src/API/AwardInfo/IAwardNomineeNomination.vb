@@ -40,5 +40,6 @@ Namespace API.AwardInfo
     ReadOnly Property EmployerSubCustomerId() As Integer
     Sub AddDefaultQuestions()
     Sub AddDefaultAttachments(ByVal CopyRequiredOnly As Boolean)
+    Property NominationStatusCodeString() As String
   End Interface
 End Namespace

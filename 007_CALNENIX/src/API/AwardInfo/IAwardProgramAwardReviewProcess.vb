@@ -26,5 +26,7 @@ Namespace API.AwardInfo
     ReadOnly Property FirstReviewer() As CALNENIX.API.AwardInfo.IAwardProgramReviewer
     ReadOnly Property ReviewerQuestions() As CALNENIX.API.AwardInfo.IAwardProgramAwardScoringQuestions
     Function IsReviewerExists(MasterCustomerId As String, SubCustomerId As Integer) As Boolean
+    Property ReviewStageCodeString() As String
+    Property ReviewerTypeCodeString() As String
   End Interface
 End Namespace

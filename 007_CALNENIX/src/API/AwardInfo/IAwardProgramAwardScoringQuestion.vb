@@ -25,5 +25,7 @@ Namespace API.AwardInfo
     ReadOnly Property ChangedOn() As DateTime
     ReadOnly Property ConcurrencyId() As Long
     Property AwardProgramAwardReviewProcessId() As Long
+    Property AnswerTypeCodeString() As String
+    Property AnswerValidationCodeString() As String
   End Interface
 End Namespace

@@ -28,5 +28,6 @@ Namespace API.AwardInfo
     ReadOnly Property ReviewerQuestion() As CALNENIX.API.AwardInfo.IAwardProgramAwardScoringQuestion
     ReadOnly Property UseScoreInCalculation() As Boolean
     Function CalculateScore() As Integer
+    Function GetScores() As Integer()
   End Interface
 End Namespace

@@ -18,5 +18,8 @@ Namespace API.CallCenterInfo
     Property StaffUserID() As CALNENIX.API.Core.ICode
     ReadOnly Property TotalCallsAssigned() As Int32
     Function ComputeCallsAssigned() As Int32
+    Property CallTopicCodeString() As String
+    Property CallTopicSubcodeString() As String
+    Property StaffUserIDString() As String
   End Interface
 End Namespace

@@ -41,5 +41,6 @@ Namespace API.CommitteeInfo
     ReadOnly Property EmployerMasterCustomerId() As String
     ReadOnly Property EmployerSubCustomerId() As Integer
     Function IsCommitteeMemberAlreadyExist() As Boolean
+    Property PositionCodeString() As String
   End Interface
 End Namespace

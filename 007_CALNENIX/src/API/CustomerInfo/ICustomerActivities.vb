@@ -13,5 +13,6 @@ Namespace API.CustomerInfo
     Function AddContactTrackingRecord() As CALNENIX.API.CustomerInfo.ICustomerActivity
     Function GetAdditionalFilter() As String
     Function DeleteActivityAndSave(ByVal ActivityId As Long) As Boolean
+    Sub SetFilesToDelete(ByVal FileName As String, ByVal FolderName As Long)
   End Interface
 End Namespace

@@ -64,5 +64,6 @@ Namespace API.CustomerInfo
     Function MakeAddressBad() As Boolean
     Sub SetAddressDeletionMark(ByVal MarkForDeletion As Boolean)
     Function IsAddressMarkedForDeletion() As Boolean
+    Sub ImposeRequiredAndMaxLength()
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.CustomerInfo
   ''' </summary>
   Public Interface ICustomerAddressStructures
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.CustomerInfo.ICustomerAddressStructure
   End Interface
 End Namespace

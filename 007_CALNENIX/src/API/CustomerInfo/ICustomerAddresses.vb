@@ -6,5 +6,6 @@ Namespace API.CustomerInfo
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
     Overloads Function Add(ByVal Item As CALNENIX.API.CustomerInfo.ICustomerAddress) As Integer
     Function CreateNew() As CALNENIX.API.CustomerInfo.ICustomerAddress
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.CustomerInfo.ICustomerAddress
   End Interface
 End Namespace

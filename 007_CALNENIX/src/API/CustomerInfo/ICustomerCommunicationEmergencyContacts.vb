@@ -5,5 +5,6 @@ Namespace API.CustomerInfo
   Public Interface ICustomerCommunicationEmergencyContacts
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
     Property IsRecordsExist() As Boolean
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.CustomerInfo.ICustomerCommunicationEmergencyContact
   End Interface
 End Namespace

@@ -37,5 +37,6 @@ Namespace API.CustomerInfo
     Property PreventRecursion() As Boolean
     Property CustomerOrderCreditCardDetailView() As CALNENIX.API.CustomerInfo.ICustomerOrderCreditCardDetailView
     Sub CreateCustomerProfile()
+    Property ReceiptTypeCodeString() As String
   End Interface
 End Namespace

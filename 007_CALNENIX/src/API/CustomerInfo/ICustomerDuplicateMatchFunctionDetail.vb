@@ -14,5 +14,7 @@ Namespace API.CustomerInfo
     Property MatchLength() As Decimal
     Property MatchFunction() As CALNENIX.API.Core.ICode
     Property ColumnName() As CALNENIX.API.Core.ICode
+    Property ColumnNameString() As String
+    Property MatchFunctionString() As String
   End Interface
 End Namespace

@@ -20,5 +20,6 @@ Namespace API.CustomerInfo
     ReadOnly Property ConcurrencyId() As Long
     Property IsFileUploadRequired() As Boolean
     Property RelatedDocumentComments() As String
+    Property RelatedDocumentCodeString() As String
   End Interface
 End Namespace

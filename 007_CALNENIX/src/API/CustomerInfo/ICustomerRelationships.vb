@@ -12,5 +12,6 @@ Namespace API.CustomerInfo
     Overloads Function CreateCorporateRelationship(ByVal EmployeeCustomerID As String, ByVal EmployeeSubCustomerID As Integer, ByVal EmployerCustomerID As String, ByVal EmployerSubCustomerID As Integer) As Boolean
     Overloads Function CreateCorporateRelationship(ByVal EmployeeCustomerID As String, ByVal EmployeeSubCustomerID As Integer, ByVal EmployerCustomerID As String, ByVal EmployerSubCustomerID As Integer, ByVal IsEntryAutoCreated As Boolean) As Boolean
     Function ValidateNewOrModifiedItems() As Boolean
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.CustomerInfo.ICustomerRelationship
   End Interface
 End Namespace

@@ -35,5 +35,9 @@ Namespace API.MarketingInfo
     ReadOnly Property MarketingListMasters() As CALNENIX.API.MarketingInfo.IMarketingListMasters
     ReadOnly Property MarketingProspectSchema() As CALNENIX.API.MarketingInfo.IMarketingProspects
     Sub PopulateTable()
+    Property FileFormatCodeString() As String
+    Property ReciprocalCodeString() As String
+    Property RelationshipCodeString() As String
+    Property RelationshipTypeString() As String
   End Interface
 End Namespace

@@ -85,5 +85,6 @@ Namespace API.MarketingInfo
     Property EmailMessageTemplate() As String
     ReadOnly Property StandardLetter() As CALNENIX.API.ApplicationInfo.IApplicationStandardLetter
     ReadOnly Property MarketingCampaign() As String
+    Function UploadBlastEmailStandardLetterTemplate() As Boolean
   End Interface
 End Namespace

@@ -17,5 +17,8 @@ Namespace API.MarketingInfo
     Property Subsystem() As CALNENIX.API.Core.ICode
     Property Type() As CALNENIX.API.Core.ICode
     ReadOnly Property ListMapDetails() As CALNENIX.API.MarketingInfo.IMarketingListMapDetails
+    Property MapFunctionTypeCodeString() As String
+    Property SubsystemString() As String
+    Property TypeString() As String
   End Interface
 End Namespace

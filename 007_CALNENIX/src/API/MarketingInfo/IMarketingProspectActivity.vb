@@ -24,5 +24,7 @@ Namespace API.MarketingInfo
     ReadOnly Property ChangedBy() As String
     ReadOnly Property ChangedOn() As Date
     ReadOnly Property ConcurrencyId() As Long
+    Property ListCodeString() As String
+    Property SubTopicString() As String
   End Interface
 End Namespace

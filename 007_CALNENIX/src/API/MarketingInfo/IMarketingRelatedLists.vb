@@ -8,5 +8,6 @@ Namespace API.MarketingInfo
     Overloads Function AddNew() As CALNENIX.API.MarketingInfo.IMarketingRelatedList
     Function CreateNew() As CALNENIX.API.MarketingInfo.IMarketingRelatedList
     Overloads Sub Remove(ByVal Item As CALNENIX.API.MarketingInfo.IMarketingRelatedList)
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.MarketingInfo.IMarketingRelatedList
   End Interface
 End Namespace

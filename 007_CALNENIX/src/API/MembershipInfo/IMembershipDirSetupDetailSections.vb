@@ -4,5 +4,6 @@ Namespace API.MembershipInfo
   ''' </summary>
   Public Interface IMembershipDirSetupDetailSections
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.MembershipInfo.IMembershipDirSetupDetailSection
   End Interface
 End Namespace

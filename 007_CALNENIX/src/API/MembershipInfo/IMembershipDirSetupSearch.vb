@@ -4,5 +4,7 @@ Namespace API.MembershipInfo
   ''' </summary>
   Public Interface IMembershipDirSetupSearch
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property ParameterName() As String
+    Property SortOrder() As Integer
   End Interface
 End Namespace

@@ -24,5 +24,6 @@ Namespace API.MembershipInfo
     ReadOnly Property ProductPricingList() As CALNENIX.API.ProductInfo.IProductPricingList
     ReadOnly Property IsPricingLinkedToSchedule() As Boolean
     ReadOnly Property AssociatesBySchedule() As CALNENIX.API.MembershipInfo.IMembershipDuesScheduleDetailAssociates
+    Property ScheduleApproachCodeString() As String
   End Interface
 End Namespace

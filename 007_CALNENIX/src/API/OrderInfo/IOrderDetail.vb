@@ -584,5 +584,10 @@ Namespace API.OrderInfo
     Sub RemoveCCInfo()
     Sub RemoveDDInfo()
     Function OnAutoPayMethodCodeChange() As Boolean
+    Property LineStatusCodeString() As String
+    Property OrderLineNumber() As Integer
+    Property ProductId() As Long
+    Property RateStructureString() As String
+    Property Subsystem() As String
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.OrderInfo
   ''' </summary>
   Public Interface IOrderMembershipInfoHouseholdMemberViewList
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.OrderInfo.IOrderMembershipInfoHouseholdMemberView
   End Interface
 End Namespace

@@ -238,5 +238,8 @@ Namespace API.ProductInfo
     Function AddMobileControl() As Boolean
     Function GetGroupWebSalePriceInfo() As String
     Function AddProductOptions(ByVal OptionProductIds() As String, ByVal Option1 As String, ByVal Option2 As String) As Boolean
+    ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
+    Property ProductTypeCodeString() As String
+    Property SubsystemString() As String
   End Interface
 End Namespace

@@ -43,5 +43,9 @@ Namespace API.SalesForceAutomationInfo
     ReadOnly Property OrderMasterBillSalesTerritory() As CALNENIX.API.OrderInfo.IOrderMaster
     ReadOnly Property OrderMasterShipSalesTerritory() As CALNENIX.API.OrderInfo.IOrderMaster
     ReadOnly Property OrderDetailShipSalesTerritory() As CALNENIX.API.OrderInfo.IOrderDetail
+    Property AddressLevelMappingCodeString() As String
+    Property CustomerClassCodeString() As String
+    Property CustomerDemographicCodeString() As String
+    Property CustomerDemographicSubcodeString() As String
   End Interface
 End Namespace

@@ -19,5 +19,10 @@ Namespace API.SubscriptionInfo
     Property DestCountryCode() As CALNENIX.API.Core.ICode
     Property ZoneId() As String
     Property StateCode() As CALNENIX.API.Core.ICode
+    Property DestCountryCodeString() As String
+    Property ShipCountryCodeString() As String
+    Property ShipLocationCodeString() As String
+    Property ShipViaCodeString() As String
+    Property StateCodeString() As String
   End Interface
 End Namespace

@@ -57,5 +57,6 @@ Namespace API.SubscriptionInfo
     Function GetUSAHolidays(ByVal Year As Integer) As Hashtable
     Function AlternatePrintProductExists() As Boolean
     Sub SetIssueStartAndEndDateList(Optional ByVal IsSingleIssueSale As Boolean = False)
+    Property [FulfillmentTypeCodeString]() As String
   End Interface
 End Namespace

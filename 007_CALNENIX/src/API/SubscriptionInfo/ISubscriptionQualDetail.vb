@@ -4,5 +4,6 @@ Namespace API.SubscriptionInfo
   ''' </summary>
   Public Interface ISubscriptionQualDetail
     Inherits CALNENIX.API.Core.IBusinessObject
+    Sub SetSubscriptionQualDetailTypeCode()
   End Interface
 End Namespace

@@ -157,5 +157,7 @@ Namespace API.WebInfo
     Property Alt2ImageAltText() As String
     Property PageUrlMask() As String
     ReadOnly Property DCDPreorderAvailableDate() As Date
+    ReadOnly Property PackageSelectionTypeCodeString() As String
+    ReadOnly Property ProductTypeCodeString() As String
   End Interface
 End Namespace

@@ -34,5 +34,7 @@ Namespace API.WebInfo
     ReadOnly Property HasChaptersAndSIGs() As Boolean
     Function SetSubProductSelections(arrSelectedKeys As ArrayList) As Boolean
     Function SetDonationSelections(arrSelectedKeys As ArrayList) As Boolean
+    ReadOnly Property RateCodeString() As String
+    ReadOnly Property RateStructureString() As String
   End Interface
 End Namespace

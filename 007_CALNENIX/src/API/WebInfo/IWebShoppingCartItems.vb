@@ -4,5 +4,9 @@ Namespace API.WebInfo
   ''' </summary>
   Public Interface IWebShoppingCartItems
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.WebInfo.IWebShoppingCartItem
+    Function GetBaseCurrencyCode() As String
+    Function GetCurrencySymbol(ByVal CurrencyCode As String) As String
+    Function GetRateStructureDescription(ByVal RateStructure As String) As String
   End Interface
 End Namespace
