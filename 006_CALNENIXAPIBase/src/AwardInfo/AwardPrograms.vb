@@ -344,7 +344,7 @@ Namespace AwardInfo
                             For Each i As IIssue In ap.CustomersCollection.ValidationIssues
                                 ' Informational issues from customers are left out, and only
                                 ' higher severities are added to the collection's issues.
-                                If i.Severity <> IssueSeverityEnum.Info Then
+                                If i.Severity <> IssueSeverityEnum.Information Then
                                     _ValidationIssues.Add(i)
                                 End If
                             Next

@@ -11,7 +11,7 @@ Namespace CustomerInfo
 
 #Region "Constructors"
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-      MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Info, Nothing, False, "Cannot remove household constituent from the household.")
+      MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Information, Nothing, False, "Cannot remove household constituent from the household.")
     End Sub
 #End Region
 #Region "Shared Methods"

@@ -8,7 +8,7 @@ Public Class CreateCorporateRelationshipIssue
     Inherits CALNENIX.API.Core.Validation.IssueBase
 
     Public Sub New(BusinessObject As CALNENIX.API.Core.IBusinessObject)
-        MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Info, , False, "Could not create Employee\Employer relationship.")
+        MyBase.New(BusinessObject, "", CALNENIX.API.Core.Validation.IssueSeverityEnum.Information, , False, "Could not create Employee\Employer relationship.")
     End Sub
 
     ''' <summary>

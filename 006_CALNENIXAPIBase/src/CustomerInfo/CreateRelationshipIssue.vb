@@ -11,7 +11,7 @@ Public Class CreateRelationshipIssue
 
     Public Sub New(BusinessObject As CALNENIX.API.Core.IBusinessObject, UniqueKey As String, ProductName As String)
         MyBase.New(BusinessObject, UniqueKey)
-        MyBase.Severity = Core.Validation.IssueSeverityEnum.Info
+        MyBase.Severity = Core.Validation.IssueSeverityEnum.Information
         MyBase.ResponseRequired = False
         MyBase.Caption = "Relationship could not be created"
         _CustomerName = CustomerName

@@ -411,7 +411,7 @@ Namespace CustomerInfo
                         ' retried for the same committee.
                         _OldComMasterCustomerId = ComMasterCustomerId
                         segmentationSelectRequest = GetSegmentationSelectRequest(ComMasterCustomerId, ComSubCustomerId)
-                        selectResult = CALNENIX.API.Core.App.Execute(segmentationSelectRequest)
+                        selectResult = App.Execute(segmentationSelectRequest)
                         If selectResult.Success Then
                             ' Segmentation exists when the first column of the first row is
                             ' non-empty.

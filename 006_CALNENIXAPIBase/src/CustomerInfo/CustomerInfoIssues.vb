@@ -14,7 +14,7 @@ Namespace CustomerInfo
         Inherits Core.Validation.IssueBase
 
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerRelationship)
-			MyBase.New(BusinessObject, "", IssueSeverityEnum.Hard, Nothing, False, "CUS", 31)
+			MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "CUS", 31)
 		End Sub
 
         ''' <summary>
@@ -48,7 +48,7 @@ Namespace CustomerInfo
 		''' The argument is not used, and the issue is attached to no single business object.
 		''' </summary>
 		Public Sub New(ByVal BusinessObjects As CALNENIX.API.Core.IBusinessObjectCollection)
-			MyBase.New(BusinessObject:=Nothing, Key:="", Severity:=Core.Validation.IssueSeverityEnum.Hard, Message:="Check the new or modified relationships for duplicate relationship, primary employer, primary contact or primary family contact.")
+			MyBase.New(BusinessObject:=Nothing, AdditionalKey:="", Severity:=Core.Validation.IssueSeverityEnum.Error, Message:="Check the new or modified relationships for duplicate relationship, primary employer, primary contact or primary family contact.")
 		End Sub
 
 		''' <summary>
@@ -97,7 +97,7 @@ Namespace CustomerInfo
         Inherits Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As ICustomerAddressDetail)
-            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Hard, Nothing, False, "CUS", 31)
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "CUS", 31)
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail) As String
@@ -122,7 +122,7 @@ Namespace CustomerInfo
 		Inherits Core.Validation.IssueBase
 
 		Public Sub New(BusinessObject As IBusinessObject, ErrorMessage As String)
-			MyBase.New(BusinessObject, "", IssueSeverityEnum.Hard, Nothing, False, ErrorMessage)
+			MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, ErrorMessage)
 		End Sub
 
 		Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
@@ -169,7 +169,7 @@ Namespace CustomerInfo
         Inherits Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerRelationship)
-			MyBase.New(BusinessObject, "", IssueSeverityEnum.Hard, Nothing, False, "CUS", 39)
+			MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "CUS", 39)
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerRelationship) As String
@@ -197,7 +197,7 @@ Namespace CustomerInfo
         Inherits IssueBase
 
         Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail, ByRef ErrorCondition As Integer)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Hard, Nothing, False, "CUS", -1)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "CUS", -1)
 
             ' Stored so Message can pick its text. Assert only ever passes a value from
             ' EvaluateErrorCondition.
@@ -328,7 +328,7 @@ Subsystem:="CUS")>
         Inherits Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
-            MyBase.New(BusinessObject:=BusinessObject, Key:="", Severity:=Core.Validation.IssueSeverityEnum.Hard, Message:="Attention Customer on the Address has to be an Individual")
+            MyBase.New(BusinessObject:=BusinessObject, AdditionalKey:="", Severity:=Core.Validation.IssueSeverityEnum.Error, Message:="Attention Customer on the Address has to be an Individual")
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail) As String
@@ -353,7 +353,7 @@ Subsystem:="CUS")>
         Inherits Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerRelationship)
-            MyBase.New(BusinessObject:=BusinessObject, Key:="", Severity:=Core.Validation.IssueSeverityEnum.Hard, Message:="For Corporate Relationship, Related Customer has to be a Company")
+            MyBase.New(BusinessObject:=BusinessObject, AdditionalKey:="", Severity:=Core.Validation.IssueSeverityEnum.Error, Message:="For Corporate Relationship, Related Customer has to be a Company")
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerRelationship) As String
@@ -396,7 +396,7 @@ Subsystem:="CUS")>
 		Inherits Core.Validation.IssueBase
 
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
-			MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Hard, Nothing, False, "CUS", 71)
+			MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "CUS", 71)
 		End Sub
 
 		Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail) As String
@@ -422,7 +422,7 @@ Subsystem:="CUS")>
 		Inherits Core.Validation.IssueBase
 
 		Public Sub New(ByVal BusinessObject As IBusinessObject)
-			MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Hard, Nothing, False, "Cannot delete the segment record as reference to this exists in orders", New String() {})
+			MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Cannot delete the segment record as reference to this exists in orders", New String() {})
 		End Sub
 
 		Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
@@ -447,7 +447,7 @@ Subsystem:="CUS")>
 		Inherits Core.Validation.IssueBase
 
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
-            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Hard, Nothing, False, "CUS", 83)
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "CUS", 83)
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail) As String
@@ -472,7 +472,7 @@ Subsystem:="CUS")>
         Inherits Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
-            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Hard, Nothing, False, "CUS", 85)
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "CUS", 85)
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail) As String
@@ -498,7 +498,7 @@ Subsystem:="CUS")>
 		Inherits Core.Validation.IssueBase
 
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail, ByVal strMessage As String)
-			MyBase.New(BusinessObject, "", IssueSeverityEnum.Informational, Nothing, True, strMessage)
+			MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, True, strMessage)
 		End Sub
 
 		Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail) As String
@@ -524,7 +524,7 @@ Subsystem:="CUS")>
 		Inherits Core.Validation.IssueBase
 
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail, ByVal strMessage As String)
-			MyBase.New(BusinessObject, "", IssueSeverityEnum.Informational, Nothing, True, strMessage)
+			MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, True, strMessage)
 		End Sub
 
 		Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail) As String
@@ -585,7 +585,7 @@ Subsystem:="CUS")>
         Inherits Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerActivity)
-            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Hard, Nothing, False, "CUS", 90)
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "CUS", 90)
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerActivity) As String
@@ -632,7 +632,7 @@ Subsystem:="CUS")>
         Inherits Core.Validation.IssueBase
 
         Sub New(ByVal BusinessObject As Core.IBusinessObject)
-            MyBase.New(BusinessObject, Key:="", Severity:=IssueSeverityEnum.Hard, ResponseRequired:=False, Message:="Primary email already exists for another customer.")
+            MyBase.New(BusinessObject, AdditionalKey:="", Severity:=IssueSeverityEnum.Error, ResponseRequired:=False, Message:="Primary email already exists for another customer.")
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String
@@ -658,7 +658,7 @@ Subsystem:="CUS")>
 
         Sub New(ByVal BusinessObject As Core.IBusinessObject)
             MyBase.New(BusinessObject)
-            MyBase.Severity = IssueSeverityEnum.Hard
+            MyBase.Severity = IssueSeverityEnum.Error
             MyBase.ResponseRequired = False
             MyBase.Caption = "Duplicate Digital Subscription Email Issue"
             MyBase.Message = "Multiple email addresses have been selected for digital subscription fulfillment. Only one email can be selected for digital subscription."
@@ -688,7 +688,7 @@ Subsystem:="CUS")>
 
         Sub New(ByVal BusinessObject As Core.IBusinessObject)
             MyBase.New(BusinessObject)
-            MyBase.Severity = IssueSeverityEnum.Hard
+            MyBase.Severity = IssueSeverityEnum.Error
             MyBase.ResponseRequired = False
             MyBase.Caption = "Primary Email Issue"
             MyBase.Message = "A primary email is required for an SSO user account."

@@ -6,7 +6,7 @@ Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.CustomerInfo
 Imports CALNENIX.SqlObjects
 Imports Common = CALNENIX.Common.Utilities
-Imports AppUtil = [Global]
+Imports AppUtil = CALNENIX.Global
 
 Namespace CustomerInfo
 ''' <summary>

@@ -7,7 +7,7 @@ Public Class DeletePrimaryAddressIssue
     Inherits CALNENIX.API.Core.Validation.IssueBase
 
     Public Sub New(BusinessObject As CALNENIX.API.Core.IBusinessObject)
-        MyBase.New(BusinessObject, String.Empty, CALNENIX.API.Core.Validation.IssueSeverityEnum.Info, , False, "Primary address cannot be deleted")
+        MyBase.New(BusinessObject, String.Empty, CALNENIX.API.Core.Validation.IssueSeverityEnum.Information, , False, "Primary address cannot be deleted")
     End Sub
 
     ''' <summary>

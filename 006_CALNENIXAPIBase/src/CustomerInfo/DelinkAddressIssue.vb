@@ -7,7 +7,7 @@ Public Class DelinkAddressIssue
     Inherits CALNENIX.API.Core.Validation.IssueBase
 
     Public Sub New(BusinessObject As CALNENIX.API.Core.IBusinessObject, strMessage As String)
-        MyBase.New(BusinessObject, String.Empty, CALNENIX.API.Core.Validation.IssueSeverityEnum.Info, , False, strMessage)
+        MyBase.New(BusinessObject, String.Empty, CALNENIX.API.Core.Validation.IssueSeverityEnum.Information, , False, strMessage)
     End Sub
 
     ''' <summary>

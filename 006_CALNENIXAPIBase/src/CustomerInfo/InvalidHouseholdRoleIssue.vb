@@ -10,7 +10,7 @@ Namespace CustomerInfo
 
 #Region "Constructors"
     Public Sub New(ByVal BusinessObject As IBusinessObject, Message As String)
-      MyBase.New(BusinessObject, "", API.Core.Validation.IssueSeverityEnum.Info, Nothing, False, Message)
+      MyBase.New(BusinessObject, "", API.Core.Validation.IssueSeverityEnum.Information, Nothing, False, Message)
     End Sub
 #End Region
 #Region "Shared Methods"

@@ -10,7 +10,7 @@ Namespace CustomerInfo
     Inherits IssueBase
 
     Public Sub New(ByVal BusinessObject As API.Core.IBusinessObject)
-      MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, Nothing, False, "Sorry, this card cannot be deleted from this screen because it is on a schedule with pending payments. Select the ‘View Orders’ button for more information.")
+      MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, False, "Sorry, this card cannot be deleted from this screen because it is on a schedule with pending payments. Select the ‘View Orders’ button for more information.")
     End Sub
 
 #Region "Shared Methods"

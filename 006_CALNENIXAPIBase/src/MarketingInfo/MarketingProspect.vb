@@ -1911,8 +1911,8 @@ Namespace MarketingInfo
 
                     'If responded or already approved then set this value to true so it is not
                     'validated on massupdate.
-                    If valIssue.Severity = IssueSeverityEnum.None Then
-                        ' Only an issue with severity None marks the address as validated.
+                    If valIssue.Severity = IssueSeverityEnum.Information Then
+                        ' Only an issue with severity Information marks the address as validated.
                         IsAddressValidated = True
                     End If
                     Return response
@@ -2045,8 +2045,8 @@ Namespace MarketingInfo
                         Dim objIIssue As API.Core.Validation.IIssue
 
                         For Each objIIssue In oCustomers.ValidationIssues
-                            ' Issues with severity None are ignored.
-                            If objIIssue.Severity = IssueSeverityEnum.Error OrElse objIIssue.Severity = IssueSeverityEnum.InformationOnly OrElse objIIssue.Severity = IssueSeverityEnum.Warning Then
+                            ' Issues with severity Question are left out.
+                            If objIIssue.Severity = IssueSeverityEnum.Error OrElse objIIssue.Severity = IssueSeverityEnum.Information OrElse objIIssue.Severity = IssueSeverityEnum.Warning Then
 
 
                                 ' The issue is matched by type name. A duplicate match is raised

@@ -51,13 +51,13 @@ Namespace MarketingInfo
     End Class
 
     ''' <summary>
-    ''' This is the only issue here created with severity None; all the others use Error.
+    ''' This is the only issue here created with severity Information; all the others use Error.
     ''' </summary>
     <Serializable()>
     Public Class SourceLowMustNotBeGreaterThanSourceHighIssue
         Inherits Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.None, Nothing, False, "Source low value must not be greater than the Source high value.")
+            MyBase.New(BusinessObject, "", Core.Validation.IssueSeverityEnum.Information, Nothing, False, "Source low value must not be greater than the Source high value.")
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String

@@ -7,9 +7,9 @@ Namespace MembershipInfo
         Inherits IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            ' Severity is None rather than Error. The message states that existing details block
+            ' Severity is Information rather than Error. The message states that existing details block
             ' changing the Schedule Approach.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.None, Nothing, False, "Details exists cannot modify Schedule Approach.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, False, "Details exists cannot modify Schedule Approach.")
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String

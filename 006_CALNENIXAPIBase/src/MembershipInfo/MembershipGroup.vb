@@ -60,7 +60,7 @@ Namespace MembershipInfo
                 ' Once answered, the detail named by the response is set primary and the issue is
                 ' dropped, while other details keep their flags. Until answered, the issue stays
                 ' and no other check runs.
-                If issue.Severity = IssueSeverityEnum.Response AndAlso issue.Responded Then
+                If issue.Severity = IssueSeverityEnum.Warning AndAlso issue.Responded Then
                     Dim strKey As String = CStr(issue.Response.Reference)
                     For Each groupDetail As IMembershipGroupDetail In Me
                         If Utilities.StringsEqual(groupDetail.MemberGroupString, strKey) Then
@@ -203,7 +203,7 @@ Namespace MembershipInfo
                 ' Answering the issue leaves exactly one primary: the group named by the response
                 ' is set and every other group is cleared. The issue is removed and the other
                 ' checks wait for the next pass.
-                If issue.Severity = IssueSeverityEnum.Response AndAlso issue.Responded Then
+                If issue.Severity = IssueSeverityEnum.Warning AndAlso issue.Responded Then
                     Dim strKey As String = CStr(issue.Response.Reference)
                     For Each MemberGroup As IMembershipGroup In Me
                         If Utilities.StringsEqual(MemberGroup.MemberGroup, strKey) Then

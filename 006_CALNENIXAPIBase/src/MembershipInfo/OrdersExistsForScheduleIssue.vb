@@ -7,9 +7,9 @@ Namespace MembershipInfo
         Inherits IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-            ' Severity is None rather than Error, unlike most issues in this group. The message
+            ' Severity is Information rather than Error, unlike most issues in this group. The message
             ' warns that existing orders block changes to Associates Allowed.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.None, Nothing, False, "Orders exists cannot modify Associates Allowed.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, False, "Orders exists cannot modify Associates Allowed.")
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String

@@ -10,7 +10,7 @@ Namespace SubscriptionInfo
         Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
             MyBase.New(Nothing)
 
-            Me.Severity = IssueSeverityEnum.Critical
+            Me.Severity = IssueSeverityEnum.Error
             ' No response is required; the user is told, not asked.
             Me.ResponseRequired = False
             Me.Caption = "Alternate Product Already Exists Issue"

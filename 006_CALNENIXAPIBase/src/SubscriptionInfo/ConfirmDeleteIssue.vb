@@ -14,7 +14,7 @@ Public Class ConfirmDeleteIssue
         MyBase.New(BusinessObject)
         Caption = "Delete Confirmation"
         Message = sMessageText
-        Severity = CALNENIX.API.Core.Validation.IssueSeverityEnum.Confirmation
+        Severity = CALNENIX.API.Core.Validation.IssueSeverityEnum.Question
 
         Dim iResponse As New CALNENIX.API.Core.Validation.IssueResponse(CALNENIX.API.Core.Validation.StandardResponseEnum.Yes, True, "Delete all issues")
         Me.Responses.Add(iResponse)

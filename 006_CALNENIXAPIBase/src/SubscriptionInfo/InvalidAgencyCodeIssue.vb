@@ -3,14 +3,14 @@ Namespace SubscriptionInfo
 
 
     ''' <summary>
-    ''' Critical issue whose message text is supplied by the caller.
+    ''' Error issue whose message text is supplied by the caller.
     ''' </summary>
     <Serializable()> _
     Public Class InvalidAgencyCodeIssue
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
-            MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, Message)
+            MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, Message)
         End Sub
 
         ''' <summary>

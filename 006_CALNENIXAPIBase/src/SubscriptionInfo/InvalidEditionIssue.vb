@@ -8,13 +8,13 @@ Namespace SubscriptionInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         ''' <summary>
-        ''' The message is fixed: Print, Digital or both must be selected. The issue is Critical and
+        ''' The message is fixed: Print, Digital or both must be selected. The issue is an Error and
         ''' needs no response.
         ''' </summary>
         Public Sub New(ByVal BusinessObject As IBusinessObject)
             MyBase.New(Nothing)
 
-            Me.Severity = IssueSeverityEnum.Critical
+            Me.Severity = IssueSeverityEnum.Error
             Me.ResponseRequired = False
             Me.Caption = "Invalid Edition Issue"
             Me.Message = "Subscription edition is not specified. either Print Edition or Digital Edition or Both has to be selected."

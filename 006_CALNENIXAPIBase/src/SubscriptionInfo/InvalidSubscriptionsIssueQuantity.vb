@@ -10,7 +10,7 @@ Public Class InvalidSubscriptionsIssueQuantity
     ''' the quantity must be above 20. The caption is set after the base constructor.
     ''' </summary>
     Public Sub New(ByVal BusinessObject As IBusinessObject)
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Critical, Nothing, False, "Quantity has to be greater than the sum of fulfilled, damaged, back issues and single copy quantities.")
+        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Error, Nothing, False, "Quantity has to be greater than the sum of fulfilled, damaged, back issues and single copy quantities.")
         Me.Caption = "Invalid Quantity Issue"
     End Sub
 

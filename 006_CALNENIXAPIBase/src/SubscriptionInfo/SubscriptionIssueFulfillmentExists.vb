@@ -8,13 +8,13 @@ Namespace SubscriptionInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         ''' <summary>
-        ''' The message is fixed and Critical, with no response required, so callers pass only the
+        ''' The message is fixed and an Error, with no response required, so callers pass only the
         ''' object.
         ''' </summary>
         Public Sub New(ByVal BusinessObject As IBusinessObject)
             MyBase.New(Nothing)
 
-            Me.Severity = IssueSeverityEnum.Critical
+            Me.Severity = IssueSeverityEnum.Error
             Me.ResponseRequired = False
             Me.Caption = "Subscription Issues have been fullifiled for product"
             Me.Message = "This subscription edition cannot be changed because Issues have already been fulfilled ."
