@@ -56,7 +56,7 @@ Namespace DataAccess
 			Return CType(List, Collections.ICollection).Count - 1
 		End Function
 
-		Public Sub Remove(ByVal Item As Interfaces.IRequest)
+		Public Sub Remove(ByVal Item As Interfaces.IRequest) Implements Interfaces.IRequestSet.Remove
 			Me.InnerList.Remove(Item)
 		End Sub
 

@@ -8,5 +8,6 @@ Namespace Interfaces
     Default ReadOnly Property Item(Index As Integer) As IRequest
     Function Add(Item As IRequest) As Integer
     Function Add(List As IRequestSet) As Integer
+    Sub Remove(Item As IRequest)
   End Interface
 End Namespace

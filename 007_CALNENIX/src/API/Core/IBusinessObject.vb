@@ -119,6 +119,8 @@ Namespace API.Core
         ''' </summary>
         Property Required(ByVal PropertyName As String) As Boolean
 
+        Property [ReadOnly](ByVal PropertyName As String) As Boolean
+
         ReadOnly Property RootObject() As IBusinessObject
 
         Property Guid() As String

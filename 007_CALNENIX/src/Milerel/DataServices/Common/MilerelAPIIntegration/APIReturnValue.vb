@@ -5,15 +5,15 @@ Namespace Global.Milerel.DataServices.Common.MilerelAPIIntegration
   ''' </summary>
   <Serializable()>
   Public Class APIReturnValue
-    Public Property Name As String
-    Public Property Value As Object
+    Public Property PropertyName As String
+    Public Property PropertyValue As Object
 
     Public Sub New()
     End Sub
 
     Public Sub New(ByVal Name As String, ByVal Value As Object)
-      Me.Name = Name
-      Me.Value = Value
+      Me.PropertyName = Name
+      Me.PropertyValue = Value
     End Sub
   End Class
 
