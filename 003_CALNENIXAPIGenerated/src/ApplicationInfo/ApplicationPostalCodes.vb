@@ -48,7 +48,7 @@ Namespace ApplicationInfo
 #End Region
 
 #Region " Public Properties "
-		Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IApplicationPostalCode
+		Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IApplicationPostalCode Implements CALNENIX.API.ApplicationInfo.IApplicationPostalCodes.Item
 			Get
 				' An index outside 0 to Count - 1 returns Nothing instead of throwing.
 				If nIndex >= 0 And nIndex < Me.Items.Count Then

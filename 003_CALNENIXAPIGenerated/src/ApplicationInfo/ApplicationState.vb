@@ -496,7 +496,7 @@ Public Class ApplicationState
     End Set
   End Property
 
-  Public Property CensusRegionString() As String
+  Public Property CensusRegionString() As String Implements IApplicationState.CensusRegionString
     Get
       Return Getter("CensusRegion", True)
     End Get
@@ -515,7 +515,7 @@ Public Class ApplicationState
     End Set
   End Property
 
-  Public Property CensusDivisionString() As String
+  Public Property CensusDivisionString() As String Implements IApplicationState.CensusDivisionString
     Get
       Return Getter("CensusDivision", True)
     End Get

@@ -593,7 +593,7 @@ Namespace CommitteeInfo
     ''' Item property.
     ''' </summary>
     ''' <remarks></remarks>
-    Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.CommitteeInfo.ICommitteeStructureDetail
+    Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.CommitteeInfo.ICommitteeStructureDetail Implements API.CommitteeInfo.ICommitteeStructureDetails.Item
       Get
         ' Any index below zero or at or past Count returns Nothing instead of throwing, so callers
         ' must check the result. And evaluates both sides, which costs nothing here because

@@ -108,7 +108,7 @@ Public Class CommitteeStructureMasters
 		Throw (New NotImplementedException(" GetCurrentCommitteeStructure is not implemeted in the generated layer.  Please use the base layer method."))
 	End Function
 
-	Public Overridable Function GetCurrentCommitteeStructure(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Int32) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster
+	Public Overridable Function GetCurrentCommitteeStructure(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Int32) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster Implements CALNENIX.API.CommitteeInfo.ICommitteeStructureMasters.GetCurrentCommitteeStructure
 		' Same as the overload above. It always throws here.
 		Throw (New NotImplementedException(" GetCurrentCommitteeStructure is not implemeted in the generated layer.  Please use the base layer method."))
 	End Function

@@ -41,7 +41,7 @@ Public Class CustomerBasisHistories
     End Sub
 
 #Region "Public properties and methods."
-    Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerBasisHistory Implements CALNENIX.API.CustomerInfo.ICustomerBasisHistories.Item
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerBasisHistory Implements CALNENIX.API.CustomerInfo.ICustomerBasisHistories.Item
         Get
             ' An out-of-range index returns Nothing instead of throwing, so callers must check the
             ' result.

@@ -79,7 +79,7 @@ Namespace CustomerInfo
 
 #Region "List object methods"
 
-        Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As ICustomerCommunicationEmergencyContact Implements ICustomerCommunicationEmergencyContacts.Item
+        Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As ICustomerCommunicationEmergencyContact Implements ICustomerCommunicationEmergencyContacts.Item
             Get
                 ' An out-of-range index returns Nothing instead of throwing. With three items,
                 ' Item(3) and Item(-1) both return Nothing, so callers must check the result.

@@ -57,7 +57,7 @@ Namespace CustomerInfo
             _ItemType = App.GetAPITypeForInterface(_ItemInterface)
         End Sub
 
-        Public Shadows ReadOnly Property Item(nIndex As Integer) As ICustomerActivityDocument
+        Default Public Shadows ReadOnly Property Item(nIndex As Integer) As ICustomerActivityDocument
             Get
                 ' An index outside 0 to Count - 1, including a negative one, returns Nothing
                 ' instead of throwing, so callers must check the result for Nothing.

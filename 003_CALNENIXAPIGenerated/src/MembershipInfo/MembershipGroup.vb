@@ -128,7 +128,7 @@ Namespace MembershipInfo
                 Setter("DefaultStartMask", Value)
             End Set
         End Property
-        Public Property DefaultStartMaskString() As String
+        Public Property DefaultStartMaskString() As String Implements IMembershipGroup.DefaultStartMaskString
             Get
                 Return CType(Getter("DefaultStartMask", True), String)
             End Get
@@ -147,7 +147,7 @@ Namespace MembershipInfo
                 Setter("DefaultEndMask", Value)
             End Set
         End Property
-        Public Property DefaultEndMaskString() As String
+        Public Property DefaultEndMaskString() As String Implements IMembershipGroup.DefaultEndMaskString
             Get
                 Return CType(Getter("DefaultEndMask", True), String)
             End Get

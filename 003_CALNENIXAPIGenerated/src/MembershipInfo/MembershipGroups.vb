@@ -60,7 +60,7 @@ Public Class MembershipGroups
 
 #Region " Properties "
 
-    Public ReadOnly Property Item(nIndex As Integer) As CALNENIX.API.MembershipInfo.IMembershipGroup Implements CALNENIX.API.MembershipInfo.IMembershipGroups.Item
+    Default Public ReadOnly Property Item(nIndex As Integer) As CALNENIX.API.MembershipInfo.IMembershipGroup Implements CALNENIX.API.MembershipInfo.IMembershipGroups.Item
         Get
             ' An out-of-range index returns Nothing instead of throwing. With three items, both
             ' Item(3) and Item(-1) return Nothing, so callers must check the result.

@@ -190,7 +190,7 @@ Public Class SalesForceAutomationSalesTerritoryMapping
 			Setter( "CensusRegionCode", Value)
         End Set
     End Property
-    Public Property CensusRegionCodeString As String
+    Public Property CensusRegionCodeString As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritoryMapping.CensusRegionCodeString
         Get
 			Return Getter( "CensusRegionCode", True)
         End Get
@@ -209,7 +209,7 @@ Public Class SalesForceAutomationSalesTerritoryMapping
 			Setter( "CensusDivisionCode", Value)
         End Set
     End Property
-    Public Property CensusDivisionCodeString As String
+    Public Property CensusDivisionCodeString As String Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritoryMapping.CensusDivisionCodeString
         Get
 			Return Getter( "CensusDivisionCode", True)
         End Get

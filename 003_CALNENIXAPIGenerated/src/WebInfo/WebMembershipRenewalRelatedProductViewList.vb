@@ -64,7 +64,7 @@ Public Class WebMembershipRenewalRelatedProductViewList
 
 #Region " IBusinessObject Implementation "
 
-    Public ReadOnly Property Item(ByVal nIndex As Integer) As IWebMembershipRenewalRelatedProductView Implements IWebMembershipRenewalRelatedProductViewList.Item
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IWebMembershipRenewalRelatedProductView Implements IWebMembershipRenewalRelatedProductViewList.Item
         Get
             ' Uses And, not AndAlso, so both bounds are always checked; that is harmless here. A
             ' negative or too-large index returns Nothing instead of throwing, so callers must

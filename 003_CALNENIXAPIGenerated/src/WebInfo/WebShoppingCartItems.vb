@@ -1572,7 +1572,7 @@ Namespace WebInfo
             Throw New NotImplementedException(" GetProductInfo is not implemeted in the generated layer.  Please use the base layer method.")
         End Function
 
-        Public Overridable Shadows Function GetProductInfo(ByVal ProductId As Long, ByVal QualifiedRateStructures As String) As API.WebInfo.ICalmedorWebProductView
+        Public Overridable Shadows Function GetProductInfo(ByVal ProductId As Long, ByVal QualifiedRateStructures As String) As API.WebInfo.ICalmedorWebProductView Implements API.WebInfo.IWebShoppingCartItems.GetProductInfo
             Throw New NotImplementedException(" GetProductInfo is not implemeted in the generated layer.  Please use the base layer method.")
         End Function
 

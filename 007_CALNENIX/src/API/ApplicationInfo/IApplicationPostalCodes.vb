@@ -9,5 +9,6 @@ Namespace API.ApplicationInfo
     Overloads Function AddNew() As CALNENIX.API.ApplicationInfo.IApplicationPostalCode
     Function CreateNew() As CALNENIX.API.ApplicationInfo.IApplicationPostalCode
     Overloads Sub Remove(ByVal Item As CALNENIX.API.ApplicationInfo.IApplicationPostalCode)
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.ApplicationInfo.IApplicationPostalCode
   End Interface
 End Namespace

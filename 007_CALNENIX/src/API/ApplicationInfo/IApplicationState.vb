@@ -17,5 +17,7 @@ Namespace API.ApplicationInfo
     Property CensusRegion() As CALNENIX.API.Core.ICode
     Property CensusDivision() As CALNENIX.API.Core.ICode
     ReadOnly Property ApplicationCountry() As CALNENIX.API.ApplicationInfo.IApplicationCountries
+    Property CensusRegionString() As String
+    Property CensusDivisionString() As String
   End Interface
 End Namespace

@@ -9,5 +9,6 @@ Namespace API.CommitteeInfo
     Function CreateNew() As CALNENIX.API.CommitteeInfo.ICommitteeStructureDetail
     Overloads Sub Remove(ByVal Item As CALNENIX.API.CommitteeInfo.ICommitteeStructureDetail)
     Function [New]() As CALNENIX.API.CommitteeInfo.ICommitteeStructureDetail
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.CommitteeInfo.ICommitteeStructureDetail
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.CommitteeInfo
   ''' </summary>
   Public Interface ICommitteeStructureMasters
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Function GetCurrentCommitteeStructure(ByVal CommitteeMasterCustomer As String, ByVal CommitteeSubCustomer As Integer) As CALNENIX.API.CommitteeInfo.ICommitteeStructureMaster
   End Interface
 End Namespace

@@ -27,5 +27,7 @@ Namespace API.MembershipInfo
     ReadOnly Property Products() As CALNENIX.API.ProductInfo.IProducts
     ReadOnly Property IsProductsExistsForMemberGroup() As Boolean
     Property IncludeInMemberCountsFlag() As Boolean
+    Property DefaultStartMaskString() As String
+    Property DefaultEndMaskString() As String
   End Interface
 End Namespace

@@ -47,5 +47,7 @@ Namespace API.SalesForceAutomationInfo
     Property CustomerClassCodeString() As String
     Property CustomerDemographicCodeString() As String
     Property CustomerDemographicSubcodeString() As String
+    Property CensusRegionCodeString() As String
+    Property CensusDivisionCodeString() As String
   End Interface
 End Namespace

@@ -8,5 +8,6 @@ Namespace API.WebInfo
     Function GetBaseCurrencyCode() As String
     Function GetCurrencySymbol(ByVal CurrencyCode As String) As String
     Function GetRateStructureDescription(ByVal RateStructure As String) As String
+    Function GetProductInfo(ByVal ProductId As Long, ByVal QualifiedRateStructures As String) As CALNENIX.API.WebInfo.ICalmedorWebProductView
   End Interface
 End Namespace
