@@ -234,7 +234,7 @@ Namespace AwardInfo
 		End Sub
 
 		Public Overrides Function IsReviewerExists(MasterCustomerId As String, SubCustomerId As Integer) As Boolean
-			Return (From review In Reviewers
+			Return (From review As IAwardProgramReviewer In Reviewers
 							Where review.MasterCustomerId = MasterCustomerId AndAlso review.SubCustomerId = SubCustomerId).FirstOrDefault Is Nothing = False
 		End Function
 
@@ -265,7 +265,7 @@ Namespace AwardInfo
 				Dim ReturnValue As Boolean = False
 				Dim ComparisonOperator As Hashtable
 				'Check whether the review stage exist in current Container or not
-				ReturnValue = (From obj In Me.Container
+				ReturnValue = (From obj As IAwardProgramAwardReviewProcess In Me.Container
 											Where obj.ReviewStageCodeString = ReviewStageCodeString
 											Select obj).Count > 1
 
@@ -292,7 +292,7 @@ Namespace AwardInfo
 			' only saved rows for the award are read.
 			If Me.ParentObject IsNot Nothing AndAlso TypeOf Me.ParentObject Is IAwardProgram Then
 				Dim Program As IAwardProgram = CType(Me.ParentObject, IAwardProgram)
-				Return (From Obj In Program.ReviewProcessList
+				Return (From Obj As IAwardProgramAwardReviewProcess In Program.ReviewProcessList
 								Select Obj.SortOrder).Max
 			Else
 				Return AwardCommon.ExecuteSQLAndReturnSingleValue(Of Integer)(String.Format("SELECT ISNULL(MAX(SORT_ORDER),0) MAX_SORT_ORDER FROM AWD_PROGRAM_AWARD_REVIEW_PROCESS WHERE AWARD_ID = {0}", Me.AwardId))

@@ -165,7 +165,7 @@ Namespace AwardInfo
 				Dim Process As IAwardProgramAwardReviewProcess = CType(Me.ParentObject, IAwardProgramAwardReviewProcess)
 				' With a review-stage parent, in-memory siblings count. Otherwise saved rows for
 				' this award and stage are read.
-				Return (From Obj In Process.ReviewerQuestions
+				Return (From Obj As IAwardProgramAwardScoringQuestion In Process.ReviewerQuestions
 								Select Obj.SortOrder).Max
 			Else
 				Return AwardCommon.ExecuteSQLAndReturnSingleValue(Of Integer)(String.Format("SELECT ISNULL(MAX(SORT_ORDER),0) MAX_SORT_ORDER FROM AWD_PROGRAM_AWARD_SCORING_QUESTION WHERE AWARD_ID={0} AND AWD_PROGRAM_AWARD_REVIEW_PROCESS_ID = {1}", Me.AwardId, Me.AwardProgramAwardReviewProcessId))

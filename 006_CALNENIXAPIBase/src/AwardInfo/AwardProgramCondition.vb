@@ -86,7 +86,7 @@ Namespace AwardInfo
 				Dim Program As IAwardProgram = CType(Me.ParentObject, IAwardProgram)
 				' With a program parent, in-memory siblings count. Otherwise saved rows for the
 				' award are read, giving 0 when there are none.
-				Return (From Obj In Program.Conditions
+				Return (From Obj As IAwardProgramCondition In Program.Conditions
 								Select Obj.SortOrder).Max
 			Else
 				Return AwardCommon.ExecuteSQLAndReturnSingleValue(Of Integer)(String.Format("SELECT ISNULL(MAX(SORT_ORDER),0) MAX_SORT_ORDER FROM AWD_PROGRAM_CONDITION WHERE AWARD_ID = {0}", Me.AwardId))

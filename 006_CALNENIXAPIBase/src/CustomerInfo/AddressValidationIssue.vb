@@ -15,7 +15,9 @@ Public Class AddressValidationIssue
                    ByVal cusAddressId As String, ByVal sErrorDescr As String, _
                    ByVal preMessage As String, ByVal response As CALNENIX.Server.CDQP.Messages.ValidateAddressResponse, _
                    ByVal UniqueKeyAdd As String)
-        MyBase.New(oBusinessObject, , IssueCodeEnum.Information, "", sErrorDescr, False, "", 500, -1)
+        ' The key is the parent-qualified address id built by GetAdditionalKey.
+        MyBase.New(oBusinessObject, UniqueKeyAdd)
+        Me.Message = preMessage & sErrorDescr
 
         ' Starts with an empty override code and the selection already set to "Yes".
         Me.UserOverrideCode = ""
@@ -30,12 +32,6 @@ Public Class AddressValidationIssue
         Me.SystemAddressState = response.SystemAddressProvince
         Me.SystemAddressPostalCode = response.SystemAddressPostalCode
 
-
-        ' Links the issue to the address by its id.
-        Me.ContextObjectUniqueKey = cusAddressId
-
-        ' Holds the parent-qualified key built by GetAdditionalKey.
-        MyBase.MultiAddressIssueKey = UniqueKeyAdd
 
     End Sub
 

@@ -720,7 +720,7 @@ Namespace CustomerInfo
                         ' label keeps it. For example, if the customer was "Smith" and a detail
                         ' was "Smith", the detail follows the change, while a detail labelled
                         ' "Smith Ltd" stays as it is.
-                        If StringsEqual(Me.OriginalLabelName, oCustomerAddressDetail.OriginalLabelName) Then
+                        If StringsEqual(Me.GetOriginalPropertyValue("LabelName"), oCustomerAddressDetail.GetOriginalPropertyValue("LabelName")) Then
                             oCustomerAddressDetail.LabelName = Me.LabelName
                         End If
 

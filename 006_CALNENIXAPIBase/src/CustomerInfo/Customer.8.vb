@@ -446,7 +446,7 @@ Namespace CustomerInfo
 		Public Overrides ReadOnly Property ParentActivities() As IEnumerable(Of ICustomerActivity)
 			Get
 				' Top-level activities are the ones whose parent id is 0.
-				Return From acts In Activities.Cast(Of ICustomerActivity) Where acts.ParentCustomerActivityId = 0
+				Return From acts In Activities.Cast(Of ICustomerActivity) Where acts.ParentActivityId = 0
 			End Get
 		End Property
 
@@ -464,7 +464,7 @@ Namespace CustomerInfo
 							Dim SelectedActivity As ICustomerActivities = DirectCast(GetCollection(NamespaceEnum.CustomerInfo, "CustomerActivities"), ICustomerActivities)
 							SelectedActivity.Filter.Add("CustomerActivityId", SelectedActivityId)
 							SelectedActivity.Fill()
-							_AllRelatedActivities.Merge(SelectedActivity)
+							DirectCast(_AllRelatedActivities, BusinessObjectCollection).BulkLoad(DirectCast(SelectedActivity, BusinessObjectCollection))
 						End If
 					End If
 				End If

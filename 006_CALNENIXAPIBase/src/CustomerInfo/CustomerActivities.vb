@@ -38,7 +38,7 @@ Namespace CustomerInfo
             Else
                 Dim thisActivity As API.CustomerInfo.ICustomerActivity
                 thisActivity = AddNew()
-                thisActivity.Subsystem = CType(thisActivity.Subsystem.List("MRM"), API.ApplicationInfo.IApplicationCode).ToCodeObject
+                thisActivity.Subsystem = thisActivity.Subsystem.List("MRM").ToCodeObject
                 Return thisActivity
             End If
             Return Nothing

@@ -203,7 +203,7 @@ Public Class CustomerHousehold
 
         ' Nothing changes when the member is already head.
         If Not String.Equals(ToBeNewHOH.HouseholdRoleCodeString, "HEAD_OF_HOUSEHOLD") Then
-            For Each OldHOH In From Member In Me.Members Where Member.HouseholdRoleCodeString = "HEAD_OF_HOUSEHOLD" AndAlso Member.ActiveFlag = True Select Member
+            For Each OldHOH In From Member As ICustomerHouseholdMember In Me.Members Where Member.HouseholdRoleCodeString = "HEAD_OF_HOUSEHOLD" AndAlso Member.ActiveFlag = True Select Member
                 OldHOH.HouseholdRoleCodeString = "HOUSEHOLD_MEMBER"
             Next
             ToBeNewHOH.HouseholdRoleCodeString = "HEAD_OF_HOUSEHOLD"

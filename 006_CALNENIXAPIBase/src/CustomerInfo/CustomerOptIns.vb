@@ -53,18 +53,18 @@ Namespace CustomerInfo
                             .OptionTypeCode.Code = objUnSubOpt.OptionTypeCode
                             ' Each read-only field is unlocked only long enough to copy its value,
                             ' then locked again, so callers still cannot edit it.
-                            .SetReadOnly("OptionShortName", False)
+                            .ReadOnly("OptionShortName") = False
                             .OptionShortNameString = objUnSubOpt.OptionShortName
-                            .SetReadOnly("OptionShortName", True)
-                            .SetReadOnly("OptionShortSubName", False)
+                            .ReadOnly("OptionShortName") = True
+                            .ReadOnly("OptionShortSubName") = False
                             .OptionShortSubNameString = objUnSubOpt.OptionShortSubname
-                            .SetReadOnly("OptionShortSubName", True)
-                            .SetReadOnly("ProductId", False)
+                            .ReadOnly("OptionShortSubName") = True
+                            .ReadOnly("ProductId") = False
                             .ProductId = Convert.ToInt64(objUnSubOpt.ProductId)
-                            .SetReadOnly("ProductId", True)
-                            .SetReadOnly("OptionDescription", False)
+                            .ReadOnly("ProductId") = True
+                            .ReadOnly("OptionDescription") = False
                             .OptionDescription = objUnSubOpt.OptionDescription
-                            .SetReadOnly("OptionDescription", True)
+                            .ReadOnly("OptionDescription") = True
                         End With
                     End If
                 End If

@@ -433,10 +433,10 @@ Namespace MarketingInfo
                     If Me.SendToLyrisFlag Then
 
                         'See if LyrisSegmentName is changed 
-                        Me.LyrisSegmentNameIssue.Assert(Not Utilities.StringsEqual(strOldValue, Value), Me)
+                        LyrisSegmentNameIssue.Assert(Not Utilities.StringsEqual(strOldValue, Value), Me)
 
 
-                        Dim objIssue As CALNENIX.API.Core.Validation.IIssue = Me.ValidationIssues(Me.LyrisSegmentNameIssue.GetKey(Me))
+                        Dim objIssue As CALNENIX.API.Core.Validation.IIssue = Me.ValidationIssues(LyrisSegmentNameIssue.GetKey(Me))
 
 
                         If Not objIssue Is Nothing Then

@@ -116,7 +116,7 @@ Namespace MarketingInfo
             If IsNewObjectFlag OrElse IsPropertyValueChanged("QualifiesForFreeShippingFlag") OrElse CType(Me.Details, CALNENIX.API.Core.IBusinessObjectCollection).IsDirty Then
                 ' Only INV lines with a resolved product are checked. Unresolved products are
                 ' flagged by the detail line's own validation.
-                InvalidPropertyValueIssue.Assert(Not (From dtl In Me.Details Where dtl.SubsystemString = "INV" AndAlso Not dtl.ProductInfo Is Nothing AndAlso dtl.ProductInfo.EligibleForFreeShipping = False).FirstOrDefault() Is Nothing,
+                InvalidPropertyValueIssue.Assert(Not (From dtl As IMarketingMarketDetail In Me.Details Where dtl.SubsystemString = "INV" AndAlso Not dtl.ProductInfo Is Nothing AndAlso dtl.ProductInfo.EligibleForFreeShipping = False).FirstOrDefault() Is Nothing,
                     Me, "FreeShippingFlag", "The market code has been defined for product(s) not eligible for free shipping; therefore, the market code cannot be defined as qualified for free shipping.")
             Else
                 InvalidPropertyValueIssue.Assert(False,

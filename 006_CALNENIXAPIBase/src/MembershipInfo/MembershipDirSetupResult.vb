@@ -143,7 +143,7 @@ Namespace MembershipInfo
         Private Function GetMaxSortOrder() As Integer
             If Me.ParentObject IsNot Nothing AndAlso TypeOf Me.ParentObject Is IMembershipDirSetup Then
                 Dim oDirSetup As IMembershipDirSetup = CType(Me.ParentObject, IMembershipDirSetup)
-                Return (From param In oDirSetup.ResultParameterList Select param.SortOrder).Max()
+                Return (From param As IMembershipDirSetupResult In oDirSetup.ResultParameterList Select param.SortOrder).Max()
             Else
                 Dim strSq As String = String.Format("SELECT ISNULL(MAX(SORT_ORDER),0) MAX_SORT_ORDER FROM MBR_DIR_SETUP_RESULT WHERE MBR_DIR_SETUP_ID = {0}", MembershipDirSetupId)
                 Return AwardInfo.AwardCommon.ExecuteSQLAndReturnSingleValue(Of Integer)(strSq)

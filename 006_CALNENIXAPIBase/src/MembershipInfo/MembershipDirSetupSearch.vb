@@ -146,7 +146,7 @@ Namespace MembershipInfo
                 Dim oDirSetup As IMembershipDirSetup = CType(Me.ParentObject, IMembershipDirSetup)
                 ' Same rule as for result rows: the in-memory list under a setup parent, otherwise
                 ' the database maximum with 0 when empty.
-                Return (From param In oDirSetup.SearchParameterList Select param.SortOrder).Max()
+                Return (From param As IMembershipDirSetupSearch In oDirSetup.SearchParameterList Select param.SortOrder).Max()
             Else
                 Dim strSq As String = String.Format("SELECT ISNULL(MAX(SORT_ORDER),0) MAX_SORT_ORDER FROM MBR_DIR_SETUP_SEARCH WHERE MBR_DIR_SETUP_ID = {0}", MembershipDirSetupId)
                 Return AwardInfo.AwardCommon.ExecuteSQLAndReturnSingleValue(Of Integer)(strSq)

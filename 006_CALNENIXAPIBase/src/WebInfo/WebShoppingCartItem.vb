@@ -216,7 +216,7 @@ Public Class WebShoppingCartItem
                 Return total
             End If
             Dim wishList As IWebShoppingCartItems = DirectCast(Me.Container, IWebShoppingCartItems)
-            total = Aggregate item In wishList Where (item.RelatedWebShoppingCartItemId = WebShoppingCartItemId Or item.WebShoppingCartItemId = WebShoppingCartItemId) And item.MbrSubBenefitFlag = False Into Sum(CDec(item.YourPrice))
+            total = Aggregate item As IWebShoppingCartItem In wishList Where (item.RelatedWebShoppingCartItemId = WebShoppingCartItemId Or item.WebShoppingCartItemId = WebShoppingCartItemId) And item.MbrSubBenefitFlag = False Into Sum(CDec(item.YourPrice))
             Return total
 
         End Get
