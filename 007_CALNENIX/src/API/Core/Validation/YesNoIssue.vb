@@ -18,6 +18,24 @@ Namespace API.Core.Validation
             ' issue per business object.
             MyBase.New(Businessobject, AdditionalKey, IssueSeverityEnum.Question, Reference, True, "", New String() {})
             AddResponses()
+            ApplyIssueAttributes()
+        End Sub
+
+        ''' <summary>
+        ''' A class that states its question by a ValidationIssue attribute takes caption and message
+        ''' from it, and its responses from its ValidationIssueOption attributes when it has any.
+        ''' </summary>
+        Private Sub ApplyIssueAttributes()
+            Dim info = CType(Attribute.GetCustomAttribute(Me.GetType(), GetType(ValidationIssues.ValidationIssueAttribute)), ValidationIssues.ValidationIssueAttribute)
+            If info IsNot Nothing Then
+                Caption = info.Caption
+                Message = info.Message
+            End If
+            Dim options = Attribute.GetCustomAttributes(Me.GetType(), GetType(ValidationIssues.ValidationIssueOptionAttribute))
+            If options.Length > 0 Then Responses.Clear()
+            For Each opt As ValidationIssues.ValidationIssueOptionAttribute In options
+                Responses.Add(New IssueResponse(opt.Value, Nothing, opt.Description))
+            Next
         End Sub
 
         ''' <summary>
