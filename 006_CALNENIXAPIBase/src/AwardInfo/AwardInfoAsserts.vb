@@ -204,6 +204,11 @@ Namespace AwardInfo
     Partial Public Class AwardPaymentRequiredYesNoIssueBase
         Inherits YesNoIssue
 
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Message = "The award has a product. Turning Payment Required off also clears the product. Do you want to continue?"
+        End Sub
+
         Public Shared Shadows Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", businessobject.Guid, GetType(AwardPaymentRequiredYesNoIssueBase).FullName)
         End Function
@@ -329,6 +334,11 @@ Namespace AwardInfo
     <Serializable()>
     Partial Public Class AwardMasterFlagChangeYesNoIssueBase
         Inherits YesNoIssue
+
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal PropertyName As String)
+            MyBase.New(BusinessObject, PropertyName)
+            Message = $"Active award programs belong to this award. Do you want to change {PropertyName} on them as well?"
+        End Sub
 
         Public Shared Shadows Function GetKey(BusinessObject As IBusinessObject, PropertyName As String) As String
             Return String.Format("{0}:{1}:{2}", businessobject.Guid, GetType(AwardMasterFlagChangeYesNoIssueBase).FullName, PropertyName)

@@ -254,6 +254,10 @@ Namespace CallCenterInfo
     Partial Public Class DuplicateStaffAssignment
         Inherits Validation.IssueBase
 
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.CallCenterInfo.ICallCenterStaffAssignment)
+            MyBase.New(CType(BusinessObject, IBusinessObject), String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, "The staff user is already assigned to this call topic and subcode.")
+        End Sub
+
         ''' <summary>
         ''' Casts to IBusinessObject, so the assignment must also implement that interface. The key
         ''' follows the same "{guid}:{full type name}:" format as the other issues.

@@ -10,6 +10,10 @@ Namespace CustomerInfo
   Partial Public Class BadAddressIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
 
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+      MyBase.New(BusinessObject, String.Empty)
+    End Sub
+
 #Region " Shared Functions "
 
     ''' <summary>

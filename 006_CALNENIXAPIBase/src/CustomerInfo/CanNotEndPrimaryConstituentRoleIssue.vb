@@ -2,6 +2,11 @@ Namespace CustomerInfo
   <Serializable()> _
   Partial Public Class CanNotEndPrimaryConstituentRoleIssue
     Inherits API.Core.Validation.YesNoIssue
+
+    Public Sub New(ByVal BusinessObject As API.Core.IBusinessObject)
+      MyBase.New(BusinessObject, String.Empty)
+      Message = "The primary constituent role has an end date. Do you want to keep the end date?"
+    End Sub
 #Region "Shared Methods"
     ''' <summary>
     ''' The key is the object Guid, a colon, this type's full name and a trailing colon, so there is

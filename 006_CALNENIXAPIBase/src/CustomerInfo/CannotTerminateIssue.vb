@@ -3,6 +3,11 @@ Namespace CustomerInfo
 Partial Public Class CannotTerminateIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
 
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Message = "The termination date is set but the volunteer status is not TERMINATED. Do you want to terminate the volunteer?"
+    End Sub
+
     ''' <summary>
     ''' One key per object, with an empty suffix.
     ''' </summary>

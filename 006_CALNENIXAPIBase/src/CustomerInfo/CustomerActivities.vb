@@ -34,7 +34,7 @@ Namespace CustomerInfo
             Dim CheckContactTrackingCode As Boolean = CachedApplicationData.ApplicationDataCache.ApplicationCode("CUS", "ACTIVITY", "CONTACTTRACKING") Is Nothing OrElse _
                                                       CachedApplicationData.ApplicationDataCache.ApplicationCode("CUS", "ACTIVITY", "CONTACTTRACKING").ActiveFlag = False
             If CheckContactTrackingCode Then
-                Validation.ContactTrackingInactiveCodeIssue.Assert(CheckContactTrackingCode, Me)
+                ContactTrackingInactiveCodeIssue.Assert(CheckContactTrackingCode, Me)
             Else
                 Dim thisActivity As API.CustomerInfo.ICustomerActivity
                 thisActivity = AddNew()
@@ -71,7 +71,7 @@ Namespace CustomerInfo
             If CanDelete(Me.Item(index)) AndAlso Me.Item(index).CanDelete Then
                 MyBase.RemoveItem(index)
             Else
-                Validation.DeleteOfSystemActivityNotAllowedIssue.Assert(True, ValidationIssues, Me.Item(index))
+                DeleteOfSystemActivityNotAllowedIssue.Assert(True, ValidationIssues, Me.Item(index))
             End If
         End Sub
 

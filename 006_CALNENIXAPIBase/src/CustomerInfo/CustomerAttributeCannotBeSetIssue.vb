@@ -3,6 +3,10 @@ Namespace CustomerInfo
 Partial Public Class CustomerAttributeCannotBeSetIssue
     Inherits CALNENIX.API.Core.Validation.IssueBase
 
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomer, ByVal AttributeName As String)
+        MyBase.New(BusinessObject, AttributeName, CALNENIX.API.Core.Validation.IssueSeverityEnum.Error, Nothing, False, $"{AttributeName} cannot be set for this customer.")
+    End Sub
+
     ''' <summary>
     ''' Keyed per attribute name, so issues for different attributes on one customer are added and
     ''' cleared independently.

@@ -3,6 +3,10 @@ Namespace CustomerInfo
 Partial Public Class CustomerIDIsNotAValidCustomerIssue
     Inherits CALNENIX.API.Core.Validation.IssueBase
 
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal MasterCustomerID As String, ByVal SubCustomerID As Integer)
+        MyBase.New(BusinessObject, String.Empty, CALNENIX.API.Core.Validation.IssueSeverityEnum.Error, Nothing, False, $"{MasterCustomerID}-{SubCustomerID} is not a valid customer.")
+    End Sub
+
     ''' <summary>
     ''' Key is the object's Guid plus the type name with an empty suffix. The clearing branch of
     ''' Assert removes by this key.

@@ -147,6 +147,10 @@ Namespace CustomerInfo
     Public Class NoGoodPrimaryAddressFoundIssue
         Inherits Core.Validation.IssueBase
 
+        Public Sub New(ByVal Customer As CALNENIX.API.CustomerInfo.ICustomer)
+            MyBase.New(Customer, String.Empty, Core.Validation.IssueSeverityEnum.Error, Nothing, False, "No good address was found to be the customer's primary address.")
+        End Sub
+
         ''' <summary>
         ''' The key is built from the customer, not from one of its addresses.
         ''' </summary>
@@ -305,6 +309,11 @@ Subsystem:="CUS")>
     Public Class DuplicatePrimaryCommunicationMethodSpecifiedIssue
         Inherits Core.Validation.YesNoIssue
 
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerCommunication)
+            MyBase.New(BusinessObject, String.Empty)
+            Message = "The customer already has a primary record of this communication type. Do you want to make this record primary instead?"
+        End Sub
+
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerCommunication) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(DuplicatePrimaryCommunicationMethodSpecifiedIssue).FullName)
         End Function
@@ -373,6 +382,10 @@ Subsystem:="CUS")>
     <Serializable()> _
     Public Class CustomerIDIsAlreadyAssignedToAnotherCustomerIssue
         Inherits Core.Validation.IssueBase
+
+        Public Sub New(ByVal BusinessObject As Core.IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty, Core.Validation.IssueSeverityEnum.Error, Nothing, False, "The customer ID is already assigned to another customer.")
+        End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomer) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(CustomerIDIsAlreadyAssignedToAnotherCustomerIssue).FullName)
@@ -553,6 +566,10 @@ Subsystem:="CUS")>
 	Public Class MarkAddressAsBillToORShipToIssue
 		Inherits CustomerYesNoIssueBase
 
+		Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail, ByVal AddressType As String, ByVal ChangeToBillTo As Boolean)
+			MyBase.New(CType(BusinessObject, Core.BusinessObject), AddressType, ChangeToBillTo)
+		End Sub
+
 		''' <summary>
 		''' A third key segment keeps the Bill To and Ship To prompts for one address apart, e.g.
 		''' "&lt;Guid&gt;:CALNENIX.API.Base.CustomerInfo.MarkAddressAsBillToORShipToIssue:Bill To".
@@ -609,6 +626,11 @@ Subsystem:="CUS")>
     <Serializable()> _
     Public Class CreateMultipleLinksToPrimaryAddressIssue
         Inherits CustomerYesNoIssueBase
+
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail, ByVal CompanyMasterCustomerID As String, ByVal CompanySubCustomerID As Integer, ByVal CompanyLabelName As String)
+            MyBase.New(CType(BusinessObject, Core.BusinessObject))
+            Message = $"The primary address of {CompanyLabelName} ({CompanyMasterCustomerID}-{CompanySubCustomerID}) is already linked. Do you want to link it to this customer as well?"
+        End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerAddressDetail) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(CreateMultipleLinksToPrimaryAddressIssue).FullName)

@@ -172,6 +172,10 @@ Namespace CustomerInfo
     Partial Public Class CommunicationRecordAlreadyExistsIssue
         Inherits IssueBase
 
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.CustomerInfo.ICustomerCommunication)
+            MyBase.New(BusinessObject, , IssueSeverityEnum.Error, Nothing, False, "A communication record of this type and location already exists for the customer.")
+        End Sub
+
         Public Shared Function GetKey(BusinessObject As CALNENIX.API.CustomerInfo.ICustomerCommunication) As String
             Return $"{BusinessObject.Guid}:{GetType(CommunicationRecordAlreadyExistsIssue).FullName}:"
         End Function
@@ -219,6 +223,14 @@ Namespace CustomerInfo
     <ValidationIssueOption(StandardResponseEnum.Yes, "Yes")>
     Partial Public Class DuplicateCustomerMatchesFoundIssue
         Inherits CustomerYesNoIssueBase
+
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal DuplicateCustomerIds As String, ByVal Message As String, ByVal DuplicatesCount As Integer, ByVal FirstCustomer As String)
+            MyBase.New(CType(BusinessObject, BusinessObject))
+            _DuplicateCustomerIds = DuplicateCustomerIds
+            _DuplicatesCount = DuplicatesCount
+            _FirstCustomer = FirstCustomer
+            Me.Message = Message
+        End Sub
 
         Private _DuplicateCustomerIds As String
         Private _CutomerIdToBeUsed As String
@@ -755,6 +767,11 @@ Namespace CustomerInfo
     Partial Public Class UpdateSubCustomerStatusToReflectMasterCustomerStatusIssue
         Inherits CustomerYesNoIssueBase
 
+        Public Sub New(ByVal Customer As CALNENIX.API.CustomerInfo.ICustomer)
+            MyBase.New(CType(Customer, BusinessObject))
+            Message = "The master customer's status has changed. Do you want the sub customers to take the same status?"
+        End Sub
+
         ''' <summary>
         ''' This uses the same Guid and type-name key format as the other issues, so Assert can
         ''' clear the issue it raised.
@@ -828,6 +845,10 @@ Namespace CustomerInfo
     Partial Public Class ValueShouldBeGreaterOrEqualIssue
         Inherits IssueBase
 
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Value1 As String, ByVal Value2 As String)
+            MyBase.New(BusinessObject, , IssueSeverityEnum.Error, Nothing, False, $"{Value1} should be greater than or equal to {Value2}.")
+        End Sub
+
         Public Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return $"{BusinessObject.Guid}:{GetType(ValueShouldBeGreaterOrEqualIssue).FullName}:"
         End Function
@@ -852,6 +873,10 @@ Namespace CustomerInfo
     <Serializable>
     Partial Public Class CustomerIDIsNotAValidCompanyIssue
         Inherits IssueBase
+
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal CompanyMasterCustomerID As String, ByVal CompanySubCustomerID As Integer)
+            MyBase.New(BusinessObject, , IssueSeverityEnum.Error, Nothing, False, $"{CompanyMasterCustomerID}-{CompanySubCustomerID} is not a valid company.")
+        End Sub
 
         Public Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return $"{BusinessObject.Guid}:{GetType(CustomerIDIsNotAValidCompanyIssue).FullName}:"

@@ -3,6 +3,11 @@ Namespace CustomerInfo
   Partial Public Class DissolveHouseholdConfirmationIssue
     Inherits API.Core.Validation.YesNoIssue
 
+    Public Sub New(ByVal BusinessObject As API.Core.IBusinessObject)
+      MyBase.New(BusinessObject, String.Empty)
+      Message = "Dissolving the household makes its members inactive. Do you want to continue?"
+    End Sub
+
 #Region "Shared Methods"
     ''' <summary>
     ''' The key is per object, so only one dissolve confirmation is tracked for each business

@@ -158,6 +158,10 @@ Namespace CustomerInfo
     <Core.ValidationIssues.ValidationIssueOption(Core.Validation.StandardResponseEnum.No, "No")> _
     Partial Public Class CusCommunicationPreferenceDetailsIssue : Inherits YesNoIssue
 
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+        End Sub
+
         ''' <summary>
         ''' Yes/No prompt whose caption, message, subsystem "CUS" and Yes and No responses come from
         ''' the class attributes, not from Assert.
@@ -282,6 +286,11 @@ Namespace CustomerInfo
     End Class
 
     <Serializable()> Partial Public Class IsValidPrimaryRelationShip : Inherits CustomerYesNoIssueBase
+
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strMessage As String)
+            MyBase.New(CType(BusinessObject, Core.BusinessObject))
+            Message = strMessage
+        End Sub
         ''' <summary>
         ''' Yes/No prompt whose text comes from the caller through strMessage.
         ''' </summary>
@@ -301,6 +310,11 @@ Namespace CustomerInfo
     End Class
 
     <Serializable()> Partial Public Class IsCustomerSave : Inherits CustomerYesNoIssueBase
+
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strMessage As String)
+            MyBase.New(CType(BusinessObject, Core.BusinessObject))
+            Message = strMessage
+        End Sub
         ''' <summary>
         ''' Yes/No prompt whose text comes from the caller through strMessage.
         ''' </summary>
@@ -582,6 +596,11 @@ Namespace CustomerInfo
 
     <Serializable()> Partial Public Class AnotherCommitteeExistWithSamePrirityIssue : Inherits CustomerYesNoIssueBase
 
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Priority As Integer)
+            MyBase.New(CType(BusinessObject, Core.BusinessObject))
+            Message = $"Another committee already has priority {Priority}. Do you want to continue?"
+        End Sub
+
         ''' <summary>
         ''' Yes/No prompt about another committee having the same priority.
         ''' </summary>
@@ -606,6 +625,11 @@ Namespace CustomerInfo
     End Class
 
     <Serializable()> Partial Public Class MarkLinkedAddressAsBadIssue : Inherits CustomerYesNoIssueBase
+
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strMessage As String)
+            MyBase.New(CType(BusinessObject, Core.BusinessObject))
+            Message = strMessage
+        End Sub
 
         ''' <summary>
         ''' Yes/No prompt about marking a linked address as bad, with text from the caller.
@@ -653,6 +677,11 @@ Namespace CustomerInfo
     End Class
 
     <Serializable()> Partial Public Class DuplicateMatchFunctionActiveIssue : Inherits Core.Validation.YesNoIssue
+
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Message = "Another duplicate match function is active. Do you want to make this one active instead?"
+        End Sub
         ''' <summary>
         ''' Yes/No prompt built directly on Core.Validation.YesNoIssue rather than
         ''' CustomerYesNoIssueBase.

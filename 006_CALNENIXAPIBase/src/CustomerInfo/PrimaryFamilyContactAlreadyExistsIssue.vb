@@ -6,6 +6,12 @@ Namespace CustomerInfo
   Partial Public Class PrimaryFamilyContactAlreadyExistsIssue
     Inherits CustomerYesNoIssueBase
 
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strLastFirstName As String, ByVal strOldPrimaryContactName As String, ByVal strNewPrimaryContactName As String, ByVal strPrimaryFamilyContactCaption As String)
+      MyBase.New(CType(BusinessObject, BusinessObject))
+      Caption = strPrimaryFamilyContactCaption
+      Message = $"{strOldPrimaryContactName} is the primary family contact of {strLastFirstName}. Do you want {strNewPrimaryContactName} to be the primary family contact instead?"
+    End Sub
+
 #Region "Shared Methods"
     ''' <summary>
     ''' None of the contact names enter the key, so there is one issue per object whatever names

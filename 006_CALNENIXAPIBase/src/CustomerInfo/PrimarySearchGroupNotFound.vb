@@ -6,6 +6,10 @@ Namespace CustomerInfo
   Partial Public Class PrimarySearchGroupNotFound
     Inherits IssueBase
 
+    Public Sub New(ByVal BusinessObject As API.Core.IBusinessObject, ByVal CustomerName As String)
+      MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Error, Nothing, False, $"{CustomerName} has no primary search group; postal codes cannot be mapped to it.")
+    End Sub
+
 
     ''' <summary>
     ''' With Nothing, the Guid part is left blank, so the key keeps the type name but has no object

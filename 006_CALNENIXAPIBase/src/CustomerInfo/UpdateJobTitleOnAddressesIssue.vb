@@ -13,6 +13,11 @@ Namespace CustomerInfo
 Public Class UpdateJobTitleOnAddressesIssue
     Inherits CustomerYesNoIssueBase
 
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strMessage As String)
+        MyBase.New(CType(BusinessObject, BusinessObject))
+        If Not String.IsNullOrEmpty(strMessage) Then Message = strMessage
+    End Sub
+
     ''' <summary>
     ''' The key holds only the object's Guid and this type's name, so Remove finds the issue
     ''' whatever message was passed to Assert.

@@ -12,6 +12,11 @@ Namespace CustomerInfo
 <Serializable()> _
 Public Class UpdatePrimaryJobTitleOnCustomerIssue
     Inherits CustomerYesNoIssueBase
+
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strMessage As String)
+        MyBase.New(CType(BusinessObject, BusinessObject))
+        If Not String.IsNullOrEmpty(strMessage) Then Message = strMessage
+    End Sub
     ''' <summary>
     ''' Keyed by Guid and type name only, so Remove clears the issue whatever message it was added
     ''' with.

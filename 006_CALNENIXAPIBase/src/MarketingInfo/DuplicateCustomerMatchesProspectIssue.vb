@@ -5,6 +5,12 @@ Namespace MarketingInfo
     <Serializable()>
     Partial Public Class DuplicateCustomerMatchesProspectIssue
         Inherits Core.Validation.YesNoIssue
+
+        Public Sub New(ByVal BusinessObject As Core.IBusinessObject, ByVal DuplicateCustomerIds As String, ByVal Message As String)
+            MyBase.New(BusinessObject, String.Empty)
+            _DuplicateCustomerIds = DuplicateCustomerIds
+            Me.Message = Message
+        End Sub
         ''' <summary>
         ''' This field holds the duplicate CustomerIds 
         ''' </summary>

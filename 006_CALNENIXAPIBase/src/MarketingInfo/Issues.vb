@@ -459,6 +459,20 @@ Namespace MarketingInfo
   Partial Public Class ProspectAddressValidationIssue
     Inherits YesNoIssue
 
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal ProspectId As String, ByVal ErrorDescr As String, ByVal PreMessage As String, ByVal Response As CALNENIX.Server.CDQP.Messages.ValidateAddressResponse)
+      MyBase.New(BusinessObject, ProspectId)
+      Message = PreMessage & ErrorDescr
+      UserOverrideCode = ""
+      UserSelectionMade = "Yes"
+      SystemAddress1 = Response.SystemAddressAddress1
+      SystemAddress2 = Response.SystemAddressAddress2
+      SystemAddress3 = Response.SystemAddressAddress3
+      SystemAddress4 = Response.SystemAddressAddress4
+      SystemAddressCity = Response.SystemAddressCity
+      SystemAddressState = Response.SystemAddressProvince
+      SystemAddressPostalCode = Response.SystemAddressPostalCode
+    End Sub
+
     '****** User data
     Public Property UserAddress1 As String
     Public Property UserAddress2 As String
@@ -514,6 +528,11 @@ Namespace MarketingInfo
   <Serializable()> _
   Partial Public Class LyrisSegmentNameIssue
     Inherits Core.Validation.YesNoIssue
+
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+      MyBase.New(BusinessObject, String.Empty)
+      Message = "The Lyris segment name has changed. Do you want to keep the change?"
+    End Sub
 
     Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
       Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(LyrisSegmentNameIssue).FullName)

@@ -4,6 +4,10 @@ Namespace SubscriptionInfo
 Partial Public Class FulFillDateExisits
     Inherits CALNENIX.API.Core.Validation.IssueBase
 
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal DeletingType As String)
+        MyBase.New(BusinessObject, DeletingType, CALNENIX.API.Core.Validation.IssueSeverityEnum.Error, Nothing, False, $"The selected {DeletingType} cannot be removed because it has been fulfilled.")
+    End Sub
+
 
     ''' <summary>
     ''' DeletingType is part of the key, so one object can hold a separate issue for each type.

@@ -4,6 +4,11 @@ Namespace SubscriptionInfo
 Partial Public Class ResetAgencyCodeIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
 
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Message = "Do you want to reset the agency code?"
+    End Sub
+
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ResetAgencyCodeIssue).FullName)
