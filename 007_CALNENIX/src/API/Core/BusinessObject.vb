@@ -3075,6 +3075,14 @@ SetSel:
 			Return Me.Container.GetCollection(oType, Name, ParentObject)
 		End Function
 
+		''' <summary>
+		''' A collection in this object's context, of the class that implements the collection
+		''' interface T (e.g. GetCollection(Of ICustomers)()).
+		''' </summary>
+		Public Function GetCollection(Of T As IBusinessObjectCollection)() As T
+			Return CType(GetCollection(App.GetAPITypeForInterface(GetType(T)), String.Empty, Nothing), T)
+		End Function
+
 		Public Function GetCollectionReadOnly(ByVal [Namespace] As Enumerations.NamespaceEnum, ByVal TypeName As String) As IBusinessObjectCollection Implements IBusinessObject.GetCollectionReadOnly
 			Return Me.Container.GetCollectionReadOnly([Namespace], TypeName)
 
