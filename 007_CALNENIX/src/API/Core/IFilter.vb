@@ -16,6 +16,8 @@ Namespace API.Core
 
         Property Schema() As ISchema
 
+        Default ReadOnly Property Item(ByVal Index As Integer) As IFilterItem
+
 #End Region
 
 #Region " Methods "
