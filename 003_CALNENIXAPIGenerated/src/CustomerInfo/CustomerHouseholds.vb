@@ -64,7 +64,7 @@ Namespace CustomerInfo
 		''' must check for Nothing. Because this member shadows the base Item, it is used only
 		''' through a reference typed as CustomerHouseholds.
 		''' </summary>
-		Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As ICustomerHousehold
+		Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As ICustomerHousehold Implements API.CustomerInfo.ICustomerHouseholds.Item
 			Get
 				If nIndex >= 0 And nIndex < MyBase.Items.Count Then
 					Return DirectCast(MyBase.Item(nIndex), ICustomerHousehold)
@@ -79,7 +79,7 @@ Namespace CustomerInfo
 ''' an earlier fill cannot narrow the result. The id filter stays in place after the call, so a
 ''' later parameterless Fill loads the same household again unless the filter is reset.
 ''' </summary>
-Public Overridable Overloads Sub Fill( CustomerHouseholdId As String )
+Public Overridable Overloads Sub Fill( CustomerHouseholdId As String ) Implements API.CustomerInfo.ICustomerHouseholds.Fill
     Filter.Reset
     Filter.Add("CustomerHouseholdId", CustomerHouseholdId)
     Fill()

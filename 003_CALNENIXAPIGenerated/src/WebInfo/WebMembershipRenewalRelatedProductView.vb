@@ -165,7 +165,7 @@ Namespace WebInfo
                 Return CType(Getter("RateStructure"), ICode)
             End Get
         End Property
-        Public ReadOnly Property RateStructureString() As String
+        Public ReadOnly Property RateStructureString() As String Implements CALNENIX.API.WebInfo.IWebMembershipRenewalRelatedProductView.RateStructureString
             Get
                 ' Reads the same field as RateStructure but passes True to Getter and casts the
                 ' result to String instead of ICode.

@@ -4,5 +4,7 @@ Namespace API.CustomerInfo
   ''' </summary>
   Public Interface ICustomerHouseholds
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal index As Integer) As CALNENIX.API.CustomerInfo.ICustomerHousehold
+    Overloads Sub Fill(ByVal CustomerHouseholdId As String)
   End Interface
 End Namespace

@@ -27,5 +27,6 @@ Namespace API.WebInfo
     ReadOnly Property OrderNo() As String
     ReadOnly Property OrderLineNo() As Integer
     ReadOnly Property ShortDescription() As String
+    ReadOnly Property RateStructureString() As String
   End Interface
 End Namespace
