@@ -36,9 +36,9 @@ Namespace AwardInfo
         Public Overrides Sub Fill(IgnoreContext As Boolean, ForceFromDatabase As Boolean, Optional Append As Boolean = False)
             ' An upper bound of 1 gives two sort keys. Required documents come first (RequiredFlag
             ' descending), then each group is ordered by Description.
-            Dim oSortPropertyInfoList(1) As API.Core.ISortPropertyInfo
-            oSortPropertyInfoList(0) = New API.Core.SortPropertyInfo("RequiredFlag", Enumerations.SortDirection.DESC)
-            oSortPropertyInfoList(1) = New API.Core.SortPropertyInfo("Description", Enumerations.SortDirection.ASC)
+            Dim oSortPropertyInfoList(1) As ISortPropertyInfo
+            oSortPropertyInfoList(0) = New SortPropertyInfo("RequiredFlag", Enumerations.SortDirection.DESC)
+            oSortPropertyInfoList(1) = New SortPropertyInfo("Description", Enumerations.SortDirection.ASC)
 
             ' Sorting runs after the base Fill so appended rows are ordered too. Clearing
             ' SortProperties first leaves only these two keys.

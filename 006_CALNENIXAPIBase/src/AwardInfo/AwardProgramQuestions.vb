@@ -33,8 +33,8 @@ Namespace AwardInfo
         ''' </summary>
         Public Overrides Sub Fill(IgnoreContext As Boolean, ForceFromDatabase As Boolean, Optional Append As Boolean = False)
             ' An upper bound of 0 gives a single sort key: questions in ascending SortOrder.
-            Dim oSortPropertyInfoList(0) As API.Core.ISortPropertyInfo
-            oSortPropertyInfoList(0) = New API.Core.SortPropertyInfo("SortOrder", Enumerations.SortDirection.ASC)
+            Dim oSortPropertyInfoList(0) As ISortPropertyInfo
+            oSortPropertyInfoList(0) = New SortPropertyInfo("SortOrder", Enumerations.SortDirection.ASC)
 
             ' Sorting runs after the base Fill so appended rows are ordered too. Clearing
             ' SortProperties first leaves SortOrder as the only key.

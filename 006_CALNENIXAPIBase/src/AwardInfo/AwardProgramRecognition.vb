@@ -78,7 +78,7 @@ Namespace AwardInfo
                     CannotChangeAwardPropertyValueIssue.Assert(Not _recursiveCall, Me, "Recognition Level Code", "This is already awarded, cannot edit Award Level.")
                     _recursiveCall = True
 
-                    NotifyPropertyChanged()
+                    NotifyPropertyChanged("RecognitionLevelCode")
                     _recursiveCall = False
                 End If
             End Set
@@ -97,7 +97,7 @@ Namespace AwardInfo
                 If value >= NomineeRecognitionCount Then
                     MyBase.AwardQuantity = value
                 Else
-                    NotifyPropertyChanged()
+                    NotifyPropertyChanged("AwardQuantity")
                 End If
             End Set
         End Property
@@ -139,7 +139,7 @@ Namespace AwardInfo
                 Dim parentAward = DirectCast(ParentObject, API.AwardInfo.IAwardProgram)
                 Return parentAward.Recognitions.Cast(Of Object).Select(Function(obj) obj.SortOrder).Max
             Else
-                Return ExecuteSQLAndReturnSingleValue(Of Integer) _
+                Return AwardCommon.ExecuteSQLAndReturnSingleValue(Of Integer) _
                         ($"SELECT ISNULL(MAX(SORT_ORDER),0) MAX_SORT_ORDER" &
                          $" FROM AWD_PROGRAM_RECOGNITION" &
                          $" WHERE AWARD_ID={AwardId}")
@@ -152,7 +152,7 @@ Namespace AwardInfo
                 ' cached.
                 If IsNewObjectFlag Then Return 0
                 If Not _nomineeRecognitionCount.HasValue Then
-                    _nomineeRecognitionCount = ExecuteSQLAndReturnSingleValue(Of Integer) _
+                    _nomineeRecognitionCount = AwardCommon.ExecuteSQLAndReturnSingleValue(Of Integer) _
                          ($"SELECT COUNT(AWARD_RECOGNITION_ID) COUNT" &
                           $" FROM AWD_NOMINEE_RECOGNITION" &
                           $" WHERE AWARD_RECOGNITION_ID={AwardRecognitionId}")

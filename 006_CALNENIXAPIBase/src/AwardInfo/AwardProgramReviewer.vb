@@ -123,7 +123,7 @@ Namespace AwardInfo
                 ' A reviewer already linked to nominations in AWD_NOMINEE_REVIEWER cannot be
                 ' deleted. The assert runs first, so the issue tracks the current state on every
                 ' read.
-                Dim isExists As Boolean = IsRecordExist(OrganizationId, OrganizationUnitId, "AWD_NOMINEE_REVIEWER", "AWARD_REVIEWER_ID", AwardReviewerId.ToString, True)
+                Dim isExists As Boolean = AwardCommon.IsRecordExist(OrganizationId, OrganizationUnitId, "AWD_NOMINEE_REVIEWER", "AWARD_REVIEWER_ID", AwardReviewerId.ToString, True)
                 DeleteAwardObjectIssue.Assert(isExists, Me, "Award Program Reviewer", "Nominations exist, cannot delete this record.")
 
                 If Not MyBase.CanDelete OrElse isExists Then
@@ -151,7 +151,7 @@ Namespace AwardInfo
             attributeNames.Add("PRIMARY_EMAIL_ADDRESS")
             attributeNames.Add("PRIMARY_PHONE")
 
-            Dim customerNames As List(Of String) = GetCustomerInfo(MasterCustomerId, SubCustomerId, attributeNames)
+            Dim customerNames As List(Of String) = AwardCommon.GetCustomerInfo(MasterCustomerId, SubCustomerId, attributeNames)
             ' String.Empty rather than Nothing, so the getters treat the value as loaded and do
             ' not query again.
             If customerNames IsNot Nothing Then
@@ -195,7 +195,7 @@ Namespace AwardInfo
                 keyFields.Add("REVIEW_STAGE_CODE", ReviewStageCodeString)
                 keyFields.Add("MASTER_CUSTOMER_ID", MasterCustomerId)
                 keyFields.Add("SUB_CUSTOMER_ID", SubCustomerId)
-                Return IsRecordExist("AWD_PROGRAM_REVIEWER", keyFields)
+                Return AwardCommon.IsRecordExist("AWD_PROGRAM_REVIEWER", keyFields, Nothing)
             End If
             Return False
         End Function

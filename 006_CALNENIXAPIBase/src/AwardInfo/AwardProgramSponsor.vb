@@ -100,7 +100,7 @@ Namespace AwardInfo
             attributeNames.Add("LAST_FIRST_NAME")
             attributeNames.Add("LABEL_NAME")
 
-            Dim customerNames As List(Of String) = GetCustomerInfo(MasterCustomerId, SubCustomerId, attributeNames)
+            Dim customerNames As List(Of String) = AwardCommon.GetCustomerInfo(MasterCustomerId, SubCustomerId, attributeNames)
             If customerNames IsNot Nothing Then
                 _LastFirstName = customerNames(0)
                 _LabelName = customerNames(1)
@@ -137,7 +137,7 @@ Namespace AwardInfo
                 keyFields.Add("AWARD_ID", AwardId)
                 keyFields.Add("MASTER_CUSTOMER_ID", MasterCustomerId)
                 keyFields.Add("SUB_CUSTOMER_ID", SubCustomerId)
-                Return IsRecordExist("AWD_PROGRAM_SPONSOR", keyFields)
+                Return AwardCommon.IsRecordExist("AWD_PROGRAM_SPONSOR", keyFields, Nothing)
             End If
             Return False
         End Function

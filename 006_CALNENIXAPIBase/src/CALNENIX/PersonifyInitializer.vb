@@ -32,9 +32,9 @@ Public Class PersonifyInitializer
 
     Public Shared Sub DumpInfo()
         System.Console.WriteLine("Configuration Information ============================================================")
-        Dim item As ApplicationContextItem
-        For Each item In App.Context
-            System.Console.WriteLine(item.Name & " = " & item.Value.ToString())
+        Dim item As System.Reflection.PropertyInfo
+        For Each item In App.Context.GetType().GetProperties()
+            System.Console.WriteLine(item.Name & " = " & item.GetValue(App.Context).ToString())
         Next
         System.Console.WriteLine("End Configuration Information ============================================================")
     End Sub

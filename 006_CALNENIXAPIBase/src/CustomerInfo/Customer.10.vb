@@ -32,6 +32,15 @@ Namespace CustomerInfo
             End Get
         End Property
 
+        ''' <summary>
+        ''' The donor's preferred address among the loaded address details: the bill-to address, or
+        ''' with UsePrimary the primary address (priority 0).
+        ''' </summary>
+        Private Function GetPreferredAddress(ByVal UsePrimary As Boolean) As CALNENIX.API.CustomerInfo.ICustomerAddressDetail
+            If UsePrimary Then Return AddressDetails.FindObject("PrioritySeq", 0)
+            Return AddressDetails.FindObject("BillToFlag", True)
+        End Function
+
 #Region "Coupon Information"
 
         ''' <summary>

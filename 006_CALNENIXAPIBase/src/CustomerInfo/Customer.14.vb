@@ -257,7 +257,7 @@ Namespace CustomerInfo
         Protected Overrides Sub ComputeFormalSalutation()
             ' A stored value of Nothing is treated as empty so that the string comparison below
             ' works.
-            Dim _strOriginalFormalSalutationValue As String = CStr(Me.GetOriginalPropertyValue(FormalSalutationProperty.Name))
+            Dim _strOriginalFormalSalutationValue As String = CStr(Me.GetOriginalPropertyValue("FormalSalutation"))
             If _strOriginalFormalSalutationValue Is Nothing Then _strOriginalFormalSalutationValue = String.Empty
 
             ' ----------------------------------------------------
@@ -275,13 +275,13 @@ Namespace CustomerInfo
         Public Overrides Sub ComputeInformalSalutation()
             ' Original values are used because the salutation counts as a default only if it
             ' matched the name as it was before this edit.
-            Dim _strOriginalFirstName As String = CStr(Me.GetOriginalPropertyValue(FirstNameProperty.Name))
+            Dim _strOriginalFirstName As String = CStr(Me.GetOriginalPropertyValue("FirstName"))
             If _strOriginalFirstName Is Nothing Then _strOriginalFirstName = String.Empty
 
-            Dim _strOriginalLastName As String = CStr(Me.GetOriginalPropertyValue(LastNameProperty.Name))
+            Dim _strOriginalLastName As String = CStr(Me.GetOriginalPropertyValue("LastName"))
             If _strOriginalLastName Is Nothing Then _strOriginalLastName = String.Empty
 
-            Dim _strOriginalSalutationValue As String = CStr(Me.GetOriginalPropertyValue(InformalSalutationProperty.Name))
+            Dim _strOriginalSalutationValue As String = CStr(Me.GetOriginalPropertyValue("InformalSalutation"))
             If _strOriginalSalutationValue Is Nothing Then _strOriginalSalutationValue = String.Empty
 
             If Not IsNewObjectFlag Then
@@ -305,9 +305,9 @@ Namespace CustomerInfo
         ''' stored salutation.
         ''' </summary>
         Public Overrides Function GetDefaultFormalSalutationBeforeNameChanged() As String
-            Return BuildFormalSalutation(CStr(Me.GetOriginalPropertyValue(FirstNameProperty.Name)), CStr(Me.GetOriginalPropertyValue(LastNameProperty.Name)),
-                                         CStr(Me.GetOriginalPropertyValue(NamePrefixProperty.Name)), CStr(Me.GetOriginalPropertyValue(GenderCodeProperty.Name)),
-                                         CStr(Me.GetOriginalPropertyValue(MaritalStatusCodeProperty.Name)))
+            Return BuildFormalSalutation(CStr(Me.GetOriginalPropertyValue("FirstName")), CStr(Me.GetOriginalPropertyValue("LastName")),
+                                         CStr(Me.GetOriginalPropertyValue("NamePrefix")), CStr(Me.GetOriginalPropertyValue("GenderCode")),
+                                         CStr(Me.GetOriginalPropertyValue("MaritalStatusCode")))
         End Function
         ''' <summary>
         ''' The result carries a trailing space so that callers can append the last name directly.
@@ -425,7 +425,7 @@ CreateFormalSalutation_Exit:
             Dim strNewSalutation As String = String.Empty
             If CALNENIX.Common.Utilities.StringInArr(strSalutationType, {"FORMAL", "INFORMAL", "FAMILY"}) Then
                 If Not Salutations Is Nothing Then
-                    objSalutation = CType(Salutations.FindObject(SalutationProperty.SalutationTypeCodeProperty.Name, strSalutationType), ICustomerSalutation)
+                    objSalutation = CType(Salutations.FindObject("SalutationTypeCode", strSalutationType), ICustomerSalutation)
                     If objSalutation Is Nothing Then
                         objSalutation = Salutations.AddNew()
                     End If
@@ -454,22 +454,22 @@ CreateFormalSalutation_Exit:
         Public Overrides Sub UpdateSalutation(ByVal strSalutationType As String)
             Dim objSalutation As ICustomerSalutation = Nothing
             Dim strMsgBoxPrompt As String = String.Empty
-            Dim _strOriginalFirstNameValue As String = CStr(Me.GetOriginalPropertyValue(FirstNameProperty.Name))
+            Dim _strOriginalFirstNameValue As String = CStr(Me.GetOriginalPropertyValue("FirstName"))
             If _strOriginalFirstNameValue Is Nothing Then _strOriginalFirstNameValue = String.Empty
 
-            Dim _strOriginalLastNameValue As String = CStr(Me.GetOriginalPropertyValue(LastNameProperty.Name))
+            Dim _strOriginalLastNameValue As String = CStr(Me.GetOriginalPropertyValue("LastName"))
             If _strOriginalLastNameValue Is Nothing Then _strOriginalLastNameValue = String.Empty
 
             Dim _strOriginalSalutationValue As String = String.Empty
 
             If Not Me.Salutations Is Nothing Then
-                objSalutation = CType(Salutations.FindObject(SalutationProperty.SalutationTypeCodeProperty.Name, strSalutationType), ICustomerSalutation)
+                objSalutation = CType(Salutations.FindObject("SalutationTypeCode", strSalutationType), ICustomerSalutation)
             End If
             If Not objSalutation Is Nothing Then
-                _strOriginalSalutationValue = CStr(objSalutation.GetOriginalPropertyValue(SalutationProperty.SalutationProperty.Name))
+                _strOriginalSalutationValue = CStr(objSalutation.GetOriginalPropertyValue("Salutation"))
                 If _strOriginalSalutationValue Is Nothing Then _strOriginalSalutationValue = String.Empty
 
-                If Common.Utilities.StringsEqual(strSalutationType, SalutationTypeCodes.Formal) Then
+                If Common.Utilities.StringsEqual(strSalutationType, "FORMAL") Then
                     ' The row had a value and now differs from a non-empty customer salutation, so
                     ' the customer value is pushed into the row.
                     If Not String.IsNullOrEmpty(_strOriginalSalutationValue) AndAlso
@@ -486,7 +486,7 @@ CreateFormalSalutation_Exit:
                             Me.FormalSalutation = objSalutation.Salutation
                         End If
                     End If
-                ElseIf Common.Utilities.StringsEqual(strSalutationType, SalutationTypeCodes.Informal) Then
+                ElseIf Common.Utilities.StringsEqual(strSalutationType, "INFORMAL") Then
                     If Not String.IsNullOrEmpty(_strOriginalSalutationValue) AndAlso
                         Not Common.Utilities.StringsEqual(objSalutation.Salutation, Me.InformalSalutation) AndAlso
                         Me.InformalSalutation.Length > 0 Then
@@ -499,7 +499,7 @@ CreateFormalSalutation_Exit:
                             Me.InformalSalutation = objSalutation.Salutation
                         End If
                     End If
-                ElseIf Common.Utilities.StringsEqual(strSalutationType, SalutationTypeCodes.Family) Then
+                ElseIf Common.Utilities.StringsEqual(strSalutationType, "FAMILY") Then
                     ' On an existing record with unchanged names, a family salutation edited
                     ' directly in the row is left alone.
                     If _strOriginalFirstNameValue = FirstName AndAlso _strOriginalLastNameValue = LastName AndAlso
@@ -589,7 +589,7 @@ CreateFormalSalutation_Exit:
         ''' name prefix code in its place.
         ''' </summary>
         Protected Overrides Sub ComputeLastFirstName()
-            Dim maxLengthOfLastFirstName As Integer = CType(Schema.ValueProperties.Item(CustomerBasicRecordBase.LastFirstNameProperty.Name), CALNENIX.API.Core.IStringValuePropertyInfo).MaxLength
+            Dim maxLengthOfLastFirstName As Integer = CType(Schema.ValueProperties.Item("LastFirstName"), CALNENIX.API.Core.IStringValuePropertyInfo).MaxLength
             Dim strValueFirstName As String
             Dim strValueLastName As String = LastName
             Dim strBuilder As System.Text.StringBuilder

@@ -30,12 +30,12 @@ Namespace CustomerInfo
 
                 ' For receipts, cards come only from the current financial batch of this org and
                 ' unit. With no batch, the result is an empty string.
-                If (FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) = True) Then
+                If ([Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) = True) Then
 
                     ' The batch list is cached together with the batch id it was filled for. It is
                     ' refilled when the org unit's current batch changes or when it has never been
                     ' filled.
-                    If (_savedCreditCardFilledForBatch <> FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId OrElse _savedCreditCardInBatchForChooser Is Nothing) _
+                    If (_savedCreditCardFilledForBatch <> [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId OrElse _savedCreditCardInBatchForChooser Is Nothing) _
                           Then ' Not filled OR filled for different batch 
 
                         _savedCreditCardInBatchForChooser = CType(GetCollection(NamespaceEnum.CustomerInfo, "CustomerOrderBatchDetailCreditCardViewList"), ICustomerOrderBatchDetailCreditCardViewList)
@@ -44,11 +44,11 @@ Namespace CustomerInfo
                         _savedCreditCardInBatchForChooser.Filter.Add("MasterCustomerId", MasterCustomerId)
                         _savedCreditCardInBatchForChooser.Filter.Add("SubCustomerId", SubCustomerId) ' Let this fail if we have no ID, so we get an error message
                         ' Just want to add a filter to get all from the batch, regardless of the value, but the BOC fill logic would qualify that as No filter. So put something
-                        _savedCreditCardInBatchForChooser.Filter.Add("Batch", FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId)
+                        _savedCreditCardInBatchForChooser.Filter.Add("Batch", [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId)
                         _savedCreditCardInBatchForChooser.SortProperties.Add("ProfileDate", SortDirection.Descending) ' Latest first
                         _savedCreditCardInBatchForChooser.Fill()
 
-                        _savedCreditCardFilledForBatch = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
+                        _savedCreditCardFilledForBatch = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
 
                     End If
 

@@ -31,7 +31,7 @@ Namespace CustomerInfo
         ''' <param name="LastFirstName">Customer name Last, First</param>
         ''' <returns>First Last</returns>
         ''' <remarks></remarks>
-        Private Function GetFirstLastName(ByVal LastFirstName As String) As String
+        Private Shared Function GetFirstLastName(ByVal LastFirstName As String) As String
             Dim lastName As String = String.Empty
             Dim firstName As String = String.Empty
             GetFirstLastName = String.Empty

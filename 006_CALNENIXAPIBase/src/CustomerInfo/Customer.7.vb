@@ -137,7 +137,7 @@ Namespace CustomerInfo
                     If FillType = "Activities" Then
                         Dim accessPointViewPvtCont As String
                         accessPointViewPvtCont = "N"
-                        If Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission("VIEWPVTCONT") Then
+                        If [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission("VIEWPVTCONT") Then
                             accessPointViewPvtCont = "Y"
                         End If
                         .Add(New StoredProcedureParameterItem("@view_private_contact_access_point", accessPointViewPvtCont,

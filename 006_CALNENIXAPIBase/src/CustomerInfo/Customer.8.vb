@@ -37,7 +37,7 @@ Namespace CustomerInfo
 						CardReference = OldCCProfile.CCReference
 						If AddCreditCardOfRecord(CreditCardInfo) Then
 							Success = True
-							CustomerCreditCardProfiles.Refresh()
+							CustomerCreditCardProfiles.Refresh(False)
 
 							'Reference is not changed -only expiration date,Name on card ,Address etc
 							If OldCCProfile.CCReference = GetMaskedCreditCardNo(CreditCardInfo.CardNumber) Then
@@ -58,7 +58,7 @@ Namespace CustomerInfo
 							' CreditCards is only reloaded when the loop below will read it to
 							' find the new card's receipt type.
 							If Not validReceiptType Then
-								CreditCards.Refresh()
+								CreditCards.Refresh(False)
 							End If
 
 							' There can be one profile per payment handler and merchant, so each
@@ -144,7 +144,7 @@ Namespace CustomerInfo
 					Dim newProfileId As Long
 					If AddCreditCardOfRecordForReceiptType(CustomerCreditCardProfileId, CreditCardInfo, OldReceiptType, NewReceiptType, newProfileId) Then
 						Success = True
-						CustomerCreditCardProfiles.Refresh()
+						CustomerCreditCardProfiles.Refresh(False)
 
 						' The same id means the save reused the old profile, so there is nothing
 						' to move or delete.
@@ -158,8 +158,8 @@ Namespace CustomerInfo
 								Dim oldRecType As IARReceiptType
 								Dim newRecType As IARReceiptType
 
-								oldRecType = ApplicationDataCache.ARReceiptType(BusinessContext.OrgId, BusinessContext.OrgUnitId, OldReceiptType)
-								newRecType = ApplicationDataCache.ARReceiptType(BusinessContext.OrgId, BusinessContext.OrgUnitId, NewReceiptType)
+								oldRecType = CachedApplicationData.ApplicationDataCache.ARReceiptType(BusinessContext.OrgId, BusinessContext.OrgUnitId, OldReceiptType)
+								newRecType = CachedApplicationData.ApplicationDataCache.ARReceiptType(BusinessContext.OrgId, BusinessContext.OrgUnitId, NewReceiptType)
 
 								If oldRecType IsNot Nothing AndAlso newRecType IsNot Nothing AndAlso oldRecType.CreditCardTypeCodeString = newRecType.CreditCardTypeCodeString Then
 									sameCardType = True
@@ -231,7 +231,7 @@ Namespace CustomerInfo
 			If data IsNot Nothing AndAlso data.Tables.Count > 0 AndAlso data.Tables(0).Rows.Count > 0 Then
 				For Each row As DataRow In data.Tables(0).Rows
 					receiptType = String.Empty
-					Dim receiptTypes As IARReceiptTypes = ApplicationDataCache.ARReceiptTypes(CStr(row("ORG_ID")), CStr(row("ORG_UNIT_ID")))
+					Dim receiptTypes As IARReceiptTypes = CachedApplicationData.ApplicationDataCache.ARReceiptTypes(CStr(row("ORG_ID")), CStr(row("ORG_UNIT_ID")))
 					If receiptTypes IsNot Nothing Then
 						For Each recType As IARReceiptType In receiptTypes
 							If recType.ActiveFlag AndAlso recType.CreditCardReceiptFlag AndAlso recType.PaymentHandlerString = row("PAYMENT_HANDLER") AndAlso recType.CreditCardTypeCodeString = NewCardType Then
@@ -304,7 +304,7 @@ Namespace CustomerInfo
 		''' Receipt types of the current org unit that accept this card number.
 		''' </summary>
 		Private Function getReceiptTypes(ByVal CardNumber As String) As String()
-			Dim Receipttypes As IARReceiptTypes = ApplicationDataCache.ARReceiptTypes(BusinessContext.OrgId, BusinessContext.OrgUnitId)
+			Dim Receipttypes As IARReceiptTypes = CachedApplicationData.ApplicationDataCache.ARReceiptTypes(BusinessContext.OrgId, BusinessContext.OrgUnitId)
 			Return Receipttypes.GetValidReceiptTypesForCreditCard(CardNumber)
 		End Function
 
@@ -540,7 +540,7 @@ Namespace CustomerInfo
                         .Filter.Add("SegmentRuleCode", "Org_Unit")
                         If Not String.IsNullOrEmpty(BusinessContext.OrgId) AndAlso Not String.IsNullOrEmpty(BusinessContext.OrgUnitId) Then
 
-                            Dim ouApplicationData As IApplicationOrganizationUnit = ApplicationDataCache.ApplicationOrganizationUnit(BusinessContext.OrgId, BusinessContext.OrgUnitId)
+                            Dim ouApplicationData As API.ApplicationInfo.IApplicationOrganizationUnit = CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(BusinessContext.OrgId, BusinessContext.OrgUnitId)
                             If ouApplicationData.SegmentControlFlag Then
                                 .Fill()
                             Else

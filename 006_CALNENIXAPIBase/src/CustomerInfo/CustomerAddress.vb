@@ -150,7 +150,7 @@ Namespace CustomerInfo
 									' no country line.
 									If (.FieldName = "COUNTRY_CODE") Then
 										If (Not strDefaultCountryCode = CountryCodeString) Then
-											strCurrentLine &= CountryCode
+											strCurrentLine &= CountryCode.ToString()
 										End If
 									Else
 										strCurrentLine &= GetPropertyValue(oValueProperty.Name)
@@ -278,7 +278,7 @@ Namespace CustomerInfo
 									If (blStringCheck = True) Then
 										If (.FieldName = "COUNTRY_CODE") Then
 											If (Not strCountryCode = CountryCodeString) Then
-												strCurrentLine &= CountryCode
+												strCurrentLine &= CountryCode.ToString()
 											End If
 										Else
 											strCurrentLine &= GetPropertyValue(oValueProperty.Name)

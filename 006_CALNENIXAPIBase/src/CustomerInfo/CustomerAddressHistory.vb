@@ -135,14 +135,14 @@ Namespace CustomerInfo
             Dim strLocalCountry As String = String.Empty
 
             Try
-                strLocalCountry = ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).DefaultCountryCodeString()
+                strLocalCountry = CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).DefaultCountryCodeString()
 
                 ' Bug 20819. Retrieve the correct collection by country.
-                coAddressStructures = ApplicationDataCache.CustomerAddressStructures(strCountry)
+                coAddressStructures = CachedApplicationData.ApplicationDataCache.CustomerAddressStructures(strCountry)
 
                 ' A country with no structures of its own falls back to the full set.
                 If coAddressStructures Is Nothing OrElse coAddressStructures.Count = 0 Then
-                    coAddressStructures = ApplicationDataCache.CustomerAddressStructuresAll
+                    coAddressStructures = CachedApplicationData.ApplicationDataCache.CustomerAddressStructuresAll
                 End If
 
                 With coAddressStructures

@@ -90,10 +90,10 @@ Public Class CustomerConstituentRole : Inherits CALNENIX.API.Generated.CustomerI
         Me.SetConstituentRoleCodeFilter()
         ' The begin date defaults to the open financial batch date for this org and unit, or to
         ' today's server date if there is none.
-        If Not FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+        If Not [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
             Me.BeginDate = App.ServerDateTime.Date
         Else
-            Me.BeginDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+            Me.BeginDate = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
         End If
         ' The new role is primary only when no role in the collection is already flagged primary.
         Me.PrimaryFlag = (Me.GetPrimaryRoleCount("PrimaryFlag") = 0)

@@ -403,11 +403,11 @@ Namespace CustomerInfo
             Dim glCash As API.GeneralLedgerInfo.IGLCashAccount
             Dim arBatchDetails As API.AccountingInfo.IARBatchDetails
 
-            If FinancialBatches.Exists(Me.OrganizationId, Me.OrganizationUnitId) Then
+            If [Global].FinancialBatches.Exists(Me.OrganizationId, Me.OrganizationUnitId) Then
                 arBatchDetails = Me.GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARBatchDetails")
                 arBatchDetails.Filter.Add("OrganizationId", Me.OrganizationId)
                 arBatchDetails.Filter.Add("OrganizationUnitId", Me.OrganizationUnitId)
-                arBatchDetails.Filter.Add("Batch", FinancialBatches(Me.OrganizationId, Me.OrganizationUnitId).BatchId)
+                arBatchDetails.Filter.Add("Batch", [Global].FinancialBatches(Me.OrganizationId, Me.OrganizationUnitId).BatchId)
                 arBatchDetails.Filter.Add("ReceiptTypeCode", Me.ReceiptTypeCodeString)
                 arBatchDetails.Filter.Add("PaymentHandler", Me.ReceiptTypeInfo.PaymentHandlerString)
                 arBatchDetails.Fill()

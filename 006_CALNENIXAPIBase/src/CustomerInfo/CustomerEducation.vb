@@ -72,7 +72,7 @@ Public Class CustomerEducation
                 End If
             End With
         End If
-        CustomerIDIsNotAValidCustomerIssue.Assert(Not IsValid, Me.ValidationIssues, Me, Institution)
+        CustomerIDIsNotAValidCustomerIssue.Assert(Not IsValid, Me.ValidationIssues, Me, Institution, 0)
     End Sub
 #End Region
 

@@ -206,7 +206,7 @@ Public Class CustomerEftInfo
             MyBase.BankAccountStatusCode = value
             If _RevertBankStatus Then
                 _RevertBankStatus = False
-            ElseIf Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission("EDIT_BANK_ACCOUNT_STATUS") Then
+            ElseIf [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission("EDIT_BANK_ACCOUNT_STATUS") Then
                 Dim isReadOnly As Boolean = Me.ReadOnly("BankAccountStatusDate")
                 Me.ReadOnly("BankAccountStatusDate") = False
                 BankAccountStatusDate = App.ServerDateTime.Date

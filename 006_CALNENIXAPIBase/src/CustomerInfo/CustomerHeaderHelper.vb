@@ -480,7 +480,7 @@ Namespace CustomerInfo
         ReadOnly Property ScreenName() As String Implements API.Core.ICustomerHeaderHelper.ScreenName
             Get
                 ' Upper-cased so that screen comparisons elsewhere can use upper-case constants.
-                Return GlobalPlaceholder.Fetch("TEMPLATE_SCREEN_NAME").ToUpper
+                Return [Global].GlobalPlaceholder.Fetch("TEMPLATE_SCREEN_NAME").ToUpper
             End Get
         End Property
         ''' <summary>Gets the preferred comm method code.</summary>

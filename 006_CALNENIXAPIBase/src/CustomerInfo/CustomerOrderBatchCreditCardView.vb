@@ -138,7 +138,7 @@ Public Class CustomerOrderBatchDetailCreditCardView
         ''' Empty entries never match, so looking for an empty value always returns False.
         ''' </summary>
         Private Function ExistsInArray(array As String(), value As String) As Boolean
-            For Each str In array
+            For Each str As String In array
                 If Not String.IsNullOrEmpty(str) AndAlso str = value Then
                     Return True
                 End If

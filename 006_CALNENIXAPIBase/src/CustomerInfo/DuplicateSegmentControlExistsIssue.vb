@@ -10,10 +10,10 @@ Namespace CustomerInfo
     Inherits API.Core.Validation.IssueBase
 #Region " Constructors "
     ''' <summary>
-    ''' Uses the parameterless base constructor; the collection argument is not stored here.
+    ''' Passes no business object to the base; the collection argument is not stored here.
     ''' </summary>
     Public Sub New(ByVal BusinessObjectCollection As API.Core.IBusinessObjectCollection)
-      MyBase.New()
+      MyBase.New(Nothing)
       Me.Severity = IssueSeverityEnum.Error
       Me.Caption = "Duplicate Segment Control Records Exists"
       Me.Message = "Duplicate Segment Control Records Exists in Segments this Customer Controls / Employee Segments Rule"

@@ -17,7 +17,7 @@ Namespace CustomerInfo
 
 #Region "Constructors"
     Public Sub New(ByVal BusinessObject As IBusinessObject, MarkResolved As Boolean)
-      MyBase.New(BusinessObject)
+      MyBase.New(BusinessObject, String.Empty)
       ' MarkResolved True asks about marking follow-ups complete, and False asks about marking
       ' them not complete.
       If MarkResolved = True Then

@@ -851,7 +851,7 @@ Namespace MarketingInfo
         Private Sub ValidateExclusionValues()
 
             'To make sure that the DB Business Rule are checked before our Custom Business Rule
-            InvalidExclusionRulesIssue.Assert(False, Me)
+            InvalidExclusionRulesIssue.Assert(False, Me, String.Empty)
             strErrMessage = String.Empty
 
             If ExclusionOrderObjectCodeString.Length > 0 AndAlso Not (Utilities.StringsEqual(ExclusionOrderObjectCodeString, "PRODUCT")) AndAlso ExcludedCampaignFundAppeal.Length = 0 Then

@@ -1639,7 +1639,7 @@ Namespace MarketingInfo
                                     ' country is printed only when the prospect's country differs
                                     ' from it.
                                     If Not strValue = CountryCodeString Then
-                                        strLineBuffer = strLineBuffer & CountryCode
+                                        strLineBuffer = strLineBuffer & CountryCode.ToString()
                                     End If
                                 Else
                                     strLineBuffer = strLineBuffer & GetPropertyValue(filedInfo.Name)

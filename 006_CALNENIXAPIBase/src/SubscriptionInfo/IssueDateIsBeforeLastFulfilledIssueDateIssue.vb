@@ -18,7 +18,7 @@ Namespace SubscriptionInfo
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(IssueDateIsBeforeLastFulfilledIssueDateIssue).FullName)
         End Function
         Public Shared Sub Assert(ByVal Expression As Boolean, _
-            ByVal BusinessObject As Core.BusinessObject, ByVal lastIssueDate As DateTime)
+            ByVal BusinessObject As Core.BusinessObject, Optional ByVal lastIssueDate As DateTime = Nothing)
             ' True adds the issue with the given date. False removes the issue stored under this
             ' object's key.
             If Expression = True Then

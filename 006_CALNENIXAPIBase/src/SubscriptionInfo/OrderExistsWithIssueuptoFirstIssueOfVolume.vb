@@ -24,7 +24,7 @@ Namespace SubscriptionInfo
         ''' date. True adds the issue and False removes it by key.
         ''' </summary>
         Public Shared Sub Assert(ByVal Expression As Boolean, _
-            ByVal BusinessObject As Core.BusinessObject, ByVal lastIssueDate As DateTime)
+            ByVal BusinessObject As Core.BusinessObject, Optional ByVal lastIssueDate As DateTime = Nothing)
             If Expression = True Then
                 BusinessObject.ValidationIssues.Add(New OrderExistsWithIssueuptoFirstIssueOfVolume(BusinessObject, lastIssueDate))
             Else

@@ -54,7 +54,7 @@ Namespace SubscriptionInfo
                 ' and supplement. The result is 0 when the parent is not advertising media.
                 If Not IsNothing(Me.ParentObject) AndAlso TypeOf Me.ParentObject Is IAdvertisingMedia Then
                     Dim oCurrentAdv As IAdvertisingMedia = Me.ParentObject
-                    For Each oItem As SubscriptionIssueAdvertisingAdPagesView In oCurrentAdv.SubIssueAdvAdPagesViewList
+                    For Each oItem As ISubscriptionIssueAdvertisingAdPagesView In oCurrentAdv.SubIssueAdvAdPagesViewList
                         If oItem.ProductId = Me.ProductId AndAlso oItem.IssueSeq = Me.IssueSeq AndAlso oItem.SupplementSeq = Me.SupplementSeq Then
                             _CalculatedClassifiedAdPages += oItem.ClassifiedAdPages
                         End If
@@ -68,7 +68,7 @@ Namespace SubscriptionInfo
                 _CalculatedDisplayAdPages = 0
                 If Not IsNothing(Me.ParentObject) AndAlso TypeOf Me.ParentObject Is IAdvertisingMedia Then
                     Dim oCurrentAdv As IAdvertisingMedia = Me.ParentObject
-                    For Each oItem As SubscriptionIssueAdvertisingAdPagesView In oCurrentAdv.SubIssueAdvAdPagesViewList
+                    For Each oItem As ISubscriptionIssueAdvertisingAdPagesView In oCurrentAdv.SubIssueAdvAdPagesViewList
                         If oItem.ProductId = Me.ProductId AndAlso oItem.IssueSeq = Me.IssueSeq AndAlso oItem.SupplementSeq = Me.SupplementSeq Then
                             _CalculatedDisplayAdPages += oItem.DisplayAdPages
                         End If
@@ -135,7 +135,7 @@ Namespace SubscriptionInfo
                 ' must come first, or the assert would test the product of the old id.
                 MyBase.ProductId = Value
                 Me.RefreshChildObject("Product")
-                InvalidProductIssue.Assert(Me.Product Is Nothing, Me, CStr(Value))
+                ProductInfo.InvalidProductIssue.Assert(Me.Product Is Nothing, Me, CStr(Value))
             End Set
         End Property
         Public Overrides Property IssueSeq() As Long
@@ -222,13 +222,13 @@ Namespace SubscriptionInfo
                     ' The issue used as the starting point is whichever container entry has the
                     ' same issue date. The next one is then found by IssueSeq + 1, or by Volume +
                     ' 1 for volume-based products.
-                    Dim oSubIssue As ISubscriptionIssue = Me.Container.FindObject(Of ISubscriptionIssue)("IssueDate", Me.IssueDate)
+                    Dim oSubIssue As ISubscriptionIssue = Me.Container.FindObject("IssueDate", Me.IssueDate)
                     If Not oSubIssue Is Nothing Then
                         If (Me.Product.SubscriptionProduct.IsVolumeBased = True) Then
-                            oSubIssue = Me.Product.SubscriptionProduct.IssueStartAndEndDateList.FindObject(Of ISubscriptionIssue)("Volume", Me.Volume + 1)
+                            oSubIssue = Me.Product.SubscriptionProduct.IssueStartAndEndDateList.FindObject("Volume", Me.Volume + 1)
                         Else
                             Dim iSeq As Long = oSubIssue.IssueSeq + 1
-                            oSubIssue = Me.Container.FindObject(Of ISubscriptionIssue)("IssueSeq", iSeq)
+                            oSubIssue = Me.Container.FindObject("IssueSeq", iSeq)
                         End If
                         If Not oSubIssue Is Nothing Then
                             _IssueEndDate = oSubIssue.IssueDate.AddDays(-1)

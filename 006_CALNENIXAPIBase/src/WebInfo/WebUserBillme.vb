@@ -49,7 +49,7 @@ Public Class WebUserBillme
             Schema("AllowBillmeFlag").IsReadOnly.OnInsert = False
             Schema("AllowBillmeFlag").IsReadOnly.OnUpdate = False
             Me.ReadOnly("AllowBillmeFlag") = False
-            Dim codes As IApplicationCodes = ApplicationDataCache.ApplicationCodes("APP", "BILLME_OVERRIDE")
+            Dim codes As IApplicationCodes = CachedApplicationData.ApplicationDataCache.ApplicationCodes("APP", "BILLME_OVERRIDE")
             For Each code As IApplicationCode In codes
                 If Not code Is Nothing Then
                     If code.ActiveFlag AndAlso code.AutoPopulateFlag AndAlso code.Code.ToString().ToUpper() = "ALWAYS" AndAlso BillmeOverrideCode.ToString().ToUpper() = "ALWAYS" Then

@@ -88,7 +88,7 @@ Public Class BatchHelper
         ' The batch is registered only after its status change succeeded, so FinancialBatches
         ' never holds a batch that was not marked EDITING here.
         If MarkBatchAsEditing(OrgId, OrgUnitId, Batch) Then
-            FinancialBatches.Add(OrgId, OrgUnitId, Batch, "DIRECT_POSTING", App.ServerDateTime.Date)
+            [Global].FinancialBatches.Add(OrgId, OrgUnitId, Batch, "DIRECT_POSTING", App.ServerDateTime.Date)
             Return True
         End If
 
@@ -107,7 +107,7 @@ Public Class BatchHelper
         Batches.Fill()
         If Batches.Count > 0 Then
             Batches.Item(0).CloseBatchForEdit()
-            FinancialBatches.Clear(OrgId, OrgUnitId)
+            [Global].FinancialBatches.Clear(OrgId, OrgUnitId)
         End If
         Return True
     End Function

@@ -1653,7 +1653,7 @@ GoToNextExchangeRate:
 
             ' Only active components take part. Their products and prices are requested in one
             ' call before the loop.
-            productIds = (From c As IProductComponent In bo.Components Where c.ActiveFlag Select c.ComponentProductId.ToString()).ToArray()
+            productIds = (From c As IProductComponent In bo.Components Where c.ActiveFlag Select ProductId = c.ComponentProductId.ToString()).ToArray()
             CacheLoader.PopulateProductsAndPricesCache(productIds, False)
 
             For Each productId As String In productIds
