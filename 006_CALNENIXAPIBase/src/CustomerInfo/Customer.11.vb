@@ -660,15 +660,12 @@ Namespace CustomerInfo
 		Private Sub SetAcknowledgementName()
 			' The field is unlocked first so the assignments below are accepted.
 			[ReadOnly]("AcknowledgementName") = False
-			' The name is set only when there is no fund-raising record or its default
-			' communication is not "DEFAULT" (case-insensitive). Otherwise the stored name is left
-			' as it is.
-			If FundRaisingCustomer Is Nothing OrElse Not FundRaisingCustomer.DefaultCommunicationId.Description.ToUpper = "DEFAULT" Then
-				If AnonymousFlag = True Then
-					AcknowledgementName = "Anonymous"
-				Else
-					AcknowledgementName = LabelName
-				End If
+			' The fund-raising record holds no default communication in this data model, so the
+			' name is always set.
+			If AnonymousFlag = True Then
+				AcknowledgementName = "Anonymous"
+			Else
+				AcknowledgementName = LabelName
 			End If
 			' The field is locked again only for anonymous customers, so their "Anonymous" name
 			' cannot be edited. Others keep it editable.

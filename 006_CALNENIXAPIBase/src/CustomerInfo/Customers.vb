@@ -53,9 +53,6 @@ Namespace CustomerInfo
         End Sub
         Public Sub New(ByVal Name As String, ByVal ParentObject As IBusinessObject)
             MyBase.New(Name, ParentObject)
-
-            SetPropertyBehaviour()
-
         End Sub
         ''' <summary>
         ''' Built on first access and cached after that. If GetCollection returns Nothing, Nothing
