@@ -1048,7 +1048,7 @@ Namespace ProductInfo
         End Property
 
 
-        Public Overridable ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
+        Public Overridable ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup Implements IProduct.MemberGroup
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("MemberGroup"), CALNENIX.API.MembershipInfo.IMembershipGroup)

@@ -137,7 +137,7 @@ Namespace CustomerInfo
                     If FillType = "Activities" Then
                         Dim accessPointViewPvtCont As String
                         accessPointViewPvtCont = "N"
-                        If Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission("VIEWPVTCONT") Then
+                        If [Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission("VIEWPVTCONT") Then
                             accessPointViewPvtCont = "Y"
                         End If
                         .Add(New StoredProcedureParameterItem("@view_private_contact_access_point", accessPointViewPvtCont,
@@ -411,7 +411,7 @@ Namespace CustomerInfo
                         ' retried for the same committee.
                         _OldComMasterCustomerId = ComMasterCustomerId
                         segmentationSelectRequest = GetSegmentationSelectRequest(ComMasterCustomerId, ComSubCustomerId)
-                        selectResult = CALNENIX.API.Core.App.Execute(segmentationSelectRequest)
+                        selectResult = App.Execute(segmentationSelectRequest)
                         If selectResult.Success Then
                             ' Segmentation exists when the first column of the first row is
                             ' non-empty.

@@ -59,7 +59,7 @@ Public Class CustomerEducation
         If Institution.Length = 0 Then
             IsValid = True
         Else
-            Dim filteredCustomer As CustomerInfo.ICustomers = GetCollection(NamespaceEnum.CustomerInfo, "Customers")
+            Dim filteredCustomer As API.CustomerInfo.ICustomers = GetCollection(NamespaceEnum.CustomerInfo, "Customers")
             With filteredCustomer
                 .Filter.Add("MasterCustomerID", QueryOperatorEnum.Equals, Institution)
                 .Fill()
@@ -72,7 +72,7 @@ Public Class CustomerEducation
                 End If
             End With
         End If
-        CustomerIDIsNotAValidCustomerIssue.Assert(Not IsValid, Me.ValidationIssues, Me, Institution)
+        CustomerIDIsNotAValidCustomerIssue.Assert(Not IsValid, Me.ValidationIssues, Me, Institution, 0)
     End Sub
 #End Region
 

@@ -433,10 +433,10 @@ Namespace MarketingInfo
                     If Me.SendToLyrisFlag Then
 
                         'See if LyrisSegmentName is changed 
-                        Me.LyrisSegmentNameIssue.Assert(Not Utilities.StringsEqual(strOldValue, Value), Me)
+                        LyrisSegmentNameIssue.Assert(Not Utilities.StringsEqual(strOldValue, Value), Me)
 
 
-                        Dim objIssue As CALNENIX.API.Core.Validation.IIssue = Me.ValidationIssues(Me.LyrisSegmentNameIssue.GetKey(Me))
+                        Dim objIssue As CALNENIX.API.Core.Validation.IIssue = Me.ValidationIssues(LyrisSegmentNameIssue.GetKey(Me))
 
 
                         If Not objIssue Is Nothing Then
@@ -851,7 +851,7 @@ Namespace MarketingInfo
         Private Sub ValidateExclusionValues()
 
             'To make sure that the DB Business Rule are checked before our Custom Business Rule
-            InvalidExclusionRulesIssue.Assert(False, Me)
+            InvalidExclusionRulesIssue.Assert(False, Me, String.Empty)
             strErrMessage = String.Empty
 
             If ExclusionOrderObjectCodeString.Length > 0 AndAlso Not (Utilities.StringsEqual(ExclusionOrderObjectCodeString, "PRODUCT")) AndAlso ExcludedCampaignFundAppeal.Length = 0 Then

@@ -36,5 +36,7 @@ Namespace API.ApplicationInfo
     Function GetFormattedAddressStructure() As String
     Function GetFormattedPhoneStructure() As String
     Property PrimaryLanguageString() As String
+    Property AddressInterfaceString() As String
+    Property AuditContinentCodeString() As String
   End Interface
 End Namespace

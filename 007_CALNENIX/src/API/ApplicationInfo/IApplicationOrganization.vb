@@ -13,5 +13,7 @@ Namespace API.ApplicationInfo
     Property GLAccountSeparator() As String
     ReadOnly Property GLAccountStructures() As CALNENIX.API.GeneralLedgerInfo.IGLAccountStructures
     ReadOnly Property OrganizationUnits() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnits
+    Property CurrencyCodeString() As String
+    Property DefaultCreditTermsString() As String
   End Interface
 End Namespace

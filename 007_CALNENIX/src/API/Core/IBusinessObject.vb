@@ -120,6 +120,7 @@ Namespace API.Core
         Property Required(ByVal PropertyName As String) As Boolean
         Property [ReadOnly](ByVal PropertyName As String) As Boolean
 
+
         ReadOnly Property RootObject() As IBusinessObject
 
         Property Guid() As String

@@ -594,6 +594,7 @@ Namespace API.OrderInfo
     Property ProductId() As Long
     Property ShipMasterCustomerId() As String
     Property ShipSubCustomerId() As Integer
+    Property RateStructureString() As String
     Property Subsystem() As String
   End Interface
 End Namespace

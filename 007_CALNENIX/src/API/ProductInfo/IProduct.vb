@@ -239,6 +239,7 @@ Namespace API.ProductInfo
     Function GetGroupWebSalePriceInfo() As String
     Function AddProductOptions(ByVal OptionProductIds() As String, ByVal Option1 As String, ByVal Option2 As String) As Boolean
     Property ProductStatusCodeString() As String
+    ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
     Property ProductTypeCodeString() As String
     Property SubsystemString() As String
   End Interface

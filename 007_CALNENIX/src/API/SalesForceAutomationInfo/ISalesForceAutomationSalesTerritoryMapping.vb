@@ -44,5 +44,10 @@ Namespace API.SalesForceAutomationInfo
     ReadOnly Property OrderMasterShipSalesTerritory() As CALNENIX.API.OrderInfo.IOrderMaster
     ReadOnly Property OrderDetailShipSalesTerritory() As CALNENIX.API.OrderInfo.IOrderDetail
     Property AddressLevelMappingCodeString As String
+    Property CustomerClassCodeString() As String
+    Property CustomerDemographicCodeString() As String
+    Property CustomerDemographicSubcodeString() As String
+    Property CensusRegionCodeString() As String
+    Property CensusDivisionCodeString() As String
   End Interface
 End Namespace
