@@ -15,6 +15,7 @@ Public Interface IPriceSummaryList
 
     Sub Reset()
     Sub Add(ByVal oAnalysis As IPriceSummary)
+    Sub RaiseListChangedEvenet(ByVal e As ListChangedEventArgs)
 
 #End Region
 

@@ -6,6 +6,7 @@ Namespace API.Core
 <Bindable(True), ListBindable(True)>
 Public Interface IPurchaseAnalysis
     Property Container() As IPurchaseAnalysisList
+    Sub NotifyPropertyChanged(ByVal propertyName As String)
     ''' <summary>
     ''' The First, Last and Largest blocks each carry the same six fields, including their own
     ''' currency code.

@@ -19,6 +19,7 @@ Public Interface IPurchaseAnalysisList
 
     Sub Reset()
     Sub Add(ByVal oAnalysis As IPurchaseAnalysis)
+    Sub RaiseListChangedEvenet(ByVal e As ListChangedEventArgs)
 
 #End Region
 
