@@ -203,43 +203,43 @@ Namespace ProductInfo
         ''' The Set methods write the fields directly without any prompt or split, for loading a
         ''' line rather than editing it.
         ''' </summary>
-        Public Sub SetBinLocation(ByVal value As String)
+        Public Sub SetBinLocation(ByVal value As String) Implements Core.IShippingMaintenanceOrder.SetBinLocation
             _BinLocation = value
         End Sub
 
-        Public Sub SetLineNumber(ByVal value As Integer)
+        Public Sub SetLineNumber(ByVal value As Integer) Implements Core.IShippingMaintenanceOrder.SetLineNumber
             _LineNumber = value
         End Sub
 
-        Public Sub SetOrderNumber(ByVal value As String)
+        Public Sub SetOrderNumber(ByVal value As String) Implements Core.IShippingMaintenanceOrder.SetOrderNumber
             _OrderNumber = value
         End Sub
 
-        Public Sub SetParentProductCode(ByVal value As String)
+        Public Sub SetParentProductCode(ByVal value As String) Implements Core.IShippingMaintenanceOrder.SetParentProductCode
             _ParentProductCode = value
         End Sub
 
-        Public Sub SetProductCode(ByVal value As String)
+        Public Sub SetProductCode(ByVal value As String) Implements Core.IShippingMaintenanceOrder.SetProductCode
             _ProductCode = value
         End Sub
 
-        Public Sub SetProductDescription(ByVal value As String)
+        Public Sub SetProductDescription(ByVal value As String) Implements Core.IShippingMaintenanceOrder.SetProductDescription
             _ProductDescription = value
         End Sub
 
-        Public Sub SetQuantityRequested(ByVal value As Decimal)
+        Public Sub SetQuantityRequested(ByVal value As Decimal) Implements Core.IShippingMaintenanceOrder.SetQuantityRequested
             _QuantityRequested = value
         End Sub
 
-        Public Sub SetQuantityOrdered(ByVal value As Decimal)
+        Public Sub SetQuantityOrdered(ByVal value As Decimal) Implements Core.IShippingMaintenanceOrder.SetQuantityOrdered
             _QuantityOrdered = value
         End Sub
 
-        Public Sub SetQuantityShipped(ByVal value As Decimal)
+        Public Sub SetQuantityShipped(ByVal value As Decimal) Implements Core.IShippingMaintenanceOrder.SetQuantityShipped
             _QuantityShipped = value
         End Sub
 
-        Public Sub SetShipDate(ByVal value As Date)
+        Public Sub SetShipDate(ByVal value As Date) Implements Core.IShippingMaintenanceOrder.SetShipDate
             _ShipDate = value
         End Sub
 
@@ -247,11 +247,11 @@ Namespace ProductInfo
         ''' Replaces the current carrier with the entry keyed by value, so the choice list must
         ''' already be filled.
         ''' </summary>
-        Public Sub SetShipVia(ByVal value As String)
+        Public Sub SetShipVia(ByVal value As String) Implements Core.IShippingMaintenanceOrder.SetShipVia
             _ShipVia = _ShipVia.List(value).ToCodeObject
         End Sub
 
-        Public Sub SetTrackingNumber(ByVal value As String)
+        Public Sub SetTrackingNumber(ByVal value As String) Implements Core.IShippingMaintenanceOrder.SetTrackingNumber
             _TrackingNumber = value
         End Sub
 

@@ -33,7 +33,7 @@ Public Class ShippingMaintenanceOrders
     ''' <remarks></remarks>
 
     Private _SourceDataset As System.Data.DataSet
-    Default Public ReadOnly Property Item(ByVal Index As Integer) As IShippingMaintenanceOrder
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As IShippingMaintenanceOrder Implements IShippingMaintenanceOrders.Item
         Get
 
             ' An out-of-range index returns Nothing instead of throwing.
@@ -44,21 +44,21 @@ Public Class ShippingMaintenanceOrders
         End Get
     End Property
 
-    Public ReadOnly Property SourceDataset() As System.Data.DataSet
+    Public ReadOnly Property SourceDataset() As System.Data.DataSet Implements IShippingMaintenanceOrders.SourceDataset
         Get
             Return _SourceDataset
         End Get
     End Property
 
-    Public Function Add(ByVal ShippingMaintenanceOrder As IShippingMaintenanceOrder) As Integer
+    Public Function Add(ByVal ShippingMaintenanceOrder As IShippingMaintenanceOrder) As Integer Implements IShippingMaintenanceOrders.Add
         Return List.Add(ShippingMaintenanceOrder)
     End Function
 
-    Public Function AddNew() As IShippingMaintenanceOrder
+    Public Function AddNew() As IShippingMaintenanceOrder Implements IShippingMaintenanceOrders.AddNew
         Return Item(Add(CreateNew()))
     End Function
 
-    Public Function CreateNew() As IShippingMaintenanceOrder
+    Public Function CreateNew() As IShippingMaintenanceOrder Implements IShippingMaintenanceOrders.CreateNew
         Return New ShippingMaintenanceOrder(Me)
     End Function
 
@@ -258,17 +258,17 @@ Public Class ShippingMaintenanceOrders
 #Region " Methods "
 
     Private _OrderMasters As CALNENIX.API.OrderInfo.IOrderMasters
-    Private _ShippingAccounts As GeneralLedgerInfo.IGLShippingAccounts
-    Private _AccountMasters As GeneralLedgerInfo.IGLAccountMasters
+    Private _ShippingAccounts As API.GeneralLedgerInfo.IGLShippingAccounts
+    Private _AccountMasters As API.GeneralLedgerInfo.IGLAccountMasters
     Private _ValidationIssues As IIssuesCollection
 
-    Public ReadOnly Property ValidationIssues() As IIssuesCollection Implements IShipMaint323.ValidationIssues
+    Public ReadOnly Property ValidationIssues() As IIssuesCollection Implements IShippingMaintenanceOrders.ValidationIssues
         Get
             Return _ValidationIssues
         End Get
     End Property
 
-    Public ReadOnly Property ShippingAccounts() As GeneralLedgerInfo.IGLShippingAccounts Implements IShipMaint323.ShippingAccounts
+    Public ReadOnly Property ShippingAccounts() As API.GeneralLedgerInfo.IGLShippingAccounts
         Get
             If _ShippingAccounts Is Nothing Then
                 ' Shipping accounts are loaded once per instance for the INV subsystem and are
@@ -281,7 +281,7 @@ Public Class ShippingMaintenanceOrders
         End Get
     End Property
 
-    Public ReadOnly Property AccountMasters() As GeneralLedgerInfo.IGLAccountMasters Implements IShipMaint323.AccountMasters
+    Public ReadOnly Property AccountMasters() As API.GeneralLedgerInfo.IGLAccountMasters
         Get
             If _AccountMasters Is Nothing Then
                 _AccountMasters = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), GeneralLedgerInfo.IGLAccountMasters)
@@ -291,7 +291,7 @@ Public Class ShippingMaintenanceOrders
             Return _AccountMasters
         End Get
     End Property
-    Public ReadOnly Property OrderMasters() As IOrderMasters Implements IShipMaint323.OrderMasters
+    Public ReadOnly Property OrderMasters() As IOrderMasters
         Get
             If _OrderMasters Is Nothing Then
                 _OrderMasters = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
@@ -303,7 +303,7 @@ Public Class ShippingMaintenanceOrders
         End Get
     End Property
 
-    Public ReadOnly Property OrderWithABadAddressIsSelected() As Boolean
+    Public ReadOnly Property OrderWithABadAddressIsSelected() As Boolean Implements IShippingMaintenanceOrders.OrderWithABadAddressIsSelected
         Get
             For Each lShippingOrd As IShippingMaintenanceOrder In Me.List
                 If lShippingOrd.IsSelected AndAlso lShippingOrd.AddressStatusCode = "BAD" Then
@@ -314,7 +314,7 @@ Public Class ShippingMaintenanceOrders
         End Get
     End Property
 
-    Public ReadOnly Property AtLeastOneOrderIsSelectedForProcessing() As Boolean
+    Public ReadOnly Property AtLeastOneOrderIsSelectedForProcessing() As Boolean Implements IShippingMaintenanceOrders.AtLeastOneOrderIsSelectedForProcessing
         Get
             For Each lShippingOrd As IShippingMaintenanceOrder In Me.List
                 If lShippingOrd.IsSelected Then
@@ -325,7 +325,7 @@ Public Class ShippingMaintenanceOrders
         End Get
     End Property
 
-    Public Function GenerateInvoice(ByVal boolBadAddressOrdersExist As Boolean) As String() Implements IShipMaint323.GenerateInvoice
+    Public Function GenerateInvoice(ByVal boolBadAddressOrdersExist As Boolean) As String() Implements IShippingMaintenanceOrders.GenerateInvoice
         Try
             Return _GenerateInvoice(boolBadAddressOrdersExist)
         Finally
@@ -335,7 +335,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function GenerateInvoiceAndMarkAsShipped(ByVal boolBadAddressOrdersExist As Boolean) As String() Implements IShipMaint323.GenerateInvoiceAndMarkAsShipped
+    Public Function GenerateInvoiceAndMarkAsShipped(ByVal boolBadAddressOrdersExist As Boolean) As String() Implements IShippingMaintenanceOrders.GenerateInvoiceAndMarkAsShipped
         Try
             Dim lResult As String() = _GenerateInvoice(boolBadAddressOrdersExist)
             ' VB string comparison treats Nothing as "", so an early-exit result with Nothing
@@ -350,7 +350,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function GeneratePackingSlip() As String() Implements IShipMaint323.GeneratePackingSlip
+    Public Function GeneratePackingSlip() As String() Implements IShippingMaintenanceOrders.GeneratePackingSlip
         Try
             Return _GeneratePackingSlip()
         Finally
@@ -358,7 +358,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function GeneratePickList() As String() Implements IShipMaint323.GeneratePickList
+    Public Function GeneratePickList() As String() Implements IShippingMaintenanceOrders.GeneratePickList
         Try
             Return _GeneratePickList()
         Finally
@@ -366,7 +366,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function MarkAsShipped() As Boolean Implements IShipMaint323.MarkAsShipped
+    Public Function MarkAsShipped() As Boolean Implements IShippingMaintenanceOrders.MarkAsShipped
         Try
             Return _MarkAsShipped()
         Finally
@@ -374,7 +374,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function MarkAsBackOrder() As Boolean Implements IShipMaint323.MarkAsBackOrder
+    Public Function MarkAsBackOrder() As Boolean Implements IShippingMaintenanceOrders.MarkAsBackOrder
         Try
             Return _MarkAsBackOrder()
         Finally
@@ -382,7 +382,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function PrintInvoice(ByVal boolBadAddressOrdersExist As Boolean) As String() Implements IShipMaint323.PrintInvoice
+    Public Function PrintInvoice(ByVal boolBadAddressOrdersExist As Boolean) As String() Implements IShippingMaintenanceOrders.PrintInvoice
         Try
             ' This takes the same path as GenerateInvoice and draws new invoice numbers.
             ' ReprintInvoice reuses existing ones.
@@ -392,7 +392,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function PrintLabel() As String() Implements IShipMaint323.PrintLabel
+    Public Function PrintLabel() As String() Implements IShippingMaintenanceOrders.PrintLabel
         Try
             Return _PrintLabel()
         Finally
@@ -400,7 +400,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function ReGeneratePackingSlip() As String() Implements IShipMaint323.ReGeneratePackingSlip
+    Public Function ReGeneratePackingSlip() As String() Implements IShippingMaintenanceOrders.ReGeneratePackingSlip
         Try
             Return _ReGeneratePackingSlip()
         Finally
@@ -408,7 +408,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function RegeneratePickList() As String() Implements IShipMaint323.RegeneratePickList
+    Public Function RegeneratePickList() As String() Implements IShippingMaintenanceOrders.RegeneratePickList
         Try
             Return _ReGeneratePickList()
         Finally
@@ -416,7 +416,7 @@ Public Class ShippingMaintenanceOrders
         End Try
     End Function
 
-    Public Function ReprintInvoice(ByVal boolShowBadAddressOrders As Boolean) As String() Implements IShipMaint323.ReprintInvoice
+    Public Function ReprintInvoice(ByVal boolShowBadAddressOrders As Boolean) As String() Implements IShippingMaintenanceOrders.ReprintInvoice
         Try
             Return _ReGenerateInvoice(boolShowBadAddressOrders)
         Finally
@@ -2564,7 +2564,7 @@ Public Class ShippingMaintenanceOrders
         _WebUserId = WebUserId
     End Sub
 
-    Public Property ProductWarehouse() As CALNENIX.API.Core.IBusinessObject Implements IShipMaint323.ProductWarehouse
+    Public Property ProductWarehouse() As CALNENIX.API.Core.IBusinessObject Implements IShippingMaintenanceOrders.ProductWarehouse
         Get
             Return _ProductWarehouse
         End Get
