@@ -358,7 +358,7 @@ Public Class Products
     ''' <param name="args"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function CopyProduct(ByVal sourceProduct As IProduct, ByVal args As ProductCopyArgs) As Integer
+    Public Overloads Function CopyProduct(ByVal sourceProduct As IProduct, ByVal args As ProductCopyArgs) As Integer
         ' Arguments are passed by position, so their order must match the long overload's
         ' parameter list exactly. The start and end dates go through CDate.
         Return CopyProduct(sourceProduct, args.ParentProductNew, args.ProductCodeNew, args.FullProductNameNew, args.ProdDescNew,
@@ -465,7 +465,7 @@ Public Class Products
                                           Optional ByVal UseAdvRateCardPrice As Boolean = False, _
                                           Optional ByVal PctFeeProduct As Boolean = False, _
                                           Optional ByVal CopyLinkedCustomer As Boolean = False, _
-                                          Optional ByVal CreateProductRelationshipType As Enumerations.ProductInfo.ProductInfoEnumerations.SubscriptionMedia = Enumerations.ProductInfo.ProductInfoEnumerations.SubscriptionMedia.None, _
+                                          Optional ByVal CreateProductRelationshipType As Enumerations.ProductInfo.ProductInfoEnumerations.SubscriptionMedia = Enumerations.ProductInfo.ProductInfoEnumerations.SubscriptionMedia.Print, _
                                           Optional ByVal CopyEbusinessControls As Boolean = False, _
                                           Optional ByVal CopyCategoriesAndKeywords As Boolean = False, _
                                           Optional ByVal CopyRelationships As Boolean = False, _
