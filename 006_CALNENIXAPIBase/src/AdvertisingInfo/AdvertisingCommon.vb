@@ -105,7 +105,7 @@ Public Class AdvertisingCommon
     '''  <param name="BeginDate">The BeginDate</param>
     ''' <returns>The request set.</returns>
     ''' <remarks></remarks>
-    Public Shared Function GetCommandForCreateRelationship(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal oCustomer As CustomerInfo.ICustomer,
+    Public Shared Function GetCommandForCreateRelationship(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal oCustomer As API.CustomerInfo.ICustomer,
                                      ByVal RelatedMasterCustomerId As String, _
                                      ByVal RelatedSubCustomerId As Integer, _
                                      ByVal RelationshipType As String,
@@ -213,7 +213,7 @@ Public Class AdvertisingCommon
     ''' <returns>The request set.</returns>
     ''' <remarks></remarks>
     Public Shared Function GetCommandForCreateAdvAgencyCustomer( _
-                                           ByVal oCustomer As CustomerInfo.ICustomer _
+                                           ByVal oCustomer As API.CustomerInfo.ICustomer _
                                            ) As IRequestSet
         Dim requestSet As IRequestSet = Nothing
         Dim oUpdateRequest As DataAccess.UpdateRequest = Nothing
@@ -277,7 +277,7 @@ Public Class AdvertisingCommon
     ''' <returns>The request set.</returns>
     ''' <remarks></remarks>
     Public Shared Function GetCommandForCreateAdvCustomer( _
-                                           ByVal oCustomer As CustomerInfo.ICustomer _
+                                           ByVal oCustomer As API.CustomerInfo.ICustomer _
                                            ) As IRequestSet
         Dim requestSet As IRequestSet = Nothing
         Dim oUpdateRequest As DataAccess.UpdateRequest = Nothing

@@ -739,7 +739,7 @@ Namespace AdvertisingInfo
     ''' </summary>
     ''' <returns>customer address detail object</returns>
     ''' <remarks></remarks>
-    Private Function GetNotBadAddress(ByVal AddressId As Long) As CustomerInfo.ICustomerAddressDetail
+    Private Function GetNotBadAddress(ByVal AddressId As Long) As API.CustomerInfo.ICustomerAddressDetail
       Dim oContractBillAddress As CustomerInfo.ICustomerAddressDetails = Nothing
       Dim i As Integer
       Dim oAddress As CustomerInfo.ICustomerAddressDetail = Nothing
@@ -1133,7 +1133,7 @@ Namespace AdvertisingInfo
     ''' <returns>Result Request Set</returns>
     ''' <remarks></remarks>
 
-    Private Function GetCommandForActivatingAgency(ByVal oCustomer As CustomerInfo.ICustomer) As IRequestSet
+    Private Function GetCommandForActivatingAgency(ByVal oCustomer As API.CustomerInfo.ICustomer) As IRequestSet
       Dim oReqSet As IRequestSet = Nothing
 
       If Not oCustomer Is Nothing Then

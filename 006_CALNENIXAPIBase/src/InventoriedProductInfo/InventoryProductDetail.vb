@@ -335,7 +335,7 @@ Namespace InventoriedProductInfo
                 MyBase.WarehouseList = Value
             End Set
         End Property
-        Public Overrides ReadOnly Property OrganizationInfo As ApplicationInfo.IApplicationOrganizationUnit
+        Public Overrides ReadOnly Property OrganizationInfo As API.ApplicationInfo.IApplicationOrganizationUnit
             Get
                 ' Looked up in the application cache on every access, so each setter call sees the
                 ' current flag for this organization and unit.

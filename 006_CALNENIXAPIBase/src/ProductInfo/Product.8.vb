@@ -19,7 +19,7 @@ Namespace ProductInfo
     Partial Public Class Product
         Inherits CALNENIX.API.Generated.ProductInfo.Product
 
-        Private Function GetCRTCUSREQDetails(ByVal CertificationCode As String, ByVal ProductId As Long, ByVal IsdateRange As Boolean, ByVal Startdate As String, ByVal Enddate As String, ByVal CECreditDate As String) As CertificationInfo.ICertificationCustomerRequirementDetails
+        Private Function GetCRTCUSREQDetails(ByVal CertificationCode As String, ByVal ProductId As Long, ByVal IsdateRange As Boolean, ByVal Startdate As String, ByVal Enddate As String, ByVal CECreditDate As String) As API.CertificationInfo.ICertificationCustomerRequirementDetails
             Dim crtCusReqDetail As CertificationInfo.ICertificationCustomerRequirementDetails
             Dim sb As System.Text.StringBuilder = New StringBuilder
 
@@ -154,7 +154,7 @@ Namespace ProductInfo
         ''' Returns order lines for the product in any line status, unlike the requirement query,
         ''' which needs status 'A'. The optional date range is inclusive at both ends.
         ''' </summary>
-        Private Function GetCRTOrderDetails(ByVal ProductId As Long, ByVal IsdateRange As Boolean, ByVal Startdate As String, ByVal Enddate As String) As OrderInfo.IOrderDetails
+        Private Function GetCRTOrderDetails(ByVal ProductId As Long, ByVal IsdateRange As Boolean, ByVal Startdate As String, ByVal Enddate As String) As API.OrderInfo.IOrderDetails
             Dim crtOrderDetail As OrderInfo.IOrderDetails
             Dim sb As System.Text.StringBuilder = New StringBuilder
 

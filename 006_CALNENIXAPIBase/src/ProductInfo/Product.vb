@@ -22,10 +22,10 @@ Namespace ProductInfo
 
     ' private variables to hold lazy loaded properties
     Private _QualifiedDiscounts As Core.IDiscounts
-    Private _SubProducts As ProductInfo.IProducts
-    Private _BadgeProducts As ProductInfo.IProducts
-    Private _LinkedCoupons As OrderInfo.IOrderCouponViewList
-    Private _BadgeInfo As MeetingInfo.IMeetingBadgeConfigMasters
+    Private _SubProducts As API.ProductInfo.IProducts
+    Private _BadgeProducts As API.ProductInfo.IProducts
+    Private _LinkedCoupons As API.OrderInfo.IOrderCouponViewList
+    Private _BadgeInfo As API.MeetingInfo.IMeetingBadgeConfigMasters
 
     ' UploadBatchId and JobId from API Database
     Private _UploadBatchId As String
@@ -59,7 +59,7 @@ Namespace ProductInfo
       MyBase.New(Schema)
     End Sub
 
-    Private _OrderMaster As OrderInfo.IOrderMaster = Nothing
+    Private _OrderMaster As API.OrderInfo.IOrderMaster = Nothing
 
     Private _IsRateDefinitionRequired As Boolean = True
     Private _IsProductFileDeleteRequired As Boolean = False
@@ -71,20 +71,20 @@ Namespace ProductInfo
     ''' </summary>
     Private fileNameToDelete(maxLengthForProductFiles) As String
 
-    Private _LocalTextListLong As ProductInfo.IProductTextList = Nothing
-    Private _LocalTextListShort As ProductInfo.IProductTextList = Nothing
-    Private _LocalTextListProductDescription As ProductInfo.IProductTextList = Nothing
-    Private _LocalTextListRelated As ProductInfo.IProductTextList = Nothing
+    Private _LocalTextListLong As API.ProductInfo.IProductTextList = Nothing
+    Private _LocalTextListShort As API.ProductInfo.IProductTextList = Nothing
+    Private _LocalTextListProductDescription As API.ProductInfo.IProductTextList = Nothing
+    Private _LocalTextListRelated As API.ProductInfo.IProductTextList = Nothing
     Private _PrimarySearchGroupName As String = String.Empty
-    Private _FoodServiceProducts As ProductInfo.IProducts
+    Private _FoodServiceProducts As API.ProductInfo.IProducts
 
-    Private _FoodOptionProducts As ProductInfo.IProducts
+    Private _FoodOptionProducts As API.ProductInfo.IProducts
 
     Private _CanCreateDigitalVersion As Boolean = False
     Private _CanCreatePrintVersion As Boolean = False
     Private _HasStarRating As Boolean?
     Private _BoothsWithBoothNumber As IExhibitionProductBooths = Nothing
-    Private _LocalThankYouTextList As ProductInfo.IProductTextList = Nothing
+    Private _LocalThankYouTextList As API.ProductInfo.IProductTextList = Nothing
 
     Private _refreshText As Boolean = False
 

@@ -64,7 +64,7 @@ Namespace ProductInfo
         End Property
 
 
-        Public Overrides Function CreateMemberSubscription(ByVal SubscriptionParentProduct As String, ByVal SubscriptionProductCode As String, ByVal SubscriptionRateStructure As String, ByVal SubscriptionRateCode As String, Optional ByVal IncludeAssociates As Boolean = False) As MembershipInfo.IMembershipRateSubscription
+        Public Overrides Function CreateMemberSubscription(ByVal SubscriptionParentProduct As String, ByVal SubscriptionProductCode As String, ByVal SubscriptionRateStructure As String, ByVal SubscriptionRateCode As String, Optional ByVal IncludeAssociates As Boolean = False) As API.MembershipInfo.IMembershipRateSubscription
             Return MembershipRateSubscriptions.CreateMembershipSubscription(ProductId, RateStructureString, RateCodeString, SubscriptionParentProduct, SubscriptionProductCode, SubscriptionRateStructure, SubscriptionRateCode, IncludeAssociates)
         End Function
 
@@ -198,7 +198,7 @@ Namespace ProductInfo
             End If
         End Sub
 
-        Private Sub SetAgencyDiscountReadonlyForFundProduct(ByVal oProduct As ProductInfo.IProduct)
+        Private Sub SetAgencyDiscountReadonlyForFundProduct(ByVal oProduct As API.ProductInfo.IProduct)
             [ReadOnly]("AgencyDiscountPct") = Utilities.StringsEqual(oProduct.SubsystemString, "FND") AndAlso Not Utilities.StringInArr(oProduct.ProductTypeCodeString, "CASH", "PLEDGE", "MATCHING_GIFT")
         End Sub
 
@@ -498,7 +498,7 @@ Namespace ProductInfo
         ''' A component package is returned only when the id matches exactly one product; otherwise
         ''' the result is Nothing.
         ''' </summary>
-        Private Function GetComponentPackage(ByVal ProductId As Long) As ProductInfo.IProduct
+        Private Function GetComponentPackage(ByVal ProductId As Long) As API.ProductInfo.IProduct
             Dim oProducts As ProductInfo.IProducts = GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "Products")
             oProducts.Fill(ProductId)
             If oProducts.Count = 1 Then
@@ -832,7 +832,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Overrides Property ComponentPackage() As ProductInfo.IProduct
+        Public Overrides Property ComponentPackage() As API.ProductInfo.IProduct
 
             Get
                 ' The package is loaded lazily and reloaded whenever the cached product no longer
@@ -844,7 +844,7 @@ Namespace ProductInfo
                 Return MyBase.ComponentPackage
             End Get
 
-            Set(ByVal Value As ProductInfo.IProduct)
+            Set(ByVal Value As API.ProductInfo.IProduct)
 
             End Set
         End Property
