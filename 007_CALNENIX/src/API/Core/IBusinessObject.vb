@@ -118,6 +118,7 @@ Namespace API.Core
         ''' instance at run time.
         ''' </summary>
         Property Required(ByVal PropertyName As String) As Boolean
+        Property [ReadOnly](ByVal PropertyName As String) As Boolean
 
         ReadOnly Property RootObject() As IBusinessObject
 
