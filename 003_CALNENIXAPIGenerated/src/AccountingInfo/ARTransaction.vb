@@ -68,7 +68,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("ARTransactionNumber")> _
-	Public Overridable Property ARTransactionNumber() As Long
+	Public Overridable Property ARTransactionNumber() As Long Implements CALNENIX.API.AccountingInfo.IARTransaction.ARTransactionNumber
 		Get
 			Return CLng(Getter("ARTransactionNumber"))
 		End Get
@@ -238,7 +238,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Dated is transaction date for Voucher or Invoice or Receipt. The transaction date assigned to a transaction.")> _
-	Public Overridable Property TransactionDate() As DateTime
+	Public Overridable Property TransactionDate() As DateTime Implements CALNENIX.API.AccountingInfo.IARTransaction.TransactionDate
 		Get
 			Return CDate(Getter("TransactionDate"))
 		End Get
@@ -297,7 +297,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Base amount in base country.")> _
-	Public Overridable Property BaseAmount() As Decimal
+	Public Overridable Property BaseAmount() As Decimal Implements CALNENIX.API.AccountingInfo.IARTransaction.BaseAmount
 		Get
 			Return CDec(Getter("BaseAmount"))
 		End Get
@@ -447,7 +447,7 @@ Public Class ARTransaction
 	''' set for it to be found.
 	''' </summary>
 	<System.ComponentModel.Description("Order Information that is associated with the OrderNumber and OrderLineNumber found on the Transaction Detail record.")> _
-	Public Overridable ReadOnly Property OrderLineInfo() As CALNENIX.API.OrderInfo.IOrderDetail
+	Public Overridable ReadOnly Property OrderLineInfo() As CALNENIX.API.OrderInfo.IOrderDetail Implements CALNENIX.API.AccountingInfo.IARTransaction.OrderLineInfo
 		Get
 			Return CType(Getter("OrderLineInfo"), CALNENIX.API.OrderInfo.IOrderDetail)
 		End Get
@@ -464,7 +464,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Applied Payment Amount (in Payment Currency).")> _
-	Public Overridable Property PaymentAmount() As Decimal
+	Public Overridable Property PaymentAmount() As Decimal Implements CALNENIX.API.AccountingInfo.IARTransaction.PaymentAmount
 		Get
 			Return CDec(Getter("PaymentAmount"))
 		End Get

@@ -83,7 +83,7 @@ Namespace AdvertisingInfo
 		''' <summary>
 		''' This value property displays the number of classified ad pages. 
 		''' </summary>
-		Public Overridable ReadOnly Property ClassifiedAdPages() As Decimal
+		Public Overridable ReadOnly Property ClassifiedAdPages() As Decimal Implements CALNENIX.API.AdvertisingInfo.IAdvMediaAdvertisingPagesView.ClassifiedAdPages
 			Get
 				Return Me.Getter(Of Decimal)("ClassifiedAdPages")
 			End Get
@@ -92,7 +92,7 @@ Namespace AdvertisingInfo
 		''' <summary>
 		''' This value property displays the number of display ad pages.
 		''' </summary>
-		Public Overridable ReadOnly Property DisplayAdPages() As Decimal
+		Public Overridable ReadOnly Property DisplayAdPages() As Decimal Implements CALNENIX.API.AdvertisingInfo.IAdvMediaAdvertisingPagesView.DisplayAdPages
 			Get
 				Return Me.Getter(Of Decimal)("DisplayAdPages")
 			End Get

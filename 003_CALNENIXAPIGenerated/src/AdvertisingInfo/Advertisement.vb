@@ -821,7 +821,7 @@ Namespace AdvertisingInfo
 		''' <summary>
 		''' This method always throws unless it is overridden.
 		''' </summary>
-		Public Overridable Function DeleteServerSideAdvertisemetFile() As Boolean
+		Public Overridable Function DeleteServerSideAdvertisemetFile() As Boolean Implements IAdvertisement.DeleteServerSideAdvertisemetFile
 			Throw New System.NotImplementedException(" DeleteServerSideAdvertisemetFile is not implemeted in the generated layer.  Please use the base layer method.")
 		End Function
 		''' <summary>

@@ -292,7 +292,7 @@ Namespace AdvertisingInfo
       End Set
     End Property
 
-    Public Property [ContractStatusCodeString] As String
+    Public Property [ContractStatusCodeString] As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContract.ContractStatusCodeString
       Get
         Return CType(Getter("ContractStatusCode", True), String)
       End Get
@@ -366,7 +366,7 @@ Namespace AdvertisingInfo
       End Set
     End Property
 
-    Public Property [FrequencyRuleCodeString] As String
+    Public Property [FrequencyRuleCodeString] As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContract.FrequencyRuleCodeString
       Get
         Return CType(Getter("FrequencyRuleCode", True), String)
       End Get

@@ -67,7 +67,7 @@ Namespace AdvertisingInfo
 		''' <summary>
 		''' This value property displays the Advertising schedule ID.
 		''' </summary>
-		Public Overridable Property AdvertisingScheduleId() As String
+		Public Overridable Property AdvertisingScheduleId() As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingSchedule.AdvertisingScheduleId
 			Get
 				Return Me.Getter(Of String)("AdvertisingScheduleId")
 			End Get
@@ -79,7 +79,7 @@ Namespace AdvertisingInfo
 		''' <summary>
 		''' This value property displays whether or not the advertising schedule is active.
 		''' </summary>
-		Public Overridable Property ActiveFlag() As Boolean
+		Public Overridable Property ActiveFlag() As Boolean Implements CALNENIX.API.AdvertisingInfo.IAdvertisingSchedule.ActiveFlag
 			Get
 				Return Me.Getter(Of Boolean)("ActiveFlag")
 			End Get
@@ -91,7 +91,7 @@ Namespace AdvertisingInfo
 		''' <summary>
 		''' This code property displays the Schedule type code.
 		''' </summary>
-		Public Overridable Property ScheduleTypeCode() As CALNENIX.API.Core.ICode 
+		Public Overridable Property ScheduleTypeCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.AdvertisingInfo.IAdvertisingSchedule.ScheduleTypeCode
 			Get
 				Return CType(Me.Getter("ScheduleTypeCode"), CALNENIX.API.Core.ICode)
 			End Get
@@ -118,7 +118,7 @@ Namespace AdvertisingInfo
 		''' <summary>
 		''' This value property displays the advertising schedule description.
 		''' </summary>
-		Public Overridable Property Description() As String
+		Public Overridable Property Description() As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingSchedule.Description
 			Get
 				Return Me.Getter(Of String)("Description")
 			End Get

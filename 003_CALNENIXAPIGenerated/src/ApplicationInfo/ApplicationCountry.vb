@@ -410,7 +410,7 @@ Namespace ApplicationInfo
     ''' </summary>
     ''' 
     <DescriptionAttribute("Required. Max length 3. Default value: ENG. This is a business property. Find ISO 639-2 codes at http://www.loc.gov/standards/iso639-2/.Uses the description instead of the code.")>
-    Public Property PrimaryLanguageString() As String
+    Public Property PrimaryLanguageString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationCountry.PrimaryLanguageString
         Get
             ' Per the summary, the True argument returns the description form of PrimaryLanguage
             ' rather than its code.

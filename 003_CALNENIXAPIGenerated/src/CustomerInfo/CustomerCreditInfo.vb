@@ -101,7 +101,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property CreditTermsCodeString As String
+        Public Property CreditTermsCodeString As String Implements API.CustomerInfo.ICustomerCreditInfo.CreditTermsCodeString
             Get
                 ' Reads the same "CreditTermsCode" field as the ICode property, so both views
                 ' always reflect one stored value.

@@ -309,7 +309,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property RelationshipCodeString() As String
+        Public Property RelationshipCodeString() As String Implements ICustomerRelationship.RelationshipCodeString
             Get
                 Return CType(Getter("RelationshipCode", True), String)
             End Get
@@ -329,7 +329,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property RelationshipTypeString() As String
+        Public Property RelationshipTypeString() As String Implements ICustomerRelationship.RelationshipTypeString
             Get
                 Return CType(Getter("RelationshipType", True), String)
             End Get

@@ -135,7 +135,7 @@ Public Class DigitalContentDeliverySetupList
         MyBase.Remove(DirectCast(Item, Core.IBusinessObject))
     End Sub
 
-    Public Overridable Overloads Sub RemoveDeletedFiles()
+    Public Overridable Overloads Sub RemoveDeletedFiles() Implements API.DigitalContentDeliveryInfo.IDigitalContentDeliverySetupList.RemoveDeletedFiles
         ' Always throws in this class. It is Overridable so that a derived class can supply the
         ' behaviour; calling it on this type directly fails.
         Throw New System.NotImplementedException(" RemoveDeletedFiles is not implemeted in the generated layer.  Please use the base layer method.")

@@ -135,7 +135,7 @@ Namespace FundRaisingInfo
 	        End Set
         End Property
 
-		Public Property ARAccountString() As String
+		Public Property ARAccountString() As String Implements API.FundRaisingInfo.IFundRaisingFundProductAccountDefault.ARAccountString
 			Get
 				' The True flag is the only thing that separates this text read from the ICode
 				' read in ARAccount.
@@ -158,7 +158,7 @@ Namespace FundRaisingInfo
 	        End Set
         End Property
 
-		Public Property AgencyDeferredDiscAccountString() As String
+		Public Property AgencyDeferredDiscAccountString() As String Implements API.FundRaisingInfo.IFundRaisingFundProductAccountDefault.AgencyDeferredDiscAccountString
 			Get
 				Return CStr(Getter("AgencyDeferredDiscAccount",True))
 			End Get
@@ -178,7 +178,7 @@ Namespace FundRaisingInfo
 	        End Set
         End Property
 
-		Public Property AgencyDiscAccountString() As String
+		Public Property AgencyDiscAccountString() As String Implements API.FundRaisingInfo.IFundRaisingFundProductAccountDefault.AgencyDiscAccountString
 			Get
 				Return CStr(Getter("AgencyDiscAccount",True))
 			End Get
@@ -196,7 +196,7 @@ Namespace FundRaisingInfo
 	        End Set
         End Property
 
-		Public Property PplAccountString() As String
+		Public Property PplAccountString() As String Implements API.FundRaisingInfo.IFundRaisingFundProductAccountDefault.PplAccountString
 			Get
 				Return CStr(Getter("PplAccount",True))
 			End Get
@@ -214,7 +214,7 @@ Namespace FundRaisingInfo
 	        End Set
         End Property
 
-		Public Property WriteoffAccountString() As String
+		Public Property WriteoffAccountString() As String Implements API.FundRaisingInfo.IFundRaisingFundProductAccountDefault.WriteoffAccountString
 			Get
 				Return CStr(Getter("WriteoffAccount",True))
 			End Get

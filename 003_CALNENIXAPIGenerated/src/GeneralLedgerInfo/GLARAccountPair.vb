@@ -163,7 +163,7 @@ Namespace GeneralLedgerInfo
                 Setter("PPLAccount", Value)
             End Set
         End Property
-        Public Property PPLAccountString() As String
+        Public Property PPLAccountString() As String Implements IGLARAccountPair.PPLAccountString
             Get
                 Return CType(Getter("PPLAccount", True), String)
             End Get

@@ -87,7 +87,7 @@ Namespace InventoriedProductInfo
       Return CType(Me, System.ComponentModel.BindingList(Of CALNENIX.API.Core.IBusinessObject)).AddNew()
     End Function
 
-    Public Overloads Function CreateNew() As CALNENIX.API.InventoriedProductInfo.IInventoryProductDetail
+    Public Overloads Function CreateNew() As CALNENIX.API.InventoriedProductInfo.IInventoryProductDetail Implements CALNENIX.API.InventoriedProductInfo.IInventoryProductDetails.CreateNew
       Dim innerObj As CALNENIX.API.Core.IBusinessObject
 
       ' The object comes from BaseCreateNew and is marked as new, so later saving treats it as an

@@ -62,7 +62,7 @@ Public Class MeetingParentProductTrack
         End Set
     End Property
     ''' <summary>Gets or Sets the code value of SessionTrackCode as a String</summary>
-    Public Property SessionTrackCodeString() As String
+    Public Property SessionTrackCodeString() As String Implements IMeetingParentProductTrack.SessionTrackCodeString
         Get
             ' Passing True makes Getter return the code's value as a String instead of the ICode
             ' object.

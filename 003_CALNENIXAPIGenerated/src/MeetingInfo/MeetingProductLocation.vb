@@ -95,7 +95,7 @@ Public Class [MeetingProductLocation]
   ''' <br />Description:  
   ''' </summary>
   ''' <value>The ProductId property value</value>
-  Public Overridable Property [ProductId] As Long
+  Public Overridable Property [ProductId] As Long Implements API.MeetingInfo.IMeetingProductLocation.ProductId
     Get
       ' If Getter returns Nothing, CLng yields 0. A value that cannot be converted, such as
       ' DBNull, throws InvalidCastException.
@@ -111,7 +111,7 @@ Public Class [MeetingProductLocation]
   ''' <br />Description:  
   ''' </summary>
   ''' <value>The MasterCustomerId property value</value>
-  Public Overridable Property [MasterCustomerId] As String
+  Public Overridable Property [MasterCustomerId] As String Implements API.MeetingInfo.IMeetingProductLocation.MasterCustomerId
     Get
       ' CStr passes Nothing through, so a missing value comes back as Nothing, not "".
       Return CStr(Getter("MasterCustomerId"))
@@ -126,7 +126,7 @@ Public Class [MeetingProductLocation]
   ''' <br />Description:  
   ''' </summary>
   ''' <value>The SubCustomerId property value</value>
-  Public Overridable Property [SubCustomerId] As Integer
+  Public Overridable Property [SubCustomerId] As Integer Implements API.MeetingInfo.IMeetingProductLocation.SubCustomerId
     Get
       Return CInt(Getter("SubCustomerId"))
     End Get
@@ -195,7 +195,7 @@ Public Class [MeetingProductLocation]
   ''' The Customer property (of type ICustomer).  ReadOnly, Child
   ''' </summary>
   ''' <value>The Customer property value</value>
-  Public Overridable ReadOnly Property [Customer] As ICustomer
+  Public Overridable ReadOnly Property [Customer] As ICustomer Implements API.MeetingInfo.IMeetingProductLocation.Customer
     Get
       ' DirectCast returns Nothing for Nothing. It throws InvalidCastException if the stored
       ' object does not implement ICustomer.
@@ -208,7 +208,7 @@ Public Class [MeetingProductLocation]
   ''' <br />Description: If true this is the Primary Location of the Customer 
   ''' </summary>
   ''' <value>The PrimaryLocationFlag property value</value>
-  Public Overridable Property [PrimaryLocationFlag] As Boolean
+  Public Overridable Property [PrimaryLocationFlag] As Boolean Implements API.MeetingInfo.IMeetingProductLocation.PrimaryLocationFlag
     Get
       Return CBool(Getter("PrimaryLocationFlag"))
     End Get
@@ -232,7 +232,7 @@ Public Class [MeetingProductLocation]
   ''' The ProductInfo property (of type IProduct).  ReadOnly, Child
   ''' </summary>
   ''' <value>The ProductInfo property value</value>
-  Public Overridable ReadOnly Property [ProductInfo] As IProduct
+  Public Overridable ReadOnly Property [ProductInfo] As IProduct Implements API.MeetingInfo.IMeetingProductLocation.ProductInfo
     Get
       Return DirectCast(Getter("ProductInfo"), IProduct)
     End Get
@@ -253,7 +253,7 @@ Public Class [MeetingProductLocation]
   ''' <br />Description: Facility code of the Location 
   ''' </summary>
   ''' <value>The Location property value</value>
-  Public Overridable Property [Location] As String
+  Public Overridable Property [Location] As String Implements API.MeetingInfo.IMeetingProductLocation.Location
     Get
       Return CStr(Getter("Location"))
     End Get
@@ -266,7 +266,7 @@ Public Class [MeetingProductLocation]
   ''' The RoomScheduleMasters property (of type IMeetingRoomScheduleMasters).  ReadOnly, IsChildList
   ''' </summary>
   ''' <value>The RoomScheduleMasters property value</value>
-  Public Overridable ReadOnly Property [RoomScheduleMasters] As API.MeetingInfo.IMeetingRoomScheduleMasters
+  Public Overridable ReadOnly Property [RoomScheduleMasters] As API.MeetingInfo.IMeetingRoomScheduleMasters Implements API.MeetingInfo.IMeetingProductLocation.RoomScheduleMasters
     Get
       Return DirectCast(Getter("RoomScheduleMasters"), API.MeetingInfo.IMeetingRoomScheduleMasters)
     End Get
@@ -348,7 +348,7 @@ Public Class [MeetingProductLocation]
   ''' The RoomScheduleDetails property (of type IMeetingRoomScheduleDetails).  ReadOnly, IsChildList
   ''' </summary>
   ''' <value>The RoomScheduleDetails property value</value>
-  Public Overridable ReadOnly Property [RoomScheduleDetails] As API.MeetingInfo.IMeetingRoomScheduleDetails
+  Public Overridable ReadOnly Property [RoomScheduleDetails] As API.MeetingInfo.IMeetingRoomScheduleDetails Implements API.MeetingInfo.IMeetingProductLocation.RoomScheduleDetails
     Get
       Return DirectCast(Getter("RoomScheduleDetails"), API.MeetingInfo.IMeetingRoomScheduleDetails)
     End Get

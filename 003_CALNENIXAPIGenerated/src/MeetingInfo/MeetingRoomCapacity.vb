@@ -85,7 +85,7 @@ Namespace MeetingInfo
             End Set
         End Property
 
-        Public Property ConfigurationCodeString() As String
+        Public Property ConfigurationCodeString() As String Implements CALNENIX.API.MeetingInfo.IMeetingRoomCapacity.ConfigurationCodeString
             Get
                 ' Reads the same "ConfigurationCode" field as ConfigurationCode, but returned as a
                 ' string for binding.

@@ -185,7 +185,7 @@ Partial Public Class OrderDetail
     ''' This is the text view of ShipViaCode. It follows the same key-sharing and override rules as
     ''' TaxCategoryCodeString.
     ''' </summary>
-    Public Property ShipViaCodeString As String
+    Public Property ShipViaCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipViaCodeString
         Get
             Return Getter("ShipViaCode", True)
         End Get

@@ -603,7 +603,7 @@ Partial Public Class OrderDetail
         End Get
     End Property
 
-    Public Property WarehouseIdString As String
+    Public Property WarehouseIdString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.WarehouseIdString
 
         Get
             ' Reads the "WarehouseId" slot directly, so an override of WarehouseId's Get is not

@@ -282,7 +282,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductTypeCodeString() As String
+        Public Property ProductTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.ProductTypeCodeString
             Get
                 ' Passing True to Getter reads the same stored field as ProductTypeCode, but cast
                 ' to String instead of ICode. This property and the ICode property must use the
@@ -308,7 +308,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property PricingMethodCodeString() As String
+        Public Property PricingMethodCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.PricingMethodCodeString
             Get
                 Return CType(Me.Getter("PricingMethodCode", True), String)
             End Get
@@ -339,7 +339,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductClassCodeString() As String
+        Public Property ProductClassCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.ProductClassCodeString
             Get
                 Return CType(Me.Getter("ProductClassCode", True), String)
             End Get
@@ -359,7 +359,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductStatusCodeString() As String
+        Public Property ProductStatusCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.ProductStatusCodeString
             Get
                 Return CType(Me.Getter("ProductStatusCode", True), String)
             End Get
@@ -960,7 +960,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Overridable ReadOnly Property ExhibhitionBooths() As CALNENIX.API.ExhibitionInfo.IExhibitionProductBooths
+        Public Overridable ReadOnly Property ExhibhitionBooths() As CALNENIX.API.ExhibitionInfo.IExhibitionProductBooths Implements CALNENIX.API.ProductInfo.IProduct.ExhibhitionBooths
             Get
                 ' The Getter key is the property name exactly as written. It differs from Booths,
                 ' which returns the same interface type under another key, so the two are not
@@ -969,7 +969,7 @@ Namespace ProductInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property GLSubsystemAccountDefaults() As CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault
+        Public Overridable ReadOnly Property GLSubsystemAccountDefaults() As CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault Implements CALNENIX.API.ProductInfo.IProduct.GLSubsystemAccountDefaults
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("GLSubsystemAccountDefaults"), CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault)
@@ -1048,7 +1048,7 @@ Namespace ProductInfo
         End Property
 
 
-        Public Overridable ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
+        Public Overridable ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup Implements CALNENIX.API.ProductInfo.IProduct.MemberGroup
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("MemberGroup"), CALNENIX.API.MembershipInfo.IMembershipGroup)
@@ -1102,7 +1102,7 @@ Namespace ProductInfo
             End Get
         End Property
 
-        Public Overridable Property Subsystem() As ICode
+        Public Overridable Property Subsystem() As ICode Implements CALNENIX.API.ProductInfo.IProduct.Subsystem
             Get
                 ' Not part of IProduct, yet stored and listed in PropertyDescriptors.
                 Return CType(Me.Getter("Subsystem"), ICode)
@@ -1112,7 +1112,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property SubsystemString() As String
+        Public Property SubsystemString() As String Implements CALNENIX.API.ProductInfo.IProduct.SubsystemString
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("Subsystem", True), String)
@@ -1463,7 +1463,7 @@ Namespace ProductInfo
         End Property
 
 
-        Public Overridable ReadOnly Property Transcript() As ITranscriptProduct
+        Public Overridable ReadOnly Property Transcript() As ITranscriptProduct Implements CALNENIX.API.ProductInfo.IProduct.Transcript
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Getter("Transcript"), ITranscriptProduct)
@@ -1685,7 +1685,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property CurrencyLockCodeString() As String
+        Public Property CurrencyLockCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.CurrencyLockCodeString
             Get
                 Return CType(Me.Getter("CurrencyLockCode", True), String)
             End Get
@@ -1810,7 +1810,7 @@ Namespace ProductInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property OrganizationUnit() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnit
+        Public Overridable ReadOnly Property OrganizationUnit() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnit Implements CALNENIX.API.ProductInfo.IProduct.OrganizationUnit
             Get
                 ' Not part of IProduct. It returns the Friend field, which is Nothing until
                 ' assigned in this assembly.
@@ -1818,7 +1818,7 @@ Namespace ProductInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property Organization() As CALNENIX.API.ApplicationInfo.IApplicationOrganization
+        Public Overridable ReadOnly Property Organization() As CALNENIX.API.ApplicationInfo.IApplicationOrganization Implements CALNENIX.API.ProductInfo.IProduct.Organization
             Get
                 ' Not part of IProduct. It returns the Friend field, which is Nothing until
                 ' assigned in this assembly.
@@ -1833,7 +1833,7 @@ Namespace ProductInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property ProductMultiGroupOptions() As IProductOptions
+        Public Overridable ReadOnly Property ProductMultiGroupOptions() As IProductOptions Implements CALNENIX.API.ProductInfo.IProduct.ProductMultiGroupOptions
             Get
                 ' Not part of IProduct. It has the same type as MultiGroupLinkInfo but a separate
                 ' Getter key.
@@ -1863,7 +1863,7 @@ Namespace ProductInfo
             End Get
         End Property
 
-        Public Overridable Property IsUmbrellaProduct() As Boolean
+        Public Overridable Property IsUmbrellaProduct() As Boolean Implements CALNENIX.API.ProductInfo.IProduct.IsUmbrellaProduct
             Get
                 ' Held only on this object. This property is not part of IProduct, so it is
                 ' reachable only through the Product type.
@@ -1874,7 +1874,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Overridable ReadOnly Property RelatedRoles() As IProductRelatedRoles
+        Public Overridable ReadOnly Property RelatedRoles() As IProductRelatedRoles Implements CALNENIX.API.ProductInfo.IProduct.RelatedRoles
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("RelatedRoles"), IProductRelatedRoles)

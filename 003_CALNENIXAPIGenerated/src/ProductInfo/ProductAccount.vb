@@ -85,7 +85,7 @@ Namespace ProductInfo
 
 #End Region 'ProductId Specific Members
 
-    Public Overridable Property TaxableFlag() As Boolean
+    Public Overridable Property TaxableFlag() As Boolean Implements Info.IProductAccount.TaxableFlag
       Get
         ' A Nothing from Getter converts to False, so an unset flag reads the same as a cleared
         ' one.
@@ -147,7 +147,7 @@ Namespace ProductInfo
 
 #Region "RevenueRecogMethodCode Specific Members"
 
-    Public Overridable Property RevenueRecogMethodCode() As CALNENIX.API.Core.ICode
+    Public Overridable Property RevenueRecogMethodCode() As CALNENIX.API.Core.ICode Implements Info.IProductAccount.RevenueRecogMethodCode
       Get
         Return CType(Getter("RevenueRecogMethodCode"), CALNENIX.API.Core.ICode)
       End Get
@@ -155,7 +155,7 @@ Namespace ProductInfo
         Setter("RevenueRecogMethodCode", Value)
       End Set
     End Property
-    Public Property RevenueRecogMethodCodeString() As String
+    Public Property RevenueRecogMethodCodeString() As String Implements Info.IProductAccount.RevenueRecogMethodCodeString
       Get
         Return CStr(Getter("RevenueRecogMethodCode", True))
       End Get
@@ -175,7 +175,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property RevenueRecogDate() As Date
+    Public Overridable Property RevenueRecogDate() As Date Implements Info.IProductAccount.RevenueRecogDate
       Get
         ' A Nothing from Getter converts to #1/1/0001#, the default Date, not to an empty value.
         ' The same holds for the other Date properties.
@@ -283,7 +283,7 @@ Namespace ProductInfo
       End Get
     End Property
 
-    Public Overridable Property EffectiveBeginDate() As Date
+    Public Overridable Property EffectiveBeginDate() As Date Implements Info.IProductAccount.EffectiveBeginDate
       Get
         Return CType(Getter("EffectiveBeginDate"), Date)
       End Get
@@ -292,7 +292,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property EffectiveEndDate() As Date
+    Public Overridable Property EffectiveEndDate() As Date Implements Info.IProductAccount.EffectiveEndDate
       Get
         Return CType(Getter("EffectiveEndDate"), Date)
       End Get
@@ -357,7 +357,7 @@ Namespace ProductInfo
         Setter("ARAccount", Value)
       End Set
     End Property
-    Public Property ARAccountString() As String
+    Public Property ARAccountString() As String Implements Info.IProductAccount.ARAccountString
       Get
         Return CStr(Getter("ARAccount", True))
       End Get
@@ -375,7 +375,7 @@ Namespace ProductInfo
         Setter("AgencyDeferredDiscAccount", Value)
       End Set
     End Property
-    Public Property AgencyDeferredDiscAccountString() As String
+    Public Property AgencyDeferredDiscAccountString() As String Implements Info.IProductAccount.AgencyDeferredDiscAccountString
       Get
         Return CStr(Getter("AgencyDeferredDiscAccount", True))
       End Get
@@ -392,7 +392,7 @@ Namespace ProductInfo
         Setter("AgencyDiscAccount", Value)
       End Set
     End Property
-    Public Property AgencyDiscAccountString() As String
+    Public Property AgencyDiscAccountString() As String Implements Info.IProductAccount.AgencyDiscAccountString
       Get
         Return CStr(Getter("AgencyDiscAccount", True))
       End Get
@@ -409,7 +409,7 @@ Namespace ProductInfo
         Setter("CancellationAccount", Value)
       End Set
     End Property
-    Public Property CancellationAccountString() As String
+    Public Property CancellationAccountString() As String Implements Info.IProductAccount.CancellationAccountString
       Get
         Return CStr(Getter("CancellationAccount", True))
       End Get
@@ -426,7 +426,7 @@ Namespace ProductInfo
         Setter("DeferredDiscountAccount", Value)
       End Set
     End Property
-    Public Property DeferredDiscountAccountString() As String
+    Public Property DeferredDiscountAccountString() As String Implements Info.IProductAccount.DeferredDiscountAccountString
       Get
         Return CStr(Getter("DeferredDiscountAccount", True))
       End Get
@@ -443,7 +443,7 @@ Namespace ProductInfo
         Setter("DeferredShippingAccount", Value)
       End Set
     End Property
-    Public Property DeferredShippingAccountString() As String
+    Public Property DeferredShippingAccountString() As String Implements Info.IProductAccount.DeferredShippingAccountString
       Get
         Return CStr(Getter("DeferredShippingAccount", True))
       End Get
@@ -460,7 +460,7 @@ Namespace ProductInfo
         Setter("DiscountAccount", Value)
       End Set
     End Property
-    Public Property DiscountAccountString() As String
+    Public Property DiscountAccountString() As String Implements Info.IProductAccount.DiscountAccountString
       Get
         Return CStr(Getter("DiscountAccount", True))
       End Get
@@ -477,7 +477,7 @@ Namespace ProductInfo
         Setter("PplAccount", Value)
       End Set
     End Property
-    Public Property PplAccountString() As String
+    Public Property PplAccountString() As String Implements Info.IProductAccount.PplAccountString
       Get
         Return CStr(Getter("PplAccount", True))
       End Get
@@ -494,7 +494,7 @@ Namespace ProductInfo
         Setter("SpaceCreditAccount", Value)
       End Set
     End Property
-    Public Property SpaceCreditAccountString() As String
+    Public Property SpaceCreditAccountString() As String Implements Info.IProductAccount.SpaceCreditAccountString
       Get
         Return CStr(Getter("SpaceCreditAccount", True))
       End Get
@@ -511,7 +511,7 @@ Namespace ProductInfo
         Setter("TradeForServicesAccount", Value)
       End Set
     End Property
-    Public Property TradeForServicesAccountString() As String
+    Public Property TradeForServicesAccountString() As String Implements Info.IProductAccount.TradeForServicesAccountString
       Get
         Return CStr(Getter("TradeForServicesAccount", True))
       End Get
@@ -531,7 +531,7 @@ Namespace ProductInfo
         Setter("WriteOffAccount", Value)
       End Set
     End Property
-    Public Property WriteOffAccountString() As String
+    Public Property WriteOffAccountString() As String Implements Info.IProductAccount.WriteOffAccountString
       Get
         Return CStr(Getter("WriteOffAccount", True))
       End Get
@@ -552,7 +552,7 @@ Namespace ProductInfo
         Setter("InKindExpenseAccount", Value)
       End Set
     End Property
-    Public Property InKindExpenseAccountString() As String
+    Public Property InKindExpenseAccountString() As String Implements Info.IProductAccount.InKindExpenseAccountString
       Get
         Return CStr(Getter("InKindExpenseAccount", True))
       End Get
@@ -573,7 +573,7 @@ Namespace ProductInfo
         Setter("FundRaisingAssetAccount", Value)
       End Set
     End Property
-    Public Property FundRaisingAssetAccountString() As String
+    Public Property FundRaisingAssetAccountString() As String Implements Info.IProductAccount.FundRaisingAssetAccountString
       Get
         Return CStr(Getter("FundRaisingAssetAccount", True))
       End Get

@@ -242,7 +242,7 @@ Namespace ProductInfo
     ''' <summary>
     ''' <para>This property retrieves or sets the value of the ProductImageTypeCode field given a string.</para>
     ''' </summary>
-    Public Property ProductImageTypeCodeString() As String
+    Public Property ProductImageTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProductImage.ProductImageTypeCodeString
         Get
             ' The getter asks Getter for the field as a string, while the setter turns the string
             ' back into a code object through the code's list, so the two sides take different

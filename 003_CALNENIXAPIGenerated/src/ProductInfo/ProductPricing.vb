@@ -119,7 +119,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Property RateCodeString As String
+    Public Property RateCodeString As String Implements IProductPricing.RateCodeString
       Get
         ' This reads the same "RateCode" field as RateCode, passing True to Getter. Both
         ' properties therefore always reflect one stored value.
@@ -401,7 +401,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Property CurrencyCodeString As String
+    Public Property CurrencyCodeString As String Implements IProductPricing.CurrencyCodeString
       Get
         Return CStr(Getter("CurrencyCode", True))
       End Get
@@ -421,7 +421,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Property RateStructureString As String
+    Public Property RateStructureString As String Implements IProductPricing.RateStructureString
       Get
         Return CStr(Getter("RateStructure", True))
       End Get

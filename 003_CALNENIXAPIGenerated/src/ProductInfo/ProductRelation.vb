@@ -142,7 +142,7 @@ Public Class ProductRelation
     ''' Gets and sets the RelatedProductId for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property RelatedProductId() As Long
+    Public Overridable Property RelatedProductId() As Long Implements CALNENIX.API.ProductInfo.IProductRelation.RelatedProductId
 
 
         Get
@@ -163,7 +163,7 @@ Public Class ProductRelation
     ''' Gets and sets the RelationTypeCode for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property RelationTypeCode() As CALNENIX.API.Core.ICode
+    Public Overridable Property RelationTypeCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ProductInfo.IProductRelation.RelationTypeCode
 
 
         Get
@@ -184,7 +184,7 @@ Public Class ProductRelation
     ''' Gets and sets the RelationTypeCode for this ProductRelation as a string
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Property RelationTypeCodeString() As String
+    Public Property RelationTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProductRelation.RelationTypeCodeString
 
 
         Get
@@ -211,7 +211,7 @@ Public Class ProductRelation
     ''' Gets and sets the StartDate for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property StartDate() As System.DateTime
+    Public Overridable Property StartDate() As System.DateTime Implements CALNENIX.API.ProductInfo.IProductRelation.StartDate
 
 
         Get
@@ -232,7 +232,7 @@ Public Class ProductRelation
     ''' Gets and sets the ExpirationDate for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property ExpirationDate() As System.DateTime
+    Public Overridable Property ExpirationDate() As System.DateTime Implements CALNENIX.API.ProductInfo.IProductRelation.ExpirationDate
 
 
         Get
@@ -253,7 +253,7 @@ Public Class ProductRelation
     ''' Gets and sets the TextId for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property TextId() As Long
+    Public Overridable Property TextId() As Long Implements CALNENIX.API.ProductInfo.IProductRelation.TextId
 
 
         Get
@@ -351,7 +351,7 @@ Public Class ProductRelation
     ''' Gets the Product for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable ReadOnly Property Product() As CALNENIX.API.ProductInfo.IProduct
+    Public Overridable ReadOnly Property Product() As CALNENIX.API.ProductInfo.IProduct Implements CALNENIX.API.ProductInfo.IProductRelation.Product
 
 
         Get
@@ -395,7 +395,7 @@ Public Class ProductRelation
     ''' <summary>
     ''' Gets and sets the SkipRelatedProductValidation for this ProductRelation
     ''' </summary>
-    Public Overridable Property SkipRelatedProductValidation() As Boolean
+    Public Overridable Property SkipRelatedProductValidation() As Boolean Implements CALNENIX.API.ProductInfo.IProductRelation.SkipRelatedProductValidation
 
 
         Get
@@ -467,7 +467,7 @@ Public Class ProductRelation
     ''' <summary>
     ''' Gets and sets the ProductCode for this ProductRelation
     ''' </summary>
-    Public Overridable Property ProductCode() As String
+    Public Overridable Property ProductCode() As String Implements CALNENIX.API.ProductInfo.IProductRelation.ProductCode
 
 
         Get
@@ -556,7 +556,7 @@ Public Class ProductRelation
     ''' Gets the TextDefinition for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable ReadOnly Property TextDefinition() As CALNENIX.API.ProductInfo.IProductTextList
+    Public Overridable ReadOnly Property TextDefinition() As CALNENIX.API.ProductInfo.IProductTextList Implements CALNENIX.API.ProductInfo.IProductRelation.TextDefinition
 
 
         Get

@@ -116,7 +116,7 @@ Implements CALNENIX.API.ProductInfo.IProductRevenueDistribution
      Me.Setter("DistributionMethodCode", Value)
    End Set
   End Property
-  Public Property DistributionMethodCodeString As String
+  Public Property DistributionMethodCodeString As String Implements CALNENIX.API.ProductInfo.IProductRevenueDistribution.DistributionMethodCodeString
    Get
      Return Me.Getter("DistributionMethodCode", True)
    End Get

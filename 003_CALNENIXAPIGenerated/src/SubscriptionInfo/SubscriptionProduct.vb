@@ -112,7 +112,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.FulfillmentTypeCode as String.</value>
 
-  Public Property [FulfillmentTypeCodeString]() As String
+  Public Property [FulfillmentTypeCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.FulfillmentTypeCodeString
     Get
       ' Reads the same "FulfillmentTypeCode" key as the typed property, passing True to Getter,
       ' and casts the result to String. No separate string is stored.
@@ -418,7 +418,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.AuditAgencyCode as String.</value>
 
-  Public Property [AuditAgencyCodeString]() As String
+  Public Property [AuditAgencyCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.AuditAgencyCodeString
     Get
       AuditAgencyCodeString = CType(Getter("AuditAgencyCode", True), String)
     End Get

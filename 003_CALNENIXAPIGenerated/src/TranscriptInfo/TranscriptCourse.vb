@@ -203,7 +203,7 @@ Namespace TranscriptInfo
         End Get
     End Property
 
-    Public Overridable ReadOnly Property TranscriptCourseCEs() As CALNENIX.API.TranscriptInfo.ITranscriptCourseCEs
+    Public Overridable ReadOnly Property TranscriptCourseCEs() As CALNENIX.API.TranscriptInfo.ITranscriptCourseCEs Implements CALNENIX.API.TranscriptInfo.ITranscriptCourse.TranscriptCourseCEs
         Get
             Return CType(Getter("TranscriptCourseCEs"), CALNENIX.API.TranscriptInfo.ITranscriptCourseCEs)
         End Get

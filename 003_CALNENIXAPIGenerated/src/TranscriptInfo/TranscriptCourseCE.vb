@@ -88,7 +88,7 @@ Public Class TranscriptCourseCE
 		End Set
 	End Property
 
-	Public Property CECreditTypeCodeString As String 
+	Public Property CECreditTypeCodeString As String Implements ITranscriptCourseCE.CECreditTypeCodeString
         Get
             Return DirectCast(Getter("CECreditTypeCode", true), String)
         End Get

@@ -84,7 +84,7 @@ Namespace TranscriptInfo
 		''' current ExamTypeCode value, so that property must already hold a code object before a
 		''' string is assigned.
 		''' </summary>
-		Public Property ExamTypeCodeString() As String
+		Public Property ExamTypeCodeString() As String Implements CALNENIX.API.TranscriptInfo.ITranscriptExam.ExamTypeCodeString
 			Get
 				Return CType(Getter("ExamTypeCode", True), String)
 			End Get

@@ -148,7 +148,7 @@ Public Class TranscriptExamCE
         End Set
     End Property
     <Browsable(False)> _
-    Public Property CECreditTypeCodeString() As String
+    Public Property CECreditTypeCodeString() As String Implements CALNENIX.API.TranscriptInfo.ITranscriptExamCE.CECreditTypeCodeString
         Get
             Return CType(Me.Getter("CECreditTypeCode", True), String)
         End Get

@@ -13,5 +13,10 @@ Namespace API.AccountingInfo
     Property TaxRatio() As Decimal
     Property DueAmount() As Decimal
     Function WriteOffUnappliedReceipt(ByVal Amount As Decimal, ByVal TransactionDate As DateTime, ByVal WriteOffAccount As String, ByVal Comments As String) As CALNENIX.API.AccountingInfo.IARTransactions
+    Property ARTransactionNumber() As Long
+    Property BaseAmount() As Decimal
+    ReadOnly Property OrderLineInfo() As CALNENIX.API.OrderInfo.IOrderDetail
+    Property PaymentAmount() As Decimal
+    Property TransactionDate() As DateTime
   End Interface
 End Namespace

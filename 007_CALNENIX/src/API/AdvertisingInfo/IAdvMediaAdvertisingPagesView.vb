@@ -4,5 +4,7 @@ Namespace API.AdvertisingInfo
   ''' </summary>
   Public Interface IAdvMediaAdvertisingPagesView
     Inherits CALNENIX.API.Core.IBusinessObject
+    ReadOnly Property ClassifiedAdPages() As Decimal
+    ReadOnly Property DisplayAdPages() As Decimal
   End Interface
 End Namespace

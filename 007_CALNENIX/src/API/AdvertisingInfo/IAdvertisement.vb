@@ -79,5 +79,6 @@ Namespace API.AdvertisingInfo
     ReadOnly Property AdvertiserInfo() As CALNENIX.API.CustomerInfo.ICustomer
     ReadOnly Property AgencyInfo() As CALNENIX.API.CustomerInfo.ICustomer
     Property AdvText() As String
+    Function DeleteServerSideAdvertisemetFile() As Boolean
   End Interface
 End Namespace

@@ -75,5 +75,7 @@ Namespace API.AdvertisingInfo
     ReadOnly Property AdvertiserName() As String
     Function LinkContractToGroupAndSave(ByVal PrimaryContractId As Long) As Boolean
     Function DeLinkContractFromGroupAndSave(ByVal PrimaryContractId As Long) As Boolean
+    Property [ContractStatusCodeString] As String
+    Property [FrequencyRuleCodeString] As String
   End Interface
 End Namespace

@@ -5,5 +5,11 @@ Namespace API.AdvertisingInfo
   Public Interface IAdvertisingContractSalesRep
     Inherits CALNENIX.API.Core.IBusinessObject
     ReadOnly Property SalesRepName() As String
+    Property AdvertisingContractSalesRepCustomerId As Long
+    Property Comments As String
+    Property EndDate As Date
+    Property OrderSalesRepCustomerId As Long
+    Property SalesRepMasterCustomerId As String
+    Property SalesRepSubCustomerId As Integer
   End Interface
 End Namespace

@@ -5,5 +5,9 @@ Namespace API.AdvertisingInfo
   Public Interface IAdvertisingSchedule
     Inherits CALNENIX.API.Core.IBusinessObject
     ReadOnly Property DetailYears() As CALNENIX.API.AdvertisingInfo.IAdvertisingScheduleDetailYears
+    Property ActiveFlag() As Boolean
+    Property AdvertisingScheduleId() As String
+    Property Description() As String
+    Property ScheduleTypeCode() As CALNENIX.API.Core.ICode
   End Interface
 End Namespace

@@ -35,5 +35,6 @@ Namespace API.ApplicationInfo
     Function GetPhoneStructures() As CALNENIX.API.CustomerInfo.ICustomerPhoneStructures
     Function GetFormattedAddressStructure() As String
     Function GetFormattedPhoneStructure() As String
+    Property PrimaryLanguageString() As String
   End Interface
 End Namespace

@@ -4,5 +4,10 @@ Namespace API.ApplicationInfo
   ''' </summary>
   Public Interface IApplicationOrganization
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property CurrencyCode() As CALNENIX.API.Core.ICode
+    Property CurrencyCodeString() As String
+    Property DefaultCountryCodeString() As String
+    Property DefaultCreditTermsString() As String
+    Property OrganizationName() As String
   End Interface
 End Namespace

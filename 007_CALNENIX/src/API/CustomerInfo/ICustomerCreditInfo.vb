@@ -18,5 +18,6 @@ Namespace API.CustomerInfo
     ReadOnly Property ChangedBy() As String
     ReadOnly Property ChangedOn() As Date
     ReadOnly Property ConcurrencyId() As Long
+    Property CreditTermsCodeString As String
   End Interface
 End Namespace

@@ -42,5 +42,7 @@ Namespace API.CustomerInfo
     Property AdditionalRequests() As CALNENIX.Interfaces.IRequestSet
     Property UpdateReciprocalRelationshipRequest() As CALNENIX.Interfaces.IRequest
     Property IsRelationshipCreatedByAffiliateManager() As Boolean
+    Property RelationshipCodeString() As String
+    Property RelationshipTypeString() As String
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.DigitalContentDeliveryInfo
   ''' </summary>
   Public Interface IDigitalContentDeliverySetupList
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Sub RemoveDeletedFiles()
   End Interface
 End Namespace

@@ -21,5 +21,10 @@ Namespace API.FundRaisingInfo
     Property RevenueAccount() As CALNENIX.API.Core.ICode
     Property DeferredRevenueAccount() As CALNENIX.API.Core.ICode
     ReadOnly Property AccountMaster() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
+    Property ARAccountString() As String
+    Property AgencyDeferredDiscAccountString() As String
+    Property AgencyDiscAccountString() As String
+    Property PplAccountString() As String
+    Property WriteoffAccountString() As String
   End Interface
 End Namespace

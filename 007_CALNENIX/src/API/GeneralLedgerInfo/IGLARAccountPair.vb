@@ -18,5 +18,6 @@ Namespace API.GeneralLedgerInfo
     ReadOnly Property ARAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     ReadOnly Property PPLAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     Property Subsystem() As CALNENIX.API.Core.ICode
+    Property PPLAccountString() As String
   End Interface
 End Namespace

@@ -13,5 +13,6 @@ Namespace API.MeetingInfo
     ReadOnly Property ChangedOn() As Date
     ReadOnly Property ConcurrencyId() As Long
     ReadOnly Property SessionTracks() As CALNENIX.API.MeetingInfo.IMeetingSessionProductTracks
+    Property SessionTrackCodeString() As String
   End Interface
 End Namespace

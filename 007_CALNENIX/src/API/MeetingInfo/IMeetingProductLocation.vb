@@ -15,5 +15,14 @@ Namespace API.MeetingInfo
     Function RemoveScheduleMaster(ByVal [HashCode] As Integer) As String
     Function IsDetailValid(ByVal [ParentProductId] As Long, ByVal [FacilityRoomId] As String, ByVal [StartDate] As Date, ByVal [EndDate] As Date, Optional ByVal [SetupTime] As Integer = 0, Optional ByVal [BreakdownTime] As Integer = 0) As CALNENIX.API.MeetingInfo.IMeetingRoomScheduleMaster
     Function RemoveSchedule(ByVal [FacilityRoomID] As String, ByVal [ConfigCode] As String, ByVal [InvSession] As Boolean) As Boolean
+    ReadOnly Property [Customer] As CALNENIX.API.CustomerInfo.ICustomer
+    Property [Location] As String
+    Property [MasterCustomerId] As String
+    Property [PrimaryLocationFlag] As Boolean
+    Property [ProductId] As Long
+    ReadOnly Property [ProductInfo] As CALNENIX.API.ProductInfo.IProduct
+    ReadOnly Property [RoomScheduleDetails] As CALNENIX.API.MeetingInfo.IMeetingRoomScheduleDetails
+    ReadOnly Property [RoomScheduleMasters] As CALNENIX.API.MeetingInfo.IMeetingRoomScheduleMasters
+    Property [SubCustomerId] As Integer
   End Interface
 End Namespace

@@ -21,5 +21,6 @@ Namespace API.MeetingInfo
     Property SessionProductId() As Long
     ReadOnly Property FacilityInfo() As CALNENIX.API.CustomerInfo.ICustomer
     ReadOnly Property FacilityLabelName() As String
+    Property ConfigurationCodeString() As String
   End Interface
 End Namespace

@@ -584,5 +584,29 @@ Namespace API.OrderInfo
     Sub RemoveCCInfo()
     Sub RemoveDDInfo()
     Function OnAutoPayMethodCodeChange() As Boolean
+    Property DueDate As Date
+    Property FulfillDate As Date
+    Property FulfillStatusCode As CALNENIX.API.Core.ICode
+    Property FulfillStatusCodeString As String
+    Property InvoiceDate As Date
+    Property InvoiceNumber As String
+    Property LineLevel As Integer
+    Property LineStatusCode As CALNENIX.API.Core.ICode
+    Property LineStatusCodeString As String
+    Property LineStatusDate As Date
+    Property OrderDate As Date
+    Property OrderLineNumber As Integer
+    Property OrderNumber As String
+    Property ParentProduct As String
+    Property ProductCode As String
+    Property ProductId As Long
+    Property ProductTypeCodeString As String
+    Property RelatedLineNumber As Integer
+    Property ShipAddressId As Long
+    Property ShipMasterCustomerId As String
+    Property ShipSubCustomerId As Integer
+    Property ShipViaCodeString As String
+    Property Subsystem As String
+    Property WarehouseIdString As String
   End Interface
 End Namespace

@@ -238,5 +238,21 @@ Namespace API.ProductInfo
     Function AddMobileControl() As Boolean
     Function GetGroupWebSalePriceInfo() As String
     Function AddProductOptions(ByVal OptionProductIds() As String, ByVal Option1 As String, ByVal Option2 As String) As Boolean
+    Property CurrencyLockCodeString() As String
+    ReadOnly Property ExhibhitionBooths() As CALNENIX.API.ExhibitionInfo.IExhibitionProductBooths
+    ReadOnly Property GLSubsystemAccountDefaults() As CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault
+    Property IsUmbrellaProduct() As Boolean
+    ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
+    ReadOnly Property Organization() As CALNENIX.API.ApplicationInfo.IApplicationOrganization
+    ReadOnly Property OrganizationUnit() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnit
+    Property PricingMethodCodeString() As String
+    Property ProductClassCodeString() As String
+    ReadOnly Property ProductMultiGroupOptions() As CALNENIX.API.ProductInfo.IProductOptions
+    Property ProductStatusCodeString() As String
+    Property ProductTypeCodeString() As String
+    ReadOnly Property RelatedRoles() As CALNENIX.API.ProductInfo.IProductRelatedRoles
+    Property Subsystem() As CALNENIX.API.Core.ICode
+    Property SubsystemString() As String
+    ReadOnly Property Transcript() As CALNENIX.API.TranscriptInfo.ITranscriptProduct
   End Interface
 End Namespace

@@ -8,5 +8,24 @@ Namespace API.ProductInfo
     ReadOnly Property IsBeginDateValid() As Boolean
     ReadOnly Property IsOrderExistsForAccount() As Boolean
     Sub OnProductPropertyChange(PropertyName As String)
+    Property ARAccountString() As String
+    Property AgencyDeferredDiscAccountString() As String
+    Property AgencyDiscAccountString() As String
+    Property CancellationAccountString() As String
+    Property DeferredDiscountAccountString() As String
+    Property DeferredShippingAccountString() As String
+    Property DiscountAccountString() As String
+    Property EffectiveBeginDate() As Date
+    Property EffectiveEndDate() As Date
+    Property FundRaisingAssetAccountString() As String
+    Property InKindExpenseAccountString() As String
+    Property PplAccountString() As String
+    Property RevenueRecogDate() As Date
+    Property RevenueRecogMethodCode() As CALNENIX.API.Core.ICode
+    Property RevenueRecogMethodCodeString() As String
+    Property SpaceCreditAccountString() As String
+    Property TaxableFlag() As Boolean
+    Property TradeForServicesAccountString() As String
+    Property WriteOffAccountString() As String
   End Interface
 End Namespace

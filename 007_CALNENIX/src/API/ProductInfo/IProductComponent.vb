@@ -39,5 +39,8 @@ Namespace API.ProductInfo
     ReadOnly Property RelatedComponentProductInfo() As CALNENIX.API.ProductInfo.IProduct
     Sub MovePrioritySequenceUp()
     Sub MovePrioritySequenceDown()
+    Property RateCodeString() As String
+    Property RateMethodCodeString() As String
+    Property RateStructureString() As String
   End Interface
 End Namespace

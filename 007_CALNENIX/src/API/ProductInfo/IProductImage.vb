@@ -16,5 +16,6 @@ Namespace API.ProductInfo
     ReadOnly Property ToolTip() As String
     Property ProductImageTypeCode() As CALNENIX.API.Core.ICode
     Property DisplayOrder() As Int32
+    Property ProductImageTypeCodeString() As String
   End Interface
 End Namespace

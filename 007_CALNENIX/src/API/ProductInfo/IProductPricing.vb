@@ -51,5 +51,8 @@ Namespace API.ProductInfo
     Property DisplaySalePriceFlag() As Boolean
     Property DisplayEndDateFlag() As Boolean
     Property ComparisonPrice() As Decimal
+    Property CurrencyCodeString As String
+    Property RateCodeString As String
+    Property RateStructureString As String
   End Interface
 End Namespace

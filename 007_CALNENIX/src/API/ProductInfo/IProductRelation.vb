@@ -5,5 +5,15 @@ Namespace API.ProductInfo
   Public Interface IProductRelation
     Inherits CALNENIX.API.Core.IBusinessObject
     Function AddRelatedProductText(ByVal RelatedText As String) As CALNENIX.API.ProductInfo.IProductText
+    Property ExpirationDate() As System.DateTime
+    ReadOnly Property Product() As CALNENIX.API.ProductInfo.IProduct
+    Property ProductCode() As String
+    Property RelatedProductId() As Long
+    Property RelationTypeCode() As CALNENIX.API.Core.ICode
+    Property RelationTypeCodeString() As String
+    Property SkipRelatedProductValidation() As Boolean
+    Property StartDate() As System.DateTime
+    ReadOnly Property TextDefinition() As CALNENIX.API.ProductInfo.IProductTextList
+    Property TextId() As Long
   End Interface
 End Namespace

@@ -29,5 +29,6 @@ Namespace API.ProductInfo
     ReadOnly Property RevenueAccountDescription() As String
     ReadOnly Property LinkedProduct() As CALNENIX.API.ProductInfo.IProduct
     Function UpdateMatchingDistributionRecords(ChangedColumn As String, OldValue As Object, NewValue As Object) As Boolean
+    Property DistributionMethodCodeString As String
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.TranscriptInfo
   ''' </summary>
   Public Interface ITranscriptCourse
     Inherits CALNENIX.API.Core.IBusinessObject
+    ReadOnly Property TranscriptCourseCEs() As CALNENIX.API.TranscriptInfo.ITranscriptCourseCEs
   End Interface
 End Namespace

@@ -14,5 +14,6 @@ Namespace API.TranscriptInfo
     ReadOnly Property ChangedBy() As String
     ReadOnly Property ChangedOn() As Date
     ReadOnly Property ConcurrencyId() As Long
+    Property CECreditTypeCodeString As String
   End Interface
 End Namespace

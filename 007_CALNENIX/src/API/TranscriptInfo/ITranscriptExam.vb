@@ -30,5 +30,6 @@ Namespace API.TranscriptInfo
     Function DisassociateProduct(ByVal ProductId As Long) As Boolean
     Function RefreshProductEducation() As Boolean
     Function RefreshProductEducationCECredits(ByVal ProductID As Long) As Boolean
+    Property ExamTypeCodeString() As String
   End Interface
 End Namespace

@@ -14,5 +14,6 @@ Namespace API.TranscriptInfo
     ReadOnly Property ChangedBy() As String
     ReadOnly Property ChangedOn() As DateTime
     ReadOnly Property ConcurrencyId() As Int64
+    Property CECreditTypeCodeString() As String
   End Interface
 End Namespace
