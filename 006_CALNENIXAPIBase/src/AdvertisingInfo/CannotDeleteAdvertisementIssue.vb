@@ -11,7 +11,7 @@ Namespace AdvertisingInfo
         Inherits IssueBase
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , , "Can not delete Advertisement, order advertising details for advertisement exist.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, , , "Can not delete Advertisement, order advertising details for advertisement exist.")
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

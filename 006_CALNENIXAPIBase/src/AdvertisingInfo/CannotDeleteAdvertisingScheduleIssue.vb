@@ -10,7 +10,7 @@ Namespace AdvertisingInfo
         ''' Info issue whose text is supplied by the caller.
         ''' </summary>
         Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , , Message)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, , , Message)
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -11,7 +11,7 @@ Namespace AdvertisingInfo
         Inherits IssueBase
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , , "Details exists cannot delete.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, , , "Details exists cannot delete.")
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

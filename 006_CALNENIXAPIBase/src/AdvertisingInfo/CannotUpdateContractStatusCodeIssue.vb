@@ -11,7 +11,7 @@ Namespace AdvertisingInfo
         Inherits IssueBase
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , , "There are linked insertion order, Canceled Contract Status can not be changed to Active.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, , , "There are linked insertion order, Canceled Contract Status can not be changed to Active.")
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -14,7 +14,7 @@ Namespace AdvertisingInfo
 
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , , "Active Flag must equal to 'N' if MaterialDisposalDate is not null.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, , , "Active Flag must equal to 'N' if MaterialDisposalDate is not null.")
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -14,7 +14,7 @@ Namespace AdvertisingInfo
 
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , , "Advertising Agency Customer must be ACTIVE.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, , , "Advertising Agency Customer must be ACTIVE.")
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

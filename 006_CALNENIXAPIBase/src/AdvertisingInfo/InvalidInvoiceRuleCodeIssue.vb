@@ -11,7 +11,7 @@ Namespace AdvertisingInfo
         ''' with no space, so SHIP_DATE gives "...ORDER_DATE, CUSTOM,SHIP_DATE".
         ''' </summary>
         Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strMediaInvoiceRule As String)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , , String.Format("Invoice Rule Code of Advertising Product be ORDER_DATE, CUSTOM,{0}", strMediaInvoiceRule))
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, , , String.Format("Invoice Rule Code of Advertising Product be ORDER_DATE, CUSTOM,{0}", strMediaInvoiceRule))
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

@@ -11,7 +11,7 @@ Namespace AdvertisingInfo
         Inherits IssueBase
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , , "Linked product can not be modified/removed as order(s) exists for the existing linked product and media.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, , , "Linked product can not be modified/removed as order(s) exists for the existing linked product and media.")
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String

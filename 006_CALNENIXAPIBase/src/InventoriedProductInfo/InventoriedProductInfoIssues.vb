@@ -10,7 +10,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Warehouse Transfer From must be entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Warehouse Transfer From must be entered.", New String() {})
         End Sub
 
 #End Region
@@ -53,7 +53,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Warehouse Transfer To must be entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Warehouse Transfer To must be entered.", New String() {})
         End Sub
 
 #End Region
@@ -85,7 +85,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Invalid Warehouse entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Warehouse entered.", New String() {})
         End Sub
 
 #End Region
@@ -120,7 +120,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Invalid Warehouse Transfer From entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Warehouse Transfer From entered.", New String() {})
         End Sub
 
 #End Region
@@ -156,7 +156,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Invalid Warehouse Transfer To entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Warehouse Transfer To entered.", New String() {})
         End Sub
 
 #End Region
@@ -191,7 +191,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Bin Location must be entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Bin Location must be entered.", New String() {})
         End Sub
 
 #End Region
@@ -226,7 +226,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Bin Location Transfer From must be entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Bin Location Transfer From must be entered.", New String() {})
         End Sub
 
 #End Region
@@ -261,7 +261,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Bin Location Transfer To must be entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Bin Location Transfer To must be entered.", New String() {})
         End Sub
 
 #End Region
@@ -296,7 +296,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Invalid Bin Location entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Bin Location entered.", New String() {})
         End Sub
 
 #End Region
@@ -326,7 +326,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Invalid Bin Location Transfer From entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Bin Location Transfer From entered.", New String() {})
         End Sub
 
 #End Region
@@ -361,7 +361,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Invalid Bin Location Transfer To entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Bin Location Transfer To entered.", New String() {})
         End Sub
 
 #End Region
@@ -396,7 +396,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Invalid Adjustment type entered.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Adjustment type entered.", New String() {})
         End Sub
 
 #End Region
@@ -427,7 +427,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Quantity to adjust will cause the  quantity on the shelf to fall below zero.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Quantity to adjust will cause the  quantity on the shelf to fall below zero.", New String() {})
         End Sub
 
 #End Region
@@ -449,7 +449,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Quantity to transfer must not be greater than the quantity on the shelf.", New String() {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Quantity to transfer must not be greater than the quantity on the shelf.", New String() {})
         End Sub
 
 #End Region
@@ -516,7 +516,7 @@ Namespace InventoriedProductInfo
 #Region " Constructors "
 
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Validation, Nothing, False, "Allow Backorder Flag cannot be set for Discontinued Inventory Product.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Allow Backorder Flag cannot be set for Discontinued Inventory Product.")
         End Sub
 
 #End Region

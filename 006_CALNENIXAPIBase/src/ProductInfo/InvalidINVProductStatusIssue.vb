@@ -10,7 +10,7 @@ Namespace ProductInfo
 #Region " Constructors "
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
 			' Severity is None, so this is informational rather than one of the Error issues here.
-			MyBase.New(BusinessObject, "", IssueSeverityEnum.None, Nothing, False, "Discontinued status can only be selected for inventoried INV products.")
+			MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Discontinued status can only be selected for inventoried INV products.")
 		End Sub
 
 #End Region

@@ -11,7 +11,7 @@ Namespace ProductInfo
 
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
 			' Severity is None, so this is informational next to the Error issues in this folder.
-			MyBase.New(BusinessObject, "", IssueSeverityEnum.None, Nothing, False, "Percent Fee Flag can be checked if Include in Percent Fee flag for advertising product is not checked.")
+			MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Percent Fee Flag can be checked if Include in Percent Fee flag for advertising product is not checked.")
 		End Sub
 
 #End Region

@@ -12,7 +12,7 @@ Namespace ProductInfo
             ' Raised at Info severity, like BinDeletionIssue, DeleteRevDistMasterIssue,
             ' UseScheduleFlagIssue and ValidateProductInformationIssue. Most other issues here use
             ' Error_Renamed.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, Nothing, False, "Cannot update zero flag as there are orders associated with this product.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, False, "Cannot update zero flag as there are orders associated with this product.")
         End Sub
         ''' <summary>
         ''' Shadows hides every inherited member named GetKey, not just one with this signature, so
@@ -46,7 +46,7 @@ Namespace ProductInfo
             ' message are set afterward, so the assignments below decide what this issue reports.
             MyBase.New(BusinessObject)
 
-            Me.Severity = IssueSeverityEnum.Info
+            Me.Severity = IssueSeverityEnum.Information
             Me.ResponseRequired = False
             ' String.Concat with a single argument returns that argument, so Caption and Message
             ' hold the literal text.
@@ -79,7 +79,7 @@ Namespace ProductInfo
             ' No record is attached and this type has no GetKey or Assert, so the caller chooses
             ' the key and must remove the issue by that same key. New String(-1) {} has an upper
             ' bound of -1, which gives a zero-length array.
-            MyBase.New(Nothing, Key, IssueSeverityEnum.Error_Renamed, Nothing, False, ErrorMessage, New String(-1) {})
+            MyBase.New(Nothing, Key, IssueSeverityEnum.Error, Nothing, False, ErrorMessage, New String(-1) {})
         End Sub
 
     End Class
@@ -91,7 +91,7 @@ Namespace ProductInfo
         Inherits IssueBase
 
         Public Sub New(BusinessObject As IBusinessObject, Message As String)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, Nothing, False, Message)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, False, Message)
         End Sub
 
         ''' <summary>
@@ -184,7 +184,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As IBusinessObject, Message As String)
             ' Raised at Error_Renamed severity with caller-supplied text. Every raise on a record
             ' shares one key, so one False call clears it regardless of which message was used.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, Message)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, Message)
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -212,7 +212,7 @@ Namespace ProductInfo
 
 
         Public Sub New(BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Booth product not assigned.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Booth product not assigned.")
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -235,7 +235,7 @@ Namespace ProductInfo
 
 
         Public Sub New(BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Parent Product must be equal to Product Code for CRT products")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Parent Product must be equal to Product Code for CRT products")
         End Sub
 
 
@@ -259,7 +259,7 @@ Namespace ProductInfo
 
 
         Public Sub New(BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Parent Product must be the certification code.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Parent Product must be the certification code.")
         End Sub
 
 
@@ -284,7 +284,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As IBusinessObject)
             ' Expression is computed by the caller. The 100 in the text is fixed and is not
             ' checked here.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Payment schedule due percentage does not add up to 100")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Payment schedule due percentage does not add up to 100")
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -306,7 +306,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As IBusinessObject, ProductID As String)
             ' ProductID is appended directly to the fixed text, so a Nothing value leaves the text
             ' ending at "product .".
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Pricing not available for default rate structure and rate code for product ." + ProductID)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Pricing not available for default rate structure and rate code for product ." + ProductID)
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -329,7 +329,7 @@ Namespace ProductInfo
     <Serializable()> Public Class UnitWeightNotDefinedIssue
         Inherits IssueBase
         Public Sub New(BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Unit weight not defined.  Shipping amount cannot be calculated.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Unit weight not defined.  Shipping amount cannot be calculated.")
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -354,7 +354,7 @@ Namespace ProductInfo
             ' 'USA', ship via code 'UPS' and calculation method 'W' for product 100". A Nothing
             ' argument becomes an empty segment under VB string concatenation rather than
             ' throwing.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "No shipping charge definition available for country code '" & CountryCode & "', ship via code '" + ShipViaCode + "' and calculation method '" + CalculationMethod + "' for product " + ProductID)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "No shipping charge definition available for country code '" & CountryCode & "', ship via code '" + ShipViaCode + "' and calculation method '" + CalculationMethod + "' for product " + ProductID)
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -375,7 +375,7 @@ Namespace ProductInfo
     <Serializable()> Public Class ProductShippingIssue
         Inherits IssueBase
         Public Sub New(BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Product Shipping record cannot be added for products with Product Type 'CAC'")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Product Shipping record cannot be added for products with Product Type 'CAC'")
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -416,7 +416,7 @@ Namespace ProductInfo
     <Serializable()> Public Class InvalidPurchasingGroupIssue
         Inherits IssueBase
         Public Sub New(BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Invalid Purchasing Group Issue defined.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Purchasing Group Issue defined.")
         End Sub
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidPurchasingGroupIssue).FullName)
@@ -434,7 +434,7 @@ Namespace ProductInfo
     <Serializable()> Public Class DeleteRevDistMasterIssue
         Inherits IssueBase
         Public Sub New(BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, Nothing, False, "Details exists cannot delete.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, False, "Details exists cannot delete.")
         End Sub
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(DeleteRevDistMasterIssue).FullName)
@@ -455,7 +455,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As IBusinessObject)
             ' This text is identical to PriorityNotDefinedIssue's, so a user cannot tell the two
             ' apart. They still have separate keys, and clearing one leaves the other in place.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "The priority of the GL accounts is not set up correctly.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "The priority of the GL accounts is not set up correctly.")
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -476,7 +476,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As IBusinessObject)
             ' Shares its message with IncorrectPriorityIssue but has its own key, so each must be
             ' cleared through its own Assert.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "The priority of the GL accounts is not set up correctly.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "The priority of the GL accounts is not set up correctly.")
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -495,7 +495,7 @@ Namespace ProductInfo
     <Serializable()> Public Class AmtWithinPriorityNotDefinedIssue
         Inherits IssueBase
         Public Sub New(BusinessObject As IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Amount within Priority not defined.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Amount within Priority not defined.")
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -542,7 +542,7 @@ Namespace ProductInfo
         Inherits IssueBase
 
         Public Sub New(BusinessObject As IBusinessObject, ErrorMessage As String)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, ErrorMessage)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, ErrorMessage)
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -567,7 +567,7 @@ Namespace ProductInfo
         Inherits IssueBase
 
         Public Sub New(BusinessObject As IBusinessObject, ErrorMessage As String)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, ErrorMessage)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, ErrorMessage)
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -592,7 +592,7 @@ Namespace ProductInfo
         Inherits IssueBase
 
         Public Sub New(BusinessObject As IBusinessObject, ErrorMessage As String)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, ErrorMessage)
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, ErrorMessage)
         End Sub
 
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
@@ -618,7 +618,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As Core.IBusinessObject)
             ' The condition checked is the caller's Expression. The "less than or equal" rule
             ' lives only in the message text, so a change to the comparison must be matched here.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Writeoff Tolerance must be less than or equal to Price.", New String(-1) {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Writeoff Tolerance must be less than or equal to Price.", New String(-1) {})
         End Sub
         Public Shared Shadows Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(WriteoffAmountIncorrectIssue).FullName)
@@ -637,7 +637,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As Core.IBusinessObject)
             ' The condition checked is the caller's Expression. The "less than or equal" rule
             ' lives only in the message text, so a change to the comparison must be matched here.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Fair Market Value must be less than or equal to Price.", New String(-1) {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Fair Market Value must be less than or equal to Price.", New String(-1) {})
         End Sub
         Public Shared Shadows Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(FairMarketValueIncorrectIssue).FullName)
@@ -657,7 +657,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As Core.IBusinessObject)
             ' The condition checked is the caller's Expression. The "less than or equal" rule
             ' lives only in the message text, so a change to the comparison must be matched here.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Min Price must be less than or equal to Max Price.", New String(-1) {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Min Price must be less than or equal to Max Price.", New String(-1) {})
         End Sub
         Public Shared Shadows Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(MinPriceIssue).FullName)
@@ -675,7 +675,7 @@ Namespace ProductInfo
     <Serializable()> Public Class ADVScheduleIDIssue
         Inherits IssueBase
         Public Sub New(BusinessObject As Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "ADV Schedule ID is incorrect.", New String(-1) {})
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "ADV Schedule ID is incorrect.", New String(-1) {})
         End Sub
         Public Shared Shadows Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ADVScheduleIDIssue).FullName)
@@ -695,7 +695,7 @@ Namespace ProductInfo
         Public Sub New(BusinessObject As Core.IBusinessObject)
             ' The 'MBR' and 'I' values in this text are not checked here. The caller's Expression
             ' decides whether the issue is raised.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, Nothing, False, "Use schedule flag value can only be changed if Subsystem of the Product is 'MBR' and Product Type is 'I'.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Information, Nothing, False, "Use schedule flag value can only be changed if Subsystem of the Product is 'MBR' and Product Type is 'I'.")
         End Sub
         Public Shared Shadows Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(UseScheduleFlagIssue).FullName)
@@ -713,7 +713,7 @@ Namespace ProductInfo
     <Serializable()> Public Class InvalidFundIssue
         Inherits IssueBase
         Public Sub New(BusinessObject As Core.IBusinessObject)
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error_Renamed, Nothing, False, "Invalid Fund defined")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Invalid Fund defined")
         End Sub
         Public Shared Shadows Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidFundIssue).FullName)
