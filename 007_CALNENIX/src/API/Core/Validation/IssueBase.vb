@@ -52,11 +52,11 @@ Namespace API.Core.Validation
         End Sub
 
         Public Sub New(ByVal BusinessObject As IBusinessObject, _
-                       ByVal AdditionalKey As String, _
-                       ByVal Severity As IssueSeverityEnum, _
-                       ByVal Reference As Object, _
-                       ByVal ResponseRequired As Boolean, _
-                       ByVal Message As String)
+                       Optional ByVal AdditionalKey As String = "", _
+                       Optional ByVal Severity As IssueSeverityEnum = IssueSeverityEnum.Information, _
+                       Optional ByVal Reference As Object = Nothing, _
+                       Optional ByVal ResponseRequired As Boolean = False, _
+                       Optional ByVal Message As String = "")
             If BusinessObject Is Nothing = False Then
                 _ParentGuid = BusinessObject.Guid
             End If

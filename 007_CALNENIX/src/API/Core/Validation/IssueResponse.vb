@@ -41,7 +41,7 @@ Namespace API.Core.Validation
             Me.New(Value, Reference, String.Format(DescriptionFormat, Parameters))
         End Sub
 
-        Public Sub New(ByVal Value As StandardResponseEnum, ByVal Reference As Object, ByVal Description As String)
+        Public Sub New(ByVal Value As StandardResponseEnum, Optional ByVal Reference As Object = Nothing, Optional ByVal Description As String = "")
             Me.New(System.Enum.GetName(GetType(StandardResponseEnum), Value), Reference, Description)
         End Sub
 
