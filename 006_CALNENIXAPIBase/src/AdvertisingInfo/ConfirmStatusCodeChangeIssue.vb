@@ -9,6 +9,10 @@ Namespace AdvertisingInfo
     <Serializable()> _
     Public Class ConfirmStatusCodeChangeIssue
         Inherits YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = Message
+        End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ConfirmStatusCodeChangeIssue).FullName)

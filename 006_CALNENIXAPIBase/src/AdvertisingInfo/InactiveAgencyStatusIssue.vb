@@ -8,6 +8,10 @@ Namespace AdvertisingInfo
     <Serializable()> _
     Public Class InactiveAgencyStatusIssue
         Inherits YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Setting the agency inactive removes it from its advertisers, advertisements and contracts. Do you want to continue?"
+        End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InactiveAgencyStatusIssue).FullName)

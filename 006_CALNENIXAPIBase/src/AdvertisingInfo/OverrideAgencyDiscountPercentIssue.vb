@@ -9,6 +9,10 @@ Namespace AdvertisingInfo
     <Serializable()> _
     Public Class OverrideAgencyDiscountPercentIssue
         Inherits YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Do you want to apply the override agency discount percent to all of this agency's contracts?"
+        End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(OverrideAgencyDiscountPercentIssue).FullName)

@@ -10,6 +10,10 @@ Namespace AdvertisingInfo
     <Serializable()> _
     Public Class UpdateContractStatusCodeIssue
         Inherits YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "The contract is closed. Do you want to reactivate it?"
+        End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(UpdateContractStatusCodeIssue).FullName)

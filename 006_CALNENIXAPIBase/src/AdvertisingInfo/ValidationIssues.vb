@@ -6,6 +6,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class ConfirmFrequencyRuleCodeChangeIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Do you want to change the frequency rule code?"
+        End Sub
 
         ''' <summary>
         ''' The key is the object's Guid, then this type's full name, then a trailing colon, for
@@ -103,6 +107,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class InactiveAdvertisingAgencyCustomerIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "The agency is inactive. Do you want to activate it?"
+        End Sub
 
         ''' <summary>
         ''' Same key shape as the other issues here, so this issue and
@@ -126,6 +134,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class NotPrimaryAdvertisingAgencyIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "The agency is not the advertiser's primary agency. Do you want to make it the primary agency?"
+        End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(NotPrimaryAdvertisingAgencyIssue).FullName)
@@ -144,6 +156,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class ChangeUninvoicedOrderLinesAgencyIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Do you want to change the agency on this contract's uninvoiced order lines?"
+        End Sub
 
         ''' <summary>
         ''' Keyed per object only, so asserting this for several order lines means calling it once
@@ -167,6 +183,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class CancelContractIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Do you want to cancel the contract and its uninvoiced, unfulfilled order lines?"
+        End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(CancelContractIssue).FullName)
@@ -317,6 +337,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class DeleteAdvertisingRelationshipsIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Do you want to delete the customer's advertising relationships?"
+        End Sub
 
         ''' <summary>
         ''' Key and Assert follow the same pattern as the other confirmation issues. Only the type
@@ -339,6 +363,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class ConfirmUpdateContractForPrimaryAgencyIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Replace the agency on the current contracts?"
+        End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ConfirmUpdateContractForPrimaryAgencyIssue).FullName)
@@ -358,6 +386,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class ConfirmUpdateOrderMasterForPrimaryAgencyIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Replace the agency on uninvoiced orders?"
+        End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ConfirmUpdateOrderMasterForPrimaryAgencyIssue).FullName)
@@ -376,6 +408,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class ConfirmUpdateUninvoicedInsertionOrderIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Replace the agency on the uninvoiced insertion orders?"
+        End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ConfirmUpdateUninvoicedInsertionOrderIssue).FullName)
@@ -483,6 +519,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class ConfirmCreateRelationshipForOldPrimaryAgencyIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Do you want to create a relationship with the previous primary agency?"
+        End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ConfirmCreateRelationshipForOldPrimaryAgencyIssue).FullName)
@@ -501,6 +541,10 @@ Namespace AdvertisingInfo
     <Serializable()>
     Partial Public Class ConfirmChangeOnPricingRelatedToProductIssue
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = Message
+        End Sub
 
         Public Shared Shadows Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ConfirmChangeOnPricingRelatedToProductIssue).FullName)

@@ -866,6 +866,10 @@ Namespace ExhibitionInfo
 
     <Serializable()> Partial Public Class EnforceInventoryIssue
         Inherits Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Booths are defined for this product. Do you want to stop enforcing booth inventory?"
+        End Sub
         Public Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(EnforceInventoryIssue).FullName)
         End Function

@@ -480,10 +480,14 @@ Namespace InventoriedProductInfo
 
 
     ''' <summary>
-    ''' Derives from YesNoIssue rather than IssueBase. No constructor is declared here.
+    ''' Derives from YesNoIssue rather than IssueBase.
     ''' </summary>
     <Serializable()>
     Public Class BackOrderWillBeCreated : Inherits CALNENIX.API.Core.Validation.YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "This leaves less on the shelf than is committed, so back orders will be created. Do you want to continue?"
+        End Sub
 
 #Region " Methods "
 

@@ -127,6 +127,10 @@ End Class
 <Serializable()> _
 Public Class PrimaryFacilityChangeIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = "The meeting already has a primary location. Do you want to replace it with the new facility?"
+    End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
         If BusinessObject Is Nothing Then
             ' A missing object still gives a key, with an empty Guid part: ":{FullName}:".
@@ -197,6 +201,10 @@ End Class
 <Serializable()> _
 Public Class ChangePrimaryFacilityIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = "Sessions are scheduled at the current facility. Do you want to change the facility?"
+    End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ChangePrimaryFacilityIssue).FullName)
     End Function
@@ -213,6 +221,10 @@ End Class
 <Serializable()> _
 Public Class DeletePreviousPrimaryFacilityIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = "Do you want to delete the previous primary facility from the meeting's locations?"
+    End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(DeletePreviousPrimaryFacilityIssue).FullName)
     End Function
@@ -290,6 +302,10 @@ End Class
 <Serializable()> _
 Public Class AttendanceDefaultFlagChangeIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = "Do you want to change the attendance default flag for this meeting's sessions?"
+    End Sub
     ''' <summary>
     ''' As with the primary facility change, a missing object yields a key with an empty Guid part,
     ''' and Assert then does nothing.
@@ -314,6 +330,10 @@ End Class
 <Serializable()> _
 Public Class EnforceMasterBlockFlagIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = "Rooms are already assigned to sessions. Do you want to stop enforcing the master block?"
+    End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(EnforceMasterBlockFlagIssue).FullName)
     End Function
@@ -330,6 +350,10 @@ End Class
 <Serializable()> _
 Public Class EnforceInventoryFlagIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = "Inventory is already assigned to sessions. Do you want to stop enforcing inventory?"
+    End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
         Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(EnforceInventoryFlagIssue).FullName)
     End Function
@@ -364,6 +388,10 @@ End Class
 <Serializable()> _
 Public Class GeneralSessionStartAndEndDateTimeUpdateIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+    Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+        Me.Message = "Do you want to update the general session's start and end date and time?"
+    End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
         If BusinessObject Is Nothing Then
             Return String.Format("{0}:{1}:", String.Empty, GetType(GeneralSessionStartAndEndDateTimeUpdateIssue).FullName)

@@ -6,6 +6,10 @@ Namespace ProductInfo
 	<Serializable()>
 	Partial Public Class AnotherSalePriceExistsIssue
 		Inherits CALNENIX.API.Core.Validation.YesNoIssue
+		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+			MyBase.New(BusinessObject, String.Empty)
+			Me.Message = "Another sale price already shows its end date. Do you want this one to show it instead?"
+		End Sub
 
 #Region " Shared Methods "
 

@@ -6,6 +6,10 @@ Namespace ProductInfo
 	<Serializable()>
 	Partial Public Class DeletingADVMasterComponentIssue
 		Inherits CALNENIX.API.Core.Validation.YesNoIssue
+		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+			MyBase.New(BusinessObject, String.Empty)
+			Me.Message = "This component is an advertising master product. Deleting it also deletes its related components. Do you want to continue?"
+		End Sub
 
 #Region " Shared Methods "
 

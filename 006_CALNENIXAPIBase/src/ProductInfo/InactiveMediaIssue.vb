@@ -6,6 +6,10 @@ Namespace ProductInfo
 	<Serializable()>
 	Partial Public Class InactiveMediaIssue
 		Inherits CALNENIX.API.Core.Validation.YesNoIssue
+		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal Message As String)
+			MyBase.New(BusinessObject, String.Empty)
+			Me.Message = Message
+		End Sub
 
 #Region " Shared Methods "
 

@@ -155,6 +155,10 @@ Namespace ProductInfo
 	Core.ValidationIssues.ValidationIssue(Subsystem:="TRN", Message:="Product Education CE's already exists. Do you wish to overwrite?")>
 	Partial Public Class ProductEducationCEAlreadyExistsIssue
 		Inherits Core.Validation.YesNoIssue
+		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+			MyBase.New(BusinessObject, String.Empty)
+			Me.Message = "Product Education CE's already exists. Do you wish to overwrite?"
+		End Sub
 		Public Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String
 			Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(ProductEducationCEAlreadyExistsIssue).FullName)
 		End Function

@@ -6,6 +6,10 @@ Namespace ProductInfo
 	<Serializable()>
 	Partial Public Class UpdateInventoryProductDetailActiveFlagIssue
 		Inherits CALNENIX.API.Core.Validation.YesNoIssue
+		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
+			MyBase.New(BusinessObject, String.Empty)
+			Me.Message = "Inventory products use this warehouse. Do you want to inactivate it for those products as well?"
+		End Sub
 
 #Region " Shared Methods "
 

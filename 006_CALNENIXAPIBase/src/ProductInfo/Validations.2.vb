@@ -106,6 +106,9 @@ Namespace ProductInfo
 
     <Serializable()> Partial Public Class InvalidProductIDForQuickPickSetupIssue
         Inherits IssueBase
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Error, Nothing, False, "No product exists with this product ID.")
+        End Sub
 
 
         ''' <summary>
@@ -131,6 +134,9 @@ Namespace ProductInfo
 
     <Serializable()> Partial Public Class InvalidPublicProductIDForQuickPickSetupIssue
         Inherits IssueBase
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Error, Nothing, False, "This product is already a public quick pick product of another user.")
+        End Sub
 
 
         ''' <summary>
@@ -394,11 +400,11 @@ Namespace ProductInfo
     ' Represents an issue where a discount exists on a specific product
     <Serializable()> Partial Public Class DeleteDiscountOnSpecificProductIssue
         Inherits YesNoIssue
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Details exist for this discount. Do you want to delete them?"
+        End Sub
 
-        ''' <summary>
-        ''' No constructor is declared in this part. Assert relies on one that takes only the
-        ''' record.
-        ''' </summary>
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(DeleteDiscountOnSpecificProductIssue).FullName)
         End Function
@@ -515,11 +521,10 @@ Namespace ProductInfo
     '</summary>
     <Serializable()> Partial Public Class TaxCategoryNotDefinedIssue
         Inherits IssueBase
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty, IssueSeverityEnum.Error, Nothing, False, "A taxable account needs a tax category or a VAT category.")
+        End Sub
 
-        ''' <summary>
-        ''' No constructor is declared in this part. Assert relies on one that takes only the
-        ''' record.
-        ''' </summary>
         Public Overloads Shared Function GetKey(BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(TaxCategoryNotDefinedIssue).FullName)
         End Function

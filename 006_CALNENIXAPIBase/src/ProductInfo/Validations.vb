@@ -524,10 +524,10 @@ Public Class DependencyIssue
            <ValidationIssue(Message:="Do you want to copy product and revenue accounts of parent product?", Subsystem:="PRODUCT")> _
     Partial Public Class CopyAccountsIssue
         Inherits YesNoIssue
-        ''' <summary>
-        ''' The question text for this yes/no issue comes from the ValidationIssue attribute on the
-        ''' class, not from a constructor here.
-        ''' </summary>
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Me.Message = "Do you want to copy product and revenue accounts of parent product?"
+        End Sub
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(CopyAccountsIssue).FullName)
         End Function
