@@ -154,6 +154,13 @@ End Class
 <Serializable()> _
 Public Class ClearAllScheduleIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+    ''' <summary>
+    ''' Raised on the collection, so it has no parent object; No lets the schedules be deleted.
+    ''' </summary>
+    Public Sub New(ByVal BusinessObjectCollection As CALNENIX.API.Core.IBusinessObjectCollection)
+        MyBase.New(Nothing, String.Empty)
+        Me.Message = "All room schedules of the meeting will be deleted. Do you want to keep them?"
+    End Sub
 
     ''' <summary>
     ''' The key ignores the collection it is given, so every collection gets the same key,
