@@ -61,7 +61,7 @@ Public Class AdvertisingCommon
     ''' <param name="AddOrgColumns">Flag indicates add or not add org column and value</param>
     ''' <returns>True if can find the record, otherwise - False.</returns>
     ''' <remarks>Use TableName - AMN_MBR, ColumnName - CRM_MASTER_CUSTOMER_ID value - CustomerId can check if an advertising member profile exists</remarks>
-    Public Shared Function IsRecordExist(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal TableName As String, ByVal ColumnName As String, ByVal Value As String, ByVal AddOrgColumns As Boolean) As Boolean
+    Public Shared Function IsRecordExist(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal TableName As String, ByVal ColumnName As String, ByVal Value As String, Optional ByVal AddOrgColumns As Boolean = False) As Boolean
         ' As in the other overload, a null argument or a failed query leaves this True.
         Dim results As Boolean = True
         If TableName IsNot Nothing AndAlso ColumnName IsNot Nothing AndAlso Value IsNot Nothing Then
@@ -220,8 +220,8 @@ Public Class AdvertisingCommon
 
         ' A null customer yields Nothing rather than an empty request set.
         If oCustomer IsNot Nothing Then
-            Dim oTargetOrganizations As AdvertisingInfo.IAdvertisingAgencyCustomers = CType(oCustomer.Children("AdvertisingAgencyCustomer"), AdvertisingInfo.IAdvertisingAgencyCustomers)
-            Dim targetOrganization As AdvertisingInfo.IAdvertisingAgencyCustomer
+            Dim oTargetOrganizations As API.AdvertisingInfo.IAdvertisingAgencyCustomers = CType(oCustomer.Children("AdvertisingAgencyCustomer"), API.AdvertisingInfo.IAdvertisingAgencyCustomers)
+            Dim targetOrganization As API.AdvertisingInfo.IAdvertisingAgencyCustomer
             targetOrganization = oTargetOrganizations.AddNew
             ' The agency status date keeps the full server time, not just the date.
             targetOrganization.AgencyStatusDate = App.ServerDateTime
@@ -258,8 +258,8 @@ Public Class AdvertisingCommon
                                            ) As IRequestSet
         ' This overload only adds the advertising customer row. Unlike the ICustomer overload, it
         ' does not set ADVERTISER_FLAG on the Customer table.
-        Dim oAdvCustomerrs As AdvertisingInfo.IAdvertisingCustomers = GetCollection(OrgId, OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "AdvertisingCustomers")
-        Dim oAdvCustomer As AdvertisingInfo.IAdvertisingCustomer = oAdvCustomerrs.AddNew
+        Dim oAdvCustomerrs As API.AdvertisingInfo.IAdvertisingCustomers = GetCollection(OrgId, OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "AdvertisingCustomers")
+        Dim oAdvCustomer As API.AdvertisingInfo.IAdvertisingCustomer = oAdvCustomerrs.AddNew
         With oAdvCustomer
             .MasterCustomerId = MasterCustId
             .SubCustomerId = SubCustId
@@ -283,7 +283,7 @@ Public Class AdvertisingCommon
         Dim oUpdateRequest As DataAccess.UpdateRequest = Nothing
 
         If oCustomer IsNot Nothing Then
-            Dim oTargetOrganizations As AdvertisingInfo.IAdvertisingCustomers = CType(oCustomer.Children("AdvertisingCustomer"), AdvertisingInfo.IAdvertisingCustomers)
+            Dim oTargetOrganizations As API.AdvertisingInfo.IAdvertisingCustomers = CType(oCustomer.Children("AdvertisingCustomer"), API.AdvertisingInfo.IAdvertisingCustomers)
             ' The new child row is added with no values set here.
             oTargetOrganizations.AddNew()
             requestSet = oTargetOrganizations.GetCommands

@@ -943,7 +943,7 @@ Namespace AdvertisingInfo
       ' this contract.
       If Me.ObjectState = BusinessObjectState.Modified Then
         ' Checking all uninvoiced orders lines which need to change agency for orders.
-        ChangeUninvoicedOrderLinesAgencyIssue.Assert((AdvertisingCommon.IsPropertyChanged("AgencyMasterCustomerId", Me) OrElse AdvertisingCommon.IsPropertyChanged("AgencySubCustomerId", Me)) AndAlso Not Common.Utilities.StringsEqual(AgencyMasterCustomerId, String.Empty) AndAlso AdvertisingCommon.IsRecordExist(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, "ORDER_MASTER", "ADV_CONTRACT_ID", Me.ContractId.ToString), Me)
+        ChangeUninvoicedOrderLinesAgencyIssue.Assert((Me.IsPropertyValueChanged("AgencyMasterCustomerId") OrElse Me.IsPropertyValueChanged("AgencySubCustomerId")) AndAlso Not Common.Utilities.StringsEqual(AgencyMasterCustomerId, String.Empty) AndAlso AdvertisingCommon.IsRecordExist(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, "ORDER_MASTER", "ADV_CONTRACT_ID", Me.ContractId.ToString), Me)
         Dim oIssue As IIssue = Me.ValidationIssues.Item(ChangeUninvoicedOrderLinesAgencyIssue.GetKey(Me))
         Me._ChangeAgencyonUninvoicedOrders = oIssue IsNot Nothing AndAlso oIssue.Responses.SelectedResponse IsNot Nothing AndAlso oIssue.Responses.SelectedResponse.Value <> oIssue.Responses.Item(StandardResponseEnum.No).Value
         If Not oIssue Is Nothing Then

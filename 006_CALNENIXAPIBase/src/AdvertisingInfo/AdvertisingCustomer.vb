@@ -600,8 +600,8 @@ Namespace AdvertisingInfo
                 'add command to update relationship record if there is old primary agency  
                 If _PrimaryAgencyChanged Then
                     If _
-                        AdvertisingCommon.IsPropertyChanged("PrimaryAgencyMasterCustomerId", Me) OrElse _
-                        AdvertisingCommon.IsPropertyChanged("PrimaryAgencySubCustomerId", Me) Then
+                        Me.IsPropertyValueChanged("PrimaryAgencyMasterCustomerId") OrElse _
+                        Me.IsPropertyValueChanged("PrimaryAgencySubCustomerId") Then
                         ' An empty original agency means there is no earlier relationship to end
                         ' or reciprocate.
                         If Not String.IsNullOrEmpty(Me.GetOriginalPropertyValue("PrimaryAgencyMasterCustomerId")) Then
@@ -641,8 +641,8 @@ Namespace AdvertisingInfo
                 'Update the relationship records of the original primary advertising contact.
                 If _PrimaryAdvContactChanged Then
                     If _
-                      AdvertisingCommon.IsPropertyChanged("PrimaryAdvertisingContactMasterCustomerId", Me) OrElse _
-                      AdvertisingCommon.IsPropertyChanged("PrimaryAdvertisingContactSubCustomerId", Me) Then
+                      Me.IsPropertyValueChanged("PrimaryAdvertisingContactMasterCustomerId") OrElse _
+                      Me.IsPropertyValueChanged("PrimaryAdvertisingContactSubCustomerId") Then
                         If Not String.IsNullOrEmpty(Me.GetOriginalPropertyValue("PrimaryAdvertisingContactMasterCustomerId")) Then
                             zCommand = GetUpdateRelationshipCommand("primary contact")
                             If zCommand IsNot Nothing Then zCommandSet.Add(zCommand)
@@ -652,8 +652,8 @@ Namespace AdvertisingInfo
 
                 If _PrimaryAgencyContactChanged Then
                     If _
-                        AdvertisingCommon.IsPropertyChanged("PrimaryAgencyContactMasterCustomerId", Me) OrElse _
-                        AdvertisingCommon.IsPropertyChanged("PrimaryAgencyContactSubCustomerId", Me) Then
+                        Me.IsPropertyValueChanged("PrimaryAgencyContactMasterCustomerId") OrElse _
+                        Me.IsPropertyValueChanged("PrimaryAgencyContactSubCustomerId") Then
                         If Not String.IsNullOrEmpty(Me.GetOriginalPropertyValue("PrimaryAgencyContactMasterCustomerId")) Then
                             zCommand = GetUpdateRelationshipCommand("primary agency contact")
                             If zCommand IsNot Nothing Then zCommandSet.Add(zCommand)
@@ -1039,8 +1039,8 @@ Namespace AdvertisingInfo
                 'If PrimaryAgencyMasterCustomerId is changed
 
                 If _
-                    AdvertisingCommon.IsPropertyChanged("PrimaryAgencyMasterCustomerId", Me) OrElse _
-                    AdvertisingCommon.IsPropertyChanged("PrimaryAgencySubCustomerId", Me) Then
+                    Me.IsPropertyValueChanged("PrimaryAgencyMasterCustomerId") OrElse _
+                    Me.IsPropertyValueChanged("PrimaryAgencySubCustomerId") Then
 
                     'if the customer has a primary agency
                     If Not String.IsNullOrEmpty(Me.GetOriginalPropertyValue("PrimaryAgencyMasterCustomerId")) AndAlso _

@@ -109,7 +109,7 @@ Namespace AdvertisingInfo
         End Sub
 
         Private Function IsDetailsExist() As Boolean
-            If Products.Count <= 0 AndAlso IsRecordExist(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, "ORDER_ADV_DETAIL", "AD_PREMIUM_POSITION_CODE", PremiumPositionCode, False) = False Then
+            If Products.Count <= 0 AndAlso AdvertisingCommon.IsRecordExist(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, "ORDER_ADV_DETAIL", "AD_PREMIUM_POSITION_CODE", PremiumPositionCode, False) = False Then
                 Return False
             End If
 

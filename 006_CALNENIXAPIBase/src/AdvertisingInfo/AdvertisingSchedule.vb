@@ -75,7 +75,7 @@ Namespace AdvertisingInfo
             hshKey.Add("ORG_UNIT_ID", Me.OrganizationUnitId)
             hshKey.Add("ADV_SCHEDULE_ID", Me.AdvertisingScheduleId)
 
-            blnIsOrderExists = IsRecordExist("ORDER_DETAIL", hshKey, hshOrderCriteria)
+            blnIsOrderExists = AdvertisingCommon.IsRecordExist("ORDER_DETAIL", hshKey, hshOrderCriteria)
             Return blnIsOrderExists
 
         End Function ' IsOrderExists
@@ -89,7 +89,7 @@ Namespace AdvertisingInfo
             Dim hshPricingCriteria As Hashtable = Nothing
 
             hshKey.Add("ADV_SCHEDULE_ID", Me.AdvertisingScheduleId)
-            blnIsProductPricingExists = IsRecordExist("PRODUCT_PRICING", hshKey, hshPricingCriteria)
+            blnIsProductPricingExists = AdvertisingCommon.IsRecordExist("PRODUCT_PRICING", hshKey, hshPricingCriteria)
 
             Return blnIsProductPricingExists
 

@@ -232,7 +232,6 @@ Namespace MeetingInfo
             Dim oOrderMaster As IOrderMaster
             Dim oFood As IFacilityRoomScheduleFood
             Dim oOption As IFacilityRoomScheduleOption
-            Dim oActivity As IFacilityRoomActivity
 
             oOrderMaster = Nothing
             If Me._IsRoomReservationOrder AndAlso Me.ProductId > 0 AndAlso Me.BillMasterCustomerId.Length > 0 Then
@@ -266,7 +265,6 @@ Namespace MeetingInfo
             Dim oReservationOrderDetail As IOrderDetail
             Dim oFood As IFacilityRoomScheduleFood
             Dim oOption As IFacilityRoomScheduleOption
-            Dim oActivity As IFacilityRoomActivity
             Dim oProductOption As IFacilityProductOption
 
             oReservationOrderDetail = Me.OrderMasters(0).Details.AddNew

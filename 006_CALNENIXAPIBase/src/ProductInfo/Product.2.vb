@@ -267,7 +267,7 @@ Namespace ProductInfo
             Dim oProductReviewAdvertiserView As IProductReviewAdvertiserView
             oProductReviewAdvertiserView = Nothing
             Dim MasterCustomerSubCustomerKey As String = ""
-            Dim os() As CALNENIX.API.Core.ISortPropertyInfo = {New Core.SortPropertyInfo("MasterCustomerId", CALNENIX.Enumerations.SortDirection.Ascending), New Core.SortPropertyInfo("SubCustomerId", CALNENIX.Enumerations.SortDirection.Ascending)}
+            Dim os() As ISortPropertyInfo = {New SortPropertyInfo("MasterCustomerId", CALNENIX.Enumerations.SortDirection.Ascending), New SortPropertyInfo("SubCustomerId", CALNENIX.Enumerations.SortDirection.Ascending)}
             Dim oProductReviewAdvertiserViewList As List(Of Core.IBusinessObject) = ProductReviewAdvertiserViewList.GetSortedList(os)
 
             _TotalAdvertiser = 0

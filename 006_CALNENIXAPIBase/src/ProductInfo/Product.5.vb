@@ -483,7 +483,7 @@ Namespace ProductInfo
         Protected Overridable Function IsExamCodeValid() As Boolean
 
             ' Not Used for now
-            Dim t As TranscriptInfo.ITranscriptExam = Nothing
+            Dim t As API.TranscriptInfo.ITranscriptExam = Nothing
             If t Is Nothing Then
                 Exit Function
             End If

@@ -20,7 +20,7 @@ Namespace ProductInfo
         Inherits CALNENIX.API.Generated.ProductInfo.Product
 
         Private Function GetCRTCUSREQDetails(ByVal CertificationCode As String, ByVal ProductId As Long, ByVal IsdateRange As Boolean, ByVal Startdate As String, ByVal Enddate As String, ByVal CECreditDate As String) As API.CertificationInfo.ICertificationCustomerRequirementDetails
-            Dim crtCusReqDetail As CertificationInfo.ICertificationCustomerRequirementDetails
+            Dim crtCusReqDetail As API.CertificationInfo.ICertificationCustomerRequirementDetails
             Dim sb As System.Text.StringBuilder = New StringBuilder
 
             crtCusReqDetail = GetCollection(NamespaceEnum.CertificationInfo, "CertificationCustomerRequirementDetails")
@@ -270,7 +270,7 @@ Namespace ProductInfo
                         ' has more than one rate code.
                         MyBase.OnePriceOnlyFlag = False
                     ElseIf Me.RateCodes.Count = 0 Then
-                        Dim defaultRateCode As ProductInfo.IProductRateCode
+                        Dim defaultRateCode As API.ProductInfo.IProductRateCode
                         defaultRateCode = RateCodes.AddRateCode
 
                         If defaultRateCode IsNot Nothing Then
@@ -359,7 +359,7 @@ Namespace ProductInfo
             If TextListSearchArray.Length <= 0 Then
                 WebControl.WebLongTextId = 0
             Else
-                WebControl.WebLongTextId = CType(TextListSearchArray(0), ProductInfo.IProductText).ProductTextId
+                WebControl.WebLongTextId = CType(TextListSearchArray(0), API.ProductInfo.IProductText).ProductTextId
             End If
 
             htFind = Nothing
@@ -372,7 +372,7 @@ Namespace ProductInfo
             If TextListSearchArray.Length <= 0 Then
                 WebControl.WebShortTextId = 0
             Else
-                WebControl.WebShortTextId = CType(TextListSearchArray(0), ProductInfo.IProductText).ProductTextId
+                WebControl.WebShortTextId = CType(TextListSearchArray(0), API.ProductInfo.IProductText).ProductTextId
             End If
 
         End Sub
@@ -440,7 +440,7 @@ Namespace ProductInfo
             Dim sqlRequest As DataAccess.SimpleRequest
             Dim ds As DataSet = Nothing
             Dim optProductIds As String = String.Empty
-            Dim rateStructure As ProductInfo.IRateStructure
+            Dim rateStructure As API.ProductInfo.IRateStructure
 
             rateStructure = CachedApplicationData.ApplicationDataCache.MemberRateStructure(BusinessContext.OrgId, BusinessContext.OrgUnitId)
 
@@ -450,7 +450,7 @@ Namespace ProductInfo
 
             ' Only options with a positive OptionProductId are listed. Example: ids 101 and 205
             ' give "101, 205". The ids are numeric, so they go unquoted into IN.
-            For Each option0 As ProductInfo.IProductOption In ProductMultiGroupOptions
+            For Each option0 As API.ProductInfo.IProductOption In ProductMultiGroupOptions
                 'If the Memeber Pricing exists for any of the linked product
                 If option0.OptionProductId > 0 Then
                     If Not String.IsNullOrEmpty(optProductIds) Then optProductIds &= ", "
@@ -516,9 +516,9 @@ Namespace ProductInfo
             ' True only if the base property then finds the new row.
             If ProductClassText Is Nothing Then
 
-                Dim currentClassText As ProductInfo.IProductClassText = MyBase.ProductClassText
+                Dim currentClassText As API.ProductInfo.IProductClassText = MyBase.ProductClassText
                 If currentClassText Is Nothing Then
-                    CType(Children("ProductClassText"), ProductInfo.IProductClassTextList).AddNew()
+                    CType(Children("ProductClassText"), API.ProductInfo.IProductClassTextList).AddNew()
                     If Not MyBase.ProductClassText Is Nothing Then
                         isSuccess = True
                     End If
@@ -532,7 +532,7 @@ Namespace ProductInfo
             Dim isSuccess As Boolean = False
             ' The result is False when there is no class text to remove.
             If Not MyBase.ProductClassText Is Nothing Then
-                CType(Children("ProductClassText"), ProductInfo.IProductClassTextList).Remove(MyBase.ProductClassText)
+                CType(Children("ProductClassText"), API.ProductInfo.IProductClassTextList).Remove(MyBase.ProductClassText)
                 isSuccess = True
             End If
             Return isSuccess

@@ -251,7 +251,7 @@ Namespace ProductInfo
     ''' Without one, only the web flag guides the choice.
     ''' </summary>
     Public Overrides Function GetDefaultPrice(Optional ByVal Currency As String = Nothing, Optional ByVal IsForWeb As Boolean = False) As Decimal
-      Dim pricing As ProductInfo.IProductPricing = Nothing
+      Dim pricing As API.ProductInfo.IProductPricing = Nothing
       Dim returnDecimal As Decimal = -1
 
       ' get the currency of the current organization
@@ -290,7 +290,7 @@ Namespace ProductInfo
     ''' True. -1 means no member price.
     ''' </summary>
     Public Overrides Function GetMemberPrice(Optional ByVal Currency As String = Nothing, Optional ByVal IsForWeb As Boolean = False) As Decimal
-      Dim pricing As ProductInfo.IProductPricing = Nothing
+      Dim pricing As API.ProductInfo.IProductPricing = Nothing
       Dim returndecimal As Decimal = -1
 
       If StringsEqual(ProductTypeCodeString, "P") Then

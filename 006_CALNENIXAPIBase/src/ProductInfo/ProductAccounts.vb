@@ -121,7 +121,7 @@ Namespace ProductInfo
 
 		Private Sub SetSubSystemForRevenueRecognitionMethod()
 			If TypeOf Me.ParentObject Is API.ProductInfo.IProduct Then
-				DirectCast(Me.Schema("RevenueRecogMethodCode"), CodePropertyInfo(Of RevenueRecognitionMethods)).Parameters("Subsystem").Value = DirectCast(Me.ParentObject, API.ProductInfo.IProduct).SubsystemString
+				DirectCast(Me.Schema("RevenueRecogMethodCode"), CodePropertyInfo).Parameters("Subsystem").Value = DirectCast(Me.ParentObject, API.ProductInfo.IProduct).SubsystemString
 			End If
 
 		End Sub

@@ -133,13 +133,13 @@ Namespace ProductInfo
 			If TypeOf Me.ParentObject Is API.ProductInfo.IProductRateCode Then
 				' These checks run in order, so if the parent matches more than one interface the
 				' last match wins: pricing over product over rate code.
-				DirectCast(Me.Schema("RateCode"), CodePropertyInfo(Of String)).Parameters("Subsystem").Value = DirectCast(Me.ParentObject, API.ProductInfo.IProductRateCode).Subsystem
+				DirectCast(Me.Schema("RateCode"), CodePropertyInfo).Parameters("Subsystem").Value = DirectCast(Me.ParentObject, API.ProductInfo.IProductRateCode).Subsystem
 			End If
 			If TypeOf Me.ParentObject Is API.ProductInfo.IProduct Then
-				DirectCast(Me.Schema("RateCode"), CodePropertyInfo(Of String)).Parameters("Subsystem").Value = DirectCast(Me.ParentObject, API.ProductInfo.IProduct).SubsystemString
+				DirectCast(Me.Schema("RateCode"), CodePropertyInfo).Parameters("Subsystem").Value = DirectCast(Me.ParentObject, API.ProductInfo.IProduct).SubsystemString
 			End If
 			If TypeOf Me.ParentObject Is API.ProductInfo.IProductPricing Then
-				DirectCast(Me.Schema("RateCode"), CodePropertyInfo(Of String)).Parameters("Subsystem").Value = DirectCast(Me.ParentObject, API.ProductInfo.IProductPricing).SubSystem
+				DirectCast(Me.Schema("RateCode"), CodePropertyInfo).Parameters("Subsystem").Value = DirectCast(Me.ParentObject, API.ProductInfo.IProductPricing).SubSystem
 			End If
 		End Sub
 

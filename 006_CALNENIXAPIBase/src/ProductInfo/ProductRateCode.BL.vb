@@ -209,7 +209,7 @@ Namespace ProductInfo
         Private Sub SetFieldsReadonly()
             ' While the parent is a product, its values win over the Product child, which may not
             ' be loaded yet.
-            Dim oProduct As ProductInfo.IProduct = If((ParentObject IsNot Nothing AndAlso TypeOf ParentObject Is ProductInfo.IProduct), DirectCast(ParentObject, ProductInfo.IProduct), Product)
+            Dim oProduct As API.ProductInfo.IProduct = If((ParentObject IsNot Nothing AndAlso TypeOf ParentObject Is API.ProductInfo.IProduct), DirectCast(ParentObject, API.ProductInfo.IProduct), Product)
 
             If Utilities.StringsEqual(oProduct.SubsystemString, "TRN") Then
                 [ReadOnly]("NumberOfUnits") = Not Utilities.StringsEqual(oProduct.ProductTypeCodeString, "SUBSCRIPTION")
@@ -330,7 +330,7 @@ Namespace ProductInfo
         ''' test keeps this row from matching itself.
         ''' </summary>
         Private Function IsKeyExists(ByVal RateStructure As String, ByVal RateCode As String) As Boolean
-            For Each oItem As ProductInfo.IProductRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+            For Each oItem As API.ProductInfo.IProductRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
 
                 If Utilities.StringsEqual(oItem.RateStructureString, RateStructure) AndAlso Utilities.StringsEqual(oItem.RateCodeString, RateCode) AndAlso Guid <> oItem.Guid Then
                     Return True
@@ -348,9 +348,9 @@ Namespace ProductInfo
         ''' </summary>
         Private Sub SetDefaultForFirstRateCode()
             Dim rateStructureExistsCounter As Integer
-            Dim productRateCode As ProductInfo.IProductRateCode
+            Dim productRateCode As API.ProductInfo.IProductRateCode
 
-            For Each productRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+            For Each productRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
                 If productRateCode.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso Utilities.StringsEqual(productRateCode.RateStructureString, RateStructureString) Then
                     rateStructureExistsCounter += 1
                 End If
@@ -366,7 +366,7 @@ Namespace ProductInfo
                 Dim defaultFlagItemCounter As Integer
                 Dim rateWebFlagItemCounter As Integer
 
-                For Each productRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+                For Each productRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
                     If productRateCode.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso Utilities.StringsEqual(productRateCode.RateStructureString, RateStructureString) Then
                         If productRateCode.DefaultRateFlag Then
                             defaultFlagItemCounter += 1
@@ -393,7 +393,7 @@ Namespace ProductInfo
         ''' </summary>
         Private Sub SetReadOnlyPricingControls()
             If PricingList.Count > 0 Then
-                Dim productPricing As ProductInfo.IProductPricing
+                Dim productPricing As API.ProductInfo.IProductPricing
                 For Each productPricing In PricingList
                     If Utilities.StringsEqual(productPricing.RateCodeString, RateCodeString) AndAlso Utilities.StringsEqual(productPricing.RateStructureString, RateStructureString) Then
                         ' Both limits are unlocked first so the branches below can write them.
@@ -432,7 +432,7 @@ Namespace ProductInfo
         ''' </summary>
         Private Function GetSortOrder(ByVal RateStructure As String) As Integer
             Dim counter As Integer
-            For Each productRateCode As ProductInfo.IProductRateCode In Product.RateCodes
+            For Each productRateCode As API.ProductInfo.IProductRateCode In Product.RateCodes
                 If productRateCode.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso Utilities.StringsEqual(productRateCode.RateStructureString, RateStructure) Then
                     counter += 1
                 End If
@@ -447,7 +447,7 @@ Namespace ProductInfo
         ''' </summary>
         Private Sub ChangeDefaultRateFlag()
             If Product IsNot Nothing AndAlso RateStructure IsNot Nothing AndAlso RateStructureString IsNot Nothing AndAlso RateStructureString.Length > 0 Then
-                For Each RateCodeObj As ProductInfo.IProductRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+                For Each RateCodeObj As API.ProductInfo.IProductRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
                     If RateCodeObj.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso
                             RateCodeObj.UniqueKey <> Me.UniqueKey AndAlso
                             Utilities.StringsEqual(RateCodeObj.RateStructureString, RateStructureString) AndAlso
@@ -460,7 +460,7 @@ Namespace ProductInfo
 
         Private Sub ChangeDefaultWebRateFlag()
             If Product IsNot Nothing AndAlso RateCode IsNot Nothing AndAlso RateCodeString IsNot Nothing AndAlso RateCodeString.Length > 0 AndAlso RateStructure IsNot Nothing AndAlso RateStructureString IsNot Nothing AndAlso RateStructureString.Length > 0 Then
-                For Each RateCodeObj As ProductInfo.IProductRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+                For Each RateCodeObj As API.ProductInfo.IProductRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
                     If RateCodeObj.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso
                             RateCodeObj.UniqueKey <> Me.UniqueKey AndAlso
                             Utilities.StringsEqual(RateCodeObj.RateStructureString, RateStructureString) AndAlso
@@ -481,7 +481,7 @@ Namespace ProductInfo
                     Dim criteria As New Specialized.ListDictionary()
                     criteria.Add("RateStructure", Me.RateStructure)
                     criteria.Add("DefaultRateCode", RateCode)
-                    Dim oDefaultRate As ProductInfo.IRateStructureDefaultRate = Me.Product.SubsystemRateDefaults.FindObject(criteria)
+                    Dim oDefaultRate As API.ProductInfo.IRateStructureDefaultRate = Me.Product.SubsystemRateDefaults.FindObject(criteria)
                     If oDefaultRate IsNot Nothing Then
                         If oDefaultRate.DefaultRateStuctureRateFlag = True Then
                             DefaultRateFlag = True
@@ -499,7 +499,7 @@ Namespace ProductInfo
         ''' the result is Nothing.
         ''' </summary>
         Private Function GetComponentPackage(ByVal ProductId As Long) As API.ProductInfo.IProduct
-            Dim oProducts As ProductInfo.IProducts = GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "Products")
+            Dim oProducts As API.ProductInfo.IProducts = GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "Products")
             oProducts.Fill(ProductId)
             If oProducts.Count = 1 Then
                 Return oProducts(0)
@@ -599,7 +599,7 @@ Namespace ProductInfo
         ''' only without.
         ''' </summary>
         Private Sub SetPricingListReadOnly()
-            For Each item As ProductInfo.IProductPricing In PricingList
+            For Each item As API.ProductInfo.IProductPricing In PricingList
                 item.ReadOnly("PercentCalculationMethodCode") = False
                 item.ReadOnly("PricePercent") = False
                 item.ReadOnly("AdvertisingScheduleId") = False

@@ -154,7 +154,7 @@ Public Class ProductRateCodes
   ''' </summary>
   Private ReadOnly Property DefaultRateStructure() As String
     Get
-      Dim ditem As ApplicationDataCache.DefaultRateStructureCacheItem = ApplicationDataCache.DefaultRateStructure(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
+      Dim ditem As API.ProductInfo.IRateStructure = CachedApplicationData.ApplicationDataCache.DefaultRateStructure(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
 
       Return ditem.RateStructure
 
@@ -168,7 +168,7 @@ Public Class ProductRateCodes
     Dim oAppCode As IApplicationCode
     Dim defaultValue As Long = 12
     ' Option1 of the RATE application code for this rate holds the default number of units.
-    oAppCode = ApplicationDataCache.ApplicationCode(oRateCode.Subsystem, "RATE", oRateCode.RateCode.Code)
+    oAppCode = CachedApplicationData.ApplicationDataCache.ApplicationCode(oRateCode.Subsystem, "RATE", oRateCode.RateCode.Code)
     If oAppCode IsNot Nothing Then
       If Not (String.IsNullOrEmpty(oAppCode.Option1)) Then
         If (Long.TryParse(oAppCode.Option1, defaultValue)) Then

@@ -48,19 +48,19 @@ Public Class RateStructure
 		OrganizationUnitId = BusinessContext.OrgUnitId
     SortOrder = GetSortOrder()
     DefaultStructureFlag = False
-		If CType(Container, ProductInfo.IRateStructures).Count = 1 Then DefaultStructureFlag = True
+		If CType(Container, API.ProductInfo.IRateStructures).Count = 1 Then DefaultStructureFlag = True
 	End Sub
 
 	Public Overrides Sub MoveSortOrderDown(Optional ByVal ChangeSortNumber As Int32 = -1)
 		Dim ChangeSortNumberOld As Integer = Me.SortOrder
-		Dim oCollection As ProductInfo.IRateStructures = DirectCast(Me.Container, ProductInfo.IRateStructures)
+		Dim oCollection As API.ProductInfo.IRateStructures = DirectCast(Me.Container, API.ProductInfo.IRateStructures)
 		' With no argument the row moves one place down. On the last row the number stays -1, so
 		' ValidateSortNumber rejects it and adds an issue. Example: moving from 2 to 4 turns rows
 		' 3 and 4 into 2 and 3.
 		If ChangeSortNumber = -1 AndAlso Me.SortOrder <> oCollection.Count Then ChangeSortNumber = SortOrder + 1
 		If Not ValidateSortNumber(ChangeSortNumber) Then Return
 		' Set Sort for other records in collection
-		Dim oItem As ProductInfo.IRateStructure
+		Dim oItem As API.ProductInfo.IRateStructure
 		Dim i As Integer
 		For i = 0 To oCollection.Count - 1
 			oItem = oCollection(i)
@@ -89,8 +89,8 @@ Public Class RateStructure
 		If ChangeSortNumber = -1 AndAlso Me.SortOrder <> 1 Then ChangeSortNumber = SortOrder - 1
 		If Not ValidateSortNumber(ChangeSortNumber) Then Return
 		' Set Sort for other records in collection
-		Dim oCollection As ProductInfo.IRateStructures = DirectCast(Me.Container, ProductInfo.IRateStructures)
-		Dim oItem As ProductInfo.IRateStructure
+		Dim oCollection As API.ProductInfo.IRateStructures = DirectCast(Me.Container, API.ProductInfo.IRateStructures)
+		Dim oItem As API.ProductInfo.IRateStructure
 		Dim i As Integer
 		For i = 0 To oCollection.Count - 1
 			oItem = oCollection(i)
@@ -260,9 +260,9 @@ Public Class RateStructure
 
 	Private Function GetSortOrder() As Integer
     ' A new row goes last: with four structures in the collection it gets 4.
-    If CType(Container, ProductInfo.IRateStructures).Count > 0 Then
+    If CType(Container, API.ProductInfo.IRateStructures).Count > 0 Then
       Container.Sort("SortOrder", System.ComponentModel.ListSortDirection.Ascending)
-      Return CType(Container, ProductInfo.IRateStructures).Count
+      Return CType(Container, API.ProductInfo.IRateStructures).Count
 		Else
 			Return 1
 		End If
@@ -273,7 +273,7 @@ Public Class RateStructure
 	''' An earlier issue is removed once a valid number is given.
 	''' </summary>
 	Private Function ValidateSortNumber(ByVal SortNumber As Integer) As Boolean
-		Dim Collection As ProductInfo.IRateStructures = DirectCast(Container, ProductInfo.IRateStructures)
+		Dim Collection As API.ProductInfo.IRateStructures = DirectCast(Container, API.ProductInfo.IRateStructures)
 		If SortNumber > Collection.Count OrElse SortNumber < 1 Then
 			ValidationIssues.Add(New InvalidSortNumberIssue(Me, SortNumber))
 			Return False
@@ -285,8 +285,8 @@ Public Class RateStructure
 	End Function
 
 	Private Sub ResetMemberPriceFlag()
-		Dim DefaultItem As ProductInfo.IRateStructure
-		Dim Collection As ProductInfo.IRateStructures = DirectCast(Container, ProductInfo.IRateStructures)
+		Dim DefaultItem As API.ProductInfo.IRateStructure
+		Dim Collection As API.ProductInfo.IRateStructures = DirectCast(Container, API.ProductInfo.IRateStructures)
 		Dim i As Integer
 		For i = 0 To Collection.Count - 1
 			DefaultItem = Collection(i)
@@ -302,8 +302,8 @@ Public Class RateStructure
 	End Sub
 
 	Private Sub ResetDefaultStructureFlag()
-		Dim DefaultItem As ProductInfo.IRateStructure
-		Dim Collection As ProductInfo.IRateStructures = DirectCast(Container, ProductInfo.IRateStructures)
+		Dim DefaultItem As API.ProductInfo.IRateStructure
+		Dim Collection As API.ProductInfo.IRateStructures = DirectCast(Container, API.ProductInfo.IRateStructures)
 		Dim i As Integer
 		For i = 0 To Collection.Count - 1
 			DefaultItem = Collection(i)
@@ -319,8 +319,8 @@ Public Class RateStructure
 	End Sub
 
 	Private Function IsMemberPriceFlagAvailable() As Boolean
-		Dim DefaultItem As ProductInfo.IRateStructure
-		Dim Collection As ProductInfo.IRateStructures = DirectCast(Container, ProductInfo.IRateStructures)
+		Dim DefaultItem As API.ProductInfo.IRateStructure
+		Dim Collection As API.ProductInfo.IRateStructures = DirectCast(Container, API.ProductInfo.IRateStructures)
 		Dim i As Integer
 		For i = 0 To Collection.Count - 1
 			DefaultItem = Collection(i)

@@ -273,7 +273,7 @@ Public Class ShippingMaintenanceOrders
             If _ShippingAccounts Is Nothing Then
                 ' Shipping accounts are loaded once per instance for the INV subsystem and are
                 ' never refreshed.
-                _ShippingAccounts = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GeneralLedgerInfo, "GLShippingAccounts"), GeneralLedgerInfo.IGLShippingAccounts)
+                _ShippingAccounts = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GeneralLedgerInfo, "GLShippingAccounts"), API.GeneralLedgerInfo.IGLShippingAccounts)
                 _ShippingAccounts.Filter.Add("Subsystem", "INV")
                 _ShippingAccounts.Fill()
             End If
@@ -284,7 +284,7 @@ Public Class ShippingMaintenanceOrders
     Public ReadOnly Property AccountMasters() As API.GeneralLedgerInfo.IGLAccountMasters
         Get
             If _AccountMasters Is Nothing Then
-                _AccountMasters = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), GeneralLedgerInfo.IGLAccountMasters)
+                _AccountMasters = CType(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), API.GeneralLedgerInfo.IGLAccountMasters)
                 _AccountMasters.Filter.Add("OrganizationId", BusinessContext.OrgId)
                 _AccountMasters.Fill()
             End If
@@ -1135,13 +1135,13 @@ Public Class ShippingMaintenanceOrders
         ' An empty account or ship method, or an AR account missing from AccountMasters, always
         ' fails.
         If Account = "" OrElse ShippingMethod = "" Then Return False
-        Dim lARAccount As GeneralLedgerInfo.IGLAccountMaster = CType(AccountMasters.FindObject("Account", Account), GeneralLedgerInfo.IGLAccountMaster)
+        Dim lARAccount As API.GeneralLedgerInfo.IGLAccountMaster = CType(AccountMasters.FindObject("Account", Account), API.GeneralLedgerInfo.IGLAccountMaster)
         If lARAccount Is Nothing Then Return False
         Dim pParams As System.Collections.Specialized.ListDictionary = New System.Collections.Specialized.ListDictionary()
         pParams.Add("ShipViaCode", ShippingMethod)
         pParams.Add("CompanyNumber", lARAccount.CompanyNumberString)
         pParams.Add("Subsystem", "INV")
-        Dim lShippingAccount As GeneralLedgerInfo.IGLShippingAccount
+        Dim lShippingAccount As API.GeneralLedgerInfo.IGLShippingAccount
         Dim lShippingAccounts() As CALNENIX.API.Core.IBusinessObject = ShippingAccounts.FindAll(pParams)
         For Each lShippingAccount In lShippingAccounts
             ' An account counts when it began on or before the order date and either has no end
