@@ -320,7 +320,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLAccountSeparator" "string" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property GLAccountSeparator() As String
+        Public Overridable Property GLAccountSeparator() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLAccountSeparator
             Get
                 Return CType(Getter("GLAccountSeparator"), String)
             End Get
@@ -520,7 +520,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLAccountRegularExpression" "string" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property GLAccountRegularExpression As String = string.Empty 
+        Public Overridable Property GLAccountRegularExpression As String = string.Empty Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLAccountRegularExpression
     	#End Region
     	#Region "Generated CustomerBasisHistories property"
 

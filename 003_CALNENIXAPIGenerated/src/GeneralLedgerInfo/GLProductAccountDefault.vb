@@ -171,7 +171,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property CancellationAccountString As String
+    Public Property CancellationAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.CancellationAccountString
       Get
         Return CType(Getter("CancellationAccount", True), String)
       End Get
@@ -190,7 +190,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property DeferredDiscountAccountString As String
+    Public Property DeferredDiscountAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.DeferredDiscountAccountString
       Get
         Return CType(Getter("DeferredDiscountAccount", True), String)
       End Get
@@ -228,7 +228,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property DiscountAccountString As String
+    Public Property DiscountAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.DiscountAccountString
       Get
         Return CType(Getter("DiscountAccount", True), String)
       End Get
@@ -247,7 +247,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property FundRaisingAssetAccountString As String
+    Public Property FundRaisingAssetAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.FundRaisingAssetAccountString
       Get
         Return CType(Getter("FundRaisingAssetAccount", True), String)
       End Get
@@ -266,7 +266,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property InKindExpenseAccountString As String
+    Public Property InKindExpenseAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.InKindExpenseAccountString
       Get
         Return CType(Getter("InKindExpenseAccount", True), String)
       End Get
@@ -285,7 +285,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property SpaceCreditAccountString As String
+    Public Property SpaceCreditAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.SpaceCreditAccountString
       Get
         Return CType(Getter("SpaceCreditAccount", True), String)
       End Get
@@ -304,7 +304,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property AgencyDeferredDiscAccountString As String
+    Public Property AgencyDeferredDiscAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.AgencyDeferredDiscAccountString
       Get
         Return CType(Getter("AgencyDeferredDiscAccount", True), String)
       End Get
@@ -323,7 +323,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property AgencyDiscAccountString As String
+    Public Property AgencyDiscAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.AgencyDiscAccountString
       Get
         Return CType(Getter("AgencyDiscAccount", True), String)
       End Get
@@ -342,7 +342,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property ARAccountString As String
+    Public Property ARAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.ARAccountString
       Get
         Return CType(Getter("ARAccount", True), String)
       End Get
@@ -361,7 +361,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property PPLAccountString As String
+    Public Property PPLAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.PPLAccountString
       Get
         Return CType(Getter("PPLAccount", True), String)
       End Get
@@ -380,7 +380,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property WriteoffAccountString As String
+    Public Property WriteoffAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.WriteoffAccountString
       Get
         Return CType(Getter("WriteoffAccount", True), String)
       End Get
@@ -399,7 +399,7 @@ Namespace GeneralLedgerInfo
       End Set
     End Property
 
-    Public Property TradeForServicesAccountString As String
+    Public Property TradeForServicesAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault.TradeForServicesAccountString
       Get
         Return CType(Getter("TradeForServicesAccount", True), String)
       End Get

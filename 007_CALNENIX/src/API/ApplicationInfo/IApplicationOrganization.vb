@@ -9,5 +9,7 @@ Namespace API.ApplicationInfo
     Property DefaultCountryCodeString() As String
     Property DefaultCreditTermsString() As String
     Property OrganizationName() As String
+    Property GLAccountRegularExpression As String
+    Property GLAccountSeparator() As String
   End Interface
 End Namespace

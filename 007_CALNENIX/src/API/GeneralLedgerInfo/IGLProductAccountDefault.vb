@@ -38,5 +38,17 @@ Namespace API.GeneralLedgerInfo
     ReadOnly Property SpaceCreditAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     ReadOnly Property FndAssetAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     ReadOnly Property InKindExpenseAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
+    Property ARAccountString As String
+    Property AgencyDeferredDiscAccountString As String
+    Property AgencyDiscAccountString As String
+    Property CancellationAccountString As String
+    Property DeferredDiscountAccountString As String
+    Property DiscountAccountString As String
+    Property FundRaisingAssetAccountString As String
+    Property InKindExpenseAccountString As String
+    Property PPLAccountString As String
+    Property SpaceCreditAccountString As String
+    Property TradeForServicesAccountString As String
+    Property WriteoffAccountString As String
   End Interface
 End Namespace
