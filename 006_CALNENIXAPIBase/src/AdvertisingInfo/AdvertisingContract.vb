@@ -211,7 +211,7 @@ Namespace AdvertisingInfo
         If Not [ReadOnly]("RateCode") Then
           ' FrequencyCommitment comes from Option1 of the ADV/RATE code. A missing code, or an
           ' empty option, gives 0.
-          Dim orateCode As ApplicationInfo.IApplicationCode = ApplicationInfo.CachedApplicationData.ApplicationDataCache.ApplicationCode("ADV", "RATE", RateCodeString)
+          Dim orateCode As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("ADV", "RATE", RateCodeString)
           ' The read-only lock is lifted only for this assignment and then restored, so users
           ' cannot edit the value directly.
           [ReadOnly]("FrequencyCommitment") = False
@@ -1028,7 +1028,7 @@ Namespace AdvertisingInfo
           '1) "Replace relationship on any current contracts?" (default to No),
           'unless there is no current contract for the old agency.
 
-          Me.ConfirmUpdateContractForPrimaryAgencyIssue.Assert(True, Me)
+          ConfirmUpdateContractForPrimaryAgencyIssue.Assert(True, Me)
           Dim oIssue As IIssue = Me.ValidationIssues.Item(ConfirmUpdateContractForPrimaryAgencyIssue.GetKey(Me))
           ' Only an explicit Yes sets the flag. No answer, or No, leaves it False.
           If Not oIssue Is Nothing AndAlso Not oIssue.Responses.SelectedResponse Is Nothing Then
@@ -1045,7 +1045,7 @@ Namespace AdvertisingInfo
             'unless there is no order using the contract
             ' with the old agency.
 
-            Me.ConfirmUpdateOrderMasterForPrimaryAgencyIssue.Assert(True, Me)
+            ConfirmUpdateOrderMasterForPrimaryAgencyIssue.Assert(True, Me)
             oIssue = Me.ValidationIssues.Item(ConfirmUpdateOrderMasterForPrimaryAgencyIssue.GetKey(Me))
             If Not oIssue Is Nothing AndAlso Not oIssue.Responses.SelectedResponse Is Nothing Then
               If oIssue.Responses.SelectedResponse.Value = oIssue.Responses.Item(StandardResponseEnum.Yes).Value Then
@@ -1058,7 +1058,7 @@ Namespace AdvertisingInfo
             If Me._UpdateOrderMasterForPrimaryAgency Then
               '3)If user selects yes for #2 then,
               '"Replace Agency on the un-invoiced Insertion Orders?" (default to No), else
-              Me.ConfirmUpdateUninvoicedInsertionOrderIssue.Assert(True, Me)
+              ConfirmUpdateUninvoicedInsertionOrderIssue.Assert(True, Me)
               oIssue = Me.ValidationIssues.Item(ConfirmUpdateUninvoicedInsertionOrderIssue.GetKey(Me))
               If Not oIssue Is Nothing AndAlso Not oIssue.Responses.SelectedResponse Is Nothing Then
                 If oIssue.Responses.SelectedResponse.Value = oIssue.Responses.Item(StandardResponseEnum.Yes).Value Then

@@ -57,7 +57,7 @@ Namespace AdvertisingInfo
             Dim strKey As String
 
             For intproduct As Integer = 0 To Count - 1
-                strKey = ProductInfo.AdvMediaIsNotActiveIssue.GetKey(Me.Item(intproduct))
+                strKey = AdvMediaIsNotActiveIssue.GetKey(Me.Item(intproduct))
 
                 ' Products that carry no such issue are passed over.
                 oIssue = Me.ValidationIssues.Item(strKey)

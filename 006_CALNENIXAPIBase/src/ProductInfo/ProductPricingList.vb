@@ -62,7 +62,7 @@ Namespace ProductInfo
             ' DefaultRateStructure is evaluated before DefaultRateCode and stores its result in
             ' _RateStructure, which DefaultRateCode then reads. Swapping these arguments would
             ' look up the default rate code under whatever rate structure was stored last.
-            Return GetPrice(DefaultRateStructure, DefaultRateCode, CALNENIX.API.Global.App.ServerDateTime.Date, DefaultCurrency)
+            Return GetPrice(DefaultRateStructure, DefaultRateCode, Global.App.ServerDateTime.Date, DefaultCurrency)
         End Function
         Public Overrides Function GetPrice(ByVal PriceDate As Date, Optional ByVal Currency As String = Nothing, Optional ByVal IsWebDefault As Boolean = False) As IProductPricing
             _IsWebDefault = IsWebDefault
@@ -83,7 +83,7 @@ Namespace ProductInfo
 
             ' When the parent is not a product, the availability floor is today, so a past
             ' PriceDate finds no price.
-            Dim dtAvailableDate As Date = CALNENIX.API.Global.App.ServerDateTime.Date
+            Dim dtAvailableDate As Date = Global.App.ServerDateTime.Date
             If Me.Count = 0 Then
                 Return Nothing
             End If
@@ -100,7 +100,7 @@ Namespace ProductInfo
             ' to String.Empty, so a Nothing rate code is replaced too. DefaultRateCode reads
             ' _RateStructure, not the RateStructure argument.
             If RateCode = String.Empty Then _IsWebDefault = IsWebDefault : RateCode = DefaultRateCode
-            If PriceDate = Date.MinValue Then PriceDate = CALNENIX.API.Global.App.ServerDateTime.Date
+            If PriceDate = Date.MinValue Then PriceDate = Global.App.ServerDateTime.Date
             ' The length check runs only when Currency was Nothing. An explicitly empty currency
             ' goes on and reaches the default-currency fallback below.
             If Currency Is Nothing Then Currency = DefaultCurrency : If Currency.Length = 0 Then Return Nothing
@@ -193,7 +193,7 @@ Namespace ProductInfo
             _RateStructure = oRateStructure.RateStructure
             _IsWebDefault = IsForWeb
 
-            Return GetPrice(_RateStructure, DefaultRateCode, CALNENIX.API.Global.App.ServerDateTime.Date, DefaultCurrency)
+            Return GetPrice(_RateStructure, DefaultRateCode, Global.App.ServerDateTime.Date, DefaultCurrency)
 
         End Function
 
@@ -207,7 +207,7 @@ Namespace ProductInfo
             _IsWebDefault = IsForWeb
 
             ' A Nothing currency is replaced with the default inside GetPrice.
-            Return GetPrice(_RateStructure, DefaultRateCode, CALNENIX.API.Global.App.ServerDateTime.Date, Currency)
+            Return GetPrice(_RateStructure, DefaultRateCode, Global.App.ServerDateTime.Date, Currency)
 
         End Function
 
@@ -497,7 +497,7 @@ Namespace ProductInfo
                                     ' moves the candidate to today, and older rows are then
                                     ' compared against today. With no same-key row, the product's
                                     ' available date stays.
-                                    dtBeginDate = CALNENIX.API.Global.App.ServerDateTime.Date
+                                    dtBeginDate = Global.App.ServerDateTime.Date
                                 End If
                             End If
                         End If

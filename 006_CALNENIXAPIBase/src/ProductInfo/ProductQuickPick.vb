@@ -72,7 +72,7 @@ Public Class ProductQuickPick
       ' or later.
       Dim wsSQL As String = "SELECT TOP 1 1 FROM PRODUCT_QUICK_PICK WHERE (EXPIRATION_DATE IS NULL OR EXPIRATION_DATE >= CAST(GETDATE() AS DATE)) AND PUBLIC_FLAG='Y' AND ORG_ID={0} AND ORG_UNIT_ID={1} AND PRODUCT_ID={2} AND USER_ID <> {3}"
       wsSQL = String.Format(wsSQL, CALNENIX.Common.Functions.QuoteString(OrganizationId), CALNENIX.Common.Functions.QuoteString(OrganizationUnitId), ProductId, CALNENIX.Common.Functions.QuoteString(UserIdString))
-      Return CALNENIX.API.Base.CommonHelper.ExecuteSQLAndReturnSingleValue(Of Integer)(wsSQL) = 1
+      Return CALNENIX.API.CommonHelper.ExecuteSQLAndReturnSingleValue(Of Integer)(wsSQL) = 1
     End Get
   End Property
 
