@@ -53,7 +53,7 @@ Namespace ProductInfo
 
     End Sub
 
-    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IProduct
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IProduct Implements IProducts.Item
       Get
         ' Out-of-range indexes return Nothing instead of throwing, so callers must check the
         ' result. For example, with 4 items, indexes 4 and -1 both give Nothing.
@@ -65,7 +65,7 @@ Namespace ProductInfo
       End Get
     End Property
 
-    Public Overridable Overloads Sub Fill(ByVal ProductId As Int64)
+    Public Overridable Overloads Sub Fill(ByVal ProductId As Int64) Implements IProducts.Fill
       ' Reset clears criteria left from an earlier fill, so only the product number below applies
       ' to this fill.
       Filter.Reset()

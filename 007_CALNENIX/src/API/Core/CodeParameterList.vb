@@ -9,7 +9,7 @@ Public Class CodeParameterList
 
     Public Event ListChanged As ComponentModel.ListChangedEventHandler Implements ICodeParameterList.ListChanged
 
-    Default Public ReadOnly Property Item(ByVal Index As Integer) As ICodeParameter
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As ICodeParameter Implements ICodeParameterList.Item
         Get
             ' An out-of-range index gives Nothing, so a name lookup that misses also gives
             ' Nothing.
@@ -20,7 +20,7 @@ Public Class CodeParameterList
         End Get
     End Property
 
-    Default Public ReadOnly Property Item(ByVal Name As String) As ICodeParameter
+    Default Public ReadOnly Property Item(ByVal Name As String) As ICodeParameter Implements ICodeParameterList.Item
         Get
             Return Item(KeyIndex(Name))
         End Get

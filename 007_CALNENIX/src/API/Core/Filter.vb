@@ -40,7 +40,7 @@ Public Class Filter
   End Property
 
   ' Returns the filter item at a specific index
-  Default Public ReadOnly Property Item(ByVal Index As Integer) As IFilterItem
+  Default Public ReadOnly Property Item(ByVal Index As Integer) As IFilterItem Implements IFilter.Item
     Get
       If Index >= 0 AndAlso Index < List.Count Then
         Return DirectCast(List(Index), IFilterItem)

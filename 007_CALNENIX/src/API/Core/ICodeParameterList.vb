@@ -12,6 +12,8 @@ Namespace API.Core
         ''' </summary>
         Function Add(ByVal Name As String, ByVal Value As String, Optional ByVal IsColumnReference As Boolean = False) As Integer
         Sub Remove(ByVal Item As ICodeParameter)
+        Default ReadOnly Property Item(ByVal Index As Integer) As ICodeParameter
+        Default ReadOnly Property Item(ByVal Name As String) As ICodeParameter
 #End Region
 
 #Region " Events "

@@ -28,6 +28,7 @@ Namespace API.Core
         ''' </summary>
         Function Add(ByVal Filter As IFilter) As Integer
         Sub Remove(ByVal Item As IFilterItem)
+        Default ReadOnly Property Item(ByVal Index As Integer) As IFilterItem
 
         Sub Reset()
 
