@@ -78,14 +78,14 @@ Namespace MeetingInfo
         Private Sub ValidateProduct()
             If Me.ProductInfo Is Nothing Then
                 'Check for a product. Should not be null or blank
-                InvalidProductCodeIssue.Assert(True, Me)
+                InvalidProductCodeIssue.Assert(True, Me, "Invalid Product entered or Product is required for Meeting")
             Else
                 ' The product must be a meeting product, not a parent product, with product type
                 ' code S.
                 If Not Me.ProductInfo.IsMTGProduct OrElse Me.ProductInfo.IsParentProduct OrElse (Not Common.Utilities.StringsEqual(Me.ProductInfo.ProductTypeCodeString, "S")) Then
                     InvalidProductCodeIssue.Assert(True, Me, Me.ProductInfo.ProductCode & "Is Not a valid product for Meeting Schudule Detail")
                 Else
-                    InvalidProductCodeIssue.Assert(False, Me)
+                    InvalidProductCodeIssue.Assert(False, Me, "")
                 End If
             End If
         End Sub

@@ -210,9 +210,9 @@ Namespace ProductInfo
                     ' EXAMPROD, S and F types get no badge configuration. Other types take the
                     ' organization unit's default badge.
                     If StringsEqual(ProductTypeCodeString, "EXAMPROD") OrElse StringsEqual(ProductTypeCodeString, "S") OrElse StringsEqual(ProductTypeCodeString, "F") Then
-                        MeetingProduct.MeetingBadgeConfigMasterId = 0
+                        MeetingBadgeConfigMasterId = 0
                     Else
-                        MeetingBadgeConfigMasterId = CachedApplicationData.ApplicationDataCache.GetApplicationOrgUnit(BusinessContext.OrgId, BusinessContext.OrgUnitId).DefaultBadgeId
+                        MeetingBadgeConfigMasterId = CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(BusinessContext.OrgId, BusinessContext.OrgUnitId).DefaultBadgeId
                     End If
                     If StringsEqual(ProductTypeCodeString, "S") Then
                         ' Session facility customer IDs are copied only when a primary location
@@ -378,7 +378,7 @@ Namespace ProductInfo
         Private Sub SetSalesCommForRates()
             Dim asc As IBusinessObject
             Dim adv_sales_comm As Decimal = 0.0
-            asc = OrganizationUnit.SalesCommissions.FindObject(SalesCommissionSchema.Subsystem.Name, "ADV")
+            asc = OrganizationUnit.SalesCommissions.FindObject("Subsystem", "ADV")
             If asc IsNot Nothing Then
                 adv_sales_comm = CType(asc, IApplicationOrganizationUnitSalesCommission).DefaultCommissionPercent
             End If

@@ -977,7 +977,7 @@ Public Class ShippingMaintenanceOrders
                         selectedRpt = "INV620PackingSlip"
 
                         filterDisplayCount0 = ds.Tables(0).Select(" Status_Code = 'BadAddressExist'")
-                        GlobalPlaceholder.Store("PACKING_SLIP_GENERATED", "Y")
+                        [Global].GlobalPlaceholder.Store("PACKING_SLIP_GENERATED", "Y")
                     Else
                         filterDisplayCount0 = ds.Tables(0).Select("  Status_Code = 'BadAddressExist'")
                         If filterDisplayCount0.Length > 0 Then
@@ -1291,8 +1291,8 @@ Public Class ShippingMaintenanceOrders
         Dim invoiceDate As Date = App.ServerDateTime.Date
 
         ' The open financial batch's date takes precedence over today's server date.
-        If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-            invoiceDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+        If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+            invoiceDate = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
         End If
         Return invoiceDate
     End Function
