@@ -79,7 +79,7 @@ Namespace CreditCardInfo
         ''' Typed indexer. An index outside 0 to Count - 1 returns Nothing instead of throwing. With
         ''' 3 items, both -1 and 3 give Nothing.
         ''' </summary>
-        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As ICreditCardReqAnswer
+        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As ICreditCardReqAnswer Implements ICreditCardReqAnswers.Item
 
             ' Return the item requested per the index passed as a parameter
             Get

@@ -52,7 +52,7 @@ Namespace MeetingInfo
 
 #Region "Item Property"
 
-    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IMeetingBadgeConfigDetail
+    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IMeetingBadgeConfigDetail Implements IMeetingBadgeConfigDetails.Item
       Get
         ' Out-of-range indexes, including negative ones, return Nothing instead of throwing.
         ' Callers must check for Nothing. Both bounds are evaluated even when the first fails,

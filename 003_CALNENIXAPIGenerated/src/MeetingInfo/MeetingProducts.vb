@@ -112,7 +112,7 @@ Namespace MeetingInfo
     ''' <value></value>
     ''' <returns>The indexed object.</returns>
     ''' <remarks>This property returns Nothing if the index is invalid.</remarks>
-    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IMeetingProduct Implements IMeetingProducts.Item
+    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IMeetingProduct Implements IMeetingProducts.Item
 
       Get
 

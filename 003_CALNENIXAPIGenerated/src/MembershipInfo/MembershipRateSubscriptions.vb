@@ -44,7 +44,7 @@ Namespace MembershipInfo
 			' it implementing IMembershipRateSubscription.
 			_ItemType = App.GetAPITypeForInterface(_ItemInterface)
 		End Sub
-		Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.MembershipInfo.IMembershipRateSubscription
+		Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.MembershipInfo.IMembershipRateSubscription Implements CALNENIX.API.MembershipInfo.IMembershipRateSubscriptions.Item
 			Get
 				' An index below zero or at or past Count returns Nothing rather than throwing, so
 				' callers must check the result for Nothing.

@@ -57,7 +57,7 @@ Namespace OrderInfo
 
 #Region " Item Attribute "
 
-        Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As API.OrderInfo.IOrderSalesRepCustomer
+        Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As API.OrderInfo.IOrderSalesRepCustomer Implements API.OrderInfo.IOrderSalesRepCustomers.Item
             Get
                 ' An index that is negative or past the end returns Nothing instead of throwing,
                 ' so callers must check for Nothing.

@@ -69,7 +69,7 @@ Namespace ProductInfo
 
 #Region " ItemList Property "
 
-        Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ProductInfo.IProductComponent Implements CALNENIX.API.ProductInfo.IProductComponents.Item
+        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ProductInfo.IProductComponent Implements CALNENIX.API.ProductInfo.IProductComponents.Item
             Get
                 ' An index below zero or at or past Count returns Nothing instead of throwing, so
                 ' callers must check the result. The non-short-circuit And evaluates both

@@ -61,7 +61,7 @@ Public Class ProductRevenueDistributions
         Me._ItemType = App.GetAPITypeForInterface(Me._ItemInterface)
     End Sub
 
-    Default ReadOnly Property Item(ByVal nIndex As Integer) As IProductRevenueDistribution
+    Default ReadOnly Property Item(ByVal nIndex As Integer) As IProductRevenueDistribution Implements IProductRevenueDistributions.Item
         Get
             ' A negative or too-large index returns Nothing instead of throwing, so callers must
             ' check for Nothing.

@@ -49,7 +49,7 @@ Namespace ProductInfo
 		'== Methods, Properties, and Event Declarations
 		'============================================================================================================
 		'------------------------------------------------------------------------------------------------------------
-		Public Shadows ReadOnly Property Item(nIndex As Integer) As CALNENIX.API.ProductInfo.IRateStructure Implements CALNENIX.API.ProductInfo.IRateStructures.Item
+		Default Public Shadows ReadOnly Property Item(nIndex As Integer) As CALNENIX.API.ProductInfo.IRateStructure Implements CALNENIX.API.ProductInfo.IRateStructures.Item
 			Get
 				' An out-of-range index, including a negative one, returns Nothing rather than
 				' throwing, so callers must check the result.

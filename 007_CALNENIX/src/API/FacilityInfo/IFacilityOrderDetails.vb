@@ -4,6 +4,7 @@ Namespace API.FacilityInfo
   ''' </summary>
   Public Interface IFacilityOrderDetails
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FacilityInfo.IFacilityOrderDetail
     Overloads Function Add(ByVal Item As CALNENIX.API.FacilityInfo.IFacilityOrderDetail) As Integer
     Overloads Function AddNew() As CALNENIX.API.FacilityInfo.IFacilityOrderDetail
     Function CreateNew() As CALNENIX.API.FacilityInfo.IFacilityOrderDetail

@@ -4,6 +4,7 @@ Namespace API.ProductInfo
   ''' </summary>
   Public Interface IProductRevenueDistributions
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ProductInfo.IProductRevenueDistribution
     Overloads Function Add(ByVal Item As CALNENIX.API.ProductInfo.IProductRevenueDistribution) As Integer
     Overloads Function AddNew() As CALNENIX.API.ProductInfo.IProductRevenueDistribution
     Function CreateNew() As CALNENIX.API.ProductInfo.IProductRevenueDistribution
