@@ -49,9 +49,8 @@ Partial Public Class Product
         ' skipped.
         For Each rc As IProductRateCode In RateCodes
             If (rc.DefaultRateFlag AndAlso Utilities.StringsEqual(CachedApplicationData. _
-                ApplicationDataCache.RateStructures(Me.BusinessContext.OrgId, Me. _
-                    BusinessContext.OrgUnitId).FindObject("DefaultStructureFlag",  _
-                    True).RateStructure, rc.RateStructureString)) Then
+                ApplicationDataCache.DefaultRateStructure(Me.BusinessContext.OrgId, Me. _
+                    BusinessContext.OrgUnitId).RateStructure, rc.RateStructureString)) Then
                 thisRateCode = rc
                 Exit For
             End If

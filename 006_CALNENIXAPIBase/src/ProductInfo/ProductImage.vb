@@ -87,7 +87,7 @@ Public Class ProductImage
         MyBase.BuildRow()
         CreateImageResource()
         If Container IsNot Nothing AndAlso Container.Count > 0 Then
-            DisplayOrder = (From v In Container Select v.DisplayOrder).Max + 1
+            DisplayOrder = (From v As API.ProductInfo.IProductImage In Container Select v.DisplayOrder).Max + 1
         Else
             DisplayOrder = 1
         End If
