@@ -158,7 +158,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("A Unique Invoice Number is automatically generated when a Subscription Order is fulfilled.")> _
-	Public Overridable Property InvoiceNumber() As String
+	Public Overridable Property InvoiceNumber() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.InvoiceNumber
 		Get
 			Return CStr(Getter("InvoiceNumber"))
 		End Get

@@ -18,5 +18,6 @@ Namespace API.AccountingInfo
     ReadOnly Property OrderLineInfo() As CALNENIX.API.OrderInfo.IOrderDetail
     Property PaymentAmount() As Decimal
     Property TransactionDate() As DateTime
+    Property InvoiceNumber() As String
   End Interface
 End Namespace
