@@ -113,7 +113,7 @@ Public Class AdvertisingCommon
                                      Optional ByVal BeginDate As DateTime = Nothing) As IRequestSet
         Dim requestSet As IRequestSet = Nothing
         If oCustomer IsNot Nothing Then
-            Dim RelationshipTypeFromCustomer, RelationshipTypeFromRelatedCustomer As CustomerInfo.ICustomerRelationship
+            Dim RelationshipTypeFromCustomer, RelationshipTypeFromRelatedCustomer As API.CustomerInfo.ICustomerRelationship
             ' A DateTime compared with Nothing tests for its default value, 1/1/0001. Passing that
             ' date counts as no date supplied.
             If BeginDate <> Nothing Then
@@ -187,7 +187,7 @@ Public Class AdvertisingCommon
 
         ' Loads the customer by master and sub id. The sub id is passed as text because the filter
         ' takes string values.
-        Dim oCustomerrs As CustomerInfo.ICustomers = GetCollection(OrgId, OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "Customers")
+        Dim oCustomerrs As API.CustomerInfo.ICustomers = GetCollection(OrgId, OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "Customers")
         With oCustomerrs
             .Filter.Add("MasterCustomerId", MasterCustId)
             .Filter.Add("SubCustomerId", CType(SubCustId, String))
@@ -195,7 +195,7 @@ Public Class AdvertisingCommon
         End With
         ' When no customer matches, Nothing is returned and no relationship commands are built.
         If oCustomerrs.Count > 0 Then
-            Dim oCustomer As CustomerInfo.ICustomer
+            Dim oCustomer As API.CustomerInfo.ICustomer
             oCustomer = oCustomerrs.Item(0)
             Return GetCommandForCreateRelationship(OrgId, OrgUnitId, oCustomer, RelatedMasterCustomerId, RelatedSubCustomerId,
                                      RelationshipType, RelationshipCode, ReciprocalCode, BeginDate)

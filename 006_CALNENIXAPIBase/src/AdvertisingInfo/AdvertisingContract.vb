@@ -211,7 +211,7 @@ Namespace AdvertisingInfo
         If Not [ReadOnly]("RateCode") Then
           ' FrequencyCommitment comes from Option1 of the ADV/RATE code. A missing code, or an
           ' empty option, gives 0.
-          Dim orateCode As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("ADV", "RATE", RateCodeString)
+          Dim orateCode As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("ADV", "RATE", RateCodeString)
           ' The read-only lock is lifted only for this assignment and then restored, so users
           ' cannot edit the value directly.
           [ReadOnly]("FrequencyCommitment") = False
@@ -231,7 +231,7 @@ Namespace AdvertisingInfo
       Set(ByVal Value As Long)
         MyBase.ContractBillAddressId = Value
         Dim InvalidAddress As Boolean = False
-        Dim oAddress As CustomerInfo.ICustomerAddressDetail = Nothing
+        Dim oAddress As API.CustomerInfo.ICustomerAddressDetail = Nothing
         If Me.ContractBillAddressId > 0 Then
           ' Zero means no address and is valid. A positive id that matches no non-BAD address of
           ' the bill customer raises InvalidContractBillAddressIssue.
@@ -740,9 +740,9 @@ Namespace AdvertisingInfo
     ''' <returns>customer address detail object</returns>
     ''' <remarks></remarks>
     Private Function GetNotBadAddress(ByVal AddressId As Long) As API.CustomerInfo.ICustomerAddressDetail
-      Dim oContractBillAddress As CustomerInfo.ICustomerAddressDetails = Nothing
+      Dim oContractBillAddress As API.CustomerInfo.ICustomerAddressDetails = Nothing
       Dim i As Integer
-      Dim oAddress As CustomerInfo.ICustomerAddressDetail = Nothing
+      Dim oAddress As API.CustomerInfo.ICustomerAddressDetail = Nothing
 
       If Not Me.BillToCustomerInfo Is Nothing AndAlso Me.BillToCustomerInfo.AddressDetails.Count > 0 Then
         oContractBillAddress = Me.BillToCustomerInfo.AddressDetails
@@ -780,7 +780,7 @@ Namespace AdvertisingInfo
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub OnChangeBillCustomer()
-      Dim oAddress As CustomerInfo.ICustomerAddressDetail = Nothing
+      Dim oAddress As API.CustomerInfo.ICustomerAddressDetail = Nothing
 
       oAddress = GetNotBadAddress(0)
       If Not oAddress Is Nothing Then

@@ -49,9 +49,9 @@ Namespace MeetingInfo
         ''' </summary>
         Public Overrides Sub Fill()
             If Me.ParentObject IsNot Nothing AndAlso
-                    TypeOf (Me.ParentObject) Is CustomerInfo.ICustomerFacility Then
+                    TypeOf (Me.ParentObject) Is API.CustomerInfo.ICustomerFacility Then
 
-                Dim oICustomerFacility As CustomerInfo.ICustomerFacility = CType(Me.ParentObject, CustomerInfo.ICustomerFacility)
+                Dim oICustomerFacility As API.CustomerInfo.ICustomerFacility = CType(Me.ParentObject, API.CustomerInfo.ICustomerFacility)
 
                 Dim fromDate As DateTime = oICustomerFacility.ScheduleDataFetchedFromDate
                 Dim tillDate As DateTime = oICustomerFacility.ScheduleDataFetchedTillDate
@@ -105,7 +105,7 @@ Namespace MeetingInfo
                 ' the parent is not an ICustomerFacility, whatever was set is returned, possibly
                 ' Nothing.
                 If _ProductInfoList Is Nothing AndAlso Me.ParentObject IsNot Nothing AndAlso
-                        TypeOf (Me.ParentObject) Is CustomerInfo.ICustomerFacility Then
+                        TypeOf (Me.ParentObject) Is API.CustomerInfo.ICustomerFacility Then
 
                     'call get product info list to fill deal with booked rooms for the given date range
                     _ProductInfoList = GetProductInfoList.Tables("ProductInfo")
@@ -424,8 +424,8 @@ Namespace MeetingInfo
             Dim response As Interfaces.IResultSet = Nothing
             Dim query As New StringBuilder
             ' Assumes the parent is an ICustomerFacility. The only caller checks this first.
-            Dim FacilityMasterCustomer As String = CStr(CType(Me.ParentObject, CustomerInfo.ICustomerFacility).FacilityMasterCustomer)
-            Dim FacilitySubCustomer As Integer = CInt(CType(Me.ParentObject, CustomerInfo.ICustomerFacility).FacilitySubCustomer)
+            Dim FacilityMasterCustomer As String = CStr(CType(Me.ParentObject, API.CustomerInfo.ICustomerFacility).FacilityMasterCustomer)
+            Dim FacilitySubCustomer As Integer = CInt(CType(Me.ParentObject, API.CustomerInfo.ICustomerFacility).FacilitySubCustomer)
 
 
             With query

@@ -155,7 +155,7 @@ Namespace ProductInfo
         ''' which needs status 'A'. The optional date range is inclusive at both ends.
         ''' </summary>
         Private Function GetCRTOrderDetails(ByVal ProductId As Long, ByVal IsdateRange As Boolean, ByVal Startdate As String, ByVal Enddate As String) As API.OrderInfo.IOrderDetails
-            Dim crtOrderDetail As OrderInfo.IOrderDetails
+            Dim crtOrderDetail As API.OrderInfo.IOrderDetails
             Dim sb As System.Text.StringBuilder = New StringBuilder
 
             crtOrderDetail = GetCollection(NamespaceEnum.OrderInfo, "OrderDetails")

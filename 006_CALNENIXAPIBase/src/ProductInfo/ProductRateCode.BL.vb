@@ -47,14 +47,14 @@ Namespace ProductInfo
                 If _RateCodeWithOutActiveFlagList Is Nothing Then
                     _RateCodeWithOutActiveFlagList = New CodeList()
 
-                    Dim codes As ApplicationInfo.IApplicationCodes = GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes")
+                    Dim codes As API.ApplicationInfo.IApplicationCodes = GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes")
                     With codes
                         .FillMode = Enumerations.CollectionFillModeEnum.ReadOnly
                         .Filter.Add("Subsystem", Product.SubsystemString)
                         .Filter.Add("Type", "RATE")
                         .Fill()
                     End With
-                    For Each item As ApplicationInfo.IApplicationCode In codes
+                    For Each item As API.ApplicationInfo.IApplicationCode In codes
                         _RateCodeWithOutActiveFlagList.Add(item.Code, item.Description)
                     Next
                 End If
@@ -275,7 +275,7 @@ Namespace ProductInfo
                     ' commission entry; otherwise the base value stays.
                     Dim salesCommissionObj As IBusinessObject = Product.OrganizationUnit.SalesCommissions.FindObject("Subsystem", "ADV")
                     If salesCommissionObj IsNot Nothing Then
-                        SalesCommissionPercent = DirectCast(salesCommissionObj, ApplicationInfo.IApplicationOrganizationUnitSalesCommission).DefaultCommissionPercent
+                        SalesCommissionPercent = DirectCast(salesCommissionObj, API.ApplicationInfo.IApplicationOrganizationUnitSalesCommission).DefaultCommissionPercent
                     End If
 
                     AdvertisingFulfillsFrequencyFlag = GetDefaultFulfillFrequency()
@@ -305,7 +305,7 @@ Namespace ProductInfo
             Dim oAdvertisingProdDefault As IBusinessObject = Product.OrganizationUnit.AdvertisingProductDefaults.FindObject("ProductTypeCode", Product.ProductTypeCodeString)
 
             If oAdvertisingProdDefault IsNot Nothing Then
-                Return DirectCast(oAdvertisingProdDefault, ApplicationInfo.IApplicationOrganizationUnitAdvertisingProdDefault).DefaultFulfillsFreqFlag
+                Return DirectCast(oAdvertisingProdDefault, API.ApplicationInfo.IApplicationOrganizationUnitAdvertisingProdDefault).DefaultFulfillsFreqFlag
             End If
 
             ' With no advertising default for this product type, the result is False.
@@ -770,7 +770,7 @@ Namespace ProductInfo
                 ' An "SC" rate on a volume subscription is forced to 1 prorated unit, which
                 ' overrides the default from GetDefaultUnits.
                 If Utilities.StringsEqual(Product.SubsystemString, "SUB") AndAlso Utilities.StringsEqual(Product.SubscriptionProduct.FulfillmentTypeCodeString, "VOLUME") Then
-                    Dim oApplicationCodeObject As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("SUB", "RATE", RateCodeString)
+                    Dim oApplicationCodeObject As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("SUB", "RATE", RateCodeString)
                     If oApplicationCodeObject IsNot Nothing AndAlso Utilities.StringsEqual(oApplicationCodeObject.Option1, "SC") Then
                         ProrateAmountFlag = True
                         NumberOfUnits = 1
@@ -791,7 +791,7 @@ Namespace ProductInfo
                 ' Only a real change of the flag triggers it: an "SC" subscription rate then gets
                 ' audit type "SC".
                 If Not MyBase.IncludeInAuditFlag = prevVal Then
-                    Dim oApplicationCodeObject As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("SUB", "RATE", RateCodeString)
+                    Dim oApplicationCodeObject As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("SUB", "RATE", RateCodeString)
                     If oApplicationCodeObject IsNot Nothing AndAlso Utilities.StringsEqual(oApplicationCodeObject.Option1, "SC") Then
                         AuditTypeCodeString = "SC"
                     End If
@@ -863,7 +863,7 @@ Namespace ProductInfo
             Get
                 If _RateCodeList Is Nothing Then
                     _RateCodeList = New CodeList()
-                    Dim codes As ApplicationInfo.IApplicationCodes = GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes")
+                    Dim codes As API.ApplicationInfo.IApplicationCodes = GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes")
                     With codes
                         .FillMode = Enumerations.CollectionFillModeEnum.ReadOnly
                         .Filter.Add("Subsystem", Product.SubsystemString)
@@ -873,7 +873,7 @@ Namespace ProductInfo
                         .Filter.Add("ActiveFlag", "Y")
                         .Fill()
                     End With
-                    For Each item As ApplicationInfo.IApplicationCode In codes
+                    For Each item As API.ApplicationInfo.IApplicationCode In codes
                         _RateCodeList.Add(item.Code, item.Description)
                     Next
 

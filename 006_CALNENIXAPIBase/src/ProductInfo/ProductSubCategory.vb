@@ -61,7 +61,7 @@ Namespace ProductInfo
         Public Overrides ReadOnly Property ProductSubCategoryList() As Core.ICodeList
             Get
                 Dim productCodes As Core.ICodeList
-                Dim AppSubCodes As ApplicationInfo.IApplicationSubcodes
+                Dim AppSubCodes As API.ApplicationInfo.IApplicationSubcodes
                 Dim cat As API.ProductInfo.IProductCategory = Nothing
 
                 productCodes = New Core.CodeList
@@ -73,7 +73,7 @@ Namespace ProductInfo
                         AppSubCodes = CachedApplicationData.ApplicationDataCache.ApplicationSubCodes("ORD", "Product_Category", cat.CategoryString)
                         If AppSubCodes IsNot Nothing AndAlso AppSubCodes.Count > 0 Then
 
-                            For Each nextSubCode As ApplicationInfo.IApplicationSubcode In AppSubCodes
+                            For Each nextSubCode As API.ApplicationInfo.IApplicationSubcode In AppSubCodes
                                 productCodes.Add(nextSubCode.Subcode, nextSubCode.Description)
                             Next
 

@@ -1947,7 +1947,7 @@ Public Class Products
     ''' </summary>
     Private Sub CopyQuestionnaire(ByVal oCopiedProduct As IProduct, ByVal sourceProduct As IProduct)
 
-        Dim oProductQuestion As ApplicationInfo.IApplicationProductQuestion
+        Dim oProductQuestion As API.ApplicationInfo.IApplicationProductQuestion
 
         If sourceProduct.ProductQuestions.Count > 0 Then
 

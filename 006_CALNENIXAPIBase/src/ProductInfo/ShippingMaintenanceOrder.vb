@@ -185,8 +185,8 @@ Namespace ProductInfo
             Dim shipViaCodeList As Core.ICodeList = App.CodeCache.Fetch("ORD-SHIP_VIA")
             If IsNothing(shipViaCodeList) OrElse
                     shipViaCodeList.Count = 0 Then
-                Dim appCodes As ApplicationInfo.IApplicationCodes = CachedApplicationData.ApplicationDataCache.ApplicationCodes("ORD", "SHIP_VIA")
-                For Each appCode As ApplicationInfo.IApplicationCode In appCodes
+                Dim appCodes As API.ApplicationInfo.IApplicationCodes = CachedApplicationData.ApplicationDataCache.ApplicationCodes("ORD", "SHIP_VIA")
+                For Each appCode As API.ApplicationInfo.IApplicationCode In appCodes
                     shipViaCodeList.Add(appCode.Code, appCode.Description)
                 Next
                 ' Stored so that later lines are served from the cache instead of the application
@@ -261,7 +261,7 @@ Namespace ProductInfo
         ''' </summary>
         Private Function SplitOrderLine(ByVal QuantityShipped As Integer) As Boolean
             Dim errorMessage As String
-            Dim targetOrderDetail As OrderInfo.IOrderDetail = Nothing
+            Dim targetOrderDetail As API.OrderInfo.IOrderDetail = Nothing
             ' The order is fetched once per line and then reused for every later split.
             If IsNothing(_OrderMasters) Then
                 _OrderMasters = GetCollection(Container.BusinessContext.OrgId, Container.BusinessContext.OrgUnitId, Global.CALNENIX.Enumerations.NamespaceEnum.OrderInfo, "OrderMasters")
