@@ -82,7 +82,7 @@ Namespace ApplicationInfo
 		''' Generate "Property" "OrganizationName" "string" ""
     ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
 		''' </CodeFluent>
-		Public Overridable Property OrganizationName() As String 
+		Public Overridable Property OrganizationName() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.OrganizationName
     	Get
       		Return CType(Getter("OrganizationName"), String)
     	End Get
@@ -520,7 +520,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLAccountRegularExpression" "string" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property GLAccountRegularExpression As String = string.Empty 
+        Public Overridable Property GLAccountRegularExpression As String = string.Empty Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLAccountRegularExpression
     	#End Region
     	#Region "Generated CustomerBasisHistories property"
 

@@ -344,7 +344,7 @@ Namespace OrderInfo
 
 #Region "OrderDate"
 
-        Public Overridable Property OrderDate As Date
+        Public Overridable Property OrderDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.OrderDate
             Get
                 ' CDate turns Nothing into Date.MinValue. The other Date columns below follow the
                 ' same rule.
@@ -413,7 +413,7 @@ Namespace OrderInfo
 
 #Region "ProductCode"
 
-        Public Overridable Property ProductCode As String
+        Public Overridable Property ProductCode As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ProductCode
             Get
                 Return CStr(Getter("ProductCode"))
             End Get
@@ -454,7 +454,7 @@ Namespace OrderInfo
         ''' This is the text view of the same column. It reads through the two-argument Getter form
         ''' instead of converting the ICode.
         ''' </summary>
-        Public Property ProductTypeCodeString As String
+        Public Property ProductTypeCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ProductTypeCodeString
             Get
                 Return Getter("ProductTypeCode", True)
             End Get
@@ -471,7 +471,7 @@ Namespace OrderInfo
 
 #Region "RelatedLineNumber"
 
-        Public Overridable Property RelatedLineNumber As Integer
+        Public Overridable Property RelatedLineNumber As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.RelatedLineNumber
             Get
                 Return CInt(Getter("RelatedLineNumber"))
             End Get
@@ -497,7 +497,7 @@ Namespace OrderInfo
 
 #Region "LineLevel"
 
-        Public Overridable Property LineLevel As Integer
+        Public Overridable Property LineLevel As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.LineLevel
             Get
                 Return CInt(Getter("LineLevel"))
             End Get
@@ -510,7 +510,7 @@ Namespace OrderInfo
 
 #Region "InvoiceNumber"
 
-        Public Overridable Property InvoiceNumber As String
+        Public Overridable Property InvoiceNumber As String Implements CALNENIX.API.OrderInfo.IOrderDetail.InvoiceNumber
             Get
                 Return CStr(Getter("InvoiceNumber"))
             End Get
@@ -523,7 +523,7 @@ Namespace OrderInfo
 
 #Region "InvoiceDate"
 
-        Public Overridable Property InvoiceDate As Date
+        Public Overridable Property InvoiceDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.InvoiceDate
             Get
                 Return CDate(Getter("InvoiceDate"))
             End Get
@@ -549,7 +549,7 @@ Namespace OrderInfo
 
 #Region "DueDate"
 
-        Public Overridable Property DueDate As Date
+        Public Overridable Property DueDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.DueDate
             Get
                 Return CDate(Getter("DueDate"))
             End Get
@@ -615,7 +615,7 @@ Namespace OrderInfo
 
 #Region "LineStatusCode"
 
-        Public Overridable Property LineStatusCode As CALNENIX.API.Core.ICode
+        Public Overridable Property LineStatusCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusCode
             Get
                 Return CType(Getter("LineStatusCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -715,7 +715,7 @@ Namespace OrderInfo
 
 #Region "ShipAddressId"
 
-        Public Overridable Property ShipAddressId As Long
+        Public Overridable Property ShipAddressId As Long Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipAddressId
             Get
                 Return CLng(Getter("ShipAddressId"))
             End Get
@@ -765,7 +765,7 @@ Namespace OrderInfo
 
 #Region "FulfillStatusCode"
 
-        Public Overridable Property FulfillStatusCode As CALNENIX.API.Core.ICode
+        Public Overridable Property FulfillStatusCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.FulfillStatusCode
             Get
                 Return CType(Getter("FulfillStatusCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -774,7 +774,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property FulfillStatusCodeString As String
+        Public Property FulfillStatusCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.FulfillStatusCodeString
             Get
                 Return Getter("FulfillStatusCode", True)
             End Get
@@ -789,7 +789,7 @@ Namespace OrderInfo
 
 #Region "FulfillDate"
 
-        Public Overridable Property FulfillDate As Date
+        Public Overridable Property FulfillDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.FulfillDate
             Get
                 Return CDate(Getter("FulfillDate"))
             End Get

@@ -418,7 +418,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.AuditAgencyCode as String.</value>
 
-  Public Property [AuditAgencyCodeString]() As String
+  Public Property [AuditAgencyCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.AuditAgencyCodeString
     Get
       AuditAgencyCodeString = CType(Getter("AuditAgencyCode", True), String)
     End Get

@@ -61,7 +61,7 @@ Public Class AdvertisingCommon
     ''' <param name="AddOrgColumns">Flag indicates add or not add org column and value</param>
     ''' <returns>True if can find the record, otherwise - False.</returns>
     ''' <remarks>Use TableName - AMN_MBR, ColumnName - CRM_MASTER_CUSTOMER_ID value - CustomerId can check if an advertising member profile exists</remarks>
-    Public Shared Function IsRecordExist(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal TableName As String, ByVal ColumnName As String, ByVal Value As String, ByVal AddOrgColumns As Boolean) As Boolean
+    Public Shared Function IsRecordExist(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal TableName As String, ByVal ColumnName As String, ByVal Value As String, Optional ByVal AddOrgColumns As Boolean = False) As Boolean
         ' As in the other overload, a null argument or a failed query leaves this True.
         Dim results As Boolean = True
         If TableName IsNot Nothing AndAlso ColumnName IsNot Nothing AndAlso Value IsNot Nothing Then
@@ -105,7 +105,7 @@ Public Class AdvertisingCommon
     '''  <param name="BeginDate">The BeginDate</param>
     ''' <returns>The request set.</returns>
     ''' <remarks></remarks>
-    Public Shared Function GetCommandForCreateRelationship(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal oCustomer As CustomerInfo.ICustomer,
+    Public Shared Function GetCommandForCreateRelationship(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal oCustomer As API.CustomerInfo.ICustomer,
                                      ByVal RelatedMasterCustomerId As String, _
                                      ByVal RelatedSubCustomerId As Integer, _
                                      ByVal RelationshipType As String,
@@ -113,7 +113,7 @@ Public Class AdvertisingCommon
                                      Optional ByVal BeginDate As DateTime = Nothing) As IRequestSet
         Dim requestSet As IRequestSet = Nothing
         If oCustomer IsNot Nothing Then
-            Dim RelationshipTypeFromCustomer, RelationshipTypeFromRelatedCustomer As CustomerInfo.ICustomerRelationship
+            Dim RelationshipTypeFromCustomer, RelationshipTypeFromRelatedCustomer As API.CustomerInfo.ICustomerRelationship
             ' A DateTime compared with Nothing tests for its default value, 1/1/0001. Passing that
             ' date counts as no date supplied.
             If BeginDate <> Nothing Then
@@ -187,7 +187,7 @@ Public Class AdvertisingCommon
 
         ' Loads the customer by master and sub id. The sub id is passed as text because the filter
         ' takes string values.
-        Dim oCustomerrs As CustomerInfo.ICustomers = GetCollection(OrgId, OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "Customers")
+        Dim oCustomerrs As API.CustomerInfo.ICustomers = GetCollection(OrgId, OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "Customers")
         With oCustomerrs
             .Filter.Add("MasterCustomerId", MasterCustId)
             .Filter.Add("SubCustomerId", CType(SubCustId, String))
@@ -195,7 +195,7 @@ Public Class AdvertisingCommon
         End With
         ' When no customer matches, Nothing is returned and no relationship commands are built.
         If oCustomerrs.Count > 0 Then
-            Dim oCustomer As CustomerInfo.ICustomer
+            Dim oCustomer As API.CustomerInfo.ICustomer
             oCustomer = oCustomerrs.Item(0)
             Return GetCommandForCreateRelationship(OrgId, OrgUnitId, oCustomer, RelatedMasterCustomerId, RelatedSubCustomerId,
                                      RelationshipType, RelationshipCode, ReciprocalCode, BeginDate)
@@ -213,15 +213,15 @@ Public Class AdvertisingCommon
     ''' <returns>The request set.</returns>
     ''' <remarks></remarks>
     Public Shared Function GetCommandForCreateAdvAgencyCustomer( _
-                                           ByVal oCustomer As CustomerInfo.ICustomer _
+                                           ByVal oCustomer As API.CustomerInfo.ICustomer _
                                            ) As IRequestSet
         Dim requestSet As IRequestSet = Nothing
         Dim oUpdateRequest As DataAccess.UpdateRequest = Nothing
 
         ' A null customer yields Nothing rather than an empty request set.
         If oCustomer IsNot Nothing Then
-            Dim oTargetOrganizations As AdvertisingInfo.IAdvertisingAgencyCustomers = CType(oCustomer.Children("AdvertisingAgencyCustomer"), AdvertisingInfo.IAdvertisingAgencyCustomers)
-            Dim targetOrganization As AdvertisingInfo.IAdvertisingAgencyCustomer
+            Dim oTargetOrganizations As API.AdvertisingInfo.IAdvertisingAgencyCustomers = CType(oCustomer.Children("AdvertisingAgencyCustomer"), API.AdvertisingInfo.IAdvertisingAgencyCustomers)
+            Dim targetOrganization As API.AdvertisingInfo.IAdvertisingAgencyCustomer
             targetOrganization = oTargetOrganizations.AddNew
             ' The agency status date keeps the full server time, not just the date.
             targetOrganization.AgencyStatusDate = App.ServerDateTime
@@ -258,8 +258,8 @@ Public Class AdvertisingCommon
                                            ) As IRequestSet
         ' This overload only adds the advertising customer row. Unlike the ICustomer overload, it
         ' does not set ADVERTISER_FLAG on the Customer table.
-        Dim oAdvCustomerrs As AdvertisingInfo.IAdvertisingCustomers = GetCollection(OrgId, OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "AdvertisingCustomers")
-        Dim oAdvCustomer As AdvertisingInfo.IAdvertisingCustomer = oAdvCustomerrs.AddNew
+        Dim oAdvCustomerrs As API.AdvertisingInfo.IAdvertisingCustomers = GetCollection(OrgId, OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "AdvertisingCustomers")
+        Dim oAdvCustomer As API.AdvertisingInfo.IAdvertisingCustomer = oAdvCustomerrs.AddNew
         With oAdvCustomer
             .MasterCustomerId = MasterCustId
             .SubCustomerId = SubCustId
@@ -277,13 +277,13 @@ Public Class AdvertisingCommon
     ''' <returns>The request set.</returns>
     ''' <remarks></remarks>
     Public Shared Function GetCommandForCreateAdvCustomer( _
-                                           ByVal oCustomer As CustomerInfo.ICustomer _
+                                           ByVal oCustomer As API.CustomerInfo.ICustomer _
                                            ) As IRequestSet
         Dim requestSet As IRequestSet = Nothing
         Dim oUpdateRequest As DataAccess.UpdateRequest = Nothing
 
         If oCustomer IsNot Nothing Then
-            Dim oTargetOrganizations As AdvertisingInfo.IAdvertisingCustomers = CType(oCustomer.Children("AdvertisingCustomer"), AdvertisingInfo.IAdvertisingCustomers)
+            Dim oTargetOrganizations As API.AdvertisingInfo.IAdvertisingCustomers = CType(oCustomer.Children("AdvertisingCustomer"), API.AdvertisingInfo.IAdvertisingCustomers)
             ' The new child row is added with no values set here.
             oTargetOrganizations.AddNew()
             requestSet = oTargetOrganizations.GetCommands

@@ -211,7 +211,7 @@ Namespace AdvertisingInfo
         If Not [ReadOnly]("RateCode") Then
           ' FrequencyCommitment comes from Option1 of the ADV/RATE code. A missing code, or an
           ' empty option, gives 0.
-          Dim orateCode As ApplicationInfo.IApplicationCode = ApplicationInfo.CachedApplicationData.ApplicationDataCache.ApplicationCode("ADV", "RATE", RateCodeString)
+          Dim orateCode As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("ADV", "RATE", RateCodeString)
           ' The read-only lock is lifted only for this assignment and then restored, so users
           ' cannot edit the value directly.
           [ReadOnly]("FrequencyCommitment") = False
@@ -231,7 +231,7 @@ Namespace AdvertisingInfo
       Set(ByVal Value As Long)
         MyBase.ContractBillAddressId = Value
         Dim InvalidAddress As Boolean = False
-        Dim oAddress As CustomerInfo.ICustomerAddressDetail = Nothing
+        Dim oAddress As API.CustomerInfo.ICustomerAddressDetail = Nothing
         If Me.ContractBillAddressId > 0 Then
           ' Zero means no address and is valid. A positive id that matches no non-BAD address of
           ' the bill customer raises InvalidContractBillAddressIssue.
@@ -739,10 +739,10 @@ Namespace AdvertisingInfo
     ''' </summary>
     ''' <returns>customer address detail object</returns>
     ''' <remarks></remarks>
-    Private Function GetNotBadAddress(ByVal AddressId As Long) As CustomerInfo.ICustomerAddressDetail
-      Dim oContractBillAddress As CustomerInfo.ICustomerAddressDetails = Nothing
+    Private Function GetNotBadAddress(ByVal AddressId As Long) As API.CustomerInfo.ICustomerAddressDetail
+      Dim oContractBillAddress As API.CustomerInfo.ICustomerAddressDetails = Nothing
       Dim i As Integer
-      Dim oAddress As CustomerInfo.ICustomerAddressDetail = Nothing
+      Dim oAddress As API.CustomerInfo.ICustomerAddressDetail = Nothing
 
       If Not Me.BillToCustomerInfo Is Nothing AndAlso Me.BillToCustomerInfo.AddressDetails.Count > 0 Then
         oContractBillAddress = Me.BillToCustomerInfo.AddressDetails
@@ -780,7 +780,7 @@ Namespace AdvertisingInfo
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub OnChangeBillCustomer()
-      Dim oAddress As CustomerInfo.ICustomerAddressDetail = Nothing
+      Dim oAddress As API.CustomerInfo.ICustomerAddressDetail = Nothing
 
       oAddress = GetNotBadAddress(0)
       If Not oAddress Is Nothing Then
@@ -943,7 +943,7 @@ Namespace AdvertisingInfo
       ' this contract.
       If Me.ObjectState = BusinessObjectState.Modified Then
         ' Checking all uninvoiced orders lines which need to change agency for orders.
-        ChangeUninvoicedOrderLinesAgencyIssue.Assert((AdvertisingCommon.IsPropertyChanged("AgencyMasterCustomerId", Me) OrElse AdvertisingCommon.IsPropertyChanged("AgencySubCustomerId", Me)) AndAlso Not Common.Utilities.StringsEqual(AgencyMasterCustomerId, String.Empty) AndAlso AdvertisingCommon.IsRecordExist(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, "ORDER_MASTER", "ADV_CONTRACT_ID", Me.ContractId.ToString), Me)
+        ChangeUninvoicedOrderLinesAgencyIssue.Assert((Me.IsPropertyValueChanged("AgencyMasterCustomerId") OrElse Me.IsPropertyValueChanged("AgencySubCustomerId")) AndAlso Not Common.Utilities.StringsEqual(AgencyMasterCustomerId, String.Empty) AndAlso AdvertisingCommon.IsRecordExist(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, "ORDER_MASTER", "ADV_CONTRACT_ID", Me.ContractId.ToString), Me)
         Dim oIssue As IIssue = Me.ValidationIssues.Item(ChangeUninvoicedOrderLinesAgencyIssue.GetKey(Me))
         Me._ChangeAgencyonUninvoicedOrders = oIssue IsNot Nothing AndAlso oIssue.Responses.SelectedResponse IsNot Nothing AndAlso oIssue.Responses.SelectedResponse.Value <> oIssue.Responses.Item(StandardResponseEnum.No).Value
         If Not oIssue Is Nothing Then
@@ -1028,7 +1028,7 @@ Namespace AdvertisingInfo
           '1) "Replace relationship on any current contracts?" (default to No),
           'unless there is no current contract for the old agency.
 
-          Me.ConfirmUpdateContractForPrimaryAgencyIssue.Assert(True, Me)
+          ConfirmUpdateContractForPrimaryAgencyIssue.Assert(True, Me)
           Dim oIssue As IIssue = Me.ValidationIssues.Item(ConfirmUpdateContractForPrimaryAgencyIssue.GetKey(Me))
           ' Only an explicit Yes sets the flag. No answer, or No, leaves it False.
           If Not oIssue Is Nothing AndAlso Not oIssue.Responses.SelectedResponse Is Nothing Then
@@ -1045,7 +1045,7 @@ Namespace AdvertisingInfo
             'unless there is no order using the contract
             ' with the old agency.
 
-            Me.ConfirmUpdateOrderMasterForPrimaryAgencyIssue.Assert(True, Me)
+            ConfirmUpdateOrderMasterForPrimaryAgencyIssue.Assert(True, Me)
             oIssue = Me.ValidationIssues.Item(ConfirmUpdateOrderMasterForPrimaryAgencyIssue.GetKey(Me))
             If Not oIssue Is Nothing AndAlso Not oIssue.Responses.SelectedResponse Is Nothing Then
               If oIssue.Responses.SelectedResponse.Value = oIssue.Responses.Item(StandardResponseEnum.Yes).Value Then
@@ -1058,7 +1058,7 @@ Namespace AdvertisingInfo
             If Me._UpdateOrderMasterForPrimaryAgency Then
               '3)If user selects yes for #2 then,
               '"Replace Agency on the un-invoiced Insertion Orders?" (default to No), else
-              Me.ConfirmUpdateUninvoicedInsertionOrderIssue.Assert(True, Me)
+              ConfirmUpdateUninvoicedInsertionOrderIssue.Assert(True, Me)
               oIssue = Me.ValidationIssues.Item(ConfirmUpdateUninvoicedInsertionOrderIssue.GetKey(Me))
               If Not oIssue Is Nothing AndAlso Not oIssue.Responses.SelectedResponse Is Nothing Then
                 If oIssue.Responses.SelectedResponse.Value = oIssue.Responses.Item(StandardResponseEnum.Yes).Value Then
@@ -1133,7 +1133,7 @@ Namespace AdvertisingInfo
     ''' <returns>Result Request Set</returns>
     ''' <remarks></remarks>
 
-    Private Function GetCommandForActivatingAgency(ByVal oCustomer As CustomerInfo.ICustomer) As IRequestSet
+    Private Function GetCommandForActivatingAgency(ByVal oCustomer As API.CustomerInfo.ICustomer) As IRequestSet
       Dim oReqSet As IRequestSet = Nothing
 
       If Not oCustomer Is Nothing Then

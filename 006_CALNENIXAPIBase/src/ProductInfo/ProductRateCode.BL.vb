@@ -47,14 +47,14 @@ Namespace ProductInfo
                 If _RateCodeWithOutActiveFlagList Is Nothing Then
                     _RateCodeWithOutActiveFlagList = New CodeList()
 
-                    Dim codes As ApplicationInfo.IApplicationCodes = GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes")
+                    Dim codes As API.ApplicationInfo.IApplicationCodes = GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes")
                     With codes
                         .FillMode = Enumerations.CollectionFillModeEnum.ReadOnly
                         .Filter.Add("Subsystem", Product.SubsystemString)
                         .Filter.Add("Type", "RATE")
                         .Fill()
                     End With
-                    For Each item As ApplicationInfo.IApplicationCode In codes
+                    For Each item As API.ApplicationInfo.IApplicationCode In codes
                         _RateCodeWithOutActiveFlagList.Add(item.Code, item.Description)
                     Next
                 End If
@@ -64,7 +64,7 @@ Namespace ProductInfo
         End Property
 
 
-        Public Overrides Function CreateMemberSubscription(ByVal SubscriptionParentProduct As String, ByVal SubscriptionProductCode As String, ByVal SubscriptionRateStructure As String, ByVal SubscriptionRateCode As String, Optional ByVal IncludeAssociates As Boolean = False) As MembershipInfo.IMembershipRateSubscription
+        Public Overrides Function CreateMemberSubscription(ByVal SubscriptionParentProduct As String, ByVal SubscriptionProductCode As String, ByVal SubscriptionRateStructure As String, ByVal SubscriptionRateCode As String, Optional ByVal IncludeAssociates As Boolean = False) As API.MembershipInfo.IMembershipRateSubscription
             Return MembershipRateSubscriptions.CreateMembershipSubscription(ProductId, RateStructureString, RateCodeString, SubscriptionParentProduct, SubscriptionProductCode, SubscriptionRateStructure, SubscriptionRateCode, IncludeAssociates)
         End Function
 
@@ -198,7 +198,7 @@ Namespace ProductInfo
             End If
         End Sub
 
-        Private Sub SetAgencyDiscountReadonlyForFundProduct(ByVal oProduct As ProductInfo.IProduct)
+        Private Sub SetAgencyDiscountReadonlyForFundProduct(ByVal oProduct As API.ProductInfo.IProduct)
             [ReadOnly]("AgencyDiscountPct") = Utilities.StringsEqual(oProduct.SubsystemString, "FND") AndAlso Not Utilities.StringInArr(oProduct.ProductTypeCodeString, "CASH", "PLEDGE", "MATCHING_GIFT")
         End Sub
 
@@ -209,7 +209,7 @@ Namespace ProductInfo
         Private Sub SetFieldsReadonly()
             ' While the parent is a product, its values win over the Product child, which may not
             ' be loaded yet.
-            Dim oProduct As ProductInfo.IProduct = If((ParentObject IsNot Nothing AndAlso TypeOf ParentObject Is ProductInfo.IProduct), DirectCast(ParentObject, ProductInfo.IProduct), Product)
+            Dim oProduct As API.ProductInfo.IProduct = If((ParentObject IsNot Nothing AndAlso TypeOf ParentObject Is API.ProductInfo.IProduct), DirectCast(ParentObject, API.ProductInfo.IProduct), Product)
 
             If Utilities.StringsEqual(oProduct.SubsystemString, "TRN") Then
                 [ReadOnly]("NumberOfUnits") = Not Utilities.StringsEqual(oProduct.ProductTypeCodeString, "SUBSCRIPTION")
@@ -275,7 +275,7 @@ Namespace ProductInfo
                     ' commission entry; otherwise the base value stays.
                     Dim salesCommissionObj As IBusinessObject = Product.OrganizationUnit.SalesCommissions.FindObject("Subsystem", "ADV")
                     If salesCommissionObj IsNot Nothing Then
-                        SalesCommissionPercent = DirectCast(salesCommissionObj, ApplicationInfo.IApplicationOrganizationUnitSalesCommission).DefaultCommissionPercent
+                        SalesCommissionPercent = DirectCast(salesCommissionObj, API.ApplicationInfo.IApplicationOrganizationUnitSalesCommission).DefaultCommissionPercent
                     End If
 
                     AdvertisingFulfillsFrequencyFlag = GetDefaultFulfillFrequency()
@@ -305,7 +305,7 @@ Namespace ProductInfo
             Dim oAdvertisingProdDefault As IBusinessObject = Product.OrganizationUnit.AdvertisingProductDefaults.FindObject("ProductTypeCode", Product.ProductTypeCodeString)
 
             If oAdvertisingProdDefault IsNot Nothing Then
-                Return DirectCast(oAdvertisingProdDefault, ApplicationInfo.IApplicationOrganizationUnitAdvertisingProdDefault).DefaultFulfillsFreqFlag
+                Return DirectCast(oAdvertisingProdDefault, API.ApplicationInfo.IApplicationOrganizationUnitAdvertisingProdDefault).DefaultFulfillsFreqFlag
             End If
 
             ' With no advertising default for this product type, the result is False.
@@ -330,7 +330,7 @@ Namespace ProductInfo
         ''' test keeps this row from matching itself.
         ''' </summary>
         Private Function IsKeyExists(ByVal RateStructure As String, ByVal RateCode As String) As Boolean
-            For Each oItem As ProductInfo.IProductRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+            For Each oItem As API.ProductInfo.IProductRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
 
                 If Utilities.StringsEqual(oItem.RateStructureString, RateStructure) AndAlso Utilities.StringsEqual(oItem.RateCodeString, RateCode) AndAlso Guid <> oItem.Guid Then
                     Return True
@@ -348,9 +348,9 @@ Namespace ProductInfo
         ''' </summary>
         Private Sub SetDefaultForFirstRateCode()
             Dim rateStructureExistsCounter As Integer
-            Dim productRateCode As ProductInfo.IProductRateCode
+            Dim productRateCode As API.ProductInfo.IProductRateCode
 
-            For Each productRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+            For Each productRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
                 If productRateCode.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso Utilities.StringsEqual(productRateCode.RateStructureString, RateStructureString) Then
                     rateStructureExistsCounter += 1
                 End If
@@ -366,7 +366,7 @@ Namespace ProductInfo
                 Dim defaultFlagItemCounter As Integer
                 Dim rateWebFlagItemCounter As Integer
 
-                For Each productRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+                For Each productRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
                     If productRateCode.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso Utilities.StringsEqual(productRateCode.RateStructureString, RateStructureString) Then
                         If productRateCode.DefaultRateFlag Then
                             defaultFlagItemCounter += 1
@@ -393,7 +393,7 @@ Namespace ProductInfo
         ''' </summary>
         Private Sub SetReadOnlyPricingControls()
             If PricingList.Count > 0 Then
-                Dim productPricing As ProductInfo.IProductPricing
+                Dim productPricing As API.ProductInfo.IProductPricing
                 For Each productPricing In PricingList
                     If Utilities.StringsEqual(productPricing.RateCodeString, RateCodeString) AndAlso Utilities.StringsEqual(productPricing.RateStructureString, RateStructureString) Then
                         ' Both limits are unlocked first so the branches below can write them.
@@ -432,7 +432,7 @@ Namespace ProductInfo
         ''' </summary>
         Private Function GetSortOrder(ByVal RateStructure As String) As Integer
             Dim counter As Integer
-            For Each productRateCode As ProductInfo.IProductRateCode In Product.RateCodes
+            For Each productRateCode As API.ProductInfo.IProductRateCode In Product.RateCodes
                 If productRateCode.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso Utilities.StringsEqual(productRateCode.RateStructureString, RateStructure) Then
                     counter += 1
                 End If
@@ -447,7 +447,7 @@ Namespace ProductInfo
         ''' </summary>
         Private Sub ChangeDefaultRateFlag()
             If Product IsNot Nothing AndAlso RateStructure IsNot Nothing AndAlso RateStructureString IsNot Nothing AndAlso RateStructureString.Length > 0 Then
-                For Each RateCodeObj As ProductInfo.IProductRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+                For Each RateCodeObj As API.ProductInfo.IProductRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
                     If RateCodeObj.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso
                             RateCodeObj.UniqueKey <> Me.UniqueKey AndAlso
                             Utilities.StringsEqual(RateCodeObj.RateStructureString, RateStructureString) AndAlso
@@ -460,7 +460,7 @@ Namespace ProductInfo
 
         Private Sub ChangeDefaultWebRateFlag()
             If Product IsNot Nothing AndAlso RateCode IsNot Nothing AndAlso RateCodeString IsNot Nothing AndAlso RateCodeString.Length > 0 AndAlso RateStructure IsNot Nothing AndAlso RateStructureString IsNot Nothing AndAlso RateStructureString.Length > 0 Then
-                For Each RateCodeObj As ProductInfo.IProductRateCode In DirectCast(Me.Container, ProductInfo.IProductRateCodes)
+                For Each RateCodeObj As API.ProductInfo.IProductRateCode In DirectCast(Me.Container, API.ProductInfo.IProductRateCodes)
                     If RateCodeObj.ObjectState <> BusinessObjectState.MarkedForDeletion AndAlso
                             RateCodeObj.UniqueKey <> Me.UniqueKey AndAlso
                             Utilities.StringsEqual(RateCodeObj.RateStructureString, RateStructureString) AndAlso
@@ -481,7 +481,7 @@ Namespace ProductInfo
                     Dim criteria As New Specialized.ListDictionary()
                     criteria.Add("RateStructure", Me.RateStructure)
                     criteria.Add("DefaultRateCode", RateCode)
-                    Dim oDefaultRate As ProductInfo.IRateStructureDefaultRate = Me.Product.SubsystemRateDefaults.FindObject(criteria)
+                    Dim oDefaultRate As API.ProductInfo.IRateStructureDefaultRate = Me.Product.SubsystemRateDefaults.FindObject(criteria)
                     If oDefaultRate IsNot Nothing Then
                         If oDefaultRate.DefaultRateStuctureRateFlag = True Then
                             DefaultRateFlag = True
@@ -498,8 +498,8 @@ Namespace ProductInfo
         ''' A component package is returned only when the id matches exactly one product; otherwise
         ''' the result is Nothing.
         ''' </summary>
-        Private Function GetComponentPackage(ByVal ProductId As Long) As ProductInfo.IProduct
-            Dim oProducts As ProductInfo.IProducts = GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "Products")
+        Private Function GetComponentPackage(ByVal ProductId As Long) As API.ProductInfo.IProduct
+            Dim oProducts As API.ProductInfo.IProducts = GetCollectionReadOnly(Enumerations.NamespaceEnum.ProductInfo, "Products")
             oProducts.Fill(ProductId)
             If oProducts.Count = 1 Then
                 Return oProducts(0)
@@ -599,7 +599,7 @@ Namespace ProductInfo
         ''' only without.
         ''' </summary>
         Private Sub SetPricingListReadOnly()
-            For Each item As ProductInfo.IProductPricing In PricingList
+            For Each item As API.ProductInfo.IProductPricing In PricingList
                 item.ReadOnly("PercentCalculationMethodCode") = False
                 item.ReadOnly("PricePercent") = False
                 item.ReadOnly("AdvertisingScheduleId") = False
@@ -770,7 +770,7 @@ Namespace ProductInfo
                 ' An "SC" rate on a volume subscription is forced to 1 prorated unit, which
                 ' overrides the default from GetDefaultUnits.
                 If Utilities.StringsEqual(Product.SubsystemString, "SUB") AndAlso Utilities.StringsEqual(Product.SubscriptionProduct.FulfillmentTypeCodeString, "VOLUME") Then
-                    Dim oApplicationCodeObject As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("SUB", "RATE", RateCodeString)
+                    Dim oApplicationCodeObject As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("SUB", "RATE", RateCodeString)
                     If oApplicationCodeObject IsNot Nothing AndAlso Utilities.StringsEqual(oApplicationCodeObject.Option1, "SC") Then
                         ProrateAmountFlag = True
                         NumberOfUnits = 1
@@ -791,7 +791,7 @@ Namespace ProductInfo
                 ' Only a real change of the flag triggers it: an "SC" subscription rate then gets
                 ' audit type "SC".
                 If Not MyBase.IncludeInAuditFlag = prevVal Then
-                    Dim oApplicationCodeObject As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("SUB", "RATE", RateCodeString)
+                    Dim oApplicationCodeObject As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("SUB", "RATE", RateCodeString)
                     If oApplicationCodeObject IsNot Nothing AndAlso Utilities.StringsEqual(oApplicationCodeObject.Option1, "SC") Then
                         AuditTypeCodeString = "SC"
                     End If
@@ -832,7 +832,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Overrides Property ComponentPackage() As ProductInfo.IProduct
+        Public Overrides Property ComponentPackage() As API.ProductInfo.IProduct
 
             Get
                 ' The package is loaded lazily and reloaded whenever the cached product no longer
@@ -844,7 +844,7 @@ Namespace ProductInfo
                 Return MyBase.ComponentPackage
             End Get
 
-            Set(ByVal Value As ProductInfo.IProduct)
+            Set(ByVal Value As API.ProductInfo.IProduct)
 
             End Set
         End Property
@@ -863,7 +863,7 @@ Namespace ProductInfo
             Get
                 If _RateCodeList Is Nothing Then
                     _RateCodeList = New CodeList()
-                    Dim codes As ApplicationInfo.IApplicationCodes = GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes")
+                    Dim codes As API.ApplicationInfo.IApplicationCodes = GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCodes")
                     With codes
                         .FillMode = Enumerations.CollectionFillModeEnum.ReadOnly
                         .Filter.Add("Subsystem", Product.SubsystemString)
@@ -873,7 +873,7 @@ Namespace ProductInfo
                         .Filter.Add("ActiveFlag", "Y")
                         .Fill()
                     End With
-                    For Each item As ApplicationInfo.IApplicationCode In codes
+                    For Each item As API.ApplicationInfo.IApplicationCode In codes
                         _RateCodeList.Add(item.Code, item.Description)
                     Next
 

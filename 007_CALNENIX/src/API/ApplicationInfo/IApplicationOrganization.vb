@@ -15,5 +15,7 @@ Namespace API.ApplicationInfo
     ReadOnly Property OrganizationUnits() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnits
     Property CurrencyCodeString() As String
     Property DefaultCreditTermsString() As String
+    Property OrganizationName() As String
+    Property GLAccountRegularExpression As String
   End Interface
 End Namespace

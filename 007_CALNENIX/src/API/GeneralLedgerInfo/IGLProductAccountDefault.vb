@@ -42,6 +42,13 @@ Namespace API.GeneralLedgerInfo
     Property AgencyDeferredDiscAccountString As String
     Property AgencyDiscAccountString As String
     Property PPLAccountString As String
+    Property CancellationAccountString As String
+    Property DeferredDiscountAccountString As String
+    Property DiscountAccountString As String
+    Property FundRaisingAssetAccountString As String
+    Property InKindExpenseAccountString As String
+    Property SpaceCreditAccountString As String
+    Property TradeForServicesAccountString As String
     Property WriteoffAccountString As String
   End Interface
 End Namespace

@@ -596,5 +596,20 @@ Namespace API.OrderInfo
     Property ShipSubCustomerId() As Integer
     Property RateStructureString() As String
     Property Subsystem() As String
+    Property DueDate As Date
+    Property FulfillDate As Date
+    Property FulfillStatusCode As CALNENIX.API.Core.ICode
+    Property FulfillStatusCodeString As String
+    Property InvoiceDate As Date
+    Property InvoiceNumber As String
+    Property LineLevel As Integer
+    Property LineStatusCode As CALNENIX.API.Core.ICode
+    Property OrderDate As Date
+    Property ProductCode As String
+    Property ProductTypeCodeString As String
+    Property RelatedLineNumber As Integer
+    Property ShipAddressId As Long
+    Property ShipViaCodeString As String
+    Property WarehouseIdString As String
   End Interface
 End Namespace

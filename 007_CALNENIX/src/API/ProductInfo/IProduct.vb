@@ -242,5 +242,17 @@ Namespace API.ProductInfo
     ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
     Property ProductTypeCodeString() As String
     Property SubsystemString() As String
+    Property CurrencyLockCodeString() As String
+    ReadOnly Property ExhibhitionBooths() As CALNENIX.API.ExhibitionInfo.IExhibitionProductBooths
+    ReadOnly Property GLSubsystemAccountDefaults() As CALNENIX.API.GeneralLedgerInfo.IGLProductAccountDefault
+    Property IsUmbrellaProduct() As Boolean
+    ReadOnly Property Organization() As CALNENIX.API.ApplicationInfo.IApplicationOrganization
+    ReadOnly Property OrganizationUnit() As CALNENIX.API.ApplicationInfo.IApplicationOrganizationUnit
+    Property PricingMethodCodeString() As String
+    Property ProductClassCodeString() As String
+    ReadOnly Property ProductMultiGroupOptions() As CALNENIX.API.ProductInfo.IProductOptions
+    ReadOnly Property RelatedRoles() As CALNENIX.API.ProductInfo.IProductRelatedRoles
+    Property Subsystem() As CALNENIX.API.Core.ICode
+    ReadOnly Property Transcript() As CALNENIX.API.TranscriptInfo.ITranscriptProduct
   End Interface
 End Namespace

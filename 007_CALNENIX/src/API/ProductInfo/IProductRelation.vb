@@ -8,5 +8,14 @@ Namespace API.ProductInfo
     Property Description() As String
     ReadOnly Property IsActive() As Boolean
     Property RelationTypeCodeString() As String
+    Property ExpirationDate() As System.DateTime
+    ReadOnly Property Product() As CALNENIX.API.ProductInfo.IProduct
+    Property ProductCode() As String
+    Property RelatedProductId() As Long
+    Property RelationTypeCode() As CALNENIX.API.Core.ICode
+    Property SkipRelatedProductValidation() As Boolean
+    Property StartDate() As System.DateTime
+    ReadOnly Property TextDefinition() As CALNENIX.API.ProductInfo.IProductTextList
+    Property TextId() As Long
   End Interface
 End Namespace

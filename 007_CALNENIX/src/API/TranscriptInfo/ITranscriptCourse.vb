@@ -7,5 +7,6 @@ Namespace API.TranscriptInfo
     Property CourseCode() As String
     Property CourseTypeCodeString() As String
     Property Description() As String
+    ReadOnly Property TranscriptCourseCEs() As CALNENIX.API.TranscriptInfo.ITranscriptCourseCEs
   End Interface
 End Namespace
