@@ -2038,7 +2038,7 @@ Partial Public Class Customers
 			.Relationship.MaxOccurs = 0
 			.Relationship.Add(New RelationshipPair("MasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
 			.Relationship.Add(New RelationshipPair("SubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstApplicationOrganizationUnits)
@@ -3180,8 +3180,8 @@ Partial Public Class Customers
 			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomers)
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
-			.Relationship.Add(New RelationshipPair("MasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
-			.Relationship.Add(New RelationshipPair("SubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("PrimaryContactMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("PrimaryContactSubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
 			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
@@ -3359,8 +3359,8 @@ Partial Public Class Customers
 			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomers)
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
-			.Relationship.Add(New RelationshipPair("MasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
-			.Relationship.Add(New RelationshipPair("SubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("COMSubgroupMasterID", "MasterCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("COMSubgroupSubID", "SubCustomerId", True, ValuePropogationFlags.None))
 			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
@@ -3982,8 +3982,8 @@ Partial Public Class Customers
 			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomers)
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
-			.Relationship.Add(New RelationshipPair("MasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
-			.Relationship.Add(New RelationshipPair("SubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("PrimaryFamilyContactMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("PrimaryFamilyContactSubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
 			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With

@@ -3545,7 +3545,7 @@ Partial Public Class OrderDetails
 			.Relationship.MaxOccurs = 0
 			.Relationship.Add(New RelationshipPair("OrderNumber", "OrderNumber", True, ValuePropogationFlags.None))
 			.Relationship.Add(New RelationshipPair("OrderLineNumber", "OrderLineNumber", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstCertificationDetails)
@@ -4009,8 +4009,8 @@ Partial Public Class OrderDetails
 			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.OrderInfo.IOrderDetails)
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
-			.Relationship.Add(New RelationshipPair("OrderNumber", "OrderNumber", True, ValuePropogationFlags.None))
-			.Relationship.Add(New RelationshipPair("OrderLineNumber", "OrderLineNumber", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OriginalOrderNumber", "OrderNumber", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OriginalOrderLineNumber", "OrderLineNumber", True, ValuePropogationFlags.None))
 			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With

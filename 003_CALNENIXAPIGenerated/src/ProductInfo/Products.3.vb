@@ -1942,7 +1942,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 0
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstOrders)
@@ -1998,7 +1998,10 @@ Partial Public Class Products
 			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.ProductInfo.IProducts)
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
-			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ParentProduct", "ProductCode", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ParentProduct", "ParentProduct", True, ValuePropogationFlags.None))
 			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
@@ -2017,8 +2020,10 @@ Partial Public Class Products
 			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.ProductInfo.IProducts)
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 0
-			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ProductCode", "ParentProduct", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstSubProductsWithParent)
@@ -2308,7 +2313,10 @@ Partial Public Class Products
 			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.ProductInfo.IProducts)
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
-			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ParentProduct", "ProductCode", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ParentProduct", "ParentProduct", True, ValuePropogationFlags.None))
 			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
