@@ -45,14 +45,19 @@ Namespace Generated
     <Fact>
     Public Sub NamedFillFindsTheSavedCustomerByItsKeys()
       Dim customer As ICustomer = _Customers.AddNew()
+      customer.MasterCustomerId = "K" & customer.MasterCustomerId.Substring(1)
       customer.RecordType = "I"
       customer.LastName = "Keyed"
       Assert.True(_Customers.Save())
 
+      ' The filter is SQL Server's, which finds a key written in another case.
       Dim found As New Customers("CALNENIX", "CALNENIX")
-      found.Fill(customer.MasterCustomerId, 0)
-      Assert.Equal("MASTER_CUSTOMER_ID='" & customer.MasterCustomerId & "' and SUB_CUSTOMER_ID=0", found.DatabaseWhereClause)
-      Assert.Equal("Keyed", CType(Assert.Single(found), ICustomer).LastName)
+      found.Fill(customer.MasterCustomerId.ToLowerInvariant(), 0)
+      Assert.Equal("MASTER_CUSTOMER_ID='" & customer.MasterCustomerId.ToLowerInvariant() & "' and SUB_CUSTOMER_ID=0", found.DatabaseWhereClause)
+      Dim saved As ICustomer = CType(Assert.Single(found), ICustomer)
+      Assert.Equal("Keyed", saved.LastName)
+      ' The insert leaves ADDDATE to the database.
+      Assert.Equal(Date.Today, saved.AddedOn.Date)
       ' Removing it fetches its children for the delete; none of them may list it again.
       found.Remove(found.Item(0))
       Assert.True(found.Save())
