@@ -6,104 +6,104 @@
 -- administrator signs in as ADMIN with the password calnenix; its stored password is SHA-1 over
 -- the user id and the password, as the authentication web service computes it.
 
-INSERT INTO app_currency (currency_code, descr, currency_symbol, currency_precision, addoper, adddate) VALUES
-  ('USD', 'US Dollar', '$', 2, 'ADMIN', LOCALTIMESTAMP);
-INSERT INTO app_exchange_rate (base_currency_code, currency_code, xrate, xrate_date, addoper, adddate) VALUES
-  ('USD', 'USD', 1, DATE '2000-01-01', 'ADMIN', LOCALTIMESTAMP);
-INSERT INTO app_country (country_code, country_descr, active_flag, validate_state_flag, validate_postal_code_flag, currency_code, iso2_country_code, display_order, addoper, adddate) VALUES
-  ('USA', 'United States', 'Y', 'N', 'N', 'USD', 'US', 1, 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO app_currency (currency_code, descr, currency_symbol, currency_precision, addoper) VALUES
+  ('USD', 'US Dollar', '$', 2, 'ADMIN');
+INSERT INTO app_exchange_rate (base_currency_code, currency_code, xrate, xrate_date, addoper) VALUES
+  ('USD', 'USD', 1, DATE '2000-01-01', 'ADMIN');
+INSERT INTO app_country (country_code, country_descr, active_flag, validate_state_flag, validate_postal_code_flag, currency_code, iso2_country_code, display_order, addoper) VALUES
+  ('USA', 'United States', 'Y', 'N', 'N', 'USD', 'US', 1, 'ADMIN');
 -- Canadian addresses go through the address-quality service.
-INSERT INTO app_country (country_code, country_descr, active_flag, validate_state_flag, validate_postal_code_flag, iso2_country_code, display_order, address_interface, addoper, adddate) VALUES
-  ('CAN', 'Canada', 'Y', 'N', 'N', 'CA', 2, 'UNIVERSAL_ADDRESS', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO app_country (country_code, country_descr, active_flag, validate_state_flag, validate_postal_code_flag, iso2_country_code, display_order, address_interface, addoper) VALUES
+  ('CAN', 'Canada', 'Y', 'N', 'N', 'CA', 2, 'UNIVERSAL_ADDRESS', 'ADMIN');
 
-INSERT INTO app_organization (org_id, org_name, currency_code, default_country_code, fiscal_year_end, addoper, adddate) VALUES
-  ('CALNENIX', 'CALNENIX Association', 'USD', 'USA', 12, 'ADMIN', LOCALTIMESTAMP);
-INSERT INTO app_org_unit (org_id, org_unit_id, org_unit_name, active_flag, addoper, adddate) VALUES
-  ('CALNENIX', 'CALNENIX', 'CALNENIX Association', 'Y', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO app_organization (org_id, org_name, currency_code, default_country_code, fiscal_year_end, addoper) VALUES
+  ('CALNENIX', 'CALNENIX Association', 'USD', 'USA', 12, 'ADMIN');
+INSERT INTO app_org_unit (org_id, org_unit_id, org_unit_name, active_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'CALNENIX Association', 'Y', 'ADMIN');
 
-INSERT INTO psm_user (user_id, user_name, description, active_flag, super_user_flag, locked_flag, network_account_flag, password_change_req_flag, addoper, adddate) VALUES
-  ('ADMIN', 'Administrator', 'Administrator', 'Y', 'Y', 'N', 'N', 'N', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO psm_user (user_id, user_name, description, active_flag, super_user_flag, locked_flag, network_account_flag, password_change_req_flag, addoper) VALUES
+  ('ADMIN', 'Administrator', 'Administrator', 'Y', 'Y', 'N', 'N', 'N', 'ADMIN');
 INSERT INTO psm_user_password (user_id, password) VALUES
   ('ADMIN', '\x314228bbc3013445199604d82b83017d2287b68e');
-INSERT INTO psm_orgunit_member (user_id, org_id, org_unit_id, default_flag, addoper, adddate) VALUES
-  ('ADMIN', 'CALNENIX', 'CALNENIX', 'Y', 'ADMIN', LOCALTIMESTAMP);
-INSERT INTO psm_group (group_id, group_name, group_description, active_flag, org_id, org_unit_id, addoper, adddate) VALUES
-  ('ADMIN', 'Administrators', 'Administrators', 'Y', 'CALNENIX', 'CALNENIX', 'ADMIN', LOCALTIMESTAMP);
-INSERT INTO psm_group_member (group_id, user_id, org_id, org_unit_id, addoper, adddate) VALUES
-  ('ADMIN', 'ADMIN', 'CALNENIX', 'CALNENIX', 'ADMIN', LOCALTIMESTAMP);
-INSERT INTO psm_accesspoint (accesspoint_code, accesspoint_descr, active_flag, administrative_flag, addoper, adddate) VALUES
-  ('WEBSERVICE', 'Web service access', 'Y', 'N', 'ADMIN', LOCALTIMESTAMP),
-  ('EDITBATCH', 'Edit batches', 'Y', 'N', 'ADMIN', LOCALTIMESTAMP),
-  ('POSTBATCH', 'Post batches', 'Y', 'N', 'ADMIN', LOCALTIMESTAMP);
-INSERT INTO psm_accesspoint_permission (group_id, accesspoint_code, org_id, org_unit_id, addoper, adddate) VALUES
-  ('ADMIN', 'WEBSERVICE', 'CALNENIX', 'CALNENIX', 'ADMIN', LOCALTIMESTAMP),
-  ('ADMIN', 'EDITBATCH', 'CALNENIX', 'CALNENIX', 'ADMIN', LOCALTIMESTAMP),
-  ('ADMIN', 'POSTBATCH', 'CALNENIX', 'CALNENIX', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO psm_orgunit_member (user_id, org_id, org_unit_id, default_flag, addoper) VALUES
+  ('ADMIN', 'CALNENIX', 'CALNENIX', 'Y', 'ADMIN');
+INSERT INTO psm_group (group_id, group_name, group_description, active_flag, org_id, org_unit_id, addoper) VALUES
+  ('ADMIN', 'Administrators', 'Administrators', 'Y', 'CALNENIX', 'CALNENIX', 'ADMIN');
+INSERT INTO psm_group_member (group_id, user_id, org_id, org_unit_id, addoper) VALUES
+  ('ADMIN', 'ADMIN', 'CALNENIX', 'CALNENIX', 'ADMIN');
+INSERT INTO psm_accesspoint (accesspoint_code, accesspoint_descr, active_flag, administrative_flag, addoper) VALUES
+  ('WEBSERVICE', 'Web service access', 'Y', 'N', 'ADMIN'),
+  ('EDITBATCH', 'Edit batches', 'Y', 'N', 'ADMIN'),
+  ('POSTBATCH', 'Post batches', 'Y', 'N', 'ADMIN');
+INSERT INTO psm_accesspoint_permission (group_id, accesspoint_code, org_id, org_unit_id, addoper) VALUES
+  ('ADMIN', 'WEBSERVICE', 'CALNENIX', 'CALNENIX', 'ADMIN'),
+  ('ADMIN', 'EDITBATCH', 'CALNENIX', 'CALNENIX', 'ADMIN'),
+  ('ADMIN', 'POSTBATCH', 'CALNENIX', 'CALNENIX', 'ADMIN');
 
-INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper, adddate) VALUES
-  ('CUS', 'CUSTOMER_ID_LENGTH', '12', 'Length of a master customer id', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'CUSTOMER_ID_PREFIX', '', 'Prefix of new master customer ids', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'CHECKDUPLEMAIL', 'N', 'Check duplicate e-mail addresses', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'ONLINE_DUP_CUST_CHECK', 'N', 'Check for duplicate customers on save', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'USE_HOUSEHOLDING', 'N', 'Use households', 'ADMIN', LOCALTIMESTAMP),
-  ('APP', 'ADRINTERFACEINDICATOR', 'N', 'Address validation interface installed', 'ADMIN', LOCALTIMESTAMP),
-  ('APP', 'DEFAULT_MAX_QUERY_SIZE', '1000', 'Largest number of rows a query returns', 'ADMIN', LOCALTIMESTAMP),
-  ('APP', 'MULTI_ORG_SWITCH', 'N', 'Switch between organizations', 'ADMIN', LOCALTIMESTAMP),
-  ('APP', 'PASSWORD_EXPIRATION_PERIOD', '90', 'Days a password stays valid', 'ADMIN', LOCALTIMESTAMP),
-  ('APP', 'GDPR_ENABLE', 'N', 'GDPR consent tracking', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'ORDERVIEWMONTHLIMIT', '3', 'Months of orders shown', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
+  ('CUS', 'CUSTOMER_ID_LENGTH', '12', 'Length of a master customer id', 'ADMIN'),
+  ('CUS', 'CUSTOMER_ID_PREFIX', '', 'Prefix of new master customer ids', 'ADMIN'),
+  ('CUS', 'CHECKDUPLEMAIL', 'N', 'Check duplicate e-mail addresses', 'ADMIN'),
+  ('CUS', 'ONLINE_DUP_CUST_CHECK', 'N', 'Check for duplicate customers on save', 'ADMIN'),
+  ('CUS', 'USE_HOUSEHOLDING', 'N', 'Use households', 'ADMIN'),
+  ('APP', 'ADRINTERFACEINDICATOR', 'N', 'Address validation interface installed', 'ADMIN'),
+  ('APP', 'DEFAULT_MAX_QUERY_SIZE', '1000', 'Largest number of rows a query returns', 'ADMIN'),
+  ('APP', 'MULTI_ORG_SWITCH', 'N', 'Switch between organizations', 'ADMIN'),
+  ('APP', 'PASSWORD_EXPIRATION_PERIOD', '90', 'Days a password stays valid', 'ADMIN'),
+  ('APP', 'GDPR_ENABLE', 'N', 'GDPR consent tracking', 'ADMIN'),
+  ('ORD', 'ORDERVIEWMONTHLIMIT', '3', 'Months of orders shown', 'ADMIN');
 
-INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper, adddate) VALUES
-  ('APP', 'Application', 'Y', 'N', 'N', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'Customers', 'Y', 'N', 'N', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'Orders', 'Y', 'Y', 'N', 'ADMIN', LOCALTIMESTAMP),
-  ('FAR', 'Accounts Receivable', 'Y', 'Y', 'N', 'ADMIN', LOCALTIMESTAMP),
-  ('INV', 'Inventory', 'Y', 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('MISC', 'Miscellaneous', 'Y', 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('APP', 'Application', 'Y', 'N', 'N', 'ADMIN'),
+  ('CUS', 'Customers', 'Y', 'N', 'N', 'ADMIN'),
+  ('ORD', 'Orders', 'Y', 'Y', 'N', 'ADMIN'),
+  ('FAR', 'Accounts Receivable', 'Y', 'Y', 'N', 'ADMIN'),
+  ('INV', 'Inventory', 'Y', 'Y', 'Y', 'ADMIN'),
+  ('MISC', 'Miscellaneous', 'Y', 'Y', 'Y', 'ADMIN');
 
-INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper, adddate) VALUES
-  ('CUS', 'CUSTOMER_CLASS', 'Customer class', 'Y', 'Y', 'INDIV', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'CUSTOMER_STATUS', 'Customer status', 'Y', 'Y', 'ACTIVE', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'ADDRESS_TYPE', 'Address type', 'Y', 'Y', 'HOME', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'ADDRESS_STATUS', 'Address status', 'Y', 'Y', 'GOOD', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'ORDER_STATUS', 'Order status', 'Y', 'Y', 'A', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'ORDER_METHOD', 'Order method', 'Y', 'Y', 'MAIL', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'PRODUCT_STATUS', 'Product status', 'Y', 'Y', 'A', 'ADMIN', LOCALTIMESTAMP),
-  ('INV', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'STOCK', 'ADMIN', LOCALTIMESTAMP),
-  ('INV', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN', LOCALTIMESTAMP),
-  ('INV', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN', LOCALTIMESTAMP),
-  ('MISC', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'MISC', 'ADMIN', LOCALTIMESTAMP),
-  ('MISC', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN', LOCALTIMESTAMP),
-  ('MISC', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('CUS', 'CUSTOMER_CLASS', 'Customer class', 'Y', 'Y', 'INDIV', 'ADMIN'),
+  ('CUS', 'CUSTOMER_STATUS', 'Customer status', 'Y', 'Y', 'ACTIVE', 'ADMIN'),
+  ('CUS', 'ADDRESS_TYPE', 'Address type', 'Y', 'Y', 'HOME', 'ADMIN'),
+  ('CUS', 'ADDRESS_STATUS', 'Address status', 'Y', 'Y', 'GOOD', 'ADMIN'),
+  ('ORD', 'ORDER_STATUS', 'Order status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('ORD', 'ORDER_METHOD', 'Order method', 'Y', 'Y', 'MAIL', 'ADMIN'),
+  ('ORD', 'PRODUCT_STATUS', 'Product status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('INV', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'STOCK', 'ADMIN'),
+  ('INV', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('INV', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('MISC', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'MISC', 'ADMIN'),
+  ('MISC', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('MISC', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN');
 
-INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper, adddate) VALUES
-  ('CUS', 'CUSTOMER_CLASS', 'INDIV', 'Individual', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'CUSTOMER_CLASS', 'COMPANY', 'Company', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'CUSTOMER_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'CUSTOMER_STATUS', 'INACTIVE', 'Inactive', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'ADDRESS_TYPE', 'HOME', 'Home', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'ADDRESS_TYPE', 'WORK', 'Work', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'ADDRESS_STATUS', 'GOOD', 'Good', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('CUS', 'ADDRESS_STATUS', 'BAD', 'Bad', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'ORDER_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'ORDER_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'ORDER_METHOD', 'MAIL', 'Mail', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'ORDER_METHOD', 'WEB', 'Web', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'PRODUCT_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('ORD', 'PRODUCT_STATUS', 'I', 'Inactive', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('INV', 'PRODUCT_TYPE', 'STOCK', 'Stock item', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('INV', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('INV', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('INV', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('MISC', 'PRODUCT_TYPE', 'MISC', 'Miscellaneous', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('MISC', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('MISC', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP),
-  ('MISC', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'CUSTOMER_CLASS', 'INDIV', 'Individual', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUSTOMER_CLASS', 'COMPANY', 'Company', 2, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUSTOMER_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUSTOMER_STATUS', 'INACTIVE', 'Inactive', 2, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'ADDRESS_TYPE', 'HOME', 'Home', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'ADDRESS_TYPE', 'WORK', 'Work', 2, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'ADDRESS_STATUS', 'GOOD', 'Good', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'ADDRESS_STATUS', 'BAD', 'Bad', 2, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'ORDER_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'ORDER_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'ORDER_METHOD', 'MAIL', 'Mail', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'ORDER_METHOD', 'WEB', 'Web', 2, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'PRODUCT_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'PRODUCT_STATUS', 'I', 'Inactive', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'PRODUCT_TYPE', 'STOCK', 'Stock item', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('MISC', 'PRODUCT_TYPE', 'MISC', 'Miscellaneous', 1, 'Y', 'Y', 'ADMIN'),
+  ('MISC', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('MISC', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
+  ('MISC', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN');
 
-INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper, adddate) VALUES
-  ('CALNENIX', 'CALNENIX', 'UNIVERSAL_ADDRESS', 'HOST', 'localhost', 'ADMIN', LOCALTIMESTAMP),
-  ('CALNENIX', 'CALNENIX', 'UNIVERSAL_ADDRESS', 'PORT', '8771', 'ADMIN', LOCALTIMESTAMP),
-  ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'HOST', 'localhost', 'ADMIN', LOCALTIMESTAMP),
-  ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'PORT', '8771', 'ADMIN', LOCALTIMESTAMP),
-  ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN', LOCALTIMESTAMP),
-  ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN', LOCALTIMESTAMP);
+INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'UNIVERSAL_ADDRESS', 'HOST', 'localhost', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'UNIVERSAL_ADDRESS', 'PORT', '8771', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'HOST', 'localhost', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'PORT', '8771', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
