@@ -139,6 +139,7 @@ Namespace API.Core
         ReadOnly Property LineToBeCancelled() As Int32
 
         Property IsPayPalReceiptExists() As Boolean
+        Property ARTransanctions() As CALNENIX.API.AccountingInfo.IARTransactions
 
     End Interface
 End Namespace

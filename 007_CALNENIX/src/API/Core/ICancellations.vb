@@ -10,8 +10,8 @@ Imports System.ComponentModel
 Namespace API.Core
 
     ''' <summary>
-    ''' Unlike the receipt lists, this inherits only ICollection and IDisposable, not IBindingList.
-    ''' List-change notifications are not part of this contract.
+    ''' Unlike the receipt lists, this inherits only ICollection and IDisposable, not IBindingList;
+    ''' RaiseListChangedEvenet lets callers refresh bound lists.
     ''' </summary>
     <System.ComponentModel.Bindable(True)> _
      <ListBindable(True)> _
@@ -25,6 +25,7 @@ Namespace API.Core
 
         Sub Reset()
         Sub Add(ByVal oCancellation As ICancellation)
+        Sub RaiseListChangedEvenet(ByVal e As ListChangedEventArgs)
         ReadOnly Property BusinessContext As BusinessContext
 
 #End Region
