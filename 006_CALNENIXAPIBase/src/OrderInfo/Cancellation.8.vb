@@ -14,8 +14,7 @@ Namespace OrderInfo
         Implements System.ComponentModel.INotifyPropertyChanged
 
 #Region "Private members"
-        Private _ConsolidatedAccountReceivable, _ConsolidatedActualRefund, _ConsolidatedAdjustmentAR, _ConsolidatedAdjustmentTaxes, _
-                _ConsolidatedCancellationFees, _ConsolidatedInvoiced, _ConsolidatedOrderAdjustment, _ConsolidatedOrderBalance As Decimal
+        Private _ConsolidatedAccountReceivable As Decimal
 #End Region
 
 #Region "Private methods"

@@ -91,7 +91,7 @@ Namespace OrderInfo
     End Sub
 
     ' Updating details from the Preserved Properties Collection
-    Private Sub CopyDetailBack(ByVal oCopyFromDetail As Common.OrderPreserve, ByVal oCopyToDetail As CALNENIX.API.OrderInfo.IOrderDetail)
+    Private Sub CopyDetailBack(ByVal oCopyFromDetail As OrderPreserve, ByVal oCopyToDetail As CALNENIX.API.OrderInfo.IOrderDetail)
         Dim i As Short
         Dim strProporty As String
         Dim oPropertyInfo As IValuePropertyInfo

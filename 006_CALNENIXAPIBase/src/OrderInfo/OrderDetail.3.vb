@@ -19,7 +19,7 @@ Partial Class OrderDetail
                 ' Only questions whose prompt is active for this line's subsystem count. Sorting
                 ' by text, then id, fixes the order in which missing questions are appended.
                 Dim ProductQuestions As List(Of CALNENIX.API.ApplicationInfo.IApplicationProductQuestion) =
-                        (From ProductQuestion As ApplicationInfo.IApplicationProductQuestion In CType(Product.ProductQuestions, IEnumerable)
+                        (From ProductQuestion As API.ApplicationInfo.IApplicationProductQuestion In CType(Product.ProductQuestions, IEnumerable)
                          Where ProductQuestion.PromptActiveFlag(Subsystem)
                         Order By ProductQuestion.QuestionText, ProductQuestion.ApplicationQuestionId Select ProductQuestion).ToList
 
@@ -28,7 +28,7 @@ Partial Class OrderDetail
                 Dim i As Integer = OrderQuestions.Count - 1
                 While i >= 0
                     Dim AnswersCount As Integer = (From ProductQuestion As CALNENIX.API.ApplicationInfo.IApplicationProductQuestion In ProductQuestions
-                                 Where ProductQuestion.ApplicationQuestionId = CType(OrderQuestions(i), ApplicationInfo.IApplicationQuestionAnswer).ApplicationQuestionId
+                                 Where ProductQuestion.ApplicationQuestionId = CType(OrderQuestions(i), API.ApplicationInfo.IApplicationQuestionAnswer).ApplicationQuestionId
                                  Select ProductQuestion).Count
 
                     If AnswersCount = 0 Then
@@ -43,10 +43,10 @@ Partial Class OrderDetail
                                  Where Q.ApplicationQuestionId = ProductQuestions.Item(i).ApplicationQuestionId
                                  Select Q).Count
                     If NewQuestionsCount = 0 Then
-                        Dim objNewQuestion As ApplicationInfo.IApplicationQuestionAnswer
+                        Dim objNewQuestion As API.ApplicationInfo.IApplicationQuestionAnswer
                         ' AddNew appends to OrderQuestions, so later passes find the new answer. A
                         ' question id listed twice on the product is added once.
-                        objNewQuestion = CType(OrderQuestions.AddNew, ApplicationInfo.IApplicationQuestionAnswer)
+                        objNewQuestion = CType(OrderQuestions.AddNew, API.ApplicationInfo.IApplicationQuestionAnswer)
                         objNewQuestion.ApplicationQuestionId = ProductQuestions.Item(i).ApplicationQuestionId
                         objNewQuestion.ProductId = ProductQuestions.Item(i).ProductId
                         ' The response sequence comes from the product's SortOrder, not from the
@@ -75,13 +75,13 @@ Partial Class OrderDetail
     End Function
 
     'Build an collection of Fundraising or Soft credits
-    Private Function GetFundraisingCredits(ByVal SoftCreditFlag As Boolean) As FundRaisingInfo.IFundRaisingCredits
-        Dim objReturn As FundRaisingInfo.IFundRaisingCredits = Nothing
+    Private Function GetFundraisingCredits(ByVal SoftCreditFlag As Boolean) As API.FundRaisingInfo.IFundRaisingCredits
+        Dim objReturn As API.FundRaisingInfo.IFundRaisingCredits = Nothing
         ' Credits are added to a fresh collection filtered by SoftCreditFlag. The credits
         ' themselves come from FundraisingCredits.
-        objReturn = CType(GetCollection(Enumerations.NamespaceEnum.FundRaisingInfo, "FundraisingCredits"), FundRaisingInfo.IFundRaisingCredits)
+        objReturn = CType(GetCollection(Enumerations.NamespaceEnum.FundRaisingInfo, "FundraisingCredits"), API.FundRaisingInfo.IFundRaisingCredits)
 
-        Dim objCredit As FundRaisingInfo.IFundRaisingCredit
+        Dim objCredit As API.FundRaisingInfo.IFundRaisingCredit
         For Each objCredit In CType(FundraisingCredits, IEnumerable)
             If objCredit.SoftCreditFlag = SoftCreditFlag Then
                 objReturn.Add(objCredit)
@@ -93,7 +93,7 @@ Partial Class OrderDetail
     'Update properties of Fundraising Credits
     Private Sub UpdateFundRaisingCredits(ByVal PropertyName As String)
         Dim ReadOnlyFlag As Boolean = False
-        Dim objCredit As FundRaisingInfo.IFundRaisingCredit
+        Dim objCredit As API.FundRaisingInfo.IFundRaisingCredit
         If FundraisingCredits.Count > 0 Then 'as soon as a record is created, line 1 credit will automatically be created
             'Update for all credit records if any
             For Each objCredit In CType(FundraisingCredits, IEnumerable)
@@ -118,7 +118,7 @@ Partial Class OrderDetail
         If [Global].App.ApplicationRuntimeParameters.UseHouseholding AndAlso CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(Me.OrganizationId, Me.OrganizationUnitId).SoftCreditToHouseholdFlag Then
             If FundraisingHouseholdSoftCredits.Count > 0 Then 'as soon as a record is created, line 1 credit will automatically be created
                 'Update for all credit records if any
-                Dim objCredit1 As FundRaisingInfo.IFundRaisingHouseholdCredit
+                Dim objCredit1 As API.FundRaisingInfo.IFundRaisingHouseholdCredit
                 For Each objCredit1 In CType(FundraisingHouseholdSoftCredits, IEnumerable)
                     ReadOnlyFlag = objCredit1.ReadOnly(PropertyName)
                     objCredit1.ReadOnly(PropertyName) = False
@@ -168,12 +168,12 @@ Partial Class OrderDetail
     '''   True if New hotel can be added.
     ''' </returns>
     Private Function CanCreateNewHotelReservation() As Boolean
-        Dim objHotelNewReservation As OrderInfo.IOrderDetailHotel = Nothing
-        Dim objHotelModifiedReservation As OrderInfo.IOrderDetailHotel = Nothing
+        Dim objHotelNewReservation As API.OrderInfo.IOrderDetailHotel = Nothing
+        Dim objHotelModifiedReservation As API.OrderInfo.IOrderDetailHotel = Nothing
 
         ' A New or Modified reservation already pending blocks another new one.
-        objHotelNewReservation = CType(OrderDetailHotels.FindObject("HotelReservationStatus", "New"), OrderInfo.IOrderDetailHotel)
-        objHotelModifiedReservation = CType(OrderDetailHotels.FindObject("HotelReservationStatus", "Modified"), OrderInfo.IOrderDetailHotel)
+        objHotelNewReservation = CType(OrderDetailHotels.FindObject("HotelReservationStatus", "New"), API.OrderInfo.IOrderDetailHotel)
+        objHotelModifiedReservation = CType(OrderDetailHotels.FindObject("HotelReservationStatus", "Modified"), API.OrderInfo.IOrderDetailHotel)
         If objHotelNewReservation IsNot Nothing OrElse objHotelModifiedReservation IsNot Nothing Then
             Return False
         End If
@@ -192,7 +192,7 @@ Partial Class OrderDetail
             Return True
         End If
 
-        For Each objOrderDetailHotel As OrderInfo.IOrderDetailHotel In CType(OrderDetailHotels, IEnumerable)
+        For Each objOrderDetailHotel As API.OrderInfo.IOrderDetailHotel In CType(OrderDetailHotels, IEnumerable)
             ' A blank status counts like New or Modified. ToUpper makes the comparison
             ' case-insensitive.
             If String.IsNullOrEmpty(objOrderDetailHotel.HotelReservationStatus) OrElse
@@ -286,13 +286,13 @@ Partial Class OrderDetail
     ''' <summary>
     ''' Create an instance of the IOrderMembershipAssociate BusinessObject if it does not Exist in the Membership Associates collection
     ''' </summary>
-    Public Overrides Function CreateMembershipAssociate(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) As OrderInfo.IOrderMembershipAssociate
+    Public Overrides Function CreateMembershipAssociate(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer) As API.OrderInfo.IOrderMembershipAssociate
         Dim dcCriteria As New Specialized.ListDictionary
         Dim objAssociate As API.OrderInfo.IOrderMembershipAssociate = Nothing
         Dim NewAssociate As API.OrderInfo.IOrderMembershipAssociate = Nothing
-        Dim objCustomerBasis As CustomerInfo.ICustomerBasisHistory = Nothing
-        Dim DuesSchedule As MembershipInfo.IMembershipDuesSchedule
-        Dim ScheduleDetail As MembershipInfo.IMembershipDuesScheduleDetail
+        Dim objCustomerBasis As API.CustomerInfo.ICustomerBasisHistory = Nothing
+        Dim DuesSchedule As API.MembershipInfo.IMembershipDuesSchedule
+        Dim ScheduleDetail As API.MembershipInfo.IMembershipDuesScheduleDetail
         Dim decBasisValue As Decimal
         Dim intAssocCount As Integer
         Dim strMessage As String = String.Empty
@@ -342,7 +342,7 @@ Partial Class OrderDetail
         dcCriteria.Add("OrderLineNumber", Me.OrderLineNumber)
         dcCriteria.Add("MasterCustomerId", MasterCustomerId)
         dcCriteria.Add("SubCustomerId", Integer.Parse(CType(SubCustomerId, String)))
-        objAssociate = CType(Me.MembershipAssociates.FindObject(dcCriteria), OrderInfo.IOrderMembershipAssociate)
+        objAssociate = CType(Me.MembershipAssociates.FindObject(dcCriteria), API.OrderInfo.IOrderMembershipAssociate)
         ' The issue is raised when the customer is already an associate on this line, and cleared
         ' otherwise. An existing associate also yields Nothing.
         ExistingAssociateMemberIssue.Assert(Not objAssociate Is Nothing, Me, ShipCustomer.LabelName)
@@ -360,7 +360,7 @@ Partial Class OrderDetail
     End Function
     Public Overrides Function AddPaidBadge(ByVal BadgeProductCode As String, Optional ByVal NoOfBadges As Integer = 1) As Boolean
         ' An unknown badge code adds nothing and returns False.
-        Dim objProduct As ProductInfo.IProduct = GetBadgeProduct(BadgeProductCode)
+        Dim objProduct As API.ProductInfo.IProduct = GetBadgeProduct(BadgeProductCode)
         If objProduct Is Nothing Then
             Return False
         End If

@@ -428,7 +428,7 @@ Namespace OrderInfo
     ''' <param name="TaxExemptOption"></param>
     ''' <returns>Bool on whether Tax exempt</returns>
     ''' <remarks></remarks>
-    Private Function IsTaxExempted(ByVal oCustomer As CustomerInfo.ICustomer, ByVal TaxExemptOption As String) As Boolean
+    Private Function IsTaxExempted(ByVal oCustomer As API.CustomerInfo.ICustomer, ByVal TaxExemptOption As String) As Boolean
       Dim CountryCode As String = String.Empty
       Dim State As String = String.Empty
       Dim IsTaxExemptedFlag As Boolean = False
@@ -471,7 +471,7 @@ Namespace OrderInfo
         End If
         oTaxExempts = oCustomer.TaxExemptInfoList.FindAll(fltList)
 
-        Dim oTaxExmpt As CustomerInfo.ICustomerTaxExemptInfo
+        Dim oTaxExmpt As API.CustomerInfo.ICustomerTaxExemptInfo
         Dim oTaxExmptIfnoColl() As Core.IBusinessObject
 
         oTaxExmptIfnoColl = oTaxExempts

@@ -182,13 +182,13 @@ Public Class OrderDetailBadge
                 ' Look in the loaded addresses first. Fill the collection and retry only on a
                 ' miss. If the address is still not found, city, state, postal code and country
                 ' stay as they were.
-                Dim ship As CustomerInfo.ICustomerAddressDetail = CType(oDetail.ShipCustomer.AddressDetails, Core.IBusinessObjectCollection).FindObject("CustomerAddressId", oDetail.ShipAddressId)
+                Dim ship As API.CustomerInfo.ICustomerAddressDetail = CType(oDetail.ShipCustomer.AddressDetails, Core.IBusinessObjectCollection).FindObject("CustomerAddressId", oDetail.ShipAddressId)
                 If ship Is Nothing Then
                     CType(oDetail.ShipCustomer.AddressDetails, Core.IBusinessObjectCollection).Fill(False, True, False)
                     ship = CType(oDetail.ShipCustomer.AddressDetails, Core.IBusinessObjectCollection).FindObject("CustomerAddressId", oDetail.ShipAddressId)
                 End If
                 If Not ship Is Nothing Then
-                    Dim address As CustomerInfo.ICustomerAddress
+                    Dim address As API.CustomerInfo.ICustomerAddress
                     address = ship.Address
                     If Not address Is Nothing Then
                         .City = address.City

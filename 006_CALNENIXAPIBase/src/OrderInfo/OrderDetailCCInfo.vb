@@ -33,7 +33,7 @@ Public Class OrderDetailCCInfo
 
 #Region "Class Properties"
   Private _CreditCardInterface As ICCProcessingInterface
-  Private _LocalReceiptTypeInfo As AccountingInfo.IARReceiptType = Nothing
+  Private _LocalReceiptTypeInfo As API.AccountingInfo.IARReceiptType = Nothing
   ''' <summary>
   ''' To determine the change in expiration date
   ''' </summary>
@@ -279,13 +279,13 @@ Public Class OrderDetailCCInfo
       Return _ReceiptTypeCodeList
     End Get
   End Property
-  Public Overrides ReadOnly Property ReceiptTypeInfo() As AccountingInfo.IARReceiptType
+  Public Overrides ReadOnly Property ReceiptTypeInfo() As API.AccountingInfo.IARReceiptType
     Get
       If Me.OrderDetail IsNot Nothing Then
         ' Reloads only when the code differs from the cached receipt type. A lookup that does not
         ' find exactly one match leaves the previous cached value in place.
         If (_LocalReceiptTypeInfo Is Nothing AndAlso ReceiptTypeCodeString.Length > 0) OrElse (_LocalReceiptTypeInfo IsNot Nothing AndAlso ReceiptTypeCodeString <> _LocalReceiptTypeInfo.ReceiptTypeCode) Then
-          Dim arTypes As AccountingInfo.IARReceiptTypes = CType(Me.GetCollection(NamespaceEnum.AccountingInfo, "ARReceiptTypes"), AccountingInfo.IARReceiptTypes)
+          Dim arTypes As API.AccountingInfo.IARReceiptTypes = CType(Me.GetCollection(NamespaceEnum.AccountingInfo, "ARReceiptTypes"), API.AccountingInfo.IARReceiptTypes)
           With arTypes
             .Filter.Add("OrganizationId", Me.OrderDetail.OrganizationId)
             .Filter.Add("OrganizationUnitId", Me.OrderDetail.OrganizationUnitId)
@@ -326,7 +326,7 @@ Public Class OrderDetailCCInfo
             ElseIf Not String.IsNullOrEmpty(batchId) Then
               'Get the receiptype for the batchdetail
               Dim ao As API.OrderInfo.IOrderDetail = Me.OrderDetail
-              Dim bd As AccountingInfo.IARBatchDetails = CType(Me.GetCollectionReadOnly(NamespaceEnum.AccountingInfo, "ARBatchDetails"), AccountingInfo.IARBatchDetails)
+              Dim bd As API.AccountingInfo.IARBatchDetails = CType(Me.GetCollectionReadOnly(NamespaceEnum.AccountingInfo, "ARBatchDetails"), API.AccountingInfo.IARBatchDetails)
               With bd
                 .Filter.Add("OrganizationId", ao.OrganizationId)
                 .Filter.Add("OrganizationUnitId", ao.OrganizationUnitId)
@@ -340,7 +340,7 @@ Public Class OrderDetailCCInfo
                   ' Otherwise only the requested profile is tried. A match needs the same payment
                   ' handler, merchant/vendor and receipt type, and the first match wins.
                   If Not App.ApplicationRuntimeParameters.AllowMultipleCreditCardProfiles OrElse oCreditCard.CustomerCreditCardProfileId = ccProfileId Then
-                    For Each oBatchDetail As AccountingInfo.IARBatchDetail In bd
+                    For Each oBatchDetail As API.AccountingInfo.IARBatchDetail In bd
                       If Utilities.StringsEqual(oCreditCard.PaymentHandlerString, oBatchDetail.PaymentHandlerString) AndAlso
                          Utilities.StringsEqual(oCreditCard.MerchantId, oBatchDetail.Vendor) AndAlso
                          Utilities.StringsEqual(oCreditCard.ReceiptTypeCodeString, oBatchDetail.ReceiptTypeCodeString) Then
@@ -674,7 +674,7 @@ Public Class OrderDetailCCInfo
       CreditCardVendor = .MerchantId
       ' The merchant comes from the cash account whose vendor equals the profile's merchant id.
       ' Without one, the organization currency is used.
-      For Each gl As GeneralLedgerInfo.IGLCashAccount In ReceiptTypeInfo.GLCashAccounts
+      For Each gl As API.GeneralLedgerInfo.IGLCashAccount In ReceiptTypeInfo.GLCashAccounts
         If gl.Vendor = .MerchantId Then
           AccountingCurrencyCodeString = gl.CurrencyCodeString
           CreditCardVendor = gl.MerchantId
@@ -707,7 +707,7 @@ Public Class OrderDetailCCInfo
     Dim AccountingCurrencyCodeString As String = String.Empty
     Dim Message As String = String.Empty
     Dim CardVendor As String = String.Empty
-    Dim gl As GeneralLedgerInfo.IGLCashAccount
+    Dim gl As API.GeneralLedgerInfo.IGLCashAccount
 
     'find the default merchantId associated with this Receipt Type
     For Each gl In Me.ReceiptTypeInfo.GLCashAccounts

@@ -284,7 +284,7 @@ Namespace OrderInfo
         ''' </summary>
         Private Sub FillInformation(ByVal OrderNumber As String, Optional OrderLineNumber As Integer = -1)
 
-            Dim arTransactions As AccountingInfo.IARTransactions
+            Dim arTransactions As API.AccountingInfo.IARTransactions
             arTransactions = CType(GetCollection(_BusinessContext.OrgId, _BusinessContext.OrgUnitId, NamespaceEnum.AccountingInfo, "ARTransactions"), CALNENIX.API.AccountingInfo.IARTransactions)
             With arTransactions
                 .Filter.Add("OrderNumber", OrderNumber)
@@ -294,7 +294,7 @@ Namespace OrderInfo
                 End If
                 .Fill()
             End With
-            Dim arTransaction As AccountingInfo.IARTransaction
+            Dim arTransaction As API.AccountingInfo.IARTransaction
 
             ' Every total is zeroed before summing, so calling Fill twice gives the same result
             ' rather than doubled amounts.

@@ -8,6 +8,7 @@ Imports CALNENIX.Server.CDQP.Messages
 Imports CALNENIX.API.Base.CustomerInfo
 Imports System.ComponentModel
 Imports CALNENIX.Interfaces
+Imports CALNENIX.API.Core
 
 #End Region
 
@@ -21,11 +22,11 @@ Public Class OrderFundRaisingDetail
 
 #Region " Class Parameters "
 
-        Private _MatchingGiftOrderDetail As OrderInfo.IOrderDetail = Nothing
-        Private _GiftBeingMatchedOrderDetail As OrderInfo.IOrderDetail = Nothing
+        Private _MatchingGiftOrderDetail As API.OrderInfo.IOrderDetail = Nothing
+        Private _GiftBeingMatchedOrderDetail As API.OrderInfo.IOrderDetail = Nothing
         Private _MatchingGiftOrderNumber As String = String.Empty
         Private _MatchingGiftOrderLineNumber As Integer
-        Private _TributeDonationContactAcknowledgementLetter As ApplicationInfo.IApplicationStandardLetter = Nothing
+        Private _TributeDonationContactAcknowledgementLetter As API.ApplicationInfo.IApplicationStandardLetter = Nothing
 
 #End Region
 
@@ -165,7 +166,7 @@ Public Class OrderFundRaisingDetail
             End Set
         End Property
 
-        Public Overrides ReadOnly Property MatchingGiftOrderInfo() As OrderInfo.IOrderDetail
+        Public Overrides ReadOnly Property MatchingGiftOrderInfo() As API.OrderInfo.IOrderDetail
             Get
                 ' The first branch uses the stored matching order number. The second uses the
                 ' fields filled by RefreshMatchingGiftInfo. The detail is loaded once on first
@@ -180,7 +181,7 @@ Public Class OrderFundRaisingDetail
             End Get
 
         End Property
-        Public Overrides ReadOnly Property GiftBeingMatchedOrderInfo() As OrderInfo.IOrderDetail
+        Public Overrides ReadOnly Property GiftBeingMatchedOrderInfo() As API.OrderInfo.IOrderDetail
             Get
                 If Me.GiftBeingMatchedOrderNumber.Length > 0 AndAlso _GiftBeingMatchedOrderDetail Is Nothing Then _
                     _GiftBeingMatchedOrderDetail = GetOrderDetail(Me.GiftBeingMatchedOrderNumber, Me.GiftBeingMatchedOrderLineNumber)
@@ -288,12 +289,12 @@ Public Class OrderFundRaisingDetail
                 End If
             End If
         End Sub
-        Public Overrides Function GetTributeDonationContactAcknowledgementLetter() As ApplicationInfo.IApplicationStandardLetter
+        Public Overrides Function GetTributeDonationContactAcknowledgementLetter() As API.ApplicationInfo.IApplicationStandardLetter
             ' The letter is looked up by id, organization and organization unit, and the first
             ' match is cached. When none is found, Nothing is returned and the lookup is retried
             ' on the next call.
             If Not String.IsNullOrEmpty(Me.TributeDonationContactAcknowledgementLetterIdString) AndAlso Me._TributeDonationContactAcknowledgementLetter Is Nothing AndAlso Me.OrderDetail IsNot Nothing Then
-                Dim letters As ApplicationInfo.IApplicationStandardLetters = CType(Me.GetCollectionReadOnly(NamespaceEnum.ApplicationInfo, "ApplicationStandardLetters"), ApplicationInfo.IApplicationStandardLetters)
+                Dim letters As API.ApplicationInfo.IApplicationStandardLetters = CType(Me.GetCollectionReadOnly(NamespaceEnum.ApplicationInfo, "ApplicationStandardLetters"), API.ApplicationInfo.IApplicationStandardLetters)
                 letters.Fill(Me.TributeDonationContactAcknowledgementLetterIdString, Me.OrderDetail.OrganizationId, Me.OrderDetail.OrganizationUnitId)
                 If letters.Count > 0 Then
                     Me._TributeDonationContactAcknowledgementLetter = letters.Item(0)
@@ -376,7 +377,7 @@ Public Class OrderFundRaisingDetail
             End If
         End Sub
         Private Sub InheritProductSpecificInformation()
-            Dim theAccount As ProductInfo.IProductAccount
+            Dim theAccount As API.ProductInfo.IProductAccount
             If Not Me.OrderDetail Is Nothing AndAlso Not Me.OrderDetail.OrderMaster Is Nothing Then
                 With Me.OrderDetail
                     ' A pledge starts and ends on the order date, with the whole line total as one
@@ -439,7 +440,7 @@ Public Class OrderFundRaisingDetail
         ''' database.
         ''' </summary>
         Private Function IsAccountValid(ByVal AccountNumber As String) As Boolean
-            Dim matches As GeneralLedgerInfo.IGLAccountMasters = CType(Me.GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), GeneralLedgerInfo.IGLAccountMasters)
+            Dim matches As API.GeneralLedgerInfo.IGLAccountMasters = CType(Me.GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), API.GeneralLedgerInfo.IGLAccountMasters)
             With matches
                 .Filter.Add("Account", AccountNumber)
                 .Filter.Add("ActiveFlag", "Y")
@@ -609,7 +610,7 @@ Public Class OrderFundRaisingDetail
         Private Sub ValidateRecurringGiftProperties()
             ' Set a default value for next recurring gift date
             If Me.RecurringGiftFlag AndAlso Me.GiftFrequencyCodeString.Length > 0 AndAlso Me.NextRecurringGiftDate = Nothing Then
-                Dim giftFreq As ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("FND", "GIFT_FREQUENCY", Me.GiftFrequencyCodeString)
+                Dim giftFreq As API.ApplicationInfo.IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("FND", "GIFT_FREQUENCY", Me.GiftFrequencyCodeString)
                 Dim startDate As Date
                 Dim numOfMonths As Integer
                 If giftFreq Is Nothing OrElse Not Integer.TryParse(giftFreq.Option1, numOfMonths) Then
@@ -628,9 +629,9 @@ Public Class OrderFundRaisingDetail
         ''' Returns the first distribution whose range contains the date, with an empty end date
         ''' meaning open-ended, or Nothing when none matches.
         ''' </summary>
-        Private Function GetRevenueDistributionByDate(ByVal oProduct As ProductInfo.IProduct, ByVal oOrderDate As Date) As ProductInfo.IProductRevenueDistribution
-            Dim result As ProductInfo.IProductRevenueDistribution = Nothing
-            For Each dist As ProductInfo.IProductRevenueDistribution In oProduct.RevenueDistributions
+        Private Function GetRevenueDistributionByDate(ByVal oProduct As API.ProductInfo.IProduct, ByVal oOrderDate As Date) As API.ProductInfo.IProductRevenueDistribution
+            Dim result As API.ProductInfo.IProductRevenueDistribution = Nothing
+            For Each dist As API.ProductInfo.IProductRevenueDistribution In oProduct.RevenueDistributions
                 If oOrderDate >= dist.EffectiveBeginDate Then
                     If oOrderDate <= dist.EffectiveEndDate OrElse dist.EffectiveEndDate = Nothing Then
                         result = dist
@@ -661,8 +662,8 @@ Public Class OrderFundRaisingDetail
         ''' <summary>
         ''' Returns Nothing unless exactly one line matches.
         ''' </summary>
-        Private Function GetOrderDetail(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer) As OrderInfo.IOrderDetail
-            Dim Details As OrderInfo.IOrderDetails = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderDetails"), OrderInfo.IOrderDetails)
+        Private Function GetOrderDetail(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer) As API.OrderInfo.IOrderDetail
+            Dim Details As API.OrderInfo.IOrderDetails = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderDetails"), API.OrderInfo.IOrderDetails)
             Details.Fill(OrderNumber, OrderLineNumber)
             If Details.Count = 1 Then Return Details.Item(0)
             Return Nothing

@@ -42,8 +42,8 @@ Namespace OrderInfo
                         ' If the ship address raised a pending address issue, the bill side is
                         ' copied from the ship side. Both sides then name the same customer and
                         ' address before the call returns False.
-                        If Not Me.ValidationIssues(CALNENIX.API.Core.Validation.InvalidCustomerAddressIssue.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Ship)) Is Nothing OrElse
-                            Not Me.ValidationIssues(CALNENIX.API.Core.Validation.InvalidCustomerAddressIssueForNewOrder.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Ship)) Is Nothing Then
+                        If Not Me.ValidationIssues(InvalidCustomerAddressIssue.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Ship)) Is Nothing OrElse
+                            Not Me.ValidationIssues(InvalidCustomerAddressIssueForNewOrder.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Ship)) Is Nothing Then
                             Me.BillMasterCustomerId = Me.ShipMasterCustomerId
                             Me.BillSubCustomerId = Me.ShipSubCustomerId
                             Me.BillAddressTypeCode.Code = Me.ShipAddressTypeCodeString
@@ -189,22 +189,22 @@ Namespace OrderInfo
                     '  check validity of the bill customer.
                     If Me.BillMasterCustomerId.Length > 0 Then
                         oCustomer = Me.BillToCustomer
-                        cCustomerInvalid = Validation.InvalidCustomerIssue.GetKey(Me, CustomerType)
-                        cCustomerNotActive = Validation.CustomerNotActiveIssue.GetKey(Me, CustomerType)
-                        cCustomerCannotPlaceOrder = Validation.CustomerCannotPlaceOrderIssue.GetKey(Me)
+                        cCustomerInvalid = InvalidCustomerIssue.GetKey(Me, CustomerType)
+                        cCustomerNotActive = CustomerNotActiveIssue.GetKey(Me, CustomerType)
+                        cCustomerCannotPlaceOrder = CustomerCannotPlaceOrderIssue.GetKey(Me)
                     End If
                 Case CALNENIX.Enumerations.OrderInfo.OrderCustomer.Ship
                     'If we are setting information for ship customer then
                     '  check validity of the ship customer.
                     If Me.ShipMasterCustomerId.Length > 0 Then
                         oCustomer = Me.ShipToCustomer
-                        cCustomerInvalid = Validation.InvalidCustomerIssue.GetKey(Me, CustomerType)
-                        cCustomerNotActive = Validation.CustomerNotActiveIssue.GetKey(Me, CustomerType)
+                        cCustomerInvalid = InvalidCustomerIssue.GetKey(Me, CustomerType)
+                        cCustomerNotActive = CustomerNotActiveIssue.GetKey(Me, CustomerType)
                     End If
                 Case CALNENIX.Enumerations.OrderInfo.OrderCustomer.OrderDetailShipCustomer
                     If oDetail Is Nothing Then
                         Me.ValidationIssues.Assert(True,
-                                New CALNENIX.API.Core.Validation.InvalidParameterIssue(Me, "Order Detail has to be passed",
+                                New InvalidParameterIssue(Me, "Order Detail has to be passed",
                                 "IsCustomerValid"))
                         Return False
                     End If
@@ -213,15 +213,15 @@ Namespace OrderInfo
                         Return False
                     End If
                     oCustomer = oDetail.ShipCustomer
-                    cCustomerInvalid = Validation.InvalidCustomerIssue.GetKey(oDetail, CustomerType)
-                    cCustomerNotActive = Validation.CustomerNotActiveIssue.GetKey(oDetail, CustomerType)
+                    cCustomerInvalid = InvalidCustomerIssue.GetKey(oDetail, CustomerType)
+                    cCustomerNotActive = CustomerNotActiveIssue.GetKey(oDetail, CustomerType)
             End Select
 
             ' An empty customer id also ends here. It is reported as an invalid customer and
             ' returns False.
             If oCustomer Is Nothing Then
                 If Not Me.ValidationIssues.Contains(cCustomerInvalid) Then
-                    Me.ValidationIssues.Add(New Validation.InvalidCustomerIssue(Me, CustomerType))
+                    Me.ValidationIssues.Add(New InvalidCustomerIssue(Me, CustomerType))
                     ' An issue already answered when added is removed at once, yet the method
                     ' still returns False.
                     If Me.ValidationIssues.Item(cCustomerInvalid).Responded Then
@@ -239,7 +239,7 @@ Namespace OrderInfo
 
             If Not oCustomer.IsCustomerActive Then
                 If Not Me.ValidationIssues.Contains(cCustomerNotActive) Then
-                    Me.ValidationIssues.Add(New Validation.CustomerNotActiveIssue(Me, oCustomer.LabelName,
+                    Me.ValidationIssues.Add(New CustomerNotActiveIssue(Me, oCustomer.LabelName,
                                                                                     CustomerType))
                     If Me.ValidationIssues.Item(cCustomerNotActive).Responded Then
                         Me.ValidationIssues.Remove(cCustomerNotActive)
@@ -247,7 +247,7 @@ Namespace OrderInfo
                 Else
                     ' An existing issue is not added again. Only its customer name is refreshed to
                     ' the current customer.
-                    CType(Me.ValidationIssues.Item(cCustomerNotActive), Validation.CustomerNotActiveIssue).CustomerName =
+                    CType(Me.ValidationIssues.Item(cCustomerNotActive), CustomerNotActiveIssue).CustomerName =
                                                                                                             oCustomer.LabelName
                 End If
                 Return False
@@ -264,13 +264,13 @@ Namespace OrderInfo
                 'checking whether the billing customer can place that order
                 If Not oCustomer.CanPlaceOrderFlag Then
                     If Not Me.ValidationIssues.Contains(cCustomerCannotPlaceOrder) Then
-                        Me.ValidationIssues.Add(New Validation.CustomerCannotPlaceOrderIssue(Me, oCustomer.LabelName))
+                        Me.ValidationIssues.Add(New CustomerCannotPlaceOrderIssue(Me, oCustomer.LabelName))
                         If Me.ValidationIssues.Item(cCustomerCannotPlaceOrder).Responded Then
                             Me.ValidationIssues.Remove(cCustomerCannotPlaceOrder)
                         End If
                     Else
                         CType(Me.ValidationIssues.Item(cCustomerCannotPlaceOrder),
-                                                            Validation.CustomerCannotPlaceOrderIssue).CustomerName = oCustomer.LabelName
+                                                            CustomerCannotPlaceOrderIssue).CustomerName = oCustomer.LabelName
                     End If
                     Return False
                 Else
@@ -325,7 +325,7 @@ Namespace OrderInfo
         ''' </summary>
         ''' <remarks>Credit status check is skipped for FND002 and for orders created in preview mode.</remarks>
         Private Function ValidateCreditStatusForBillCustomer() As Boolean
-            Dim issuekey As String = Validation.CustomerCreditIssue.GetKey(Me)
+            Dim issuekey As String = CustomerCreditIssue.GetKey(Me)
             ' FND002 and preview-mode orders skip the credit check entirely and leave any existing
             ' credit issue untouched.
             If Me.Application = "FND002" OrElse CType(Me.Container, CALNENIX.API.OrderInfo.IOrderMasters).CreateOrderInPreviewMode Then
@@ -405,12 +405,12 @@ Namespace OrderInfo
         ''' <remarks></remarks>
         Public Overrides Function SetAddressInfo(ByVal CustomerType As Enumerations.OrderInfo.OrderCustomer) As Boolean
             Dim cstAddrNotFound As InvalidCustomerAddressIssue = Nothing
-            Dim cstAddrNotFoundForTypeCode As CALNENIX.API.Core.Validation.InvalidCustomerAddressIssueForNewOrder = Nothing
+            Dim cstAddrNotFoundForTypeCode As InvalidCustomerAddressIssueForNewOrder = Nothing
             Dim cAddrNotFoundIssueKey As String = String.Empty
             Dim cAddrNotFoundForTypeCodeIssueKey As String = String.Empty
             Dim strStatusCode As String = String.Empty
             Dim bFoundStatus As Boolean = True
-            Dim oCustomerAddress As CustomerInfo.ICustomerAddressDetail = Nothing
+            Dim oCustomerAddress As API.CustomerInfo.ICustomerAddressDetail = Nothing
             Dim bAddressNotFound As Boolean
             Dim bAddressNotFoundForTypeCode As Boolean
             Dim oCustomerAddresses() As IBusinessObject
@@ -418,8 +418,8 @@ Namespace OrderInfo
             Select Case CustomerType
                 Case CALNENIX.Enumerations.OrderInfo.OrderCustomer.Bill
                     If Me.BillToCustomer Is Nothing Then Return False
-                    cAddrNotFoundIssueKey = Validation.InvalidCustomerAddressIssue.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Bill)
-                    cAddrNotFoundForTypeCodeIssueKey = Validation.InvalidCustomerAddressIssueForNewOrder.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Bill)
+                    cAddrNotFoundIssueKey = InvalidCustomerAddressIssue.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Bill)
+                    cAddrNotFoundForTypeCodeIssueKey = InvalidCustomerAddressIssueForNewOrder.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Bill)
                     ' The guard stays set while order fields are assigned. It is cleared at the
                     ' end and on the early returns after a No answer.
                     Me._PreventRecursion = True
@@ -464,8 +464,8 @@ Namespace OrderInfo
                 Case CALNENIX.Enumerations.OrderInfo.OrderCustomer.Ship
                     If Me.ShipToCustomer Is Nothing Then Return False
                     Me._PreventRecursion = True
-                    cAddrNotFoundIssueKey = Validation.InvalidCustomerAddressIssue.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Ship)
-                    cAddrNotFoundForTypeCodeIssueKey = Validation.InvalidCustomerAddressIssueForNewOrder.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Ship)
+                    cAddrNotFoundIssueKey = InvalidCustomerAddressIssue.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Ship)
+                    cAddrNotFoundForTypeCodeIssueKey = InvalidCustomerAddressIssueForNewOrder.GetKey(Me, Enumerations.OrderInfo.OrderCustomer.Ship)
                     Me.ShipCustomerClassCode.Code = Me.ShipToCustomer.CustomerClassCode.Code
                     Me.ShipCustomerStatusCode.Code = Me.ShipToCustomer.CustomerStatusCode.Code
                     If Me.ShipAddressId <> 0 Then
@@ -565,7 +565,7 @@ Namespace OrderInfo
                                 ' True.
                                 Me.ValidationIssues.Add(cstAddrNotFoundForTypeCode)
                                 If Me.ValidationIssues.Item(cAddrNotFoundForTypeCodeIssueKey).Responded Then
-                                    cstAddrNotFoundForTypeCode = CType(Me.ValidationIssues.Item(cAddrNotFoundForTypeCodeIssueKey), Validation.InvalidCustomerAddressIssueForNewOrder)
+                                    cstAddrNotFoundForTypeCode = CType(Me.ValidationIssues.Item(cAddrNotFoundForTypeCodeIssueKey), InvalidCustomerAddressIssueForNewOrder)
                                     'Set Shipping Information Empty if user is trying to create an order with a bad address 
                                     If Me.ValidationIssues.Item(cAddrNotFoundForTypeCodeIssueKey).Response.StandardResponseValue = API.Core.Validation.StandardResponseEnum.No Then
                                         Me.ShipMasterCustomerId = String.Empty
@@ -585,7 +585,7 @@ Namespace OrderInfo
                                 ' answer below ends the call.
                                 Me.ValidationIssues.Add(cstAddrNotFound)
                                 If Me.ValidationIssues.Item(cAddrNotFoundIssueKey).Responded Then
-                                    cstAddrNotFound = CType(Me.ValidationIssues.Item(cAddrNotFoundIssueKey), Validation.InvalidCustomerAddressIssue)
+                                    cstAddrNotFound = CType(Me.ValidationIssues.Item(cAddrNotFoundIssueKey), InvalidCustomerAddressIssue)
                                     If cstAddrNotFound.IsAddressNotFound Then
                                         If Me.ValidationIssues.Item(cAddrNotFoundIssueKey).Responded Then
                                             Me.ValidationIssues.Remove(cAddrNotFoundIssueKey)
@@ -638,11 +638,11 @@ Namespace OrderInfo
             Return bFoundStatus
         End Function
 
-        Private Function GetCustomerAddressIssueForNewOrder(ByVal CustomerType As Enumerations.OrderInfo.OrderCustomer) As Validation.InvalidCustomerAddressIssueForNewOrder
+        Private Function GetCustomerAddressIssueForNewOrder(ByVal CustomerType As Enumerations.OrderInfo.OrderCustomer) As InvalidCustomerAddressIssueForNewOrder
             Dim cCustomerName As String
             Dim cAddrNotFoundForTypeCodeIssueKey As String
-            Dim cstAddrNotFoundForTypeCode As Validation.InvalidCustomerAddressIssueForNewOrder
-            cAddrNotFoundForTypeCodeIssueKey = Validation.InvalidCustomerAddressIssueForNewOrder.GetKey(Me, CustomerType)
+            Dim cstAddrNotFoundForTypeCode As InvalidCustomerAddressIssueForNewOrder
+            cAddrNotFoundForTypeCodeIssueKey = InvalidCustomerAddressIssueForNewOrder.GetKey(Me, CustomerType)
             If CustomerType = CALNENIX.Enumerations.OrderInfo.OrderCustomer.Bill Then
                 cCustomerName = Me.BillToCustomer.LabelName
             Else
@@ -651,9 +651,9 @@ Namespace OrderInfo
             ' The issue already stored under this key is reused, so repeated calls update one
             ' issue instead of adding duplicates.
             If Me.ValidationIssues.Contains(cAddrNotFoundForTypeCodeIssueKey) Then
-                cstAddrNotFoundForTypeCode = CType(Me.ValidationIssues.Item(cAddrNotFoundForTypeCodeIssueKey), Validation.InvalidCustomerAddressIssueForNewOrder)
+                cstAddrNotFoundForTypeCode = CType(Me.ValidationIssues.Item(cAddrNotFoundForTypeCodeIssueKey), InvalidCustomerAddressIssueForNewOrder)
             Else
-                cstAddrNotFoundForTypeCode = New Validation.InvalidCustomerAddressIssueForNewOrder(Me, cCustomerName, CustomerType, 0)
+                cstAddrNotFoundForTypeCode = New InvalidCustomerAddressIssueForNewOrder(Me, cCustomerName, CustomerType, 0)
             End If
             If CustomerType = CALNENIX.Enumerations.OrderInfo.OrderCustomer.Bill Then
                 cstAddrNotFoundForTypeCode.CustomerName = cCustomerName
@@ -663,20 +663,20 @@ Namespace OrderInfo
             Return cstAddrNotFoundForTypeCode
         End Function
 
-        Private Function GetCustomerAddressIssue(ByVal CustomerType As Enumerations.OrderInfo.OrderCustomer) As Validation.InvalidCustomerAddressIssue
+        Private Function GetCustomerAddressIssue(ByVal CustomerType As Enumerations.OrderInfo.OrderCustomer) As InvalidCustomerAddressIssue
             Dim cCustomerName As String
             Dim cAddrNotFoundIssueKey As String
-            Dim cstAddrNotFound As Validation.InvalidCustomerAddressIssue
-            cAddrNotFoundIssueKey = Validation.InvalidCustomerAddressIssue.GetKey(Me, CustomerType)
+            Dim cstAddrNotFound As InvalidCustomerAddressIssue
+            cAddrNotFoundIssueKey = InvalidCustomerAddressIssue.GetKey(Me, CustomerType)
             If CustomerType = CALNENIX.Enumerations.OrderInfo.OrderCustomer.Bill Then
                 cCustomerName = Me.BillToCustomer.LabelName
             Else
                 cCustomerName = Me.ShipToCustomer.LabelName
             End If
             If Me.ValidationIssues.Contains(cAddrNotFoundIssueKey) Then
-                cstAddrNotFound = CType(Me.ValidationIssues.Item(cAddrNotFoundIssueKey), Validation.InvalidCustomerAddressIssue)
+                cstAddrNotFound = CType(Me.ValidationIssues.Item(cAddrNotFoundIssueKey), InvalidCustomerAddressIssue)
             Else
-                cstAddrNotFound = New Validation.InvalidCustomerAddressIssue(Me, cCustomerName, CustomerType, 0)
+                cstAddrNotFound = New InvalidCustomerAddressIssue(Me, cCustomerName, CustomerType, 0)
             End If
             ' The changed values hold the current address. The previous values come from
             ' _PreservedOrderMaster when it exists, otherwise from the current address too.

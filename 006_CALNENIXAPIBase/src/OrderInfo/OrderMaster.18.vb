@@ -7,7 +7,6 @@ Imports CALNENIX.Common.Utilities
 Imports System.ComponentModel
 
 Namespace OrderInfo
-<Serializable()>
 Partial Public Class OrderMaster
     Inherits Generated.OrderInfo.OrderMaster
 

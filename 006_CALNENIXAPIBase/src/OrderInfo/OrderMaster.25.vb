@@ -326,17 +326,17 @@ Partial Public Class OrderMaster
     ''' Static local keeps that value per instance, and -1 forces a build on first access. Media
     ''' come from the contract when it has any; otherwise all active media are loaded.
     ''' </summary>
-    Public Overrides ReadOnly Property AdvertisingMediaList() As AdvertisingInfo.IAdvertisingMediaList
+    Public Overrides ReadOnly Property AdvertisingMediaList() As API.AdvertisingInfo.IAdvertisingMediaList
         Get
             Static lastContractId As Integer = -1
             If lastContractId <> AdvertisingContractId Then
                 lastContractId = CInt(AdvertisingContractId)
                 _AdvMediaList = Nothing
-                _AdvMediaList = CType(GetCollection(Enumerations.NamespaceEnum.AdvertisingInfo, "AdvertisingMediaList"), AdvertisingInfo.IAdvertisingMediaList)
+                _AdvMediaList = CType(GetCollection(Enumerations.NamespaceEnum.AdvertisingInfo, "AdvertisingMediaList"), API.AdvertisingInfo.IAdvertisingMediaList)
 
                 With _AdvMediaList
                     If Not AdvertisingContract Is Nothing AndAlso AdvertisingContract.MediaList.Count > 0 Then
-                        For Each medianow As AdvertisingInfo.IAdvertisingContractMedia In AdvertisingContract.MediaList
+                        For Each medianow As API.AdvertisingInfo.IAdvertisingContractMedia In AdvertisingContract.MediaList
                             .Add(medianow.Media)
                         Next
                     Else
@@ -657,7 +657,7 @@ Partial Public Class OrderMaster
     ''' <value></value>
     ''' <returns>ApplicationOrganization object</returns>
     ''' <remarks>PRB0044974</remarks>
-    Public Overrides ReadOnly Property OrganizationInfo() As ApplicationInfo.IApplicationOrganization
+    Public Overrides ReadOnly Property OrganizationInfo() As API.ApplicationInfo.IApplicationOrganization
         Get
             Return CachedApplicationData.ApplicationDataCache.ApplicationOrganization(OrganizationId)
         End Get
@@ -668,7 +668,7 @@ Partial Public Class OrderMaster
     ''' <value></value>
     ''' <returns>ApplicationOrganizationUnit object</returns>
     ''' <remarks>PRB0044974</remarks>
-    Public Overrides ReadOnly Property OrganizationUnitInfo() As ApplicationInfo.IApplicationOrganizationUnit
+    Public Overrides ReadOnly Property OrganizationUnitInfo() As API.ApplicationInfo.IApplicationOrganizationUnit
         Get
             Return CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(OrganizationId, OrganizationUnitId)
         End Get

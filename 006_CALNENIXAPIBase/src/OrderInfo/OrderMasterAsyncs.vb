@@ -39,11 +39,11 @@ Namespace OrderInfo
 		''' </summary>
 		Public Overrides Function ProcessToProduction(Batch As String) As String
 
-			Dim oJobSetupList As ReportingInfo.IReportingUserSetupList = Nothing
+			Dim oJobSetupList As API.ReportingInfo.IReportingUserSetupList = Nothing
 			Dim strErrorMessage As String = ""
-			Dim oARBatches As AccountingInfo.IARBatches = Nothing
+			Dim oARBatches As API.AccountingInfo.IARBatches = Nothing
 			Dim blnIsJobAlreadyRunning As Boolean = False
-			Dim oSQLPara As ReportingInfo.IReportingUserParameter
+			Dim oSQLPara As API.ReportingInfo.IReportingUserParameter
 
 
 			' Checks run in this order: already finalized, an AR batch currently open, then no
@@ -135,10 +135,10 @@ Namespace OrderInfo
 		Public Overrides Function ProcessToProduction(ByVal OrderAsyncId As Long, ByVal TRSId As Long) As Boolean
 
             _TrsId = TRSId
-			Dim oFundRaisingCustomerSolicitorTeams As FundRaisingInfo.IFundRaisingCustomerSolicitorTeams
+			Dim oFundRaisingCustomerSolicitorTeams As API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeams
 
-			Dim oOrderMasters As OrderInfo.IOrderMasters
-			Dim oOrderMasterAsync As OrderInfo.IOrderMasterAsync
+			Dim oOrderMasters As API.OrderInfo.IOrderMasters
+			Dim oOrderMasterAsync As API.OrderInfo.IOrderMasterAsync
 
 			oFundRaisingCustomerSolicitorTeams = MyBase.GetCollection(Enumerations.NamespaceEnum.FundRaisingInfo, "FundRaisingCustomerSolicitorTeams")
 
@@ -167,9 +167,9 @@ Namespace OrderInfo
 		Public Overrides Function OpenBatchForProcess(ByVal Batch As String) As String
 
 			Dim strErrors As String = String.Empty
-			Dim oARBatch As AccountingInfo.IARBatch = GetBatchToOpen(Batch)
+			Dim oARBatch As API.AccountingInfo.IARBatch = GetBatchToOpen(Batch)
 			Dim blnOpenResult As Boolean
-			Dim oARBatches As AccountingInfo.IARBatches
+			Dim oARBatches As API.AccountingInfo.IARBatches
 
 			If oARBatch Is Nothing Then
 				strErrors = "Batch " & Batch & " is being edited by another application or the batch does not exists or there is no authorization to open this batch."
@@ -218,8 +218,8 @@ Namespace OrderInfo
         ''' Creates a "NEW" job from the setup, starting at server time, and saves the job list
         ''' before reading back the id.
         ''' </summary>
-        Private Function SubmitBatchJob(ByVal oUserSetup As ReportingInfo.IReportingUserSetup) As String
-            Dim oJob As ReportingInfo.IReportingJob = Nothing
+        Private Function SubmitBatchJob(ByVal oUserSetup As API.ReportingInfo.IReportingUserSetup) As String
+            Dim oJob As API.ReportingInfo.IReportingJob = Nothing
 
             With oUserSetup
                 oJob = .Jobs.CreateJob(.Application, _
@@ -248,7 +248,7 @@ Namespace OrderInfo
         ''' Returns False when the application has no reporting setup row.
         ''' </summary>
         Private Function IsConcurrentRunningAllowed(ByVal Application As String) As Boolean
-            Using oApplications As ReportingInfo.IReportingApplications = MyBase.GetCollection(Enumerations.NamespaceEnum.ReportingInfo, "ReportingApplications")
+            Using oApplications As API.ReportingInfo.IReportingApplications = MyBase.GetCollection(Enumerations.NamespaceEnum.ReportingInfo, "ReportingApplications")
                 With oApplications
                     .Filter.Add("APPLICATION", Application)
                     .Fill()
@@ -264,7 +264,7 @@ Namespace OrderInfo
         Private Function IsJobAlreadyRunning(ByVal Application As String) As Boolean
 
             Dim bJobAlreadyRunning As Boolean
-            Using oReportingJobs As ReportingInfo.IReportingJobs = MyBase.GetCollection(Enumerations.NamespaceEnum.ReportingInfo, "ReportingJobs")
+            Using oReportingJobs As API.ReportingInfo.IReportingJobs = MyBase.GetCollection(Enumerations.NamespaceEnum.ReportingInfo, "ReportingJobs")
                 bJobAlreadyRunning = False
                 With oReportingJobs
                     .Filter.Add("APPLICATION", Application)
@@ -333,9 +333,9 @@ Namespace OrderInfo
         ''' <summary>
         ''' Returns Nothing unless exactly one batch matches and its status is AVAILABLE.
         ''' </summary>
-        Private Function GetBatchToOpen(ByVal Batch As String) As AccountingInfo.IARBatch
-            Dim oARBatch As AccountingInfo.IARBatch = Nothing
-            Dim oARBatches As AccountingInfo.IARBatches = MyBase.GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARBatches")
+        Private Function GetBatchToOpen(ByVal Batch As String) As API.AccountingInfo.IARBatch
+            Dim oARBatch As API.AccountingInfo.IARBatch = Nothing
+            Dim oARBatches As API.AccountingInfo.IARBatches = MyBase.GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARBatches")
             oARBatches.Fill(BusinessContext.OrgId, BusinessContext.OrgUnitId, Batch)
             If oARBatches.Count = 1 Then
                 oARBatch = oARBatches(0)
@@ -351,7 +351,7 @@ Namespace OrderInfo
             Dim oOrderDetail As CALNENIX.API.OrderInfo.IOrderDetail = Nothing
             Dim blnErrors As Boolean
 
-            For Each oDetail As OrderInfo.IOrderDetailAsync In AsyncMaster.Details
+            For Each oDetail As API.OrderInfo.IOrderDetailAsync In AsyncMaster.Details
                 ' Only details not yet processed and still PENDING are handled. Reruns therefore
                 ' skip finished or failed lines.
                 If Not oDetail.ProcessedToProductionFlag AndAlso oDetail.ProcessingStatusCodeString = "PENDING" Then
@@ -544,8 +544,8 @@ Namespace OrderInfo
         End Sub
 
         Private Function GetReceiptRequests(AsyncMaster As CALNENIX.API.OrderInfo.IOrderMasterAsync, OrderMaster As CALNENIX.API.OrderInfo.IOrderMaster) As CALNENIX.Interfaces.IRequestSet
-            Dim oARReceipts As AccountingInfo.IARReceipts
-            Dim oARReceipt As AccountingInfo.IARReceipt
+            Dim oARReceipts As API.AccountingInfo.IARReceipts
+            Dim oARReceipt As API.AccountingInfo.IARReceipt
 
             oARReceipts = MyBase.GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARReceipts")
             oARReceipt = oARReceipts.AddNew()
@@ -556,7 +556,7 @@ Namespace OrderInfo
         End Function
 
         Private Sub CreateFinancialTransactions(OrderMaster As CALNENIX.API.OrderInfo.IOrderMaster, ARReceipt As CALNENIX.API.AccountingInfo.IARReceipt, AsyncMaster As CALNENIX.API.OrderInfo.IOrderMasterAsync)
-            Dim oTransaction As AccountingInfo.IARTransaction = Nothing
+            Dim oTransaction As API.AccountingInfo.IARTransaction = Nothing
 
             'create a receipt for each master record
             'create a transaction for each order detail line
@@ -589,7 +589,7 @@ Namespace OrderInfo
                     oTransaction.Xrate = ARReceipt.Xrate
                     oTransaction.XrateDate = ARReceipt.XrateDate
 
-                    For Each oDetail As OrderInfo.IOrderDetailAsync In AsyncMaster.Details
+                    For Each oDetail As API.OrderInfo.IOrderDetailAsync In AsyncMaster.Details
                         ' The amount is taken from the async detail that produced this order line,
                         ' matched by order and line number.
                         If oDetail.OrderNumber = oOrderDetail.OrderNumber AndAlso oDetail.OrderLineNumber = oOrderDetail.OrderLineNumber Then
@@ -615,7 +615,7 @@ Namespace OrderInfo
 
         End Sub
         Private Sub AddReceiptRelatedInfoFromAsync(AsyncMaster As CALNENIX.API.OrderInfo.IOrderMasterAsync, ARReceipt As CALNENIX.API.AccountingInfo.IARReceipt, boolUnappliedReceipt As Boolean)
-            Dim oCCReqAnswer As CreditCardInfo.ICreditCardReqAnswer = Nothing
+            Dim oCCReqAnswer As API.CreditCardInfo.ICreditCardReqAnswer = Nothing
 
             If CDbl(AsyncMaster.CCTransactionId) > 0 Then
                 oCCReqAnswer = _CreditCardInterface.GetCreditCardRequestAnswer(AsyncMaster.OrganizationId, _
@@ -641,7 +641,7 @@ Namespace OrderInfo
                 ' details.
                 decPledgeAmounts = GetPledgeAmount(AsyncMaster)
             Else
-                For Each oAsyncDetail As OrderInfo.IOrderDetailAsync In AsyncMaster.Details
+                For Each oAsyncDetail As API.OrderInfo.IOrderDetailAsync In AsyncMaster.Details
                     ' Only details switched to processed during this run are summed: their flag is
                     ' now True but their original stored value was "N". Details processed in
                     ' earlier runs are left out of the receipt amount.
@@ -742,7 +742,7 @@ Namespace OrderInfo
                                       ByVal SubCustomer As Integer,
                                       ByVal SolicitorMasterCustomer As String,
                                       ByVal SolicitorSubCustomer As Integer)
-            Dim oFundRaisingCustomerSolicitorTeam As FundRaisingInfo.IFundRaisingCustomerSolicitorTeam
+            Dim oFundRaisingCustomerSolicitorTeam As API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeam
 
             If SolicitorMasterCustomer.Length > 0 Then
                 ' Links already added in memory during this run are checked first, to avoid
@@ -813,7 +813,7 @@ Namespace OrderInfo
 
         Private Function GetPledgeAmount(AsyncMaster As CALNENIX.API.OrderInfo.IOrderMasterAsync) As Decimal
             Dim decPledgeAmounts As Decimal = 0
-            For Each oAsyncDetail As OrderInfo.IOrderDetailAsync In AsyncMaster.Details
+            For Each oAsyncDetail As API.OrderInfo.IOrderDetailAsync In AsyncMaster.Details
                 If oAsyncDetail.ExistingPledgePaymentFlag Then
                     decPledgeAmounts = decPledgeAmounts + oAsyncDetail.Amount
                 End If
@@ -822,8 +822,8 @@ Namespace OrderInfo
         End Function
 
         Private Function CreateUnappliedReceipt(AsyncMaster As CALNENIX.API.OrderInfo.IOrderMasterAsync) As Boolean
-            Dim oARReceipts As AccountingInfo.IARReceipts
-            Dim oARReceipt As AccountingInfo.IARReceipt
+            Dim oARReceipts As API.AccountingInfo.IARReceipts
+            Dim oARReceipt As API.AccountingInfo.IARReceipt
 
             oARReceipts = MyBase.GetCollection(Enumerations.NamespaceEnum.AccountingInfo, "ARReceipts")
             oARReceipt = oARReceipts.AddNew()
@@ -841,7 +841,7 @@ Namespace OrderInfo
             With ARReceipt
                 decTransAmount = .ActualAmount
             End With
-            Dim oReceiptTransaction As AccountingInfo.IARTransaction = ARReceipt.Transactions.CreateNew
+            Dim oReceiptTransaction As API.AccountingInfo.IARTransaction = ARReceipt.Transactions.CreateNew
 
             With oReceiptTransaction
                 .BillMasterCustomerId = AsyncMaster.BillMasterCustomerId

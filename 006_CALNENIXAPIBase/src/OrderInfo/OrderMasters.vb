@@ -67,10 +67,12 @@ Namespace OrderInfo
             MyBase.New(Name, ParentObject)
         End Sub
 
-        Public Overrides ReadOnly Property ReportFileName() As String
+        Public Overrides Property ReportFileName() As String
             Get
                 Return _strReportName
             End Get
+            Set(ByVal Value As String)
+            End Set
         End Property
 
         ''' <summary>
@@ -788,16 +790,18 @@ Namespace OrderInfo
             Return String.Empty
         End Function
 
-        Public Overrides ReadOnly Property IsDomesticAddress As Boolean
+        Public Overrides Property IsDomesticAddress As Boolean
             Get
                 If _deSerializedData IsNot Nothing Then
                     Return CBool(_deSerializedData("IsDomesticAddress"))
                 End If
                 Return False
             End Get
+            Set(ByVal Value As Boolean)
+            End Set
         End Property
 
-        Public Overrides ReadOnly Property UpdateableMemberBenefitsString As String
+        Public Overrides Property UpdateableMemberBenefitsString As String
             Get
 
                 If _deSerializedData IsNot Nothing Then
@@ -805,6 +809,8 @@ Namespace OrderInfo
                 End If
                 Return String.Empty
             End Get
+            Set(ByVal Value As String)
+            End Set
         End Property
 
         Public Overrides Property WorkflowId As String

@@ -23,7 +23,7 @@ Partial Public Class OrderReturn
 
 #Region "CALNENIX Code"
     'NOTE: When the Total Receipt amount is modified the difference is distributed among the other receipt lines
-    Public Sub UpdateRefundAmount(ByVal ReceiptNumber As Long, ByVal RefundAmount As Decimal, ByVal IsReceiptLevelChange As Boolean)
+    Public Sub UpdateRefundAmount(ByVal ReceiptNumber As Long, ByVal RefundAmount As Decimal, ByVal IsReceiptLevelChange As Boolean) Implements IReturn.UpdateRefundAmount
         ' Keeps the receipt-level refund and its line-level refunds consistent in both directions,
         ' then rebuilds this return's total refund and the amount left on account.
         Try

@@ -20,12 +20,12 @@ Namespace OrderInfo
 #Region " Property Got from command "
 
         ''' <summary>
-        ''' These values come from the command and are not part of IReturn.
+        ''' These values come from the command.
         ''' </summary>
-        Public Property NewLineDiscountAmount As Decimal
-        Public Property TotalBalance As Decimal
-        Public Property OriginalLineAmount As Decimal
-        Public Property BalanceAfterRefund As Decimal
+        Public Property NewLineDiscountAmount As Decimal Implements IReturn.NewLineDiscountAmount
+        Public Property TotalBalance As Decimal Implements IReturn.TotalBalance
+        Public Property OriginalLineAmount As Decimal Implements IReturn.OriginalLineAmount
+        Public Property BalanceAfterRefund As Decimal Implements IReturn.BalanceAfterRefund
 #End Region
 
 
@@ -89,7 +89,7 @@ Namespace OrderInfo
                 ' deactivated afterwards will not appear until a new return object is created.
                 If _ReturnReasonCodeList Is Nothing Then
                     _ReturnReasonCodeList = New CodeList()
-                    Dim oApplicationCodes = TryCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, CommonConstants.APPLICATION_CODES), ApplicationInfo.IApplicationCodes)
+                    Dim oApplicationCodes = TryCast(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, CommonConstants.APPLICATION_CODES), API.ApplicationInfo.IApplicationCodes)
 
                     With oApplicationCodes
                         ' Both the Active fill mode and the active-flag filter apply, so only
@@ -104,7 +104,7 @@ Namespace OrderInfo
                         .Fill()
                     End With
 
-                    For Each oCode As ApplicationInfo.IApplicationCode In oApplicationCodes
+                    For Each oCode As API.ApplicationInfo.IApplicationCode In oApplicationCodes
                         ' The code is the key and the description is the display text.
                         _ReturnReasonCodeList.Add(oCode.Code, oCode.Description)
                     Next

@@ -29,7 +29,7 @@ Partial Public Class OrderReturn
     Else
       dtmTransDate = App.ServerDateTime.Date
     End If
-    For Each oCancelFee As ProductInfo.IProductCancelFee In oDetail.Product.CancellationFees
+    For Each oCancelFee As API.ProductInfo.IProductCancelFee In oDetail.Product.CancellationFees
       '' RESASTER - 5899 - Cancellation Fee not applied if sub tier is used
       If StringsEqual(oDetail.Subsystem, "ADV") AndAlso oCancelFee.UseScheduleIDFlag = True AndAlso CDbl(oCancelFee.ScheduleId) > 0 Then
         If IsCancelFeeMatchFound(oDetail, oCancelFee, oDetail.CurrencyCode) = False Then
@@ -57,7 +57,7 @@ Partial Public Class OrderReturn
     '' Compute return (the xrate of the Order Line will be the ship amount xrate
     If (blnMatchFound = False AndAlso blnSchedMatchFound = False) AndAlso
        InvoiceCurrency <> _OrderMaster.BaseCurrency AndAlso oDetail.Product.CurrencyLockCodeString.Length = 0 Then
-      For Each oCancelFee As ProductInfo.IProductCancelFee In oDetail.Product.CancellationFees
+      For Each oCancelFee As API.ProductInfo.IProductCancelFee In oDetail.Product.CancellationFees
         If StringsEqual(oDetail.Subsystem, "ADV") AndAlso oCancelFee.UseScheduleIDFlag = True AndAlso CDbl(oCancelFee.ScheduleId) > 0 Then
           If IsCancelFeeMatchFound(oDetail, oCancelFee, _OrderMaster.BaseCurrency) = False Then
             Continue For
@@ -86,7 +86,7 @@ Partial Public Class OrderReturn
     Return (Currency.Round(sngReturnFee * oDetail.OrderQuantity, InvoiceCurrency))
   End Function
 
-  Private Function IsCancelFeeMatchFound(ByVal oDetail As OrderDetail, ByVal oCancelFee As ProductInfo.IProductCancelFee, ByVal Currency As String) As Boolean
+  Private Function IsCancelFeeMatchFound(ByVal oDetail As OrderDetail, ByVal oCancelFee As API.ProductInfo.IProductCancelFee, ByVal Currency As String) As Boolean
     Dim dtmTransDate As DateTime
     Dim blnMatchFound As Boolean
     If (FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId)) Then
@@ -723,8 +723,6 @@ Partial Public Class OrderReturn
   End Property
 
   Public Property RecomputeFlag() As Boolean? Implements IReturn.RecomputeFlag
-
-  Public ReadOnly Property NewLineDiscountAmount As Decimal Implements IReturn.NewLineDiscountAmount
 
 #End Region
 

@@ -285,7 +285,7 @@ Namespace OrderInfo
             Return bus
         End Function
 
-        Public Function CanCopyMarketCode() As Boolean
+        Public Function CanCopyMarketCode() As Boolean Implements IOrderTransfer.CanCopyMarketCode
             ' On a transfer to a new order, an active market code on the source order is enough.
             Dim result As Boolean = (XferToNewOrder AndAlso _
                                      _TransferredFromOrderMaster.MarketCode.Length > 0 AndAlso _
@@ -345,7 +345,7 @@ Namespace OrderInfo
             End Get
         End Property
 
-        Public Function CanCopyDiscount() As Boolean
+        Public Function CanCopyDiscount() As Boolean Implements IOrderTransfer.CanCopyDiscount
             Dim result As Boolean = Not String.IsNullOrWhiteSpace(_MainTransferredOrderDetailLine.ProductDiscountId)
 
             ' If the discount id is set but no discount loads, result stays True.
@@ -360,7 +360,7 @@ Namespace OrderInfo
             Return result
         End Function
 
-        Public Function IsPriceUpdateRequired() As Boolean
+        Public Function IsPriceUpdateRequired() As Boolean Implements IOrderTransfer.IsPriceUpdateRequired
             Dim result As Boolean
 
             ' XferToNewOrder decides which new line is checked. A missing price item means no
@@ -412,7 +412,7 @@ Namespace OrderInfo
 
         End Sub
 
-        Public Sub CopyDiscount()
+        Public Sub CopyDiscount() Implements IOrderTransfer.CopyDiscount
             'New order detail lines need to be given the new discount if applicable
             For i As Integer = _TransferToOrderMaster.Details.Count - 1 To 0 Step -1
                 With _TransferToOrderMaster.Details(i)
@@ -490,7 +490,7 @@ Namespace OrderInfo
         'For cross company transfers there may not be associated contracts to the existing contract number.
         'In this case, the original ship master customer may hold the most recent invoice number
         'CALNENIX-3444
-        ReadOnly Property OriginalShipMasterCustomerId() As String
+        ReadOnly Property OriginalShipMasterCustomerId() As String Implements IOrderTransfer.OriginalShipMasterCustomerId
             Get
                 ' Without a main transferred line, an empty id is returned.
                 If Not Me._MainTransferredOrderDetailLine Is Nothing Then
@@ -502,7 +502,7 @@ Namespace OrderInfo
             End Get
         End Property
 
-        ReadOnly Property OriginalShipSubCustomerId() As Integer
+        ReadOnly Property OriginalShipSubCustomerId() As Integer Implements IOrderTransfer.OriginalShipSubCustomerId
             Get
                 ' Without a main transferred line, 0 is returned.
                 If Not Me._MainTransferredOrderDetailLine Is Nothing Then
@@ -514,31 +514,31 @@ Namespace OrderInfo
             End Get
         End Property
 
-        ReadOnly Property OriginalBillMasterCustomerId() As String
+        ReadOnly Property OriginalBillMasterCustomerId() As String Implements IOrderTransfer.OriginalBillMasterCustomerId
             Get
                 Return _TransferredFromOrderMaster.BillMasterCustomerId
             End Get
         End Property
 
-        ReadOnly Property OriginalBillSubCustomerId() As Integer
+        ReadOnly Property OriginalBillSubCustomerId() As Integer Implements IOrderTransfer.OriginalBillSubCustomerId
             Get
                 Return _TransferredFromOrderMaster.BillSubCustomerId
             End Get
         End Property
 
-        ReadOnly Property OriginalOrderNumber() As String
+        ReadOnly Property OriginalOrderNumber() As String Implements IOrderTransfer.OriginalOrderNumber
             Get
                 Return _TransferredFromOrderMaster.OrderNumber
             End Get
         End Property
 
-        ReadOnly Property OriginalOrderLineNumber() As Integer
+        ReadOnly Property OriginalOrderLineNumber() As Integer Implements IOrderTransfer.OriginalOrderLineNumber
             Get
                 Return _MainTransferredOrderDetailLine.OrderLineNumber
             End Get
         End Property
 
-        ReadOnly Property OriginalShipToName() As String
+        ReadOnly Property OriginalShipToName() As String Implements IOrderTransfer.OriginalShipToName
             Get
                 If Not Me._MainTransferredOrderDetailLine Is Nothing Then
                     With Me._MainTransferredOrderDetailLine
@@ -549,25 +549,19 @@ Namespace OrderInfo
             End Get
         End Property
 
-        ReadOnly Property OriginalBillToName() As String
+        ReadOnly Property OriginalBillToName() As String Implements IOrderTransfer.OriginalBillToName
             Get
                 Return _TransferredFromOrderMaster.BillToCustomer.LabelName
             End Get
         End Property
 
-        Property XferToShipMasterCustomerId() As String
+        Property XferToShipMasterCustomerId() As String Implements IOrderTransfer.XferToShipMasterCustomerId
             Get
                 Return _XferToShipMasterCustomerId
             End Get
             Set(Value As String)
                 _XferToShipMasterCustomerId = Value
             End Set
-        End Property
-
-        ReadOnly Property XferToShipSubCustomerId() As Integer
-            Get
-                Return _XferToShipSubCustomerId
-            End Get
         End Property
 
     End Class

@@ -34,7 +34,7 @@ Partial Public Class OrderTransfer
 
 #Region "Public Properties"
 
-    Public Property XferToShipSubCustomerId() As Integer
+    Public Property XferToShipSubCustomerId() As Integer Implements IOrderTransfer.XferToShipSubCustomerId
         Get
             Return _XferToShipSubCustomerId
         End Get
@@ -125,7 +125,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property XferToBillMasterCustomerId() As String
+    Public Property XferToBillMasterCustomerId() As String Implements IOrderTransfer.XferToBillMasterCustomerId
         Get
             Return _XferToBillMasterCustomerId
         End Get
@@ -142,7 +142,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property XferToBillSubCustomerId() As Integer
+    Public Property XferToBillSubCustomerId() As Integer Implements IOrderTransfer.XferToBillSubCustomerId
         Get
             Return _XferToBillSubCustomerId
         End Get
@@ -170,7 +170,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property XferToNewBillTo() As Boolean
+    Public Property XferToNewBillTo() As Boolean Implements IOrderTransfer.XferToNewBillTo
 
         Get
             Return _XferToNewBillTo
@@ -181,7 +181,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property XferToNewShipTo() As Boolean
+    Public Property XferToNewShipTo() As Boolean Implements IOrderTransfer.XferToNewShipTo
 
         Get
             Return _XferToNewShipTo
@@ -192,7 +192,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property XferToNewOrder() As Boolean
+    Public Property XferToNewOrder() As Boolean Implements IOrderTransfer.XferToNewOrder
 
         Get
             Return _XferToNewOrder
@@ -208,7 +208,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property XferToNewProduct() As Boolean
+    Public Property XferToNewProduct() As Boolean Implements IOrderTransfer.XferToNewProduct
 
         Get
             Return _XferToNewProduct
@@ -229,7 +229,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property IsBillToEqualShipTo() As Boolean
+    Public Property IsBillToEqualShipTo() As Boolean Implements IOrderTransfer.IsBillToEqualShipTo
         Get
             ' The getter is computed from the current ids and ignores the value last assigned. The
             ' assigned value only drives the copy below, and only for a new order.
@@ -256,7 +256,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property ResetInitialStart() As Boolean
+    Public Property ResetInitialStart() As Boolean Implements IOrderTransfer.ResetInitialStart
 
         Get
             Return _ResetInitialStart
@@ -269,7 +269,7 @@ Partial Public Class OrderTransfer
 
 #Region "TransferredFromProduct"
 
-    Public ReadOnly Property TransferredProductID() As Long
+    Public ReadOnly Property TransferredProductID() As Long Implements IOrderTransfer.TransferredProductID
 
         Get
             Return Me._MainTransferredOrderDetailLine.ProductId
@@ -277,20 +277,20 @@ Partial Public Class OrderTransfer
     End Property
 
 
-    Public ReadOnly Property XferredFromOrderCurrencyCode As String
+    Public ReadOnly Property XferredFromOrderCurrencyCode As String Implements IOrderTransfer.XferredFromOrderCurrencyCode
         Get
             Return Me._MainTransferredOrderDetailLine.CurrencyCode
         End Get
     End Property
 
-    Public ReadOnly Property XferredFromOrderXRate As Decimal
+    Public ReadOnly Property XferredFromOrderXRate As Decimal Implements IOrderTransfer.XferredFromOrderXRate
         Get
             Return Me._MainTransferredOrderDetailLine.Xrate
         End Get
     End Property
 
 
-    Public ReadOnly Property TransferredProductName() As String
+    Public ReadOnly Property TransferredProductName() As String Implements IOrderTransfer.TransferredProductName
 
         Get
             If Not _MainTransferredOrderDetailLine Is Nothing Then
@@ -302,7 +302,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public ReadOnly Property TransferredProductCode() As String
+    Public ReadOnly Property TransferredProductCode() As String Implements IOrderTransfer.TransferredProductCode
 
         Get
             If Not _MainTransferredOrderDetailLine Is Nothing Then
@@ -315,7 +315,7 @@ Partial Public Class OrderTransfer
     End Property
 
 
-    Public ReadOnly Property TransferredParentProductCode() As String
+    Public ReadOnly Property TransferredParentProductCode() As String Implements IOrderTransfer.TransferredParentProductCode
 
         Get
             If Not _MainTransferredOrderDetailLine Is Nothing Then
@@ -326,7 +326,7 @@ Partial Public Class OrderTransfer
         End Get
     End Property
 
-    Public Property TransferToProductID() As Long
+    Public Property TransferToProductID() As Long Implements IOrderTransfer.TransferToProductID
 
         Get
             Return _TransferToProductID
@@ -382,7 +382,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public ReadOnly Property TransferToOrderNumber() As String
+    Public ReadOnly Property TransferToOrderNumber() As String Implements IOrderTransfer.TransferToOrderNumber
 
         Get
             If Not Me._NewOrderMaster Is Nothing Then
@@ -395,7 +395,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property TransferToProductCode() As String
+    Public Property TransferToProductCode() As String Implements IOrderTransfer.TransferToProductCode
 
         Get
             Return _TransferToProductCode
@@ -408,7 +408,7 @@ Partial Public Class OrderTransfer
         End Set
 
     End Property
-    Public Property TransferToProductName() As String
+    Public Property TransferToProductName() As String Implements IOrderTransfer.TransferToProductName
         Get
             Return _TransferToProductName
         End Get
@@ -417,7 +417,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property TransferToProductParentProduct() As String
+    Public Property TransferToProductParentProduct() As String Implements IOrderTransfer.TransferToProductParentProduct
         Get
             Return _TransferToProductParentProduct
         End Get
@@ -430,7 +430,7 @@ Partial Public Class OrderTransfer
 
 #Region "TransferCalculations"
 
-    Public Property RecognizedService() As Decimal
+    Public Property RecognizedService() As Decimal Implements IOrderTransfer.RecognizedService
 
         Get
             Return _RecognizedService
@@ -441,7 +441,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property OriginalProductTotal() As Decimal
+    Public Property OriginalProductTotal() As Decimal Implements IOrderTransfer.OriginalProductTotal
         Get
             ' The total is computed once, on the first read, and cached. Later changes to the
             ' details or to TransferToProductID do not recompute it. The setter does not set the
@@ -472,7 +472,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property CreditToTransfer() As Decimal
+    Public Property CreditToTransfer() As Decimal Implements IOrderTransfer.CreditToTransfer
 
         Get
             Return _CreditToTransfer
@@ -486,7 +486,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property CreditTransferred() As Decimal
+    Public Property CreditTransferred() As Decimal Implements IOrderTransfer.CreditTransferred
         Get
             Return _CreditTransferred
         End Get
@@ -495,7 +495,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property RemainingOrderBalance() As Decimal
+    Public Property RemainingOrderBalance() As Decimal Implements IOrderTransfer.RemainingOrderBalance
         Get
             Return _RemainingOrderBalance
         End Get
@@ -506,7 +506,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property OriginalPaidLessRefunded() As Decimal
+    Public Property OriginalPaidLessRefunded() As Decimal Implements IOrderTransfer.OriginalPaidLessRefunded
         Get
             Return _OriginalPaidLessRefunded
         End Get
@@ -517,7 +517,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property NewOrderBalance() As Decimal
+    Public Property NewOrderBalance() As Decimal Implements IOrderTransfer.NewOrderBalance
         Get
             Return _NewOrderBalance
         End Get
@@ -526,7 +526,7 @@ Partial Public Class OrderTransfer
         End Set
     End Property
 
-    Public Property NewProductTotal() As Decimal
+    Public Property NewProductTotal() As Decimal Implements IOrderTransfer.NewProductTotal
 
 
         Get
@@ -543,7 +543,7 @@ Partial Public Class OrderTransfer
 
 #Region "NewOrderInfo"
 
-    Public Property OriginalBeginDate() As Date
+    Public Property OriginalBeginDate() As Date Implements IOrderTransfer.OriginalBeginDate
 
         Get
             If Not _MainTransferredOrderDetailLine Is Nothing Then
@@ -567,7 +567,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property OriginalEndDate() As Date
+    Public Property OriginalEndDate() As Date Implements IOrderTransfer.OriginalEndDate
 
         Get
             Return _OriginalEndDate
@@ -581,7 +581,7 @@ Partial Public Class OrderTransfer
 
     End Property
 
-    Public Property NewBeginDate() As Date
+    Public Property NewBeginDate() As Date Implements IOrderTransfer.NewBeginDate
 
         Get
             Return _NewBeginDate
@@ -748,15 +748,6 @@ Partial Public Class OrderTransfer
         Return Date.MinValue
     End Function
 
-
-    Public Property NewEndDate() As Date
-        Get
-            Return _NewEndDate
-        End Get
-        Set(ByVal Value As Date)
-            _NewEndDate = Value
-        End Set
-    End Property
 
 #End Region
 

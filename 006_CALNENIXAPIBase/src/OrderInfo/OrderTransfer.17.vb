@@ -19,62 +19,6 @@ Namespace OrderInfo
 
         Private _ProrateOriginalOrder As Boolean
 
-        ''' <summary>
-        ''' Write-only. A value equal to the current rate structure is ignored. A value not in the
-        ''' line's RateStructure list is not stored, and the bound list is refreshed instead.
-        ''' </summary>
-        Public WriteOnly Property NewOrderLineInNewOrderRateStructure As String Implements Core.IOrderTransfer.NewOrderLineInNewOrderRateStructure
-            Set(Value As String)
-                Dim po As Boolean
-
-                If _NewOrderLineInNewOrder.RateStructureString = Value Then Return
-
-                If _NewOrderLineInNewOrder.RateStructure.List.Contains(Value) Then
-
-                    If _NewOrderLineInNewOrder IsNot Nothing Then
-                        ' The line's current read-only state for RateStructure is saved so it can
-                        ' be restored after the assignment rather than left unlocked.
-                        po = CType(_NewOrderLineInNewOrder, IBusinessObject).ReadOnly("RateStructure")
-                        CType(_NewOrderLineInNewOrder, IBusinessObject).ReadOnly("RateStructure") = False
-                        _NewOrderLineInNewOrder.RateStructure.Code = Value
-                        CType(_NewOrderLineInNewOrder, IBusinessObject).ReadOnly("RateStructure") = po
-                    End If
-
-                    ' A new rate structure re-derives the order date, so the master's exchange
-                    ' rate is refreshed, but only when its currency differs from the organization
-                    ' currency.
-                    If _NewOrderMaster IsNot Nothing Then
-                        CType(_NewOrderMaster, IBusinessObject).ReadOnly("OrderDate") = False
-                        _NewOrderMaster.OrderDate = GetOrderDate()
-                        If _NewOrderMaster.CurrencyCodeString <> _NewOrderMaster.OrganizationInfo.CurrencyCodeString Then
-                            SetOrderMasterExchangeRate(_NewOrderMaster)
-                        End If
-                    End If
-
-                    ' Unlike RateStructure, OrderDate is always locked again afterwards, whatever
-                    ' its state was before.
-                    CType(_NewOrderLineInNewOrder, IBusinessObject).ReadOnly("OrderDate") = False
-                    _NewOrderLineInNewOrder.OrderDate = GetOrderDate()
-                    CType(_NewOrderLineInNewOrder, IBusinessObject).ReadOnly("OrderDate") = True
-
-                    ' Only foreign-currency lines get a new exchange rate. Amounts are updated
-                    ' after the rate is set so they use the new rate.
-                    If _NewOrderLineInNewOrder.CurrencyCode <> _NewOrderLineInNewOrder.OrderMaster.OrganizationInfo.CurrencyCodeString Then
-                        SetOrderDetailExchangeRate(_NewOrderLineInNewOrder)
-                        UpdateAmountsAfterXRateChange(_NewOrderLineInNewOrder)
-                    End If
-
-                Else
-                    ' Raising ItemChanged at index 0 makes bound controls re-read the property,
-                    ' which shows the value that was kept.
-                    If Container IsNot Nothing Then
-                        CType(Container, OrderTransfers).RaiseListChangedEvenet(New ListChangedEventArgs(ListChangedType.ItemChanged, 0))
-                    End If
-                End If
-
-            End Set
-        End Property
-
         Public Property NewOrderLineInNewOrderRateCode As String Implements Core.IOrderTransfer.NewOrderLineInNewOrderRateCode
             Get
                 ' Falls back to the existing-order line when there is no new-order line.
@@ -176,7 +120,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public ReadOnly Property ValidationIssues As Core.Validation.IIssuesCollection
+        Public ReadOnly Property ValidationIssues As Core.Validation.IIssuesCollection Implements IOrderTransfer.ValidationIssues
             Get
 
                 ' Created on first read, so callers never get Nothing.

@@ -8,11 +8,6 @@ Namespace OrderInfo
 Partial Public Class OrderTransfer : Implements IOrderTransfer
 
 #Region "INITIALIZE VARIABLES"
-    ''' <summary>
-    ''' This is the share of the coupon amounts that the transferred line keeps. If it is never set
-    ''' it is 0, so the transferred line's coupon becomes 0 and the to-line gets all of it.
-    ''' </summary>
-    Private Property FractionOfService As Decimal
 #End Region
 #Region "TRANSFER"
 

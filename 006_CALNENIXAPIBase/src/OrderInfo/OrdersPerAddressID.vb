@@ -46,7 +46,7 @@ Namespace OrderInfo
         ''' DatabaseErrorIssue to the customer and returns False, so the later steps do not run.
         ''' Steps already executed are not undone here.
         ''' </summary>
-        Public Function ProcessPrimaryAddressUpdate() As Boolean
+        Public Function ProcessPrimaryAddressUpdate() As Boolean Implements IOrdersPerAddressID.ProcessPrimaryAddressUpdate
             Dim strAppOrgCode As String
             Dim strXMLOrderString As String = System.String.Empty
             Dim strTaxCalcLevelString As String
@@ -153,7 +153,7 @@ Namespace OrderInfo
         ''' The customer identifiers come from _Customer, not from the constructor arguments, so
         ''' this method also needs FillOrdersCollection to have found the customer.
         ''' </summary>
-        Public Function PropogateAddressToCustomerTables() As Boolean
+        Public Function PropogateAddressToCustomerTables() As Boolean Implements IOrdersPerAddressID.PropogateAddressToCustomerTables
 
             Dim i As Int32
             Dim lsapObjects As IStoredProcedureRequest
@@ -201,14 +201,14 @@ Namespace OrderInfo
         ''' <summary>
         ''' Selection decides which lines FillOrderTable sends to the procedures.
         ''' </summary>
-        Public Sub SelectAll()
+        Public Sub SelectAll() Implements IOrdersPerAddressID.SelectAll
             Dim i As Int32
             For i = 0 To (Count - 1)
                 Item(i).Selected = True
             Next
         End Sub
 
-        Public Sub UnSelectAll()
+        Public Sub UnSelectAll() Implements IOrdersPerAddressID.UnSelectAll
             Dim i As Int32
             For i = 0 To (Count - 1)
                 Item(i).Selected = False
@@ -220,7 +220,7 @@ Namespace OrderInfo
         ''' ship-to address is the old address is added. Each other order is added once, by one row,
         ''' and only if none of its lines matched. Existing items are not cleared first.
         ''' </summary>
-        Public Sub FillOrdersCollection(ByVal CusAddressID As Int64, ByVal AddressTypeCode As String, ByVal NewCusAddressID As Int64, ByVal NewAddressTypeCode As String)
+        Public Sub FillOrdersCollection(ByVal CusAddressID As Int64, ByVal AddressTypeCode As String, ByVal NewCusAddressID As Int64, ByVal NewAddressTypeCode As String) Implements IOrdersPerAddressID.FillOrdersCollection
             Dim ds As System.Data.DataSet
             Dim sReq As SimpleRequest = Nothing
             Dim scListOfOtherOrderNumbers As New Specialized.StringCollection

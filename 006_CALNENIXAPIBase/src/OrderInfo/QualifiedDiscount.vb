@@ -106,10 +106,10 @@ Namespace OrderInfo
 #Region "Customer Group Discounts"
 
         ''' <summary>
-        ''' These qualification and quantity members are Protected Friend and not part of IDiscount.
-        ''' Only this assembly and subclasses can see them.
+        ''' These qualification and quantity members are Protected Friend; other callers reach them
+        ''' through IDiscount.
         ''' </summary>
-        Protected Friend Property IsQualified As Boolean
+        Protected Friend Property IsQualified As Boolean Implements IDiscount.IsQualified
             Get
                 Return _IsQualified
             End Get
@@ -118,7 +118,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Protected Friend Property LineQuantity As Integer
+        Protected Friend Property LineQuantity As Integer Implements IDiscount.LineQuantity
             Get
                 Return _LineQuantity
             End Get
@@ -127,7 +127,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Protected Friend Property OrderQuantity As Integer
+        Protected Friend Property OrderQuantity As Integer Implements IDiscount.OrderQuantity
             Get
                 Return _OrderQuantity
             End Get
@@ -136,7 +136,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Protected Friend Property QuantityFrom As Integer
+        Protected Friend Property QuantityFrom As Integer Implements IDiscount.QuantityFrom
             Get
                 Return _QuantityFrom
             End Get
@@ -145,7 +145,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Protected Friend Property QuantityTo As Integer
+        Protected Friend Property QuantityTo As Integer Implements IDiscount.QuantityTo
             Get
                 Return _QuantityTo
             End Get

@@ -80,7 +80,7 @@ Public Class QualifiedDiscounts
     End Sub
 
 #Region "IDisposable Support"
-    Public Sub Dispose()
+    Public Sub Dispose() Implements IDisposable.Dispose
         Dim objItem As QualifiedDiscounts
         For Each objItem In List
             If objItem IsNot Nothing Then
@@ -92,7 +92,7 @@ Public Class QualifiedDiscounts
 #End Region
 
 #Region "Base Collection Override"
-    Default Public ReadOnly Property Item(ByVal Index As Integer) As IDiscount
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As IDiscount Implements IDiscounts.Item
         Get
             If Index >= 0 AndAlso Index < List.Count Then
                 Return DirectCast(List(Index), IDiscount)
@@ -105,14 +105,14 @@ Public Class QualifiedDiscounts
     ''' <summary>
     ''' Clears the entries only. The cached lookups and ErrorExists stay as they are.
     ''' </summary>
-    Public Overloads Sub Reset()
+    Public Overloads Sub Reset() Implements IDiscounts.Reset
         List.Clear()
     End Sub
 
     ''' <summary>
     ''' Any failure is rethrown as a CalnenixException without the original message.
     ''' </summary>
-    Public Overloads Sub Add(ByVal oDiscount As IDiscount)
+    Public Overloads Sub Add(ByVal oDiscount As IDiscount) Implements IDiscounts.Add
         Try
             List.Add(oDiscount)
         Catch ex As Exception
@@ -120,7 +120,7 @@ Public Class QualifiedDiscounts
         End Try
     End Sub
 
-    Public Overloads ReadOnly Property BusinessContext() As CALNENIX.API.Core.BusinessContext
+    Public Overloads ReadOnly Property BusinessContext() As CALNENIX.API.Core.BusinessContext Implements IDiscounts.BusinessContext
         Get
             Return _BusinessContext
         End Get

@@ -64,7 +64,7 @@ Public Class ReceiptDetail
     Private _OrderReturn As CALNENIX.API.Core.IReturn
     Private _IsReturnMode As Boolean
 
-    Public Overridable Property ReceiptNo As Int64
+    Public Overridable Property ReceiptNo As Int64 Implements CALNENIX.API.Core.ICancellationReceiptDetail.ReceiptNo
         Get
             Return _ReceiptNo
         End Get
@@ -73,7 +73,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property PayorMasterCustomerID As String
+    Public Overridable Property PayorMasterCustomerID As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.PayorMasterCustomerID
         Get
             Return _PayorMasterCustomerID
         End Get
@@ -82,7 +82,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property PayorSubCustomerID As Integer
+    Public Overridable Property PayorSubCustomerID As Integer Implements CALNENIX.API.Core.ICancellationReceiptDetail.PayorSubCustomerID
         Get
             Return _PayorSubCustomerID
         End Get
@@ -91,7 +91,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property ReceiptDate As DateTime
+    Public Overridable Property ReceiptDate As DateTime Implements CALNENIX.API.Core.ICancellationReceiptDetail.ReceiptDate
         Get
             Return _ReceiptDate
         End Get
@@ -100,7 +100,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property ReceiptTypeCode As String
+    Public Overridable Property ReceiptTypeCode As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.ReceiptTypeCode
         Get
             Return _ReceiptTypeCode
         End Get
@@ -108,7 +108,7 @@ Public Class ReceiptDetail
             _ReceiptTypeCode = value
         End Set
     End Property
-    Public Overridable Property CurrencyCode As String
+    Public Overridable Property CurrencyCode As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CurrencyCode
         Get
             Return _CurrencyCode
         End Get
@@ -116,7 +116,7 @@ Public Class ReceiptDetail
             _CurrencyCode = value
         End Set
     End Property
-    Public Overridable Property CurrentExchangeRate As Decimal
+    Public Overridable Property CurrentExchangeRate As Decimal Implements CALNENIX.API.Core.ICancellationReceiptDetail.CurrentExchangeRate
         Get
             Return _CurrentExchangeRate
         End Get
@@ -124,7 +124,7 @@ Public Class ReceiptDetail
             _CurrentExchangeRate = value
         End Set
     End Property
-    Public Overridable Property ExchangeRate As Decimal
+    Public Overridable Property ExchangeRate As Decimal Implements CALNENIX.API.Core.ICancellationReceiptDetail.ExchangeRate
         Get
             Return _ExchangeRate
         End Get
@@ -133,7 +133,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property ActualAmountAvailable As Decimal
+    Public Overridable Property ActualAmountAvailable As Decimal Implements CALNENIX.API.Core.ICancellationReceiptDetail.ActualAmountAvailable
         Get
             Return _ActualAmountAvailable
         End Get
@@ -142,7 +142,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property ActualRefundAmount As Decimal
+    Public Overridable Property ActualRefundAmount As Decimal Implements CALNENIX.API.Core.ICancellationReceiptDetail.ActualRefundAmount
         Get
             Return _ActualRefundAmount
         End Get
@@ -163,7 +163,7 @@ Public Class ReceiptDetail
             End If
         End Set
     End Property
-    Public Overridable Property ReceiptStatusCode As String
+    Public Overridable Property ReceiptStatusCode As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.ReceiptStatusCode
         Get
             Return _ReceiptStatusCode
         End Get
@@ -172,7 +172,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property PayorName As String
+    Public Overridable Property PayorName As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.PayorName
         Get
             Return _PayorName
         End Get
@@ -180,7 +180,7 @@ Public Class ReceiptDetail
             _PayorName = value
         End Set
     End Property
-    Public Overridable Property CreditCardNo As String
+    Public Overridable Property CreditCardNo As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CreditCardNo
         Get
             Return _CreditCardNo
         End Get
@@ -188,7 +188,7 @@ Public Class ReceiptDetail
             _CreditCardNo = value
         End Set
     End Property
-    Public Overridable Property CCExpDate As DateTime
+    Public Overridable Property CCExpDate As DateTime Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCExpDate
         Get
             Return _CCExpDate
         End Get
@@ -196,7 +196,7 @@ Public Class ReceiptDetail
             _CCExpDate = value
         End Set
     End Property
-    Public Overridable Property CCName As String
+    Public Overridable Property CCName As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCName
         Get
             Return _CCName
         End Get
@@ -204,7 +204,7 @@ Public Class ReceiptDetail
             _CCName = value
         End Set
     End Property
-    Public Overridable Property CCAddress As String
+    Public Overridable Property CCAddress As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCAddress
         Get
             Return _CCAddress
         End Get
@@ -212,7 +212,7 @@ Public Class ReceiptDetail
             _CCAddress = value
         End Set
     End Property
-    Public Overridable Property CCCity As String
+    Public Overridable Property CCCity As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCCity
         Get
             Return _CCCity
         End Get
@@ -220,7 +220,7 @@ Public Class ReceiptDetail
             _CCCity = value
         End Set
     End Property
-    Public Overridable Property CCState As String
+    Public Overridable Property CCState As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCState
         Get
             Return _CCState
         End Get
@@ -230,7 +230,7 @@ Public Class ReceiptDetail
             End If
         End Set
     End Property
-    Public Overridable Property CCPostalCode As String
+    Public Overridable Property CCPostalCode As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCPostalCode
         Get
             Return _CCPostalCode
         End Get
@@ -240,7 +240,7 @@ Public Class ReceiptDetail
             End If
         End Set
     End Property
-    Public Overridable Property CCCountryCode As String
+    Public Overridable Property CCCountryCode As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCCountryCode
         Get
             Return _CCCountryCode
         End Get
@@ -250,7 +250,7 @@ Public Class ReceiptDetail
             End If
         End Set
     End Property
-    Public Overridable Property RefundToAddressID As Long
+    Public Overridable Property RefundToAddressID As Long Implements CALNENIX.API.Core.ICancellationReceiptDetail.RefundToAddressID
         Get
             Return _RefundToAddressID
         End Get
@@ -295,7 +295,7 @@ Public Class ReceiptDetail
 
 #End Region
 
-    Public Overridable Property RefundToAddressTypeCode As String
+    Public Overridable Property RefundToAddressTypeCode As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.RefundToAddressTypeCode
         Get
             Return _RefundToAddressTypeCode
         End Get
@@ -303,7 +303,7 @@ Public Class ReceiptDetail
             _RefundToAddressTypeCode = value
         End Set
     End Property
-    Public Overridable Property CheckNumber As String
+    Public Overridable Property CheckNumber As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CheckNumber
         Get
             ' Callers get an empty string instead of Nothing.
             If _CheckNumber Is Nothing Then Return String.Empty
@@ -380,7 +380,7 @@ Public Class ReceiptDetail
             End If
         End Set
     End Property
-    Public Overridable Property PayorAddress As String
+    Public Overridable Property PayorAddress As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.PayorAddress
         Get
             Return _PayorAddress
         End Get
@@ -396,7 +396,7 @@ Public Class ReceiptDetail
             _IsCCReceipt = value
         End Set
     End Property
-    Public Overridable Property IsPresettled As Boolean
+    Public Overridable Property IsPresettled As Boolean Implements CALNENIX.API.Core.ICancellationReceiptDetail.IsPresettled
         Get
             Return _IsPresettled
         End Get
@@ -410,7 +410,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property IsCheckPreCut As Boolean
+    Public Overridable Property IsCheckPreCut As Boolean Implements CALNENIX.API.Core.ICancellationReceiptDetail.IsCheckPreCut
         Get
             Return _IsCheckPreCut
         End Get
@@ -422,7 +422,7 @@ Public Class ReceiptDetail
             End If
         End Set
     End Property
-    Public Overridable Property IsPayByCheck As Boolean
+    Public Overridable Property IsPayByCheck As Boolean Implements CALNENIX.API.Core.ICancellationReceiptDetail.IsPayByCheck
         Get
             Return _IsPayByCheck
         End Get
@@ -434,7 +434,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property ExchangeRateDate As DateTime
+    Public Overridable Property ExchangeRateDate As DateTime Implements CALNENIX.API.Core.ICancellationReceiptDetail.ExchangeRateDate
         Get
             Return _ExchangeRateDate
         End Get
@@ -452,7 +452,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property CCAuthorization As String
+    Public Overridable Property CCAuthorization As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCAuthorization
         Get
             Return _CCAuthorization
         End Get
@@ -461,7 +461,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property CCIssuerNumber As Integer
+    Public Overridable Property CCIssuerNumber As Integer Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCIssuerNumber
         Get
             Return _CCIssuerNumber
         End Get
@@ -470,7 +470,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property CCStartDate As DateTime
+    Public Overridable Property CCStartDate As DateTime Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCStartDate
         Get
             Return _CCStartDate
         End Get
@@ -479,7 +479,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property CCManualAuthFlag As Boolean
+    Public Overridable Property CCManualAuthFlag As Boolean Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCManualAuthFlag
         Get
             Return _CCManualAuthFlag
         End Get
@@ -488,7 +488,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property CCRequestId As String
+    Public Overridable Property CCRequestId As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCRequestId
         Get
             Return _CCRequestId
         End Get
@@ -497,7 +497,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property CCSecurityNumber As Integer
+    Public Overridable Property CCSecurityNumber As Integer Implements CALNENIX.API.Core.ICancellationReceiptDetail.CCSecurityNumber
         Get
             Return _CCSecurityNumber
         End Get
@@ -506,7 +506,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Overridable Property IsRecomputeRefundAmount As Boolean
+    Public Overridable Property IsRecomputeRefundAmount As Boolean Implements CALNENIX.API.Core.ICancellationReceiptDetail.IsRecomputeRefundAmount
         Get
             Return _IsRecomputeRefundAmount
         End Get
@@ -536,7 +536,7 @@ Public Class ReceiptDetail
 #End Region
 
     Private _OriginalCCAuthReference As String
-    Public Overridable Property OriginalCCAuthReference As String
+    Public Overridable Property OriginalCCAuthReference As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.OriginalCCAuthReference
         Get
             If _OriginalCCAuthReference Is Nothing Then Return String.Empty
             Return _OriginalCCAuthReference
@@ -547,7 +547,7 @@ Public Class ReceiptDetail
     End Property
 
     Private _OriginalCCAuthToken As String
-    Public Overridable Property OriginalCCAuthToken As String
+    Public Overridable Property OriginalCCAuthToken As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.OriginalCCAuthToken
         Get
             If _OriginalCCAuthToken Is Nothing Then Return String.Empty
             Return _OriginalCCAuthToken
@@ -558,7 +558,7 @@ Public Class ReceiptDetail
     End Property
 
     Private _OriginalCCAuthRequestType As String
-    Public Overridable Property OriginalCCAuthRequestType As String
+    Public Overridable Property OriginalCCAuthRequestType As String Implements CALNENIX.API.Core.ICancellationReceiptDetail.OriginalCCAuthRequestType
         Get
             If _OriginalCCAuthRequestType Is Nothing Then Return String.Empty
             Return _OriginalCCAuthRequestType
@@ -569,7 +569,7 @@ Public Class ReceiptDetail
     End Property
 
     Private _AllowForcedRefund As Boolean
-    Public Overridable Property AllowForcedRefund As Boolean
+    Public Overridable Property AllowForcedRefund As Boolean Implements CALNENIX.API.Core.ICancellationReceiptDetail.AllowForcedRefund
         Get
             Return _AllowForcedRefund
         End Get
@@ -632,7 +632,7 @@ Public Class ReceiptDetail
         End Set
     End Property
 
-    Public Property IsPayPalReceipt As Boolean
+    Public Property IsPayPalReceipt As Boolean Implements CALNENIX.API.Core.ICancellationReceiptDetail.IsPayPalReceipt
 
     ''' <summary>
     ''' Return mode is fixed here. This constructor leaves the order master Nothing, but the refund

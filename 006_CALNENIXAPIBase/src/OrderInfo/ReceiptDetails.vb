@@ -562,7 +562,7 @@ Public Class ReceiptDetails
         Clear()
     End Sub
 
-    Public Sub Reset()
+    Public Sub Reset() Implements ICancellationReceiptDetails.Reset
         Call Clear()
     End Sub
 
@@ -587,7 +587,7 @@ Public Class ReceiptDetails
         _BusinessContext = New BusinessContext(OrgId, OrgUnitId)
     End Sub
 
-    Public ReadOnly Property BusinessContext() As BusinessContext Implements IBusinessObject.BusinessContext
+    Public ReadOnly Property BusinessContext() As BusinessContext Implements ICancellationReceiptDetails.BusinessContext
         Get
             Return _BusinessContext
         End Get
