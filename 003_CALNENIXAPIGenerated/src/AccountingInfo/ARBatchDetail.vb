@@ -99,7 +99,7 @@ Namespace AccountingInfo
             End Set
         End Property
 
-        Public Property ReceiptTypeCodeString() As String
+        Public Property ReceiptTypeCodeString() As String Implements CALNENIX.API.AccountingInfo.IARBatchDetail.ReceiptTypeCodeString
             Get
                 ' This reads the same ReceiptTypeCode field as the typed property, so the two
                 ' never disagree. It carries no CoreField attribute and is absent from the
@@ -467,7 +467,7 @@ Namespace AccountingInfo
             End Set
         End Property
 
-        Public Property PaymentHandlerString() As String
+        Public Property PaymentHandlerString() As String Implements CALNENIX.API.AccountingInfo.IARBatchDetail.PaymentHandlerString
             Get
                 Return Getter("PaymentHandler", True)
             End Get

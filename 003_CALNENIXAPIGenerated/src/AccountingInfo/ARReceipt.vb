@@ -363,7 +363,7 @@ Public Class ARReceipt
     ''' <returns> String</returns>
     ''' <remarks> String</remarks>
     <BindableAttribute(True)>
-    Public Property [ReceiptStatusCodeString]() As String
+    Public Property [ReceiptStatusCodeString]() As String Implements CALNENIX.API.AccountingInfo.IARReceipt.ReceiptStatusCodeString
         Get
             Return Getter("ReceiptStatusCode", True)
         End Get

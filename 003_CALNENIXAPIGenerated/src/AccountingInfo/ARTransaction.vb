@@ -68,7 +68,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("ARTransactionNumber")> _
-	Public Overridable Property ARTransactionNumber() As Long
+	Public Overridable Property ARTransactionNumber() As Long Implements CALNENIX.API.AccountingInfo.IARTransaction.ARTransactionNumber
 		Get
 			Return CLng(Getter("ARTransactionNumber"))
 		End Get
@@ -78,7 +78,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("User assigned order reference number.")> _
-	Public Overridable Property OrderNumber() As String
+	Public Overridable Property OrderNumber() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.OrderNumber
 		Get
 			Return CStr(Getter("OrderNumber"))
 		End Get
@@ -88,7 +88,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("OrderLineNumber")> _
-	Public Overridable Property OrderLineNumber() As Integer
+	Public Overridable Property OrderLineNumber() As Integer Implements CALNENIX.API.AccountingInfo.IARTransaction.OrderLineNumber
 		Get
 			Return CInt(Getter("OrderLineNumber"))
 		End Get
@@ -98,7 +98,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique Identifier for Products")> _
-	Public Overridable Property ProductId() As Long
+	Public Overridable Property ProductId() As Long Implements CALNENIX.API.AccountingInfo.IARTransaction.ProductId
 		Get
 			Return CLng(Getter("ProductId"))
 		End Get
@@ -108,7 +108,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique identifier of the Sub-system. For validation the Sub-system with the Status flag set to Active is considered as the default Sub-System of the User.")> _
-	Public Overridable Property Subsystem() As String
+	Public Overridable Property Subsystem() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.Subsystem
 		Get
 			Return CStr(Getter("Subsystem"))
 		End Get
@@ -118,7 +118,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Batch")> _
-	Public Overridable Property Batch() As String
+	Public Overridable Property Batch() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.Batch
 		Get
 			Return CStr(Getter("Batch"))
 		End Get
@@ -128,7 +128,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Application")> _
-	Public Overridable Property Application() As String
+	Public Overridable Property Application() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.Application
 		Get
 			Return CStr(Getter("Application"))
 		End Get
@@ -138,7 +138,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique identifier of the Organization (OU). For validation the Organization (OU) with the Status flag set to Active is considered as the default Organization Unit of the User.")> _
-	Public Overridable Property OrganizationId() As String
+	Public Overridable Property OrganizationId() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.OrganizationId
 		Get
 			Return CStr(Getter("OrganizationId"))
 		End Get
@@ -148,7 +148,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique identifier of the Organization Unit(OU).")> _
-	Public Overridable Property OrganizationUnitId() As String
+	Public Overridable Property OrganizationUnitId() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.OrganizationUnitId
 		Get
 			Return CStr(Getter("OrganizationUnitId"))
 		End Get
@@ -158,7 +158,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("A Unique Invoice Number is automatically generated when a Subscription Order is fulfilled.")> _
-	Public Overridable Property InvoiceNumber() As String
+	Public Overridable Property InvoiceNumber() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.InvoiceNumber
 		Get
 			Return CStr(Getter("InvoiceNumber"))
 		End Get
@@ -168,7 +168,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Date Invoice is Generated.")> _
-	Public Overridable Property InvoiceDate() As DateTime
+	Public Overridable Property InvoiceDate() As DateTime Implements CALNENIX.API.AccountingInfo.IARTransaction.InvoiceDate
 		Get
 			Return CDate(Getter("InvoiceDate"))
 		End Get
@@ -178,7 +178,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique Identifier of the Customer to whom the invoice is being send.")> _
-	Public Overridable Property BillMasterCustomerId() As String
+	Public Overridable Property BillMasterCustomerId() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.BillMasterCustomerId
 		Get
 			Return CStr(Getter("BillMasterCustomerId"))
 		End Get
@@ -188,7 +188,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique Identifier of the Bill Customers Sub-Customer")> _
-	Public Overridable Property BillSubCustomerId() As Integer
+	Public Overridable Property BillSubCustomerId() As Integer Implements CALNENIX.API.AccountingInfo.IARTransaction.BillSubCustomerId
 		Get
 			Return CInt(Getter("BillSubCustomerId"))
 		End Get
@@ -198,7 +198,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique Identifier of the Customer that is the final recipient of the invoice.")> _
-	Public Overridable Property ShipMasterCustomerId() As String
+	Public Overridable Property ShipMasterCustomerId() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.ShipMasterCustomerId
 		Get
 			Return CStr(Getter("ShipMasterCustomerId"))
 		End Get
@@ -208,7 +208,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique Identifier of the Ship Customer's Sub-Customer.")> _
-	Public Overridable Property ShipSubCustomerId() As Integer
+	Public Overridable Property ShipSubCustomerId() As Integer Implements CALNENIX.API.AccountingInfo.IARTransaction.ShipSubCustomerId
 		Get
 			Return CInt(Getter("ShipSubCustomerId"))
 		End Get
@@ -218,7 +218,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique Identifier for Receipt Transaction.")> _
-	Public Overridable Property ReceiptNumber() As Long
+	Public Overridable Property ReceiptNumber() As Long Implements CALNENIX.API.AccountingInfo.IARTransaction.ReceiptNumber
 		Get
 			Return CLng(Getter("ReceiptNumber"))
 		End Get
@@ -228,7 +228,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique Identifier for the Voucher or Invoice Generated for the Receivable.")> _
-	Public Overridable Property VoucherNumber() As Long
+	Public Overridable Property VoucherNumber() As Long Implements CALNENIX.API.AccountingInfo.IARTransaction.VoucherNumber
 		Get
 			Return CLng(Getter("VoucherNumber"))
 		End Get
@@ -238,7 +238,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Dated is transaction date for Voucher or Invoice or Receipt. The transaction date assigned to a transaction.")> _
-	Public Overridable Property TransactionDate() As DateTime
+	Public Overridable Property TransactionDate() As DateTime Implements CALNENIX.API.AccountingInfo.IARTransaction.TransactionDate
 		Get
 			Return CDate(Getter("TransactionDate"))
 		End Get
@@ -248,7 +248,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Transaction Type Code is used to identify the Transaction type most commonly used are Invoice, Credit Note, Cash Sales, and Refund or Reimbursements.")> _
-	Public Overridable Property TransactionTypeCode() As CALNENIX.API.Core.ICode
+	Public Overridable Property TransactionTypeCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.AccountingInfo.IARTransaction.TransactionTypeCode
 		Get
 			Return CType(Getter("TransactionTypeCode"), CALNENIX.API.Core.ICode)
 		End Get
@@ -277,7 +277,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("International three letter ISO code (for example, ‘USD’ for US Dollar) representating the currency in which the Transaction Amount is stated. The Currency Code can be obtained by executing the GetCurrencyCodes method.")> _
-	Public Overridable Property ActualCurrencyCode() As String
+	Public Overridable Property ActualCurrencyCode() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.ActualCurrencyCode
 		Get
 			Return CStr(Getter("ActualCurrencyCode"))
 		End Get
@@ -287,7 +287,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("ActualAmount")> _
-	Public Overridable Property ActualAmount() As Decimal
+	Public Overridable Property ActualAmount() As Decimal Implements CALNENIX.API.AccountingInfo.IARTransaction.ActualAmount
 		Get
 			Return CDec(Getter("ActualAmount"))
 		End Get
@@ -297,7 +297,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Base amount in base country.")> _
-	Public Overridable Property BaseAmount() As Decimal
+	Public Overridable Property BaseAmount() As Decimal Implements CALNENIX.API.AccountingInfo.IARTransaction.BaseAmount
 		Get
 			Return CDec(Getter("BaseAmount"))
 		End Get
@@ -311,7 +311,7 @@ Public Class ARTransaction
 	''' them as a pair.
 	''' </summary>
 	<System.ComponentModel.Description("Exchange rate used to convert between two different currencies. (for example 1:20) Xrate (exchange rate) is purchased with reference to the Base Currency. Exchange rate for payments is automatically calculated using defined table-based currency rates when customer is paying on overdue invoices and unpaid receipts.")> _
-	Public Overridable Property Xrate() As Decimal
+	Public Overridable Property Xrate() As Decimal Implements CALNENIX.API.AccountingInfo.IARTransaction.Xrate
 		Get
 			Return CDec(Getter("Xrate"))
 		End Get
@@ -321,7 +321,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Exchange rate date.")> _
-	Public Overridable Property XrateDate() As DateTime
+	Public Overridable Property XrateDate() As DateTime Implements CALNENIX.API.AccountingInfo.IARTransaction.XrateDate
 		Get
 			Return CDate(Getter("XrateDate"))
 		End Get
@@ -331,7 +331,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Comments")> _
-	Public Overridable Property Comments() As String
+	Public Overridable Property Comments() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.Comments
 		Get
 			Return CStr(Getter("Comments"))
 		End Get
@@ -341,7 +341,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Flag to indicate if posting has been completed or not.")> _
-	Public Overridable Property PostedFlag() As Boolean
+	Public Overridable Property PostedFlag() As Boolean Implements CALNENIX.API.AccountingInfo.IARTransaction.PostedFlag
 		Get
 			Return CBool(Getter("PostedFlag"))
 		End Get
@@ -351,7 +351,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Unique Identifier for Transactions processed through the General Ledger.")> _
-	Public Overridable Property GLTransactionNumber() As Long
+	Public Overridable Property GLTransactionNumber() As Long Implements CALNENIX.API.AccountingInfo.IARTransaction.GLTransactionNumber
 		Get
 			Return CLng(Getter("GLTransactionNumber"))
 		End Get
@@ -408,21 +408,21 @@ Public Class ARTransaction
 	''' and callers change their contents, not the reference.
 	''' </summary>
 	<System.ComponentModel.Description("Details")> _
-	Public Overridable ReadOnly Property Details() As CALNENIX.API.AccountingInfo.IARTransactionDetails
+	Public Overridable ReadOnly Property Details() As CALNENIX.API.AccountingInfo.IARTransactionDetails Implements CALNENIX.API.AccountingInfo.IARTransaction.Details
 		Get
 			Return CType(Getter("Details"), CALNENIX.API.AccountingInfo.IARTransactionDetails)
 		End Get
 	End Property
 
 	<System.ComponentModel.Description("Taxes")> _
-	Public Overridable ReadOnly Property Taxes() As CALNENIX.API.AccountingInfo.IARTransactionTaxes
+	Public Overridable ReadOnly Property Taxes() As CALNENIX.API.AccountingInfo.IARTransactionTaxes Implements CALNENIX.API.AccountingInfo.IARTransaction.Taxes
 		Get
 			Return CType(Getter("Taxes"), CALNENIX.API.AccountingInfo.IARTransactionTaxes)
 		End Get
 	End Property
 
 	<System.ComponentModel.Description("Receipt details associated with the Receipt Transaction.")> _
-	Public Overridable ReadOnly Property ReceiptInfo() As CALNENIX.API.AccountingInfo.IARReceipt
+	Public Overridable ReadOnly Property ReceiptInfo() As CALNENIX.API.AccountingInfo.IARReceipt Implements CALNENIX.API.AccountingInfo.IARTransaction.ReceiptInfo
 		Get
 			Return CType(Getter("ReceiptInfo"), CALNENIX.API.AccountingInfo.IARReceipt)
 		End Get
@@ -454,7 +454,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Currency Code of the Payment Amount.")> _
-	Public Overridable Property PaymentCurrencyCode() As String
+	Public Overridable Property PaymentCurrencyCode() As String Implements CALNENIX.API.AccountingInfo.IARTransaction.PaymentCurrencyCode
 		Get
 			Return CStr(Getter("PaymentCurrencyCode"))
 		End Get
@@ -464,7 +464,7 @@ Public Class ARTransaction
 	End Property
 
 	<System.ComponentModel.Description("Applied Payment Amount (in Payment Currency).")> _
-	Public Overridable Property PaymentAmount() As Decimal
+	Public Overridable Property PaymentAmount() As Decimal Implements CALNENIX.API.AccountingInfo.IARTransaction.PaymentAmount
 		Get
 			Return CDec(Getter("PaymentAmount"))
 		End Get
@@ -478,7 +478,7 @@ Public Class ARTransaction
 	''' currency. Keep all three consistent when one changes.
 	''' </summary>
 	<System.ComponentModel.Description("XRate of Payment to convert from the Payment Currency Code to an Actual Amount.")> _
-	Public Overridable Property PaymentXrate() As Decimal
+	Public Overridable Property PaymentXrate() As Decimal Implements CALNENIX.API.AccountingInfo.IARTransaction.PaymentXrate
 		Get
 			Return CDec(Getter("PaymentXrate"))
 		End Get

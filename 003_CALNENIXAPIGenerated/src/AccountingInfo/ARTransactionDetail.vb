@@ -161,7 +161,7 @@ Public Class ARTransactionDetail
     ''' </summary>
     <ParenthesizePropertyName(True), DisplayNameAttribute("Intercompany GL Currency")> _
     <BindingHintAttribute("{ ""targetListName"" : ""IntercompanyGLCurrencyList""}")> _
-    Public Property IntercompanyGLCurrencyString() As String
+    Public Property IntercompanyGLCurrencyString() As String Implements CALNENIX.API.AccountingInfo.IARTransactionDetail.IntercompanyGLCurrencyString
         Get
             ' The extra argument makes Getter return the code's text, which feeds the bound
             ' editor. The typed ICode stays on IntercompanyGLCurrency.
@@ -209,7 +209,7 @@ Public Class ARTransactionDetail
     ''' </summary>
     <ParenthesizePropertyName(True), DisplayNameAttribute("Consolidated GL Currency")> _
     <BindingHintAttribute("{ ""targetListName"" : ""ConsolidatedGLCurrencyList""}")> _
-    Public Property ConsolidatedGLCurrencyString() As String
+    Public Property ConsolidatedGLCurrencyString() As String Implements CALNENIX.API.AccountingInfo.IARTransactionDetail.ConsolidatedGLCurrencyString
         Get
             Return CType(Getter("ConsolidatedGLCurrency", True), String)
         End Get

@@ -111,7 +111,7 @@ Namespace AccountingInfo
         ''' returns and sets no flag here. DirectCast throws InvalidCastException if the created
         ''' object does not implement IARTransaction.
         ''' </summary>
-        Public Shadows Function CreateNew() As IARTransaction
+        Public Shadows Function CreateNew() As IARTransaction Implements CALNENIX.API.AccountingInfo.IARTransactions.CreateNew
             Dim o As IBusinessObject = MyBase.BaseCreateNew
             o.IsNewObjectFlag = True
             Return DirectCast(o, IARTransaction)

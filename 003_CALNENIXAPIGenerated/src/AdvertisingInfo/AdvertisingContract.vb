@@ -292,7 +292,7 @@ Namespace AdvertisingInfo
       End Set
     End Property
 
-    Public Property [ContractStatusCodeString] As String
+    Public Property [ContractStatusCodeString] As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContract.ContractStatusCodeString
       Get
         Return CType(Getter("ContractStatusCode", True), String)
       End Get
@@ -321,7 +321,7 @@ Namespace AdvertisingInfo
       End Set
     End Property
 
-    Public Property [RateStructureString] As String
+    Public Property [RateStructureString] As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContract.RateStructureString
       Get
         Return CType(Getter("RateStructure", True), String)
       End Get
@@ -339,7 +339,7 @@ Namespace AdvertisingInfo
       End Set
     End Property
 
-    Public Property [RateCodeString] As String
+    Public Property [RateCodeString] As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContract.RateCodeString
       Get
         Return CType(Getter("RateCode", True), String)
       End Get
@@ -384,7 +384,7 @@ Namespace AdvertisingInfo
       End Set
     End Property
 
-    Public Property [WebRateCodeString] As String
+    Public Property [WebRateCodeString] As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContract.WebRateCodeString
       Get
         Return CType(Getter("WebRateCode", True), String)
       End Get
@@ -644,7 +644,7 @@ Namespace AdvertisingInfo
       End Set
     End Property
 
-    Public Property [ContractBillAddressTypeCodeString] As String
+    Public Property [ContractBillAddressTypeCodeString] As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContract.ContractBillAddressTypeCodeString
       Get
         Return CType(Getter("ContractBillAddressTypeCode", True), String)
       End Get
@@ -750,7 +750,7 @@ Namespace AdvertisingInfo
       End Set
     End Property
 
-    Public Property [RateCardYearCodeString] As String
+    Public Property [RateCardYearCodeString] As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContract.RateCardYearCodeString
       Get
         Return CType(Getter("RateCardYearCode", True), String)
       End Get

@@ -92,7 +92,7 @@ Namespace AdvertisingInfo
    End Set
   End Property
 
-  Public Overridable Property OrderSalesRepCustomerId As Long
+  Public Overridable Property OrderSalesRepCustomerId As Long Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContractSalesRep.OrderSalesRepCustomerId
    Get
     Return CType(Getter("OrderSalesRepCustomerId"), Long)
    End Get
@@ -101,7 +101,7 @@ Namespace AdvertisingInfo
    End Set
   End Property
 
-  Public Overridable Property SalesRepMasterCustomerId As String
+  Public Overridable Property SalesRepMasterCustomerId As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContractSalesRep.SalesRepMasterCustomerId
    Get
     Return CType(Getter("SalesRepMasterCustomerId"), String)
    End Get
@@ -110,7 +110,7 @@ Namespace AdvertisingInfo
    End Set
   End Property
 
-  Public Overridable Property SalesRepSubCustomerId As Integer
+  Public Overridable Property SalesRepSubCustomerId As Integer Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContractSalesRep.SalesRepSubCustomerId
    Get
     Return CType(Getter("SalesRepSubCustomerId"), Integer)
    End Get
@@ -137,7 +137,7 @@ Namespace AdvertisingInfo
    End Set
   End Property
 
-  Public Overridable Property Comments As String
+  Public Overridable Property Comments As String Implements CALNENIX.API.AdvertisingInfo.IAdvertisingContractSalesRep.Comments
    Get
     Return CType(Getter("Comments"), String)
    End Get

@@ -145,7 +145,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLCloseDate" "date" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property GLCloseDate() As Date
+        Public Overridable Property GLCloseDate() As Date Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLCloseDate
             Get
                 ' If Getter returns Nothing, CType gives Date.MinValue rather than an empty value.
                 ' Callers must treat that value as "no close date".
@@ -189,7 +189,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'TaxCalcLevelCode' property.")>
-        Public Property TaxCalcLevelCodeString() As String
+        Public Property TaxCalcLevelCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.TaxCalcLevelCodeString
             Get
                 Return CType(Getter("TaxCalcLevelCode", True), String)
             End Get
@@ -217,7 +217,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'DefaultCreditTerms' property.")>
-        Public Property DefaultCreditTermsString() As String
+        Public Property DefaultCreditTermsString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.DefaultCreditTermsString
             Get
                 Return CType(Getter("DefaultCreditTerms", True), String)
             End Get
@@ -466,7 +466,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "CurrencyCode" "CALNENIX.API.Core.ICode" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property CurrencyCode() As CALNENIX.API.Core.ICode
+        Public Overridable Property CurrencyCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.CurrencyCode
             Get
                 Return CType(Getter("CurrencyCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -476,7 +476,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'CurrencyCode' property.")>
-        Public Property CurrencyCodeString() As String
+        Public Property CurrencyCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.CurrencyCodeString
             Get
                 Return CType(Getter("CurrencyCode", True), String)
             End Get
@@ -503,7 +503,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'DefaultCountryCode' property.")>
-        Public Property DefaultCountryCodeString() As String
+        Public Property DefaultCountryCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.DefaultCountryCodeString
             Get
                 Return CType(Getter("DefaultCountryCode", True), String)
             End Get

@@ -124,7 +124,7 @@ Public Class CertificationRequirementDetail
     ''' String form of RequirementTypeCode for callers that bind or assign raw code values; it is
     ''' not part of ICertificationRequirementDetail and is not Overridable.
     ''' </summary>
-    Public Property RequirementTypeCodeString As String
+    Public Property RequirementTypeCodeString As String Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetail.RequirementTypeCodeString
         Get
             ' The second argument True makes Getter return the stored code string, which is cast
             ' to String here, while the one-argument call is cast to ICode.
@@ -293,7 +293,7 @@ Public Class CertificationRequirementDetail
         End Set
     End Property
 
-    Public Property RequirementMetCodeString As String
+    Public Property RequirementMetCodeString As String Implements CALNENIX.API.CertificationInfo.ICertificationRequirementDetail.RequirementMetCodeString
         Get
             Return CType(Getter("RequirementMetCode", True), String)
         End Get

@@ -107,7 +107,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property CommTypeCodeString() As String
+        Public Property CommTypeCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerCommunication.CommTypeCodeString
             Get
                 ' This is backed by the same field as CommTypeCode, because the setter writes
                 ' through CommTypeCode. Changing either one changes both.

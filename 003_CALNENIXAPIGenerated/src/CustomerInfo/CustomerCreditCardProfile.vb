@@ -108,7 +108,7 @@ Public Overridable Property PaymentHandler() As ICode Implements ICustomerCredit
 	End Set
 End Property
 
-Public Property PaymentHandlerString() As String
+Public Property PaymentHandlerString() As String Implements CALNENIX.API.CustomerInfo.ICustomerCreditCardProfile.PaymentHandlerString
 	Get
 		' The extra True argument asks Getter for the field in a form this code casts to String,
 		' unlike the typed PaymentHandler getter, which casts the same field to ICode.
@@ -257,7 +257,7 @@ Public Overridable Property CCCountryCode() As ICode Implements ICustomerCreditC
 	End Set
 End Property
 
-Public Property CCCountryCodeString() As String
+Public Property CCCountryCodeString() As String Implements CALNENIX.API.CustomerInfo.ICustomerCreditCardProfile.CCCountryCodeString
 	Get
 		Return CType(Getter("CCCountryCode", true),String)
 	End Get

@@ -101,7 +101,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property CreditTermsCodeString As String
+        Public Property CreditTermsCodeString As String Implements CALNENIX.API.CustomerInfo.ICustomerCreditInfo.CreditTermsCodeString
             Get
                 ' Reads the same "CreditTermsCode" field as the ICode property, so both views
                 ' always reflect one stored value.
@@ -133,7 +133,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property CreditStatusCodeString As String
+        Public Property CreditStatusCodeString As String Implements CALNENIX.API.CustomerInfo.ICustomerCreditInfo.CreditStatusCodeString
             Get
                 Return Me.Getter(Of String)("CreditStatusCode", True)
             End Get

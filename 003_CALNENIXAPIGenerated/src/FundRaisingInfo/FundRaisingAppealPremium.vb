@@ -257,7 +257,7 @@ Namespace FundRaisingInfo
 		''' <summary>
 		''' Rate Structure
 		''' </summary>
-		Public Property RateStructureString() As String
+		Public Property RateStructureString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingAppealPremium.RateStructureString
 		Get
 			' Reads the same field as RateStructure, returned as its string form rather than as an
 			' ICode.
@@ -287,7 +287,7 @@ Namespace FundRaisingInfo
 		''' <summary>
 		''' Rate code
 		''' </summary>
-		Public Property RateCodeString() As String
+		Public Property RateCodeString() As String Implements CALNENIX.API.FundRaisingInfo.IFundRaisingAppealPremium.RateCodeString
 		Get
 			Return CStr(Getter("RateCode", True))
 		End Get

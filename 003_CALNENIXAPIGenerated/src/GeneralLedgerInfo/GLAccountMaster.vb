@@ -194,7 +194,7 @@ Namespace GeneralLedgerInfo
 			End Set
 		End Property
 
-		Public Property CompanyNumberString() As String 
+		Public Property CompanyNumberString() As String Implements CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster.CompanyNumberString 
 			Get
 				Return CStr(Getter("CompanyNumber", True))
 			End Get

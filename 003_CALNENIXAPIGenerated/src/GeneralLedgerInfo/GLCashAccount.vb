@@ -229,7 +229,7 @@ Public Class GLCashAccount
 			Setter("CurrencyCode", Value)
 		End Set
 	End Property
-	Public Property CurrencyCodeString() As String
+	Public Property CurrencyCodeString() As String Implements CALNENIX.API.GeneralLedgerInfo.IGLCashAccount.CurrencyCodeString
 		Get
 			Return CType(Getter("CurrencyCode", True), String)
 		End Get

@@ -107,7 +107,7 @@ Namespace GeneralLedgerInfo
             End Set
         End Property
 
-        Public Property CompanyNumberString As String
+        Public Property CompanyNumberString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLIntercompanyAccount.CompanyNumberString
             Get
                 ' The True flag asks Getter for the code's string form rather than the code
                 ' object.
@@ -129,7 +129,7 @@ Namespace GeneralLedgerInfo
             End Set
         End Property
 
-        Public Property DebitAccountString As String
+        Public Property DebitAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLIntercompanyAccount.DebitAccountString
             Get
                 Return Getter("DebitAccount", True)
             End Get
@@ -148,7 +148,7 @@ Namespace GeneralLedgerInfo
             End Set
         End Property
 
-        Public Property CreditAccountString As String
+        Public Property CreditAccountString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLIntercompanyAccount.CreditAccountString
             Get
                 Return Getter("CreditAccount", True)
             End Get

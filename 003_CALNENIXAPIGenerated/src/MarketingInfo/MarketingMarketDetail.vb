@@ -162,7 +162,7 @@ Public Class MarketingMarketDetail
     ''' This property is not part of IMarketingMarketDetail. The setter needs Subsystem to be
     ''' non-Nothing, because it resolves the text through the current code's List.
     ''' </summary>
-    Public Property SubsystemString() As String
+    Public Property SubsystemString() As String Implements CALNENIX.API.MarketingInfo.IMarketingMarketDetail.SubsystemString
         Get
             Return CStr(Getter("Subsystem", True))
         End Get

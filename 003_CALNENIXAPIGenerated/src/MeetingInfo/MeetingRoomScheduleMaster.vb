@@ -674,7 +674,7 @@ Public Class MeetingRoomScheduleMaster
             Me.Setter("FacilityRoomID", Value)
         End Set
     End Property
-    Public Property FacilityRoomIDString As String
+    Public Property FacilityRoomIDString As String Implements CALNENIX.API.MeetingInfo.IMeetingRoomScheduleMaster.FacilityRoomIDString
         Get
             ' This call differs from the ICode getter above only by the extra True argument to
             ' Getter. The result is returned without an explicit conversion to String.

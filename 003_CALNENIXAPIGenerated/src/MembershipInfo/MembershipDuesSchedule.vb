@@ -99,7 +99,7 @@ Public Class MembershipDuesSchedule
             Setter("BasisCategoryCode", Value)
         End Set
     End Property
-    Public Property BasisCategoryCodeString As String
+    Public Property BasisCategoryCodeString As String Implements CALNENIX.API.MembershipInfo.IMembershipDuesSchedule.BasisCategoryCodeString
         Get
             Return CStr(Getter("BasisCategoryCode", True))
         End Get
@@ -118,7 +118,7 @@ Public Class MembershipDuesSchedule
             Setter("BasisTypeCode", Value)
         End Set
     End Property
-    Public Property BasisTypeCodeString As String
+    Public Property BasisTypeCodeString As String Implements CALNENIX.API.MembershipInfo.IMembershipDuesSchedule.BasisTypeCodeString
         Get
             Return CStr(Getter("BasisTypeCode", True))
         End Get
@@ -156,7 +156,7 @@ Public Class MembershipDuesSchedule
             Setter("ScheduleApproachCode", Value)
         End Set
     End Property
-    Public Property ScheduleApproachCodeString As String
+    Public Property ScheduleApproachCodeString As String Implements CALNENIX.API.MembershipInfo.IMembershipDuesSchedule.ScheduleApproachCodeString
         Get
             Return CStr(Getter("ScheduleApproachCode", True))
         End Get

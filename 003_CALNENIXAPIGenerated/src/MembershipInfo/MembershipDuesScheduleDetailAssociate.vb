@@ -91,7 +91,7 @@ End Property
 End Property
 
 
-Public Property AssociateClassCodeString() As String 
+Public Property AssociateClassCodeString() As String Implements CALNENIX.API.MembershipInfo.IMembershipDuesScheduleDetailAssociate.AssociateClassCodeString 
     Get 
         ' Reads the same "AssociateClassCode" field as a string. It has no BindableAttribute, so
         ' PropertyDescriptors leaves it out.
@@ -151,7 +151,7 @@ End Property
 End Property
 
 
-Public Property CACRateStructureString() As String 
+Public Property CACRateStructureString() As String Implements CALNENIX.API.MembershipInfo.IMembershipDuesScheduleDetailAssociate.CACRateStructureString 
     Get 
         Return Getter(Of String)("CACRateStructure", true)
     End Get

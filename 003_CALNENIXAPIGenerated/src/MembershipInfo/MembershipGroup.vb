@@ -106,7 +106,7 @@ Namespace MembershipInfo
                 Setter("ProrationIntervalCode", Value)
             End Set
         End Property
-        Public Property ProrationIntervalCodeString() As String
+        Public Property ProrationIntervalCodeString() As String Implements CALNENIX.API.MembershipInfo.IMembershipGroup.ProrationIntervalCodeString
             Get
                 ' This reads the same field as ProrationIntervalCode, but the extra True argument
                 ' makes Getter return a value that is cast to String instead of ICode.

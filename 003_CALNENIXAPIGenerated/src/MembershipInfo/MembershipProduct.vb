@@ -77,7 +77,7 @@ Namespace MembershipInfo
         End Set
       End Property
 
-      Public Property MemberGroupString As String
+      Public Property MemberGroupString As String Implements CALNENIX.API.MembershipInfo.IMembershipProduct.MemberGroupString
         Get
           ' This reads the same stored field as MemberGroup, with the extra True argument. Both
           ' properties must therefore stay in step on the one name "MemberGroup".
@@ -140,7 +140,7 @@ Namespace MembershipInfo
         End Set
       End Property
 
-      Public Property DefaultEndMaskString As String
+      Public Property DefaultEndMaskString As String Implements CALNENIX.API.MembershipInfo.IMembershipProduct.DefaultEndMaskString
         Get
           Return Getter("DefaultEndMask", True)
         End Get
@@ -263,7 +263,7 @@ Namespace MembershipInfo
         End Set
       End Property
 
-      Public Property DefaultStartMaskString As String
+      Public Property DefaultStartMaskString As String Implements CALNENIX.API.MembershipInfo.IMembershipProduct.DefaultStartMaskString
         Get
           Return Getter("DefaultStartMask", True)
         End Get
@@ -398,7 +398,7 @@ Namespace MembershipInfo
         End Set
       End Property
 
-      Public Property AssociateClassCodeString As String
+      Public Property AssociateClassCodeString As String Implements CALNENIX.API.MembershipInfo.IMembershipProduct.AssociateClassCodeString
         Get
           Return Getter("AssociateClassCode", True)
         End Get

@@ -118,7 +118,7 @@ Partial Public Class OrderDetail
     ''' property, with True as Getter's second argument. No separate text is stored, so the two
     ''' views cannot drift apart. If the key above changes, this one must change with it.
     ''' </summary>
-    Public Property TaxCategoryCodeString As String
+    Public Property TaxCategoryCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.TaxCategoryCodeString
         Get
             ' This bypasses Me.TaxCategoryCode, so an override of the ICode getter does not change
             ' what this property returns.
@@ -145,7 +145,7 @@ Partial Public Class OrderDetail
     ''' This is the text view of VATCategoryCode. It shares its key and its override behaviour in
     ''' the same way as TaxCategoryCodeString.
     ''' </summary>
-    Public Property VATCategoryCodeString As String
+    Public Property VATCategoryCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.VATCategoryCodeString
         Get
             Return Getter("VATCategoryCode", True)
         End Get
@@ -185,7 +185,7 @@ Partial Public Class OrderDetail
     ''' This is the text view of ShipViaCode. It follows the same key-sharing and override rules as
     ''' TaxCategoryCodeString.
     ''' </summary>
-    Public Property ShipViaCodeString As String
+    Public Property ShipViaCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipViaCodeString
         Get
             Return Getter("ShipViaCode", True)
         End Get
@@ -431,7 +431,7 @@ Partial Public Class OrderDetail
     ''' This is the text view of RecognitionStatusCode. It follows the same key-sharing and override
     ''' rules as TaxCategoryCodeString.
     ''' </summary>
-    Public Property RecognitionStatusCodeString As String
+    Public Property RecognitionStatusCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.RecognitionStatusCodeString
         Get
             Return Getter("RecognitionStatusCode", True)
         End Get
@@ -729,7 +729,7 @@ Partial Public Class OrderDetail
     ''' This is the text view of PayFrequencyCode. It follows the same key-sharing and override
     ''' rules as TaxCategoryCodeString.
     ''' </summary>
-    Public Property PayFrequencyCodeString As String
+    Public Property PayFrequencyCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.PayFrequencyCodeString
         Get
             Return Getter("PayFrequencyCode", True)
         End Get
@@ -751,7 +751,7 @@ Partial Public Class OrderDetail
     ''' This is the text view of AutoPayMethodCode. It follows the same key-sharing and override
     ''' rules as TaxCategoryCodeString.
     ''' </summary>
-    Public Property AutoPayMethodCodeString As String
+    Public Property AutoPayMethodCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.AutoPayMethodCodeString
         Get
             Return Getter("AutoPayMethodCode", True)
         End Get

@@ -344,7 +344,7 @@ Partial Public Class OrderDetail
     ''' This property is neither Overridable nor part of IOrderDetail, so callers reach it only
     ''' through the concrete OrderDetail type.
     ''' </summary>
-    Public Property RateStructureString As String
+    Public Property RateStructureString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.RateStructureString
 
         Get
             ' Reads the "RateStructure" slot directly, passing True to Getter. An override of
@@ -372,7 +372,7 @@ Partial Public Class OrderDetail
         End Get
     End Property
 
-    Public Property RateCodeString As String
+    Public Property RateCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.RateCodeString
 
         Get
             ' Reads the "RateCode" slot directly, so an override of RateCode's Get is not used
@@ -603,7 +603,7 @@ Partial Public Class OrderDetail
         End Get
     End Property
 
-    Public Property WarehouseIdString As String
+    Public Property WarehouseIdString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.WarehouseIdString
 
         Get
             ' Reads the "WarehouseId" slot directly, so an override of WarehouseId's Get is not

@@ -103,7 +103,7 @@ Namespace OrderInfo
         ''' This property has no Implements clause, so it is not part of IOrderDetail. Callers typed
         ''' as the interface cannot see it; only code holding an OrderDetail or a subclass can.
         ''' </summary>
-        Public Overridable Property RequiresDiscountCalculation() As Boolean
+        Public Overridable Property RequiresDiscountCalculation() As Boolean Implements CALNENIX.API.OrderInfo.IOrderDetail.RequiresDiscountCalculation
             Get
                 Return Getter("RequiresDiscountCalculation")
             End Get

@@ -311,7 +311,7 @@ Namespace OrderInfo
 
 #Region "OrderNumber"
 
-        Public Overridable Property OrderNumber As String
+        Public Overridable Property OrderNumber As String Implements CALNENIX.API.OrderInfo.IOrderDetail.OrderNumber
             Get
                 ' CStr turns Nothing into Nothing, not String.Empty, and throws
                 ' InvalidCastException on DBNull.Value. Test with String.IsNullOrEmpty when the
@@ -329,7 +329,7 @@ Namespace OrderInfo
 
 #Region "OrderLineNumber"
 
-        Public Overridable Property OrderLineNumber As Integer
+        Public Overridable Property OrderLineNumber As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.OrderLineNumber
             Get
                 ' CInt turns Nothing into 0, so an unset line number reads as 0, and it throws
                 ' InvalidCastException on DBNull.Value.
@@ -344,7 +344,7 @@ Namespace OrderInfo
 
 #Region "OrderDate"
 
-        Public Overridable Property OrderDate As Date
+        Public Overridable Property OrderDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.OrderDate
             Get
                 ' CDate turns Nothing into Date.MinValue. The other Date columns below follow the
                 ' same rule.
@@ -359,7 +359,7 @@ Namespace OrderInfo
 
 #Region "ProductId"
 
-        Public Overridable Property ProductId As Long
+        Public Overridable Property ProductId As Long Implements CALNENIX.API.OrderInfo.IOrderDetail.ProductId
             Get
                 ' CLng turns Nothing into 0, so an unset ProductId cannot be told apart from an
                 ' explicit 0.
@@ -374,7 +374,7 @@ Namespace OrderInfo
 
 #Region "OrganizationId"
 
-        Public Overridable Property OrganizationId As String
+        Public Overridable Property OrganizationId As String Implements CALNENIX.API.OrderInfo.IOrderDetail.OrganizationId
             Get
                 Return CStr(Getter("OrganizationId"))
             End Get
@@ -387,7 +387,7 @@ Namespace OrderInfo
 
 #Region "OrganizationUnitId"
 
-        Public Overridable Property OrganizationUnitId As String
+        Public Overridable Property OrganizationUnitId As String Implements CALNENIX.API.OrderInfo.IOrderDetail.OrganizationUnitId
             Get
                 Return CStr(Getter("OrganizationUnitId"))
             End Get
@@ -400,7 +400,7 @@ Namespace OrderInfo
 
 #Region "ParentProduct"
 
-        Public Overridable Property ParentProduct As String
+        Public Overridable Property ParentProduct As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ParentProduct
             Get
                 Return CStr(Getter("ParentProduct"))
             End Get
@@ -413,7 +413,7 @@ Namespace OrderInfo
 
 #Region "ProductCode"
 
-        Public Overridable Property ProductCode As String
+        Public Overridable Property ProductCode As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ProductCode
             Get
                 Return CStr(Getter("ProductCode"))
             End Get
@@ -426,7 +426,7 @@ Namespace OrderInfo
 
 #Region "Subsystem"
 
-        Public Overridable Property Subsystem As String
+        Public Overridable Property Subsystem As String Implements CALNENIX.API.OrderInfo.IOrderDetail.Subsystem
             Get
                 Return CStr(Getter("Subsystem"))
             End Get
@@ -439,7 +439,7 @@ Namespace OrderInfo
 
 #Region "ProductTypeCode"
 
-        Public Overridable Property ProductTypeCode As CALNENIX.API.Core.ICode
+        Public Overridable Property ProductTypeCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.ProductTypeCode
             Get
                 ' CType lets Nothing pass through unchanged. Any value that is not an ICode throws
                 ' InvalidCastException.
@@ -454,7 +454,7 @@ Namespace OrderInfo
         ''' This is the text view of the same column. It reads through the two-argument Getter form
         ''' instead of converting the ICode.
         ''' </summary>
-        Public Property ProductTypeCodeString As String
+        Public Property ProductTypeCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ProductTypeCodeString
             Get
                 Return Getter("ProductTypeCode", True)
             End Get
@@ -471,7 +471,7 @@ Namespace OrderInfo
 
 #Region "RelatedLineNumber"
 
-        Public Overridable Property RelatedLineNumber As Integer
+        Public Overridable Property RelatedLineNumber As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.RelatedLineNumber
             Get
                 Return CInt(Getter("RelatedLineNumber"))
             End Get
@@ -484,7 +484,7 @@ Namespace OrderInfo
 
 #Region "OriginalOrderLineNumber"
 
-        Public Overridable Property OriginalOrderLineNumber As Integer
+        Public Overridable Property OriginalOrderLineNumber As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.OriginalOrderLineNumber
             Get
                 Return CInt(Getter("OriginalOrderLineNumber"))
             End Get
@@ -497,7 +497,7 @@ Namespace OrderInfo
 
 #Region "LineLevel"
 
-        Public Overridable Property LineLevel As Integer
+        Public Overridable Property LineLevel As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.LineLevel
             Get
                 Return CInt(Getter("LineLevel"))
             End Get
@@ -510,7 +510,7 @@ Namespace OrderInfo
 
 #Region "InvoiceNumber"
 
-        Public Overridable Property InvoiceNumber As String
+        Public Overridable Property InvoiceNumber As String Implements CALNENIX.API.OrderInfo.IOrderDetail.InvoiceNumber
             Get
                 Return CStr(Getter("InvoiceNumber"))
             End Get
@@ -523,7 +523,7 @@ Namespace OrderInfo
 
 #Region "InvoiceDate"
 
-        Public Overridable Property InvoiceDate As Date
+        Public Overridable Property InvoiceDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.InvoiceDate
             Get
                 Return CDate(Getter("InvoiceDate"))
             End Get
@@ -536,7 +536,7 @@ Namespace OrderInfo
 
 #Region "Batch"
 
-        Public Overridable Property Batch As String
+        Public Overridable Property Batch As String Implements CALNENIX.API.OrderInfo.IOrderDetail.Batch
             Get
                 Return CStr(Getter("Batch"))
             End Get
@@ -549,7 +549,7 @@ Namespace OrderInfo
 
 #Region "DueDate"
 
-        Public Overridable Property DueDate As Date
+        Public Overridable Property DueDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.DueDate
             Get
                 Return CDate(Getter("DueDate"))
             End Get
@@ -562,7 +562,7 @@ Namespace OrderInfo
 
 #Region "PackageFlag"
 
-        Public Overridable Property PackageFlag As Boolean
+        Public Overridable Property PackageFlag As Boolean Implements CALNENIX.API.OrderInfo.IOrderDetail.PackageFlag
             Get
                 ' CBool turns Nothing into False, so an unset flag reads as not packaged.
                 Return CBool(Getter("PackageFlag"))
@@ -576,7 +576,7 @@ Namespace OrderInfo
 
 #Region "PackageProductId"
 
-        Public Overridable Property PackageProductId As Long
+        Public Overridable Property PackageProductId As Long Implements CALNENIX.API.OrderInfo.IOrderDetail.PackageProductId
             Get
                 Return CLng(Getter("PackageProductId"))
             End Get
@@ -589,7 +589,7 @@ Namespace OrderInfo
 
 #Region "PricingCurrencyCode"
 
-        Public Overridable Property PricingCurrencyCode As String
+        Public Overridable Property PricingCurrencyCode As String Implements CALNENIX.API.OrderInfo.IOrderDetail.PricingCurrencyCode
             Get
                 Return CStr(Getter("PricingCurrencyCode"))
             End Get
@@ -602,7 +602,7 @@ Namespace OrderInfo
 
 #Region "PriceBeginDate"
 
-        Public Overridable Property PriceBeginDate As Date
+        Public Overridable Property PriceBeginDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.PriceBeginDate
             Get
                 Return CDate(Getter("PriceBeginDate"))
             End Get
@@ -615,7 +615,7 @@ Namespace OrderInfo
 
 #Region "LineStatusCode"
 
-        Public Overridable Property LineStatusCode As CALNENIX.API.Core.ICode
+        Public Overridable Property LineStatusCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusCode
             Get
                 Return CType(Getter("LineStatusCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -624,7 +624,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property LineStatusCodeString As String
+        Public Property LineStatusCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusCodeString
             Get
                 Return Getter("LineStatusCode", True)
             End Get
@@ -639,7 +639,7 @@ Namespace OrderInfo
 
 #Region "LineStatusDate"
 
-        Public Overridable Property LineStatusDate As Date
+        Public Overridable Property LineStatusDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusDate
             Get
                 Return CDate(Getter("LineStatusDate"))
             End Get
@@ -652,7 +652,7 @@ Namespace OrderInfo
 
 #Region "LineStatusReasonCode"
 
-        Public Overridable Property LineStatusReasonCode As CALNENIX.API.Core.ICode
+        Public Overridable Property LineStatusReasonCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusReasonCode
             Get
                 Return CType(Getter("LineStatusReasonCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -661,7 +661,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property LineStatusReasonCodeString As String
+        Public Property LineStatusReasonCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusReasonCodeString
             Get
                 Return Getter("LineStatusReasonCode", True)
             End Get
@@ -676,7 +676,7 @@ Namespace OrderInfo
 
 #Region "PayPriority"
 
-        Public Overridable Property PayPriority As Integer
+        Public Overridable Property PayPriority As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.PayPriority
             Get
                 Return CInt(Getter("PayPriority"))
             End Get
@@ -689,7 +689,7 @@ Namespace OrderInfo
 
 #Region "ShipMasterCustomerId"
 
-        Public Overridable Property ShipMasterCustomerId As String
+        Public Overridable Property ShipMasterCustomerId As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipMasterCustomerId
             Get
                 Return CStr(Getter("ShipMasterCustomerId"))
             End Get
@@ -702,7 +702,7 @@ Namespace OrderInfo
 
 #Region "ShipSubCustomerId"
 
-        Public Overridable Property ShipSubCustomerId As Integer
+        Public Overridable Property ShipSubCustomerId As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipSubCustomerId
             Get
                 Return CInt(Getter("ShipSubCustomerId"))
             End Get
@@ -715,7 +715,7 @@ Namespace OrderInfo
 
 #Region "ShipAddressId"
 
-        Public Overridable Property ShipAddressId As Long
+        Public Overridable Property ShipAddressId As Long Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipAddressId
             Get
                 Return CLng(Getter("ShipAddressId"))
             End Get
@@ -728,7 +728,7 @@ Namespace OrderInfo
 
 #Region "ShipAddressTypeCode"
 
-        Public Overridable Property ShipAddressTypeCode As CALNENIX.API.Core.ICode
+        Public Overridable Property ShipAddressTypeCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipAddressTypeCode
             Get
                 Return CType(Getter("ShipAddressTypeCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -737,7 +737,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property ShipAddressTypeCodeString As String
+        Public Property ShipAddressTypeCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipAddressTypeCodeString
             Get
                 Return Getter("ShipAddressTypeCode", True)
             End Get
@@ -752,7 +752,7 @@ Namespace OrderInfo
 
 #Region "AgencyReference"
 
-        Public Overridable Property AgencyReference As String
+        Public Overridable Property AgencyReference As String Implements CALNENIX.API.OrderInfo.IOrderDetail.AgencyReference
             Get
                 Return CStr(Getter("AgencyReference"))
             End Get
@@ -765,7 +765,7 @@ Namespace OrderInfo
 
 #Region "FulfillStatusCode"
 
-        Public Overridable Property FulfillStatusCode As CALNENIX.API.Core.ICode
+        Public Overridable Property FulfillStatusCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.FulfillStatusCode
             Get
                 Return CType(Getter("FulfillStatusCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -774,7 +774,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property FulfillStatusCodeString As String
+        Public Property FulfillStatusCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.FulfillStatusCodeString
             Get
                 Return Getter("FulfillStatusCode", True)
             End Get
@@ -789,7 +789,7 @@ Namespace OrderInfo
 
 #Region "FulfillDate"
 
-        Public Overridable Property FulfillDate As Date
+        Public Overridable Property FulfillDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.FulfillDate
             Get
                 Return CDate(Getter("FulfillDate"))
             End Get
@@ -802,7 +802,7 @@ Namespace OrderInfo
 
 #Region "RequestedQuantity"
 
-        Public Overridable Property RequestedQuantity As Long
+        Public Overridable Property RequestedQuantity As Long Implements CALNENIX.API.OrderInfo.IOrderDetail.RequestedQuantity
             Get
                 ' RequestedQuantity is a Long, while _ComponentQuantity and _AvailableQuantity are
                 ' Integer. Copying it into them with CInt throws OverflowException above

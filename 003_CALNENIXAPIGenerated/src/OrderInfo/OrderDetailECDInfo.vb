@@ -231,7 +231,7 @@ Friend _NumberOfDownloadsPurchased As Long
   System.ComponentModel.Bindable(True),  _
   System.ComponentModel.DisplayName("Status"),  _
   System.ComponentModel.Description("Status")>  _
-  Public Property StatusString() As String
+  Public Property StatusString() As String Implements CALNENIX.API.OrderInfo.IOrderDetailECDInfo.StatusString
     Get
       ' This reads the same "Status" field that Status wraps, so both properties always reflect
       ' one stored value.

@@ -508,7 +508,7 @@ Public Class OrderFundRaisingDetail
             Me.Setter("TributeTypeCode", Value)
         End Set
     End Property
-    Public Property TributeTypeCodeString As String
+    Public Property TributeTypeCodeString As String Implements CALNENIX.API.OrderInfo.IOrderFundRaisingDetail.TributeTypeCodeString
         Get
             ' Same pattern as PlanTypeCodeString, for the TributeTypeCode field.
             Return CStr(Me.Getter("TributeTypeCode", True))

@@ -100,7 +100,7 @@ Namespace OrderInfo
         ''' Hidden from property grids so only the typed code property is shown there.
         ''' </summary>
         <Browsable(False)>
-        Public Property AssociateClassCodeString As String
+        Public Property AssociateClassCodeString As String Implements CALNENIX.API.OrderInfo.IOrderMembershipAssociate.AssociateClassCodeString
             Get
                 ' Reads the same field as AssociateClassCode but with the extra flag, returned as
                 ' the plain string this property exposes.
@@ -178,7 +178,7 @@ Namespace OrderInfo
             End Set
         End Property
         <Browsable(False)>
-        Public Property AssociateStatusCodeString As String
+        Public Property AssociateStatusCodeString As String Implements CALNENIX.API.OrderInfo.IOrderMembershipAssociate.AssociateStatusCodeString
             Get
                 Return Getter("AssociateStatusCode", True)
             End Get

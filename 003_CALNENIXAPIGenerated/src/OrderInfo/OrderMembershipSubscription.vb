@@ -143,7 +143,7 @@ Namespace OrderInfo
         ''' SubRateStructure, so both views always hold one value. It is hidden from property grids
         ''' and left out of the sorted descriptor list.
         ''' </summary>
-        <Browsable(False)> Public Property [SubRateStructureString]() As System.String
+        <Browsable(False)> Public Property [SubRateStructureString]() As System.String Implements CALNENIX.API.OrderInfo.IOrderMembershipSubscription.SubRateStructureString
             Get
                 Return Me.Getter(Of System.String)("SubRateStructure", True)
             End Get
@@ -161,7 +161,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        <Browsable(False)> Public Property [SubRateCodeString]() As System.String
+        <Browsable(False)> Public Property [SubRateCodeString]() As System.String Implements CALNENIX.API.OrderInfo.IOrderMembershipSubscription.SubRateCodeString
             Get
                 Return Me.Getter(Of System.String)("SubRateCode", True)
             End Get
@@ -190,7 +190,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        <Browsable(False)> Public Property [AddressTypeCodeString]() As System.String
+        <Browsable(False)> Public Property [AddressTypeCodeString]() As System.String Implements CALNENIX.API.OrderInfo.IOrderMembershipSubscription.AddressTypeCodeString
             Get
                 Return Me.Getter(Of System.String)("AddressTypeCode", True)
             End Get
@@ -281,7 +281,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        <Browsable(False)> Public Property [ShipViaCodeString]() As System.String
+        <Browsable(False)> Public Property [ShipViaCodeString]() As System.String Implements CALNENIX.API.OrderInfo.IOrderMembershipSubscription.ShipViaCodeString
             Get
                 Return Me.Getter(Of System.String)("ShipViaCode", True)
             End Get
@@ -376,7 +376,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        <Browsable(False)> Public Property [TransferPrintDigitalCodeString]() As System.String
+        <Browsable(False)> Public Property [TransferPrintDigitalCodeString]() As System.String Implements CALNENIX.API.OrderInfo.IOrderMembershipSubscription.TransferPrintDigitalCodeString
             Get
                 Return Me.Getter(Of System.String)("TransferPrintDigitalCode", True)
             End Get

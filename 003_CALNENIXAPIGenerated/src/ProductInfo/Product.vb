@@ -282,7 +282,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductTypeCodeString() As String
+        Public Property ProductTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.ProductTypeCodeString
             Get
                 ' Passing True to Getter reads the same stored field as ProductTypeCode, but cast
                 ' to String instead of ICode. This property and the ICode property must use the
@@ -308,7 +308,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property PricingMethodCodeString() As String
+        Public Property PricingMethodCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.PricingMethodCodeString
             Get
                 Return CType(Me.Getter("PricingMethodCode", True), String)
             End Get
@@ -339,7 +339,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductClassCodeString() As String
+        Public Property ProductClassCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.ProductClassCodeString
             Get
                 Return CType(Me.Getter("ProductClassCode", True), String)
             End Get
@@ -359,7 +359,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property ProductStatusCodeString() As String
+        Public Property ProductStatusCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.ProductStatusCodeString
             Get
                 Return CType(Me.Getter("ProductStatusCode", True), String)
             End Get
@@ -780,7 +780,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property PackageSelectionTypeCodeString() As String
+        Public Property PackageSelectionTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.PackageSelectionTypeCodeString
             Get
                 Return CType(Me.Getter("PackageSelectionTypeCode", True), String)
             End Get
@@ -1048,7 +1048,7 @@ Namespace ProductInfo
         End Property
 
 
-        Public Overridable ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
+        Public Overridable ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup Implements CALNENIX.API.ProductInfo.IProduct.MemberGroup
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("MemberGroup"), CALNENIX.API.MembershipInfo.IMembershipGroup)
@@ -1112,7 +1112,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property SubsystemString() As String
+        Public Property SubsystemString() As String Implements CALNENIX.API.ProductInfo.IProduct.SubsystemString
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Me.Getter("Subsystem", True), String)
@@ -1194,7 +1194,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property AppealString() As String
+        Public Property AppealString() As String Implements CALNENIX.API.ProductInfo.IProduct.AppealString
             Get
                 Return CType(Me.Getter("Appeal", True), String)
             End Get
@@ -1213,7 +1213,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property CampaignString() As String
+        Public Property CampaignString() As String Implements CALNENIX.API.ProductInfo.IProduct.CampaignString
             Get
                 Return CType(Me.Getter("Campaign", True), String)
             End Get
@@ -1233,7 +1233,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property FundString() As String
+        Public Property FundString() As String Implements CALNENIX.API.ProductInfo.IProduct.FundString
             Get
                 Return CType(Me.Getter("Fund", True), String)
             End Get
@@ -1463,7 +1463,7 @@ Namespace ProductInfo
         End Property
 
 
-        Public Overridable ReadOnly Property Transcript() As ITranscriptProduct
+        Public Overridable ReadOnly Property Transcript() As ITranscriptProduct Implements CALNENIX.API.ProductInfo.IProduct.Transcript
             Get
                 ' Not part of IProduct: reachable only through the Product type.
                 Return CType(Getter("Transcript"), ITranscriptProduct)
@@ -1685,7 +1685,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property CurrencyLockCodeString() As String
+        Public Property CurrencyLockCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.CurrencyLockCodeString
             Get
                 Return CType(Me.Getter("CurrencyLockCode", True), String)
             End Get
@@ -1919,7 +1919,7 @@ Namespace ProductInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property DCDProduct() As CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliveryProduct
+        Public Overridable ReadOnly Property DCDProduct() As CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliveryProduct Implements CALNENIX.API.ProductInfo.IProduct.DCDProduct
             Get
                 ' Not part of IProduct, unlike DCDProductInfo and DCDFiles, which use other Getter
                 ' keys.

@@ -85,7 +85,7 @@ Namespace ProductInfo
 
 #End Region 'ProductId Specific Members
 
-    Public Overridable Property TaxableFlag() As Boolean
+    Public Overridable Property TaxableFlag() As Boolean Implements CALNENIX.API.ProductInfo.IProductAccount.TaxableFlag
       Get
         ' A Nothing from Getter converts to False, so an unset flag reads the same as a cleared
         ' one.
@@ -106,7 +106,7 @@ Namespace ProductInfo
         Setter("TaxCategoryCode", Value)
       End Set
     End Property
-    Public Property TaxCategoryCodeString() As String
+    Public Property TaxCategoryCodeString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.TaxCategoryCodeString
       Get
         ' This reads the same field as TaxCategoryCode, with True passed to Getter, and converts
         ' the result with CStr.
@@ -132,7 +132,7 @@ Namespace ProductInfo
         Setter("VATCategoryCode", Value)
       End Set
     End Property
-    Public Property VATCategoryCodeString() As String
+    Public Property VATCategoryCodeString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.VATCategoryCodeString
       Get
         Return CStr(Getter("VATCategoryCode", True))
       End Get
@@ -155,7 +155,7 @@ Namespace ProductInfo
         Setter("RevenueRecogMethodCode", Value)
       End Set
     End Property
-    Public Property RevenueRecogMethodCodeString() As String
+    Public Property RevenueRecogMethodCodeString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.RevenueRecogMethodCodeString
       Get
         Return CStr(Getter("RevenueRecogMethodCode", True))
       End Get
@@ -186,7 +186,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property PayPriority() As Integer
+    Public Overridable Property PayPriority() As Integer Implements CALNENIX.API.ProductInfo.IProductAccount.PayPriority
       Get
         Return CType(Getter("PayPriority"), Integer)
       End Get
@@ -248,7 +248,7 @@ Namespace ProductInfo
       End Get
     End Property
 
-    Public Overridable ReadOnly Property RevenueDistributions() As Info.IProductRevenueDistributions
+    Public Overridable ReadOnly Property RevenueDistributions() As Info.IProductRevenueDistributions Implements CALNENIX.API.ProductInfo.IProductAccount.RevenueDistributions
       Get
         Return CType(Getter("RevenueDistributions"), Info.IProductRevenueDistributions)
       End Get
@@ -265,7 +265,7 @@ Namespace ProductInfo
 #End Region
 
 #Region "GLAccount Properties"
-    Public Overridable Property ARAccountCompanyNumber() As String
+    Public Overridable Property ARAccountCompanyNumber() As String Implements CALNENIX.API.ProductInfo.IProductAccount.ARAccountCompanyNumber
       Get
         Return CType(Getter("ARAccountCompanyNumber"), String)
       End Get
@@ -283,7 +283,7 @@ Namespace ProductInfo
       End Get
     End Property
 
-    Public Overridable Property EffectiveBeginDate() As Date
+    Public Overridable Property EffectiveBeginDate() As Date Implements CALNENIX.API.ProductInfo.IProductAccount.EffectiveBeginDate
       Get
         Return CType(Getter("EffectiveBeginDate"), Date)
       End Get
@@ -357,7 +357,7 @@ Namespace ProductInfo
         Setter("ARAccount", Value)
       End Set
     End Property
-    Public Property ARAccountString() As String
+    Public Property ARAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.ARAccountString
       Get
         Return CStr(Getter("ARAccount", True))
       End Get
@@ -375,7 +375,7 @@ Namespace ProductInfo
         Setter("AgencyDeferredDiscAccount", Value)
       End Set
     End Property
-    Public Property AgencyDeferredDiscAccountString() As String
+    Public Property AgencyDeferredDiscAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.AgencyDeferredDiscAccountString
       Get
         Return CStr(Getter("AgencyDeferredDiscAccount", True))
       End Get
@@ -384,7 +384,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property AgencyDiscAccount() As CALNENIX.API.Core.ICode
+    Public Overridable Property AgencyDiscAccount() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ProductInfo.IProductAccount.AgencyDiscAccount
       Get
         Return CType(Getter("AgencyDiscAccount"), CALNENIX.API.Core.ICode)
       End Get
@@ -392,7 +392,7 @@ Namespace ProductInfo
         Setter("AgencyDiscAccount", Value)
       End Set
     End Property
-    Public Property AgencyDiscAccountString() As String
+    Public Property AgencyDiscAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.AgencyDiscAccountString
       Get
         Return CStr(Getter("AgencyDiscAccount", True))
       End Get
@@ -409,7 +409,7 @@ Namespace ProductInfo
         Setter("CancellationAccount", Value)
       End Set
     End Property
-    Public Property CancellationAccountString() As String
+    Public Property CancellationAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.CancellationAccountString
       Get
         Return CStr(Getter("CancellationAccount", True))
       End Get
@@ -426,7 +426,7 @@ Namespace ProductInfo
         Setter("DeferredDiscountAccount", Value)
       End Set
     End Property
-    Public Property DeferredDiscountAccountString() As String
+    Public Property DeferredDiscountAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.DeferredDiscountAccountString
       Get
         Return CStr(Getter("DeferredDiscountAccount", True))
       End Get
@@ -452,7 +452,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property DiscountAccount() As CALNENIX.API.Core.ICode
+    Public Overridable Property DiscountAccount() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ProductInfo.IProductAccount.DiscountAccount
       Get
         Return CType(Getter("DiscountAccount"), CALNENIX.API.Core.ICode)
       End Get
@@ -460,7 +460,7 @@ Namespace ProductInfo
         Setter("DiscountAccount", Value)
       End Set
     End Property
-    Public Property DiscountAccountString() As String
+    Public Property DiscountAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.DiscountAccountString
       Get
         Return CStr(Getter("DiscountAccount", True))
       End Get
@@ -477,7 +477,7 @@ Namespace ProductInfo
         Setter("PplAccount", Value)
       End Set
     End Property
-    Public Property PplAccountString() As String
+    Public Property PplAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.PplAccountString
       Get
         Return CStr(Getter("PplAccount", True))
       End Get
@@ -531,7 +531,7 @@ Namespace ProductInfo
         Setter("WriteOffAccount", Value)
       End Set
     End Property
-    Public Property WriteOffAccountString() As String
+    Public Property WriteOffAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.WriteOffAccountString
       Get
         Return CStr(Getter("WriteOffAccount", True))
       End Get
@@ -552,7 +552,7 @@ Namespace ProductInfo
         Setter("InKindExpenseAccount", Value)
       End Set
     End Property
-    Public Property InKindExpenseAccountString() As String
+    Public Property InKindExpenseAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.InKindExpenseAccountString
       Get
         Return CStr(Getter("InKindExpenseAccount", True))
       End Get
@@ -573,7 +573,7 @@ Namespace ProductInfo
         Setter("FundRaisingAssetAccount", Value)
       End Set
     End Property
-    Public Property FundRaisingAssetAccountString() As String
+    Public Property FundRaisingAssetAccountString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.FundRaisingAssetAccountString
       Get
         Return CStr(Getter("FundRaisingAssetAccount", True))
       End Get
@@ -586,7 +586,7 @@ Namespace ProductInfo
 
 #Region "ForceVatFlag Specific Members"
 
-    Public Overridable Property ForceVatFlag() As Boolean
+    Public Overridable Property ForceVatFlag() As Boolean Implements CALNENIX.API.ProductInfo.IProductAccount.ForceVatFlag
       Get
         Return CType(Getter("ForceVatFlag"), Boolean)
       End Get
@@ -607,7 +607,7 @@ Namespace ProductInfo
         Setter("VatCountry", Value)
       End Set
     End Property
-    Public Property VatCountryString() As String
+    Public Property VatCountryString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.VatCountryString
       Get
         Return CStr(Getter("VatCountry", True))
       End Get

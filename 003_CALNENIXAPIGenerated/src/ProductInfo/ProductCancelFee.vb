@@ -60,7 +60,7 @@ Public Class ProductCancelFee
       Setter("RateCode", Value)
     End Set
   End Property
-  Public Property RateCodeString() As String
+  Public Property RateCodeString() As String Implements CALNENIX.API.ProductInfo.IProductCancelFee.RateCodeString
     Get
       ' Passing True returns the code as a String rather than as the ICode object returned by
       ' RateCode.
@@ -196,7 +196,7 @@ Public Class ProductCancelFee
       Setter("CurrencyCode", Value)
     End Set
   End Property
-  Public Property CurrencyCodeString() As String
+  Public Property CurrencyCodeString() As String Implements CALNENIX.API.ProductInfo.IProductCancelFee.CurrencyCodeString
     Get
       Return CType(Getter("CurrencyCode", True), String)
     End Get

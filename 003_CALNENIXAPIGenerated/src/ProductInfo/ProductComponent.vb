@@ -106,7 +106,7 @@ Namespace ProductInfo
             End Set
         End Property
         
-         Public Property RateMethodCodeString() As string
+         Public Property RateMethodCodeString() As string Implements CALNENIX.API.ProductInfo.IProductComponent.RateMethodCodeString
             Get
                 ' Passing True to Getter asks for the code's string form rather than the ICode
                 ' object.
@@ -138,7 +138,7 @@ Namespace ProductInfo
             End Set
         End Property
         
-         Public Property StandingOrderStatusCodeString() As string
+         Public Property StandingOrderStatusCodeString() As string Implements CALNENIX.API.ProductInfo.IProductComponent.StandingOrderStatusCodeString
             Get
                 Return Ctype(Getter("StandingOrderStatusCode", true),string)
             End Get
@@ -334,7 +334,7 @@ Namespace ProductInfo
             End Set
         End Property
         
-         Public Property RateStructureString() As string
+         Public Property RateStructureString() As string Implements CALNENIX.API.ProductInfo.IProductComponent.RateStructureString
             Get
                 Return Ctype(Getter("RateStructure", true),string)
             End Get
@@ -363,7 +363,7 @@ Namespace ProductInfo
             End Set
         End Property
         
-         Public Property RateCodeString() As string
+         Public Property RateCodeString() As string Implements CALNENIX.API.ProductInfo.IProductComponent.RateCodeString
             Get
                 Return Ctype(Getter("RateCode", true),string)
             End Get

@@ -119,7 +119,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Property RateCodeString As String
+    Public Property RateCodeString As String Implements CALNENIX.API.ProductInfo.IProductPricing.RateCodeString
       Get
         ' This reads the same "RateCode" field as RateCode, passing True to Getter. Both
         ' properties therefore always reflect one stored value.
@@ -280,7 +280,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Property PercentCalculationMethodCodeString As String
+    Public Property PercentCalculationMethodCodeString As String Implements CALNENIX.API.ProductInfo.IProductPricing.PercentCalculationMethodCodeString
       Get
         Return CStr(Getter("PercentCalculationMethodCode", True))
       End Get
@@ -401,7 +401,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Property CurrencyCodeString As String
+    Public Property CurrencyCodeString As String Implements CALNENIX.API.ProductInfo.IProductPricing.CurrencyCodeString
       Get
         Return CStr(Getter("CurrencyCode", True))
       End Get
@@ -421,7 +421,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Property RateStructureString As String
+    Public Property RateStructureString As String Implements CALNENIX.API.ProductInfo.IProductPricing.RateStructureString
       Get
         Return CStr(Getter("RateStructure", True))
       End Get

@@ -119,7 +119,7 @@ Public Class ProductRelation
     ''' Gets and sets the ProductId for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property ProductId() As Long
+    Public Overridable Property ProductId() As Long Implements CALNENIX.API.ProductInfo.IProductRelation.ProductId
 
 
         Get
@@ -142,7 +142,7 @@ Public Class ProductRelation
     ''' Gets and sets the RelatedProductId for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property RelatedProductId() As Long
+    Public Overridable Property RelatedProductId() As Long Implements CALNENIX.API.ProductInfo.IProductRelation.RelatedProductId
 
 
         Get
@@ -184,7 +184,7 @@ Public Class ProductRelation
     ''' Gets and sets the RelationTypeCode for this ProductRelation as a string
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Property RelationTypeCodeString() As String
+    Public Property RelationTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProductRelation.RelationTypeCodeString
 
 
         Get
@@ -211,7 +211,7 @@ Public Class ProductRelation
     ''' Gets and sets the StartDate for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property StartDate() As System.DateTime
+    Public Overridable Property StartDate() As System.DateTime Implements CALNENIX.API.ProductInfo.IProductRelation.StartDate
 
 
         Get
@@ -232,7 +232,7 @@ Public Class ProductRelation
     ''' Gets and sets the ExpirationDate for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property ExpirationDate() As System.DateTime
+    Public Overridable Property ExpirationDate() As System.DateTime Implements CALNENIX.API.ProductInfo.IProductRelation.ExpirationDate
 
 
         Get

@@ -134,7 +134,7 @@ Public Class ProductShipping
 		''' <value>String</value>
 		''' <returns>String</returns>
 		''' <remarks>This property represents the shipping method of an order.  Refer to the Ship-Via Code property list item in the Constructing Inventory Keys and Tickets Design Document</remarks>
-		Public Property ShipViaCodeString() As String
+		Public Property ShipViaCodeString() As String Implements CALNENIX.API.ProductInfo.IProductShipping.ShipViaCodeString
 			Get
 				' Passing True asks Getter for the code's string form, so reading this property
 				' does not go through the ICode object.
@@ -205,7 +205,7 @@ Public Class ProductShipping
 		''' <value>String</value>
 		''' <returns>String</returns>
 		''' <remarks>This code property represents the method used to calculate the shipping charges</remarks>
-		Public Property ShippingCalculationCodeString() As String
+		Public Property ShippingCalculationCodeString() As String Implements CALNENIX.API.ProductInfo.IProductShipping.ShippingCalculationCodeString
 			Get
 				Return CStr(Getter("ShippingCalculationCode", True))
 			End Get
@@ -420,7 +420,7 @@ Public Class ProductShipping
 		''' <value>String</value>
 		''' <returns>String</returns>
 		''' <remarks>This code property represents whether an order is domestic or foreign</remarks>
-		Public Property DomesticOrForeignString() As String
+		Public Property DomesticOrForeignString() As String Implements CALNENIX.API.ProductInfo.IProductShipping.DomesticOrForeignString
 			Get
 				Return CStr(Getter("DomesticOrForeign", True))
 			End Get

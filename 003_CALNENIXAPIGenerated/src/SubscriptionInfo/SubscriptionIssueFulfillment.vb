@@ -87,7 +87,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property ProductId() As Long
+  Public Overridable Property ProductId() As Long Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.ProductId
     Get
       Return CType(Getter("ProductId"), Long)
     End Get
@@ -114,7 +114,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property OrganizationId() As String
+  Public Overridable Property OrganizationId() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.OrganizationId
     Get
       Return CType(Getter("OrganizationId"), String)
     End Get
@@ -123,7 +123,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property OrganizationUnitId() As String
+  Public Overridable Property OrganizationUnitId() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.OrganizationUnitId
     Get
       Return CType(Getter("OrganizationUnitId"), String)
     End Get
@@ -132,7 +132,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property ParentProduct() As String
+  Public Overridable Property ParentProduct() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.ParentProduct
     Get
       Return CType(Getter("ParentProduct"), String)
     End Get
@@ -141,7 +141,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property ProductCode() As String
+  Public Overridable Property ProductCode() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.ProductCode
     Get
       Return CType(Getter("ProductCode"), String)
     End Get
@@ -150,7 +150,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property MasterCustomerId() As String
+  Public Overridable Property MasterCustomerId() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.MasterCustomerId
     Get
       Return CType(Getter("MasterCustomerId"), String)
     End Get
@@ -159,7 +159,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property SubCustomerId() As Integer
+  Public Overridable Property SubCustomerId() As Integer Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.SubCustomerId
     Get
       Return CType(Getter("SubCustomerId"), Integer)
     End Get
@@ -168,7 +168,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property CustomerAddressId() As Long
+  Public Overridable Property CustomerAddressId() As Long Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.CustomerAddressId
     Get
       Return CType(Getter("CustomerAddressId"), Long)
     End Get
@@ -177,7 +177,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property AddressTypeCode() As CALNENIX.API.Core.ICode
+  Public Overridable Property AddressTypeCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.AddressTypeCode
     Get
       Return CType(Getter("AddressTypeCode"), CALNENIX.API.Core.ICode)
     End Get
@@ -225,7 +225,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property SubRateStructure() As CALNENIX.API.Core.ICode
+  Public Overridable Property SubRateStructure() As CALNENIX.API.Core.ICode Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.SubRateStructure
     Get
       Return CType(Getter("SubRateStructure"), CALNENIX.API.Core.ICode)
     End Get
@@ -233,7 +233,7 @@ Public Class SubscriptionIssueFulfillment
       Setter("SubRateStructure", Value)
     End Set
   End Property
-  Public Property SubRateStructureString() As String
+  Public Property SubRateStructureString() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.SubRateStructureString
     Get
       Return CType(Getter("SubRateStructure", True), String)
     End Get
@@ -242,7 +242,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property SubRateCode() As CALNENIX.API.Core.ICode
+  Public Overridable Property SubRateCode() As CALNENIX.API.Core.ICode Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.SubRateCode
     Get
       Return CType(Getter("SubRateCode"), CALNENIX.API.Core.ICode)
     End Get
@@ -250,7 +250,7 @@ Public Class SubscriptionIssueFulfillment
       Setter("SubRateCode", Value)
     End Set
   End Property
-  Public Property SubRateCodeString() As String
+  Public Property SubRateCodeString() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.SubRateCodeString
     Get
       Return CType(Getter("SubRateCode", True), String)
     End Get
@@ -259,7 +259,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable Property FulfilledQuantity() As Long
+  Public Overridable Property FulfilledQuantity() As Long Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.FulfilledQuantity
     Get
       Return CType(Getter("FulfilledQuantity"), Long)
     End Get
@@ -343,7 +343,7 @@ Public Class SubscriptionIssueFulfillment
     End Get
   End Property
 
-  Public Overridable Property IssueDate() As Date
+  Public Overridable Property IssueDate() As Date Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.IssueDate
     Get
       Return CType(Getter("IssueDate"), Date)
     End Get
@@ -361,7 +361,7 @@ Public Class SubscriptionIssueFulfillment
     End Set
   End Property
 
-  Public Overridable ReadOnly Property IssueInfo() As CALNENIX.API.SubscriptionInfo.ISubscriptionIssue
+  Public Overridable ReadOnly Property IssueInfo() As CALNENIX.API.SubscriptionInfo.ISubscriptionIssue Implements CALNENIX.API.SubscriptionInfo.ISubscriptionIssueFulfillment.IssueInfo
     Get
       Return CType(Getter("IssueInfo"), CALNENIX.API.SubscriptionInfo.ISubscriptionIssue)
     End Get

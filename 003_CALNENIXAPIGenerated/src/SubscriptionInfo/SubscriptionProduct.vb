@@ -112,7 +112,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.FulfillmentTypeCode as String.</value>
 
-  Public Property [FulfillmentTypeCodeString]() As String
+  Public Property [FulfillmentTypeCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.FulfillmentTypeCodeString
     Get
       ' Reads the same "FulfillmentTypeCode" key as the typed property, passing True to Getter,
       ' and casts the result to String. No separate string is stored.
@@ -183,7 +183,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.CutoffWindowCode as String.</value>
 
-  Public Property [CutoffWindowCodeString]() As String
+  Public Property [CutoffWindowCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.CutoffWindowCodeString
     Get
       CutoffWindowCodeString = CType(Getter("CutoffWindowCode", True), String)
     End Get
@@ -233,7 +233,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.StartIssueCode as String.</value>
 
-  Public Property [StartIssueCodeString]() As String
+  Public Property [StartIssueCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.StartIssueCodeString
     Get
       StartIssueCodeString = CType(Getter("StartIssueCode", True), String)
     End Get
@@ -418,7 +418,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.AuditAgencyCode as String.</value>
 
-  Public Property [AuditAgencyCodeString]() As String
+  Public Property [AuditAgencyCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.AuditAgencyCodeString
     Get
       AuditAgencyCodeString = CType(Getter("AuditAgencyCode", True), String)
     End Get

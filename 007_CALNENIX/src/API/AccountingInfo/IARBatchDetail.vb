@@ -48,5 +48,7 @@ Namespace API.AccountingInfo
     Property CurrencyCodeList() As CALNENIX.API.Core.ICodeList
     ReadOnly Property ReceiptTypeCodeList() As CALNENIX.API.Core.ICodeList
     Sub CreateCurrencyCodeList()
+    Property PaymentHandlerString() As String
+    Property ReceiptTypeCodeString() As String
   End Interface
 End Namespace

@@ -214,5 +214,6 @@ Namespace API.AccountingInfo
     Overloads Function RetrieveCreditCardOfRecord(CustomerCreditCardProfileId As Long, ReceiptTypeCode As String, ForceReceiptTypeChange As Boolean) As String
     Sub FillCCBillingDescription()
     Function GetCardNumberFromTrackData(TrackData As String) As String
+    Property [ReceiptStatusCodeString]() As String
   End Interface
 End Namespace

@@ -22,5 +22,7 @@ Namespace API.AccountingInfo
     ReadOnly Property AddedOn() As DateTime
     ReadOnly Property AccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     ReadOnly Property AccountDescription() As String
+    Property ConsolidatedGLCurrencyString() As String
+    Property IntercompanyGLCurrencyString() As String
   End Interface
 End Namespace

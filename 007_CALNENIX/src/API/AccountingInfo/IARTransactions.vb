@@ -4,5 +4,6 @@ Namespace API.AccountingInfo
   ''' </summary>
   Public Interface IARTransactions
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Function CreateNew() As CALNENIX.API.AccountingInfo.IARTransaction
   End Interface
 End Namespace

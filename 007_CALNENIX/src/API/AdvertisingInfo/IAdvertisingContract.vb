@@ -75,5 +75,11 @@ Namespace API.AdvertisingInfo
     ReadOnly Property AdvertiserName() As String
     Function LinkContractToGroupAndSave(ByVal PrimaryContractId As Long) As Boolean
     Function DeLinkContractFromGroupAndSave(ByVal PrimaryContractId As Long) As Boolean
+    Property [ContractBillAddressTypeCodeString]() As String
+    Property [ContractStatusCodeString]() As String
+    Property [RateCardYearCodeString]() As String
+    Property [RateCodeString]() As String
+    Property [RateStructureString]() As String
+    Property [WebRateCodeString]() As String
   End Interface
 End Namespace

@@ -5,5 +5,9 @@ Namespace API.AdvertisingInfo
   Public Interface IAdvertisingContractSalesRep
     Inherits CALNENIX.API.Core.IBusinessObject
     ReadOnly Property SalesRepName() As String
+    Property Comments() As String
+    Property OrderSalesRepCustomerId() As Long
+    Property SalesRepMasterCustomerId() As String
+    Property SalesRepSubCustomerId() As Integer
   End Interface
 End Namespace

@@ -4,5 +4,11 @@ Namespace API.ApplicationInfo
   ''' </summary>
   Public Interface IApplicationOrganization
     Inherits CALNENIX.API.Core.IBusinessObject
+    Property CurrencyCode() As CALNENIX.API.Core.ICode
+    Property CurrencyCodeString() As String
+    Property DefaultCountryCodeString() As String
+    Property DefaultCreditTermsString() As String
+    Property GLCloseDate() As Date
+    Property TaxCalcLevelCodeString() As String
   End Interface
 End Namespace

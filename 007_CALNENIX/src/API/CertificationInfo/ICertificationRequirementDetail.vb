@@ -35,5 +35,7 @@ Namespace API.CertificationInfo
     ReadOnly Property ProgramInfo() As CALNENIX.API.TranscriptInfo.ITranscriptProgram
     ReadOnly Property ProductInfo() As CALNENIX.API.ProductInfo.IProduct
     Property Comments() As String
+    Property RequirementMetCodeString() As String
+    Property RequirementTypeCodeString() As String
   End Interface
 End Namespace

@@ -2542,7 +2542,7 @@ SetSel:
 
 		End Sub
 
-		Public Property [ReadOnly](ByVal PropertyName As String) As Boolean
+		Public Property [ReadOnly](ByVal PropertyName As String) As Boolean Implements CALNENIX.API.Core.IBusinessObject.ReadOnly
 			Get
 				Return Not CanWrite(PropertyName)
 			End Get

@@ -295,5 +295,6 @@ Namespace API.Core
 
 #End Region
 
+        Property [ReadOnly](ByVal PropertyName As String) As Boolean
     End Interface
 End Namespace

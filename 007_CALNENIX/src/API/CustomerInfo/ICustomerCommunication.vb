@@ -42,5 +42,6 @@ Namespace API.CustomerInfo
     Function GetPhoneStructureMask() As String
     Function IsPhoneFormatValid(PhoneFieldName As String, FieldValue As String) As Boolean
     Function IsRecordDuplicate() As Boolean
+    Property CommTypeCodeString() As String
   End Interface
 End Namespace

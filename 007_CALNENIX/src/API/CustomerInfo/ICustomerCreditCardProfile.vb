@@ -36,5 +36,7 @@ Namespace API.CustomerInfo
     Property AffluenceIndicator() As String
     Property CardholderType() As String
     Property SourceCountry() As String
+    Property CCCountryCodeString() As String
+    Property PaymentHandlerString() As String
   End Interface
 End Namespace

@@ -18,5 +18,7 @@ Namespace API.CustomerInfo
     ReadOnly Property ChangedBy() As String
     ReadOnly Property ChangedOn() As Date
     ReadOnly Property ConcurrencyId() As Long
+    Property CreditStatusCodeString() As String
+    Property CreditTermsCodeString() As String
   End Interface
 End Namespace

@@ -22,5 +22,7 @@ Namespace API.FundRaisingInfo
     Property RateStructure() As CALNENIX.API.Core.ICode
     Property RateCode() As CALNENIX.API.Core.ICode
     Property FairMarketValue() As Decimal
+    Property RateCodeString() As String
+    Property RateStructureString() As String
   End Interface
 End Namespace

@@ -19,5 +19,6 @@ Namespace API.GeneralLedgerInfo
     ReadOnly Property ARTransactionDetails() As CALNENIX.API.AccountingInfo.IARTransactionDetails
     Property CompanyNumber() As CALNENIX.API.Core.ICode
     ReadOnly Property IsValidSegmentAccount() As String
+    Property CompanyNumberString() As String
   End Interface
 End Namespace

@@ -23,5 +23,6 @@ Namespace API.GeneralLedgerInfo
     ReadOnly Property ReceiptTypeInfo() As CALNENIX.API.AccountingInfo.IARReceiptType
     Property ReceiptTypeCode() As CALNENIX.API.Core.ICode
     Property Vendor() As String
+    Property CurrencyCodeString() As String
   End Interface
 End Namespace

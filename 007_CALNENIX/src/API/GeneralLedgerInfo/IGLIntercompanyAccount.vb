@@ -11,5 +11,8 @@ Namespace API.GeneralLedgerInfo
     ReadOnly Property CreditAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     ReadOnly Property DebitAccountInfo() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMaster
     Property ExternalCompanyNumber() As String
+    Property CompanyNumberString() As String
+    Property CreditAccountString() As String
+    Property DebitAccountString() As String
   End Interface
 End Namespace

@@ -18,5 +18,6 @@ Namespace API.MarketingInfo
     ReadOnly Property ProductInfo() As CALNENIX.API.ProductInfo.IProduct
     Property Subsystem() As CALNENIX.API.Core.ICode
     ReadOnly Property ProductDescription() As String
+    Property SubsystemString() As String
   End Interface
 End Namespace

@@ -100,5 +100,6 @@ Namespace API.MeetingInfo
     Function LinkReservationToExistingOrder(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer) As Boolean
     Function CreateOptionsOrderDetail(ByVal SubProductId As Long) As Integer
     Function GetRoomReservationDescription() As String
+    Property FacilityRoomIDString() As String
   End Interface
 End Namespace

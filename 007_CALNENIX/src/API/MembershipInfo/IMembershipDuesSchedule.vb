@@ -24,5 +24,8 @@ Namespace API.MembershipInfo
     ReadOnly Property ProductPricingList() As CALNENIX.API.ProductInfo.IProductPricingList
     ReadOnly Property IsPricingLinkedToSchedule() As Boolean
     ReadOnly Property AssociatesBySchedule() As CALNENIX.API.MembershipInfo.IMembershipDuesScheduleDetailAssociates
+    Property BasisCategoryCodeString() As String
+    Property BasisTypeCodeString() As String
+    Property ScheduleApproachCodeString() As String
   End Interface
 End Namespace

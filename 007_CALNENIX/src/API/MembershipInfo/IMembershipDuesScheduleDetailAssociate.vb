@@ -14,5 +14,7 @@ Namespace API.MembershipInfo
     Property CACParentProduct() As String
     Property CACProductCode() As String
     Property CACRateStructure() As CALNENIX.API.Core.ICode
+    Property AssociateClassCodeString() As String
+    Property CACRateStructureString() As String
   End Interface
 End Namespace

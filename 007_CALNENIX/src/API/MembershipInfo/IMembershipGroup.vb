@@ -27,5 +27,6 @@ Namespace API.MembershipInfo
     ReadOnly Property Products() As CALNENIX.API.ProductInfo.IProducts
     ReadOnly Property IsProductsExistsForMemberGroup() As Boolean
     Property IncludeInMemberCountsFlag() As Boolean
+    Property ProrationIntervalCodeString() As String
   End Interface
 End Namespace

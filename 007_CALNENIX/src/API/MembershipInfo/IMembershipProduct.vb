@@ -41,5 +41,9 @@ Namespace API.MembershipInfo
     ReadOnly Property MemberProductInfo() As CALNENIX.API.ProductInfo.IProduct
     Property OnlineContentURL() As String
     Function CreatePostalLink(CountryCode As String, Optional StateCode As String = Nothing, Optional PostalCodeFrom As String = Nothing, Optional PostalCodeTo As String = Nothing) As CALNENIX.API.MembershipInfo.IMembershipProductPostalLink
+    Property AssociateClassCodeString() As String
+    Property DefaultEndMaskString() As String
+    Property DefaultStartMaskString() As String
+    Property MemberGroupString() As String
   End Interface
 End Namespace

@@ -584,5 +584,53 @@ Namespace API.OrderInfo
     Sub RemoveCCInfo()
     Sub RemoveDDInfo()
     Function OnAutoPayMethodCodeChange() As Boolean
+    Property AgencyReference() As String
+    Property AutoPayMethodCodeString() As String
+    Property Batch() As String
+    Property DueDate() As Date
+    Property FulfillDate() As Date
+    Property FulfillStatusCode() As CALNENIX.API.Core.ICode
+    Property FulfillStatusCodeString() As String
+    Property InvoiceDate() As Date
+    Property InvoiceNumber() As String
+    Property LineLevel() As Integer
+    Property LineStatusCode() As CALNENIX.API.Core.ICode
+    Property LineStatusCodeString() As String
+    Property LineStatusDate() As Date
+    Property LineStatusReasonCode() As CALNENIX.API.Core.ICode
+    Property LineStatusReasonCodeString() As String
+    Property OrderDate() As Date
+    Property OrderLineNumber() As Integer
+    Property OrderNumber() As String
+    Property OrganizationId() As String
+    Property OrganizationUnitId() As String
+    Property OriginalOrderLineNumber() As Integer
+    Property PackageFlag() As Boolean
+    Property PackageProductId() As Long
+    Property ParentProduct() As String
+    Property PayFrequencyCodeString() As String
+    Property PayPriority() As Integer
+    Property PriceBeginDate() As Date
+    Property PricingCurrencyCode() As String
+    Property ProductCode() As String
+    Property ProductId() As Long
+    Property ProductTypeCode() As CALNENIX.API.Core.ICode
+    Property ProductTypeCodeString() As String
+    Property RateCodeString() As String
+    Property RateStructureString() As String
+    Property RecognitionStatusCodeString() As String
+    Property RelatedLineNumber() As Integer
+    Property RequestedQuantity() As Long
+    Property RequiresDiscountCalculation() As Boolean
+    Property ShipAddressId() As Long
+    Property ShipAddressTypeCode() As CALNENIX.API.Core.ICode
+    Property ShipAddressTypeCodeString() As String
+    Property ShipMasterCustomerId() As String
+    Property ShipSubCustomerId() As Integer
+    Property ShipViaCodeString() As String
+    Property Subsystem() As String
+    Property TaxCategoryCodeString() As String
+    Property VATCategoryCodeString() As String
+    Property WarehouseIdString() As String
   End Interface
 End Namespace

@@ -19,5 +19,6 @@ Namespace API.OrderInfo
     ReadOnly Property NumberOfDownloadsPurchased() As Long
     Property Status() As CALNENIX.API.Core.ICode
     Property DownloadUntilDate() As Date
+    Property StatusString() As String
   End Interface
 End Namespace

@@ -96,5 +96,6 @@ Namespace API.OrderInfo
     Property MatchingGiftEmployeeName() As String
     Property IsAddressValidated() As Boolean
     Function GetTributeDonationContactAcknowledgementLetter() As CALNENIX.API.ApplicationInfo.IApplicationStandardLetter
+    Property TributeTypeCodeString() As String
   End Interface
 End Namespace

@@ -20,5 +20,7 @@ Namespace API.OrderInfo
     Property AssociateStatusCode() As CALNENIX.API.Core.ICode
     Property AssociateStatusDate() As Date
     ReadOnly Property OrderDetail() As CALNENIX.API.OrderInfo.IOrderDetail
+    Property AssociateClassCodeString() As String
+    Property AssociateStatusCodeString() As String
   End Interface
 End Namespace

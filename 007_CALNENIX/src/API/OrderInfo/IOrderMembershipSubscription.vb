@@ -38,5 +38,10 @@ Namespace API.OrderInfo
     ReadOnly Property MembershipAssociateInfo() As CALNENIX.API.OrderInfo.IOrderMembershipAssociate
     Function TransferToAlternateEdition() As Boolean
     Function AlternateProductExists() As Boolean
+    Property [AddressTypeCodeString]() As System.String
+    Property [ShipViaCodeString]() As System.String
+    Property [SubRateCodeString]() As System.String
+    Property [SubRateStructureString]() As System.String
+    Property [TransferPrintDigitalCodeString]() As System.String
   End Interface
 End Namespace

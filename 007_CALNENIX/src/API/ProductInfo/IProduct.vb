@@ -238,5 +238,18 @@ Namespace API.ProductInfo
     Function AddMobileControl() As Boolean
     Function GetGroupWebSalePriceInfo() As String
     Function AddProductOptions(ByVal OptionProductIds() As String, ByVal Option1 As String, ByVal Option2 As String) As Boolean
+    Property AppealString() As String
+    Property CampaignString() As String
+    Property CurrencyLockCodeString() As String
+    ReadOnly Property DCDProduct() As CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliveryProduct
+    Property FundString() As String
+    ReadOnly Property MemberGroup() As CALNENIX.API.MembershipInfo.IMembershipGroup
+    Property PackageSelectionTypeCodeString() As String
+    Property PricingMethodCodeString() As String
+    Property ProductClassCodeString() As String
+    Property ProductStatusCodeString() As String
+    Property ProductTypeCodeString() As String
+    Property SubsystemString() As String
+    ReadOnly Property Transcript() As CALNENIX.API.TranscriptInfo.ITranscriptProduct
   End Interface
 End Namespace

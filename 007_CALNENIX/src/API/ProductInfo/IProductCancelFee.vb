@@ -27,5 +27,7 @@ Namespace API.ProductInfo
     Property UseScheduleIDFlag() As Boolean
     Property ScheduleId() As String
     ReadOnly Property ScheduleInfo() As CALNENIX.API.ProductInfo.IProductCancelFeeSchedule
+    Property CurrencyCodeString() As String
+    Property RateCodeString() As String
   End Interface
 End Namespace

@@ -39,5 +39,9 @@ Namespace API.ProductInfo
     ReadOnly Property RelatedComponentProductInfo() As CALNENIX.API.ProductInfo.IProduct
     Sub MovePrioritySequenceUp()
     Sub MovePrioritySequenceDown()
+    Property RateCodeString() As string
+    Property RateMethodCodeString() As string
+    Property RateStructureString() As string
+    Property StandingOrderStatusCodeString() As string
   End Interface
 End Namespace

@@ -51,5 +51,9 @@ Namespace API.ProductInfo
     Property DisplaySalePriceFlag() As Boolean
     Property DisplayEndDateFlag() As Boolean
     Property ComparisonPrice() As Decimal
+    Property CurrencyCodeString() As String
+    Property PercentCalculationMethodCodeString() As String
+    Property RateCodeString() As String
+    Property RateStructureString() As String
   End Interface
 End Namespace

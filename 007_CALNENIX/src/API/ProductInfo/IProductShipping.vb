@@ -24,5 +24,8 @@ Namespace API.ProductInfo
     ReadOnly Property ShippingSimpleDetailsInfo() As CALNENIX.API.OrderInfo.IOrderShippingSimpleDetails
     Property DomesticOrForeign() As CALNENIX.API.Core.ICode
     Function CalculateShippingAmount() As Decimal
+    Property DomesticOrForeignString() As String
+    Property ShipViaCodeString() As String
+    Property ShippingCalculationCodeString() As String
   End Interface
 End Namespace

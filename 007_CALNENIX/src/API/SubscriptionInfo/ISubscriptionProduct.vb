@@ -57,5 +57,9 @@ Namespace API.SubscriptionInfo
     Function GetUSAHolidays(ByVal Year As Integer) As Hashtable
     Function AlternatePrintProductExists() As Boolean
     Sub SetIssueStartAndEndDateList(Optional ByVal IsSingleIssueSale As Boolean = False)
+    Property [AuditAgencyCodeString]() As String
+    Property [CutoffWindowCodeString]() As String
+    Property [FulfillmentTypeCodeString]() As String
+    Property [StartIssueCodeString]() As String
   End Interface
 End Namespace
