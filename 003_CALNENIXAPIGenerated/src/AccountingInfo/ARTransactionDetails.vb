@@ -68,7 +68,7 @@ Namespace AccountingInfo
 		''' Shadows hides the base indexer only for callers holding this type. Code typed as the
 		''' base collection still reaches the base member.
 		''' </summary>
-		Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AccountingInfo.IARTransactionDetail
+		Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AccountingInfo.IARTransactionDetail Implements CALNENIX.API.AccountingInfo.IARTransactionDetails.Item
 			Get
 				' An index below 0 or at or past Count yields Nothing rather than an error, so
 				' callers must test the result.

@@ -66,7 +66,7 @@ Namespace AccountingInfo
         ''' applies only to calls made through an ARTransactions reference. A call through a
         ''' BusinessObjectCollection reference reaches the base Item instead.
         ''' </summary>
-        Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IARTransaction
+        Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IARTransaction Implements CALNENIX.API.AccountingInfo.IARTransactions.Item
             Get
                 ' "And" evaluates both comparisons, which does no harm here because neither has
                 ' side effects. An out-of-range index, including any negative one, yields Nothing

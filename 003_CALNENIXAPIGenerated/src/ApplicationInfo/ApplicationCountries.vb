@@ -51,7 +51,7 @@ Namespace ApplicationInfo
         End Sub
 #End Region
 #Region " Public Members "
-        Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IApplicationCountry
+        Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IApplicationCountry Implements CALNENIX.API.ApplicationInfo.IApplicationCountries.Item
             Get
                 ' Out-of-range indexes return Nothing instead of throwing, so callers must check
                 ' the result. For example, with 3 items, index 3 or -1 gives Nothing. VB's And

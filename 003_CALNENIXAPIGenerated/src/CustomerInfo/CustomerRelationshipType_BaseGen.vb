@@ -47,7 +47,7 @@ Public Class CustomerRelationshipTypes
         Me._ItemType = [Global].App.GetAPITypeForInterface(Me._ItemInterface)
 
     End Sub
-    Default ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerRelationshipType
+    Default ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerRelationshipType Implements CALNENIX.API.CustomerInfo.ICustomerRelationshipTypes.Item
        Get
             ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers must
             ' check the result.

@@ -52,7 +52,7 @@ Namespace FacilityInfo
 			Me._ItemType = [Global].App.GetAPITypeForInterface(_ItemInterface)
 		End Sub
 
-		Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.FacilityInfo.IFacilityRoomScheduleFood
+		Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.FacilityInfo.IFacilityRoomScheduleFood Implements CALNENIX.API.FacilityInfo.IFacilityRoomScheduleFoods.Item
 			Get
 				' An out-of-range index returns Nothing rather than throwing, so callers must
 				' check the result for Nothing.

@@ -94,7 +94,7 @@ Namespace FundRaisingInfo
         ''' Property override that returns the item at the provided index, cast as <see cref="CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeam"/>.
         ''' <param name="nIndex">The index of the item to return.</param>
         ''' </summary>
-        Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeam
+        Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeam Implements CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeams.Item
             Get
 
                 ' Out-of-range indexes, including negative ones, return Nothing instead of

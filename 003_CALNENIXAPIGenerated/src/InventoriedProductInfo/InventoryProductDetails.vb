@@ -52,7 +52,7 @@ Namespace InventoriedProductInfo
       _ItemType = App.GetAPITypeForInterface(_ItemInterface)
     End Sub
 
-    Public ReadOnly Property Item(Byval nIndex as Integer) As CALNENIX.API.InventoriedProductInfo.IInventoryProductDetail
+    Public ReadOnly Property Item(Byval nIndex as Integer) As CALNENIX.API.InventoriedProductInfo.IInventoryProductDetail Implements CALNENIX.API.InventoriedProductInfo.IInventoryProductDetails.Item
       Get
         ' A negative index or one at or past Count returns Nothing instead of raising an error.
         ' For example, with 3 items, indexes 0 to 2 return items, while -1 and 3 return Nothing.

@@ -84,7 +84,7 @@ Namespace MeetingInfo
 
 #Region " DEFAULT PUBLIC PROPERTY FOR COLLECTION "
 
-        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IMeetingRoomScheduleMaster
+        Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IMeetingRoomScheduleMaster Implements CALNENIX.API.MeetingInfo.IMeetingRoomScheduleMasters.Item
             Get
                 ' Out-of-range indexes, including negative ones, return Nothing instead of
                 ' throwing, so callers must check for Nothing. With 3 items, indexes 0 to 2 return

@@ -68,7 +68,7 @@ Public Class OrderMembershipInfoViewList
   ''' Out-of-range indexes, including negatives, return Nothing instead of throwing, so callers must
   ''' check for Nothing.
   ''' </summary>
-  Default ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.OrderInfo.IOrderMembershipInfoView
+  Default ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.OrderInfo.IOrderMembershipInfoView Implements CALNENIX.API.OrderInfo.IOrderMembershipInfoViewList.Item
     Get
       ' And evaluates both sides, which is harmless here since neither comparison can fail.
       If nIndex >= 0 And nIndex < Me.Items.Count Then

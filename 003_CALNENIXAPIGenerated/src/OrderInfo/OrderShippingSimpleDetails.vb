@@ -101,7 +101,7 @@ Public Class OrderShippingSimpleDetails
     ''' <remarks>
     ''' The index must be an integer between 0 and <see cref="BusinessObjectCollection.Count" /> - 1.
     ''' </remarks>
-    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As API.OrderInfo.IOrderShippingSimpleDetail
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As API.OrderInfo.IOrderShippingSimpleDetail Implements CALNENIX.API.OrderInfo.IOrderShippingSimpleDetails.Item
         Get
             ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers must
             ' check the result. Because And does not short-circuit, both comparisons always run;

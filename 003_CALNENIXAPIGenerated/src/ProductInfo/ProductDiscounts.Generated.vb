@@ -71,7 +71,7 @@ Namespace ProductInfo
     ''' Overloads hides the base Item and returns the typed interface through DirectCast. An element
     ''' of another type in the list makes the cast throw.
     ''' </summary>
-    Default Public Overloads ReadOnly Property Item(nIndex As Integer) As API.ProductInfo.IProductDiscount
+    Default Public Overloads ReadOnly Property Item(nIndex As Integer) As API.ProductInfo.IProductDiscount Implements CALNENIX.API.ProductInfo.IProductDiscounts.Item
       Get
         ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers must
         ' check the result. VB's And does not short-circuit, but both comparisons are plain

@@ -50,7 +50,7 @@ Namespace ProductInfo
     ''' Shadows the base indexer with a typed one. An index below 0 or at or past Items.Count
     ''' returns Nothing instead of throwing.
     ''' </summary>
-    Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IProductPaymentSchedule
+    Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As IProductPaymentSchedule Implements CALNENIX.API.ProductInfo.IProductPaymentSchedules.Item
       Get
         If nIndex >= 0 And nIndex < Items.Count Then
           Return CType(MyBase.Item(nIndex), IProductPaymentSchedule)

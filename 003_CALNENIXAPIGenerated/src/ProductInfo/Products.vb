@@ -53,7 +53,7 @@ Namespace ProductInfo
 
     End Sub
 
-    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IProduct
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As IProduct Implements CALNENIX.API.ProductInfo.IProducts.Item
       Get
         ' Out-of-range indexes return Nothing instead of throwing, so callers must check the
         ' result. For example, with 4 items, indexes 4 and -1 both give Nothing.

@@ -550,7 +550,7 @@ Namespace ReportingInfo
         ''' <summary>
         '''	Returns the ReportingApplication at the specified index.
         ''' </summary>
-        Public Shadows ReadOnly Property Item(nIndex As Integer) As IReportingApplication
+        Public Shadows ReadOnly Property Item(nIndex As Integer) As IReportingApplication Implements CALNENIX.API.ReportingInfo.IReportingApplications.Item
 
             Get
                 ' An out-of-range index gives Nothing instead of an exception. A negative index,

@@ -58,7 +58,7 @@ Public Class ReportingJobs
 #End Region
 
 #Region " Item (default property) "
-  Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.ReportingInfo.IReportingJob
+  Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As API.ReportingInfo.IReportingJob Implements CALNENIX.API.ReportingInfo.IReportingJobs.Item
     Get '- defined here to return specific implementation (if required in the future).
       ' An index outside 0 to Count - 1 returns Nothing instead of raising an error, so callers
       ' must check the result. A negative index and an index equal to Count both give Nothing.

@@ -8,5 +8,6 @@ Namespace API.AccountingInfo
     Overloads Function AddNew() As CALNENIX.API.AccountingInfo.IARTransactionDetail
     Function CreateNew() As CALNENIX.API.AccountingInfo.IARTransactionDetail
     Overloads Sub Remove(ByVal Item As CALNENIX.API.AccountingInfo.IARTransactionDetail)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AccountingInfo.IARTransactionDetail
   End Interface
 End Namespace

@@ -5,5 +5,6 @@ Namespace API.AccountingInfo
   Public Interface IARTransactions
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
     Function CreateNew() As CALNENIX.API.AccountingInfo.IARTransaction
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AccountingInfo.IARTransaction
   End Interface
 End Namespace

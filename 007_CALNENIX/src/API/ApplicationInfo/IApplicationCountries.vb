@@ -8,5 +8,6 @@ Namespace API.ApplicationInfo
     Overloads Function AddNew() As CALNENIX.API.ApplicationInfo.IApplicationCountry
     Function CreateNew() As CALNENIX.API.ApplicationInfo.IApplicationCountry
     Overloads Sub Remove(ByVal Item As CALNENIX.API.ApplicationInfo.IApplicationCountry)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ApplicationInfo.IApplicationCountry
   End Interface
 End Namespace

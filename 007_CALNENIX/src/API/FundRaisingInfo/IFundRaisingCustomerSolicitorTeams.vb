@@ -8,5 +8,6 @@ Namespace API.FundRaisingInfo
     Overloads Function AddNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeam
     Function CreateNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeam
     Overloads Sub Remove(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeam)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingCustomerSolicitorTeam
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.InventoriedProductInfo
   ''' </summary>
   Public Interface IInventoryProductDetails
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.InventoriedProductInfo.IInventoryProductDetail
   End Interface
 End Namespace

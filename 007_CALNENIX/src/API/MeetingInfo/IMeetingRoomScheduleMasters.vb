@@ -7,5 +7,6 @@ Namespace API.MeetingInfo
     Property RoomReservationDescriptionList() As Hashtable
     Property ProductInfoList() As DataTable
     Function ValidateRoomConflicts() As Boolean
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.MeetingInfo.IMeetingRoomScheduleMaster
   End Interface
 End Namespace

@@ -9,5 +9,6 @@ Namespace API.OrderInfo
     Overloads Function AddNew() As CALNENIX.API.OrderInfo.IOrderMembershipInfoView
     Function CreateNew() As CALNENIX.API.OrderInfo.IOrderMembershipInfoView
     Overloads Sub Remove(ByVal Item As CALNENIX.API.OrderInfo.IOrderMembershipInfoView)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.OrderInfo.IOrderMembershipInfoView
   End Interface
 End Namespace

@@ -9,5 +9,6 @@ Namespace API.OrderInfo
     Function CreateNew() As CALNENIX.API.OrderInfo.IOrderShippingSimpleDetail
     Overloads Sub Remove(Item As CALNENIX.API.OrderInfo.IOrderShippingSimpleDetail)
     Function CreateNewDetail(ShipViaCode As String, CountryCode As String, CalculationCode As String) As CALNENIX.API.OrderInfo.IOrderShippingSimpleDetail
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.OrderInfo.IOrderShippingSimpleDetail
   End Interface
 End Namespace

@@ -9,5 +9,6 @@ Namespace API.ProductInfo
     Overloads Function AddNew() As CALNENIX.API.ProductInfo.IProductPaymentSchedule
     Function CreateNew() As CALNENIX.API.ProductInfo.IProductPaymentSchedule
     Overloads Sub Remove(ByVal Item As CALNENIX.API.ProductInfo.IProductPaymentSchedule)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ProductInfo.IProductPaymentSchedule
   End Interface
 End Namespace

@@ -8,5 +8,6 @@ Namespace API.ReportingInfo
     Overloads Function AddNew() As CALNENIX.API.ReportingInfo.IReportingApplication
     Function CreateNew() As CALNENIX.API.ReportingInfo.IReportingApplication
     Overloads Sub Remove(Item As CALNENIX.API.ReportingInfo.IReportingApplication)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ReportingInfo.IReportingApplication
   End Interface
 End Namespace

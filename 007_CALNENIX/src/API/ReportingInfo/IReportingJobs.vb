@@ -15,5 +15,6 @@ Namespace API.ReportingInfo
     Function ReSubmitJob(ByVal Application As String, ByVal JobId As Long) As Long
     Function ReleaseHold(ByVal Application As String, ByVal JobId As Long) As Boolean
     Function AlreadyRunning(ByVal Application As String, Optional ByVal DesiredStartTime As String = "") As Boolean
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ReportingInfo.IReportingJob
   End Interface
 End Namespace
