@@ -13,5 +13,19 @@ Public Enum IssueSeverityEnum
 
     [Error] = 3
 
+    ' The other names the areas give these levels.
+    None = Information
+    Info = Information
+    Informational = Information
+    InformationalAlert = Information
+    OptionalInfo = Question
+    Confirmation = Question
+    Minor = Warning
+    Moderate = Warning
+    Serious = [Error]
+    Critical = [Error]
+    Forbidden = [Error]
+    Disaster = [Error]
+
 End Enum
 End Namespace
