@@ -209,5 +209,32 @@ Public Class CodeList
     Public Sub Dispose() Implements IDisposable.Dispose
         Clear()
     End Sub
+    ''' <summary>
+    ''' Subsystems, code types and codes the business rules name; each constant holds its own name.
+    ''' </summary>
+    Public NotInheritable Class FND_TABLES
+        Public Const FND As String = "FND"
+    End Class
+
+    Public NotInheritable Class FND_CODES
+        Public Const GIFT_FREQUENCY As String = "GIFT_FREQUENCY"
+    End Class
+
+    Public NotInheritable Class FND_ORD_STATUS_CODE
+        Public Const ACTIVE As String = "ACTIVE"
+    End Class
+
+    Public NotInheritable Class FND_GIFT_FREQUENCY_CODES
+        Public Const MONTHLY As String = "MONTHLY"
+    End Class
+
+    Public NotInheritable Class PRODUCT_TYPE_CODES
+        Public Const PLEDGE As String = "PLEDGE"
+    End Class
+
+    Public NotInheritable Class ORDER_PROCESSING_STATUS_CODES
+        Public Const FAILED As String = "FAILED"
+    End Class
+
 End Class
 End Namespace
