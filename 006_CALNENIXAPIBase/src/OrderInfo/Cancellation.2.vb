@@ -276,7 +276,7 @@ Namespace OrderInfo
 
                     'If orders are processed in batches then we don't need to do this per each order. For a batch, we will group the Credits, finally we will do
                     'a final credit to the payment selected. For each order, the flow will still be the same
-                    If Not FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+                    If Not [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
                         For Each oTxn In _OrderMaster.Transactions
                             If oTxn.SourceRow.RowState = DataRowState.Added Then
                                 oTxn.SourceRow.Item("batch") = DBNull.Value

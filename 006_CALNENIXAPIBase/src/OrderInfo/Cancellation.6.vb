@@ -89,9 +89,9 @@ Namespace OrderInfo
             ' This picks the comparison date the same way GetCancellationFee does: the batch date
             ' of an open ADJUSTMENT batch for the current org unit, otherwise the line's sale
             ' date.
-            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso
-               FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
-                dtComparisonDateString = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso
+               [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
+                dtComparisonDateString = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
             Else
                 dtComparisonDateString = GetLineSaleDateFromHashTable(oDetail.OrderLineNumber)
             End If
@@ -120,9 +120,9 @@ Namespace OrderInfo
             Dim decCancellationFee As Decimal
             Dim dtComparisonDate As Date
 
-            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso _
-                FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
-                dtComparisonDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso _
+                [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
+                dtComparisonDate = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
             Else
                 dtComparisonDate = GetLineSaleDateFromHashTable(oDetail.OrderLineNumber)
             End If
@@ -458,10 +458,10 @@ Namespace OrderInfo
                     ' Inside an ADJUSTMENT batch, the transaction takes that batch's id and date.
                     ' Otherwise it is dated today, or the line's sale date when the order master
                     ' asks to override with the sale date.
-                    If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso _
-                       StringsEqual(FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode, "ADJUSTMENT") Then
-                        .Batch = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
-                        .TransactionDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                    If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso _
+                       StringsEqual([Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode, "ADJUSTMENT") Then
+                        .Batch = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
+                        .TransactionDate = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                     Else
                         .TransactionDate = App.ServerDateTime.Date
                         If _OrderMaster.OverrideTransactionDateWithSaleDate Then

@@ -202,8 +202,8 @@ Partial Class OrderDetail
         OInventoryProductDetails.Filter.Add("ActiveFlag", "Y")
         OInventoryProductDetails.IsFilled = False
 
-        If IsPosFlag AndAlso FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-            OInventoryProductDetails.Filter.Add("WarehouseId", FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).PosWarehouseID)
+        If IsPosFlag AndAlso [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+            OInventoryProductDetails.Filter.Add("WarehouseId", [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).PosWarehouseID)
         Else
             If ManualWarehouseFlag AndAlso WarehouseIdString.Length > 0 AndAlso BinLocation.Length > 0 Then
                 OInventoryProductDetails.Filter.Add("WarehouseId", WarehouseIdString)
@@ -260,8 +260,8 @@ Partial Class OrderDetail
             ' Lines with fulfill status P or S ship on the current financial batch date, or on the
             ' server date when there is no batch.
             If FulfillStatusCode.Code = "P" OrElse FulfillStatusCode.Code = "S" Then
-                If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-                    ShipDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+                    ShipDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                 Else
                     ShipDate = App.ServerDateTime.Date
                 End If

@@ -449,7 +449,7 @@ Partial Public Class OrderDetail
 
         ' Assert returns True when it raised the date issue, so True here means the adjustment is
         ' refused.
-        If InvalidTransactionDateForAdjustmentIssue.Assert(Me, dt, CachedApplicationData.ApplicationOrganization(Me.BusinessContext.OrgId).GLCloseDate, OrderMaster.OrderDate, Me.InvoiceDate, AddlMsg) Then
+        If InvalidTransactionDateForAdjustmentIssue.Assert(Me, dt, CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).GLCloseDate, OrderMaster.OrderDate, Me.InvoiceDate, AddlMsg) Then
             Return False
         Else
             Return True
@@ -507,7 +507,7 @@ Partial Public Class OrderDetail
         End If
 
         If InvalidTransactionDateForRefundIssue.Assert( _
-            Me, dt.Date, CachedApplicationData.ApplicationOrganization(Me.BusinessContext.OrgId).GLCloseDate.Date, OrderSalesDate.Date, OrderMaster.OrderDate.Date, Me.InvoiceDate.Date) Then
+            Me, dt.Date, CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).GLCloseDate.Date, OrderSalesDate.Date, OrderMaster.OrderDate.Date, Me.InvoiceDate.Date) Then
 
             Return False
         Else

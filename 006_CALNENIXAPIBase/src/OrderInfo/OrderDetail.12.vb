@@ -40,10 +40,10 @@ Namespace OrderInfo
 			End If
 
 			''PCR 16020 - If Financial Batch type is adjustment, then reference date would be batch date.
-			If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+			If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
 				' Applied after the FND adjustment, so an adjustment batch date always wins.
-				If FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
-					dtMaxDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+				If [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
+					dtMaxDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
 				End If
 			End If
 
@@ -67,9 +67,9 @@ Namespace OrderInfo
 			Dim issue As IIssue
 
 			''PCR 16020 - If Financial Batch type is adjustment, then reference date would be batch date.
-			If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
+			If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
 				' An adjustment batch date takes precedence and skips the future-sales prompt.
-				dtMinDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+				dtMinDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
 			ElseIf InvoiceNumber.Length > 0 AndAlso dtCanxTransDate > dtMinDate Then
 				' Prompted only for invoiced lines whose sale date is after today.
 				FutureSalesExistsIssue.Assert(True, CType(OrderMaster, IBusinessObject), "Transfer", dtCanxTransDate)

@@ -174,10 +174,10 @@ Namespace OrderInfo
             End If
             ' An open financial batch for the org unit takes precedence over the order date as the
             ' base for every mask.
-            If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
-                StartOfDayNumber = FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate.Day
-                StartOfMonthNumber = FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate.Month
-                StartOfYearNumber = FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate.Year
+            If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+                StartOfDayNumber = [Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate.Day
+                StartOfMonthNumber = [Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate.Month
+                StartOfYearNumber = [Global].FinancialBatches(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate.Year
             Else
                 StartOfDayNumber = Me.OrderDate.Day
                 StartOfMonthNumber = Me.OrderDate.Month

@@ -269,8 +269,8 @@ Partial Public Class OrderDetail
             strKey = InvalidSubscriptionIssue.GetKey(Me)
 
             ' Use the financial batch date if we're in a financial batch so the accounts are extended correctly
-            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-                ProcessDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+                ProcessDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                 ' LastStartDate drops the time part. It becomes the order date and invoice date of
                 ' the new line, and the date used to pick the product account.
                 LastStartDate = ProcessDate.Date

@@ -227,7 +227,7 @@ Namespace OrderInfo
 			Set(value As ICode)
 				MyBase.GiftFrequencyCode = value
 				If (Me.GiftFrequencyCodeString.Length > 0) Then
-					Dim oCode As IApplicationCode = Global.CachedApplicationData.ApplicationDataCache.ApplicationCode(CALNENIX.API.Core.CodeList.FND_TABLES.FND, CALNENIX.API.Core.CodeList.FND_CODES.GIFT_FREQUENCY, Me.GiftFrequencyCodeString)
+					Dim oCode As IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode(CALNENIX.API.Core.CodeList.FND_TABLES.FND, CALNENIX.API.Core.CodeList.FND_CODES.GIFT_FREQUENCY, Me.GiftFrequencyCodeString)
 					Dim dOff As Integer
 					Dim rgDate As DateTime
 					If Integer.TryParse(oCode?.Option1, dOff) Then

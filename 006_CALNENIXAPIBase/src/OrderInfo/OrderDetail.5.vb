@@ -331,8 +331,8 @@ endOfComputePricing:
         ' order, it is taken at the open financial batch date for the org unit, or at the server
         ' date when there is no batch.
         If (OrderMaster.IsCurrencyCodeChanged AndAlso OrderMaster.ObjectState = Enumerations.BusinessObjectState.Modified) Then
-            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-                d = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+                d = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
             Else
                 d = App.ServerDateTime.Date
             End If

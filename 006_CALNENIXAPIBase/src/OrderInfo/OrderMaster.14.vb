@@ -356,9 +356,9 @@ Namespace OrderInfo
 
         CurrentBatchDate = oOrderDetail.OrderDate
 
-      ElseIf FinancialBatches.Exists(Me.BusinessContext.OrgId,
+      ElseIf [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId,
                                    Me.BusinessContext.OrgUnitId) Then
-        CurrentBatchDate = FinancialBatches(Me.BusinessContext.OrgId,
+        CurrentBatchDate = [Global].FinancialBatches(Me.BusinessContext.OrgId,
                               Me.BusinessContext.OrgUnitId).BatchDate.Date
       Else
         ' we are going to invoke and finalize 

@@ -373,9 +373,9 @@ Namespace OrderInfo
             If oDetail.ProductId > 0 AndAlso oDetail.Product.MembersOnlyFlag Then
                 Dim objRateStr As CALNENIX.API.ProductInfo.IRateStructure = Nothing
                 If oDetail.Product.SubsystemString = "PCK" OrElse oDetail.Product.ZeroPriceFlag Then
-                    objRateStr = Me.CachedApplicationData.ApplicationDataCache.RateStructure(Me.OrganizationId, Me.OrganizationUnitId, Me.RateStructureString)
+                    objRateStr = CachedApplicationData.ApplicationDataCache.RateStructure(Me.OrganizationId, Me.OrganizationUnitId, Me.RateStructureString)
                 Else
-                    objRateStr = Me.CachedApplicationData.ApplicationDataCache.RateStructure(Me.OrganizationId, Me.OrganizationUnitId, oDetail.RateStructureString)
+                    objRateStr = CachedApplicationData.ApplicationDataCache.RateStructure(Me.OrganizationId, Me.OrganizationUnitId, oDetail.RateStructureString)
                 End If
                 If Not objRateStr Is Nothing Then
                     If Not objRateStr.MemberPriceFlag AndAlso Not objRateStr.CanPurchaseMemberProductsFlag Then

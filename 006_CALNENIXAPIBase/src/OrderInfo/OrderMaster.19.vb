@@ -247,9 +247,9 @@ Namespace OrderInfo
 
         ' check for open batch
 
-        If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) _
-          AndAlso FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
-          oBatch = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId)
+        If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) _
+          AndAlso [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
+          oBatch = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId)
         End If
 
 

@@ -157,12 +157,12 @@ Namespace OrderInfo
                 .Append(QuoteString(BillMasterCustomerId) & sDelim)                                         ' BillMasterCustomerID for new FAR receipt
                 .Append(BillSubCustomerId & sDelim)                                                         ' BillSubCustomerID for new FAR receipt
                 .Append(QuoteString(AddModOperatorAlias.ToUpper) & sDelim)                                  ' AddModOperator for new FAR receipt and FAR transaction
-                .Append(QuoteString(GlobalPlaceholder.Fetch("PaymentApplication").ToUpper) & sDelim)        ' Payment Application
+                .Append(QuoteString([Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper) & sDelim)        ' Payment Application
 
                 ' The last argument is the current financial batch id, or NULL when the
                 ' transaction should not be tied to a batch.
                 If Not IgnoreBatchInTXN(dtChangedOn, LineToBeCancelled) Then                                'Batch To be considered for Txn
-                    .Append(QuoteString(FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId))
+                    .Append(QuoteString([Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId))
                 Else                                                                                        ' Null Batch for Txn
                     .Append(sNULL)
                 End If

@@ -292,7 +292,7 @@ Namespace OrderInfo
             ' Returns True when batch data must be left out of the transaction. txnDate is set by
             ' reference. With no financial batch, a line's sales date is used unless it lies
             ' before today, and an order-level request leaves txnDate unchanged.
-            If Not FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
+            If Not [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) Then
                 If Not Utilities.StringsEqual(OrderLineNumber, "NULL") Then
                     'CMP ID: 41506
                     'Set sales Date in FAR transaction
@@ -311,11 +311,11 @@ Namespace OrderInfo
             If OrderLineNumber = "NULL" Then
                 ' A new order transferred from another order ignores the batch unless the batch is
                 ' of type ADJUSTMENT. The batch exists here because the check above passed.
-                If ObjectState = Enumerations.BusinessObjectState.Added AndAlso Details(0).TransferFromOrder.Length > 0 And Not FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode.ToUpper() = "ADJUSTMENT" Then
+                If ObjectState = Enumerations.BusinessObjectState.Added AndAlso Details(0).TransferFromOrder.Length > 0 And Not [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode.ToUpper() = "ADJUSTMENT" Then
                     Return True
                 End If
 
-                txnDate = FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
+                txnDate = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
 
                 Return False
 
@@ -329,7 +329,7 @@ Namespace OrderInfo
                 ' A modified line that was P, had no invoice, or has just become fulfill status S
                 ' posts on the batch date.
                 If Convert.ToString(oDetail.SourceRow.Item("line_status_code", DataRowVersion.Original)) = "P" OrElse Convert.ToString(oDetail.SourceRow.Item("INVOICE_NO", DataRowVersion.Original)) = "" OrElse (Convert.ToString(oDetail.SourceRow.Item("fulfill_status_code", DataRowVersion.Original)) <> oDetail.FulfillStatusCodeString AndAlso oDetail.FulfillStatusCodeString = "S") Then
-                    txnDate = FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
+                    txnDate = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
 
                     Return False
                 End If
@@ -340,8 +340,8 @@ Namespace OrderInfo
             ' batch. A sales date of 20 March keeps the sales date and ignores the batch.
             If oDetail.ObjectState = Enumerations.BusinessObjectState.Added AndAlso oDetail.TransferFromOrder.Length = 0 Then
                 txnDate = getOrderLineSalesDate(Convert.ToInt16(OrderLineNumber))
-                If FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate >= txnDate Then
-                    txnDate = FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
+                If [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate >= txnDate Then
+                    txnDate = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
                     Return False
                 End If
 
@@ -350,7 +350,7 @@ Namespace OrderInfo
                 txnDate = getOrderLineSalesDate(Convert.ToInt16(OrderLineNumber))
                 ' A sales date after the batch date is kept. Otherwise it is cleared when it lies
                 ' before today.
-                If FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate < txnDate Then
+                If [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate < txnDate Then
                 Else
                     If txnDate < App.ServerDateTime.Date Then
                         txnDate = Nothing
@@ -358,13 +358,13 @@ Namespace OrderInfo
                 End If
                 ' An ADJUSTMENT batch keeps the batch even though txnDate holds the sales date or
                 ' Nothing.
-                If FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode.ToUpper() = "ADJUSTMENT" Then
+                If [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode.ToUpper() = "ADJUSTMENT" Then
                     Return False
                 End If
             ElseIf oDetail.ObjectState = Enumerations.BusinessObjectState.Modified OrElse oDetail.TransferFromOrder.Length = 0 Then
                 If Convert.ToString(oDetail.SourceRow.Item("INVOICE_NO", DataRowVersion.Original)).Length > 0 Then
-                    If FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso StringsEqual(FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode.ToUpper(), "ADJUSTMENT") Then
-                        txnDate = FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
+                    If [Global].FinancialBatches.Exists(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId) AndAlso StringsEqual([Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchTypeCode.ToUpper(), "ADJUSTMENT") Then
+                        txnDate = [Global].FinancialBatches.Item(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId).BatchDate
 
                         Return False
                     End If

@@ -274,8 +274,8 @@ Partial Public Class OrderMaster
 
         ' The check applies only when the current org and org unit have a financial batch whose
         ' type is "ADJUSTMENT", compared in upper case. Otherwise the result is False.
-        If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
-            BatchDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate.Date
+        If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
+            BatchDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate.Date
 
             For Each detail As IOrderDetail In Me.Details
                 ' Only existing, invoiced lines whose BaseTotalAmount differs from the preserved

@@ -571,8 +571,8 @@ Namespace OrderInfo
                     oTransaction.Application = [Global].GlobalPlaceholder.Fetch("PaymentApplication")
                     ' The financial batch date is used when a batch exists for the org and unit;
                     ' otherwise today's server date.
-                    If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-                        oTransaction.TransactionDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                    If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+                        oTransaction.TransactionDate = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                     Else
                         oTransaction.TransactionDate = App.ServerDateTime.Date
                     End If
@@ -859,8 +859,8 @@ Namespace OrderInfo
                 .OrderLineNumber = 0
                 .TransactionTypeCode = .TransactionTypeCode.List("1").ToCodeObject()
                 .Application = [Global].GlobalPlaceholder.Fetch("PaymentApplication").ToUpper
-                If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-                    .TransactionDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+                    .TransactionDate = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                 Else
                     .TransactionDate = Global.App.ServerDateTime.Date
                 End If
@@ -890,7 +890,7 @@ Namespace OrderInfo
         Private Function CreatePledgePayment(ByVal AsyncMaster As CALNENIX.API.OrderInfo.IOrderMasterAsync,
                                              ByVal AsyncDetail As CALNENIX.API.OrderInfo.IOrderDetailAsync,
                                              ByVal TrsJobId As Long) As Boolean
-            Dim batchDate As Date = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+            Dim batchDate As Date = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
             ' CInt raises an OverflowException for values beyond the Int32 range.
             Dim oRequestSet = CommandForPledgePayment(CInt(TrsJobId),
                                                  CInt(AsyncMaster.OrderMasterAsyncId),

@@ -185,8 +185,8 @@ Namespace OrderInfo
 
                             ' The transaction is dated by the open financial batch for this org
                             ' unit, unless that batch is an ADJUSTMENT batch.
-                            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode <> "ADJUSTMENT" Then
-                                .TransactionDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode <> "ADJUSTMENT" Then
+                                .TransactionDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                             Else
                                 .TransactionDate = App.ServerDateTime.Date
                             End If

@@ -219,9 +219,9 @@ Namespace OrderInfo
 				.GLTransactionNumber = 0
 				' Inside an adjustment batch the reversal takes that batch's id and date.
 				' Otherwise it is dated today by the server clock and has no batch.
-				If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
-					.Batch = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
-					.TransactionDate = FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+				If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
+					.Batch = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
+					.TransactionDate = [Global].FinancialBatches.Item(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
 				Else
 					.TransactionDate = App.ServerDateTime.Date()
 				End If

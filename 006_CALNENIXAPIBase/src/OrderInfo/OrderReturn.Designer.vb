@@ -20,9 +20,9 @@ Partial Public Class OrderReturn
     Dim sngReturnFee As Decimal
     Dim dtmTransDate As DateTime
 
-    If (FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId)) Then
-      If FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
-        dtmTransDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+    If ([Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId)) Then
+      If [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
+        dtmTransDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
       Else
         dtmTransDate = App.ServerDateTime.Date
       End If
@@ -89,9 +89,9 @@ Partial Public Class OrderReturn
   Private Function IsCancelFeeMatchFound(ByVal oDetail As OrderDetail, ByVal oCancelFee As API.ProductInfo.IProductCancelFee, ByVal Currency As String) As Boolean
     Dim dtmTransDate As DateTime
     Dim blnMatchFound As Boolean
-    If (FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId)) Then
-      If FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
-        dtmTransDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+    If ([Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId)) Then
+      If [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
+        dtmTransDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
       Else
         dtmTransDate = App.ServerDateTime.Date
       End If
@@ -150,8 +150,8 @@ Partial Public Class OrderReturn
         .ActualCurrencyCode = oDetail.CurrencyCode
         .Xrate = oDetail.Xrate
         .XrateDate = oDetail.XrateDate
-        If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-          .Batch = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
+        If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+          .Batch = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
         End If
         .TransactionDate = GetTransactionDate()
         .TransactionTypeCode.Code = pstrTxnType
@@ -183,9 +183,9 @@ Partial Public Class OrderReturn
 
   Private Function GetTransactionDate() As DateTime
 
-    If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
-      If FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
-        Return FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+    If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
+      If [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode = "ADJUSTMENT" Then
+        Return [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
       Else
         Return App.ServerDateTime.Date
       End If

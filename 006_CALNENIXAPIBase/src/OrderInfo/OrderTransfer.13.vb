@@ -170,7 +170,7 @@ Namespace OrderInfo
 
             End If
 
-            GlobalPlaceholder.Store("PaymentApplication", "ORD001J")
+            [Global].GlobalPlaceholder.Store("PaymentApplication", "ORD001J")
 
             ' A failed save adds the not-saved issue once and always ends the transfer.
             If _TransferredFromOrderMaster.Container.Save = False Then

@@ -156,9 +156,9 @@ Namespace OrderInfo
 
             ' An open ADJUSTMENT batch supplies the reference date. Otherwise the order line sales
             ' date is used.
-            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso
-            FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
-                dteBatchDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso
+            [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
+                dteBatchDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
             Else
                 dteBatchDate = GetOrderLineSalesDate()
             End If

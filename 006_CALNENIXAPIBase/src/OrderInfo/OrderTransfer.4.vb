@@ -323,9 +323,9 @@ Partial Public Class OrderTransfer
 
                 ' An ADJUSTMENT batch open for the current organization unit supplies the batch
                 ' and date. Otherwise the order line sales date is used.
-                If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso StringsEqual(FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode, "ADJUSTMENT") Then
-                    .Batch = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
-                    .TransactionDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+                If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) AndAlso StringsEqual([Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode, "ADJUSTMENT") Then
+                    .Batch = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchId
+                    .TransactionDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
                 Else
                     .TransactionDate = GetOrderLineSalesDate()
                 End If

@@ -289,9 +289,9 @@ Partial Class OrderTransfer
         Dim CurrentDate As Date = App.ServerDateTime.Date
 
         If _MainTransferredOrderDetailLine.Subsystem <> "SUB" Then
-            If FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) _
-             AndAlso FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
-                TransferDate = FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
+            If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) _
+             AndAlso [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchTypeCode.ToUpper = "ADJUSTMENT" Then
+                TransferDate = [Global].FinancialBatches(BusinessContext.OrgId, BusinessContext.OrgUnitId).BatchDate
             Else
                 TransferDate = GetOrderLineSalesDate()
             End If
