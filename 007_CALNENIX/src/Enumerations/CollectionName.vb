@@ -9,5 +9,6 @@ Namespace Enumerations
     Public Const CreditCardLevel2InfoList As String = "CreditCardLevel2InfoList"
     Public Const CreditCardReqAnswers As String = "CreditCardReqAnswers"
     Public Const Customers As String = "Customers"
+    Public Const OrderDetails As String = "OrderDetails"
   End Class
 End Namespace

@@ -248,4 +248,15 @@ Namespace Enumerations.OrderInfo
     ShouldWaitlisted
     WaitListing
   End Enum
+
+  ''' <summary>
+  ''' States of an order on BusinessObjectState's scale, so they compare with its ObjectState: as
+  ''' read (Original), a cart being filled (ActiveCart), edited after a snapshot (Preserved).
+  ''' </summary>
+  Public Enum OrderObjectState
+    Original = BusinessObjectState.Unchanged
+    ActiveCart = BusinessObjectState.Added
+    Preserved = BusinessObjectState.Modified
+  End Enum
+
 End Namespace

@@ -10,5 +10,6 @@ Namespace Enumerations
     MTG
     XBT
     TRN
+    PCK
   End Enum
 End Namespace
