@@ -7,6 +7,15 @@ Namespace OrderInfo
     <Serializable()> _
     Partial Public Class AgencyCustomerIssue : Inherits YesNoIssue
 
+        ''' <summary>
+        ''' Asks whether the order's agency, not yet an advertising agency customer, is to be made one.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, BusinessObject.UniqueKey)
+            Caption = "Advertising Agency Customer"
+            Message = "The agency is not set up as an advertising agency customer. Do you want to set it up as one?"
+        End Sub
+
         Public Shared Function GetKey(BusinessObject As IBusinessObject) As String
             If BusinessObject IsNot Nothing Then
                 ' The key ends with UniqueKey, so it is specific to this object's unique key.

@@ -6,6 +6,15 @@ Namespace OrderInfo
     <System.Serializable()>
     Partial Public Class CanRecalculateDuesForDirectPriceUpdateProduct
         Inherits YesNoIssue
+
+        ''' <summary>
+        ''' Asks whether the price of a membership line priced from a dues schedule may be changed.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, BusinessObject.UniqueKey)
+            Caption = "Recalculate Dues"
+            Message = "The price of this membership comes from a dues schedule. Do you want to change it?"
+        End Sub
         ''' <summary>
         ''' The key has three parts, Guid, full type name and UniqueKey, as "&lt;Guid&gt;:&lt;full
         ''' type name&gt;:&lt;UniqueKey&gt;". A Nothing object gives String.Empty.

@@ -3,6 +3,15 @@ Namespace OrderInfo
         Inherits Core.Validation.YesNoIssue
 
         ''' <summary>
+        ''' Asks whether the automatic adjustments found for the order are to be made.
+        ''' </summary>
+        Public Sub New(ByVal oBusinessObject As Core.IBusinessObject)
+            MyBase.New(oBusinessObject, String.Empty)
+            Caption = "Automatic Adjustment"
+            Message = "Amounts can be moved to balance this order automatically. Do you want to create the adjustments?"
+        End Sub
+
+        ''' <summary>
         ''' Key is the object's Guid, then this type's full name, then a trailing colon.
         ''' </summary>
         Public Shared Function GetKey(ByVal oBusinessObject As Core.IBusinessObject) As String

@@ -5,6 +5,15 @@ Namespace OrderInfo
         Inherits CALNENIX.API.Core.Validation.YesNoIssue
 
         ''' <summary>
+        ''' Asks whether the expired card is kept; No renews the card information.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, BusinessObject.UniqueKey)
+            Caption = "Credit Card Expired"
+            Message = "The credit card on this order has expired. Do you want to keep it?"
+        End Sub
+
+        ''' <summary>
         ''' The key appends UniqueKey as a third segment, so it matches only the same Guid and
         ''' UniqueKey pair.
         ''' </summary>

@@ -5,6 +5,10 @@ Namespace OrderInfo
     <Serializable(), ValidationIssueAttribute(Message:="This is an auto populated discount, once deleted it can not be applied again. Do you want to continue?", Subsystem:="ORD")>
     Partial Public Class DiscountCouponRemovalConfirmationIssue : Inherits YesNoIssue
 
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+        End Sub
+
         ''' <summary>
         ''' Shadows hides the inherited GetKey, so the key carries this type's full name and has no
         ''' UniqueKey segment.

@@ -130,6 +130,10 @@ End Class
 Partial Public Class ChangeWarehouseIssue
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
 
+    Public Sub New(ByVal BusinessObject As IBusinessObject)
+        MyBase.New(BusinessObject, String.Empty)
+    End Sub
+
     ''' <summary>
     ''' The question text comes from the ValidationIssueAttribute on the class, so only keying and
     ''' Assert are defined here.
@@ -375,6 +379,11 @@ End Class
 <Serializable()>
 Partial Public Class GenericQuestion
     Inherits CALNENIX.API.Core.Validation.YesNoIssue
+
+    Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal AdditionalKey As String, ByVal Message As String)
+        MyBase.New(BusinessObject, AdditionalKey)
+        Me.Message = Message
+    End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject, ByVal AdditionalKey As String) As String
         ' Example: AdditionalKey "Q1" gives "<Guid>:CALNENIX.API.Base.OrderInfo.GenericQuestion:Q1".

@@ -7,6 +7,15 @@ Namespace OrderInfo
         Inherits Core.Validation.YesNoIssue
 
         ''' <summary>
+        ''' Asks to confirm the end date that stops the line's EFT payments.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As Core.IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+            Caption = "EFT End Date"
+            Message = "The end date stops the EFT payments of this order line. Do you want to continue?"
+        End Sub
+
+        ''' <summary>
         ''' Key is "{Guid}:{type full name}:" with a trailing colon.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String

@@ -3,6 +3,15 @@ Namespace OrderInfo
         Inherits Core.Validation.YesNoIssue
 
         ''' <summary>
+        ''' Asks whether the line's credit card (CC) or EFT (DD) information is copied to the other lines.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As Core.IBusinessObject, ByVal AutoPayMethod As String)
+            MyBase.New(BusinessObject, String.Empty)
+            Caption = "Copy Payment Information"
+            Message = String.Format("The selected order line contains {0} information. Would you like to copy this payment information to the remaining order lines?", If(AutoPayMethod = "DD", "EFT", "credit card"))
+        End Sub
+
+        ''' <summary>
         ''' Key is "{Guid}:{type full name}:". AutoPayMethod is not part of it.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String

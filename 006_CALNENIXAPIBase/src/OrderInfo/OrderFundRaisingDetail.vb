@@ -294,7 +294,7 @@ Public Class OrderFundRaisingDetail
             ' match is cached. When none is found, Nothing is returned and the lookup is retried
             ' on the next call.
             If Not String.IsNullOrEmpty(Me.TributeDonationContactAcknowledgementLetterIdString) AndAlso Me._TributeDonationContactAcknowledgementLetter Is Nothing AndAlso Me.OrderDetail IsNot Nothing Then
-                Dim letters As API.ApplicationInfo.IApplicationStandardLetters = CType(Me.GetCollectionReadOnly(NamespaceEnum.ApplicationInfo, "ApplicationStandardLetters"), API.ApplicationInfo.IApplicationStandardLetters)
+                Dim letters As API.ApplicationInfo.IApplicationStandardLetters = CType(Me.GetCollectionReadOnly(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationStandardLetters"), API.ApplicationInfo.IApplicationStandardLetters)
                 letters.Fill(Me.TributeDonationContactAcknowledgementLetterIdString, Me.OrderDetail.OrganizationId, Me.OrderDetail.OrganizationUnitId)
                 If letters.Count > 0 Then
                     Me._TributeDonationContactAcknowledgementLetter = letters.Item(0)
@@ -440,7 +440,7 @@ Public Class OrderFundRaisingDetail
         ''' database.
         ''' </summary>
         Private Function IsAccountValid(ByVal AccountNumber As String) As Boolean
-            Dim matches As API.GeneralLedgerInfo.IGLAccountMasters = CType(Me.GetCollection(NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), API.GeneralLedgerInfo.IGLAccountMasters)
+            Dim matches As API.GeneralLedgerInfo.IGLAccountMasters = CType(Me.GetCollection(Enumerations.NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), API.GeneralLedgerInfo.IGLAccountMasters)
             With matches
                 .Filter.Add("Account", AccountNumber)
                 .Filter.Add("ActiveFlag", "Y")
@@ -663,7 +663,7 @@ Public Class OrderFundRaisingDetail
         ''' Returns Nothing unless exactly one line matches.
         ''' </summary>
         Private Function GetOrderDetail(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer) As API.OrderInfo.IOrderDetail
-            Dim Details As API.OrderInfo.IOrderDetails = CType(Me.GetCollection(NamespaceEnum.OrderInfo, "OrderDetails"), API.OrderInfo.IOrderDetails)
+            Dim Details As API.OrderInfo.IOrderDetails = CType(Me.GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderDetails"), API.OrderInfo.IOrderDetails)
             Details.Fill(OrderNumber, OrderLineNumber)
             If Details.Count = 1 Then Return Details.Item(0)
             Return Nothing

@@ -421,7 +421,7 @@ Partial Public Class OrderMaster
             For Each oOrderDetail As IOrderDetail In oOrderDetailAll
                 ComponentOutOfstockNumber = Me.GetRelatedLineNos(oOrderDetail.OrderLineNumber)
                 If Not String.IsNullOrEmpty(ComponentOutOfstockNumber) AndAlso Me.IsRelatedMainOrderLine(ComponentOutOfstockNumber, ComponentLineNo) AndAlso
-                    Utilities.StringsEqual(oOrderDetail.Subsystem, SubsystemEnum.PCK.ToString) AndAlso
+                    Utilities.StringsEqual(oOrderDetail.Subsystem, Enumerations.Subsystems.PCK.ToString) AndAlso
                         Utilities.StringsEqual(oOrderDetail.ProductTypeCodeString, ProductTypeEnum.P.ToString) _
                     AndAlso Utilities.StringsEqual(oOrderDetail.Product.PackageSelectionTypeCodeString, DisplayPackageTypeEnum.FIXED.ToString) _
                 Then

@@ -254,7 +254,7 @@ Namespace OrderInfo
 
                     ' Built on first read and then cached, so later changes to Details are not
                     ' reflected in the list returned.
-                    _QuestionnairesOrderDetails = GetCollection(Of IOrderDetails)(NamespaceEnum.OrderInfo, CollectionEnum.OrderDetailsCollection)
+                    _QuestionnairesOrderDetails = GetCollection(NamespaceEnum.OrderInfo, CollectionName.OrderDetails)
 
                     Dim oOrderDetail As IOrderDetail
                     If Details IsNot Nothing AndAlso Details.Count > 0 Then
@@ -599,7 +599,7 @@ Namespace OrderInfo
         Public Overrides ReadOnly Property ReceiptsToCreate() As IARReceipts
             Get
                 If _ReceiptsToCreate Is Nothing Then
-                    _ReceiptsToCreate = GetCollection(Of IARReceipts)(NamespaceEnum.AccountingInfo, CollectionEnum.ARReceiptCollection)
+                    _ReceiptsToCreate = GetCollection(NamespaceEnum.AccountingInfo, CollectionName.ARReceipts)
                 End If
                 Dim listAll As List(Of Tuple(Of String, Integer)) = Nothing
                 ' The auto-renew list is built only on the first receipt and only while that list

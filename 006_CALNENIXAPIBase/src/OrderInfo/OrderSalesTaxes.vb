@@ -257,7 +257,7 @@ Namespace OrderInfo
 
           ' Only added or modified entries are validated; unchanged ones still get their end dates
           ' corrected and serve as the previous entry.
-          If CType(orderSalesTax, BusinessObject).ObjectState = BusinessObjectState.Added OrElse CType(orderSalesTax, BusinessObject).ObjectState = BusinessObjectState.Modified Then
+          If CType(orderSalesTax, BusinessObject).ObjectState = Enumerations.BusinessObjectState.Added OrElse CType(orderSalesTax, BusinessObject).ObjectState = Enumerations.BusinessObjectState.Modified Then
             ' Two entries of one group with the same begin date would get an end date before their
             ' own begin date.
             If prevBeginDate <> Nothing AndAlso bDateOverlap AndAlso orderSalesTax.EffectiveBeginDate = prevBeginDate Then
@@ -323,7 +323,7 @@ Namespace OrderInfo
 
     Private Function IsDateValid(ByVal oSalesTax As IOrderSalesTax, ByVal PrevBeginDate As Date) As Boolean
       'Invoiced Transactions exists for tax line where effbegindate is less than earliest invoice date
-      If CType(oSalesTax, IBusinessObject).ObjectState = BusinessObjectState.Added AndAlso oSalesTax.ARTransactionTaxes.Count > 0 Then
+      If CType(oSalesTax, IBusinessObject).ObjectState = Enumerations.BusinessObjectState.Added AndAlso oSalesTax.ARTransactionTaxes.Count > 0 Then
         With oSalesTax
           ' This reorders the ARTransactionTaxes collection itself.
           .ARTransactionTaxes.Sort("TransactionDate", System.ComponentModel.ListSortDirection.Descending)

@@ -132,7 +132,7 @@ Namespace OrderInfo
       ' Counts only active, non-deleted schedules; with none the function falls through and
       ' returns False.
       For Each mChildOrdShipSched In Me
-        If CType(mChildOrdShipSched, IBusinessObject).ObjectState <> BusinessObjectState.Deleted AndAlso _
+        If CType(mChildOrdShipSched, IBusinessObject).ObjectState <> Enumerations.BusinessObjectState.Deleted AndAlso _
            mChildOrdShipSched.ActiveFlag AndAlso _
            mChildOrdShipSched.ScheduleByWeight = FlagToCheck Then
 
