@@ -109,7 +109,7 @@ Namespace AccountingInfo
         ''' full key declared in the schema (KeyPosition 1, 2 and 3), so this targets a single
         ''' batch.
         ''' </summary>
-        Public Overridable Shadows Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Batch As String)
+        Public Overridable Shadows Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Batch As String) Implements CALNENIX.API.AccountingInfo.IARBatches.Fill
 
             Filter.Reset()
 

@@ -101,7 +101,7 @@ Namespace AccountingInfo
             Return Count - 1
         End Function
 
-        Public Shadows Function AddNew() As IARTransaction
+        Public Shadows Function AddNew() As IARTransaction Implements CALNENIX.API.AccountingInfo.IARTransactions.AddNew
             Return DirectCast(MyBase.AddNew, IARTransaction)
         End Function
 

@@ -83,7 +83,7 @@ Namespace ApplicationInfo
     ''' The Fill method takes in parameters, assigns the values to the filter criteria, and calls the Fill method.
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable Overloads Sub Fill(LetterId As String, OrganizationId As String, OrganizationUnitId As String)
+    Public Overridable Overloads Sub Fill(LetterId As String, OrganizationId As String, OrganizationUnitId As String) Implements CALNENIX.API.ApplicationInfo.IApplicationStandardLetters.Fill
       ' Earlier criteria are cleared first so that a repeat Fill uses only these three keys.
       ' Without the reset, the old and new values could be applied together.
       Filter.Reset()

@@ -95,7 +95,7 @@ Namespace MarketingInfo
         ''' Loads the mailings that match all three key values. The arguments go into the filter as
         ''' passed; an empty or Nothing value is not checked here.
         ''' </summary>
-        Public Overridable Overloads Sub Fill(OrganizationId As String, OrganizationUnitId As String, KeyCode As String)
+        Public Overridable Overloads Sub Fill(OrganizationId As String, OrganizationUnitId As String, KeyCode As String) Implements CALNENIX.API.MarketingInfo.IMarketingMailMasters.Fill
 
             ' Clear earlier criteria first, so conditions from a previous Fill do not combine with
             ' these three.

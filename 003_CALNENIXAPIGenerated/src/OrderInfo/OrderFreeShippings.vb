@@ -107,7 +107,7 @@ Namespace OrderInfo
 
         Public Overridable Overloads Sub Fill(ByVal FreeShippingId As System.String, _
                     ByVal OrganizationId As System.String, _
-                    ByVal OrganizationUnitId As System.String)
+                    ByVal OrganizationUnitId As System.String) Implements CALNENIX.API.OrderInfo.IOrderFreeShippings.Fill
             ' Earlier criteria are cleared first. Without the reset, leftover filter entries would
             ' further narrow this load.
             Filter.Reset()

@@ -960,7 +960,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Overridable ReadOnly Property ExhibhitionBooths() As CALNENIX.API.ExhibitionInfo.IExhibitionProductBooths
+        Public Overridable ReadOnly Property ExhibhitionBooths() As CALNENIX.API.ExhibitionInfo.IExhibitionProductBooths Implements CALNENIX.API.ProductInfo.IProduct.ExhibhitionBooths
             Get
                 ' The Getter key is the property name exactly as written. It differs from Booths,
                 ' which returns the same interface type under another key, so the two are not

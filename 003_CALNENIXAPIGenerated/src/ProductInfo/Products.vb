@@ -65,7 +65,7 @@ Namespace ProductInfo
       End Get
     End Property
 
-    Public Overridable Overloads Sub Fill(ByVal ProductId As Int64)
+    Public Overridable Overloads Sub Fill(ByVal ProductId As Int64) Implements CALNENIX.API.ProductInfo.IProducts.Fill
       ' Reset clears criteria left from an earlier fill, so only the product number below applies
       ' to this fill.
       Filter.Reset()

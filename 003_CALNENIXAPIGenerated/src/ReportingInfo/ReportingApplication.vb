@@ -224,7 +224,7 @@ Namespace ReportingInfo
       End Get
     End Property
 
-    Public Overridable Property AllowConcurrentRunsFlag() As Boolean
+    Public Overridable Property AllowConcurrentRunsFlag() As Boolean Implements CALNENIX.API.ReportingInfo.IReportingApplication.AllowConcurrentRunsFlag
       Get
         Return Me.Getter(Of Boolean)("AllowConcurrentRunsFlag")
       End Get

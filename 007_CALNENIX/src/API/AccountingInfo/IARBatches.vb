@@ -14,5 +14,6 @@ Namespace API.AccountingInfo
     Overloads Function CloseDirectBatches(ByVal BatchDate As Date) As Boolean
     Function PostAllCompletedDeferredBatches() As Boolean
     Function CanDelete(ByVal Item As CALNENIX.API.AccountingInfo.IARBatch) As Boolean
+    Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal Batch As String)
   End Interface
 End Namespace

@@ -6,5 +6,6 @@ Namespace API.AccountingInfo
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
     Function CreateNew() As CALNENIX.API.AccountingInfo.IARTransaction
     Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AccountingInfo.IARTransaction
+    Overloads Function AddNew() As CALNENIX.API.AccountingInfo.IARTransaction
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.ApplicationInfo
   ''' </summary>
   Public Interface IApplicationStandardLetters
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Sub Fill(ByVal LetterId As String, ByVal OrganizationId As String, ByVal OrganizationUnitId As String)
   End Interface
 End Namespace

@@ -5,5 +5,6 @@ Namespace API.MarketingInfo
   Public Interface IMarketingMailMasters
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
     Overloads Function Add(Item As CALNENIX.API.MarketingInfo.IMarketingMailMaster) As Integer
+    Overloads Sub Fill(ByVal OrganizationId As String, ByVal OrganizationUnitId As String, ByVal KeyCode As String)
   End Interface
 End Namespace

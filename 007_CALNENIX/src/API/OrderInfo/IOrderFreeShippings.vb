@@ -9,5 +9,6 @@ Namespace API.OrderInfo
     Overloads Function AddNew() As CALNENIX.API.OrderInfo.IOrderFreeShipping
     Function CreateNew() As CALNENIX.API.OrderInfo.IOrderFreeShipping
     Overloads Sub Remove(ByVal Item As CALNENIX.API.OrderInfo.IOrderFreeShipping)
+    Overloads Sub Fill(ByVal FreeShippingId As System.String, ByVal OrganizationId As System.String, ByVal OrganizationUnitId As System.String)
   End Interface
 End Namespace

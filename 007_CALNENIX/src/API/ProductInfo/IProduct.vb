@@ -251,5 +251,6 @@ Namespace API.ProductInfo
     Property ProductTypeCodeString() As String
     Property SubsystemString() As String
     ReadOnly Property Transcript() As CALNENIX.API.TranscriptInfo.ITranscriptProduct
+    ReadOnly Property ExhibhitionBooths() As CALNENIX.API.ExhibitionInfo.IExhibitionProductBooths
   End Interface
 End Namespace

@@ -11,5 +11,6 @@ Namespace API.ProductInfo
     Function ValidateProductBeforeCopy(ByVal SourceProduct As CALNENIX.API.ProductInfo.IProduct, ByVal ParentProductNew As String, ByVal ProductCodeNew As String, ByVal FullProductNameNew As String, ByVal ProdDescNew As String, ByVal StartDateNew As Date, ByVal EndDateNew As Date, ByVal MBRLevel2New As String, ByVal MBRLevel3New As String, ByVal ImpMaskOnSysAccts As Boolean, ByVal ImpMasksOnRevenueAccts As Boolean, ByVal GLAccountMask As String) As String
     Function UpdateFreeShippingFlag(args As System.Collections.Specialized.NameValueCollection, countOnly As Boolean) As Long
     Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ProductInfo.IProduct
+    Overloads Sub Fill(ByVal ProductId As Int64)
   End Interface
 End Namespace

@@ -19,5 +19,6 @@ Namespace API.ReportingInfo
     Function IsTRSJobsExistsForUserSetup(ByVal Application As String, ByVal Setup_Code As String) As Boolean
     Function IsTRSProcessRunning(ByVal Application As String, ByVal Setup_Code As String) As Boolean
     Function DeleteUserSetUpRecords(Application As String, Setup_Code As String) As String
+    Property AllowConcurrentRunsFlag() As Boolean
   End Interface
 End Namespace
