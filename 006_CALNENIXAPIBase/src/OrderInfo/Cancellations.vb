@@ -9,6 +9,8 @@ Namespace OrderInfo
         Inherits Global.System.ComponentModel.BindingList(Of CALNENIX.API.Core.ICancellation)
         Implements CALNENIX.API.Core.ICancellations
 
+        Private _BusinessContext As CALNENIX.API.Core.BusinessContext
+
         Public Sub RaiseListChangedEvenet(ByVal e As System.ComponentModel.ListChangedEventArgs) Implements CALNENIX.API.Core.ICancellations.RaiseListChangedEvenet
             Me.OnListChanged(e)
         End Sub

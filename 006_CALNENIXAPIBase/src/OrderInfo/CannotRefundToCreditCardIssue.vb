@@ -12,7 +12,7 @@ Namespace OrderInfo
 
             ' The receipt number given to the base is the same value that GetKey appends, so each
             ' receipt has its own issue.
-            MyBase.New(BusinessObject, ReceiptNumber.ToString, IssueSeverityEnum.Error, , True, Message)
+            MyBase.New(BusinessObject, ReceiptNumber.ToString, IssueSeverityEnum.Error, Nothing, True, Message)
 
         End Sub
 

@@ -38,13 +38,13 @@ Namespace OrderInfo
             End If
 
             '//Create the Possible Responses
-            _IssueResponse = New IssueResponse(StandardResponseEnum.Yes, , "Increase Capacity")
+            _IssueResponse = New IssueResponse(StandardResponseEnum.Yes, Nothing, "Increase Capacity")
             Me.Responses.Add(_IssueResponse)
             ' Yes is added to Responses before it is made the default, so the default is always
             ' one of the listed responses.
             Me.Responses.DefaultResponse = _IssueResponse
 
-            _IssueResponse = New IssueResponse(StandardResponseEnum.No, , "Do not increase capacity at this time.")
+            _IssueResponse = New IssueResponse(StandardResponseEnum.No, Nothing, "Do not increase capacity at this time.")
             Me.Responses.Add(_IssueResponse)
         End Sub
         ''' <summary>

@@ -721,7 +721,7 @@ Namespace OrderInfo
 
         End Function
 
-        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject, Message As String)
+        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject, Optional Message As String = "")
 
             Dim issueKey As String = GetKey(BusinessObject)
 

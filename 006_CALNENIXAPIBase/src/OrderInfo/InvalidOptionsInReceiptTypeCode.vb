@@ -10,7 +10,7 @@ Namespace OrderInfo
         Public Sub New(ByVal BusinessObject As IBusinessObject, Message As String)
             ' The base receives a fixed Info text. A non-empty Message replaces it. Message must
             ' not be Nothing, because its Length is read.
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, , False, "Invalid Options in Receipt Type code. Please contact system Administrator.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Info, Nothing, False, "Invalid Options in Receipt Type code. Please contact system Administrator.")
             If Message.Length > 0 Then Me.Message = Message
         End Sub
 

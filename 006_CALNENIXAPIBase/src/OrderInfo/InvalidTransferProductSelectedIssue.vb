@@ -25,7 +25,7 @@ Namespace OrderInfo
         ''' Takes a concrete BusinessObject. True adds a new issue carrying strMessage. False
         ''' removes the key only when it is present, so clearing an absent issue does nothing.
         ''' </summary>
-        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject, ByVal strMessage As String)
+        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject, Optional ByVal strMessage As String = "")
             If Expression Then
                 BusinessObject.ValidationIssues.Add(New InvalidTransferProductSelectedIssue(BusinessObject, strMessage))
             Else

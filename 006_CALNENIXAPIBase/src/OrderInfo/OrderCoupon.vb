@@ -939,7 +939,7 @@ Namespace OrderInfo
         Dim lflag As Boolean = False
 
         For Each lvalueprop In Me.Schema.ValueProperties
-            If Not Me.StringInArr(lvalueprop.Name, New String() {"Description", "StatusCode", "StatusDate", "EffectiveEndDate"}) Then
+            If Not StringInArr(lvalueprop.Name, New String() {"Description", "StatusCode", "StatusDate", "EffectiveEndDate"}) Then
                 ' The begin date is compared by date part only. Changing 1 May 09:00 to 1 May
                 ' 17:00 counts as no change, and a cleared (MinValue) begin date is ignored here.
                 If Me.StringsEqual(lvalueprop.Name, "EffectiveBeginDate") AndAlso Me.EffectiveBeginDate <> Date.MinValue AndAlso Me.EffectiveBeginDate.Date <> CDate(Me.GetOriginalPropertyValue("EffectiveBeginDate").Date) Then

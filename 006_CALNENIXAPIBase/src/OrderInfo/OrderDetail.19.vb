@@ -200,7 +200,7 @@ Namespace OrderInfo
             ' The address may not be loaded yet, so the collection is refilled and the detail
             ' looked up again.
             If oReturnedAddress Is Nothing Then
-                oBOC.Fill(, , False)
+                oBOC.Fill(False, False, False)
                 oCustomerAddressDetail = CType(oBOC.FindObject("CustomerAddressId", ShipAddressId), ICustomerAddressDetail)
                 oReturnedAddress = oCustomerAddressDetail.Address
             End If

@@ -663,7 +663,7 @@ Namespace OrderInfo
 
             ' Each item gets a new row with the source row's values copied column by column, so
             ' the clone keeps the values after the originals are removed.
-            oNewCollection = CType(GetCollectionReadOnly(BusinessContext.OrgId, BusinessContext.OrgUnitId, Name, TypeName), BusinessObjectCollection)
+            oNewCollection = CType([Global].GetCollectionReadOnly(BusinessContext.OrgId, BusinessContext.OrgUnitId, Name, TypeName), BusinessObjectCollection)
             For Each iBO As IBusinessObject In oBusinessCollectionToClone
                 oDestAttribute = CType(oNewCollection.AddNew(), BusinessObject)
                 With oDestAttribute

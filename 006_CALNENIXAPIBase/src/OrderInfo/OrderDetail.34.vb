@@ -288,7 +288,7 @@ Namespace OrderInfo
                         Dim filteredRows = resultRowDetail.Where(Function(x) Not String.IsNullOrEmpty(x)).ToList()
 
                         If filteredRows.Count > 0 Then
-                            For Each data In filteredRows
+                            For Each data As String In filteredRows
                                 ' Empty fields are dropped by the split, so an empty field shifts
                                 ' later values into earlier positions. Items with fewer than five
                                 ' fields are skipped.

@@ -66,7 +66,7 @@ Namespace OrderInfo
                     'Set the payment schedule, recognition status code, AR, PPL, taxes and billing account information
                     If Me.CanChangeAccountDates Then
                         'Products for all subsystems must have associated product account
-                        Dim oProductAccounts As IProductAccounts = CType(GetCollectionReadOnly(Me.OrganizationId, OrganizationUnitId, NamespaceEnum.ProductInfo, "ProductAccounts"), IProductAccounts)
+                        Dim oProductAccounts As IProductAccounts = CType([Global].GetCollectionReadOnly(Me.OrganizationId, OrganizationUnitId, NamespaceEnum.ProductInfo, "ProductAccounts"), IProductAccounts)
                         ' The order date goes in invariant format so the filter string does not
                         ' depend on the current culture. The date range is inclusive at both ends,
                         ' and a null end date means open-ended.

@@ -35,12 +35,12 @@ Namespace OrderInfo
             End If
 
             '//Create the Possible Responses
-            _IssueResponse = New IssueResponse(StandardResponseEnum.Yes, , "Renew expired order.")
+            _IssueResponse = New IssueResponse(StandardResponseEnum.Yes, Nothing, "Renew expired order.")
             Me.Responses.Add(_IssueResponse)
             ' The default answer is Yes, which renews the expired order.
             Me.Responses.DefaultResponse = _IssueResponse
 
-            _IssueResponse = New IssueResponse(StandardResponseEnum.No, , "Do not renew expired order.")
+            _IssueResponse = New IssueResponse(StandardResponseEnum.No, Nothing, "Do not renew expired order.")
             Me.Responses.Add(_IssueResponse)
         End Sub
 

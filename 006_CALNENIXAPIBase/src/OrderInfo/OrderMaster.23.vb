@@ -385,7 +385,7 @@ Namespace OrderInfo
         End Function ' IsExistsBillCustomerOrderPurchasingGroupDetails
 
         Private Function SortPriority(ByVal RateStructure As String) As Integer
-            Dim lRateStructure As ApplicationInfo.IApplicationRateStructure = CachedApplicationData.ApplicationDataCache.RateStructure(BusinessContext.OrgId, BusinessContext.OrgUnitId, RateStructure)
+            Dim lRateStructure As API.ProductInfo.IRateStructure = CachedApplicationData.ApplicationDataCache.RateStructure(BusinessContext.OrgId, BusinessContext.OrgUnitId, RateStructure)
             ' A lower SortOrder means a higher priority in rate structure selection.
             Return CInt(lRateStructure.SortOrder)
         End Function  ' SortPriority()

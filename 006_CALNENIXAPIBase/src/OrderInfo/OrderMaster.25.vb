@@ -356,7 +356,7 @@ Partial Public Class OrderMaster
         Get
             If String.IsNullOrEmpty(_SessionID) Then
                 ' Created once per instance as 32 hex digits without hyphens.
-                _SessionID = Guid.NewGuid().ToString("N")
+                _SessionID = System.Guid.NewGuid().ToString("N")
             End If
             Return _SessionID
         End Get
@@ -372,7 +372,6 @@ Partial Public Class OrderMaster
         Dim changedColList As String = String.Empty
 
         If Detail.BaseTotalAmount < 0 Then
-            With NegativeLineAmountIssue
                 If Detail.IsPropertyValueChanged("BaseUnitDiscount") Then
                     changedColList = AppendString(changedColList, "unit discount")
                 End If
@@ -414,8 +413,7 @@ Partial Public Class OrderMaster
                     changedColList = String.Concat("Please verify ", changedColList, " ammount.")
                 End If
                 changedColList = String.Concat("Line amount cannot be negative. ", changedColList)
-                .Assert(True, Detail, changedColList)
-            End With
+                NegativeLineAmountIssue.Assert(True, Detail, changedColList)
         Else
             ' Clears any earlier negative-amount issue on this line once its total is zero or
             ' more.

@@ -26,14 +26,14 @@ Partial Public Class OrderMaster
             Dim tag As String = InvalidStatusChangeIssue.GetKey(Me, "OrderStatusCode")
 
             nvStatusDescription = Me.OrderStatusCode.Description
-            ovStatusDescription = OrderStatusCode.List.Item(_PreservedOrderMaster.GetValue("OrderStatusCode")).Description
+            ovStatusDescription = OrderStatusCode.List.Item(_PreservedOrderMaster.GetValue("OrderStatusCode", 0)).Description
 
             Select Case SourceRow.RowState
                 Case DataRowState.Added
                     If Not StringsEqual(OrderStatusCodeString, "P") AndAlso Not StringsEqual(OrderStatusCodeString, "A") Then
                         ' For added rows, a disallowed status is put back to the preserved code as
                         ' well as being reported.
-                        OrderStatusCode.Code = _PreservedOrderMaster.GetValue("OrderStatusCode")
+                        OrderStatusCode.Code = _PreservedOrderMaster.GetValue("OrderStatusCode", 0)
                         isValid = False
                     End If
                 Case DataRowState.Modified
@@ -62,14 +62,14 @@ Partial Public Class OrderMaster
 
                     End If
 
-                    If StringsEqual(OrderStatusCodeString, "P") AndAlso StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode"), "H") Then
+                    If StringsEqual(OrderStatusCodeString, "P") AndAlso StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode", 0), "H") Then
                         If IsDetailLineInvoiced Then
                             InvalidStatusChangeIssue.Add(Me, 0, "OrderStatusCode", nvStatusDescription, ovStatusDescription, "Invoiced detail lines found for the order.")
                             isValid = False
                         End If
                     Else
                         If StringsEqual(OrderStatusCodeString, "C") Then
-                            If StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode"), "A") OrElse StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode"), "P") Then
+                            If StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode", 0), "A") OrElse StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode", 0), "P") Then
                                 ' Without AutoCancel, the change to C is accepted without
                                 ' cancelling the lines.
                                 If Not AutoCancel Then
@@ -85,7 +85,7 @@ Partial Public Class OrderMaster
                     End If
 
                     ' Leaving C or CL is rejected for modified rows that reach this point.
-                    If StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode"), "C") OrElse StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode"), "CL") Then
+                    If StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode", 0), "C") OrElse StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode", 0), "CL") Then
                         InvalidStatusChangeIssue.Add(Me, 0, "OrderStatusCode", nvStatusDescription, ovStatusDescription, "")
                         isValid = False
                     End If
@@ -93,7 +93,7 @@ Partial Public Class OrderMaster
 
             'ISSUE # 38663 -order can be changed to QuoteAmount 
             'Objective: Do not allow approving the order if customer credit exceed
-            If StringsEqual(OrderStatusCodeString, "A") AndAlso StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode"), "P") Then
+            If StringsEqual(OrderStatusCodeString, "A") AndAlso StringsEqual(_PreservedOrderMaster.GetValue("OrderStatusCode", 0), "P") Then
                 isValid = IsCustomerCreditValid()
                 CreditRestrictionExistsIssue.Assert(Not isValid, Me)
             End If

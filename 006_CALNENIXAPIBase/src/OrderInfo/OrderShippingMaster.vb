@@ -305,7 +305,7 @@ Namespace OrderInfo
 
             ' A new filtered collection is built on each call. Deleted rows are left out, and
             ' codes are compared with StringsEqual.
-            For Each oOSD As Generated.OrderInfo.IOrderShippingSimpleDetail In SimpleDetails
+            For Each oOSD As API.OrderInfo.IOrderShippingSimpleDetail In SimpleDetails
                 If oOSD.ObjectState <> Enumerations.BusinessObjectState.Deleted AndAlso Common.Utilities.StringsEqual(oOSD.ShippingCalculationCodeString, ShippingCalculationCode) Then
                     linqcollection.Add(CType(oOSD, IOrderShippingSimpleDetail))
                 End If

@@ -27,13 +27,13 @@ Namespace OrderInfo
             End If
 
             '//Create the Possible Responses
-            _IssueResponse = New IssueResponse(StandardResponseEnum.Yes, , "Yes. Activate the order line and ignore short pay restrictions.")
+            _IssueResponse = New IssueResponse(StandardResponseEnum.Yes, Nothing, "Yes. Activate the order line and ignore short pay restrictions.")
             Me.Responses.Add(_IssueResponse)
             ' The default answer is Yes, whose text activates the order line and ignores the
             ' restriction.
             Me.Responses.DefaultResponse = _IssueResponse
 
-            _IssueResponse = New IssueResponse(StandardResponseEnum.No, , "No. Do not override short pay restrictions.")
+            _IssueResponse = New IssueResponse(StandardResponseEnum.No, Nothing, "No. Do not override short pay restrictions.")
             Me.Responses.Add(_IssueResponse)
         End Sub
 

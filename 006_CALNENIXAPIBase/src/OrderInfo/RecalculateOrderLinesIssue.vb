@@ -3,6 +3,16 @@ Namespace OrderInfo
         Inherits Core.Validation.YesNoIssue
 
         ''' <summary>
+        ''' Asks whether the other lines keep their charges when a change would refetch the
+        ''' order-level discount; Yes keeps them.
+        ''' </summary>
+        Public Sub New(ByVal oBusinessObject As Core.IBusinessObject)
+            MyBase.New(oBusinessObject, String.Empty)
+            Caption = "Recalculate Order Lines"
+            Message = "This change affects the order-level discount of the order lines. Do you want to keep their current charges?"
+        End Sub
+
+        ''' <summary>
         ''' Key is the object's Guid, then this type's full name, then a trailing colon.
         ''' </summary>
         Public Shared Function GetKey(ByVal oBusinessObject As Core.IBusinessObject) As String

@@ -11,6 +11,10 @@ Namespace OrderInfo
     Partial Public Class ResetShippingAmountsConfirmationIssue
         Inherits Core.Validation.YesNoIssue
 
+        Public Sub New(ByVal BusinessObject As Core.IBusinessObject)
+            MyBase.New(BusinessObject, String.Empty)
+        End Sub
+
         ''' <summary>
         ''' Key is "{Guid}:{type full name}:" with a trailing colon.
         ''' </summary>

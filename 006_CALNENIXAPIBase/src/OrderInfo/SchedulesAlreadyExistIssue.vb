@@ -6,6 +6,16 @@ Namespace OrderInfo
         Inherits YesNoIssue
 
         ''' <summary>
+        ''' Asks whether schedules of one kind (by weight or by cost) are added while the other kind
+        ''' exists. The issue belongs to the collection, so it has no parent object.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObjectCollection As IBusinessObjectCollection, ByVal ScheduleByWeight As Boolean)
+            MyBase.New(Nothing, CStr(ScheduleByWeight))
+            Caption = "Shipping Schedules Exist"
+            Message = String.Format("Shipping schedules by {0} already exist. Do you want to add schedules by {1}?", If(ScheduleByWeight, "cost", "weight"), If(ScheduleByWeight, "weight", "cost"))
+        End Sub
+
+        ''' <summary>
         ''' The key depends only on the type name and the flag, for example ":&lt;full type
         ''' name&gt;:True" when scheduling by weight. The collection is not part of the key.
         ''' </summary>

@@ -6,6 +6,15 @@ Namespace OrderInfo
     <Serializable()> Partial Public Class ShippingChargesRecalculationIssue
         Inherits YesNoIssue
 
+        ''' <summary>
+        ''' Asks whether the shipping charges are to be recalculated.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As IBusinessObject)
+            MyBase.New(BusinessObject, BusinessObject.UniqueKey)
+            Caption = "Shipping Charges Recalculation"
+            Message = "Do you want the shipping charges to be recalculated?"
+        End Sub
+
 
         ''' <summary>
         ''' Unlike most issue keys here, this one appends UniqueKey:

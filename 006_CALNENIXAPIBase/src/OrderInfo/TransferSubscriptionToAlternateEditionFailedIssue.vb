@@ -26,7 +26,7 @@ Namespace OrderInfo
         ''' True adds the issue with the given message. False removes the key only when it is
         ''' present, so repeated clears do nothing.
         ''' </summary>
-        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject, ByVal strMessage As String)
+        Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject, Optional ByVal strMessage As String = "")
             If Expression Then
                 BusinessObject.ValidationIssues.Add(New TransferSubscriptionToAlternateEditionFailedIssue(BusinessObject, strMessage))
             Else

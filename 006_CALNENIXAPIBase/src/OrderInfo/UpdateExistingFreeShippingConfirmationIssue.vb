@@ -19,6 +19,14 @@ Namespace OrderInfo
     )>
     Partial Public Class UpdateExistingFreeShippingConfirmationIssue
         Inherits Core.Validation.YesNoIssue
+
+        ''' <summary>
+        ''' A Message given replaces the attribute's default text.
+        ''' </summary>
+        Public Sub New(ByVal BusinessObject As Core.IBusinessObject, ByVal Message As String)
+            MyBase.New(BusinessObject, String.Empty)
+            If Not String.IsNullOrEmpty(Message) Then Me.Message = Message
+        End Sub
         ''' <summary>
         ''' The message is not part of the key, so each object holds at most one such issue.
         ''' </summary>
