@@ -49,7 +49,7 @@ Partial Public Class ARReceiptTypes
 	''' An index outside the collection returns Nothing instead of throwing. With three items, both
 	''' -1 and 3 return Nothing.
 	''' </summary>
-	Public ReadOnly Property Item(nIndex As Integer) As CALNENIX.API.AccountingInfo.IARReceiptType
+	Public ReadOnly Property Item(nIndex As Integer) As CALNENIX.API.AccountingInfo.IARReceiptType Implements CALNENIX.API.AccountingInfo.IARReceiptTypes.Item
 		Get
 			If nIndex >=0 And nIndex < Me.Items.Count Then
 				Return CType(MyBase.Item(nIndex), CALNENIX.API.AccountingInfo.IARReceiptType)

@@ -55,7 +55,7 @@ Namespace CustomerInfo
     ''' An index outside 0 to Count - 1 returns Nothing rather than raising an error, so callers
     ''' must check for Nothing before using the result.
     ''' </summary>
-    Public Default ReadOnly Property Item(ByVal nIndex As Integer) As ICustomerCoupon
+    Public Default ReadOnly Property Item(ByVal nIndex As Integer) As ICustomerCoupon Implements CALNENIX.API.CustomerInfo.ICustomerCoupons.Item
       Get
         If (nIndex >= 0) And nIndex < Me.Items.Count Then
           Return CType(MyBase.Item(nIndex), ICustomerCoupon)

@@ -74,7 +74,7 @@ Public Class DigitalContentDeliverySetupList
 #Region " Properties "
 
     ''' <exclude/>
-    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As API.DigitalContentDeliveryInfo.IDigitalContentDeliverySetup
+    Default Public ReadOnly Property Item(ByVal nIndex As Integer) As API.DigitalContentDeliveryInfo.IDigitalContentDeliverySetup Implements CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliverySetupList.Item
         Get
             ' An index outside 0 to Count - 1 returns Nothing rather than throwing, so callers
             ' must check for Nothing.

@@ -76,7 +76,7 @@ Public Class ExhibitionSpaceCredits
 	''' <summary>
 	''' Standard property accessor which returns project specific types derived from CALNENIX2Collection base type
 	''' </summary>
-	Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ExhibitionInfo.IExhibitionSpaceCredit
+	Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ExhibitionInfo.IExhibitionSpaceCredit Implements CALNENIX.API.ExhibitionInfo.IExhibitionSpaceCredits.Item
 		Get
 			' Out-of-range indexes return Nothing instead of throwing, so callers must check the
 			' result for Nothing. And evaluates both sides, but neither side can fail, so

@@ -57,7 +57,7 @@ Public Class FacilityOrderDetails
 
   End Sub
 
-  Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FacilityInfo.IFacilityOrderDetail
+  Public ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FacilityInfo.IFacilityOrderDetail Implements CALNENIX.API.FacilityInfo.IFacilityOrderDetails.Item
     Get
       ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers must check
       ' the result. Negative and too-large indexes are treated the same way.

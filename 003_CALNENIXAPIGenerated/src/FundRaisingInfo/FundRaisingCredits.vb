@@ -55,7 +55,7 @@ Implements API.FundRaisingInfo.IFundRaisingCredits
         _ItemInterface = GetType(API.FundRaisingInfo.IFundRaisingCredit)
         _ItemType = Global.App.GetAPITypeForInterface(_ItemInterface)
     End Sub
-    Public Default ReadOnly Property Item(ByVal nIndex As Integer) As API.FundRaisingInfo.IFundRaisingCredit
+    Public Default ReadOnly Property Item(ByVal nIndex As Integer) As API.FundRaisingInfo.IFundRaisingCredit Implements CALNENIX.API.FundRaisingInfo.IFundRaisingCredits.Item
         Get
             ' An out-of-range index returns Nothing instead of throwing, so callers must test the
             ' result. For example, with three items, indexes -1 and 3 both give Nothing.

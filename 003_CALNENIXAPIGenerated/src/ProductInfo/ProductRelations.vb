@@ -81,7 +81,7 @@ Namespace ProductInfo
         ''' <summary>
         ''' This indexer exposes the entities within the collection.
         ''' </summary>
-        Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IProductRelation
+        Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IProductRelation Implements CALNENIX.API.ProductInfo.IProductRelations.Item
             Get
                 ' VB's And does not short-circuit, so both bounds are always tested. An index
                 ' below 0 or at or past Count returns Nothing instead of throwing, so callers must

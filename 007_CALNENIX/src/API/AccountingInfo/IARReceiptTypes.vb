@@ -11,5 +11,6 @@ Namespace API.AccountingInfo
     Overloads Sub Remove(Item As CALNENIX.API.AccountingInfo.IARReceiptType)
     ReadOnly Property CCProcessingInterface() As CALNENIX.API.Core.ICCProcessingInterface
     Function GetValidReceiptTypesForCreditCard(CreditCardNumber As string) As String()
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AccountingInfo.IARReceiptType
   End Interface
 End Namespace

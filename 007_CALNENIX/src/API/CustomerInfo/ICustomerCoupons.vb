@@ -7,5 +7,6 @@ Namespace API.CustomerInfo
     Overloads Function Add(ByVal Item As CALNENIX.API.CustomerInfo.ICustomerCoupon) As Integer
     Function CreateNew() As CALNENIX.API.CustomerInfo.ICustomerCoupon
     Overloads Sub Remove(ByVal Item As CALNENIX.API.CustomerInfo.ICustomerCoupon)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomerCoupon
   End Interface
 End Namespace

@@ -4,5 +4,6 @@ Namespace API.DigitalContentDeliveryInfo
   ''' </summary>
   Public Interface IDigitalContentDeliverySetupList
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliverySetup
   End Interface
 End Namespace

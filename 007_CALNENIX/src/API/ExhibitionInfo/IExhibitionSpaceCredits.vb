@@ -4,5 +4,6 @@ Namespace API.ExhibitionInfo
   ''' </summary>
   Public Interface IExhibitionSpaceCredits
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ExhibitionInfo.IExhibitionSpaceCredit
   End Interface
 End Namespace

@@ -8,5 +8,6 @@ Namespace API.FacilityInfo
     Overloads Function AddNew() As CALNENIX.API.FacilityInfo.IFacilityOrderDetail
     Function CreateNew() As CALNENIX.API.FacilityInfo.IFacilityOrderDetail
     Overloads Sub Remove(ByVal Item As CALNENIX.API.FacilityInfo.IFacilityOrderDetail)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FacilityInfo.IFacilityOrderDetail
   End Interface
 End Namespace

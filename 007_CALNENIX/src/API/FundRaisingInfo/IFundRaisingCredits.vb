@@ -7,5 +7,6 @@ Namespace API.FundRaisingInfo
     ReadOnly Property TotalHardCredits() As Double
     ReadOnly Property TotalSoftCredits() As Double
     ReadOnly Property TotalCredits() As Double
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingCredit
   End Interface
 End Namespace
