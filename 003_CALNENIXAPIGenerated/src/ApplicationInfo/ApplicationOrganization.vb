@@ -145,7 +145,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLCloseDate" "date" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property GLCloseDate() As Date
+        Public Overridable Property GLCloseDate() As Date Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLCloseDate
             Get
                 ' If Getter returns Nothing, CType gives Date.MinValue rather than an empty value.
                 ' Callers must treat that value as "no close date".
@@ -189,7 +189,7 @@ Namespace ApplicationInfo
         End Property
 
         <System.ComponentModel.Category("Code Value"), System.ComponentModel.Description("Code value can be accessed either through this property, or 'TaxCalcLevelCode' property.")>
-        Public Property TaxCalcLevelCodeString() As String
+        Public Property TaxCalcLevelCodeString() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.TaxCalcLevelCodeString
             Get
                 Return CType(Getter("TaxCalcLevelCode", True), String)
             End Get

@@ -133,7 +133,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
-        Public Property CreditStatusCodeString As String
+        Public Property CreditStatusCodeString As String Implements CALNENIX.API.CustomerInfo.ICustomerCreditInfo.CreditStatusCodeString
             Get
                 Return Me.Getter(Of String)("CreditStatusCode", True)
             End Get

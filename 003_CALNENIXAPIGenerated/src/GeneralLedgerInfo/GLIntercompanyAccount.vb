@@ -107,7 +107,7 @@ Namespace GeneralLedgerInfo
             End Set
         End Property
 
-        Public Property CompanyNumberString As String
+        Public Property CompanyNumberString As String Implements CALNENIX.API.GeneralLedgerInfo.IGLIntercompanyAccount.CompanyNumberString
             Get
                 ' The True flag asks Getter for the code's string form rather than the code
                 ' object.

@@ -372,7 +372,7 @@ Partial Public Class OrderDetail
         End Get
     End Property
 
-    Public Property RateCodeString As String
+    Public Property RateCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.RateCodeString
 
         Get
             ' Reads the "RateCode" slot directly, so an override of RateCode's Get is not used

@@ -439,7 +439,7 @@ Namespace OrderInfo
 
 #Region "ProductTypeCode"
 
-        Public Overridable Property ProductTypeCode As CALNENIX.API.Core.ICode
+        Public Overridable Property ProductTypeCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.ProductTypeCode
             Get
                 ' CType lets Nothing pass through unchanged. Any value that is not an ICode throws
                 ' InvalidCastException.
@@ -484,7 +484,7 @@ Namespace OrderInfo
 
 #Region "OriginalOrderLineNumber"
 
-        Public Overridable Property OriginalOrderLineNumber As Integer
+        Public Overridable Property OriginalOrderLineNumber As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.OriginalOrderLineNumber
             Get
                 Return CInt(Getter("OriginalOrderLineNumber"))
             End Get
@@ -536,7 +536,7 @@ Namespace OrderInfo
 
 #Region "Batch"
 
-        Public Overridable Property Batch As String
+        Public Overridable Property Batch As String Implements CALNENIX.API.OrderInfo.IOrderDetail.Batch
             Get
                 Return CStr(Getter("Batch"))
             End Get
@@ -562,7 +562,7 @@ Namespace OrderInfo
 
 #Region "PackageFlag"
 
-        Public Overridable Property PackageFlag As Boolean
+        Public Overridable Property PackageFlag As Boolean Implements CALNENIX.API.OrderInfo.IOrderDetail.PackageFlag
             Get
                 ' CBool turns Nothing into False, so an unset flag reads as not packaged.
                 Return CBool(Getter("PackageFlag"))
@@ -576,7 +576,7 @@ Namespace OrderInfo
 
 #Region "PackageProductId"
 
-        Public Overridable Property PackageProductId As Long
+        Public Overridable Property PackageProductId As Long Implements CALNENIX.API.OrderInfo.IOrderDetail.PackageProductId
             Get
                 Return CLng(Getter("PackageProductId"))
             End Get
@@ -589,7 +589,7 @@ Namespace OrderInfo
 
 #Region "PricingCurrencyCode"
 
-        Public Overridable Property PricingCurrencyCode As String
+        Public Overridable Property PricingCurrencyCode As String Implements CALNENIX.API.OrderInfo.IOrderDetail.PricingCurrencyCode
             Get
                 Return CStr(Getter("PricingCurrencyCode"))
             End Get
@@ -602,7 +602,7 @@ Namespace OrderInfo
 
 #Region "PriceBeginDate"
 
-        Public Overridable Property PriceBeginDate As Date
+        Public Overridable Property PriceBeginDate As Date Implements CALNENIX.API.OrderInfo.IOrderDetail.PriceBeginDate
             Get
                 Return CDate(Getter("PriceBeginDate"))
             End Get
@@ -652,7 +652,7 @@ Namespace OrderInfo
 
 #Region "LineStatusReasonCode"
 
-        Public Overridable Property LineStatusReasonCode As CALNENIX.API.Core.ICode
+        Public Overridable Property LineStatusReasonCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusReasonCode
             Get
                 Return CType(Getter("LineStatusReasonCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -661,7 +661,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property LineStatusReasonCodeString As String
+        Public Property LineStatusReasonCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.LineStatusReasonCodeString
             Get
                 Return Getter("LineStatusReasonCode", True)
             End Get
@@ -676,7 +676,7 @@ Namespace OrderInfo
 
 #Region "PayPriority"
 
-        Public Overridable Property PayPriority As Integer
+        Public Overridable Property PayPriority As Integer Implements CALNENIX.API.OrderInfo.IOrderDetail.PayPriority
             Get
                 Return CInt(Getter("PayPriority"))
             End Get
@@ -728,7 +728,7 @@ Namespace OrderInfo
 
 #Region "ShipAddressTypeCode"
 
-        Public Overridable Property ShipAddressTypeCode As CALNENIX.API.Core.ICode
+        Public Overridable Property ShipAddressTypeCode As CALNENIX.API.Core.ICode Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipAddressTypeCode
             Get
                 Return CType(Getter("ShipAddressTypeCode"), CALNENIX.API.Core.ICode)
             End Get
@@ -737,7 +737,7 @@ Namespace OrderInfo
             End Set
         End Property
 
-        Public Property ShipAddressTypeCodeString As String
+        Public Property ShipAddressTypeCodeString As String Implements CALNENIX.API.OrderInfo.IOrderDetail.ShipAddressTypeCodeString
             Get
                 Return Getter("ShipAddressTypeCode", True)
             End Get
@@ -752,7 +752,7 @@ Namespace OrderInfo
 
 #Region "AgencyReference"
 
-        Public Overridable Property AgencyReference As String
+        Public Overridable Property AgencyReference As String Implements CALNENIX.API.OrderInfo.IOrderDetail.AgencyReference
             Get
                 Return CStr(Getter("AgencyReference"))
             End Get
@@ -802,7 +802,7 @@ Namespace OrderInfo
 
 #Region "RequestedQuantity"
 
-        Public Overridable Property RequestedQuantity As Long
+        Public Overridable Property RequestedQuantity As Long Implements CALNENIX.API.OrderInfo.IOrderDetail.RequestedQuantity
             Get
                 ' RequestedQuantity is a Long, while _ComponentQuantity and _AvailableQuantity are
                 ' Integer. Copying it into them with CInt throws OverflowException above

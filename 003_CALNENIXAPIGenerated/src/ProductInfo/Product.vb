@@ -780,7 +780,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property PackageSelectionTypeCodeString() As String
+        Public Property PackageSelectionTypeCodeString() As String Implements CALNENIX.API.ProductInfo.IProduct.PackageSelectionTypeCodeString
             Get
                 Return CType(Me.Getter("PackageSelectionTypeCode", True), String)
             End Get
@@ -1194,7 +1194,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property AppealString() As String
+        Public Property AppealString() As String Implements CALNENIX.API.ProductInfo.IProduct.AppealString
             Get
                 Return CType(Me.Getter("Appeal", True), String)
             End Get
@@ -1213,7 +1213,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property CampaignString() As String
+        Public Property CampaignString() As String Implements CALNENIX.API.ProductInfo.IProduct.CampaignString
             Get
                 Return CType(Me.Getter("Campaign", True), String)
             End Get
@@ -1233,7 +1233,7 @@ Namespace ProductInfo
             End Set
         End Property
 
-        Public Property FundString() As String
+        Public Property FundString() As String Implements CALNENIX.API.ProductInfo.IProduct.FundString
             Get
                 Return CType(Me.Getter("Fund", True), String)
             End Get
@@ -1919,7 +1919,7 @@ Namespace ProductInfo
             End Get
         End Property
 
-        Public Overridable ReadOnly Property DCDProduct() As CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliveryProduct
+        Public Overridable ReadOnly Property DCDProduct() As CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliveryProduct Implements CALNENIX.API.ProductInfo.IProduct.DCDProduct
             Get
                 ' Not part of IProduct, unlike DCDProductInfo and DCDFiles, which use other Getter
                 ' keys.

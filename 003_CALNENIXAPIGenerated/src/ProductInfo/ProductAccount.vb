@@ -106,7 +106,7 @@ Namespace ProductInfo
         Setter("TaxCategoryCode", Value)
       End Set
     End Property
-    Public Property TaxCategoryCodeString() As String
+    Public Property TaxCategoryCodeString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.TaxCategoryCodeString
       Get
         ' This reads the same field as TaxCategoryCode, with True passed to Getter, and converts
         ' the result with CStr.
@@ -132,7 +132,7 @@ Namespace ProductInfo
         Setter("VATCategoryCode", Value)
       End Set
     End Property
-    Public Property VATCategoryCodeString() As String
+    Public Property VATCategoryCodeString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.VATCategoryCodeString
       Get
         Return CStr(Getter("VATCategoryCode", True))
       End Get
@@ -186,7 +186,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property PayPriority() As Integer
+    Public Overridable Property PayPriority() As Integer Implements CALNENIX.API.ProductInfo.IProductAccount.PayPriority
       Get
         Return CType(Getter("PayPriority"), Integer)
       End Get
@@ -248,7 +248,7 @@ Namespace ProductInfo
       End Get
     End Property
 
-    Public Overridable ReadOnly Property RevenueDistributions() As Info.IProductRevenueDistributions
+    Public Overridable ReadOnly Property RevenueDistributions() As Info.IProductRevenueDistributions Implements CALNENIX.API.ProductInfo.IProductAccount.RevenueDistributions
       Get
         Return CType(Getter("RevenueDistributions"), Info.IProductRevenueDistributions)
       End Get
@@ -265,7 +265,7 @@ Namespace ProductInfo
 #End Region
 
 #Region "GLAccount Properties"
-    Public Overridable Property ARAccountCompanyNumber() As String
+    Public Overridable Property ARAccountCompanyNumber() As String Implements CALNENIX.API.ProductInfo.IProductAccount.ARAccountCompanyNumber
       Get
         Return CType(Getter("ARAccountCompanyNumber"), String)
       End Get
@@ -384,7 +384,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property AgencyDiscAccount() As CALNENIX.API.Core.ICode
+    Public Overridable Property AgencyDiscAccount() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ProductInfo.IProductAccount.AgencyDiscAccount
       Get
         Return CType(Getter("AgencyDiscAccount"), CALNENIX.API.Core.ICode)
       End Get
@@ -452,7 +452,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property DiscountAccount() As CALNENIX.API.Core.ICode
+    Public Overridable Property DiscountAccount() As CALNENIX.API.Core.ICode Implements CALNENIX.API.ProductInfo.IProductAccount.DiscountAccount
       Get
         Return CType(Getter("DiscountAccount"), CALNENIX.API.Core.ICode)
       End Get
@@ -586,7 +586,7 @@ Namespace ProductInfo
 
 #Region "ForceVatFlag Specific Members"
 
-    Public Overridable Property ForceVatFlag() As Boolean
+    Public Overridable Property ForceVatFlag() As Boolean Implements CALNENIX.API.ProductInfo.IProductAccount.ForceVatFlag
       Get
         Return CType(Getter("ForceVatFlag"), Boolean)
       End Get
@@ -607,7 +607,7 @@ Namespace ProductInfo
         Setter("VatCountry", Value)
       End Set
     End Property
-    Public Property VatCountryString() As String
+    Public Property VatCountryString() As String Implements CALNENIX.API.ProductInfo.IProductAccount.VatCountryString
       Get
         Return CStr(Getter("VatCountry", True))
       End Get

@@ -138,7 +138,7 @@ Namespace ProductInfo
             End Set
         End Property
         
-         Public Property StandingOrderStatusCodeString() As string
+         Public Property StandingOrderStatusCodeString() As string Implements CALNENIX.API.ProductInfo.IProductComponent.StandingOrderStatusCodeString
             Get
                 Return Ctype(Getter("StandingOrderStatusCode", true),string)
             End Get

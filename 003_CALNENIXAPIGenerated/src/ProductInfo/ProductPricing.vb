@@ -280,7 +280,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Property PercentCalculationMethodCodeString As String
+    Public Property PercentCalculationMethodCodeString As String Implements CALNENIX.API.ProductInfo.IProductPricing.PercentCalculationMethodCodeString
       Get
         Return CStr(Getter("PercentCalculationMethodCode", True))
       End Get

@@ -119,7 +119,7 @@ Public Class ProductRelation
     ''' Gets and sets the ProductId for this ProductRelation
     ''' </summary>
     <Global.System.ComponentModel.Bindable(True)> _
-    Public Overridable Property ProductId() As Long
+    Public Overridable Property ProductId() As Long Implements CALNENIX.API.ProductInfo.IProductRelation.ProductId
 
 
         Get

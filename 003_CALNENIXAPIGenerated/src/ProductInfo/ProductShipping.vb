@@ -205,7 +205,7 @@ Public Class ProductShipping
 		''' <value>String</value>
 		''' <returns>String</returns>
 		''' <remarks>This code property represents the method used to calculate the shipping charges</remarks>
-		Public Property ShippingCalculationCodeString() As String
+		Public Property ShippingCalculationCodeString() As String Implements CALNENIX.API.ProductInfo.IProductShipping.ShippingCalculationCodeString
 			Get
 				Return CStr(Getter("ShippingCalculationCode", True))
 			End Get

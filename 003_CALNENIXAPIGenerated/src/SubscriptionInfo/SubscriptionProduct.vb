@@ -183,7 +183,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.CutoffWindowCode as String.</value>
 
-  Public Property [CutoffWindowCodeString]() As String
+  Public Property [CutoffWindowCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.CutoffWindowCodeString
     Get
       CutoffWindowCodeString = CType(Getter("CutoffWindowCode", True), String)
     End Get
@@ -233,7 +233,7 @@ Public Class SubscriptionProduct
   '''</summary>
   '''<value>The value of the ISubscriptionProduct.StartIssueCode as String.</value>
 
-  Public Property [StartIssueCodeString]() As String
+  Public Property [StartIssueCodeString]() As String Implements CALNENIX.API.SubscriptionInfo.ISubscriptionProduct.StartIssueCodeString
     Get
       StartIssueCodeString = CType(Getter("StartIssueCode", True), String)
     End Get

@@ -77,5 +77,10 @@ Namespace API.AdvertisingInfo
     Function DeLinkContractFromGroupAndSave(ByVal PrimaryContractId As Long) As Boolean
     Property [ContractStatusCodeString] As String
     Property [FrequencyRuleCodeString] As String
+    Property [ContractBillAddressTypeCodeString]() As String
+    Property [RateCardYearCodeString]() As String
+    Property [RateCodeString]() As String
+    Property [RateStructureString]() As String
+    Property [WebRateCodeString]() As String
   End Interface
 End Namespace

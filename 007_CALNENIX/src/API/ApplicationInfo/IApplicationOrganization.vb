@@ -17,5 +17,7 @@ Namespace API.ApplicationInfo
     Property DefaultCreditTermsString() As String
     Property OrganizationName() As String
     Property GLAccountRegularExpression As String
+    Property GLCloseDate() As Date
+    Property TaxCalcLevelCodeString() As String
   End Interface
 End Namespace

@@ -19,5 +19,6 @@ Namespace API.CustomerInfo
     ReadOnly Property ChangedOn() As Date
     ReadOnly Property ConcurrencyId() As Long
     Property CreditTermsCodeString As String
+    Property CreditStatusCodeString() As String
   End Interface
 End Namespace

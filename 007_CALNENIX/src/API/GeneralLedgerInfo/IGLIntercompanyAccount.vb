@@ -13,5 +13,6 @@ Namespace API.GeneralLedgerInfo
     Property ExternalCompanyNumber() As String
     Property CreditAccountString As String
     Property DebitAccountString As String
+    Property CompanyNumberString() As String
   End Interface
 End Namespace

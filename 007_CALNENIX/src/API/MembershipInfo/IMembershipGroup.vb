@@ -29,5 +29,6 @@ Namespace API.MembershipInfo
     Property IncludeInMemberCountsFlag() As Boolean
     Property DefaultStartMaskString() As String
     Property DefaultEndMaskString() As String
+    Property ProrationIntervalCodeString() As String
   End Interface
 End Namespace

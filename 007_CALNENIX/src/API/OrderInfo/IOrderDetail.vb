@@ -586,6 +586,20 @@ Namespace API.OrderInfo
     Function OnAutoPayMethodCodeChange() As Boolean
     Property LineStatusCodeString() As String
     Property LineStatusDate() As Date
+    Property AgencyReference() As String
+    Property AutoPayMethodCodeString() As String
+    Property Batch() As String
+    Property DueDate() As Date
+    Property FulfillDate() As Date
+    Property FulfillStatusCode() As CALNENIX.API.Core.ICode
+    Property FulfillStatusCodeString() As String
+    Property InvoiceDate() As Date
+    Property InvoiceNumber() As String
+    Property LineLevel() As Integer
+    Property LineStatusCode() As CALNENIX.API.Core.ICode
+    Property LineStatusReasonCode() As CALNENIX.API.Core.ICode
+    Property LineStatusReasonCodeString() As String
+    Property OrderDate() As Date
     Property OrderLineNumber() As Integer
     Property OrderNumber() As String
     Property OrganizationId() As String
@@ -596,20 +610,27 @@ Namespace API.OrderInfo
     Property ShipSubCustomerId() As Integer
     Property RateStructureString() As String
     Property Subsystem() As String
-    Property DueDate As Date
-    Property FulfillDate As Date
-    Property FulfillStatusCode As CALNENIX.API.Core.ICode
-    Property FulfillStatusCodeString As String
-    Property InvoiceDate As Date
-    Property InvoiceNumber As String
-    Property LineLevel As Integer
-    Property LineStatusCode As CALNENIX.API.Core.ICode
-    Property OrderDate As Date
     Property ProductCode As String
     Property ProductTypeCodeString As String
     Property RelatedLineNumber As Integer
     Property ShipAddressId As Long
     Property ShipViaCodeString As String
     Property WarehouseIdString As String
+    Property OriginalOrderLineNumber() As Integer
+    Property PackageFlag() As Boolean
+    Property PackageProductId() As Long
+    Property PayFrequencyCodeString() As String
+    Property PayPriority() As Integer
+    Property PriceBeginDate() As Date
+    Property PricingCurrencyCode() As String
+    Property ProductTypeCode() As CALNENIX.API.Core.ICode
+    Property RateCodeString() As String
+    Property RecognitionStatusCodeString() As String
+    Property RequestedQuantity() As Long
+    Property RequiresDiscountCalculation() As Boolean
+    Property ShipAddressTypeCode() As CALNENIX.API.Core.ICode
+    Property ShipAddressTypeCodeString() As String
+    Property TaxCategoryCodeString() As String
+    Property VATCategoryCodeString() As String
   End Interface
 End Namespace

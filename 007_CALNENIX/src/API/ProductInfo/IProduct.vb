@@ -254,5 +254,10 @@ Namespace API.ProductInfo
     ReadOnly Property RelatedRoles() As CALNENIX.API.ProductInfo.IProductRelatedRoles
     Property Subsystem() As CALNENIX.API.Core.ICode
     ReadOnly Property Transcript() As CALNENIX.API.TranscriptInfo.ITranscriptProduct
+    Property AppealString() As String
+    Property CampaignString() As String
+    ReadOnly Property DCDProduct() As CALNENIX.API.DigitalContentDeliveryInfo.IDigitalContentDeliveryProduct
+    Property FundString() As String
+    Property PackageSelectionTypeCodeString() As String
   End Interface
 End Namespace

@@ -26,6 +26,15 @@ Namespace API.ProductInfo
     Property SpaceCreditAccountString() As String
     Property TaxableFlag() As Boolean
     Property TradeForServicesAccountString() As String
+    Property ARAccountCompanyNumber() As String
+    Property AgencyDiscAccount() As CALNENIX.API.Core.ICode
+    Property DiscountAccount() As CALNENIX.API.Core.ICode
+    Property ForceVatFlag() As Boolean
+    Property PayPriority() As Integer
+    ReadOnly Property RevenueDistributions() As CALNENIX.API.ProductInfo.IProductRevenueDistributions
+    Property TaxCategoryCodeString() As String
+    Property VATCategoryCodeString() As String
+    Property VatCountryString() As String
     Property WriteOffAccountString() As String
   End Interface
 End Namespace

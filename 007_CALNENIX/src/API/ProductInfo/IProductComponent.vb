@@ -42,5 +42,6 @@ Namespace API.ProductInfo
     Property RateCodeString() As string
     Property RateMethodCodeString() As string
     Property RateStructureString() As string
+    Property StandingOrderStatusCodeString() As string
   End Interface
 End Namespace

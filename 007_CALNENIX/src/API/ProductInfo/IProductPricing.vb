@@ -54,5 +54,6 @@ Namespace API.ProductInfo
     Property CurrencyCodeString As String
     Property RateCodeString As String
     Property RateStructureString As String
+    Property PercentCalculationMethodCodeString() As String
   End Interface
 End Namespace

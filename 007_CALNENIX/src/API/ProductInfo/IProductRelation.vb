@@ -17,5 +17,6 @@ Namespace API.ProductInfo
     Property StartDate() As System.DateTime
     ReadOnly Property TextDefinition() As CALNENIX.API.ProductInfo.IProductTextList
     Property TextId() As Long
+    Property ProductId() As Long
   End Interface
 End Namespace

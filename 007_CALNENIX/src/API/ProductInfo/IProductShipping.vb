@@ -26,5 +26,6 @@ Namespace API.ProductInfo
     Function CalculateShippingAmount() As Decimal
     Property DomesticOrForeignString() As String
     Property ShipViaCodeString() As String
+    Property ShippingCalculationCodeString() As String
   End Interface
 End Namespace

@@ -59,5 +59,7 @@ Namespace API.SubscriptionInfo
     Sub SetIssueStartAndEndDateList(Optional ByVal IsSingleIssueSale As Boolean = False)
     Property [AuditAgencyCodeString]() As String
     Property [FulfillmentTypeCodeString]() As String
+    Property [CutoffWindowCodeString]() As String
+    Property [StartIssueCodeString]() As String
   End Interface
 End Namespace

@@ -14,8 +14,9 @@ Namespace API.Core.Validation
         End Sub
 
         Public Sub New(ByVal Businessobject As IBusinessObject, ByVal AdditionalKey As String, Optional ByRef Reference As Object = Nothing)
-            ' The message is empty here. With an empty AdditionalKey, the key allows one such
-            ' issue per business object.
+            ' The message comes from the class's ValidationIssueAttribute and the responses from its
+            ' ValidationIssueOptionAttributes, if it has them; otherwise Yes and No. With an empty
+            ' AdditionalKey, the key allows one such issue per business object.
             MyBase.New(Businessobject, AdditionalKey, IssueSeverityEnum.Question, Reference, True, "", New String() {})
             AddResponses()
             ApplyIssueAttributes()
