@@ -67,7 +67,7 @@ Namespace ApplicationInfo
 		''' Generate "Property" "OrganizationId" "string" ""
     ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
 		''' </CodeFluent>
-		Public Overridable Property OrganizationId() As String 
+		Public Overridable Property OrganizationId() As String Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.OrganizationId
     	Get
       		Return CType(Getter("OrganizationId"), String)
     	End Get
@@ -97,7 +97,7 @@ Namespace ApplicationInfo
 		''' Generate "Property" "GLAccountLength" "int" ""
     ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
 		''' </CodeFluent>
-		Public Overridable Property GLAccountLength() As Integer 
+		Public Overridable Property GLAccountLength() As Integer Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLAccountLength
     	Get
       		' If Getter returns Nothing, CType gives 0. An unset length therefore reads the same
       		' as a length of 0.
@@ -288,7 +288,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "ValidateGLSegmentFlag" "bool" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable Property ValidateGLSegmentFlag() As Boolean
+        Public Overridable Property ValidateGLSegmentFlag() As Boolean Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.ValidateGLSegmentFlag
             Get
                 ' If Getter returns Nothing this reads as False, so an unset flag behaves the same
                 ' as an explicit False.
@@ -430,7 +430,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLAccountMasters" "CALNENIX.API.GeneralLedgerInfo.IGLAccountMasters" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable ReadOnly Property GLAccountMasters() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMasters
+        Public Overridable ReadOnly Property GLAccountMasters() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMasters Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLAccountMasters
             Get
                 Return CType(Getter("GLAccountMasters"), CALNENIX.API.GeneralLedgerInfo.IGLAccountMasters)
             End Get
@@ -454,7 +454,7 @@ Namespace ApplicationInfo
         ''' Generate "Property" "GLCompanies" "CALNENIX.API.GeneralLedgerInfo.IGLCompanies" ""
         ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
         ''' </CodeFluent>
-        Public Overridable ReadOnly Property GLCompanies() As CALNENIX.API.GeneralLedgerInfo.IGLCompanies
+        Public Overridable ReadOnly Property GLCompanies() As CALNENIX.API.GeneralLedgerInfo.IGLCompanies Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.GLCompanies
             Get
                 Return CType(Getter("GLCompanies"), CALNENIX.API.GeneralLedgerInfo.IGLCompanies)
             End Get
@@ -576,7 +576,7 @@ Namespace ApplicationInfo
     ''' Generate "Property" "FixedGLAcctLengthFlag" "bool" ""
     ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
     ''' </CodeFluent>
-    Public Overridable Property FixedGLAcctLengthFlag() As Boolean
+    Public Overridable Property FixedGLAcctLengthFlag() As Boolean Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.FixedGLAcctLengthFlag
       Get
         ' If Getter returns Nothing this reads as False, so an unset flag behaves the same as an
         ' explicit False.
@@ -621,7 +621,7 @@ Namespace ApplicationInfo
 		''' Generate "Method" "ComputeAccountMask" "Void" "" ""
     ''' Model "7f76cd0a-b4a9-441f-8367-e936a4b19273"
 		''' </CodeFluent>
-		Public Overridable Sub ComputeAccountMask() 
+		Public Overridable Sub ComputeAccountMask() Implements CALNENIX.API.ApplicationInfo.IApplicationOrganization.ComputeAccountMask
     ' This generated body always throws NotImplementedException, so a working ComputeAccountMask
     ' has to come from a class that overrides it. Calling it on a plain ApplicationOrganization
     ' always fails.

@@ -239,7 +239,7 @@ Namespace ApplicationInfo
         ''' <summary>
         ''' The Default Commission Percent Rule code string property.
         ''' </summary>
-        Public Property DefaultCommissionPercentRuleCodeString As String
+        Public Property DefaultCommissionPercentRuleCodeString As String Implements IApplicationOrganizationUnitSalesCommission.DefaultCommissionPercentRuleCodeString
             Get
                 Return CStr(Getter("DefaultCommissionPercentRuleCode", True))
             End Get

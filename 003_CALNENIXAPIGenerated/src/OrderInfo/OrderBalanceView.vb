@@ -203,7 +203,7 @@ Namespace OrderInfo
     ''' subclasses cannot reach or replace it. The other ...CodeString properties follow the same
     ''' pattern.
     ''' </summary>
-    Public ReadOnly Property LineStatusCodeString() As String
+    Public ReadOnly Property LineStatusCodeString() As String Implements CALNENIX.API.OrderInfo.IOrderBalanceView.LineStatusCodeString
       Get
         Return CType(Getter("LineStatusCode", True), String)
       End Get
@@ -217,7 +217,7 @@ Namespace OrderInfo
       End Get
     End Property
 
-    Public ReadOnly Property FulfillStatusCodeString() As String
+    Public ReadOnly Property FulfillStatusCodeString() As String Implements CALNENIX.API.OrderInfo.IOrderBalanceView.FulfillStatusCodeString
       Get
         Return CType(Getter("FulfillStatusCode", True), String)
       End Get
@@ -311,7 +311,7 @@ Namespace OrderInfo
       End Get
     End Property
 
-    Public ReadOnly Property CurrencyCodeString() As String
+    Public ReadOnly Property CurrencyCodeString() As String Implements CALNENIX.API.OrderInfo.IOrderBalanceView.CurrencyCodeString
       Get
         Return CType(Getter("CurrencyCode", True), String)
       End Get
@@ -519,7 +519,7 @@ Namespace OrderInfo
       End Get
     End Property
 
-    Public ReadOnly Property LineTypeCodeString() As String
+    Public ReadOnly Property LineTypeCodeString() As String Implements CALNENIX.API.OrderInfo.IOrderBalanceView.LineTypeCodeString
       Get
         Return CType(Getter("LineTypeCode", True), String)
       End Get

@@ -349,7 +349,7 @@ Namespace ProductInfo
 
 #End Region 'ProductAccount readonly Referenced Objects
 
-    Public Overridable Property ARAccount() As CALNENIX.API.Core.ICode
+    Public Overridable Property ARAccount() As CALNENIX.API.Core.ICode Implements Info.IProductAccount.ARAccount
       Get
         Return CType(Getter("ARAccount"), CALNENIX.API.Core.ICode)
       End Get
@@ -367,7 +367,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property AgencyDeferredDiscAccount() As CALNENIX.API.Core.ICode
+    Public Overridable Property AgencyDeferredDiscAccount() As CALNENIX.API.Core.ICode Implements Info.IProductAccount.AgencyDeferredDiscAccount
       Get
         Return CType(Getter("AgencyDeferredDiscAccount"), CALNENIX.API.Core.ICode)
       End Get
@@ -469,7 +469,7 @@ Namespace ProductInfo
       End Set
     End Property
 
-    Public Overridable Property PplAccount() As CALNENIX.API.Core.ICode
+    Public Overridable Property PplAccount() As CALNENIX.API.Core.ICode Implements Info.IProductAccount.PplAccount
       Get
         Return CType(Getter("PplAccount"), CALNENIX.API.Core.ICode)
       End Get
@@ -523,7 +523,7 @@ Namespace ProductInfo
 
 #Region "WriteOffAccount Specific Members"
 
-    Public Overridable Property WriteOffAccount() As CALNENIX.API.Core.ICode
+    Public Overridable Property WriteOffAccount() As CALNENIX.API.Core.ICode Implements Info.IProductAccount.WriteOffAccount
       Get
         Return CType(Getter("WriteOffAccount"), CALNENIX.API.Core.ICode)
       End Get

@@ -86,7 +86,7 @@ Public Class ProductRevenueDistributionMaster
 			Setter("DistributionMethodCode", Value)
 		End Set
 	End Property
-	Public Property DistributionMethodCodeString As String
+	Public Property DistributionMethodCodeString As String Implements IProductRevenueDistributionMaster.DistributionMethodCodeString
 		Get
 			Return CStr(Getter("DistributionMethodCode", True))
 		End Get

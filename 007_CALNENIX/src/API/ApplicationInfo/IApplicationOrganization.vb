@@ -19,5 +19,12 @@ Namespace API.ApplicationInfo
     Property GLAccountRegularExpression As String
     Property GLCloseDate() As Date
     Property TaxCalcLevelCodeString() As String
+    Sub ComputeAccountMask()
+    Property FixedGLAcctLengthFlag() As Boolean
+    Property GLAccountLength() As Integer
+    ReadOnly Property GLAccountMasters() As CALNENIX.API.GeneralLedgerInfo.IGLAccountMasters
+    ReadOnly Property GLCompanies() As CALNENIX.API.GeneralLedgerInfo.IGLCompanies
+    Property OrganizationId() As String
+    Property ValidateGLSegmentFlag() As Boolean
   End Interface
 End Namespace

@@ -23,5 +23,6 @@ Namespace API.ApplicationInfo
     Property SalesCommissionPaymentRuleCode() As CALNENIX.API.Core.ICode
     Property AgencyCommissionPaymentRuleCode() As CALNENIX.API.Core.ICode
     Property AutoAssignSalesRepFlag() As Boolean
+    Property DefaultCommissionPercentRuleCodeString As String
   End Interface
 End Namespace

@@ -61,5 +61,9 @@ Namespace API.OrderInfo
     ReadOnly Property CCCityBillingDescription() As String
     Property TaxRatio() As Decimal
     ReadOnly Property RenewableFlag() As Boolean
+    ReadOnly Property CurrencyCodeString() As String
+    ReadOnly Property FulfillStatusCodeString() As String
+    ReadOnly Property LineStatusCodeString() As String
+    ReadOnly Property LineTypeCodeString() As String
   End Interface
 End Namespace

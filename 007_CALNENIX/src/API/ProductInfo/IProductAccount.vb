@@ -36,5 +36,9 @@ Namespace API.ProductInfo
     Property VATCategoryCodeString() As String
     Property VatCountryString() As String
     Property WriteOffAccountString() As String
+    Property ARAccount() As CALNENIX.API.Core.ICode
+    Property AgencyDeferredDiscAccount() As CALNENIX.API.Core.ICode
+    Property PplAccount() As CALNENIX.API.Core.ICode
+    Property WriteOffAccount() As CALNENIX.API.Core.ICode
   End Interface
 End Namespace

@@ -18,5 +18,6 @@ Namespace API.ProductInfo
     ReadOnly Property LinkedProduct() As CALNENIX.API.ProductInfo.IProduct
     ReadOnly Property ProductInfo() As CALNENIX.API.ProductInfo.IProduct
     ReadOnly Property OrdersForAccount() As CALNENIX.API.OrderInfo.IOrderDetails
+    Property DistributionMethodCodeString As String
   End Interface
 End Namespace
