@@ -1,5 +1,3 @@
-Imports System.Configuration
-
 ''' <summary>
 ''' Starts the CALNENIX API in this process: signs in with the seat in the appSettings of
 ''' CALNENIX.Start.exe.config, runs the initializer on Resources\Config beside the program and
@@ -8,14 +6,10 @@ Imports System.Configuration
 Module Program
 
   Function Main() As Integer
-    Dim seat As New Security.Network.SeatInformation With {
-      .AssociationName = ConfigurationManager.AppSettings("AssociationName"),
-      .EnvironmentName = ConfigurationManager.AppSettings("EnvironmentName"),
-      .AppTypeName = ConfigurationManager.AppSettings("AppTypeName"),
-      .VersionName = ConfigurationManager.AppSettings("VersionName"),
-      .Login = ConfigurationManager.AppSettings("Login")}
+    Dim seatProvider As New SeatInformationProvider()
+    Dim seat As Security.Network.SeatInformation = seatProvider.GetSeatInformation()
     Try
-      If PersonifyInitializer.Initialize(AppDomain.CurrentDomain.BaseDirectory, New SeatInformationProvider(seat)) Then
+      If PersonifyInitializer.Initialize(AppDomain.CurrentDomain.BaseDirectory, seatProvider) Then
         Dim parameters As API.ApplicationInfo.IApplicationParameters = CType([Global].GetCollection("STARTUP", "STARTUP", Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationParameters"), API.ApplicationInfo.IApplicationParameters)
         parameters.Fill(True)
         Console.WriteLine("CALNENIX API started for {0}: {1} application parameters", seat.Login, parameters.Count)

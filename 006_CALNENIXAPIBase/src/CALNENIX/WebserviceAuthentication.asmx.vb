@@ -16,6 +16,7 @@ Public Class WebserviceAuthentication
         Public Property Success As Boolean
         Public Property ErrorMessage As String
     End Class
+    <WebMethod()> _
     Public Function AuthorizeUser(ByVal LoginUserId As String, ByVal Password As String, OrgID As String, OrgUnitID As String) As Result_AuthorizeUser
         Dim AuthorizationCheck As Boolean = False
         Dim ReturnObject As New Result_AuthorizeUser
@@ -127,6 +128,7 @@ Public Class WebserviceAuthentication
         Public Property ErrorMessage As String
     End Class
 
+    <WebMethod()> _
     Public Function GetAccessPoints(LoginUserId As String, Password As String, OrgId As String, OrgUnitId As String) As Result_GetAccessPoints
         Dim ReturnObj As New Result_GetAccessPoints
         ReturnObj.Success = False
