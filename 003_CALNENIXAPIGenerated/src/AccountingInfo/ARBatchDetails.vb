@@ -53,7 +53,7 @@ Namespace AccountingInfo
 		End Sub
 
 		'GENERATION TEMPLATE: <Class Item Property>
-    Default Public Overloads ReadOnly Property Item(nIndex As Integer) As IARBatchDetail
+    Default Public Overloads ReadOnly Property Item(nIndex As Integer) As IARBatchDetail Implements CALNENIX.API.AccountingInfo.IARBatchDetails.Item
       Get
         ' An index below zero, or at or past Count, returns Nothing instead of raising an error,
         ' so callers must test the result.

@@ -77,7 +77,7 @@ Namespace AccountingInfo
     End Sub
 
     Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) _
-                 As CALNENIX.API.AccountingInfo.IARInterfaceMapDetail
+                 As CALNENIX.API.AccountingInfo.IARInterfaceMapDetail Implements CALNENIX.API.AccountingInfo.IARInterfaceMapDetails.Item
       Get
         ''' Get the Item
         If (nIndex >= 0 And nIndex < Me.Items.Count) Then

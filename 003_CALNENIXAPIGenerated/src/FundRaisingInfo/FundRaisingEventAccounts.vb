@@ -57,7 +57,7 @@ Namespace FundRaisingInfo
         ''' <summary>Provides access to individual items within this collection by index</summary>
         ''' <param name="nIndex">The index of the item to retrieve</param>
         <System.ComponentModel.Bindable(False)> _
-        Public Shadows ReadOnly Property Item(nIndex As Integer) As IFundRaisingEventAccount
+        Public Shadows ReadOnly Property Item(nIndex As Integer) As IFundRaisingEventAccount Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventAccounts.Item
             Get
                 ' An index outside 0 to Count minus one returns Nothing rather than throwing, so
                 ' callers must check for Nothing. Because `And` does not short-circuit, both

@@ -83,7 +83,7 @@ Public Class FundRaisingEventBudgetDetails
     ''' </value>
     ''' <param name="nIndex">Index of the n.</param>
     ''' <returns></returns>
-    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IFundRaisingEventBudgetDetail
+    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IFundRaisingEventBudgetDetail Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetDetails.Item
         Get
             ' Any index below 0 or at or past Items.Count returns Nothing instead of throwing, so
             ' callers must check the result.
@@ -133,7 +133,7 @@ Public Class FundRaisingEventBudgetDetails
     ''' Add a new item to the collection and return a reference to it.
     ''' </summary>
     ''' <returns>Reference to the new item.</returns>
-    Public Shadows Function AddNew() As IFundRaisingEventBudgetDetail
+    Public Shadows Function AddNew() As IFundRaisingEventBudgetDetail Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetDetails.AddNew
         Return CType(MyBase.AddNew(), IFundRaisingEventBudgetDetail)
     End Function
 

@@ -68,7 +68,7 @@ Namespace FundRaisingInfo
     ''' An index outside 0 to Count - 1 returns Nothing instead of throwing. With 3 items, indexes
     ''' -1 and 3 both give Nothing, so callers must check the result.
     ''' </summary>
-    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IFundRaisingEventCommittee
+    Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IFundRaisingEventCommittee Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventCommittees.Item
       Get
         If nIndex >= 0 And nIndex < Me.Items.Count Then
           Return MyBase.Item(nIndex)
@@ -94,7 +94,7 @@ Namespace FundRaisingInfo
       Return Count - 1 'Return the index of the new item
     End Function
 
-    Shadows Function AddNew() As IFundRaisingEventCommittee
+    Shadows Function AddNew() As IFundRaisingEventCommittee Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventCommittees.AddNew
       Return MyBase.AddNew
     End Function
 

@@ -73,7 +73,7 @@ Namespace FundRaisingInfo
       ''' through a BusinessObjectCollection reference gets the base indexer, not this typed getter
       ''' and its range check.
       ''' </summary>
-      Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLink
+      Default Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLink Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLinks.Item
          Get
             ' An index that is negative or at or past Count gives Nothing instead of an exception,
             ' so callers must test the result for Nothing. And evaluates both comparisons, which
@@ -115,7 +115,7 @@ Namespace FundRaisingInfo
          Return Me.Count - 1
       End Function
 
-      Public Function AddNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLink
+      Public Function AddNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLink Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLinks.AddNew
          Return DirectCast(MyBase.AddNew(), CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLink)
       End Function
 

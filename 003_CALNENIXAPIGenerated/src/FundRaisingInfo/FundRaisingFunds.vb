@@ -56,7 +56,7 @@ Public Class FundRaisingFunds
     ''' Shadows hides the base Item only when the call goes through this type. Code holding a
     ''' base-typed reference still gets the base indexer.
     ''' </summary>
-    Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingFund
+    Public Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingFund Implements CALNENIX.API.FundRaisingInfo.IFundRaisingFunds.Item
         Get
             ' An out-of-range index, including a negative one, returns Nothing rather than
             ' throwing. Callers must check for Nothing.

@@ -69,7 +69,7 @@ Partial Public Class FundRaisingProcurements
     ''' <remarks>
     '''  Use this property to iterate through the collection and/or to retrieve a specific item in the collection directly.
     ''' </remarks>
-    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IFundRaisingProcurement
+    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As IFundRaisingProcurement Implements CALNENIX.API.FundRaisingInfo.IFundRaisingProcurements.Item
         Get
             ' Out-of-range indexes, negative or too large, return Nothing instead of throwing, so
             ' callers must test the result. With 3 items, 0 to 2 return items, while -1 and 3

@@ -69,7 +69,7 @@ Namespace FundRaisingInfo
         ''' The default property makes plans(i) return the typed item. It hides the base Item by
         ''' signature.
         ''' </summary>
-        Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlan
+        Default Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlan Implements CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlans.Item
             Get
                 ' Any index outside 0 to Count - 1, negative included, returns Nothing instead of
                 ' raising an error, so callers must test the result. Both comparisons are always

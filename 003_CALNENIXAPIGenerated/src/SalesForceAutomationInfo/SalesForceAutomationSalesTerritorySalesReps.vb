@@ -66,7 +66,7 @@ Public Class SalesForceAutomationSalesTerritorySalesReps
     ''' <summary>
     ''' Retrieve the desired item from the collection
     ''' </summary>
-    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritorySalesRep
+    Public Overloads ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritorySalesRep Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesTerritorySalesReps.Item
         Get
             ' A negative index, or one at or past Count, returns Nothing instead of throwing, so
             ' callers must check for Nothing. The non-short-circuit And evaluates both

@@ -8,5 +8,6 @@ Namespace API.AccountingInfo
     Overloads Function AddNew() As CALNENIX.API.AccountingInfo.IARBatchDetail
     Function CreateNew() As CALNENIX.API.AccountingInfo.IARBatchDetail
     Overloads Sub Remove(Item As CALNENIX.API.AccountingInfo.IARBatchDetail)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AccountingInfo.IARBatchDetail
   End Interface
 End Namespace

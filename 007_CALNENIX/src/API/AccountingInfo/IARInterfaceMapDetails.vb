@@ -4,5 +4,6 @@ Namespace API.AccountingInfo
   ''' </summary>
   Public Interface IARInterfaceMapDetails
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.AccountingInfo.IARInterfaceMapDetail
   End Interface
 End Namespace

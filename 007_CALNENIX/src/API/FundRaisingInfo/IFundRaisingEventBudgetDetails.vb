@@ -6,5 +6,7 @@ Namespace API.FundRaisingInfo
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
     Overloads Function Add(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetDetail) As Integer
     Overloads Sub Remove(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetDetail)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetDetail
+    Overloads Function AddNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingEventBudgetDetail
   End Interface
 End Namespace

@@ -4,5 +4,7 @@ Namespace API.FundRaisingInfo
   ''' </summary>
   Public Interface IFundRaisingEventTeamLinks
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLink
+    Overloads Function AddNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLink
   End Interface
 End Namespace

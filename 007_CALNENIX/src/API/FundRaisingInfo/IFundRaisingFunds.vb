@@ -4,5 +4,6 @@ Namespace API.FundRaisingInfo
   ''' </summary>
   Public Interface IFundRaisingFunds
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingFund
   End Interface
 End Namespace

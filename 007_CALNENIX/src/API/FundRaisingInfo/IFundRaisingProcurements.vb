@@ -8,5 +8,6 @@ Namespace API.FundRaisingInfo
     Function CreateNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement
     Overloads Sub Remove(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement)
     Sub ProcessApproval(ByVal ProcessOption As String, ByVal ProcurementIdArray As ArrayList)
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement
   End Interface
 End Namespace

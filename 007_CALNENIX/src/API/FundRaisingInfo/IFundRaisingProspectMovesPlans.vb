@@ -10,5 +10,6 @@ Namespace API.FundRaisingInfo
     Overloads Sub Remove(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlan)
     Overloads Function PlanExistsForProspect(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal FundRaisingMovesPlanTemplateId As Long, ByVal ExcludeNewlyAddedPlan As Boolean) As Boolean
     Overloads Function PlanExistsForProspect(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer, ByVal MovesPlanType As String, ByVal ExcludeNewlyAddedPlan As Boolean) As Boolean
+    Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlan
   End Interface
 End Namespace
