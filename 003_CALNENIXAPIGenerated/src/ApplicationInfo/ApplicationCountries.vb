@@ -65,7 +65,7 @@ Namespace ApplicationInfo
             End Get
         End Property
 
-        Public Overridable Overloads Sub Fill(ByVal CountryCode As String)
+        Public Overridable Overloads Sub Fill(ByVal CountryCode As String) Implements CALNENIX.API.ApplicationInfo.IApplicationCountries.Fill
             ' Clearing the filter first means only the country code is applied. Without it,
             ' criteria left from an earlier Fill would be combined with this one.
             Filter.Reset()

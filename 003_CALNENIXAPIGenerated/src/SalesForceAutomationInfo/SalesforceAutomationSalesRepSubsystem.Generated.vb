@@ -56,7 +56,7 @@ Public Class SalesForceAutomationSalesRepSubsystem
       Setter("SalesForceAutomationSalesRepSubsystemId", Value)
     End Set
   End Property
-  Public Overridable Property SalesForceAutomationSalesRepId() As Int64
+  Public Overridable Property SalesForceAutomationSalesRepId() As Int64 Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRepSubsystem.SalesForceAutomationSalesRepId
     Get
       return Getter("SalesForceAutomationSalesRepId")
     End Get
@@ -72,7 +72,7 @@ Public Class SalesForceAutomationSalesRepSubsystem
       Setter("ActiveFlag", Value)
     End Set
   End Property
-  Public Overridable Property BeginDate() As Date
+  Public Overridable Property BeginDate() As Date Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRepSubsystem.BeginDate
     Get
       return Getter("BeginDate")
     End Get
@@ -160,7 +160,7 @@ Public Class SalesForceAutomationSalesRepSubsystem
       return Getter("ConcurrencyId")
     End Get
   End Property
-  Public Overridable ReadOnly Property SalesRep() As ISalesForceAutomationSalesRep
+  Public Overridable ReadOnly Property SalesRep() As ISalesForceAutomationSalesRep Implements CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRepSubsystem.SalesRep
     Get
       return Getter("SalesRep")
     End Get

@@ -424,7 +424,7 @@ Namespace AccountingInfo
             If Not String.IsNullOrEmpty(Me.CCReference) AndAlso Not String.IsNullOrEmpty(Me._AuthReference) Then
                 Dim creditCardRequestAnswers As API.CreditCardInfo.ICreditCardReqAnswers
                 'Looking for CcReqAnswers with ReceiptNumber and AuthReference whose card number was replaced.
-                creditCardRequestAnswers = CType(GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers"), API.CreditCardInfo.ICreditCardReqAnswers)
+                creditCardRequestAnswers = CType([Global].GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers"), API.CreditCardInfo.ICreditCardReqAnswers)
                 creditCardRequestAnswers.Filter.Add("ReceiptNumber", CStr(Me.ReceiptNumber))
                 creditCardRequestAnswers.Filter.Add("AuthReference", Me._AuthReference)
                 creditCardRequestAnswers.Filter.Add(New API.Core.FilterItem("REQ_TYPE_CODE IN('PRE-SALE','PRE-AUTH')"))

@@ -538,7 +538,7 @@ Namespace AccountingInfo
             IsNetworkError = True
 
             'Get the previous credit card request
-            Dim af As CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers = GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
+            Dim af As CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers = [Global].GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
             af.Filter.Add("AuthReference", DeferredAuthReference)
             af.Fill()
 
@@ -575,7 +575,7 @@ Namespace AccountingInfo
             If NewCCPReqID = 0 Then Return False
 
             'Refresh the object with the updated values
-            af = GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
+            af = [Global].GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers")
             ' Reloaded by the new request id to read its approval and reject reason.
             af.Fill(NewCCPReqID)
 

@@ -53,7 +53,7 @@ Namespace FundRaisingInfo
                             CustomerInfo.ErrorUploadingRelatedDocumentIssue.Assert(objFundRaisingProcurement, False, message)
                         End If
                     End If
-                    If objFundRaisingProcurement.IsImageFileDeleteRequired OrElse objFundRaisingProcurement.Deleted Then
+                    If objFundRaisingProcurement.IsImageFileDeleteRequired OrElse objFundRaisingProcurement.ObjectState = Enumerations.BusinessObjectState.Deleted Then
                         message = FileOperation.DeleteFile(CALNENIX.Server.BusinessMessages.FileUploadDownload.UploadResourceType.FRProcurement, objFundRaisingProcurement.ImageNameToDelete.ToString, objFundRaisingProcurement.UniqueKey)
 
                         ' The delete flags are cleared whatever DeleteFile returns.

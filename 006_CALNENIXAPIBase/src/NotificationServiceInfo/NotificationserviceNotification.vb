@@ -891,7 +891,7 @@ Public Class NotificationserviceNotificationSentMessage
         Dim businessObject As API.MiscellaneousInfo.INotifyResendChronicle
         ' The chronicle goes into the collection for the organization and unit of the current
         ' business context.
-        Dim businessObjects As API.MiscellaneousInfo.INotifyResendChronicles = DirectCast(GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.MiscellaneousInfo, "NotifyResendChronicles"), API.MiscellaneousInfo.INotifyResendChronicles)
+        Dim businessObjects As API.MiscellaneousInfo.INotifyResendChronicles = DirectCast([Global].GetCollection(BusinessContext.OrgId, BusinessContext.OrgUnitId, Enumerations.NamespaceEnum.MiscellaneousInfo, "NotifyResendChronicles"), API.MiscellaneousInfo.INotifyResendChronicles)
 
         ' Create a new NotifyResendChronicle passing in data for broken-down message
         businessObject = businessObjects.AddNew()

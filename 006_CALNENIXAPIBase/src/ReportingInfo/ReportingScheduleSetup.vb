@@ -278,6 +278,79 @@ Namespace ReportingInfo
 
 #End Region ' UpdateNextRunDate
 
+#Region " CalculateNextRunDate "
+
+    ''' <summary>
+    ''' Sets NextRunDate to the pattern's first run after BaseDate, or at BaseDate itself while it
+    ''' is still ahead of CurrentDate, and moves BaseDate to that run, so repeated calls step
+    ''' through the runs. False for an unknown pattern or monthly code, or an interval below 1.
+    ''' </summary>
+    Private Function CalculateNextRunDate(ByRef BaseDate As Date, ByVal CurrentDate As Date) As Boolean
+
+      Dim NextRun As Date
+      Dim Inclusive As Boolean = BaseDate > CurrentDate
+      Select Case Me.SchedulePatternCode.ToUpper
+        Case "H"
+          If Me.HourlyEveryNth < 1 Then Return False
+          NextRun = If(Inclusive, BaseDate, BaseDate.AddHours(Me.HourlyEveryNth))
+        Case "D"
+          If Utilities.StringsEqual(Me.DailyRecurMethod.ToUpper, "W") Then
+            ' Every weekday: Saturdays and Sundays are skipped.
+            NextRun = If(Inclusive, BaseDate, BaseDate.AddDays(1))
+            Do While NextRun.DayOfWeek = DayOfWeek.Saturday OrElse NextRun.DayOfWeek = DayOfWeek.Sunday
+              NextRun = NextRun.AddDays(1)
+            Loop
+          Else
+            If Me.DailyEveryNth < 1 Then Return False
+            NextRun = If(Inclusive, BaseDate, BaseDate.AddDays(Me.DailyEveryNth))
+          End If
+        Case "W"
+          If Me.WeeklyEveryNth < 1 OrElse Not Me.IsWeekdaySelected() Then Return False
+          ' The selected weekday on or after the base, then every WeeklyEveryNth weeks.
+          NextRun = BaseDate.AddDays((7 + Me.SelectedWeekday() - BaseDate.DayOfWeek) Mod 7)
+          If NextRun = BaseDate AndAlso Not Inclusive Then NextRun = NextRun.AddDays(7 * Me.WeeklyEveryNth)
+        Case "M"
+          Dim EveryNth As Integer = If(Utilities.StringsEqual(Me.MonthlyRecurMethod.ToUpper, "N"), Me.MonthlyEveryNth, Me.MonthlyEveryNth2)
+          NextRun = MonthlyRunDate(BaseDate)
+          If EveryNth < 1 OrElse NextRun = Date.MinValue Then Return False
+          ' The run of the base's month, or of the month EveryNth months on when that one is past.
+          If NextRun < BaseDate OrElse (NextRun = BaseDate AndAlso Not Inclusive) Then NextRun = MonthlyRunDate(BaseDate.AddMonths(EveryNth))
+        Case Else
+          Return False
+      End Select
+      Me.NextRunDate = NextRun
+      BaseDate = NextRun
+      Return True
+
+    End Function
+
+    ''' <summary>
+    ''' The monthly run in the month of MonthDate, at its time of day. Method "N": day
+    ''' MonthlyNthDayNum, or the month's last day when the month is shorter. Otherwise the
+    ''' MonthlyNthCode'th (1 to 4 or FIRST to FOURTH; 5 or LAST is the last) day named by
+    ''' MonthlyNthDayCode (SUN to SAT by its first three letters; any other code counts every day).
+    ''' Date.MinValue for an unknown MonthlyNthCode.
+    ''' </summary>
+    Private Function MonthlyRunDate(ByVal MonthDate As Date) As Date
+
+      Dim FirstDay As Date = MonthDate.AddDays(1 - MonthDate.Day)
+      Dim DayCount As Integer = Date.DaysInMonth(FirstDay.Year, FirstDay.Month)
+      If Utilities.StringsEqual(Me.MonthlyRecurMethod.ToUpper, "N") Then
+        Return FirstDay.AddDays(Math.Min(Me.MonthlyNthDayNum, DayCount) - 1)
+      End If
+      Dim Nth As Integer = Array.IndexOf(New String() {"1", "2", "3", "4", "5", "FIRST", "SECOND", "THIRD", "FOURTH", "LAST"}, Me.MonthlyNthCodeString.ToUpper)
+      If Nth < 0 Then Return Date.MinValue
+      Dim DayIndex As Integer = Array.IndexOf(New String() {"SUN", "MON", "TUE", "WED", "THU", "FRI", "SAT"}, Left(Me.MonthlyNthDayCodeString.ToUpper, 3))
+      Dim Days As New List(Of Date)
+      For i As Integer = 0 To DayCount - 1
+        If DayIndex < 0 OrElse FirstDay.AddDays(i).DayOfWeek = DayIndex Then Days.Add(FirstDay.AddDays(i))
+      Next
+      Return Days(If(Nth Mod 5 = 4, Days.Count - 1, Nth Mod 5))
+
+    End Function
+
+#End Region ' CalculateNextRunDate
+
 #Region " ResetOtherPatternValues "
 
     ''' <summary>

@@ -101,7 +101,7 @@ Namespace ReportingInfo
         If IsDate(Value) AndAlso StringsEqual(GetApplParameter(Me.ParameterName).DatatypeCodeString, "D") Then
           ' Stored in invariant format, so reading it back does not depend on the user's culture.
           ' Other values are stored as given.
-          MyBase.DefaultValue = InvariantDateFormat(Value)
+          MyBase.DefaultValue = InvariantDateFormat(CDate(Value))
         Else
           MyBase.DefaultValue = Value
         End If

@@ -9,5 +9,6 @@ Namespace API.ApplicationInfo
     Function CreateNew() As CALNENIX.API.ApplicationInfo.IApplicationCountry
     Overloads Sub Remove(ByVal Item As CALNENIX.API.ApplicationInfo.IApplicationCountry)
     Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.ApplicationInfo.IApplicationCountry
+    Overloads Sub Fill(ByVal CountryCode As String)
   End Interface
 End Namespace

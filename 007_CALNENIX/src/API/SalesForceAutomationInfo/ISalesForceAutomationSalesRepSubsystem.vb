@@ -6,5 +6,8 @@ Namespace API.SalesForceAutomationInfo
     Inherits CALNENIX.API.Core.IBusinessObject
     Property EndDate() As Date
     Property SubsystemString() As String
+    Property BeginDate() As Date
+    Property SalesForceAutomationSalesRepId() As Int64
+    ReadOnly Property SalesRep() As CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRep
   End Interface
 End Namespace
