@@ -78,7 +78,7 @@ Namespace MarketingInfo
 
 #Region "==   Public Interface   =="
 
-        Default Public ReadOnly Property Item(nIndex As Integer) As API.MarketingInfo.IMarketingMailMaster
+        Default Public ReadOnly Property Item(nIndex As Integer) As API.MarketingInfo.IMarketingMailMaster Implements CALNENIX.API.MarketingInfo.IMarketingMailMasters.Item
 
             Get
                 ' An index below 0, or at or beyond Count, returns Nothing instead of throwing, so

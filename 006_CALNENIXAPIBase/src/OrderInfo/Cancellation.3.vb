@@ -200,8 +200,8 @@ Namespace OrderInfo
         Private Sub CopyObject(FromObject As IBusinessObject, ToObject As IBusinessObject)
             Dim sColName As String = String.Empty
             For i As Int16 = 0 To FromObject.Schema.ValueProperties.Count - 1 Step 1
-                If FromObject.Schema.ValueProperties.Item(i).ColumnName IsNot Nothing Then
-                    sColName = FromObject.Schema.ValueProperties.Item(i).ColumnName
+                If CType(FromObject.Schema.ValueProperties.Item(i), IValuePropertyInfo).ColumnName IsNot Nothing Then
+                    sColName = CType(FromObject.Schema.ValueProperties.Item(i), IValuePropertyInfo).ColumnName
                     ToObject.SourceRow.Item(sColName) = FromObject.SourceRow.Item(sColName)
                 End If
             Next

@@ -199,7 +199,7 @@ Namespace OrderInfo
         ''' </summary>
         Private Function GetExchangeRate() As Decimal
             Dim dOrderExchangeRate As Decimal
-            Dim xRate As CALNENIX.API.Base.ICurrencyInfo
+            Dim xRate As CALNENIX.API.ApplicationInfo.IApplicationExchangeRate
 
             xRate = CachedApplicationData.ApplicationDataCache.ExchangeRate(_OrderMaster.BaseCurrency, _OrderMaster.CurrencyCodeString, [Global].App.ServerDateTime.Date)
             dOrderExchangeRate = xRate.Xrate

@@ -251,7 +251,7 @@ Namespace OrderInfo
 
 		Private Function IsNonInventoriedProductLinkedToWarehouseAndBin() As Boolean
 			' True when any detail has a quantity above zero. InventoriedFlag is not read.
-			If Me.Product.InventoryProduct.Details.Count > 0 AndAlso Me.Product.InventoryProduct.Details.Cast(Of IInventoryProductDetail).Any(Function(a) Not a.InventoryQuantity Is Nothing AndAlso a.InventoryQuantity > 0) Then
+			If Me.Product.InventoryProduct.Details.Count > 0 AndAlso Me.Product.InventoryProduct.Details.Cast(Of IInventoryProductDetail).Any(Function(a) a.OnBooksQuantity > 0) Then
 				Return True
 			Else
 				Return False
@@ -291,7 +291,7 @@ Namespace OrderInfo
 			Dim objProductInventoryDetails As InventoriedProductInfo.InventoryProductDetails = CType(FetchInventoryDetails(ProductId, OrderMaster.PosFlag), InventoriedProductInfo.InventoryProductDetails)
 			' Only the first inventory detail is read. Outside POS mode the result is always
 			' False.
-			If Not objProductInventoryDetails Is Nothing AndAlso OrderMaster.PosFlag AndAlso objProductInventoryDetails(0).AvailableQuantity > 0 Then
+			If Not objProductInventoryDetails Is Nothing AndAlso OrderMaster.PosFlag AndAlso objProductInventoryDetails.Item(0).AvailableQuantity > 0 Then
 				Return True
 			End If
 			Return False

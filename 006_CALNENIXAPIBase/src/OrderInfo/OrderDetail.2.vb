@@ -857,7 +857,7 @@ Namespace OrderInfo
                 ' Active questions are added in SortOrder. That sort order also becomes the
                 ' response sequence, and answers are tied to the ship customer.
                 For Each q As IApplicationProductQuestion In From r As IApplicationProductQuestion In Product.ProductQuestions _
-                    Where r.QuestionActiveFlag = True _
+                    Where r.ActiveFlag = True _
                     Order By r.SortOrder _
                     Select r
 

@@ -171,7 +171,7 @@ Namespace OrderInfo
             ' 61934
             ' First, Check if order status is NA/PI
             ' Regenerate any non cancelled products here as well ie Status A /P
-            Me.NamedAssociateClassMismatchIssue.Assert(False, Me)
+            OrderInfo.NamedAssociateClassMismatchIssue.Assert(False, Me)
 
             ' Only lines with status A or P are regenerated. Any other status leaves the CAC lines
             ' untouched.

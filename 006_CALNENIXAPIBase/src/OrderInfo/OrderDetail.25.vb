@@ -281,12 +281,12 @@ Namespace OrderInfo
                         ' active non-web rate codes. This case returns before any query runs.
                         listRateCodes = (From t In Product.RateCodes Select rateCode = DirectCast(t, CALNENIX.API.ProductInfo.IProductRateCode) _
                                                                     Where rateCode.ActiveFlag _
-                                                                    AndAlso rateCode.Web = "Y").ToList
+                                                                    AndAlso rateCode.EcommerceFlag).ToList
                     Else
                         'non-web orders, exclude web-only products in rate search - include all other products
                         listRateCodes = (From t In Product.RateCodes Select rateCode = DirectCast(t, CALNENIX.API.ProductInfo.IProductRateCode) _
                                                                     Where rateCode.ActiveFlag _
-                                                                    AndAlso rateCode.Web <> "Y").ToList
+                                                                    AndAlso Not rateCode.EcommerceFlag).ToList
                     End If
                     Return listRateCodes.Count > 0
 

@@ -200,7 +200,7 @@ Partial Public Class OrderDetail
                         InvalidProductForOrderIssue.Add(Me, InvalidProductIssueType.CertificationNotDefined)
                         isValid = False
                     End If
-                    If isValid AndAlso Not IsCertificationValidForOrder() Then
+                    If isValid AndAlso Not IsCertificationExists Then
                         isValid = False
                     End If
                 Case "XBT"

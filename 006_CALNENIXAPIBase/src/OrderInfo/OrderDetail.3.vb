@@ -20,7 +20,7 @@ Partial Class OrderDetail
                 ' by text, then id, fixes the order in which missing questions are appended.
                 Dim ProductQuestions As List(Of CALNENIX.API.ApplicationInfo.IApplicationProductQuestion) =
                         (From ProductQuestion As API.ApplicationInfo.IApplicationProductQuestion In CType(Product.ProductQuestions, IEnumerable)
-                         Where ProductQuestion.PromptActiveFlag(Subsystem)
+                         Where ProductQuestion.ActiveFlag
                         Order By ProductQuestion.QuestionText, ProductQuestion.ApplicationQuestionId Select ProductQuestion).ToList
 
                 ' Walk backwards so that RemoveAt does not shift the entries that are still to be

@@ -8,6 +8,11 @@ Partial Public Class OrderMaster
 
 #Region " Customer Validation Extenstions "
 
+    ' Line status reason codes of the cancellations that cancel a complete order.
+    Private Const CompleteOrderCancelReasonForACR As String = "ACR"
+    Private Const CompleteOrderCancelReasonForBTR As String = "BTR"
+    Private Const CompleteOrderCancelReasonForBS As String = "BS"
+
     ''' <summary>
     ''' Checks if the customer has breached the credit limit.
     ''' </summary>
@@ -29,10 +34,10 @@ Partial Public Class OrderMaster
             ' Skips the credit check when any cancellation has a reason code other than the three
             ' complete-order codes. Cancellations with no code, or only complete-order codes,
             ' still get checked.
-            If Me.Cancellations.Cast(Of ICancellation).Any(Function(st) Not st.CancelReasonCode Is Nothing _
-                                                   AndAlso (Not st.CancelReasonCode.Code = CompleteOrderCancelReasonForACR _
-                                                   AndAlso Not st.CancelReasonCode.Code = CompleteOrderCancelReasonForBTR _
-                                                   AndAlso Not st.CancelReasonCode.Code = CompleteOrderCancelReasonForBS)) Then
+            If Me.Cancellations.Cast(Of ICancellation).Any(Function(st) Not st.ChangeReasonCode Is Nothing _
+                                                   AndAlso (Not st.ChangeReasonCode = CompleteOrderCancelReasonForACR _
+                                                   AndAlso Not st.ChangeReasonCode = CompleteOrderCancelReasonForBTR _
+                                                   AndAlso Not st.ChangeReasonCode = CompleteOrderCancelReasonForBS)) Then
                 Return True
 
             End If

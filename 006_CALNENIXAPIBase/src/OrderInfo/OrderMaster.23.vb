@@ -296,7 +296,7 @@ Namespace OrderInfo
         Private Function HandleBillMasterChangeIssue() As Boolean
             Dim lCustomerMasterIssue As MasterBillCustomerChangeIssue = Nothing
             Dim lCustomerMasterIssueKey As String = String.Empty
-            Dim lResponse As MasterBillCustomerChangeResponse
+            Dim lResponse As IssueResponse
             ' With no detail customer available, no prompt is raised and the change proceeds.
             If Not IsDetailCustomerAvailable() Then
                 Return True

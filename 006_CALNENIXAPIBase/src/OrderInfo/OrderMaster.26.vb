@@ -630,7 +630,7 @@ Namespace OrderInfo
             ' The priority order is order total first, then coupon when a coupon code exists, then
             ' market promotion. Only the first qualification of each type is tried.
             Dim oQualification As IOrderFreeShipping =
-                (From item In FreeShippingQualifications Let fItem = DirectCast(item, IOrderFreeShipping) Where fItem.FreeShippingTypeCodeString = NamedConstantsTypes.OrderFreeShippingTypesString.ORDER_TOTAL Select fItem).FirstOrDefault
+                (From item In FreeShippingQualifications Let fItem = DirectCast(item, IOrderFreeShipping) Where Not fItem.CouponOnlyFlag AndAlso Not fItem.MarketCodeOnlyFlag Select fItem).FirstOrDefault
 
             'only apply free shipping if the order qualifies
             'attempt to apply free shipping (if one is available) 
@@ -643,7 +643,7 @@ Namespace OrderInfo
             'if coupon code exists on order master look at coupon code free shipping if no order total based free shipping applied
             If (Not freeShippingApplied) AndAlso (CouponCode.Length > 0) Then
                 oQualification =
-                (From item In FreeShippingQualifications Let fItem = DirectCast(item, IOrderFreeShipping) Where fItem.FreeShippingTypeCodeString = NamedConstantsTypes.OrderFreeShippingTypesString.COUPON_PROMO Select fItem).FirstOrDefault
+                (From item In FreeShippingQualifications Let fItem = DirectCast(item, IOrderFreeShipping) Where fItem.CouponOnlyFlag Select fItem).FirstOrDefault
 
                 If (oQualification IsNot Nothing) AndAlso FreeShippingQualificationCriteriaMet(oQualification, False) Then
                     SetFreeShippingAmounts(oDetail, oShipping, "COUPON", oQualification.FreeShippingId)
@@ -654,7 +654,7 @@ Namespace OrderInfo
             'if market code free shipping id exists and no other free shipping applied
             If (Not freeShippingApplied) AndAlso (MarketCodeFreeShippingId.Length > 0) Then
                 oQualification =
-                    (From item In FreeShippingQualifications Let fItem = DirectCast(item, IOrderFreeShipping) Where fItem.FreeShippingTypeCodeString = NamedConstantsTypes.OrderFreeShippingTypesString.MARKET_PROMOTION Select fItem).FirstOrDefault
+                    (From item In FreeShippingQualifications Let fItem = DirectCast(item, IOrderFreeShipping) Where fItem.MarketCodeOnlyFlag Select fItem).FirstOrDefault
 
                 If (oQualification IsNot Nothing) AndAlso FreeShippingQualificationCriteriaMet(oQualification, False) Then
                     ' The header market code is filled from the line only when it is empty.

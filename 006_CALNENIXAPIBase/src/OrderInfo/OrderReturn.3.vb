@@ -640,10 +640,10 @@ Partial Public Class OrderReturn
                 End If
             End If
 
-            ' True when any other line is a live component of this line: not build-as-part, not
-            ' returned, not cancelled and not an inventory transfer.
+            ' True when any other line is a live component of this line: related to it, not
+            ' returned and not cancelled.
             Me.IsReturnComponents = (From detail As IOrderDetail In _Detail.OrderMaster.Details
-                                     Where Not detail.BuildAsPartFlag AndAlso Not Utilities.StringsEqual(detail.FulfillStatusCodeString, FulfillStatusCodes.Returned) AndAlso Not Utilities.StringsEqual(detail.LineStatusCodeString, LineStatusCodes.Cancel) AndAlso Not Utilities.StringsEqual(detail.Subsystem, SubsystemCodes.InventoryTransfer) AndAlso detail.PartOfProductId = _Detail.ProductId AndAlso detail.PartOfLineNumber = _Detail.OrderLineNumber
+                                     Where Not Utilities.StringInArr(detail.LineStatusCodeString, "C", "R") AndAlso detail.RelatedLineNumber = _Detail.OrderLineNumber AndAlso detail.OrderLineNumber <> _Detail.OrderLineNumber
                                      Select detail).ToList.Count > 0
             ' This runs after ActualRefund and ReceiptTotal are final.
             ComputeRefundAmountForReceipt()

@@ -159,14 +159,6 @@ Partial Public Class OrderTransfer
 
         End If
 
-        'WI-173 No of Issues field value not copied to new line in new sub after product transfer
-        If _MainTransferredOrderDetailLine.Subsystem() = "SUB" Then
-            'WI-173 US26
-            If Not SetNoOfIssues(proposedTransferDate) Then Return False
-        End If
-
-        ' For subscriptions, SetNoOfIssues runs after the date checks and can still fail the
-        ' validation.
         Return True
 
     End Function
@@ -356,7 +348,7 @@ Partial Public Class OrderTransfer
                             If oTransferToOrderLine.InvoiceNumber.Length > 0 Then
                                 oTransferToOrderLine.WriteOffGeneric(Currency.Round(((1 - FractionOfService) * TotalWOAmount), oTransferToOrderLine.CurrencyCode), oTransferToOrderLine.InvoiceDate, "", "Transfer of writeoff from order number " + oTransferToOrderLine.OrderNumber() + " order line number " + oTransferToOrderLine.OrderLineNumber.ToString)
                             Else
-                                oTransferToOrderLine.CreateAdjustment(Currency.Round(((1 - FractionOfService) * TotalWOAmount), oTransferToOrderLine.CurrencyCode), "Transferred adjustment")
+                                oTransferToOrderLine.CreateAdjustment(Currency.Round(((1 - FractionOfService) * TotalWOAmount), oTransferToOrderLine.CurrencyCode), "Transferred adjustment", CALNENIX.Enumerations.AccountingInfo.AdjustmentType.Adjustment)
                             End If
 
                         End If

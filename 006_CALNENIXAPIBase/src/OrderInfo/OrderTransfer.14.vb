@@ -176,10 +176,9 @@ Namespace OrderInfo
         Private Sub DeleteTransferredLineProformaRenewal(ByRef orderMasterToDeleteFrom As IOrderMaster, ByRef originalRenewalLine As IOrderDetail)
 
             Dim renewalLineNumber As Integer = originalRenewalLine.OrderLineNumber
-            ' This counts lines that carry at least one order-level special price id belonging to
-            ' a line other than the renewal line.
+            ' This counts the lines other than the renewal line.
             Dim lineItemCountAfterCurLineDelete As Integer = (From orderDet As IOrderDetail In orderMasterToDeleteFrom.Details
-                                     Where (From detail In orderDet.OrderLevelSpecialPriceIds Where detail.OrderLineNumber <> renewalLineNumber Select detail).Any()
+                                     Where orderDet.OrderLineNumber <> renewalLineNumber
                                      Select orderDet).Count
 
             ' With more than one such line, only the renewal line is deleted through the order

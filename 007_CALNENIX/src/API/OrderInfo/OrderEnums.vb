@@ -50,6 +50,13 @@ Namespace API.OrderInfo
   End Enum
 
   ''' <summary>
+  ''' Special sources an order is created from (ToString gives the OrderCreatedFrom value).
+  ''' </summary>
+  Public Enum SpecialOrderCreatedFromCodeEnum
+    ADV002a_Insertion_SF
+  End Enum
+
+  ''' <summary>
   ''' Product type code P (ToString gives the code).
   ''' </summary>
   Public Enum ProductTypeEnum
