@@ -151,7 +151,7 @@ Namespace OrderInfo
                                     ' fits, so a pool of 25 raises the share to 30 and the line's
                                     ' ActualRefund to 50.
                                     orderLineRefund = Currency.Round(CurrentCancellationDetail.SuggestedRefund - refundAmountPortion - ReceiptOrderDetail.ActualRefundAmount, InvoiceCurrency)
-                                    adjustedRefund = ReceiptOrderDetail.ActualRefundAmount(False)
+                                    adjustedRefund = ReceiptOrderDetail.ActualRefundAmount
                                     CALNENIX.API.Helper.LogMessage("Cancel - 8")
 
                                     If orderLineRefund > 0 AndAlso ActualRefundAmount > 0 Then
@@ -216,7 +216,7 @@ Namespace OrderInfo
                                     orderLineRefund = Currency.Round(CurrentCancellationDetail.PaidLessRefund - refundAmountPortion - ReceiptOrderDetail.ActualRefundAmount, InvoiceCurrency)
                                     ' Read before the line changes so the pool update below
                                     ' credits it back, as in the second pass.
-                                    adjustedRefund = ReceiptOrderDetail.ActualRefundAmount(False)
+                                    adjustedRefund = ReceiptOrderDetail.ActualRefundAmount
                                     'to accomodate the adjusted refund amounts of other receipt details
                                     If orderLineRefund > 0 AndAlso ActualRefundAmount > 0 Then
 

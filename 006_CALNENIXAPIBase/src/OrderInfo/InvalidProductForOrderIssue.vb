@@ -66,7 +66,6 @@ Namespace OrderInfo
 					' Yes as the default and No.
 					ResponseRequired = True
 					Dim oResponse As IssueResponse
-					oResponse = New IssueResponse
 
 					oResponse = New IssueResponse(StandardResponseEnum.Yes, Nothing, "Yes")
 					Responses.Add(oResponse)

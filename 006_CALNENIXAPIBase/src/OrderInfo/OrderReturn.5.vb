@@ -303,7 +303,7 @@ Namespace OrderInfo
 
 				Return
 			Catch ex As Exception
-				Throw New CalnenixException(CType(ex.Message, CALNENIXExceptionSeverityLevel))
+				Throw New CalnenixException(ex.Message)
 			Finally
 
 			End Try

@@ -380,7 +380,7 @@ Partial Class OrderTransfer
         Dim ErrorMessages As New StringBuilder
         Dim ReadOnlyFlag As Boolean
 
-        If _MainTransferredOrderDetailLine.Subsystem = "SUB" AndAlso Me(TransferDate) Then
+        If _MainTransferredOrderDetailLine.Subsystem = "SUB" AndAlso Not ValidateTransferDate((TransferDate)) Then
             Return False
         End If
 

@@ -918,7 +918,7 @@ Public Class ShippingCharges
 
 
                 rowReturn("actual_shipping_charge_perorder") = Currency.Round(pnXRate * pShippingRatesCollection(ItemCounter).BaseOrderShipAmount, pstrCurrencyCode)
-                rowReturn("actual_shipping_charge_perline") = Currency.Round(pintQty * pnUnitWeight * Convert.ToSingle(pShippingRatesCollection(ItemCounter).AmountOrPercent) * CSng(pnXRate), pstrCurrencyCode)
+                rowReturn("actual_shipping_charge_perline") = Currency.Round(CDec(pintQty * pnUnitWeight * Convert.ToSingle(pShippingRatesCollection(ItemCounter).AmountOrPercent) * CSng(pnXRate)), pstrCurrencyCode)
 
                 .Rows.Add(rowReturn)
             End With
