@@ -243,8 +243,7 @@ Namespace OrderInfo
 #Region " Singleton Collection Properties "
 
         ''' <summary>
-        ''' Lines that carry a questionnaire through the product flag, recorded order questions, or
-        ''' questions on the first order customer's addresses.
+        ''' Lines that carry a questionnaire through the product flag or recorded order questions.
         ''' </summary>
         Public Overrides ReadOnly Property QuestionnairesOrderDetails() As IOrderDetails
 
@@ -271,36 +270,6 @@ Namespace OrderInfo
                             End If
                         Next
                     End If
-
-                    For Each item As IOrderDetail In Me.Details
-                        ' Only the first order customer of each line is examined, and only when
-                        ' that customer has at least one address.
-                        If (item.ObjectState = BusinessObjectState.Loaded OrElse item.ObjectState = BusinessObjectState.Added OrElse item.ObjectState = BusinessObjectState.Updated) AndAlso
-                                (item.OrderCustomers IsNot Nothing AndAlso item.OrderCustomers.Count > 0 AndAlso item.OrderCustomers.Item(0).Customer.AddressList IsNot Nothing AndAlso item.OrderCustomers.Item(0).Customer.AddressList.Count > 0) Then
-                            Dim questionExist = False
-                            ' if address change request is pending or it is bad address on approval screen
-                            ' then we get an address pending object else it returns nothing. So its safe to use it
-                            ' without checking nothing condition.
-                            For Each address As CALNENIX.API.AddressInfo.IAddress In item.OrderCustomers.Item(0).Customer.AddressList
-                                ' One address with questions is enough; the loop stops at the
-                                ' first one.
-                                If address.Questions IsNot Nothing AndAlso address.Questions.Count > 0 Then
-                                    questionExist = True
-                                    Exit For
-                                End If
-                            Next
-
-                            If questionExist Then
-                                ' A line may already be in the list from the first pass, so it is
-                                ' matched on OrderNo and LineId and added only once.
-                                Dim res = _QuestionnairesOrderDetails.Cast(Of IOrderDetail)().Where(Function(m) m.OrderNo = item.OrderNo AndAlso m.LineId = item.LineId)
-                                If (Not res.Any()) Then
-                                    _QuestionnairesOrderDetails.Add(item)
-                                End If
-
-                            End If
-                        End If
-                    Next
                 End If
 
                 Return _QuestionnairesOrderDetails

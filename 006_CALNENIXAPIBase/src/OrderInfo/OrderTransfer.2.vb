@@ -357,18 +357,12 @@ Namespace OrderInfo
             For Each originalOrderItem As IOrderDetail In _OriginalOrderLines
                 Dim conFinItem = New With {.ty = originalOrderItem}
 
-                ' Fully recognized lines count their whole total. Others sum the signed detail
-                ' amounts of non-deleted, non-R transactions that point at the line's recognition
-                ' key.
+                ' Fully recognized lines count their whole total. Others count the revenue and
+                ' tax recognized for the fraction of service.
                 If StringsEqual(originalOrderItem.RecognitionStatusCodeString, "C") Then
                     ActualRecognizedService += conFinItem.ty.ActualTotalAmount
                 Else
-                    ActualRecognizedService += originalOrderItem.OrderTransactions.Cast(Of IARTransaction).Where(Function(tr) _
-                                                                                        Not tr.IsDeleted AndAlso
-                                                                                        Not StringsEqual(tr.TransactionTypeCodeString, "R")) _
-                                                                                    .SelectMany(Function(u) u.Details) _
-                                                                                    .Where(Function(d) d.RelatedEntityCode.Equals(conFinItem.ty.RecognitionPrimaryKeyCode)) _
-                                                                                    .Sum(Function(d) d.SignedActualTotalAmount)
+                    ActualRecognizedService += ActualRecognizedRevenue(originalOrderItem) + ActualTaxRecognized(originalOrderItem)
 
                 End If
             Next originalOrderItem
