@@ -1,16 +1,9 @@
 Imports Xunit
 Imports CALNENIX.API.Core
-Imports CALNENIX.Client.Implementation.Security.Authentication
-Imports CALNENIX.Configuration.ApplicationSettingsProxy
 Imports CALNENIX.Enumerations
-Imports CALNENIX.Enumerations.Configuration
-Imports CALNENIX.ExecutionEnvironment
-Imports CALNENIX.ExecutionEnvironment.Security
 Imports CALNENIX.Messaging
 Imports CALNENIX.Messaging.Delivery
-Imports CALNENIX.Security.Network
 Imports CALNENIX.Server.DataAccess
-Imports CALNENIX.Server.ResourceStorage.InstallationDatabase
 Imports CALNENIX.SqlObjects
 
 Namespace Core
@@ -20,35 +13,16 @@ Namespace Core
   ''' database calnenix@localhost.
   ''' </summary>
   Public Class DataAccessTests
-    Private Shared _Started As Boolean
-
     ''' <summary>
-    ''' The start's set-up, as the initializer (006) makes it from the start's settings and configuration
-    ''' (beside the tests, read after the tests' own Resources/Tests): every setup strategy the
-    ''' configuration lists (the in-process server, data access on the CI database
-    ''' calnenix@localhost, reporting, payments) and the remoting context of the settings' seat
-    ''' (ADMIN), through which Global and the services send.
+    ''' The start: the initializer on the start's configuration beside the tests, signed in with the
+    ''' seat of the start's settings (ADMIN); Global and the services then send through the
+    ''' in-process server on the CI database calnenix@localhost.
     ''' </summary>
     Friend Shared Sub Connect()
       SyncLock GetType(DataAccessTests)
-        If _Started Then Return
-        For Each folder As String In {"Tests", "Config"}
-          Configuration.Manager.Instance.AddSource(folder, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources", folder), ConfigurationSourceType.FileSystem, ConfigurationLayerType.Application)
-        Next
-        Call New CALNENIXConfigurationSettingsSetupStrategy().SetUp()
-        SecureAssemblyLoadingUtility.SecureAssemblyLoadingStrategy = New DummyAssemblyLoadingStrategy
-        SetUpEnvironmentUtility.SetUp()
-
-        Dim settings As Specialized.NameValueCollection = System.Configuration.ConfigurationManager.AppSettings
-        Dim seat As New SeatInformation With {.AssociationName = settings("AssociationName"), .EnvironmentName = settings("EnvironmentName"),
-          .AppTypeName = settings("AppTypeName"), .VersionName = settings("VersionName"), .Login = settings("Login")}
-        Dim installation As New ClientInstallationInfoRequest With {.AssociationName = seat.AssociationName, .EnvironmentName = seat.EnvironmentName,
-          .AppTypeName = seat.AppTypeName, .VersionName = seat.VersionName}
-        Dim server As IMessageProcessor = GlobalMessageDeliveryStrategyContainer.MessageProcessor
-        GlobalSeatInformationProviderContainer.SeatInformationProvider = New SeatInformationProvider(seat)
-        [Global].BaseRemotingContext = New PersonifyClientRemotingContextFactory().ConstructClientRemotingContext(server,
-          CType(server.ProcessSync(installation), ClientInstallationInfoResponse).InstallationInfo, GlobalSeatInformationProviderContainer.SeatInformationProvider, ApplicationName.DesktopClient)
-        _Started = True
+        If Not PersonifyInitializer.Initialize(AppDomain.CurrentDomain.BaseDirectory, New SeatInformationProvider()) Then
+          Throw New InvalidOperationException("The API did not start.")
+        End If
       End SyncLock
     End Sub
 
