@@ -80,5 +80,36 @@ Namespace Generated
       customer.CustomerClassCode = New Code("XX")
       Assert.NotEqual("XX", customer.CustomerClassCode.Code)
     End Sub
+
+    <Fact>
+    Public Sub DeletingACustomerRemovesItsAddressWithoutFollowingTheAddressBackToIt()
+      Dim customer As ICustomer = _Customers.AddNew()
+      customer.RecordType = "I"
+      customer.LastName = "Addressed"
+      Dim address As ICustomerAddress = customer.Addresses.AddNew()
+      address.CustomerAddressId = App.NextNumber("CUS_ADDRESS", "CUS_ADDRESS_ID")
+      address.Address1 = "1 Main Street"
+      address.CountryCodeString = "USA"
+      address.AddressStatusCodeString = "GOOD"
+      Assert.True(_Customers.Save())
+
+      ' The delete takes the customer's lists down to the address; the address's lists back up to
+      ' its customer and out to its country are references, which a delete leaves alone.
+      Dim found As New Customers("CALNENIX", "CALNENIX")
+      ' A fill control entry narrows the customer's addresses; the list is still read when asked for.
+      found.FillControl("Addresses").Filter.Add("CountryCode", "USA")
+      found.Fill(customer.MasterCustomerId, 0)
+      Assert.Equal(address.CustomerAddressId, CType(Assert.Single(CType(found(0), ICustomer).Addresses), ICustomerAddress).CustomerAddressId)
+      Assert.True(Task.Run(Sub()
+                             found.Remove(found.Item(0))
+                             Assert.True(found.Save())
+                           End Sub).Wait(5000))
+      Dim addresses As New CustomerAddresses("CALNENIX", "CALNENIX")
+      addresses.Fill(address.CustomerAddressId)
+      Assert.Empty(addresses)
+      Dim gone As New Customers("CALNENIX", "CALNENIX")
+      gone.Fill(customer.MasterCustomerId, 0)
+      Assert.Empty(gone)
+    End Sub
   End Class
 End Namespace

@@ -1,9 +1,11 @@
 Namespace Enumerations
   ''' <summary>
-  ''' How a collection was or is to be filled.
+  ''' How a collection was or is to be filled: 0 (a disposed collection) never fills; 1 fills only
+  ''' by an explicit Fill and leaves its items' lists unfetched; from 2 on, a list is fetched when
+  ''' first read.
   ''' </summary>
   Public Enum CollectionFillModeEnum
-    All
+    All = 2
     Active
     ActiveOnly
     ActiveRecordOnly
@@ -21,7 +23,6 @@ Namespace Enumerations
     DistinctSqlJoin
     ExactMatch
     ExplicitlySet
-    ExplicitOnly
     FillAll
     FillForEdit
     FillModeFiltered
@@ -44,7 +45,8 @@ Namespace Enumerations
     Summary
     Unconditional
     UsingCollectionFilter
-    WithOnlyPrimaryKeyOfMainObject
-    Without_Child_Or_Parent_Data
+    WithOnlyPrimaryKeyOfMainObject = 1
+    Without_Child_Or_Parent_Data = 1
+    ExplicitOnly = 1
   End Enum
 End Namespace

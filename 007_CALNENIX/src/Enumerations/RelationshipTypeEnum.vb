@@ -1,6 +1,8 @@
 Namespace Enumerations
   ''' <summary>
-  ''' Kind of relationship between a business object and a related list.
+  ''' Kind of relationship between a business object and a related list. OneToMany lists hold the
+  ''' object's own children: validated, saved and deleted with it, given its key values. OneToOne
+  ''' lists name what the object points at (its parent, a lookup), which none of that reaches.
   ''' </summary>
   Public Enum RelationshipTypeEnum
     Join = 0
@@ -89,7 +91,7 @@ Namespace Enumerations
     HasA = OneToOne
     HasOwnership = OneToOne
     HasReferenceTo = OneToOne
-    ImplicitRelationship = OneToMany
+    ImplicitRelationship = OneToOne
     ImpliedConstraint = OneToOne
     Independent = OneToMany
     IndependentAssociation = OneToMany
@@ -131,7 +133,7 @@ Namespace Enumerations
     OneOrMoreToZeroOrMore = ManyToMany
     OneTo_Many = OneToMany
     OneToMandatoryMany = OneToMany
-    OneToMany_Linked = OneToMany
+    OneToMany_Linked = OneToOne
     OneToManyTraversing = OneToMany
     OneToMultiple = OneToMany
     OneToOneExtended = OneToOne
@@ -155,7 +157,7 @@ Namespace Enumerations
     OwnWrite = OneToMany
     Parent = OneToOne
     PARENT_CHILD = OneToMany
-    ParentAndChild = OneToMany
+    ParentAndChild = OneToOne
     ParentChild = OneToMany
     ParentChild1ToOneAssociation = OneToOne
     ParentChildCollection = OneToMany
