@@ -386,7 +386,7 @@ Namespace CustomerInfo
 				End If
 
 				'FATCA SRS 1/23: If we update anything after the address has been fatca try-ed or done manually we give an error unless we change/add something.
-				CannotUpdateAddressIssue.Assert(Me.IsNewObjectFlag OrElse Me.CanUpdateAddress, Me)
+				CannotUpdateAddressIssue.Assert(Not (Me.IsNewObjectFlag OrElse Me.CanUpdateAddress), Me)
 
 				If Me.IsValid AndAlso detail IsNot Nothing Then
 					If (Me.ObjectState = CALNENIX.Enumerations.BusinessObjectState.Added OrElse Me.ObjectState = CALNENIX.Enumerations.BusinessObjectState.Modified) Then
