@@ -60,6 +60,7 @@ Namespace CustomerInfo
             End Set
         End Property
 
+        <System.ComponentModel.Bindable(True)> _
         Public Overridable Property SalutationTypeCode As ICode Implements API.CustomerInfo.ICustomerSalutation.SalutationTypeCode
             Get
                 Return Getter("SalutationTypeCode")
