@@ -108,13 +108,25 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
 
--- g2 (customers, membership, marketing, web, BI): credit terms and salutation types a new customer gets.
+-- g2 (customers, membership, marketing, web, BI): the codes a new customer goes through (credit
+-- terms, salutations, communications, record types, its ORG_UNIT segment member).
 UPDATE app_organization SET default_credit_terms = 'NET30' WHERE org_id = 'CALNENIX';
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('CUS', 'CREDIT_TERMS', 'Credit terms', 'Y', 'Y', 'NET30', 'ADMIN'),
-  ('CUS', 'CUS_SALUTATION', 'Salutation type', 'Y', 'Y', 'FORMAL', 'ADMIN');
-INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
-  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', 'ADMIN'),
-  ('CUS', 'CUS_SALUTATION', 'FORMAL', 'Formal', 1, 'Y', 'Y', 'ADMIN'),
-  ('CUS', 'CUS_SALUTATION', 'INFORMAL', 'Informal', 2, 'Y', 'Y', 'ADMIN'),
-  ('CUS', 'CUS_SALUTATION', 'FAMILY', 'Family', 3, 'Y', 'Y', 'ADMIN');
+  ('CUS', 'CUS_SALUTATION', 'Salutation type', 'Y', 'Y', 'FORMAL', 'ADMIN'),
+  ('CUS', 'COMM_TYPE', 'Communication type', 'Y', 'Y', 'EMAIL', 'ADMIN'),
+  ('CUS', 'COMM_LOCATION', 'Communication location', 'Y', 'Y', 'HOME', 'ADMIN'),
+  ('CUS', 'CUSTOMER_TYPE', 'Customer record type', 'Y', 'Y', 'I', 'ADMIN'),
+  ('CUS', 'SEGMENT_RULE', 'Segment rule', 'Y', 'Y', 'ORG_UNIT', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
+  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'FORMAL', 'Formal', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'INFORMAL', 'Informal', 2, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'FAMILY', 'Family', 3, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'COMM_TYPE', 'EMAIL', 'E-mail', 1, 'Y', 'Y', 'WEB', 'ADMIN'),
+  ('CUS', 'COMM_TYPE', 'PHONE', 'Phone', 2, 'Y', 'Y', 'PHONE', 'ADMIN'),
+  ('CUS', 'COMM_LOCATION', 'HOME', 'Home', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'COMM_LOCATION', 'WORK', 'Work', 2, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'SEGMENT_RULE', 'ORG_UNIT', 'Organization unit', 1, 'Y', 'Y', NULL, 'ADMIN');
