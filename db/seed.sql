@@ -130,3 +130,6 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'SEGMENT_RULE', 'ORG_UNIT', 'Organization unit', 1, 'Y', 'Y', NULL, 'ADMIN');
+-- g2: web users' passwords are at least 8 characters without spaces.
+INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
+  ('WEB', 'PASSWORD_VALIDATION_MASK', '^\S{8,}$', 'Pattern a password must match', 'ADMIN');

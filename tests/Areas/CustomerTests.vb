@@ -10,32 +10,53 @@ Namespace Areas
   ''' an address and an e-mail, validated and saved, then found again by a filter.
   ''' </summary>
   Public Class CustomerTests
-    <Fact>
-    Public Sub NewCustomerWithAddressAndEmailSavesAndFillsBack()
+    ''' <summary>
+    ''' A collection of customers of the start's organization and unit, as Global gives it.
+    ''' </summary>
+    Friend Shared Function GetCustomers() As ICustomers
       Core.DataAccessTests.Connect()
-      Dim customers As ICustomers = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "Customers"), ICustomers)
+      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "Customers"), ICustomers)
+    End Function
+
+    ''' <summary>
+    ''' Adds an individual named Ada and the new master id, with a home address and, unless
+    ''' Nothing, a home e-mail.
+    ''' </summary>
+    Friend Shared Function AddIndividual(customers As ICustomers, email As String) As ICustomer
       Dim customer As ICustomer = customers.AddNew()
-      Dim lastName As String = "Job" & customer.MasterCustomerId
       customer.RecordType = "I"
       Dim detail As ICustomerAddressDetail = customer.CreateDefaultAddress()
       customer.FirstName = "Ada"
-      customer.LastName = lastName
+      customer.LastName = "Job" & customer.MasterCustomerId
       detail.Address.Address1 = "1 Main Street"
       detail.Address.City = "Springfield"
       detail.Address.PostalCode = "12345"
-      Dim email As ICustomerCommunication = customer.Communications.AddNew()
-      email.CommTypeCodeString = "EMAIL"
-      email.CommLocationCode = email.CommLocationCode.List("HOME").ToCodeObject()
-      email.FormattedPhoneAddress = "ada@example.org"
+      If email IsNot Nothing Then
+        Dim communication As ICustomerCommunication = customer.Communications.AddNew()
+        communication.CommTypeCodeString = "EMAIL"
+        communication.CommLocationCode = communication.CommLocationCode.List("HOME").ToCodeObject()
+        communication.FormattedPhoneAddress = email
+      End If
+      Return customer
+    End Function
+
+    Friend Shared Sub AssertSaved(collection As IBusinessObjectCollection)
+      Assert.True(collection.Save(), String.Join(" ", collection.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
+    End Sub
+
+    <Fact>
+    Public Sub NewCustomerWithAddressAndEmailSavesAndFillsBack()
+      Dim customers As ICustomers = GetCustomers()
+      Dim customer As ICustomer = AddIndividual(customers, "ada@example.org")
       customer.Validate()
       Assert.Empty(customer.ValidationIssues)
-      Assert.True(customers.Save(), String.Join(" ", customers.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
+      AssertSaved(customers)
 
-      Dim found As ICustomers = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "Customers"), ICustomers)
-      found.Filter.Add("LastName", lastName)
+      Dim found As ICustomers = GetCustomers()
+      found.Filter.Add("LastName", customer.LastName)
       found.Fill()
       Dim saved As ICustomer = Assert.Single(found.Cast(Of ICustomer)())
-      Assert.Equal("Ada " & lastName, saved.LabelName)
+      Assert.Equal("Ada " & customer.LastName, saved.LabelName)
       ' A new customer's label name follows onto its address.
       Dim address As ICustomerAddressDetail = Assert.Single(saved.AddressDetails.Cast(Of ICustomerAddressDetail)())
       Assert.Equal(saved.LabelName, address.LabelName)

@@ -1,0 +1,42 @@
+Imports Xunit
+Imports CALNENIX.API.CustomerInfo
+Imports CALNENIX.API.WebInfo
+Imports CALNENIX.Enumerations
+
+Namespace Areas
+  ''' <summary>
+  ''' A customer's web login made in the back office: a new web user given a customer without an
+  ''' e-mail takes the customer id as user id and first password; a user id another customer holds
+  ''' is refused.
+  ''' </summary>
+  Public Class WebTests
+    Private Shared Function GetWebUsers() As IWebUsers
+      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.WebInfo, "WebUsers"), IWebUsers)
+    End Function
+
+    <Fact>
+    Public Sub NewWebUserTakesTheCustomerIdAndKeepsItsUserIdUnique()
+      Dim customers As ICustomers = CustomerTests.GetCustomers()
+      Dim customer As ICustomer = CustomerTests.AddIndividual(customers, Nothing)
+      Dim other As ICustomer = CustomerTests.AddIndividual(customers, Nothing)
+      CustomerTests.AssertSaved(customers)
+
+      Dim webUsers As IWebUsers = GetWebUsers()
+      Dim webUser As IWebUser = webUsers.AddNew()
+      webUser.MasterCustomerId = customer.MasterCustomerId
+      Assert.Equal(customer.MasterCustomerId, webUser.UserId)
+      Assert.Equal(customer.MasterCustomerId, webUser.Password)
+      CustomerTests.AssertSaved(webUsers)
+
+      Dim found As IWebUsers = GetWebUsers()
+      found.Filter.Add("UserId", customer.MasterCustomerId)
+      found.Fill()
+      Assert.Equal(customer.MasterCustomerId, Assert.Single(found.Cast(Of IWebUser)()).MasterCustomerId)
+
+      Dim otherUser As IWebUser = GetWebUsers().AddNew()
+      otherUser.MasterCustomerId = other.MasterCustomerId
+      otherUser.UserId = customer.MasterCustomerId
+      Assert.Equal(other.MasterCustomerId, otherUser.UserId)
+    End Sub
+  End Class
+End Namespace
