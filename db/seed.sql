@@ -133,3 +133,13 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- g2: web users' passwords are at least 8 characters without spaces.
 INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
   ('WEB', 'PASSWORD_VALIDATION_MASK', '^\S{8,}$', 'Pattern a password must match', 'ADMIN');
+-- g2: the codes of a membership dues schedule.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MBR', 'BASIS_CATEGORY', 'Dues basis category', 'Y', 'Y', 'INCOME', 'ADMIN'),
+  ('MBR', 'BASIS_TYPE', 'Dues basis type', 'Y', 'Y', 'VALUE', 'ADMIN'),
+  ('MBR', 'SCHEDULE_APPROACH', 'Dues schedule approach', 'Y', 'Y', 'SCHEDULE', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MBR', 'BASIS_CATEGORY', 'INCOME', 'Income', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'BASIS_TYPE', 'VALUE', 'Value', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'SCHEDULE_APPROACH', 'SCHEDULE', 'Schedule', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'SCHEDULE_APPROACH', 'COMMISSION', 'Commission', 2, 'Y', 'Y', 'ADMIN');
