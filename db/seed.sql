@@ -143,3 +143,15 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MBR', 'BASIS_TYPE', 'VALUE', 'Value', 1, 'Y', 'Y', 'ADMIN'),
   ('MBR', 'SCHEDULE_APPROACH', 'SCHEDULE', 'Schedule', 1, 'Y', 'Y', 'ADMIN'),
   ('MBR', 'SCHEDULE_APPROACH', 'COMMISSION', 'Commission', 2, 'Y', 'Y', 'ADMIN');
+-- g2: the codes of a marketing list.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MKT', 'CREATION_METHOD', 'List creation method', 'Y', 'Y', 'LIST_SERV', 'ADMIN'),
+  ('MKT', 'LIST_SOURCE', 'List source', 'Y', 'Y', 'MILEREL', 'ADMIN'),
+  ('MKT', 'USAGE_LIMIT', 'List usage limit', 'Y', 'Y', 'UNLIMITED', 'ADMIN'),
+  ('MKT', 'REGENERATION_FREQUENCY', 'List regeneration frequency', 'Y', 'Y', 'NONE', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MKT', 'CREATION_METHOD', 'LIST_SERV', 'List server', 1, 'Y', 'Y', 'ADMIN'),
+  ('MKT', 'LIST_SOURCE', 'MILEREL', 'This system', 1, 'Y', 'Y', 'ADMIN'),
+  ('MKT', 'USAGE_LIMIT', 'LIMITED', 'Limited', 1, 'Y', 'Y', 'ADMIN'),
+  ('MKT', 'USAGE_LIMIT', 'UNLIMITED', 'Unlimited', 2, 'Y', 'Y', 'ADMIN'),
+  ('MKT', 'REGENERATION_FREQUENCY', 'NONE', 'None', 1, 'Y', 'Y', 'ADMIN');

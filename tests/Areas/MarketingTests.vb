@@ -1,0 +1,48 @@
+Imports Xunit
+Imports CALNENIX.API.MarketingInfo
+Imports CALNENIX.API.Base.MarketingInfo
+Imports CALNENIX.Enumerations
+
+Namespace Areas
+  ''' <summary>
+  ''' A marketing list set up in the back office: a new list is numbered and owned by the user, its
+  ''' creation method sets its usage limit and source, a used channel needs a limit and the list
+  ''' may not expire before it was made.
+  ''' </summary>
+  Public Class MarketingTests
+    Private Shared Function GetLists() As IMarketingListMasters
+      Core.DataAccessTests.Connect()
+      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.MarketingInfo, "MarketingListMasters"), IMarketingListMasters)
+    End Function
+
+    <Fact>
+    Public Sub NewListTakesItsMethodsLimitsAndSaves()
+      Dim lists As IMarketingListMasters = GetLists()
+      Dim list As IMarketingListMaster = lists.AddNew()
+      Assert.Equal("ADMIN", list.ListOwner)
+      Assert.Equal("NONE", list.RegenerationFrequencyCodeString)
+      list.Description = "Spring mailing"
+      list.CreationMethodCodeString = "LIST_SERV"
+      Assert.Equal("LIMITED", list.UsageLimitCodeString)
+      Assert.Equal("MILEREL", list.ListSourceCodeString)
+      list.MailUseFlag = True
+      list.ListExpirationDate = Date.Today.AddDays(-1)
+
+      Assert.False(lists.Save())
+      Dim issues As IEnumerable(Of Object) = lists.ValidationIssues.Cast(Of Object)()
+      Assert.Contains(issues, Function(i) TypeOf i Is InvalidUsageLimitValueIssue)
+      Assert.Contains(issues, Function(i) TypeOf i Is InvalidExpirationDateIssue)
+      list.MailUseNumber = 2
+      list.ListExpirationDate = Date.Today.AddYears(1)
+      CustomerTests.AssertSaved(lists)
+
+      Dim found As IMarketingListMasters = GetLists()
+      found.Filter.Add("ListCode", list.ListCode)
+      found.Fill()
+      Dim saved As IMarketingListMaster = Assert.Single(found.Cast(Of IMarketingListMaster)())
+      Assert.Equal("LIMITED", saved.UsageLimitCodeString)
+      Assert.True(saved.MailUseFlag)
+      Assert.Equal(2, saved.MailUseNumber)
+    End Sub
+  End Class
+End Namespace
