@@ -117,7 +117,7 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('CUS', 'COMM_TYPE', 'Communication type', 'Y', 'Y', 'EMAIL', 'ADMIN'),
   ('CUS', 'COMM_LOCATION', 'Communication location', 'Y', 'Y', 'HOME', 'ADMIN'),
   ('CUS', 'CUSTOMER_TYPE', 'Customer record type', 'Y', 'Y', 'I', 'ADMIN'),
-  ('CUS', 'SEGMENT_RULE', 'Segment rule', 'Y', 'Y', 'ORG_UNIT', 'ADMIN');
+  ('CUS', 'SEGMENT_RULE', 'Segment rule', 'Y', 'Y', 'ORG_UNIT', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
   ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUS_SALUTATION', 'FORMAL', 'Formal', 1, 'Y', 'Y', NULL, 'ADMIN'),
@@ -129,29 +129,32 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('CUS', 'COMM_LOCATION', 'WORK', 'Work', 2, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', NULL, 'ADMIN'),
-  ('CUS', 'SEGMENT_RULE', 'ORG_UNIT', 'Organization unit', 1, 'Y', 'Y', NULL, 'ADMIN');
+  ('CUS', 'SEGMENT_RULE', 'ORG_UNIT', 'Organization unit', 1, 'Y', 'Y', NULL, 'ADMIN') ON CONFLICT DO NOTHING;
 -- g2: web users' passwords are at least 8 characters without spaces.
 INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
-  ('WEB', 'PASSWORD_VALIDATION_MASK', '^\S{8,}$', 'Pattern a password must match', 'ADMIN');
+  ('WEB', 'PASSWORD_VALIDATION_MASK', '^\S{8,}$', 'Pattern a password must match', 'ADMIN') ON CONFLICT DO NOTHING;
 -- g2: the codes of a membership dues schedule.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('MBR', 'BASIS_CATEGORY', 'Dues basis category', 'Y', 'Y', 'INCOME', 'ADMIN'),
   ('MBR', 'BASIS_TYPE', 'Dues basis type', 'Y', 'Y', 'VALUE', 'ADMIN'),
-  ('MBR', 'SCHEDULE_APPROACH', 'Dues schedule approach', 'Y', 'Y', 'SCHEDULE', 'ADMIN');
+  ('MBR', 'SCHEDULE_APPROACH', 'Dues schedule approach', 'Y', 'Y', 'SCHEDULE', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MBR', 'BASIS_CATEGORY', 'INCOME', 'Income', 1, 'Y', 'Y', 'ADMIN'),
   ('MBR', 'BASIS_TYPE', 'VALUE', 'Value', 1, 'Y', 'Y', 'ADMIN'),
   ('MBR', 'SCHEDULE_APPROACH', 'SCHEDULE', 'Schedule', 1, 'Y', 'Y', 'ADMIN'),
-  ('MBR', 'SCHEDULE_APPROACH', 'COMMISSION', 'Commission', 2, 'Y', 'Y', 'ADMIN');
+  ('MBR', 'SCHEDULE_APPROACH', 'COMMISSION', 'Commission', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- g2: the codes of a marketing list.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('MKT', 'CREATION_METHOD', 'List creation method', 'Y', 'Y', 'LIST_SERV', 'ADMIN'),
   ('MKT', 'LIST_SOURCE', 'List source', 'Y', 'Y', 'MILEREL', 'ADMIN'),
   ('MKT', 'USAGE_LIMIT', 'List usage limit', 'Y', 'Y', 'UNLIMITED', 'ADMIN'),
-  ('MKT', 'REGENERATION_FREQUENCY', 'List regeneration frequency', 'Y', 'Y', 'NONE', 'ADMIN');
+  ('MKT', 'REGENERATION_FREQUENCY', 'List regeneration frequency', 'Y', 'Y', 'NONE', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MKT', 'CREATION_METHOD', 'LIST_SERV', 'List server', 1, 'Y', 'Y', 'ADMIN'),
   ('MKT', 'LIST_SOURCE', 'MILEREL', 'This system', 1, 'Y', 'Y', 'ADMIN'),
   ('MKT', 'USAGE_LIMIT', 'LIMITED', 'Limited', 1, 'Y', 'Y', 'ADMIN'),
   ('MKT', 'USAGE_LIMIT', 'UNLIMITED', 'Unlimited', 2, 'Y', 'Y', 'ADMIN'),
-  ('MKT', 'REGENERATION_FREQUENCY', 'NONE', 'None', 1, 'Y', 'Y', 'ADMIN');
+  ('MKT', 'REGENERATION_FREQUENCY', 'NONE', 'None', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- g2: a member group the membership goal names.
+INSERT INTO mbr_group (org_id, org_unit_id, member_group, descr, active_flag, primary_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'REGULAR', 'Regular members', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
