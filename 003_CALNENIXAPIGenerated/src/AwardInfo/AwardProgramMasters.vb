@@ -408,9 +408,8 @@ Public Class AwardProgramMasters
             .Relationship.Add(New Core.RelationshipPair("OrganizationId", "OrganizationId", True, Enumerations.ValuePropogationFlags.Create))
             .Relationship.Add(New Core.RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, Enumerations.ValuePropogationFlags.Create))
             .Relationship.Add(New Core.RelationshipPair("AwardProgramId", "AwardProgramId", True, Enumerations.ValuePropogationFlags.Create))
-            ' Details are typed as a list of programs but are related one-to-one on the three-part
-            ' key.
-            .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.OneToOne
+            ' The program owns its details: they are saved with it.
+            .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.OneToMany
             .AccessModifier = Enumerations.AccessModifiers.ReadWrite
         End With
         Schema.Add(PropInfo)
