@@ -307,6 +307,7 @@ Public Class ApplicationCode
 		End Get
 	End Property
     
+    <System.ComponentModel.Bindable(True)> _
     Public Overridable Property Code As String Implements API.ApplicationInfo.IApplicationCode.Code
 		Get
 			Return DirectCast(Getter("Code"),String)

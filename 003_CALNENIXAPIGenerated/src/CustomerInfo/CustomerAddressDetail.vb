@@ -106,6 +106,7 @@ Public Class CustomerAddressDetail
             AddressTypeCode = AddressTypeCode.List(value).ToCodeObject
         End Set
     End Property
+    <System.ComponentModel.Bindable(True)> _
     Public Overridable Property PrioritySeq() As Int32 Implements API.CustomerInfo.ICustomerAddressDetail.PrioritySeq
         Get
             Return Getter("PrioritySeq")
