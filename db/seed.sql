@@ -107,3 +107,44 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'PORT', '8771', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
+
+-- g5 (abstracts, awards, certification, transcripts, committees, volunteers, security, the code
+-- cache): the subsystems, types and codes their jobs look up; a committee and a member of it with
+-- a primary address.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('ABS', 'Abstracts', 'Y', 'N', 'N', 'ADMIN'),
+  ('AWD', 'Awards', 'Y', 'N', 'N', 'ADMIN'),
+  ('CRT', 'Certification', 'Y', 'N', 'N', 'ADMIN'),
+  ('TRN', 'Transcripts', 'Y', 'N', 'N', 'ADMIN'),
+  ('COM', 'Committees', 'Y', 'N', 'N', 'ADMIN'),
+  ('VOL', 'Volunteers', 'Y', 'N', 'N', 'ADMIN');
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper) VALUES
+  ('ABS', 'CALL_TYPE', 'Call type', 'Y', 'Y', 'ADMIN'),
+  ('AWD', 'AWARD_PROGRAM_TYPE', 'Award program type', 'Y', 'Y', 'ADMIN'),
+  ('CRT', 'CERTIFICATION_TYPE', 'Certification type', 'Y', 'Y', 'ADMIN'),
+  ('COM', 'POSITION', 'Committee position', 'Y', 'Y', 'ADMIN'),
+  ('COM', 'PARTICIPATION_STATUS', 'Participation status', 'Y', 'Y', 'ADMIN'),
+  ('COM', 'VOTING_STATUS', 'Voting status', 'Y', 'Y', 'ADMIN'),
+  ('VOL', 'EVENT_STATUS', 'Event status', 'Y', 'Y', 'ADMIN'),
+  ('VOL', 'EVENT_CATEGORY', 'Event category', 'Y', 'Y', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ABS', 'CALL_TYPE', 'PAPER', 'Paper', 1, 'Y', 'Y', 'ADMIN'),
+  ('AWD', 'AWARD_PROGRAM_TYPE', 'SERVICE', 'Service', 1, 'Y', 'Y', 'ADMIN'),
+  ('CRT', 'CERTIFICATION_TYPE', 'CERTIFICATION', 'Certification', 1, 'Y', 'Y', 'ADMIN'),
+  ('COM', 'POSITION', 'CHAIR', 'Chair', 1, 'Y', 'Y', 'ADMIN'),
+  ('COM', 'PARTICIPATION_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('COM', 'VOTING_STATUS', 'VOTING', 'Voting', 1, 'Y', 'Y', 'ADMIN'),
+  ('VOL', 'EVENT_STATUS', 'OPEN', 'Open', 1, 'Y', 'Y', 'ADMIN'),
+  ('VOL', 'EVENT_CATEGORY', 'COMMUNITY', 'Community', 1, 'Y', 'Y', 'ADMIN');
+-- The individual record type (the customers' section may hold it too) and the customer status
+-- that counts as active (Customer.IsCustomerActive reads its Option2).
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, last_name, label_name, customer_status_code, customer_class_code, addoper) VALUES
+  ('000000000901', 0, 'CALNENIX', 'CALNENIX', 'T', 'Program Committee', 'Program Committee', 'ACTIVE', 'INDIV', 'ADMIN'),
+  ('000000000902', 0, 'CALNENIX', 'CALNENIX', 'I', 'Hopper', 'Grace Hopper', 'ACTIVE', 'INDIV', 'ADMIN');
+INSERT INTO cus_address (cus_address_id, master_customer_id, sub_customer_id, address_1, city, state, postal_code, country_code, addoper) VALUES
+  (900001, '000000000902', 0, '1 Main St', 'Boston', 'MA', '02110', 'USA', 'ADMIN');
+INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address_id, priority_seq, address_type_code, address_status_code, label_name, addoper) VALUES
+  ('000000000902', 0, 900001, 0, 'HOME', 'GOOD', 'Grace Hopper', 'ADMIN');

@@ -1,0 +1,178 @@
+Imports Xunit
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.AbstractInfo
+Imports CALNENIX.API.AwardInfo
+Imports CALNENIX.API.CertificationInfo
+Imports CALNENIX.API.CommitteeInfo
+Imports CALNENIX.API.TranscriptInfo
+Imports CALNENIX.API.VolunteerInfo
+Imports CALNENIX.Enumerations
+
+Namespace Areas
+  ''' <summary>
+  ''' The back office's programs (abstracts, awards, certification, transcripts, committees,
+  ''' volunteers): the main record of each area got through Global as the program gets it, so
+  ''' part 006's rules run; added, validated, saved and read back by a filtered Fill.
+  ''' </summary>
+  Public Class ProgramTests
+    Public Sub New()
+      Core.DataAccessTests.Connect()
+    End Sub
+
+    Private Shared Function Area(ns As NamespaceEnum, name As String) As IBusinessObjectCollection
+      Return [Global].GetCollection("CALNENIX", "CALNENIX", ns, name)
+    End Function
+
+    Private Shared Function NewCode() As String
+      Return "T" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
+    End Function
+
+    ''' <summary>Validates the item, which must raise no issue, and saves its collection.</summary>
+    Private Shared Sub Saves(items As IBusinessObjectCollection, item As IBusinessObject)
+      item.Validate()
+      Assert.True(item.ValidationIssues.Count = 0, String.Join("; ", item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
+      Assert.True(items.Save(), String.Join("; ", item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
+    End Sub
+
+    <Fact>
+    Public Sub AbstractCallIsSavedAndReadBack()
+      Dim calls As IAbstractCalls = CType(Area(NamespaceEnum.AbstractInfo, "AbstractCalls"), IAbstractCalls)
+      Dim c As IAbstractCall = calls.AddNew()
+      Dim code As String = NewCode()
+      c.AbstractCallCode = code
+      c.Title = "Annual meeting"
+      c.Description = "Papers"
+      c.CallStartDate = New Date(2030, 1, 1)
+      c.CallEndDate = New Date(2030, 3, 1)
+      c.CallTypeCode = New Code("PAPER")
+      Saves(calls, c)
+      Dim found As IAbstractCalls = CType(Area(NamespaceEnum.AbstractInfo, "AbstractCalls"), IAbstractCalls)
+      found.Filter.Add("AbstractCallCode", code)
+      found.Fill()
+      Assert.Equal("Annual meeting", Assert.Single(found.Cast(Of IAbstractCall)()).Title)
+    End Sub
+
+    ''' <summary>
+    ''' A call whose end comes before its start raises InvalidCallDateIssue and is not saved; with
+    ''' the end moved after the start, validation clears the issue.
+    ''' </summary>
+    <Fact>
+    Public Sub AbstractCallEndingBeforeItsStartIsRefused()
+      Dim calls As IAbstractCalls = CType(Area(NamespaceEnum.AbstractInfo, "AbstractCalls"), IAbstractCalls)
+      Dim c As IAbstractCall = calls.AddNew()
+      c.AbstractCallCode = NewCode()
+      c.Title = "Late call"
+      c.Description = "Posters"
+      c.CallTypeCode = New Code("PAPER")
+      c.CallStartDate = New Date(2030, 3, 1)
+      c.CallEndDate = New Date(2030, 1, 1)
+      Assert.False(calls.Save())
+      Dim issue As IIssue = Assert.Single(c.ValidationIssues.Cast(Of IIssue)())
+      Assert.IsType(Of API.Base.AbstractInfo.InvalidCallDateIssue)(issue)
+      Assert.Equal("Call Start Date must be less than or euqal to Call End Date.", issue.Message)
+      c.CallEndDate = New Date(2030, 3, 1)
+      Saves(calls, c)
+    End Sub
+
+    ''' <summary>
+    ''' A program master with one award: the award takes the master's keys and is saved with it
+    ''' (the master refuses to save without details).
+    ''' </summary>
+    <Fact>
+    Public Sub AwardProgramIsSavedAndReadBack()
+      Dim programs As IAwardProgramMasters = CType(Area(NamespaceEnum.AwardInfo, "AwardProgramMasters"), IAwardProgramMasters)
+      Dim program As IAwardProgramMaster = programs.AddNew()
+      Dim code As String = NewCode()
+      program.AwardsProgramCode = code
+      program.AwardsProgramName = "Service awards"
+      program.AwardProgramTypeCode = New Code("SERVICE")
+      Dim award As IAwardProgram = program.Details.AddNew()
+      award.AwardCode = code
+      award.AwardName = "Volunteer of the year"
+      award.NominationBeginDate = New Date(2030, 1, 1)
+      award.NominationEndDate = New Date(2030, 2, 1)
+      award.WebDisplayBeginDate = New Date(2030, 1, 1)
+      Saves(programs, program)
+      Dim found As IAwardProgramMasters = CType(Area(NamespaceEnum.AwardInfo, "AwardProgramMasters"), IAwardProgramMasters)
+      found.Filter.Add("AwardsProgramCode", code)
+      found.Fill()
+      Dim saved As IAwardProgramMaster = Assert.Single(found.Cast(Of IAwardProgramMaster)())
+      Assert.Equal("Volunteer of the year", Assert.Single(saved.Details.Cast(Of IAwardProgram)()).AwardName)
+    End Sub
+
+    <Fact>
+    Public Sub CertificationProgramIsSavedAndReadBack()
+      Dim programs As ICertifications = CType(Area(NamespaceEnum.CertificationInfo, "Certifications"), ICertifications)
+      Dim program As ICertification = programs.AddNew()
+      Dim code As String = NewCode()
+      program.CertificationCode = code
+      program.Description = "Certified planner"
+      program.EffectiveDate = New Date(2030, 1, 1)
+      program.CertificationTypeCode = New Code("CERTIFICATION")
+      program.CustomerTypeCode = New Code("I")
+      Saves(programs, program)
+      Dim found As ICertifications = CType(Area(NamespaceEnum.CertificationInfo, "Certifications"), ICertifications)
+      found.Filter.Add("CertificationCode", code)
+      found.Fill()
+      Assert.Equal("Certified planner", Assert.Single(found.Cast(Of ICertification)()).Description)
+    End Sub
+
+    ''' <summary>A new transcript program is numbered TRN and five digits.</summary>
+    <Fact>
+    Public Sub TranscriptProgramIsNumberedSavedAndReadBack()
+      Dim programs As ITranscriptPrograms = CType(Area(NamespaceEnum.TranscriptInfo, "TranscriptPrograms"), ITranscriptPrograms)
+      Dim program As ITranscriptProgram = programs.AddNew()
+      Assert.Matches("^TRN[0-9]{5,}$", program.ProgramId)
+      program.ProgramTitle = "Ethics seminar"
+      Saves(programs, program)
+      Dim found As ITranscriptPrograms = CType(Area(NamespaceEnum.TranscriptInfo, "TranscriptPrograms"), ITranscriptPrograms)
+      found.Filter.Add("ProgramId", program.ProgramId)
+      found.Fill()
+      Assert.Equal("Ethics seminar", Assert.Single(found.Cast(Of ITranscriptProgram)()).ProgramTitle)
+    End Sub
+
+    ''' <summary>
+    ''' A member joins the seed's committee (both active customers) in a position of the
+    ''' committee's position list; the member's primary address is taken as the member address.
+    ''' </summary>
+    <Fact>
+    Public Sub CommitteeMemberIsSavedAndReadBack()
+      Dim members As ICommitteeMembers = CType(Area(NamespaceEnum.CommitteeInfo, "CommitteeMembers"), ICommitteeMembers)
+      Dim member As ICommitteeMember = members.AddNew()
+      member.CommitteeMasterCustomer = "000000000901"
+      member.CommitteeSubCustomer = 0
+      member.MemberMasterCustomer = "000000000902"
+      member.MemberSubCustomer = 0
+      member.PositionCode = New Code("CHAIR")
+      member.ParticipationStatusCode = New Code("ACTIVE")
+      member.VotingStatusCode = New Code("VOTING")
+      Saves(members, member)
+      Dim found As ICommitteeMembers = CType(Area(NamespaceEnum.CommitteeInfo, "CommitteeMembers"), ICommitteeMembers)
+      found.Filter.Add("CommitteeMemberId", member.CommitteeMemberId.ToString())
+      found.Fill()
+      Dim saved As ICommitteeMember = Assert.Single(found.Cast(Of ICommitteeMember)())
+      Assert.Equal("000000000902", saved.MemberMasterCustomer)
+      Assert.Equal("CHAIR", saved.PositionCode.Code)
+      Assert.Equal(900001L, saved.MemberAddressId)
+    End Sub
+
+    <Fact>
+    Public Sub VolunteerEventIsSavedAndReadBack()
+      Dim events As IVolunteerEvents = CType(Area(NamespaceEnum.VolunteerInfo, "VolunteerEvents"), IVolunteerEvents)
+      Dim e As IVolunteerEvent = events.AddNew()
+      Dim code As String = NewCode()
+      e.EventCode = code
+      e.EventDescription = "Park clean-up"
+      e.EventStartDate = New Date(2030, 4, 1)
+      e.EventEndDate = New Date(2030, 4, 2)
+      e.EventStatusCode = New Code("OPEN")
+      e.EventCategoryCode = New Code("COMMUNITY")
+      Saves(events, e)
+      Dim found As IVolunteerEvents = CType(Area(NamespaceEnum.VolunteerInfo, "VolunteerEvents"), IVolunteerEvents)
+      found.Filter.Add("EventCode", code)
+      found.Fill()
+      Assert.Equal("Park clean-up", Assert.Single(found.Cast(Of IVolunteerEvent)()).EventDescription)
+    End Sub
+  End Class
+End Namespace
