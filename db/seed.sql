@@ -4,7 +4,7 @@
 -- and product jobs look up, and where the address-quality service and the reporting server of
 -- the third-party interfaces listen (their stand-ins in stubs/ on this machine). The
 -- administrator signs in as ADMIN with the password calnenix; its stored password is SHA-1 over
--- the user id and the password, as the authentication web service computes it.
+-- the user id in lower case and the password, as the program computes it.
 
 INSERT INTO app_currency (currency_code, descr, currency_symbol, currency_precision, addoper) VALUES
   ('USD', 'US Dollar', '$', 2, 'ADMIN');
@@ -24,7 +24,7 @@ INSERT INTO app_org_unit (org_id, org_unit_id, org_unit_name, active_flag, addop
 INSERT INTO psm_user (user_id, user_name, description, active_flag, super_user_flag, locked_flag, network_account_flag, password_change_req_flag, addoper) VALUES
   ('ADMIN', 'Administrator', 'Administrator', 'Y', 'Y', 'N', 'N', 'N', 'ADMIN');
 INSERT INTO psm_user_password (user_id, password) VALUES
-  ('ADMIN', '\x314228bbc3013445199604d82b83017d2287b68e');
+  ('ADMIN', '\xea7d01c175e81a140b653f2fb2591c3363798f18');
 INSERT INTO psm_orgunit_member (user_id, org_id, org_unit_id, default_flag, addoper) VALUES
   ('ADMIN', 'CALNENIX', 'CALNENIX', 'Y', 'ADMIN');
 INSERT INTO psm_group (group_id, group_name, group_description, active_flag, org_id, org_unit_id, addoper) VALUES

@@ -11,12 +11,13 @@ Namespace Security
     End Sub
 
     ''' <summary>
-    ''' SHA-1 over the salt (none when Nothing), the login and the password, each as UTF-8.
+    ''' SHA-1 over the salt (none when Nothing), the login in lower case (user ids match without
+    ''' regard to case) and the password, each as UTF-8.
     ''' </summary>
     Public Shared Function CalculatePasswordDatabaseHashsum(salt As Byte(), login As String, password As String) As Byte()
       Dim data As New List(Of Byte)
       If salt IsNot Nothing Then data.AddRange(salt)
-      data.AddRange(Encoding.UTF8.GetBytes(If(login, String.Empty)))
+      data.AddRange(Encoding.UTF8.GetBytes(If(login, String.Empty).ToLowerInvariant()))
       data.AddRange(Encoding.UTF8.GetBytes(If(password, String.Empty)))
       Return Hash(data)
     End Function
