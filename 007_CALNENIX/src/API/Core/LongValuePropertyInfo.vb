@@ -44,7 +44,7 @@ Namespace API.Core
 
             ' Null reads as 0, so null and zero look alike to callers.
             If Row.IsNull(_ColumnName) OrElse Row(_ColumnName) Is Nothing Then
-                Return 0
+                Return 0L
             Else
                 Return CType(Row(_ColumnName), Long)
             End If
