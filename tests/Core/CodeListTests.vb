@@ -1,5 +1,8 @@
 Imports Xunit
 Imports CALNENIX.API.Core
+Imports CALNENIX.API.AbstractInfo
+Imports CALNENIX.API.ApplicationInfo
+Imports CALNENIX.Enumerations
 
 Namespace Core
   ''' <summary>
@@ -53,6 +56,40 @@ Namespace Core
       row("STATUS") = "X"
       Assert.Equal("X", status.Description)
       Assert.True(status.IsValid("I"))
+    End Sub
+    Private Shared Function CallTypes() As String()
+      Dim calls As IAbstractCalls = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.AbstractInfo, "AbstractCalls"), IAbstractCalls)
+      Return CType(calls.AddNew().CallTypeCode.List, ICodeList).Cast(Of ICodeEntry)().Select(Function(e) e.Code).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' A code property's list and the application data cache's codes are read from the database
+    ''' once: a code added afterwards (through ApplicationCodes) is not seen until
+    ''' ClearCachedApplicationData empties the caches.
+    ''' </summary>
+    <Fact>
+    Public Sub CodesAreServedFromTheCacheUntilItIsCleared()
+      DataAccessTests.Connect()
+      Assert.Contains("PAPER", CallTypes())
+      Assert.NotNull(API.CachedApplicationData.ApplicationDataCache.ApplicationCode("ABS", "CALL_TYPE", "PAPER"))
+
+      Dim code As String = "C" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
+      Dim codes As IApplicationCodes = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ApplicationInfo, "ApplicationCodes"), IApplicationCodes)
+      Dim added As IApplicationCode = codes.AddNew()
+      added.SubsystemString = "ABS"
+      added.Type = "CALL_TYPE"
+      added.Code = code
+      added.Description = "Poster"
+      added.ActiveFlag = True
+      Assert.True(codes.Save())
+      Assert.DoesNotContain(code, CallTypes())
+      Assert.Null(API.CachedApplicationData.ApplicationDataCache.ApplicationCode("ABS", "CALL_TYPE", code))
+
+      [Global].ClearCachedApplicationData()
+      Assert.Contains(code, CallTypes())
+      Assert.Equal("Poster", API.CachedApplicationData.ApplicationDataCache.ApplicationCode("ABS", "CALL_TYPE", code).Description)
+      codes.Remove(added)
+      Assert.True(codes.Save())
     End Sub
   End Class
 End Namespace
