@@ -108,9 +108,8 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
 
--- g5 (abstracts, awards, certification, transcripts, committees, volunteers, security, the code
--- cache): the subsystems, types and codes their jobs look up; a committee and a member of it with
--- a primary address.
+-- g5 (abstracts, awards, certification, transcripts, committees, volunteers): the subsystems,
+-- types and codes their jobs look up; a committee and a member of it with a primary address.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('ABS', 'Abstracts', 'Y', 'N', 'N', 'ADMIN'),
   ('AWD', 'Awards', 'Y', 'N', 'N', 'ADMIN'),
