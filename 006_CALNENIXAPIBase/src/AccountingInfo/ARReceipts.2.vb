@@ -491,11 +491,9 @@ Partial Public Class ARReceipt
     End Property
 
     Private Sub ValidateCreditCard()
-        ' The card data is checked only for an existing card receipt with a decrypted number. That
-        ' number must also be presettled or equal to its stored reference. Otherwise the issue is
-        ' asserted.
-        Dim isInvalidCCInfo As Boolean = Not (IsCreditCardReceipt _
-                AndAlso Not IsNewObjectFlag _
+        ' The number of a card receipt is checked unless the receipt is a saved one whose number is
+        ' its stored (masked) reference or presettled. Other receipts carry no card number.
+        Dim isInvalidCCInfo As Boolean = IsCreditCardReceipt AndAlso Not (Not IsNewObjectFlag _
                 AndAlso Not String.IsNullOrEmpty(CCReferenceDecrypted) _
                 AndAlso (IsPreSettled OrElse CCReference = CCReferenceDecrypted))
         Dim isInvalidCCNumber As Boolean
@@ -505,7 +503,7 @@ Partial Public Class ARReceipt
         End If
 
 
-        If isInvalidCCInfo = False AndAlso ReceiptTypeInfo IsNot Nothing Then
+        If isInvalidCCInfo AndAlso ReceiptTypeInfo IsNot Nothing Then
             'earlier this was being used to vaidate credit card number, but we dont have supporting data(ccstartdigit,etc) for presettled transactions
             If isInvalidCCNumber = False Then
                 isInvalidCCInfo = Not CreditCardInterface.IsCreditCardNumberValid(CCReferenceDecrypted, ReceiptTypeInfo.CCLength, ReceiptTypeInfo.CCStartDigits, ReceiptTypeInfo.ValidateCheckDigitFlag)
@@ -520,9 +518,8 @@ Partial Public Class ARReceipt
 
 
     Private Sub ValidateCVV()
-        ' A blank CVV, or any non-card receipt, still asserts the issue. A valid CVV is numeric
-        ' and at most 4 characters.
-        Dim isInvalidCVVInfo As Boolean = True
+        ' A CVV, when given on a card receipt, is numeric and at most 4 characters.
+        Dim isInvalidCVVInfo As Boolean = False
         If IsCreditCardReceipt AndAlso Not String.IsNullOrEmpty(Cvv2Number) Then
             isInvalidCVVInfo = Not (IsNumeric(Cvv2Number) AndAlso Cvv2Number.Length < 5)
         End If
