@@ -107,3 +107,32 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'PORT', '8771', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
+
+-- Accounting and general ledger (g3): the organization's GL close date, which a batch's date
+-- must follow; batch types and statuses; a cash receipt type that new batches list by default,
+-- debited to the cash account of the GL company 01; a customer who pays.
+UPDATE app_organization SET gl_close_date = DATE '2000-12-31' WHERE org_id = 'CALNENIX';
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('FAR', 'BATCH_TYPE', 'Batch type', 'Y', 'Y', 'DEFERRED_POSTING', 'ADMIN'),
+  ('FAR', 'BATCH_STATUS', 'Batch status', 'Y', 'Y', 'AVAILABLE', 'ADMIN'),
+  ('FAR', 'RECEIPT_STATUS', 'Receipt status', 'Y', 'Y', 'A', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FAR', 'BATCH_TYPE', 'DEFERRED_POSTING', 'Deferred posting', 1, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'BATCH_TYPE', 'DIRECT_POSTING', 'Direct posting', 2, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'BATCH_STATUS', 'AVAILABLE', 'Available', 1, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'BATCH_STATUS', 'EDITING', 'Editing', 2, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'BATCH_STATUS', 'MARKED_FOR_POSTING', 'Marked for posting', 3, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'BATCH_STATUS', 'POSTED', 'Posted', 4, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'BATCH_STATUS', 'CLOSED', 'Closed', 5, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'RECEIPT_STATUS', 'A', 'Approved', 1, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'RECEIPT_STATUS', 'P', 'Pending', 2, 'Y', 'Y', 'ADMIN');
+INSERT INTO far_receipt_type (org_id, org_unit_id, receipt_type_code, descr, display_order, credit_card_receipt_flag, default_for_new_batch_flag, active_flag, availability_code, echeck_receipt_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'CASH', 'Cash', 1, 'N', 'Y', 'Y', 'BOTH', 'N', 'ADMIN');
+INSERT INTO fgl_company (org_id, company_number, company_name, org_unit_id, addoper) VALUES
+  ('CALNENIX', '01', 'CALNENIX Association', 'CALNENIX', 'ADMIN');
+INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, company_number, addoper) VALUES
+  ('CALNENIX', '10100000', 'Cash', 'Y', 'A', 'CASH', '01', 'ADMIN');
+INSERT INTO fgl_cash_account (org_id, org_unit_id, receipt_type_code, debit_account, company_number, currency_code, default_flag, default_for_web_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'CASH', '10100000', '01', 'USD', 'Y', 'N', 'ADMIN');
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, can_place_order_flag, addoper) VALUES
+  ('AR0000000001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ada', 'Payer', 'Ada Payer', 'PAYER ADA', 'INDIV', 'ACTIVE', 'Y', 'ADMIN');

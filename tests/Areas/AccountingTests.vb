@@ -1,0 +1,81 @@
+Imports Xunit
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.AccountingInfo
+Imports CALNENIX.API.Base.AccountingInfo
+Imports CALNENIX.Enumerations
+
+Namespace Areas
+  ''' <summary>
+  ''' Accounting as the back office does it, through Global and 006's rules: an AR batch opened for
+  ''' editing and a customer's receipt entered in it (db/seed.sql: the GL close date, the batch and
+  ''' receipt codes, a cash receipt type and its GL cash account, the paying customer).
+  ''' </summary>
+  Public Class AccountingTests
+    Public Sub New()
+      Core.DataAccessTests.Connect()
+    End Sub
+
+    Private Shared Function Collection(name As String) As IBusinessObjectCollection
+      Return [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.AccountingInfo, name)
+    End Function
+
+    ''' <summary>The issues of a business object, one line each, for an assertion's message.</summary>
+    Friend Shared Function Issues(bo As IBusinessObject) As String
+      Return String.Join(Environment.NewLine, bo.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name & ": " & i.Message & " " & i.AdditionalKey))
+    End Function
+
+    Private Shared Function NewBatch() As IARBatch
+      Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
+      Dim batch As IARBatch = batches.AddNew()
+      batch.Validate()
+      Assert.True(batch.ValidationIssues.Count = 0, Issues(batch))
+      Assert.True(CType(batches, IBusinessObjectCollection).Save(), Issues(batch))
+      Return batch
+    End Function
+
+    ''' <summary>
+    ''' A new batch is numbered from today's date and listed with the default receipt type; opened
+    ''' for editing, it takes a customer's overpayment as an unapplied receipt (UAR) once the user
+    ''' agrees, and the receipt reads back with its transaction.
+    ''' </summary>
+    <Fact>
+    Public Sub ReceiptIsEnteredInAnOpenBatch()
+      Dim batch As IARBatch = NewBatch()
+      Assert.StartsWith(Today.ToString("yyMMdd"), batch.Batch)
+      Assert.Equal("CASH", Assert.Single(batch.Details.Cast(Of IARBatchDetail)()).ReceiptTypeCodeString)
+      Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
+      batches.Fill("CALNENIX", "CALNENIX", batch.Batch)
+      Dim found As IARBatch = Assert.Single(batches.Cast(Of IARBatch)())
+      Assert.Equal(Enumerations.AccountingInfo.BatchStatus.Available, found.BatchStatus)
+      Assert.Equal("10100000", Assert.Single(found.Details.Cast(Of IARBatchDetail)()).DebitAccount)
+
+      Assert.True(found.OpenBatchForEdit(), Issues(found))
+      Try
+        Dim receipts As IARReceipts = CType(Collection("ARReceipts"), IARReceipts)
+        Dim receipt As IARReceipt = receipts.AddNew()
+        Assert.Equal(batch.Batch, receipt.Batch)
+        Assert.Equal("CASH", receipt.ReceiptTypeCodeString)
+        receipt.MasterCustomerId = "AR0000000001"
+        receipt.BillMasterCustomerId = "AR0000000001"
+        receipt.ActualAmount = 100D
+        receipt.Validate()
+        Dim overpaid As IIssue = Assert.IsType(Of CreateUnappliedReceiptTransactionIssue)(Assert.Single(receipt.ValidationIssues))
+        overpaid.Responses.SelectedResponse = overpaid.Responses(StandardResponseEnum.Yes)
+        Assert.True(CType(receipts, IBusinessObjectCollection).Save(), Issues(receipt))
+
+        Dim saved As IBusinessObjectCollection = Collection("ARReceipts")
+        saved.Filter.Add("ReceiptNumber", receipt.ReceiptNumber.ToString())
+        saved.Fill()
+        Dim read As IARReceipt = CType(Assert.Single(saved), IARReceipt)
+        Assert.Equal(batch.Batch, read.Batch)
+        Assert.Equal(100D, read.ActualAmount)
+        Dim unapplied As IARTransaction = Assert.Single(read.Transactions.Cast(Of IARTransaction)())
+        Assert.Equal("UAR", unapplied.Subsystem)
+        Assert.Equal(-100D, unapplied.ActualAmount)
+      Finally
+        Assert.True(found.CloseBatchForEdit(), Issues(found))
+      End Try
+    End Sub
+  End Class
+End Namespace
