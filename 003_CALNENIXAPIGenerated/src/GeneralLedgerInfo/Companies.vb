@@ -614,7 +614,7 @@ End Sub
 				  ' Organization info is joined on OrganizationId alone, with at most one match
 				  ' (MaxOccurs 1).
 				  .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId"))
-				  .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.OneToMany
+				  .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.OneToOne
 
 			  		.AccessModifier = Enumerations.AccessModifiers.Restricted
 			  End With
