@@ -109,13 +109,15 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
 
 -- Accounting and general ledger (g3): the organization's GL close date, which a batch's date
--- must follow; batch types and statuses; a cash receipt type that new batches list by default,
+-- must follow, and its fixed GL account length; account classes and functions; batch types and statuses; a cash receipt type that new batches list by default,
 -- debited to the cash account of the GL company 01; a customer who pays.
-UPDATE app_organization SET gl_close_date = DATE '2000-12-31' WHERE org_id = 'CALNENIX';
+UPDATE app_organization SET gl_close_date = DATE '2000-12-31', gl_fixed_account_length = 'Y', gl_account_length = 8 WHERE org_id = 'CALNENIX';
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('FAR', 'BATCH_TYPE', 'Batch type', 'Y', 'Y', 'DEFERRED_POSTING', 'ADMIN'),
   ('FAR', 'BATCH_STATUS', 'Batch status', 'Y', 'Y', 'AVAILABLE', 'ADMIN'),
-  ('FAR', 'RECEIPT_STATUS', 'Receipt status', 'Y', 'Y', 'A', 'ADMIN');
+  ('FAR', 'RECEIPT_STATUS', 'Receipt status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('FGL', 'ACCOUNT_CLASS', 'Account class', 'Y', 'Y', 'A', 'ADMIN'),
+  ('APP', 'ACCOUNT_FUNCTION', 'Account function', 'Y', 'Y', 'CASH', 'ADMIN');
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FAR', 'BATCH_TYPE', 'DEFERRED_POSTING', 'Deferred posting', 1, 'Y', 'Y', 'ADMIN'),
   ('FAR', 'BATCH_TYPE', 'DIRECT_POSTING', 'Direct posting', 2, 'Y', 'Y', 'ADMIN'),
@@ -125,7 +127,11 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('FAR', 'BATCH_STATUS', 'POSTED', 'Posted', 4, 'Y', 'Y', 'ADMIN'),
   ('FAR', 'BATCH_STATUS', 'CLOSED', 'Closed', 5, 'Y', 'Y', 'ADMIN'),
   ('FAR', 'RECEIPT_STATUS', 'A', 'Approved', 1, 'Y', 'Y', 'ADMIN'),
-  ('FAR', 'RECEIPT_STATUS', 'P', 'Pending', 2, 'Y', 'Y', 'ADMIN');
+  ('FAR', 'RECEIPT_STATUS', 'P', 'Pending', 2, 'Y', 'Y', 'ADMIN'),
+  ('FGL', 'ACCOUNT_CLASS', 'A', 'Asset', 1, 'Y', 'Y', 'ADMIN'),
+  ('FGL', 'ACCOUNT_CLASS', 'R', 'Revenue', 2, 'Y', 'Y', 'ADMIN'),
+  ('APP', 'ACCOUNT_FUNCTION', 'CASH', 'Cash', 1, 'Y', 'Y', 'ADMIN'),
+  ('APP', 'ACCOUNT_FUNCTION', 'REV', 'Revenue', 2, 'Y', 'Y', 'ADMIN');
 INSERT INTO far_receipt_type (org_id, org_unit_id, receipt_type_code, descr, display_order, credit_card_receipt_flag, default_for_new_batch_flag, active_flag, availability_code, echeck_receipt_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'CASH', 'Cash', 1, 'N', 'Y', 'Y', 'BOTH', 'N', 'ADMIN');
 INSERT INTO fgl_company (org_id, company_number, company_name, org_unit_id, addoper) VALUES

@@ -1,0 +1,44 @@
+Imports Xunit
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.GeneralLedgerInfo
+Imports CALNENIX.Enumerations
+
+Namespace Areas
+  ''' <summary>
+  ''' The general ledger's chart of accounts through Global and 006's rules, under the
+  ''' organization's fixed account length of db/seed.sql (8).
+  ''' </summary>
+  Public Class GeneralLedgerTests
+    Public Sub New()
+      Core.DataAccessTests.Connect()
+    End Sub
+
+    <Fact>
+    Public Sub AccountIsAddedToTheChartAndReadBack()
+      Dim accounts As IGLAccountMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), IGLAccountMasters)
+      Dim account As IGLAccountMaster = accounts.AddNew()
+      account.Account = "4" & (Date.Now.Ticks \ 10000 Mod 10000000).ToString("0000000")
+      account.Description = "Dues revenue"
+      account.AccountClassCode = account.AccountClassCode.List("R").ToCodeObject()
+      account.AccountFunctionCode = account.AccountFunctionCode.List("REV").ToCodeObject()
+      account.CompanyNumberString = "01"
+      account.Validate()
+      Assert.True(account.ValidationIssues.Count = 0, AccountingTests.Issues(account))
+      Assert.True(CType(accounts, IBusinessObjectCollection).Save(), AccountingTests.Issues(account))
+
+      Dim found As IGLAccountMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), IGLAccountMasters)
+      found.Filter.Add("Account", account.Account)
+      found.Fill()
+      Dim read As IGLAccountMaster = CType(Assert.Single(found), IGLAccountMaster)
+      Assert.Equal("Dues revenue", read.Description)
+      Assert.Equal("Revenue", read.AccountClassCode.Description)
+      Assert.True(read.ActiveFlag)
+
+      ' An account of another length than the organization's is flagged.
+      Dim shorter As IGLAccountMaster = found.AddNew()
+      shorter.Account = "4010"
+      shorter.Validate()
+      Assert.Contains(shorter.ValidationIssues.Cast(Of Validation.IIssue)(), Function(i) i.Message = "Invalid Account 4010 Entered")
+    End Sub
+  End Class
+End Namespace
