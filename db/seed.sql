@@ -142,3 +142,14 @@ INSERT INTO fgl_cash_account (org_id, org_unit_id, receipt_type_code, debit_acco
   ('CALNENIX', 'CALNENIX', 'CASH', '10100000', '01', 'USD', 'Y', 'N', 'ADMIN');
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, can_place_order_flag, addoper) VALUES
   ('AR0000000001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ada', 'Payer', 'Ada Payer', 'PAYER ADA', 'INDIV', 'ACTIVE', 'Y', 'ADMIN');
+
+-- Fundraising (g3): campaign and appeal classes, and a campaign that ended, as a parent no new
+-- campaign may take.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('FND', 'CAMPAIGN_CLASS', 'Campaign class', 'Y', 'Y', 'ANNUAL', 'ADMIN'),
+  ('FND', 'APPEAL_CLASS', 'Appeal class', 'Y', 'Y', 'MAIL', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FND', 'CAMPAIGN_CLASS', 'ANNUAL', 'Annual fund', 1, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'APPEAL_CLASS', 'MAIL', 'Direct mail', 1, 'Y', 'Y', 'ADMIN');
+INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date, end_date, goal_amount, campaign_class_code, date_restricted_flag, in_tribute_to_sub_cust, tribute_primary_cont_sub_cust, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'ANNUAL2000', 'Annual fund 2000', DATE '2000-01-01', DATE '2000-12-31', 10000, 'ANNUAL', 'N', 0, 0, 'ADMIN');
