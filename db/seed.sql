@@ -153,3 +153,20 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('FND', 'APPEAL_CLASS', 'MAIL', 'Direct mail', 1, 'Y', 'Y', 'ADMIN');
 INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date, end_date, goal_amount, campaign_class_code, date_restricted_flag, in_tribute_to_sub_cust, tribute_primary_cont_sub_cust, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'ANNUAL2000', 'Annual fund 2000', DATE '2000-01-01', DATE '2000-12-31', 10000, 'ANNUAL', 'N', 0, 0, 'ADMIN');
+
+-- Lockbox (g3): the record and map types of a bank's lockbox file layout, and the holding table
+-- columns (screen LCK001A) a layout's fields are mapped onto.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('LCK', 'RECORD_TYPE', 'Record type', 'Y', 'Y', 'D', 'ADMIN'),
+  ('LCK', 'MAP_TYPE_CODE', 'Map type', 'Y', 'Y', 'COLUMN', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('LCK', 'RECORD_TYPE', 'D', 'Detail', 1, 'Y', 'Y', 'ADMIN'),
+  ('LCK', 'MAP_TYPE_CODE', 'COLUMN', 'Column', 1, 'Y', 'Y', 'ADMIN'),
+  ('LCK', 'MAP_TYPE_CODE', 'CONSTANT', 'Constant', 2, 'Y', 'Y', 'ADMIN');
+INSERT INTO app_meta_view (application, view_name, descr, addoper) VALUES
+  ('LCK001A', 'LCK_HOLDING_DETAIL', 'Lockbox holding detail', 'ADMIN');
+INSERT INTO app_meta_view_column (application, view_name, column_key, column_name, display_order, addoper) VALUES
+  ('LCK001A', 'LCK_HOLDING_DETAIL', 'Bank sequence', 'BANK_SEQ', 1, 'ADMIN'),
+  ('LCK001A', 'LCK_HOLDING_DETAIL', 'Customer', 'MASTER_CUSTOMER_ID', 2, 'ADMIN'),
+  ('LCK001A', 'LCK_HOLDING_DETAIL', 'Sub customer', 'SUB_CUSTOMER_ID', 3, 'ADMIN'),
+  ('LCK001A', 'LCK_HOLDING_DETAIL', 'Amount', 'ACTUAL_AMOUNT', 4, 'ADMIN');
