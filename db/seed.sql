@@ -109,15 +109,16 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
 
 -- Accounting and general ledger (g3): the organization's GL close date, which a batch's date
--- must follow, and its fixed GL account length; account classes and functions; batch types and statuses; a cash receipt type that new batches list by default,
--- debited to the cash account of the GL company 01; a customer who pays.
+-- must follow, and its fixed GL account length; account classes and functions; batch types and
+-- statuses; a cash receipt type that new batches list by default, debited to the cash account of
+-- the GL company 01; a customer who pays. Codes other areas may hold too are added once.
 UPDATE app_organization SET gl_close_date = DATE '2000-12-31', gl_fixed_account_length = 'Y', gl_account_length = 8 WHERE org_id = 'CALNENIX';
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('FAR', 'BATCH_TYPE', 'Batch type', 'Y', 'Y', 'DEFERRED_POSTING', 'ADMIN'),
   ('FAR', 'BATCH_STATUS', 'Batch status', 'Y', 'Y', 'AVAILABLE', 'ADMIN'),
   ('FAR', 'RECEIPT_STATUS', 'Receipt status', 'Y', 'Y', 'A', 'ADMIN'),
   ('FGL', 'ACCOUNT_CLASS', 'Account class', 'Y', 'Y', 'A', 'ADMIN'),
-  ('APP', 'ACCOUNT_FUNCTION', 'Account function', 'Y', 'Y', 'CASH', 'ADMIN');
+  ('APP', 'ACCOUNT_FUNCTION', 'Account function', 'Y', 'Y', 'CASH', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FAR', 'BATCH_TYPE', 'DEFERRED_POSTING', 'Deferred posting', 1, 'Y', 'Y', 'ADMIN'),
   ('FAR', 'BATCH_TYPE', 'DIRECT_POSTING', 'Direct posting', 2, 'Y', 'Y', 'ADMIN'),
@@ -131,7 +132,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('FGL', 'ACCOUNT_CLASS', 'A', 'Asset', 1, 'Y', 'Y', 'ADMIN'),
   ('FGL', 'ACCOUNT_CLASS', 'R', 'Revenue', 2, 'Y', 'Y', 'ADMIN'),
   ('APP', 'ACCOUNT_FUNCTION', 'CASH', 'Cash', 1, 'Y', 'Y', 'ADMIN'),
-  ('APP', 'ACCOUNT_FUNCTION', 'REV', 'Revenue', 2, 'Y', 'Y', 'ADMIN');
+  ('APP', 'ACCOUNT_FUNCTION', 'REV', 'Revenue', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO far_receipt_type (org_id, org_unit_id, receipt_type_code, descr, display_order, credit_card_receipt_flag, default_for_new_batch_flag, active_flag, availability_code, echeck_receipt_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'CASH', 'Cash', 1, 'N', 'Y', 'Y', 'BOTH', 'N', 'ADMIN');
 INSERT INTO fgl_company (org_id, company_number, company_name, org_unit_id, addoper) VALUES
@@ -147,10 +148,10 @@ INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, 
 -- campaign may take.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('FND', 'CAMPAIGN_CLASS', 'Campaign class', 'Y', 'Y', 'ANNUAL', 'ADMIN'),
-  ('FND', 'APPEAL_CLASS', 'Appeal class', 'Y', 'Y', 'MAIL', 'ADMIN');
+  ('FND', 'APPEAL_CLASS', 'Appeal class', 'Y', 'Y', 'MAIL', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FND', 'CAMPAIGN_CLASS', 'ANNUAL', 'Annual fund', 1, 'Y', 'Y', 'ADMIN'),
-  ('FND', 'APPEAL_CLASS', 'MAIL', 'Direct mail', 1, 'Y', 'Y', 'ADMIN');
+  ('FND', 'APPEAL_CLASS', 'MAIL', 'Direct mail', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date, end_date, goal_amount, campaign_class_code, date_restricted_flag, in_tribute_to_sub_cust, tribute_primary_cont_sub_cust, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'ANNUAL2000', 'Annual fund 2000', DATE '2000-01-01', DATE '2000-12-31', 10000, 'ANNUAL', 'N', 0, 0, 'ADMIN');
 
@@ -158,11 +159,11 @@ INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date
 -- columns (screen LCK001A) a layout's fields are mapped onto.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('LCK', 'RECORD_TYPE', 'Record type', 'Y', 'Y', 'D', 'ADMIN'),
-  ('LCK', 'MAP_TYPE_CODE', 'Map type', 'Y', 'Y', 'COLUMN', 'ADMIN');
+  ('LCK', 'MAP_TYPE_CODE', 'Map type', 'Y', 'Y', 'COLUMN', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('LCK', 'RECORD_TYPE', 'D', 'Detail', 1, 'Y', 'Y', 'ADMIN'),
   ('LCK', 'MAP_TYPE_CODE', 'COLUMN', 'Column', 1, 'Y', 'Y', 'ADMIN'),
-  ('LCK', 'MAP_TYPE_CODE', 'CONSTANT', 'Constant', 2, 'Y', 'Y', 'ADMIN');
+  ('LCK', 'MAP_TYPE_CODE', 'CONSTANT', 'Constant', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_meta_view (application, view_name, descr, addoper) VALUES
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Lockbox holding detail', 'ADMIN');
 INSERT INTO app_meta_view_column (application, view_name, column_key, column_name, display_order, addoper) VALUES
@@ -170,3 +171,7 @@ INSERT INTO app_meta_view_column (application, view_name, column_key, column_nam
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Customer', 'MASTER_CUSTOMER_ID', 2, 'ADMIN'),
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Sub customer', 'SUB_CUSTOMER_ID', 3, 'ADMIN'),
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Amount', 'ACTUAL_AMOUNT', 4, 'ADMIN');
+
+-- Business intelligence (g3): a member group that membership goals are set for.
+INSERT INTO mbr_group (org_id, org_unit_id, member_group, descr, active_flag, primary_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'REGULAR', 'Regular members', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
