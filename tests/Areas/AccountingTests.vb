@@ -77,5 +77,33 @@ Namespace Areas
         Assert.True(found.CloseBatchForEdit(), Issues(found))
       End Try
     End Sub
+
+    ''' <summary>
+    ''' Batches of one day are numbered in turn, and none may be dated on or before the GL close
+    ''' date; receipts go only into an open batch, their amounts rounded to the currency's cents.
+    ''' </summary>
+    <Fact>
+    Public Sub BatchesAreNumberedDatedAndOpenedForReceipts()
+      Dim first As IARBatch = NewBatch()
+      Assert.Equal(CLng(first.Batch) + 1, CLng(NewBatch().Batch))
+      Dim late As IARBatch = CType(Collection("ARBatches"), IARBatches).AddNew()
+      late.BatchDate = #12/31/2000#
+      late.Validate()
+      Assert.IsType(Of BatchDateShouldBeAfterGLCloseDateIssue)(Assert.Single(late.ValidationIssues))
+
+      Dim receipts As IARReceipts = CType(Collection("ARReceipts"), IARReceipts)
+      receipts.AddNew()
+      Assert.Empty(receipts)
+      Assert.IsType(Of BatchHasToBeOpenForReceiptEntry)(Assert.Single(CType(receipts, IBusinessObjectCollection).ValidationIssues))
+
+      Assert.True(first.OpenBatchForEdit(), Issues(first))
+      Try
+        Dim receipt As IARReceipt = CType(Collection("ARReceipts"), IARReceipts).AddNew()
+        receipt.ActualAmount = 100.005D
+        Assert.Equal({100.01D, 100.01D}, {receipt.BaseAmount, receipt.UnappliedAmount})
+      Finally
+        Assert.True(first.CloseBatchForEdit(), Issues(first))
+      End Try
+    End Sub
   End Class
 End Namespace
