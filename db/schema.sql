@@ -20037,6 +20037,13 @@ CREATE TABLE psm_user_password (
   encrypted_password citext,
   PRIMARY KEY (user_id)
 );
+CREATE TABLE app_application (
+  application_id integer NOT NULL,
+  application_name citext,
+  default_flag citext,
+  PRIMARY KEY (application_id)
+);
+ALTER TABLE app_message_text ADD COLUMN application_id integer;
 CREATE TABLE next_number (
   table_name varchar(128) NOT NULL,
   column_name varchar(128) NOT NULL,
