@@ -82,7 +82,7 @@ Namespace Generated
     End Sub
 
     <Fact>
-    Public Sub DeletingACustomerRemovesItsAddressWithoutFollowingTheAddressBackToIt()
+    Public Sub DeletingAnAddressDoesNotFollowItsReferencesBackToTheCustomer()
       Dim customer As ICustomer = _Customers.AddNew()
       customer.RecordType = "I"
       customer.LastName = "Addressed"
@@ -93,23 +93,24 @@ Namespace Generated
       address.AddressStatusCodeString = "GOOD"
       Assert.True(_Customers.Save())
 
-      ' The delete takes the customer's lists down to the address; the address's lists back up to
-      ' its customer and out to its country are references, which a delete leaves alone.
+      ' The delete takes the address's own lists; its lists back up to its customer and out to its
+      ' country are references, which a delete leaves alone.
       Dim found As New Customers("CALNENIX", "CALNENIX")
       ' A fill control entry narrows the customer's addresses; the list is still read when asked for.
       found.FillControl("Addresses").Filter.Add("CountryCode", "USA")
       found.Fill(customer.MasterCustomerId, 0)
-      Assert.Equal(address.CustomerAddressId, CType(Assert.Single(CType(found(0), ICustomer).Addresses), ICustomerAddress).CustomerAddressId)
+      Dim addressList As ICustomerAddresses = CType(found(0), ICustomer).Addresses
+      Assert.Equal(address.CustomerAddressId, CType(Assert.Single(addressList), ICustomerAddress).CustomerAddressId)
       Assert.True(Task.Run(Sub()
-                             found.Remove(found.Item(0))
+                             addressList.Remove(addressList(0))
                              Assert.True(found.Save())
                            End Sub).Wait(5000))
       Dim addresses As New CustomerAddresses("CALNENIX", "CALNENIX")
       addresses.Fill(address.CustomerAddressId)
       Assert.Empty(addresses)
-      Dim gone As New Customers("CALNENIX", "CALNENIX")
-      gone.Fill(customer.MasterCustomerId, 0)
-      Assert.Empty(gone)
+      Dim kept As New Customers("CALNENIX", "CALNENIX")
+      kept.Fill(customer.MasterCustomerId, 0)
+      Assert.Single(kept)
     End Sub
   End Class
 End Namespace
