@@ -65,7 +65,7 @@ Namespace Enumerations.OrderInfo
     SubProducts = 1
     Component = 2
     Extension = 3
-    ParentLine = 4
+    ParentLine = Products
     MasterBilling = 5
     SubProduct = SubProducts
   End Enum
