@@ -80,14 +80,15 @@ Namespace Enumerations.OrderInfo
   End Enum
 
   ''' <summary>
-  ''' How a base price and an invoice price are derived from each other.
+  ''' How a base price and an invoice price are derived from each other. OrderDetail casts 0
+  ''' (invoice from base) and 1 (base from invoice) to it.
   ''' </summary>
   Public Enum PriceCalculationRule
     NoRule
     BaseFromInvoice
     Divide
-    InvoiceFromBase
-    Multiply
+    InvoiceFromBase = 0
+    Multiply = 4
   End Enum
 
   ''' <summary>
