@@ -5,8 +5,9 @@ Namespace Server.DataAccess
   ''' Turns the SQL Server dialect the requests are written in into PostgreSQL's, outside string
   ''' literals: [name] becomes name (or "name" when it is no plain identifier), AS 'alias' becomes
   ''' AS "alias", WITH (NOLOCK) and dbo. go, ISNULL, LEN and GETDATE() become COALESCE, LENGTH and
-  ''' LOCALTIMESTAMP, INSERT and DELETE get their INTO and FROM, and the TOP n of the first SELECT
-  ''' becomes LIMIT n. + on strings is PostgreSQL's operator text + text that the processors create.
+  ''' LOCALTIMESTAMP, INSERT and DELETE get their INTO and FROM, a call of a usp_ procedure (with
+  ''' or without EXEC) becomes SELECT * FROM the function of that name, and the TOP n of the first
+  ''' SELECT becomes LIMIT n. + on strings is PostgreSQL's operator text + text that the processors create.
   ''' </summary>
   Public NotInheritable Class SqlServerDialect
     Private Shared ReadOnly Literal As New Regex("'(?:[^']|'')*'")
@@ -22,7 +23,8 @@ Namespace Server.DataAccess
     Private Shared ReadOnly StatementRules As (Pattern As Regex, Replacement As String)() = {
       (New Regex("\bAS\s+'([^']*)'", RegexOptions.IgnoreCase), "AS ""$1"""),
       (New Regex("^\s*INSERT\s+(?!INTO\b)", RegexOptions.IgnoreCase), "INSERT INTO "),
-      (New Regex("^\s*DELETE\s+(?!FROM\b)", RegexOptions.IgnoreCase), "DELETE FROM ")}
+      (New Regex("^\s*DELETE\s+(?!FROM\b)", RegexOptions.IgnoreCase), "DELETE FROM "),
+      (New Regex("^\s*(?:EXEC(?:UTE)?\s+)?(?:dbo\.)?(usp_\w+)(?:\s+(.*?))?\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "SELECT * FROM $1($2)")}
     Private Shared ReadOnly Top As New Regex("^(\s*SELECT\s+(?:DISTINCT\s+)?)TOP\s*\(?\s*(\d+)\s*\)?\s*", RegexOptions.IgnoreCase)
 
     Private Sub New()
