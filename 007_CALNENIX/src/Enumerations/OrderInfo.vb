@@ -144,53 +144,54 @@ Namespace Enumerations.OrderInfo
   End Enum
 
   ''' <summary>
-  ''' Reason a product cannot be ordered.
+  ''' Reason a product cannot be ordered: the reasons InvalidProductForOrderIssue words, and the
+  ''' names the order lines raise them by.
   ''' </summary>
   Public Enum InvalidProductIssueType
-    AdvertisingContractRequired
     AllBoothsBooked
-    CertificationNotDefined
-    ComponentNotAllowed
-    ComponentNotAvailable
     ContractIsRequired
     DiscontinuedOutOfStockProduct
     DiscontinuedProduct
     EnforceBoothBoolean
     IncompleteSetup
-    InvalidAdvertisingMedia
     InvalidComponentProduct
     InValidForCustomersProduct
     InValidMediaProduct
     InvalidProduct
-    InventoryNotAvailable
     MemberOnlyProduct
-    MissingData
-    NoBoothAvailable
-    NoBoothsDefined
-    NoDefaultRate
     NotActiveProduct
     NotActiveStatusProduct
     NotAllowedForOrderProduct
-    NotAvailableToOrders
-    NotMasterProduct
     NotSameAsLockedCurrency
     NotValidatedProduct
-    OrderCurrencyLocked
     ParentProductCannotOrder
-    PaymentReceivedCurrencyLocked
-    ProductCancelled
-    ProductDiscontinued
-    ProductNoRevenueDistributionAssigned
-    ProductNotActive
     ProductNotAvailable
-    ProductNotAvailableOnOrderDate
-    ProductNotFound
-    ProductNotValid
     RateCodeNotCompatible
     ReceiptAlreadyRecordedCurrencyNotMatch
     RestrictedSaleQuantityReached
     RevenueDistributionNotAvailable
     SubproductOnlyProduct
+    AdvertisingContractRequired = ContractIsRequired
+    CertificationNotDefined = IncompleteSetup
+    ComponentNotAllowed = InvalidComponentProduct
+    ComponentNotAvailable = InvalidProduct
+    InvalidAdvertisingMedia = InValidMediaProduct
+    InventoryNotAvailable = DiscontinuedOutOfStockProduct
+    MissingData = InvalidProduct
+    NoBoothAvailable = AllBoothsBooked
+    NoBoothsDefined = EnforceBoothBoolean
+    NoDefaultRate = RateCodeNotCompatible
+    NotAvailableToOrders = NotAllowedForOrderProduct
+    NotMasterProduct = SubproductOnlyProduct
+    OrderCurrencyLocked = NotSameAsLockedCurrency
+    PaymentReceivedCurrencyLocked = ReceiptAlreadyRecordedCurrencyNotMatch
+    ProductCancelled = NotActiveStatusProduct
+    ProductDiscontinued = DiscontinuedProduct
+    ProductNoRevenueDistributionAssigned = RevenueDistributionNotAvailable
+    ProductNotActive = NotActiveStatusProduct
+    ProductNotAvailableOnOrderDate = ProductNotAvailable
+    ProductNotFound = InvalidProduct
+    ProductNotValid = NotValidatedProduct
   End Enum
 
   ''' <summary>
