@@ -107,3 +107,109 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'PORT', '8771', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
+
+-- Orders (tests/Areas/OrderTests): a customer who orders (and an inactive one), a handbook sold at
+-- 25.00 and a workbook at 10.00 on rate LIST/STD, not on the web.
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, can_place_order_flag, customer_class_code, customer_status_code, addoper) VALUES
+  ('ORDERCUST001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Olive', 'Orders', 'Olive Orders', 'ORDERS OLIVE', 'Y', 'INDIV', 'ACTIVE', 'ADMIN'),
+  ('ORDERCUST002', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ivan', 'Inactive', 'Ivan Inactive', 'INACTIVE IVAN', 'Y', 'INDIV', 'INACTIVE', 'ADMIN');
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
+  (90001, 'CALNENIX', 'CALNENIX', 'BOOK', 'BOOK', 'Handbook', 'Members'' handbook', 'INV', 'STOCK', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN'),
+  (90002, 'CALNENIX', 'CALNENIX', 'WORKBOOK', 'WORKBOOK', 'Workbook', 'Workbook to the handbook', 'INV', 'STOCK', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
+INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sort_order, active_flag, ecommerce_flag, default_rate_flag, addoper) VALUES
+  (90001, 'LIST', 'STD', 'Standard', 1, 'Y', 'N', 'Y', 'ADMIN'),
+  (90002, 'LIST', 'STD', 'Standard', 1, 'Y', 'N', 'Y', 'ADMIN');
+INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
+  (90001, 'LIST', 'STD', 'USD', DATE '2000-01-01', 25, 'ADMIN'),
+  (90002, 'LIST', 'STD', 'USD', DATE '2000-01-01', 10, 'ADMIN');
+-- A customer status is active when its code's option 2 says ACTIVE.
+UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
+INSERT INTO cus_address (cus_address_id, master_customer_id, sub_customer_id, address_1, city, state, postal_code, country_code, address_status_code, addoper) VALUES
+  (90001, 'ORDERCUST001', 0, '1 Main St', 'Boston', 'MA', '02110', 'USA', 'GOOD', 'ADMIN');
+INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address_id, address_type_code, priority_seq, ship_to_flag, bill_to_flag, address_status_code, addoper) VALUES
+  ('ORDERCUST001', 0, 90001, 'HOME', 0, 'Y', 'Y', 'GOOD', 'ADMIN');
+-- Customer types (the record type): their address structures are looked up when addresses load.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('CUS', 'CUSTOMER_TYPE', 'Customer type', 'Y', 'Y', 'I', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Order codes: the address types an order ships to, line types, the auto-pay method, the rate
+-- structure and rate of the products, and the fulfil statuses of an unshipped and a pre-shipped line.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('ORD', 'ADDRESS_TYPE', 'Address type', 'Y', 'Y', 'HOME', 'ADMIN'),
+  ('ORD', 'AUTO_PAY_METHOD', 'Auto-pay method', 'Y', 'Y', 'NONE', 'ADMIN'),
+  ('ORD', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('INV', 'LINE_TYPE', 'Line type', 'Y', 'Y', 'IP', 'ADMIN'),
+  ('INV', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('INV', 'RATE', 'Rate', 'Y', 'Y', 'STD', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ORD', 'ADDRESS_TYPE', 'HOME', 'Home', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'ADDRESS_TYPE', 'WORK', 'Work', 2, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'AUTO_PAY_METHOD', 'NONE', 'None', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'LINE_TYPE', 'IP', 'Individual product', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'LINE_TYPE', 'PK', 'Package', 2, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'FULFILL_STATUS', 'N', 'Not shipped', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'FULFILL_STATUS', 'P', 'Pre-shipped', 3, 'Y', 'Y', 'ADMIN');
+INSERT INTO inv_product (product_id, inventoried_flag, allow_backorders_flag, addoper) VALUES
+  (90001, 'N', 'N', 'ADMIN'),
+  (90002, 'N', 'N', 'ADMIN');
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, addoper) VALUES
+  (90001, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN'),
+  (90002, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN');
+INSERT INTO product_revenue_distribution_master (product_id, effective_begin_date, linked_product_id, distribution_method_code, addoper) VALUES
+  (90001, DATE '2000-01-01', 90001, 'PERCENT', 'ADMIN'),
+  (90002, DATE '2000-01-01', 90002, 'PERCENT', 'ADMIN');
+INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
+  (90001, DATE '2000-01-01', '4000', 90001, 100, 1, 'ADMIN'),
+  (90002, DATE '2000-01-01', '4000', 90002, 100, 1, 'ADMIN');
+-- The workbook is sold only with the handbook.
+INSERT INTO product_relation (product_id, related_product_id, relation_type_code, start_date, addoper) VALUES
+  (90002, 90001, 'REQD', DATE '2000-01-01', 'ADMIN');
+-- Invoices fall due on the organization's default credit terms (option 1: the days); the same
+-- terms as the customers' section (g2) gives the organization, with their days.
+UPDATE app_organization SET default_credit_terms = 'NET30' WHERE org_id = 'CALNENIX';
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('CUS', 'CREDIT_TERMS', 'Credit terms', 'Y', 'Y', 'NET30', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+UPDATE app_code SET option_1 = '30' WHERE subsystem = 'CUS' AND type = 'CREDIT_TERMS' AND code = 'NET30';
+INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'ADMIN');
+
+-- Two database routines an order calls, as functions (for the lead: they belong beside the other
+-- procedures at the end of db/schema.sql).
+-- The rate structures a bill-to and ship-to customer qualify for on a date, best first: those a
+-- rate structure default names the customer for (qualified as BILL or SHIP), and the
+-- organization unit's default structures (as SHIP).
+CREATE FUNCTION udf_GetQualifiedRateStructures(ip_org_id citext, ip_org_unit_id citext, ip_bill_master_customer_id citext, ip_bill_sub_customer_id integer,
+  ip_ship_master_customer_id citext, ip_ship_sub_customer_id integer, ip_effective_date timestamp, ip_member_parent_product citext, ip_member_product_code citext)
+RETURNS TABLE (RATE_STRUCTURE citext, SORT_ORDER integer, QUALIFICATION_MODE citext) LANGUAGE sql STABLE AS $$
+  SELECT s.rate_structure, s.sort_order, CASE WHEN d.master_customer_id = $3 AND d.sub_customer_id = $4 THEN 'BILL' ELSE 'SHIP' END::citext
+  FROM rate_structure s JOIN rate_structure_default d ON d.org_id = s.org_id AND d.org_unit_id = s.org_unit_id AND d.rate_structure = s.rate_structure
+  WHERE s.org_id = $1 AND s.org_unit_id = $2 AND d.active_flag = 'Y'
+    AND ((d.master_customer_id = $3 AND d.sub_customer_id = $4) OR (d.master_customer_id = $5 AND d.sub_customer_id = $6))
+  UNION
+  SELECT s.rate_structure, s.sort_order, 'SHIP' FROM rate_structure s
+  WHERE s.org_id = $1 AND s.org_unit_id = $2 AND s.default_structure_flag = 'Y'
+$$;
+-- The sales transactions of an order (or of one line): each invoiced line without a sales
+-- transaction (type 4) for its invoice gets one for its total, on the batch and batch date given
+-- (today without a batch).
+CREATE FUNCTION usp_CallSalesTransaction(ip_order_no citext, ip_order_line_no integer, ip_batch citext, ip_batch_date timestamp, ip_deposit citext,
+  ip_application citext, ip_user citext, ip_difference numeric, ip_original_invoice_no citext, ip_is_on_transfer citext, ip_return_to_inventory citext)
+RETURNS void LANGUAGE sql AS $$
+  INSERT INTO far_txn (far_txn_no, order_no, order_line_no, product_id, subsystem, batch, application, org_id, org_unit_id, invoice_no, invoice_date,
+    bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, txn_date, actual_currency_code, actual_amount,
+    base_amount, xrate, xrate_date, posted_flag, addoper, txn_type_code)
+  SELECT (SELECT NewId FROM GetNextID('FAR_TXN', 'FAR_TXN_NO', $7)), d.order_no, d.order_line_no, d.product_id, d.subsystem, $3, $6, d.org_id, d.org_unit_id,
+    d.invoice_no, d.invoice_date, m.bill_master_customer_id, m.bill_sub_customer_id, COALESCE(d.ship_master_customer_id, m.ship_master_customer_id),
+    COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id), COALESCE($4, CURRENT_DATE), d.currency_code, d.actual_total_amount, d.base_total_amount,
+    d.xrate, d.xrate_date, 'N', $7, '4'
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  WHERE d.order_no = $1 AND ($2 IS NULL OR d.order_line_no = $2) AND COALESCE(d.invoice_no, '') <> ''
+    AND NOT EXISTS (SELECT 1 FROM far_txn t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no AND t.invoice_no = d.invoice_no AND t.txn_type_code = '4')
+$$;

@@ -1,0 +1,131 @@
+Imports Xunit
+Imports CALNENIX.API.AccountingInfo
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.OrderInfo
+Imports CALNENIX.Enumerations
+
+Namespace Areas
+  ''' <summary>
+  ''' Orders as the program takes them, through Global's collection with 006's rules: the seed's
+  ''' customer ORDERCUST001 orders its handbook (90001, 25.00) and workbook (90002, 10.00, sold
+  ''' only with the handbook) on rate LIST/STD, which is not offered on the web.
+  ''' </summary>
+  Public Class OrderTests
+    Private Const Customer As String = "ORDERCUST001"
+    Private Const Handbook As Long = 90001
+    Private Const Workbook As Long = 90002
+
+    Public Sub New()
+      Core.DataAccessTests.Connect()
+    End Sub
+
+    Private Shared Function NewOrders() As IOrderMasters
+      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
+    End Function
+
+    ''' <summary>A new order for the customer, with a line of the product as CreateNewOrder adds it.</summary>
+    Private Shared Function NewOrder(orders As IOrderMasters, product As Long, quantity As Long, Optional method As String = "MAIL") As IOrderMaster
+      Dim order As IOrderMaster = orders.AddNew()
+      order.OrderMethodCodeString = method
+      SetCustomer(order, Customer)
+      AddLine(order, product, quantity)
+      Return order
+    End Function
+
+    Private Shared Sub SetCustomer(order As IOrderMaster, id As String)
+      order.ShipMasterCustomerId = id
+      order.ShipSubCustomerId = 0
+    End Sub
+
+    Private Shared Function AddLine(order As IOrderMaster, product As Long, quantity As Long) As IOrderDetail
+      Dim line As IOrderDetail = order.Details.AddNew()
+      line.PreventRecursion = True
+      line.ProductId = product
+      line.OrderQuantity = quantity
+      line.PreventRecursion = False
+      order.AddProduct(line)
+      Return line
+    End Function
+
+    Private Shared Function Issues(order As IOrderMaster) As String
+      Return String.Join(" | ", order.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name & ": " & i.Message))
+    End Function
+
+    ''' <summary>
+    ''' The job: the line is priced from the product's rate, shipped at once (the book is not kept
+    ''' in stock), invoiced on save with its due date 30 days on (the organization's credit terms)
+    ''' and posted as a sales transaction; the order reads back by its number.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderIsPricedInvoicedSavedAndReadBack()
+      Dim orders As IOrderMasters = NewOrders()
+      Dim order As IOrderMaster = NewOrder(orders, Handbook, 2)
+      order.Validate()
+      Assert.True(order.ValidationIssues.Count = 0, Issues(order))
+      Assert.True(orders.Save(), Issues(order))
+
+      Dim found As IOrderMasters = NewOrders()
+      found.Fill(order.OrderNumber)
+      Dim saved As IOrderMaster = Assert.Single(found.Cast(Of IOrderMaster)())
+      Assert.Equal({"A", Customer, Customer}, {saved.OrderStatusCodeString, saved.ShipMasterCustomerId, saved.BillMasterCustomerId})
+      Dim line As IOrderDetail = Assert.Single(saved.Details.Cast(Of IOrderDetail)())
+      Assert.Equal({"1", "LIST/STD", "A", "P"}, {CStr(line.OrderLineNumber), line.RateStructureString & "/" & line.RateCodeString, line.LineStatusCodeString, line.FulfillStatusCodeString})
+      Assert.Equal({2D, 25D, 50D}, {line.OrderQuantity, line.BaseUnitPrice, line.BaseTotalAmount})
+      Assert.Matches("^[0-9]{10}$", line.InvoiceNumber)
+      Assert.Equal(line.InvoiceDate.AddDays(30), line.DueDate)
+      Dim sale As IARTransaction = Assert.Single(saved.Transactions.Cast(Of IARTransaction)())
+      Assert.Equal({"4", line.InvoiceNumber}, {sale.TransactionTypeCodeString, sale.InvoiceNumber})
+      Assert.Equal(50D, sale.ActualAmount)
+    End Sub
+
+    ''' <summary>
+    ''' A new quantity on a priced line reprices it; the order's totals follow its lines.
+    ''' </summary>
+    <Fact>
+    Public Sub ChangedQuantityRepricesTheLine()
+      Dim order As IOrderMaster = NewOrder(NewOrders(), Handbook, 1)
+      Dim line As IOrderDetail = order.Details(0)
+      Assert.Equal(25D, line.BaseTotalAmount)
+      line.OrderQuantity = 3
+      Assert.Equal(75D, line.BaseTotalAmount)
+      AddLine(order, Workbook, 1)
+      Assert.Equal(85D, order.Details.Cast(Of IOrderDetail)().Sum(Function(d) d.BaseTotalAmount))
+    End Sub
+
+    ''' <summary>
+    ''' An order is refused for an inactive customer, and without any line.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderNeedsAnActiveCustomerAndALine()
+      Dim orders As IOrderMasters = NewOrders()
+      Dim order As IOrderMaster = orders.AddNew()
+      SetCustomer(order, "ORDERCUST002")
+      Assert.Contains("Ivan Inactive", Assert.Single(order.ValidationIssues.Cast(Of IIssue)().OfType(Of API.Base.OrderInfo.CustomerNotActiveIssue)()).Message)
+
+      SetCustomer(order, Customer)
+      Assert.False(orders.Save())
+      Assert.IsType(Of API.Base.OrderInfo.OrderLinesNotEnteredIssue)(Assert.Single(order.ValidationIssues.Cast(Of IIssue)()))
+    End Sub
+
+    ''' <summary>
+    ''' A product is refused with its reason: on the web, where no rate of the handbook is
+    ''' offered (the line is left dirty), and the workbook without the handbook it requires.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductIsRefusedWithItsReason()
+      Dim web As IOrderMaster = NewOrder(NewOrders(), Handbook, 1, "WEB")
+      Assert.True(web.Details(0).IsLineDirty)
+      Assert.Contains("Default rate code not available", Issues(web))
+
+      Dim order As IOrderMaster = NewOrder(NewOrders(), Workbook, 1)
+      order.Validate()
+      Dim missing As IIssue = Assert.Single(order.ValidationIssues.Cast(Of IIssue)())
+      Assert.IsType(Of API.Base.OrderInfo.UnfulfilledPreRequisiteIssue)(missing)
+      Assert.EndsWith("BOOK-Handbook", missing.Message)
+      AddLine(order, Handbook, 1)
+      order.Validate()
+      Assert.True(order.ValidationIssues.Count = 0, Issues(order))
+    End Sub
+  End Class
+End Namespace
