@@ -573,13 +573,13 @@ Namespace OrderInfo
 				'assign the master level address
 				ShipAddressTypeCode.Code = Me.OrderMaster.ShipAddressTypeCodeString
 				ShipAddressId = Me.OrderMaster.ShipAddressId
-				dataList = Me.OrderMaster.ShipToCustomer.GetAddressDetailArray(ShipAddressId)
+				dataList = ShipCustomer.GetAddressDetailArray(ShipAddressId)
 
 				' If the array is empty, no status is read and the line is handled as a bad
 				' address rather than as not found.
 				If Not dataList Is Nothing AndAlso dataList.Length <> 0 Then
 					boolAddressTypeCodeMatchPerformed = True
-					objAddress = Me.OrderMaster.ShipToCustomer.GetAddressDetail(dataList, ShipAddressTypeCodeString)
+					objAddress = ShipCustomer.GetAddressDetail(dataList, ShipAddressTypeCodeString)
 
 					If Not objAddress Is Nothing Then
 						strAddressStatusCode = objAddress.AddressStatusCodeString
