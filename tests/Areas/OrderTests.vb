@@ -53,7 +53,7 @@ Namespace Areas
     End Function
 
     ''' <summary>
-    ''' The job: the line is priced from the product's rate, shipped at once (the book is not kept
+    ''' The job: the line ships to the order's customer, is priced from the product's rate, shipped at once (the book is not kept
     ''' in stock), invoiced on save with its due date 30 days on (the organization's credit terms)
     ''' and posted as a sales transaction; the order reads back by its number.
     ''' </summary>
@@ -70,7 +70,7 @@ Namespace Areas
       Dim saved As IOrderMaster = Assert.Single(found.Cast(Of IOrderMaster)())
       Assert.Equal({"A", Customer, Customer}, {saved.OrderStatusCodeString, saved.ShipMasterCustomerId, saved.BillMasterCustomerId})
       Dim line As IOrderDetail = Assert.Single(saved.Details.Cast(Of IOrderDetail)())
-      Assert.Equal({"1", "LIST/STD", "A", "P"}, {CStr(line.OrderLineNumber), line.RateStructureString & "/" & line.RateCodeString, line.LineStatusCodeString, line.FulfillStatusCodeString})
+      Assert.Equal({"1", Customer, "LIST/STD", "A", "P"}, {CStr(line.OrderLineNumber), line.ShipMasterCustomerId, line.RateStructureString & "/" & line.RateCodeString, line.LineStatusCodeString, line.FulfillStatusCodeString})
       Assert.Equal({2D, 25D, 50D}, {line.OrderQuantity, line.BaseUnitPrice, line.BaseTotalAmount})
       Assert.Matches("^[0-9]{10}$", line.InvoiceNumber)
       Assert.Equal(line.InvoiceDate.AddDays(30), line.DueDate)

@@ -239,6 +239,11 @@ Namespace OrderInfo
       Me.Xrate = Me.OrderMaster.Xrate
       Me.XrateDate = Me.OrderMaster.XrateDate
       Me.CurrencyCode = Me.OrderMaster.CurrencyCodeString
+      ' A line without a ship-to customer of its own ships to the order's.
+      If Me.ShipMasterCustomerId.Length = 0 Then
+        Me.ShipMasterCustomerId = Me.OrderMaster.ShipMasterCustomerId
+        Me.ShipSubCustomerId = Me.OrderMaster.ShipSubCustomerId
+      End If
       ' A zero quantity defaults to 1.
       If Me.OrderQuantity = 0 Then
         Me.OrderQuantity = 1
