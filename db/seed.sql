@@ -169,16 +169,37 @@ INSERT INTO product_revenue_distribution (product_id, effective_begin_date, reve
 -- The workbook is sold only with the handbook.
 INSERT INTO product_relation (product_id, related_product_id, relation_type_code, start_date, addoper) VALUES
   (90002, 90001, 'REQD', DATE '2000-01-01', 'ADMIN');
--- Invoices fall due on the organization's default credit terms (option 1: the days); the same
--- terms as the customers' section (g2) gives the organization, with their days.
+-- Invoices fall due on the organization's default credit terms (option 1: the days). The terms
+-- and the salutation types a new customer gets are the customers' section's (g2) rows.
 UPDATE app_organization SET default_credit_terms = 'NET30' WHERE org_id = 'CALNENIX';
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
-  ('CUS', 'CREDIT_TERMS', 'Credit terms', 'Y', 'Y', 'NET30', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('CUS', 'CREDIT_TERMS', 'Credit terms', 'Y', 'Y', 'NET30', 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'Salutation type', 'Y', 'Y', 'FORMAL', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
-  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'FORMAL', 'Formal', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'INFORMAL', 'Informal', 2, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'FAMILY', 'Family', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 UPDATE app_code SET option_1 = '30' WHERE subsystem = 'CUS' AND type = 'CREDIT_TERMS' AND code = 'NET30';
 INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'ADMIN');
+
+-- The hotel reservation bridge (job 5): a conference whose registrants are bridged to the hotel
+-- reservation system's event EVT1 (its stand-in listens on port 8773), and a registration of
+-- the customer on order HOTEL1.
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
+  (90003, 'CALNENIX', 'CALNENIX', 'CONF', 'CONF', 'Conference', 'Annual conference', 'MTG', 'M', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
+INSERT INTO mtg_product (product_id, enable_hotel_reservation_flag, hotel_reservation_event_id, registrant_type_source, addoper) VALUES
+  (90003, 'Y', 'EVT1', 'ProductCode', 'ADMIN');
+INSERT INTO order_master (order_no, order_date, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_status_code, currency_code, addoper) VALUES
+  ('HOTEL1', DATE '2020-01-01', 'CALNENIX', 'CALNENIX', 'ORDERCUST001', 0, 'ORDERCUST001', 0, 90001, 'HOME', 'A', 'USD', 'ADMIN');
+INSERT INTO order_detail (order_no, order_line_no, order_date, product_id, org_id, org_unit_id, parent_product, product_code, subsystem, product_type_code, line_status_code, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_qty, currency_code, addoper) VALUES
+  ('HOTEL1', 1, DATE '2020-01-01', 90003, 'CALNENIX', 'CALNENIX', 'CONF', 'CONF', 'MTG', 'M', 'A', 'ORDERCUST001', 0, 90001, 'HOME', 1, 'USD', 'ADMIN');
+INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'PASSKEY', 'HOST_SERVER_TYPE', 'TEST', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'PASSKEY', 'TEST_HOST_URL', 'http://localhost:8773/', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'PASSKEY', 'PARTNER_ID', 'CALNENIX', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'PASSKEY', 'VERSION', '1', 'ADMIN');
 
 -- Two database routines an order calls, as functions (for the lead: they belong beside the other
 -- procedures at the end of db/schema.sql).

@@ -4,6 +4,8 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.Enumerations
+Imports CALNENIX.Stubs
+Imports CALNENIX.ThirdPartyInterfaces.HotelReservation
 
 Namespace Areas
   ''' <summary>
@@ -126,6 +128,38 @@ Namespace Areas
       AddLine(order, Handbook, 1)
       order.Validate()
       Assert.True(order.ValidationIssues.Count = 0, Issues(order))
+    End Sub
+
+    ''' <summary>
+    ''' The hotel bridge (job 5): the registrant of order HOTEL1's conference line is sent to the
+    ''' hotel reservation system at PASSKEY's test host, and the bridge id it answers is kept on
+    ''' the line with a link to the booking page; a line once bridged is not bridged again. (A
+    ''' bridge of an earlier run goes first.)
+    ''' </summary>
+    <Fact>
+    Public Sub HotelReservationBridgeRegistersTheShipCustomer()
+      Dim earlier As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderDetailHotels")
+      earlier.Filter.Add("OrderNumber", "HOTEL1")
+      earlier.Fill()
+      While earlier.Count > 0
+        earlier.Remove(earlier(0))
+      End While
+      Assert.True(earlier.Save())
+      Dim host As New Uri([Global].InterfaceParameters.GetParamValue("PASSKEY", "TEST_HOST_URL"))
+      Using system As New HotelReservationStandIn(host.Port)
+        system.Start()
+        Dim bridge As New BridgeCreation()
+        Assert.True(bridge.CreateBridge("CALNENIX", "CALNENIX", "HOTEL1", 1))
+        Assert.True(bridge.CreateBridge("CALNENIX", "CALNENIX", "HOTEL1", 1))
+        Dim lines As IOrderDetails = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderDetails"), IOrderDetails)
+        lines.Filter.Add("OrderNumber", "HOTEL1")
+        lines.Fill()
+        Dim hotel As IOrderDetailHotel = Assert.Single(lines(0).OrderDetailHotels.Cast(Of IOrderDetailHotel)())
+        Assert.Equal({"EVT1-1", "Orders", "Boston"}, {hotel.HotelReservationBridgeId, hotel.LastName, hotel.City})
+        Using client As New Net.WebClient()
+          Assert.Contains("Event EVT1: Olive Orders, order HOTEL1/1", client.DownloadString(hotel.HotelReservationURL))
+        End Using
+      End Using
     End Sub
   End Class
 End Namespace
