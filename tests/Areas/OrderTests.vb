@@ -55,9 +55,10 @@ Namespace Areas
     End Function
 
     ''' <summary>
-    ''' The job: the line ships to the order's customer, is priced from the product's rate, shipped at once (the book is not kept
-    ''' in stock), invoiced on save with its due date 30 days on (the organization's credit terms)
-    ''' and posted as a sales transaction; the order reads back by its number.
+    ''' The job: the line ships to the order's customer, is priced from the product's rate, shipped
+    ''' at once (the book is not kept in stock), invoiced on save with its due date 30 days on (the
+    ''' organization's credit terms) and posted as a sales transaction, which the order owes; the
+    ''' order reads back by its number.
     ''' </summary>
     <Fact>
     Public Sub OrderIsPricedInvoicedSavedAndReadBack()
@@ -78,7 +79,7 @@ Namespace Areas
       Assert.Equal(line.InvoiceDate.AddDays(30), line.DueDate)
       Dim sale As IARTransaction = Assert.Single(saved.Transactions.Cast(Of IARTransaction)())
       Assert.Equal({"4", line.InvoiceNumber}, {sale.TransactionTypeCodeString, sale.InvoiceNumber})
-      Assert.Equal(50D, sale.ActualAmount)
+      Assert.Equal({50D, 50D}, {sale.ActualAmount, saved.OrderBalance})
     End Sub
 
     ''' <summary>
@@ -92,7 +93,7 @@ Namespace Areas
       line.OrderQuantity = 3
       Assert.Equal(75D, line.BaseTotalAmount)
       AddLine(order, Workbook, 1)
-      Assert.Equal(85D, order.Details.Cast(Of IOrderDetail)().Sum(Function(d) d.BaseTotalAmount))
+      Assert.Equal(85D, order.TotalOrderAmount)
     End Sub
 
     ''' <summary>
