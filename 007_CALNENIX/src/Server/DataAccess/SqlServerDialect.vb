@@ -7,7 +7,8 @@ Namespace Server.DataAccess
   ''' AS "alias", WITH (NOLOCK) and dbo. go, ISNULL, LEN and GETDATE() become COALESCE, LENGTH and
   ''' LOCALTIMESTAMP, INSERT and DELETE get their INTO and FROM, a call of a usp_ procedure (with
   ''' or without EXEC) becomes SELECT * FROM the function of that name, and the TOP n of the first
-  ''' SELECT becomes LIMIT n. + on strings is PostgreSQL's operator text + text that the processors create.
+  ''' SELECT becomes LIMIT n. + on strings is PostgreSQL's operator text + text that the
+  ''' processors create.
   ''' </summary>
   Public NotInheritable Class SqlServerDialect
     Private Shared ReadOnly Literal As New Regex("'(?:[^']|'')*'")
