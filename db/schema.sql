@@ -20132,3 +20132,35 @@ RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, PRODUCT_ID bigint, UNIT_W
   LEFT JOIN product_component c ON c.product_id = d.package_product_id AND c.component_product_id = d.product_id
   WHERE d.order_no = $1
 $$;
+
+-- The rate structures a bill-to and ship-to customer qualify for on a date, best first: those a
+-- rate structure default names the customer for (qualified as BILL or SHIP), and the
+-- organization unit's default structures (as SHIP).
+CREATE FUNCTION udf_GetQualifiedRateStructures(ip_org_id citext, ip_org_unit_id citext, ip_bill_master_customer_id citext, ip_bill_sub_customer_id integer,
+  ip_ship_master_customer_id citext, ip_ship_sub_customer_id integer, ip_effective_date timestamp, ip_member_parent_product citext, ip_member_product_code citext)
+RETURNS TABLE (RATE_STRUCTURE citext, SORT_ORDER integer, QUALIFICATION_MODE citext) LANGUAGE sql STABLE AS $$
+  SELECT s.rate_structure, s.sort_order, CASE WHEN d.master_customer_id = $3 AND d.sub_customer_id = $4 THEN 'BILL' ELSE 'SHIP' END::citext
+  FROM rate_structure s JOIN rate_structure_default d ON d.org_id = s.org_id AND d.org_unit_id = s.org_unit_id AND d.rate_structure = s.rate_structure
+  WHERE s.org_id = $1 AND s.org_unit_id = $2 AND d.active_flag = 'Y'
+    AND ((d.master_customer_id = $3 AND d.sub_customer_id = $4) OR (d.master_customer_id = $5 AND d.sub_customer_id = $6))
+  UNION
+  SELECT s.rate_structure, s.sort_order, 'SHIP' FROM rate_structure s
+  WHERE s.org_id = $1 AND s.org_unit_id = $2 AND s.default_structure_flag = 'Y'
+$$;
+-- The sales transactions of an order (or of one line): each invoiced line without a sales
+-- transaction (type 4) for its invoice gets one for its total, on the batch and batch date given
+-- (today without a batch).
+CREATE FUNCTION usp_CallSalesTransaction(ip_order_no citext, ip_order_line_no integer, ip_batch citext, ip_batch_date timestamp, ip_deposit citext,
+  ip_application citext, ip_user citext, ip_difference numeric, ip_original_invoice_no citext, ip_is_on_transfer citext, ip_return_to_inventory citext)
+RETURNS void LANGUAGE sql AS $$
+  INSERT INTO far_txn (far_txn_no, order_no, order_line_no, product_id, subsystem, batch, application, org_id, org_unit_id, invoice_no, invoice_date,
+    bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, txn_date, actual_currency_code, actual_amount,
+    base_amount, xrate, xrate_date, posted_flag, addoper, txn_type_code)
+  SELECT (SELECT NewId FROM GetNextID('FAR_TXN', 'FAR_TXN_NO', $7)), d.order_no, d.order_line_no, d.product_id, d.subsystem, $3, $6, d.org_id, d.org_unit_id,
+    d.invoice_no, d.invoice_date, m.bill_master_customer_id, m.bill_sub_customer_id, COALESCE(d.ship_master_customer_id, m.ship_master_customer_id),
+    COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id), COALESCE($4, CURRENT_DATE), d.currency_code, d.actual_total_amount, d.base_total_amount,
+    d.xrate, d.xrate_date, 'N', $7, '4'
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  WHERE d.order_no = $1 AND ($2 IS NULL OR d.order_line_no = $2) AND COALESCE(d.invoice_no, '') <> ''
+    AND NOT EXISTS (SELECT 1 FROM far_txn t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no AND t.invoice_no = d.invoice_no AND t.txn_type_code = '4')
+$$;

@@ -264,3 +264,96 @@ INSERT INTO app_meta_view_column (application, view_name, column_key, column_nam
 -- Business intelligence (g3): a member group that membership goals are set for.
 INSERT INTO mbr_group (org_id, org_unit_id, member_group, descr, active_flag, primary_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'REGULAR', 'Regular members', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Orders (tests/Areas/OrderTests): a customer who orders (and an inactive one), a handbook sold at
+-- 25.00 and a workbook at 10.00 on rate LIST/STD, not on the web.
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, can_place_order_flag, customer_class_code, customer_status_code, addoper) VALUES
+  ('ORDERCUST001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Olive', 'Orders', 'Olive Orders', 'ORDERS OLIVE', 'Y', 'INDIV', 'ACTIVE', 'ADMIN'),
+  ('ORDERCUST002', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ivan', 'Inactive', 'Ivan Inactive', 'INACTIVE IVAN', 'Y', 'INDIV', 'INACTIVE', 'ADMIN');
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
+  (90001, 'CALNENIX', 'CALNENIX', 'BOOK', 'BOOK', 'Handbook', 'Members'' handbook', 'INV', 'STOCK', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN'),
+  (90002, 'CALNENIX', 'CALNENIX', 'WORKBOOK', 'WORKBOOK', 'Workbook', 'Workbook to the handbook', 'INV', 'STOCK', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
+INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sort_order, active_flag, ecommerce_flag, default_rate_flag, addoper) VALUES
+  (90001, 'LIST', 'STD', 'Standard', 1, 'Y', 'N', 'Y', 'ADMIN'),
+  (90002, 'LIST', 'STD', 'Standard', 1, 'Y', 'N', 'Y', 'ADMIN');
+INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
+  (90001, 'LIST', 'STD', 'USD', DATE '2000-01-01', 25, 'ADMIN'),
+  (90002, 'LIST', 'STD', 'USD', DATE '2000-01-01', 10, 'ADMIN');
+-- A customer status is active when its code's option 2 says ACTIVE.
+UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
+INSERT INTO cus_address (cus_address_id, master_customer_id, sub_customer_id, address_1, city, state, postal_code, country_code, address_status_code, addoper) VALUES
+  (90001, 'ORDERCUST001', 0, '1 Main St', 'Boston', 'MA', '02110', 'USA', 'GOOD', 'ADMIN');
+INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address_id, address_type_code, priority_seq, ship_to_flag, bill_to_flag, address_status_code, addoper) VALUES
+  ('ORDERCUST001', 0, 90001, 'HOME', 0, 'Y', 'Y', 'GOOD', 'ADMIN');
+-- Customer types (the record type): their address structures are looked up when addresses load.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('CUS', 'CUSTOMER_TYPE', 'Customer type', 'Y', 'Y', 'I', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Order codes: the address types an order ships to, line types, the auto-pay method, the rate
+-- structure and rate of the products, and the fulfil statuses of an unshipped and a pre-shipped line.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('ORD', 'ADDRESS_TYPE', 'Address type', 'Y', 'Y', 'HOME', 'ADMIN'),
+  ('ORD', 'AUTO_PAY_METHOD', 'Auto-pay method', 'Y', 'Y', 'NONE', 'ADMIN'),
+  ('ORD', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('INV', 'LINE_TYPE', 'Line type', 'Y', 'Y', 'IP', 'ADMIN'),
+  ('INV', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('INV', 'RATE', 'Rate', 'Y', 'Y', 'STD', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ORD', 'ADDRESS_TYPE', 'HOME', 'Home', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'ADDRESS_TYPE', 'WORK', 'Work', 2, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'AUTO_PAY_METHOD', 'NONE', 'None', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'LINE_TYPE', 'IP', 'Individual product', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'LINE_TYPE', 'PK', 'Package', 2, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'FULFILL_STATUS', 'N', 'Not shipped', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'FULFILL_STATUS', 'P', 'Pre-shipped', 3, 'Y', 'Y', 'ADMIN');
+INSERT INTO inv_product (product_id, inventoried_flag, allow_backorders_flag, addoper) VALUES
+  (90001, 'N', 'N', 'ADMIN'),
+  (90002, 'N', 'N', 'ADMIN');
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, addoper) VALUES
+  (90001, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN'),
+  (90002, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN');
+INSERT INTO product_revenue_distribution_master (product_id, effective_begin_date, linked_product_id, distribution_method_code, addoper) VALUES
+  (90001, DATE '2000-01-01', 90001, 'PERCENT', 'ADMIN'),
+  (90002, DATE '2000-01-01', 90002, 'PERCENT', 'ADMIN');
+INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
+  (90001, DATE '2000-01-01', '4000', 90001, 100, 1, 'ADMIN'),
+  (90002, DATE '2000-01-01', '4000', 90002, 100, 1, 'ADMIN');
+-- The workbook is sold only with the handbook.
+INSERT INTO product_relation (product_id, related_product_id, relation_type_code, start_date, addoper) VALUES
+  (90002, 90001, 'REQD', DATE '2000-01-01', 'ADMIN');
+-- Invoices fall due on the organization's default credit terms (option 1: the days). The terms
+-- and the salutation types a new customer gets are the customers' section's (g2) rows.
+UPDATE app_organization SET default_credit_terms = 'NET30' WHERE org_id = 'CALNENIX';
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('CUS', 'CREDIT_TERMS', 'Credit terms', 'Y', 'Y', 'NET30', 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'Salutation type', 'Y', 'Y', 'FORMAL', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'FORMAL', 'Formal', 1, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'INFORMAL', 'Informal', 2, 'Y', 'Y', 'ADMIN'),
+  ('CUS', 'CUS_SALUTATION', 'FAMILY', 'Family', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+UPDATE app_code SET option_1 = '30' WHERE subsystem = 'CUS' AND type = 'CREDIT_TERMS' AND code = 'NET30';
+INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'ADMIN');
+
+-- The hotel reservation bridge (job 5): a conference whose registrants are bridged to the hotel
+-- reservation system's event EVT1 (its stand-in listens on port 8773), and a registration of
+-- the customer on order HOTEL1.
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
+  (90003, 'CALNENIX', 'CALNENIX', 'CONF', 'CONF', 'Conference', 'Annual conference', 'MTG', 'M', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
+INSERT INTO mtg_product (product_id, enable_hotel_reservation_flag, hotel_reservation_event_id, registrant_type_source, addoper) VALUES
+  (90003, 'Y', 'EVT1', 'ProductCode', 'ADMIN');
+INSERT INTO order_master (order_no, order_date, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_status_code, currency_code, addoper) VALUES
+  ('HOTEL1', DATE '2020-01-01', 'CALNENIX', 'CALNENIX', 'ORDERCUST001', 0, 'ORDERCUST001', 0, 90001, 'HOME', 'A', 'USD', 'ADMIN');
+INSERT INTO order_detail (order_no, order_line_no, order_date, product_id, org_id, org_unit_id, parent_product, product_code, subsystem, product_type_code, line_status_code, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_qty, currency_code, addoper) VALUES
+  ('HOTEL1', 1, DATE '2020-01-01', 90003, 'CALNENIX', 'CALNENIX', 'CONF', 'CONF', 'MTG', 'M', 'A', 'ORDERCUST001', 0, 90001, 'HOME', 1, 'USD', 'ADMIN');
+INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'PASSKEY', 'HOST_SERVER_TYPE', 'TEST', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'PASSKEY', 'TEST_HOST_URL', 'http://localhost:8773/', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'PASSKEY', 'PARTNER_ID', 'CALNENIX', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'PASSKEY', 'VERSION', '1', 'ADMIN');
+
