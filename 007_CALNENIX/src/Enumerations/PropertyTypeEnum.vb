@@ -232,7 +232,7 @@ Namespace Enumerations
     tiPropertyType_Value = Value
     TrueValue = Value
     Type = Code
-    TypeId = Value
+    TypeId = Code
     TypeValue = Value
     ValueCodeProperty = Code
     ValueData = Value
