@@ -582,7 +582,7 @@ Namespace API.Core
             ' which makes every item fail that predicate and gives an empty result.
             For Each oPredicate As DictionaryEntry In Predicates
                 If Not oDic.ContainsKey(oPredicate.Key) Then
-                    oPropertyDesciptor = [Global].App.TypeCache.GetProperties(Me._ItemType).Find(oPredicate.Key, True)
+                    oPropertyDesciptor = ComponentModel.TypeDescriptor.GetProperties(Me._ItemType).Find(oPredicate.Key, True)
                     oDic.Add(oPredicate.Key, oPropertyDesciptor)
                 End If
             Next
@@ -620,7 +620,7 @@ Namespace API.Core
             Dim iComparer As System.Collections.CaseInsensitiveComparer
             ' Properties come from the item type of this collection whatever Source holds. An
             ' unknown name returns an empty array.
-            Dim oProperty As System.ComponentModel.PropertyDescriptor = [Global].App.TypeCache.GetProperties(Me._ItemType).Find(PropertyName, True)
+            Dim oProperty As System.ComponentModel.PropertyDescriptor = ComponentModel.TypeDescriptor.GetProperties(Me._ItemType).Find(PropertyName, True)
 
             If oProperty IsNot Nothing Then
                 iComparer = New System.Collections.CaseInsensitiveComparer
@@ -653,7 +653,7 @@ Namespace API.Core
         End Function
 
         Protected Overloads Function IndexOf(ByVal PropertyName As String, ByVal Value As Object) As Integer
-            Return IndexOf([Global].App.TypeCache.GetProperties(Me._ItemType).Find(PropertyName, True), Value)
+            Return IndexOf(ComponentModel.TypeDescriptor.GetProperties(Me._ItemType).Find(PropertyName, True), Value)
         End Function
 
         Private Function IBusinessObjectCollection_IndexOfP(ByVal PropertyName As String, ByVal Value As Object) As Integer Implements IBusinessObjectCollection.IndexOf
