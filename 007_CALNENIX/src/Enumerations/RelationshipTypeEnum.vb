@@ -208,7 +208,7 @@ Namespace Enumerations
     ValueRelationship = OneToMany
     ValueSharing_UseCollectionStrongPrimaryKey = OneToOne
     Weak = OneToOne
-    WeakReference = OneToMany
+    WeakReference = OneToOne
     WholePart = OneToMany
     WholeToParts = OneToMany
     x1_n = OneToMany
