@@ -1929,6 +1929,66 @@ Partial Public Class Products
 		objSchema.Add(lstGLSubsystemAccountDefaults)
 #End Region
 
+#Region " SubsystemRateDefaults List Property Definition "
+		Dim lstSubsystemRateDefaults As New ListPropertyInfo
+		With lstSubsystemRateDefaults
+			.Name = "SubsystemRateDefaults"
+			.Type = GetType(Global.CALNENIX.API.ProductInfo.IRateStructureDefaultRates)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Subsystem Rate Defaults"
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.ProductInfo.IRateStructureDefaultRates)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 0
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("Subsystem", "Subsystem", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstSubsystemRateDefaults)
+#End Region
+
+#Region " RevenueAccountPairs List Property Definition "
+		Dim lstRevenueAccountPairs As New ListPropertyInfo
+		With lstRevenueAccountPairs
+			.Name = "RevenueAccountPairs"
+			.Type = GetType(Global.CALNENIX.API.GeneralLedgerInfo.IGLRevenueAccountPairs)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Revenue Account Pairs"
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.GeneralLedgerInfo.IGLRevenueAccountPairs)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 0
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("Subsystem", "Subsystem", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstRevenueAccountPairs)
+#End Region
+
+#Region " MemberGroup List Property Definition "
+		Dim lstMemberGroup As New ListPropertyInfo
+		With lstMemberGroup
+			.Name = "MemberGroup"
+			.Type = GetType(Global.CALNENIX.API.MembershipInfo.IMembershipGroup)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Member Group"
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.MembershipInfo.IMembershipGroups)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ParentProduct", "MemberGroup", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstMemberGroup)
+#End Region
+
 #Region " Orders List Property Definition "
 		Dim lstOrders As New ListPropertyInfo
 		With lstOrders
