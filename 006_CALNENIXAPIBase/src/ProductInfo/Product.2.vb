@@ -736,7 +736,7 @@ Namespace ProductInfo
 
                 'Checking if the Subsystem value changed ?
                 'OR : the Object is created via clone as result of clone _IsSubsystemAlreadySet will be false
-                If (value.Code.Length > 0 AndAlso ObjectState = BusinessObjectState.Modified _
+                If (value.Code.Length > 0 AndAlso (ObjectState = BusinessObjectState.Modified OrElse IsNewObjectFlag) _
                    AndAlso Not _IsSubsystemAlreadySet) OrElse IsPackageProduct() Then
 
                     'Fill the Product PricingMethodCode as COMP if ProductTypeCode is Package 
