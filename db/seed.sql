@@ -107,3 +107,19 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'ADVANCE_DUP_MATCH', 'PORT', '8771', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
+
+-- Products and inventory, meetings, facilities, exhibitions, speakers, advertising: the list-price
+-- rate structure (the organization's default) with each subsystem's default rate code, the codes
+-- a new product, rate and price take.
+INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, member_price_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'N', 'ADMIN');
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'MISC', 'STD', 'Y', 'ADMIN');
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MISC', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('ORD', 'PRICING_METHOD', 'Pricing method', 'Y', 'Y', 'PROD', 'ADMIN'),
+  ('ORD', 'SHORT_PAY_PROC', 'Short pay procedure', 'Y', 'Y', 'REJECT', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MISC', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'PRICING_METHOD', 'PROD', 'Product', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'SHORT_PAY_PROC', 'REJECT', 'Reject', 1, 'Y', 'Y', 'ADMIN');
