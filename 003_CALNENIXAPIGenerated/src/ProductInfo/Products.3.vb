@@ -1324,7 +1324,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstInventoryProduct)
@@ -1343,7 +1343,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstMembershipProduct)
@@ -1362,7 +1362,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstMeetingProduct)
@@ -1438,7 +1438,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstEducation)
@@ -1666,7 +1666,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstWebControl)
@@ -1685,7 +1685,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstSubscriptionProduct)
@@ -1723,7 +1723,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstExhibitionProduct)
@@ -1742,7 +1742,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstAdvertisingProduct)
@@ -2159,7 +2159,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstTranscript)
@@ -2178,7 +2178,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstFundRaisingProduct)
@@ -2434,7 +2434,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstMobileControl)
@@ -2453,7 +2453,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstMobileImage)
@@ -2586,7 +2586,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstDCDProduct)
@@ -2681,7 +2681,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstProductSEO)
