@@ -114,12 +114,32 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
 INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, member_price_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'N', 'ADMIN');
 INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'LIST', 'MISC', 'STD', 'Y', 'ADMIN');
+  ('CALNENIX', 'CALNENIX', 'LIST', 'MISC', 'STD', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'LIST', 'INV', 'STD', 'Y', 'ADMIN');
+INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, addoper) VALUES
+  ('CALNENIX', '1300', 'Inventory', 'Y', 'A', 'INV', 'ADMIN'),
+  ('CALNENIX', '5100', 'Cost of goods sold', 'Y', 'X', 'COGS', 'ADMIN');
+INSERT INTO product_warehouse (org_id, org_unit_id, warehouse_id, warehouse_name, active_flag, validate_bins_flag, pos_flag, country_code, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'MAIN', 'Main warehouse', 'Y', 'Y', 'N', 'USA', 'ADMIN');
+INSERT INTO product_warehouse_bin (org_id, org_unit_id, warehouse_id, bin_location, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'MAIN', 'A1', 'ADMIN');
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('MISC', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('INV', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('INV', 'TXN_TYPE', 'Inventory transaction type', 'Y', 'Y', 'RCPT', 'ADMIN'),
+  ('INV', 'COST_METHOD', 'Cost method', 'Y', 'Y', 'AVERAGE', 'ADMIN'),
+  ('INV', 'ADJUSTMENT', 'Adjustment reason', 'Y', 'Y', 'DAMAGED', 'ADMIN'),
+  ('ORD', 'UNIT_OF_MEASURE', 'Unit of measure', 'Y', 'Y', 'EACH', 'ADMIN'),
   ('ORD', 'PRICING_METHOD', 'Pricing method', 'Y', 'Y', 'PROD', 'ADMIN'),
   ('ORD', 'SHORT_PAY_PROC', 'Short pay procedure', 'Y', 'Y', 'REJECT', 'ADMIN');
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MISC', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'PRODUCT_TYPE', 'I', 'Individual item', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'TXN_TYPE', 'RCPT', 'Receipt', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'TXN_TYPE', 'ADJ', 'Adjustment', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'COST_METHOD', 'AVERAGE', 'Average cost', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'ADJUSTMENT', 'DAMAGED', 'Damaged', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'UNIT_OF_MEASURE', 'EACH', 'Each', 1, 'Y', 'Y', 'ADMIN'),
   ('ORD', 'PRICING_METHOD', 'PROD', 'Product', 1, 'Y', 'Y', 'ADMIN'),
   ('ORD', 'SHORT_PAY_PROC', 'REJECT', 'Reject', 1, 'Y', 'Y', 'ADMIN');
