@@ -761,7 +761,7 @@ Namespace ProductInfo
         .Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, Enumerations.ValuePropogationFlags.Value))
         .Relationship.Add(New RelationshipPair("RateStructure", "RateStructure", True, Enumerations.ValuePropogationFlags.Value))
         .Relationship.Add(New RelationshipPair("RateCode", "RateCode", True, Enumerations.ValuePropogationFlags.Value))
-        .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.ParentChild
+        .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.WeakReference
         .AccessModifier = Enumerations.AccessModifiers.ReadOnly_
       End With
       objSchema.Add(lpi)
@@ -778,7 +778,7 @@ Namespace ProductInfo
         .Relationship.MinOccurs = 0
         .Relationship.MaxOccurs = 1
         .Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, Enumerations.ValuePropogationFlags.Value))
-        .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.ParentChild
+        .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.WeakReference
         .AccessModifier = Enumerations.AccessModifiers.ReadOnly_
       End With
       objSchema.Add(lpi)
