@@ -1,5 +1,6 @@
 Imports Xunit
 Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.Enumerations
 
@@ -19,37 +20,87 @@ Namespace Areas
 
     ''' <summary>The messages of an object's validation issues, for an assertion's message.</summary>
     Friend Shared Function Issues(item As IBusinessObject) As String
-      Return String.Join(" | ", item.ValidationIssues.Cast(Of Validation.IIssue)().Select(Function(i) i.Message))
+      Return String.Join(" | ", item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message))
     End Function
 
-    <Fact>
-    Public Sub ProductWithItsRateAndPriceIsSavedAndFoundByItsCode()
-      Dim products As IProducts = NewProducts()
+    ''' <summary>
+    ''' A new miscellaneous product: the subsystem brings its defaults and the default rate code of
+    ''' the default rate structure.
+    ''' </summary>
+    Private Shared Function AddProduct(products As IProducts) As IProduct
       Dim product As IProduct = products.AddNew()
-      ' The subsystem brings its defaults and the default rate code of the default rate structure.
       product.Subsystem = product.Subsystem.List("MISC").ToCodeObject()
       Dim code As String = "P" & product.ProductId
       product.ParentProduct = code
       product.ProductCode = code
       product.ShortName = "Test product"
       product.ProductTypeCode = product.ProductTypeCode.List("MISC").ToCodeObject()
-      Assert.True(product.MasterProductFlag)
-      Assert.Equal("PROD", product.PricingMethodCodeString)
-      Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
-      Assert.NotNull(rate)
-      Assert.True(rate.DefaultRateFlag)
-      Dim price As IProductPricing = rate.PricingList.CreateNewPrice(Date.Today)
-      price.Price = 25D
-      product.Validate()
-      Assert.True(products.Save(), Issues(product))
+      Return product
+    End Function
 
+    Private Shared Function Find(code As String) As IProduct
       Dim found As IProducts = NewProducts()
       found.Filter.Add("ProductCode", code)
       found.Fill()
       Assert.Equal(1, found.Count)
-      Assert.Equal("Test product", found(0).ShortName)
-      Assert.Equal(25D, found(0).PricingList.GetPrice("LIST", "STD", Date.Today).Price)
-      Assert.Equal(25D, found(0).GetDefaultPrice())
+      Return found(0)
+    End Function
+
+    <Fact>
+    Public Sub ProductWithItsRateAndPriceIsSavedAndFoundByItsCode()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products)
+      Assert.True(product.MasterProductFlag)
+      Assert.Equal("PROD", product.PricingMethodCodeString)
+      Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
+      Assert.True(rate.DefaultRateFlag)
+      rate.PricingList.CreateNewPrice(Date.Today).Price = 25D
+      Assert.True(products.Save(), Issues(product))
+
+      Dim found As IProduct = Find(product.ProductCode)
+      Assert.Equal("Test product", found.ShortName)
+      Assert.Equal(25D, found.GetDefaultPrice())
+    End Sub
+
+    ''' <summary>
+    ''' A later price of the same rate closes the earlier one the day before it begins; the price
+    ''' of a date is the one of its rate code in effect on it, none before the product is available.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceIsTheOneOfTheRateCodeInEffectOnTheDate()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products)
+      Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
+      rate.PricingList.CreateNewPrice(Date.Today).Price = 25D
+      Assert.True(products.Save(), Issues(product))
+      rate.PricingList.CreateNewPrice(Date.Today.AddDays(30)).Price = 30D
+      Assert.True(products.Save(), Issues(product))
+
+      Dim prices As IProductPricingList = Find(product.ProductCode).PricingList
+      Dim first As IProductPricing = prices.GetPrice("LIST", "STD", Date.Today.AddDays(29))
+      Assert.Equal(25D, first.Price)
+      Assert.Equal(Date.Today.AddDays(29), first.PriceEndDate)
+      Assert.Equal(30D, prices.GetPrice("LIST", "STD", Date.Today.AddDays(30)).Price)
+      Assert.Null(prices.GetPrice("LIST", "STD", Date.Today.AddDays(-1)))
+      Assert.Null(prices.GetPrice("LIST", "OTHER", Date.Today))
+    End Sub
+
+    ''' <summary>
+    ''' A product that expires before it is available, and a rate code the product already has,
+    ''' are refused.
+    ''' </summary>
+    <Fact>
+    Public Sub ExpiryBeforeAvailabilityAndASecondSameRateAreRefused()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products)
+      product.ExpirationDate = product.AvailableDate.AddDays(-1)
+      product.Validate()
+      Assert.Contains("InvalidDateIssue", product.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name))
+      Assert.False(products.Save())
+
+      product.ExpirationDate = product.AvailableDate.AddDays(1)
+      Assert.Null(product.RateCodes.AddRateCode("LIST", "STD"))
+      Assert.Equal(1, product.RateCodes.Count)
     End Sub
   End Class
 End Namespace
