@@ -126,9 +126,10 @@ Namespace API.Core
                 _Relationship = oParentPropertyInfo.Relationship
 
 
-                ' In a one-to-many relationship, the child of a new parent is marked filled, so no
-                ' load is attempted. This is skipped while deserializing.
-                If _ParentObject.IsNewObjectFlag AndAlso _Relationship.RelationshipType = RelationshipTypeEnum.OneToMany AndAlso Me.Serializing = False Then
+                ' In a one-to-many relationship, the children of a new parent are marked filled, so no
+                ' load is attempted; a single related object (MaxOccurs 1) is still looked up. This is
+                ' skipped while deserializing.
+                If _ParentObject.IsNewObjectFlag AndAlso _Relationship.RelationshipType = RelationshipTypeEnum.OneToMany AndAlso _Relationship.MaxOccurs <> 1 AndAlso Me.Serializing = False Then
                     Me._IsFilled = True ' dont bother loading another collection when parent is a new object... 
                 End If
 
