@@ -120,7 +120,8 @@ INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_ord
 INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'MISC', 'STD', 'Y', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'LIST', 'INV', 'STD', 'Y', 'ADMIN'),
-  ('CALNENIX', 'CALNENIX', 'LIST', 'MTG', 'STD', 'Y', 'ADMIN');
+  ('CALNENIX', 'CALNENIX', 'LIST', 'MTG', 'STD', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'LIST', 'XBT', 'STD', 'Y', 'ADMIN');
 INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, addoper) VALUES
   ('CALNENIX', '1300', 'Inventory', 'Y', 'A', 'INV', 'ADMIN'),
   ('CALNENIX', '5100', 'Cost of goods sold', 'Y', 'X', 'COGS', 'ADMIN');
@@ -133,6 +134,10 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('INV', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
   ('MTG', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'M', 'ADMIN'),
+  ('XBT', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('XBT', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'EXHIBITION', 'ADMIN'),
+  ('XBT', 'BADGE_PER', 'Free badges per', 'Y', 'Y', 'BOOTH', 'ADMIN'),
+  ('XBT', 'BOOTH_PRICING', 'Booth pricing', 'Y', 'Y', 'SQUNIT', 'ADMIN'),
   ('INV', 'TXN_TYPE', 'Inventory transaction type', 'Y', 'Y', 'RCPT', 'ADMIN'),
   ('INV', 'COST_METHOD', 'Cost method', 'Y', 'Y', 'AVERAGE', 'ADMIN'),
   ('INV', 'ADJUSTMENT', 'Adjustment reason', 'Y', 'Y', 'DAMAGED', 'ADMIN'),
@@ -145,6 +150,12 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MTG', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'M', 'Meeting', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'S', 'Session', 2, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'PRODUCT_TYPE', 'EXHIBITION', 'Exhibition', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'PRODUCT_TYPE', 'BOOTH', 'Booth', 2, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'BADGE_PER', 'BOOTH', 'Booth', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'BOOTH_PRICING', 'SQUNIT', 'Per square unit', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'BOOTH_PRICING', 'PRODUCT', 'Per product', 2, 'Y', 'Y', 'ADMIN'),
   ('INV', 'PRODUCT_TYPE', 'I', 'Individual item', 2, 'Y', 'Y', 'ADMIN'),
   ('INV', 'TXN_TYPE', 'RCPT', 'Receipt', 1, 'Y', 'Y', 'ADMIN'),
   ('INV', 'TXN_TYPE', 'ADJ', 'Adjustment', 2, 'Y', 'Y', 'ADMIN'),

@@ -1,0 +1,81 @@
+Imports Xunit
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.ExhibitionInfo
+Imports CALNENIX.API.ProductInfo
+Imports CALNENIX.Enumerations
+
+Namespace Areas
+  ''' <summary>
+  ''' Exhibitions: an exhibition with a booth product and a booth of it, sized by its length and
+  ''' width, saved through 006's rules.
+  ''' </summary>
+  Public Class ExhibitionTests
+    Public Sub New()
+      Core.DataAccessTests.Connect()
+    End Sub
+
+    Private Shared Function NewProducts() As IProducts
+      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ProductInfo, "Products"), IProducts)
+    End Function
+
+    ''' <summary>A new exhibition product of the XBT subsystem (its own parent).</summary>
+    Private Shared Function AddExhibition(products As IProducts) As IProduct
+      Dim exhibition As IProduct = products.AddNew()
+      exhibition.Subsystem = exhibition.Subsystem.List("XBT").ToCodeObject()
+      Dim code As String = "X" & exhibition.ProductId
+      exhibition.ParentProduct = code
+      exhibition.ProductCode = code
+      exhibition.ShortName = "Trade show"
+      Return exhibition
+    End Function
+
+    <Fact>
+    Public Sub ExhibitionBoothIsSavedWithItsSize()
+      Dim products As IProducts = NewProducts()
+      Dim exhibition As IProduct = AddExhibition(products)
+      Assert.Equal("EXHIBITION", exhibition.ProductTypeCodeString)
+      With exhibition.ExhibitionProduct
+        Assert.Equal("SQUNIT", .BoothPricingCodeString)
+        .StartDate = Date.Today.AddDays(90)
+        .EndDate = Date.Today.AddDays(92)
+        .LastRegistrationDate = Date.Today.AddDays(80)
+        .LastRefundDate = Date.Today.AddDays(70)
+      End With
+      Assert.True(products.Save(), ProductTests.Issues(exhibition) & " " & ProductTests.Issues(exhibition.ExhibitionProduct))
+
+      ' A booth product under the exhibition takes the exhibition's dates; its accounts are not copied.
+      Dim boothProduct As IProduct = products.AddNew()
+      boothProduct.Subsystem = boothProduct.Subsystem.List("XBT").ToCodeObject()
+      boothProduct.ParentProduct = exhibition.ProductCode
+      boothProduct.ProductCode = "B" & boothProduct.ProductId
+      boothProduct.ShortName = "Standard booth"
+      boothProduct.ProductTypeCode = boothProduct.ProductTypeCode.List("BOOTH").ToCodeObject()
+      Assert.False(products.Save())
+      Dim copyAccounts As IIssue = Assert.Single(boothProduct.ValidationIssues.Cast(Of IIssue)())
+      copyAccounts.Responses.SelectedResponse = copyAccounts.Responses(StandardResponseEnum.No)
+
+      Dim booth As IExhibitionProductBooth = exhibition.Booths.AddNew()
+      booth.BoothNumber = "101"
+      booth.BoothProductId = boothProduct.ProductId
+      booth.Length = 10D
+      booth.Width = 20D
+      booth.AdjustmentSquareUnits = 25D
+      Assert.Equal(175D, booth.SquareUnits)
+      ' A booth of no size is refused until it has one.
+      booth.SquareUnits = 0D
+      Assert.Contains("BoothSizeCanNotBeZeroIssue", booth.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name))
+      booth.SquareUnits = 175D
+      Assert.True(products.Save(), ProductTests.Issues(booth) & " " & ProductTests.Issues(boothProduct))
+
+      Dim booths As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ExhibitionInfo, "ExhibitionProductBooths")
+      booths.Filter.Add("ProductId", CStr(exhibition.ProductId))
+      booths.Fill()
+      Dim saved As IExhibitionProductBooth = CType(Assert.Single(booths), IExhibitionProductBooth)
+      Assert.Equal("101", saved.BoothNumber)
+      Assert.Equal(175D, saved.SquareUnits)
+      Assert.Equal(boothProduct.ProductId, saved.BoothProductId)
+      Assert.Equal(Date.Today.AddDays(90), saved.BoothProductInfo.ExhibitionProduct.StartDate)
+    End Sub
+  End Class
+End Namespace
