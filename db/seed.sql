@@ -114,21 +114,21 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('MTG', 'Meetings', 'Y', 'Y', 'Y', 'ADMIN'),
   ('XBT', 'Exhibitions', 'Y', 'Y', 'Y', 'ADMIN'),
-  ('ADV', 'Advertising', 'Y', 'Y', 'Y', 'ADMIN');
+  ('ADV', 'Advertising', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, member_price_flag, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'N', 'ADMIN');
+  ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'MISC', 'STD', 'Y', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'LIST', 'INV', 'STD', 'Y', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'LIST', 'MTG', 'STD', 'Y', 'ADMIN'),
-  ('CALNENIX', 'CALNENIX', 'LIST', 'XBT', 'STD', 'Y', 'ADMIN');
+  ('CALNENIX', 'CALNENIX', 'LIST', 'XBT', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, addoper) VALUES
   ('CALNENIX', '1300', 'Inventory', 'Y', 'A', 'INV', 'ADMIN'),
-  ('CALNENIX', '5100', 'Cost of goods sold', 'Y', 'X', 'COGS', 'ADMIN');
+  ('CALNENIX', '5100', 'Cost of goods sold', 'Y', 'X', 'COGS', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO product_warehouse (org_id, org_unit_id, warehouse_id, warehouse_name, active_flag, validate_bins_flag, pos_flag, country_code, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'MAIN', 'Main warehouse', 'Y', 'Y', 'N', 'USA', 'ADMIN');
+  ('CALNENIX', 'CALNENIX', 'MAIN', 'Main warehouse', 'Y', 'Y', 'N', 'USA', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO product_warehouse_bin (org_id, org_unit_id, warehouse_id, bin_location, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'MAIN', 'A1', 'ADMIN');
+  ('CALNENIX', 'CALNENIX', 'MAIN', 'A1', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('MISC', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
   ('INV', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
@@ -143,7 +143,7 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('INV', 'ADJUSTMENT', 'Adjustment reason', 'Y', 'Y', 'DAMAGED', 'ADMIN'),
   ('ORD', 'UNIT_OF_MEASURE', 'Unit of measure', 'Y', 'Y', 'EACH', 'ADMIN'),
   ('ORD', 'PRICING_METHOD', 'Pricing method', 'Y', 'Y', 'PROD', 'ADMIN'),
-  ('ORD', 'SHORT_PAY_PROC', 'Short pay procedure', 'Y', 'Y', 'REJECT', 'ADMIN');
+  ('ORD', 'SHORT_PAY_PROC', 'Short pay procedure', 'Y', 'Y', 'REJECT', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MISC', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
   ('INV', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
@@ -163,4 +163,8 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('INV', 'ADJUSTMENT', 'DAMAGED', 'Damaged', 1, 'Y', 'Y', 'ADMIN'),
   ('ORD', 'UNIT_OF_MEASURE', 'EACH', 'Each', 1, 'Y', 'Y', 'ADMIN'),
   ('ORD', 'PRICING_METHOD', 'PROD', 'Product', 1, 'Y', 'Y', 'ADMIN'),
-  ('ORD', 'SHORT_PAY_PROC', 'REJECT', 'Reject', 1, 'Y', 'Y', 'ADMIN');
+  ('ORD', 'SHORT_PAY_PROC', 'REJECT', 'Reject', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A customer kept as a speaker; a customer status is active when its code's option 2 says ACTIVE.
+UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
+  ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
