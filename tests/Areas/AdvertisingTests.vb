@@ -1,0 +1,53 @@
+Imports Xunit
+Imports CALNENIX.API.AdvertisingInfo
+Imports CALNENIX.API.Core
+Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.Enumerations
+
+Namespace Areas
+  ''' <summary>
+  ''' Advertising: a contract of an advertiser billed to itself, running a year from its effective
+  ''' date with the frequency of its rate, saved through 006's rules and found again; one that
+  ''' expires before it starts is refused.
+  ''' </summary>
+  Public Class AdvertisingTests
+    Private Const Advertiser As String = "000000900002"
+
+    Public Sub New()
+      Core.DataAccessTests.Connect()
+    End Sub
+
+    Private Shared Function NewContracts() As IAdvertisingContracts
+      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.AdvertisingInfo, "AdvertisingContracts"), IAdvertisingContracts)
+    End Function
+
+    <Fact>
+    Public Sub ContractIsSavedForAYearFromItsEffectiveDate()
+      Dim contracts As IAdvertisingContracts = NewContracts()
+      Dim contract As IAdvertisingContract = contracts.AddNew()
+      contract.AdvertiserMasterCustomerId = Advertiser
+      contract.AdvertiserSubCustomerId = 0
+      contract.BillMasterCustomerId = Advertiser
+      contract.BillSubCustomerId = 0
+      contract.EffectiveDate = New Date(Date.Today.Year, 1, 1)
+      ' The rate's option 1 is the contract's frequency commitment, which only the rate sets.
+      contract.RateCode = contract.RateCode.List("X6").ToCodeObject()
+      contract.FrequencyCommitment = 1D
+      Assert.Equal(6D, contract.FrequencyCommitment)
+      Assert.Equal(New Date(Date.Today.Year, 12, 31), contract.ExpirationDate)
+      Assert.True(contracts.Save(), ProductTests.Issues(contract))
+
+      Dim found As IAdvertisingContracts = NewContracts()
+      found.Filter.Add("ContractId", CStr(contract.ContractId))
+      found.Fill()
+      Dim saved As IAdvertisingContract = CType(Assert.Single(found), IAdvertisingContract)
+      Assert.Equal(Advertiser, saved.AdvertiserMasterCustomerId)
+      Assert.Equal("ACTIVE", saved.ContractStatusCodeString)
+      Assert.Equal(6D, saved.FrequencyCommitment)
+
+      saved.ExpirationDate = saved.EffectiveDate.AddDays(-1)
+      Assert.False(found.Save())
+      Assert.Contains("InvalidExpirationDateIssue", saved.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name))
+    End Sub
+  End Class
+End Namespace
