@@ -357,3 +357,70 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'PASSKEY', 'PARTNER_ID', 'CALNENIX', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'PASSKEY', 'VERSION', '1', 'ADMIN');
 
+-- Products and inventory, meetings, facilities, exhibitions, speakers, advertising: the list-price
+-- rate structure (the organization's default) with each subsystem's default rate code, the codes
+-- a new product, rate and price take.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('MTG', 'Meetings', 'Y', 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'Exhibitions', 'Y', 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'Advertising', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, member_price_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'MISC', 'STD', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'LIST', 'INV', 'STD', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'LIST', 'MTG', 'STD', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'LIST', 'XBT', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, addoper) VALUES
+  ('CALNENIX', '1300', 'Inventory', 'Y', 'A', 'INV', 'ADMIN'),
+  ('CALNENIX', '5100', 'Cost of goods sold', 'Y', 'X', 'COGS', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO product_warehouse (org_id, org_unit_id, warehouse_id, warehouse_name, active_flag, validate_bins_flag, pos_flag, country_code, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'MAIN', 'Main warehouse', 'Y', 'Y', 'N', 'USA', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO product_warehouse_bin (org_id, org_unit_id, warehouse_id, bin_location, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'MAIN', 'A1', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MISC', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('INV', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('MTG', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('MTG', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'M', 'ADMIN'),
+  ('XBT', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('XBT', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'EXHIBITION', 'ADMIN'),
+  ('XBT', 'BADGE_PER', 'Free badges per', 'Y', 'Y', 'BOOTH', 'ADMIN'),
+  ('XBT', 'BOOTH_PRICING', 'Booth pricing', 'Y', 'Y', 'SQUNIT', 'ADMIN'),
+  ('INV', 'TXN_TYPE', 'Inventory transaction type', 'Y', 'Y', 'RCPT', 'ADMIN'),
+  ('INV', 'COST_METHOD', 'Cost method', 'Y', 'Y', 'AVERAGE', 'ADMIN'),
+  ('INV', 'ADJUSTMENT', 'Adjustment reason', 'Y', 'Y', 'DAMAGED', 'ADMIN'),
+  ('ORD', 'UNIT_OF_MEASURE', 'Unit of measure', 'Y', 'Y', 'EACH', 'ADMIN'),
+  ('ORD', 'PRICING_METHOD', 'Pricing method', 'Y', 'Y', 'PROD', 'ADMIN'),
+  ('ORD', 'SHORT_PAY_PROC', 'Short pay procedure', 'Y', 'Y', 'REJECT', 'ADMIN'),
+  ('ADV', 'RATE', 'Rate code', 'Y', 'Y', 'X6', 'ADMIN'),
+  ('ADV', 'CONTRACT_STATUS', 'Contract status', 'Y', 'Y', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MISC', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('MTG', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('MTG', 'PRODUCT_TYPE', 'M', 'Meeting', 1, 'Y', 'Y', 'ADMIN'),
+  ('MTG', 'PRODUCT_TYPE', 'S', 'Session', 2, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'PRODUCT_TYPE', 'EXHIBITION', 'Exhibition', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'PRODUCT_TYPE', 'BOOTH', 'Booth', 2, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'BADGE_PER', 'BOOTH', 'Booth', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'BOOTH_PRICING', 'SQUNIT', 'Per square unit', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'BOOTH_PRICING', 'PRODUCT', 'Per product', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'PRODUCT_TYPE', 'I', 'Individual item', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'TXN_TYPE', 'RCPT', 'Receipt', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'TXN_TYPE', 'ADJ', 'Adjustment', 2, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'COST_METHOD', 'AVERAGE', 'Average cost', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'ADJUSTMENT', 'DAMAGED', 'Damaged', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'UNIT_OF_MEASURE', 'EACH', 'Each', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'PRICING_METHOD', 'PROD', 'Product', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'SHORT_PAY_PROC', 'REJECT', 'Reject', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'CONTRACT_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- An advertising rate of six insertions (its frequency commitment in option 1).
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
+  ('ADV', 'RATE', 'X6', 'Six insertions', 1, 'Y', 'Y', '6', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A customer kept as a speaker and an advertiser; a customer status is active when its code's option 2 says ACTIVE.
+UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
+  ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
+  ('000000900002', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Acme Ads', 'Acme Ads', 'ACME ADS', 'COMPANY', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;

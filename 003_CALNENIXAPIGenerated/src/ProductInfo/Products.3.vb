@@ -1324,7 +1324,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstInventoryProduct)
@@ -1343,7 +1343,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstMembershipProduct)
@@ -1362,7 +1362,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstMeetingProduct)
@@ -1438,7 +1438,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstEducation)
@@ -1666,7 +1666,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstWebControl)
@@ -1685,7 +1685,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstSubscriptionProduct)
@@ -1723,7 +1723,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstExhibitionProduct)
@@ -1742,7 +1742,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstAdvertisingProduct)
@@ -1929,6 +1929,66 @@ Partial Public Class Products
 		objSchema.Add(lstGLSubsystemAccountDefaults)
 #End Region
 
+#Region " SubsystemRateDefaults List Property Definition "
+		Dim lstSubsystemRateDefaults As New ListPropertyInfo
+		With lstSubsystemRateDefaults
+			.Name = "SubsystemRateDefaults"
+			.Type = GetType(Global.CALNENIX.API.ProductInfo.IRateStructureDefaultRates)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Subsystem Rate Defaults"
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.ProductInfo.IRateStructureDefaultRates)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 0
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("Subsystem", "Subsystem", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstSubsystemRateDefaults)
+#End Region
+
+#Region " RevenueAccountPairs List Property Definition "
+		Dim lstRevenueAccountPairs As New ListPropertyInfo
+		With lstRevenueAccountPairs
+			.Name = "RevenueAccountPairs"
+			.Type = GetType(Global.CALNENIX.API.GeneralLedgerInfo.IGLRevenueAccountPairs)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Revenue Account Pairs"
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.GeneralLedgerInfo.IGLRevenueAccountPairs)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 0
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("Subsystem", "Subsystem", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstRevenueAccountPairs)
+#End Region
+
+#Region " MemberGroup List Property Definition "
+		Dim lstMemberGroup As New ListPropertyInfo
+		With lstMemberGroup
+			.Name = "MemberGroup"
+			.Type = GetType(Global.CALNENIX.API.MembershipInfo.IMembershipGroup)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Member Group"
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.MembershipInfo.IMembershipGroups)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ParentProduct", "MemberGroup", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstMemberGroup)
+#End Region
+
 #Region " Orders List Property Definition "
 		Dim lstOrders As New ListPropertyInfo
 		With lstOrders
@@ -2099,7 +2159,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstTranscript)
@@ -2118,7 +2178,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstFundRaisingProduct)
@@ -2374,7 +2434,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstMobileControl)
@@ -2393,7 +2453,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstMobileImage)
@@ -2526,7 +2586,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstDCDProduct)
@@ -2621,7 +2681,7 @@ Partial Public Class Products
 			.Relationship.MinOccurs = 0
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("ProductId", "ProductId", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstProductSEO)
