@@ -73,12 +73,13 @@ Namespace API.Core
             Dim tmpCache As Regex = New Regex(KeyPattern)
             ' Matching keys are collected first because removing entries while enumerating Keys
             ' would throw.
+            ' Another thread's Store would break the enumeration, so both run under the table's lock.
             Dim keys2clear As New ArrayList
-            For Each k As String In _hash.Keys
-                If tmpCache.IsMatch(k) Then keys2clear.Add(k)
-            Next
+            SyncLock _hash.SyncRoot
+                For Each k As String In _hash.Keys
+                    If tmpCache.IsMatch(k) Then keys2clear.Add(k)
+                Next
 
-            SyncLock _hash
                 For Each s As String In keys2clear
                     _hash.Remove(s)
                 Next
