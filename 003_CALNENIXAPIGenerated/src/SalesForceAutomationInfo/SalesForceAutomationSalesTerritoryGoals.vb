@@ -155,8 +155,7 @@ Namespace SalesForceAutomationInfo
       objSchema.Name = _ListInterface.FullName
       objSchema.ItemCaption = "Sales Force Automation Sales Territory Goal"
       objSchema.TableName = "SFA_SALES_TERRITORY_GOAL"
-      ' The schema is read from a view rather than a table.
-      objSchema.DatabaseObjectType = DatabaseObjectTypeEnum.VIEW
+      objSchema.DatabaseObjectType = DatabaseObjectTypeEnum.Table
 
       'Add primary key fields
       With propInfoSalesTerritoryGoalId
