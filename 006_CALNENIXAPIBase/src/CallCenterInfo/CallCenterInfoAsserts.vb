@@ -88,7 +88,7 @@ Namespace CallCenterInfo
                 End With
 
             Next
-
+            Return IsValid
         End Function
     End Class
 
