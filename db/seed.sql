@@ -424,3 +424,41 @@ UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUST
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
   ('000000900002', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Acme Ads', 'Acme Ads', 'ACME ADS', 'COMPANY', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Sales force and call center (h2): the call topics staff are assigned to, and two open calls and
+-- a resolved one tracked for ADMIN under billing / refunds.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('MRM', 'Call center', 'Y', 'N', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MRM', 'CALL_TOPIC', 'Call topic', 'Y', 'Y', 'BILLING', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MRM', 'CALL_TOPIC', 'BILLING', 'Billing', 1, 'Y', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_subcode (subsystem, type, code, subcode, descr, display_order, active_flag, addoper) VALUES
+  ('MRM', 'CALL_TOPIC', 'BILLING', 'REFUND', 'Refunds', 1, 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO cus_activity (cus_activity_id, org_id, org_unit_id, activity_code, resolved_flag, staff_user_id, call_topic_code, call_topic_subcode, addoper) VALUES
+  (9200001, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
+  (9200002, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
+  (9200003, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'Y', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN') ON CONFLICT DO NOTHING;
+-- h2: the sales-force codes a territory and its goals take (a region is level 1, a district level
+-- 2 in option 1), the sales-force subsystem earning commission at its rate code, and an inactive
+-- region.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, sales_comm_enabled_flag, addoper) VALUES
+  ('SFA', 'Sales force', 'Y', 'N', 'N', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('SFA', 'SALES_TERRITORY_TYPE', 'Sales territory type', 'Y', 'Y', 'SALES', 'ADMIN'),
+  ('SFA', 'SALES_TERRITORY_GROUP', 'Sales territory group', 'Y', 'Y', 'REGION', 'ADMIN'),
+  ('SFA', 'SALES_TERRITORY_STATUS', 'Sales territory status', 'Y', 'Y', 'ACTIVE', 'ADMIN'),
+  ('SFA', 'COMMISSION_PCT_RULE', 'Commission percent rule', 'Y', 'Y', 'RATE_CODE', 'ADMIN'),
+  ('SFA', 'GOAL_PERIOD', 'Goal period', 'Y', 'Y', 'ANNUAL', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
+  ('SFA', 'SALES_TERRITORY_TYPE', 'SALES', 'Sales', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('SFA', 'SALES_TERRITORY_GROUP', 'REGION', 'Region', 1, 'Y', 'Y', '1', 'ADMIN'),
+  ('SFA', 'SALES_TERRITORY_GROUP', 'DISTRICT', 'District', 2, 'Y', 'Y', '2', 'ADMIN'),
+  ('SFA', 'SALES_TERRITORY_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('SFA', 'SALES_TERRITORY_STATUS', 'INACTIVE', 'Inactive', 2, 'Y', 'Y', NULL, 'ADMIN'),
+  ('SFA', 'COMMISSION_PCT_RULE', 'RATE_CODE', 'Rate code', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('SFA', 'COMMISSION_PCT_RULE', 'SALES_REP_PCT', 'Sales rep percent', 2, 'Y', 'Y', NULL, 'ADMIN'),
+  ('SFA', 'GOAL_PERIOD', 'ANNUAL', 'Annual', 1, 'Y', 'Y', NULL, 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_org_unit_sales_commission (org_id, org_unit_id, subsystem, default_commission_pct_rule_code, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'SFA', 'RATE_CODE', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO sfa_sales_territory (org_id, org_unit_id, sales_territory, sales_territory_descr, sales_territory_group_level_no, sales_territory_status_date, sales_territory_type_code, sales_territory_group_code, commission_pct_rule_code, sales_territory_status_code, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'H2CLOSED', 'Closed region', 1, DATE '2020-01-01', 'SALES', 'REGION', 'SALES_REP_PCT', 'INACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
