@@ -17607,7 +17607,7 @@ CREATE TABLE sfa_sales_territory (
   PRIMARY KEY (org_id, org_unit_id, sales_territory)
 );
 CREATE TABLE sfa_sales_territory_goal (
-  sfa_sales_territory_goal_id bigint,
+  sfa_sales_territory_goal_id bigint NOT NULL,
   org_id citext,
   org_unit_id citext,
   sales_territory citext,
@@ -17620,7 +17620,8 @@ CREATE TABLE sfa_sales_territory_goal (
   modoper citext,
   moddate timestamp,
   concurrency_id bigint DEFAULT 0,
-  goal_period_code citext
+  goal_period_code citext,
+  PRIMARY KEY (sfa_sales_territory_goal_id)
 );
 CREATE TABLE sfa_sales_territory_hierarchy (
   sfa_sales_territory_hierarchy_id bigint NOT NULL,
