@@ -535,8 +535,9 @@ Namespace API.Core
 
                     If ShouldFetchFromDatabase Then
                         ' Children of a new parent with relationship type None cannot be stored
-                        ' yet, so no query is made and rows stays as the cache left it.
-                        If ForceFromDatabase = False AndAlso ParentObject IsNot Nothing AndAlso ParentObject.IsNewObjectFlag AndAlso Relationship IsNot Nothing AndAlso Relationship.RelationshipType = RelationshipTypeEnum.None Then
+                        ' yet, so no query is made and rows stays as the cache left it; a single
+                        ' related object (MaxOccurs 1) is still looked up.
+                        If ForceFromDatabase = False AndAlso ParentObject IsNot Nothing AndAlso ParentObject.IsNewObjectFlag AndAlso Relationship IsNot Nothing AndAlso Relationship.RelationshipType = RelationshipTypeEnum.None AndAlso Relationship.MaxOccurs <> 1 Then
                             'Don't call the server to check if there are children by the NEW Parent. We know they can't be saved
                         Else
                             rows = FetchFromDatabase(MyFilter, ForceFromDatabase)
