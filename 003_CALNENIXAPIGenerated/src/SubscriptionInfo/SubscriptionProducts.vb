@@ -810,7 +810,7 @@ Namespace SubscriptionInfo
                 .Relationship.MaxOccurs = 0
                 ' The child link joins this record's ProductId to the issue's ProductId.
                 .Relationship.Add(New RelationshipPair("ProductId", "ProductId"))
-                .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.Child
+                .Relationship.RelationshipType = Enumerations.RelationshipTypeEnum.OneToMany
                 .AccessModifier = Enumerations.AccessModifiers.Public
             End With
             Schema.Add(propIssues)
