@@ -424,3 +424,17 @@ UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUST
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
   ('000000900002', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Acme Ads', 'Acme Ads', 'ACME ADS', 'COMPANY', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+
+-- Subscriptions and facilities (h1): the subscription subsystem and its issue fulfillment type;
+-- a meeting room type; a company kept as a meeting facility and an individual who may not be one.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('SUB', 'Subscriptions', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('SUB', 'FULFILLMENT_TYPE', 'Fulfillment type', 'Y', 'Y', 'ISSUE', 'ADMIN'),
+  ('MTG', 'ROOM_TYPE', 'Room type', 'Y', 'Y', 'HALL', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('SUB', 'FULFILLMENT_TYPE', 'ISSUE', 'Issue', 1, 'Y', 'Y', 'ADMIN'),
+  ('MTG', 'ROOM_TYPE', 'HALL', 'Hall', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
+  ('000000910001', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Grand Hall', 'Grand Hall', 'GRAND HALL', 'COMPANY', 'ACTIVE', 'ADMIN'),
+  ('000000910002', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ivy', 'Host', 'Ivy Host', 'HOST', 'INDIV', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
