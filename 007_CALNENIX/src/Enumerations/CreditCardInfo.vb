@@ -21,11 +21,11 @@ Namespace Enumerations.CreditCardInfo
     AccountVerificationOnExistingProfile = ACCT_VERIF
     AuthOnly = PRE_AUTH
     Cancel = VOID_AUTH
-    Charge = SALE
+    Charge = PRE_SALE
     Create = NEW_CUSTOMER_PROFILE
     CreateCreditCardProfile = NEW_CUSTOMER_PROFILE
     CreateProfile = NEW_CUSTOMER_PROFILE
-    Deferred = PRE_SALE
+    Deferred = PRE_AUTH
     ManualAuth = MANUAL
     PreAuthorization = PRE_AUTH
     Preauthorize = PRE_AUTH
