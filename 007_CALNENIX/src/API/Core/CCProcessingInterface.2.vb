@@ -298,10 +298,9 @@ Namespace API.Core
                     End If
                 End If
                 If Not settlementNumber Is Nothing AndAlso settlementNumber.Length > 0 Then
-                    ' "Null" in any letter case is not matched literally. It becomes a Like filter
-                    ' with an empty pattern.
+                    ' "Null" in any letter case selects answers not settled yet.
                     If String.Compare(settlementNumber, "Null", True) = 0 Then
-                        .Filter.Add("SettlementNumber", QueryOperatorEnum.Like, "")
+                        .Filter.Add("SettlementNumber", QueryOperatorEnum.Null, "")
                     Else
                         .Filter.Add("SettlementNumber", settlementNumber)
                     End If
