@@ -424,3 +424,35 @@ UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUST
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
   ('000000900002', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Acme Ads', 'Acme Ads', 'ACME ADS', 'COMPANY', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Credit cards (h4): a VISA receipt type authorized through the VERISIGN payment handler for the
+-- merchant CALNENIX, its GL cash account, the handler's and the merchant's settings (APP014; the
+-- gateway is the stand-in of stubs/), and a customer who pays by card.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('CCP', 'PAYMENT_HANDLER', 'Payment handler', 'Y', 'Y', 'VERISIGN', 'ADMIN'),
+  ('CCP', 'CREDIT_CARD_TYPE', 'Credit card type', 'Y', 'Y', 'VISA', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CCP', 'PAYMENT_HANDLER', 'VERISIGN', 'VeriSign', 1, 'Y', 'Y', 'ADMIN'),
+  ('CCP', 'CREDIT_CARD_TYPE', 'VISA', 'Visa', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO far_receipt_type (org_id, org_unit_id, receipt_type_code, descr, display_order, credit_card_receipt_flag, default_for_new_batch_flag, active_flag, availability_code, echeck_receipt_flag, payment_handler_code, credit_card_type_code, cc_start_digits, cc_length, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VISA', 'Visa', 2, 'Y', 'N', 'Y', 'BOTH', 'N', 'VERISIGN', 'VISA', '4', '16', 'ADMIN');
+INSERT INTO fgl_cash_account (org_id, org_unit_id, receipt_type_code, debit_account, company_number, currency_code, default_flag, default_for_web_flag, merchant_id, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VISA', '10100000', '01', 'USD', 'Y', 'N', 'CALNENIX', 'ADMIN');
+INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VERISIGN', 'HOST URL', 'https://gateway.test', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VERISIGN', 'HOST PORT', '443', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VERISIGN', 'TRANSACTION TIMEOUT', '60', 'ADMIN');
+INSERT INTO app_interface_parameter_master (org_id, org_unit_id, interface, interface_ext, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VERISIGN', 'CALNENIX', 'ADMIN');
+INSERT INTO app_interface_parameter_dtl (org_id, org_unit_id, interface, interface_ext, record_type, parameter_name, parameter_value, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VERISIGN', 'CALNENIX', 'MERCHANT', 'VENDOR', 'calnenix', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VERISIGN', 'CALNENIX', 'MERCHANT', 'PARTNER', 'PayPal', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VERISIGN', 'CALNENIX', 'MERCHANT', 'CURRENCY', 'USD', 'ADMIN');
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, can_place_order_flag, addoper) VALUES
+  ('CC0000000001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ada', 'Cardholder', 'Ada Cardholder', 'CARDHOLDER ADA', 'INDIV', 'ACTIVE', 'Y', 'ADMIN');
+INSERT INTO cus_address (cus_address_id, master_customer_id, sub_customer_id, address_1, city, state, postal_code, country_code, address_status_code, addoper) VALUES
+  (94001, 'CC0000000001', 0, '1 Main St', 'Boston', 'MA', '02110', 'USA', 'GOOD', 'ADMIN');
+INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address_id, address_type_code, priority_seq, ship_to_flag, bill_to_flag, address_status_code, addoper) VALUES
+  ('CC0000000001', 0, 94001, 'HOME', 0, 'Y', 'Y', 'GOOD', 'ADMIN');
+-- The text of the expired-card issue (CCP 10), which pre-validation reports.
+INSERT INTO app_message_text (subsystem, message_id, language, message_text, addoper) VALUES
+  ('CCP', 10, 'EN-US', 'The credit card has expired or its expiration date is not valid.', 'ADMIN') ON CONFLICT DO NOTHING;
