@@ -11,6 +11,7 @@ Namespace Areas
   ''' editing and a customer's receipt entered in it (db/seed.sql: the GL close date, the batch and
   ''' receipt codes, a cash receipt type and its GL cash account, the paying customer).
   ''' </summary>
+  <Collection("AR batches")>
   Public Class AccountingTests
     Public Sub New()
       Core.DataAccessTests.Connect()

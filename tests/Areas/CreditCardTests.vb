@@ -13,6 +13,7 @@ Namespace Areas
   ''' stand-in of stubs/), then saved (db/seed.sql: the VISA receipt type, its cash account and
   ''' merchant settings, the cardholder).
   ''' </summary>
+  <Collection("AR batches")>
   Public Class CreditCardTests
     Public Sub New()
       Core.DataAccessTests.Connect()
