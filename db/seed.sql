@@ -424,3 +424,19 @@ UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUST
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
   ('000000900002', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Acme Ads', 'Acme Ads', 'ACME ADS', 'COMPANY', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Application setup and notifications (h3): the notification service's subsystem, its e-mail and
+-- mobile service types and a queue of the organization unit.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('NTS', 'Notification service', 'Y', 'N', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('NTS', 'NTS_SERVICE_TYPE', 'Notification service type', 'Y', 'Y', 'EMAIL', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('NTS', 'NTS_SERVICE_TYPE', 'EMAIL', 'E-mail', 1, 'Y', 'Y', 'ADMIN'),
+  ('NTS', 'NTS_SERVICE_TYPE', 'MOBILE', 'Mobile', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO nts_notification_queue (service_queue_name, service_queue_description, active_flag, org_id, org_unit_id, addoper) VALUES
+  ('H3_QUEUE', 'Member notices', 'Y', 'CALNENIX', 'CALNENIX', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The organization's own notification procedure (the notification service lists the usp_NTS_NOTIFY_
+-- functions): the customers it mails.
+CREATE OR REPLACE FUNCTION usp_NTS_NOTIFY_RENEWALS() RETURNS TABLE (MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer) LANGUAGE sql STABLE AS $$
+  SELECT master_customer_id, sub_customer_id FROM customer WHERE customer_status_code = 'ACTIVE'
+$$;
