@@ -15,7 +15,7 @@ Namespace Enumerations
     Aggregate = OneToMany
     AggregateChild = OneToMany
     AggregateExclusive = OneToMany
-    AggregateExclusiveView = OneToMany
+    AggregateExclusiveView = OneToOne
     AggregateSingle = OneToOne
     Aggregation = OneToMany
     AggregationChild = OneToOne
