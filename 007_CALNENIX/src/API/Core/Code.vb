@@ -109,7 +109,7 @@ Public Class Code
     Public Sub New(ByVal Code As String)
         ' Without a row FindRow returns Nothing, so Code reads back this held value.
         Me.New()
-        Me._NewCode = Code
+        Me._NewCode = If(Code, String.Empty)
     End Sub
 
     ''' <summary>
