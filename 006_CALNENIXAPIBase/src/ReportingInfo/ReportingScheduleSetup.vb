@@ -184,10 +184,11 @@ Namespace ReportingInfo
       ResetOtherPatternValues()
 
       ' Issue 0 is a start date before the server time. Issue 1 is a start after the end, checked
-      ' only when both dates are set, since Date.MinValue means unset.
+      ' only when both dates are set, since Date.MinValue means unset, and the start is not past
+      ' (both share one key, so its False assert would remove issue 0).
       InvalidStartDateIssue.Assert(Me.ScheduleStartDate < App.ServerDateTime, Me, 0)
 
-      InvalidStartDateIssue.Assert(Me.ScheduleEndDate <> Date.MinValue AndAlso
+      If Me.ScheduleStartDate >= App.ServerDateTime Then InvalidStartDateIssue.Assert(Me.ScheduleEndDate <> Date.MinValue AndAlso
                                    Me.ScheduleStartDate <> Date.MinValue AndAlso _
                                    Me.ScheduleStartDate > Me.ScheduleEndDate, Me, 1)
 
@@ -318,7 +319,7 @@ Namespace ReportingInfo
         Case Else
           Return False
       End Select
-      Me.NextRunDate = NextRun
+      SourceRow("NEXT_RUN_DATE") = NextRun
       BaseDate = NextRun
       Return True
 
