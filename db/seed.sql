@@ -440,3 +440,23 @@ INSERT INTO nts_notification_queue (service_queue_name, service_queue_descriptio
 CREATE OR REPLACE FUNCTION usp_NTS_NOTIFY_RENEWALS() RETURNS TABLE (MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer) LANGUAGE sql STABLE AS $$
   SELECT master_customer_id, sub_customer_id FROM customer WHERE customer_status_code = 'ACTIVE'
 $$;
+-- Jobs (h3): a reporting application whose jobs may be cancelled and run side by side, with one
+-- text parameter, a queue, and a user's setup of it (priority 3 on that queue) giving that
+-- parameter a value; the job statuses.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('TRS', 'Reporting', 'Y', 'N', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('TRS', 'STATUS', 'Job status', 'Y', 'Y', 'NEW', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('TRS', 'STATUS', 'NEW', 'New', 1, 'Y', 'Y', 'ADMIN'),
+  ('TRS', 'STATUS', 'COMPLETED', 'Completed', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO trs_application (application, program_name, job_priority, allow_kill_flag, allow_concurrent_runs_flag, addoper) VALUES
+  ('H3RPT', 'renewals.rpt', 5, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO trs_appl_parameter (application, parameter_name, param_caption, display_order, datatype_code, addoper) VALUES
+  ('H3RPT', 'REGION', 'Region', 1, 'S', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO trs_job_queue (job_queue, job_queue_name, active_flag, jobs_on_hold_flag, max_jobs_allowed, default_queue_flag, addoper) VALUES
+  ('H3Q', 'Renewal reports', 'Y', 'N', 5, 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO trs_user_setup (application, org_id, org_unit_id, setup_code, description, job_priority, public_flag, default_flag, job_queue, addoper) VALUES
+  ('H3RPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'Monthly renewals', 3, 'Y', 'Y', 'H3Q', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO trs_user_parameter (application, org_id, org_unit_id, setup_code, parameter_name, default_value, prompt_flag, addoper) VALUES
+  ('H3RPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'REGION', 'WEST', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
