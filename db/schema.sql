@@ -20165,3 +20165,15 @@ RETURNS void LANGUAGE sql AS $$
   WHERE d.order_no = $1 AND ($2 IS NULL OR d.order_line_no = $2) AND COALESCE(d.invoice_no, '') <> ''
     AND NOT EXISTS (SELECT 1 FROM far_txn t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no AND t.invoice_no = d.invoice_no AND t.txn_type_code = '4')
 $$;
+
+-- The procedures a notification can name, by kind: the functions named usp_NTS_NOTIFY_ (finding
+-- the recipients), usp_NTS_POST_ (run after sending) and usp_NTS_CLEANUP_ (clearing history).
+CREATE FUNCTION usp_NTS_NOTIFICATION_GET_NOTIFICATION_PROCS() RETURNS TABLE (NAME citext) LANGUAGE sql STABLE AS $$
+  SELECT proname::citext FROM pg_proc WHERE proname ILIKE 'usp\_nts\_notify\_%' ORDER BY 1
+$$;
+CREATE FUNCTION usp_NTS_NOTIFICATION_GET_POST_PROCESS_PROCS() RETURNS TABLE (NAME citext) LANGUAGE sql STABLE AS $$
+  SELECT proname::citext FROM pg_proc WHERE proname ILIKE 'usp\_nts\_post\_%' ORDER BY 1
+$$;
+CREATE FUNCTION usp_NTS_NOTIFICATION_GET_CLEANUP_PROCS() RETURNS TABLE (NAME citext) LANGUAGE sql STABLE AS $$
+  SELECT proname::citext FROM pg_proc WHERE proname ILIKE 'usp\_nts\_cleanup\_%' ORDER BY 1
+$$;
