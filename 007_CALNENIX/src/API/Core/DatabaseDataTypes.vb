@@ -11,7 +11,7 @@ Public Class DatabaseDataTypes
         MyBase.New(oBusinessContext)
     End Sub
 
-    Public Sub New(ByVal Row As DataRow, ByVal ColumnName As String, ByVal oBusinessObject As BusinessObject, ByVal Subsystem As String, ByVal Type As String)
+    Public Sub New(ByVal Row As DataRow, ByVal ColumnName As String, ByVal oBusinessObject As BusinessObject)
         MyBase.New(Row, ColumnName)
         Me._BusinessObject = oBusinessObject
 

@@ -24,7 +24,7 @@ Public Class DatabaseTables
         MyBase.New(oBusinessContext)
     End Sub
 
-    Public Sub New(ByVal Row As DataRow, ByVal ColumnName As String, ByVal oBusinessObject As BusinessObject, ByVal Subsystem As String, ByVal Type As String)
+    Public Sub New(ByVal Row As DataRow, ByVal ColumnName As String, ByVal oBusinessObject As BusinessObject)
         MyBase.New(Row, ColumnName)
         Me._BusinessObject = oBusinessObject
 
