@@ -183,7 +183,7 @@ Namespace Enumerations
     Portfolio = List
     Prime = Value
     Primitive = Value
-    [Property] = Value
+    [Property] = Code
     PseudoEnum = Code
     ReadOnly_List = List
     ReadOnlyCodeRef = Code
