@@ -20177,3 +20177,14 @@ $$;
 CREATE FUNCTION usp_NTS_NOTIFICATION_GET_CLEANUP_PROCS() RETURNS TABLE (NAME citext) LANGUAGE sql STABLE AS $$
   SELECT proname::citext FROM pg_proc WHERE proname ILIKE 'usp\_nts\_cleanup\_%' ORDER BY 1
 $$;
+
+-- The SQL Server data types the user tables of application setup (MetadataTable) are created with.
+CREATE DOMAIN datetime AS timestamp;
+CREATE DOMAIN USER_ID AS citext;
+CREATE DOMAIN CONCURRENCY_ID AS bigint;
+-- Stands in for SQL Server's systypes (DatabaseDataTypes lists it): the base types and the domains,
+-- a domain's xtype being the type it is based on; precision and scale are not kept per type here.
+CREATE VIEW systypes AS
+  SELECT typname::citext AS name, oid::bigint AS xusertype, (CASE typtype WHEN 'd' THEN typbasetype ELSE oid END)::bigint AS xtype,
+    NULL::integer AS prec, NULL::integer AS scale
+  FROM pg_type WHERE typtype IN ('b', 'd') AND typcategory <> 'A' AND typnamespace IN ('pg_catalog'::regnamespace, 'public'::regnamespace);

@@ -544,3 +544,10 @@ INSERT INTO trs_user_setup (application, org_id, org_unit_id, setup_code, descri
   ('H3RPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'Monthly renewals', 3, 'Y', 'Y', 'H3Q', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_user_parameter (application, org_id, org_unit_id, setup_code, parameter_name, default_value, prompt_flag, addoper) VALUES
   ('H3RPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'REGION', 'WEST', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Metadata (h3): the control types of a user table's columns.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('META', 'Metadata', 'Y', 'N', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('META', 'CONTROLTYPE', 'Control type', 'Y', 'Y', 'TEXTBOX', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('META', 'CONTROLTYPE', 'TEXTBOX', 'Text box', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
