@@ -33,7 +33,7 @@ Namespace Enumerations
     BaseObjects = OneToOne
     BaseToLookup = OneToOne
     Bidirectional = OneToOne
-    Child = OneToMany
+    Child = OneToOne
     ChildObject = OneToMany
     ChildOfParent = OneToOne
     ChildParent = OneToOne
