@@ -6,6 +6,10 @@ Imports CALNENIX.Messaging.Delivery
 Imports CALNENIX.Server.DataAccess
 Imports CALNENIX.SqlObjects
 
+' The tests share one started API and its caches, as one process of the program does: they run one
+' at a time, so one test's cache clearing or open batch doesn't reach another's.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Namespace Core
   ''' <summary>
   ''' The data layer under Global: the SQL and values a SelectRequest carries, the SQL Server to

@@ -518,7 +518,7 @@ Namespace MetaDataInfo
                 ' to one table name under one submitted state, not to the table name alone.
                 .Relationship.Add(New RelationshipPair("TableName", "TableName", True, ValuePropogationFlags.InsertAllowed))
                 .Relationship.Add(New RelationshipPair("SubmittedFlag", "SubmittedFlag", True, ValuePropogationFlags.InsertAllowed))
-                .Relationship.RelationshipType = RelationshipTypeEnum.Child
+                .Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
                 .AccessModifier = AccessModifiers.Read
             End With
             pi.Add(l)
