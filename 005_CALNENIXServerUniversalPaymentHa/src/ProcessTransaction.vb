@@ -321,6 +321,7 @@ Public Class ProcessTransaction
         ElseIf oRequest.TransactionType = "CREDIT" Then
             oHandler.CaptureReference = oRequest.CaptureReference
         ElseIf oRequest.TransactionType = "MANUAL-AUTH" Then
+            oHandler.AuthReference = oRequest.AuthReference
             oHandler.VerbalAuthorizationCode = oRequest.VerbalAuthorizationCode
         ElseIf oRequest.TransactionType = "RECURRING-BILLING" Then
             oHandler.Action = oRequest.Action
