@@ -2,7 +2,7 @@
 Namespace CALNENIX.Stubs
   ''' <summary>
   ''' The stand-in gateway's answer. Reason is APPROVED, MERCHANT, AMOUNT, OPERATION, PAYMENT,
-  ''' REFERENCE, CARD-NUMBER, EXPIRY or LIMIT; AuthCode is set on approval.
+  ''' REFERENCE, CARD-NUMBER, EXPIRY, ACCOUNT or LIMIT; AuthCode is set on approval.
   ''' </summary>
   Public Class GatewayReply
     Public Property Outcome As GatewayOutcome

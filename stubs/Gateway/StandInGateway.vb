@@ -6,11 +6,13 @@ Namespace CALNENIX.Stubs
   ''' error when no merchant is given, the amount is negative or zero where money moves (CAPTURE,
   ''' SALE, CREDIT, RECURRING, ECHECK), the operation is unknown, or neither card, reference nor
   ''' bank account is given; declined when the reference is unknown, the card number fails the
-  ''' Luhn check, the expiry is missing, invalid or past, or the amount is over AmountLimit
-  ''' (10,000.00); approved otherwise.
-  ''' Every answer carries a new reference. The references of approved transactions are kept (for
-  ''' this process) so that later captures, voids, credits, inquiries and token or profile charges
-  ''' can name them.
+  ''' Luhn check, the expiry is missing, invalid or past, the bank account's routing number (its
+  ''' first nine digits) fails the ABA check, or the amount is over AmountLimit (10,000.00);
+  ''' approved otherwise.
+  ''' Every answer carries a new reference, but an approved inquiry answers with the transaction
+  ''' it names and that transaction's authorization code. The references of approved
+  ''' transactions are kept (for this process) so that later captures, voids, credits, inquiries
+  ''' and token or profile charges can name them.
   ''' </summary>
   Public NotInheritable Class StandInGateway
     Public Const AmountLimit As Decimal = 10000D
@@ -30,7 +32,8 @@ Namespace CALNENIX.Stubs
         reply.Reference = CStr(_lastReference)
         Decide(request, reply)
         If reply.Outcome = GatewayOutcome.Approved Then
-          reply.AuthCode = (_lastReference Mod 1000000).ToString("000000")
+          If request.Operation = "INQUIRY" Then reply.Reference = request.Reference
+          reply.AuthCode = (CLng(reply.Reference) Mod 1000000).ToString("000000")
           Approved.Add(reply.Reference)
         End If
       End SyncLock
@@ -53,6 +56,8 @@ Namespace CALNENIX.Stubs
         Answer(reply, GatewayOutcome.Declined, "CARD-NUMBER", "The card number is not valid.")
       ElseIf Not String.IsNullOrEmpty(request.CardNumber) AndAlso Not IsCurrent(request.ExpiryMonth, request.ExpiryYear) Then
         Answer(reply, GatewayOutcome.Declined, "EXPIRY", "The card has expired or its expiry date is not valid.")
+      ElseIf Not String.IsNullOrEmpty(request.BankAccount) AndAlso Not IsRoutingNumber(request.BankAccount) Then
+        Answer(reply, GatewayOutcome.Declined, "ACCOUNT", "The bank routing number is not valid.")
       ElseIf request.Amount > AmountLimit Then
         Answer(reply, GatewayOutcome.Declined, "LIMIT", "The amount is over the limit of " & AmountLimit.ToString("N2") & ".")
       Else
@@ -74,6 +79,16 @@ Namespace CALNENIX.Stubs
         Dim digit As Integer = AscW(number(number.Length - 1 - i)) - AscW("0"c)
         If i Mod 2 = 1 Then digit = If(digit * 2 > 9, digit * 2 - 9, digit * 2)
         sum += digit
+      Next
+      Return sum Mod 10 = 0
+    End Function
+
+    ''' <summary>The ABA check of a routing number, the account's first nine digits: "011000015" passes, "011000016" fails.</summary>
+    Public Shared Function IsRoutingNumber(account As String) As Boolean
+      If account.Length < 9 OrElse Not account.Take(9).All(AddressOf Char.IsDigit) Then Return False
+      Dim sum As Integer = 0
+      For i As Integer = 0 To 8
+        sum += (AscW(account(i)) - AscW("0"c)) * {3, 7, 1}(i Mod 3)
       Next
       Return sum Mod 10 = 0
     End Function

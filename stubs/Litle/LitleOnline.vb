@@ -6,14 +6,14 @@ Imports CALNENIX.Stubs
 
 Namespace Litle.Sdk
   ''' <summary>
-  ''' Response codes: 000 approved; D01 card number not valid, D02 card expired, D03 over the
-  ''' amount limit, D04 unknown reference or token (declines); E01 no merchant, E02 amount not
-  ''' positive, E03 unknown transaction, E04 no payment method (errors). VantivResponse.xml beside
-  ''' the program describes each code.
+  ''' Response codes: 000 approved; D01 card number not valid, D02 card expired, D03 over the amount
+  ''' limit, D04 unknown reference or token, D05 routing number not valid (declines); E01 no
+  ''' merchant, E02 amount not positive, E03 unknown transaction, E04 no payment method (errors).
+  ''' VantivResponse.xml beside the program describes each code.
   ''' </summary>
   Public Class LitleOnline
     Private Shared ReadOnly Codes As New Dictionary(Of String, String) From {
-      {"APPROVED", "000"}, {"CARD-NUMBER", "D01"}, {"EXPIRY", "D02"}, {"LIMIT", "D03"}, {"REFERENCE", "D04"},
+      {"APPROVED", "000"}, {"CARD-NUMBER", "D01"}, {"EXPIRY", "D02"}, {"LIMIT", "D03"}, {"REFERENCE", "D04"}, {"ACCOUNT", "D05"},
       {"MERCHANT", "E01"}, {"AMOUNT", "E02"}, {"OPERATION", "E03"}, {"PAYMENT", "E04"}}
 
     Private ReadOnly _config As IDictionary

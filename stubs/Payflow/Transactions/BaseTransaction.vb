@@ -8,13 +8,13 @@ Imports PayPal.Payments.DataObjects
 Namespace PayPal.Payments.Transactions
   ''' <summary>
   ''' A transaction to submit. Results: 0 approved; 101 card number not valid, 102 card expired or
-  ''' expiry not valid, 103 over the amount limit, 104 unknown reference (declines); 201 no
-  ''' merchant, 202 amount not positive, 203 unknown transaction, 204 no payment method (errors).
-  ''' VeriSignError.xml beside the program describes each result.
+  ''' expiry not valid, 103 over the amount limit, 104 unknown reference, 105 routing number not
+  ''' valid (declines); 201 no merchant, 202 amount not positive, 203 unknown transaction, 204 no
+  ''' payment method (errors). VeriSignError.xml beside the program describes each result.
   ''' </summary>
   Public Class BaseTransaction
     Private Shared ReadOnly Results As New Dictionary(Of String, Integer) From {
-      {"APPROVED", 0}, {"CARD-NUMBER", 101}, {"EXPIRY", 102}, {"LIMIT", 103}, {"REFERENCE", 104},
+      {"APPROVED", 0}, {"CARD-NUMBER", 101}, {"EXPIRY", 102}, {"LIMIT", 103}, {"REFERENCE", 104}, {"ACCOUNT", 105},
       {"MERCHANT", 201}, {"AMOUNT", 202}, {"OPERATION", 203}, {"PAYMENT", 204}}
 
     Private ReadOnly _operation As String
