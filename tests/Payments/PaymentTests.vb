@@ -120,5 +120,123 @@ Namespace Payments
       Dim voided As Response = Send(void)
       Assert.True(voided.TransactionStatus = "SUCCESS", voided.AuthorizationLog)
     End Sub
+
+    ''' <summary>
+    ''' A sale authorized by phone: the verbal code and the authorization it follows. (Vantiv's
+    ''' handler does nothing for a manual authorization.)
+    ''' </summary>
+    <Theory>
+    <InlineData("CYBERSOURCE")>
+    <InlineData("VERISIGN")>
+    Public Sub ManualAuthorizationChargesByTheVerbalCode(handler As String)
+      ' CyberSource's handler charges the authorization named, VeriSign's the card.
+      For Each card As String In {GoodCard, BadCard}
+        Dim manual As ManualAuthorizationRequest = Request(Of ManualAuthorizationRequest)(handler, card)
+        manual.AuthReference = If(card = GoodCard, Send(Request(Of AuthorizationRequest)(handler, card)).TransactionReference, "1")
+        manual.VerbalAuthorizationCode = "V12345"
+        Dim charged As Response = Send(manual)
+        Assert.True(charged.TransactionStatus = If(card = GoodCard, "SUCCESS", "FAILED"), charged.AuthorizationLog)
+      Next
+    End Sub
+
+    ''' <summary>A monthly billing profile is added for a good card only (VeriSign's handler alone bills).</summary>
+    <Fact>
+    Public Sub RecurringBillingAddsAProfileForAGoodCard()
+      For Each card As String In {GoodCard, BadCard}
+        Dim recurring As RecurringBillingRequest = Request(Of RecurringBillingRequest)("VERISIGN", card)
+        recurring.Action = "A"
+        recurring.ProfileName = "Dues"
+        recurring.InstallmentBeginDate = Today.AddMonths(1)
+        recurring.PayPeriod = "MONT"
+        recurring.Term = 12
+        Dim added As Response = Send(recurring)
+        Assert.True(added.TransactionStatus = If(card = GoodCard, "SUCCESS", "FAILED"), added.AuthorizationLog)
+        Assert.False(String.IsNullOrEmpty(added.TransactionReference))
+      Next
+    End Sub
+
+    ''' <summary>
+    ''' A customer profile is made for a good card and refused for a bad one; a reference
+    ''' transaction charges the profile by the reference the profile request returned, and is
+    ''' declined for a profile the gateway doesn't know.
+    ''' </summary>
+    <Theory>
+    <InlineData("VANTIV")>
+    <InlineData("CYBERSOURCE")>
+    <InlineData("VERISIGN")>
+    Public Sub CustomerProfileIsChargedByReferenceTransaction(handler As String)
+      Dim made As Response = Nothing
+      For Each card As String In {BadCard, GoodCard}
+        Dim profile As CustomerProfileRequest = Request(Of CustomerProfileRequest)(handler, card)
+        profile.CardType = "VI"
+        made = Send(profile)
+        Assert.True(made.TransactionStatus = If(card = GoodCard, "SUCCESS", "FAILED"), made.AuthorizationLog)
+      Next
+
+      For Each profileId As String In {made.TransactionReference, "1"}
+        Dim charge As ReferenceTransactionRequest = Request(Of ReferenceTransactionRequest)(handler)
+        charge.ProfileID = profileId
+        charge.CreditCardExpMonth = "12"
+        charge.CreditCardExpYear = CStr(Today.Year + 2)
+        Dim charged As Response = Send(charge)
+        Assert.True(charged.TransactionStatus = If(profileId = "1", "FAILED", "SUCCESS"), charged.AuthorizationLog)
+      Next
+    End Sub
+
+    ''' <summary>An inquiry names an earlier authorization and reports it; an unknown one is not found (VeriSign only).</summary>
+    <Fact>
+    Public Sub InquiryReportsAnEarlierAuthorization()
+      Dim auth As Response = Send(Request(Of AuthorizationRequest)("VERISIGN", GoodCard))
+      Dim inquiry As InquireRequest = Request(Of InquireRequest)("VERISIGN")
+      inquiry.OriginalTransactionReference = auth.TransactionReference
+      Dim found As Response = Send(inquiry)
+      Assert.True(found.TransactionStatus = "SUCCESS", found.AuthorizationLog)
+      Assert.Equal(auth.TransactionReference, found.TransactionReference)
+      Assert.Equal(auth.AuthorizationCode, found.AuthorizationCode)
+
+      inquiry = Request(Of InquireRequest)("VERISIGN")
+      inquiry.OriginalTransactionReference = "1"
+      Dim unknown As Response = Send(inquiry)
+      Assert.NotEqual("SUCCESS", unknown.TransactionStatus)
+      Assert.Contains("is unknown", unknown.ResponseMessage)
+    End Sub
+
+    ''' <summary>An eCheck debits an account with a valid routing number and is declined for an invalid one.</summary>
+    <Theory>
+    <InlineData("VANTIV")>
+    <InlineData("VERISIGN")>
+    Public Sub ECheckDebitsAValidAccount(handler As String)
+      For Each routing As String In {"011000015", "011000016"}
+        Dim check As eCheckAuthorizationRequest = Request(Of eCheckAuthorizationRequest)(handler)
+        check.RoutingNumber = routing
+        check.AccountNumber = "123456789"
+        check.CheckType = "P"
+        check.CheckNumber = "1001"
+        check.DriverLicenseNumber = "D1234567"
+        check.DriverLicenseStateCode = "MA"
+        check.CustomerPhone = "617-555-0100"
+        Dim debited As Response = Send(check)
+        If routing = "011000015" Then
+          Assert.True(debited.TransactionStatus = "SUCCESS", debited.AuthorizationLog)
+        Else
+          Assert.NotEqual("SUCCESS", debited.TransactionStatus)
+          Assert.False(String.IsNullOrEmpty(debited.ResponseMessage), debited.AuthorizationLog)
+        End If
+      Next
+    End Sub
+
+    ''' <summary>A card is verified without a charge: a good card passes, a bad one is declined.</summary>
+    <Theory>
+    <InlineData("VANTIV")>
+    <InlineData("CYBERSOURCE")>
+    <InlineData("VERISIGN")>
+    Public Sub AccountVerificationPassesAGoodCard(handler As String)
+      For Each card As String In {GoodCard, BadCard}
+        Dim verify As AccountVerificationRequest = Request(Of AccountVerificationRequest)(handler, card)
+        verify.TransactionAmount = 0
+        Dim verified As Response = Send(verify)
+        Assert.True(verified.TransactionStatus = If(card = GoodCard, "SUCCESS", "FAILED"), verified.AuthorizationLog)
+      Next
+    End Sub
   End Class
 End Namespace
