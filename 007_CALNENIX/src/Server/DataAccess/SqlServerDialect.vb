@@ -6,9 +6,10 @@ Namespace Server.DataAccess
   ''' literals: [name] becomes name (or "name" when it is no plain identifier), AS 'alias' becomes
   ''' AS "alias", WITH (NOLOCK) and dbo. go, ISNULL, LEN and GETDATE() become COALESCE, LENGTH and
   ''' LOCALTIMESTAMP, INSERT and DELETE get their INTO and FROM, a call of a usp_ procedure (with
-  ''' or without EXEC) becomes SELECT * FROM the function of that name, and the TOP n of the first
-  ''' SELECT becomes LIMIT n. + on strings is PostgreSQL's operator text + text that the
-  ''' processors create.
+  ''' or without EXEC) becomes SELECT * FROM the function of that name, IF EXISTS (…) BEGIN SELECT a
+  ''' END ELSE BEGIN SELECT b END becomes SELECT CASE WHEN EXISTS (…) THEN a ELSE b END, and the
+  ''' TOP n of the first SELECT becomes LIMIT n. + on strings is PostgreSQL's operator text + text
+  ''' that the processors create.
   ''' </summary>
   Public NotInheritable Class SqlServerDialect
     Private Shared ReadOnly Literal As New Regex("'(?:[^']|'')*'")
@@ -25,6 +26,7 @@ Namespace Server.DataAccess
       (New Regex("\bAS\s+'([^']*)'", RegexOptions.IgnoreCase), "AS ""$1"""),
       (New Regex("^\s*INSERT\s+(?!INTO\b)", RegexOptions.IgnoreCase), "INSERT INTO "),
       (New Regex("^\s*DELETE\s+(?!FROM\b)", RegexOptions.IgnoreCase), "DELETE FROM "),
+      (New Regex("^\s*IF\s+((?:NOT\s+)?EXISTS\b.*?)\bBEGIN\s+SELECT\s+(.*?)\s+END\s+ELSE\s+BEGIN\s+SELECT\s+(.*?)\s+END\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "SELECT CASE WHEN $1 THEN $2 ELSE $3 END"),
       (New Regex("^\s*(?:EXEC(?:UTE)?\s+)?(?:dbo\.)?(usp_\w+)(?:\s+(.*?))?\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "SELECT * FROM $1($2)")}
     Private Shared ReadOnly Top As New Regex("^(\s*SELECT\s+(?:DISTINCT\s+)?)TOP\s*\(?\s*(\d+)\s*\)?\s*", RegexOptions.IgnoreCase)
 
