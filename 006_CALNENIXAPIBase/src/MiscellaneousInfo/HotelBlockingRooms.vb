@@ -53,6 +53,7 @@ Public Class HotelBlockingRooms
                         roomDate = roomDate.AddDays(1)
 
                         newroom = Me.CreateNew
+                        Me.Add(newroom)
                         newroom.ProductId = .ProductId
                         newroom.FacilityMasterCustomer = .FacilityMasterCustomer
                         newroom.FacilitySubCustomer = .FacilitySubCustomer
@@ -65,7 +66,6 @@ Public Class HotelBlockingRooms
                         newroom.RoomTypeCode = .RoomTypeCode
 
                         Add = True
-                        Me.Add(newroom)
                     Next
                 End If
 
