@@ -508,3 +508,19 @@ INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address
 -- The text of the expired-card issue (CCP 10), which pre-validation reports.
 INSERT INTO app_message_text (subsystem, message_id, language, message_text, addoper) VALUES
   ('CCP', 10, 'EN-US', 'The credit card has expired or its expiration date is not valid.', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Miscellaneous (h4): hotel blocking; a meeting held from 2030-06-10, a hotel (facility) whose
+-- contact is its own customer record, its KING room type, and the block types of meetings.
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
+  (94100, 'CALNENIX', 'CALNENIX', 'HBMTG', 'HBMTG', 'Summit', 'Annual summit', 'MTG', 'M', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
+INSERT INTO mtg_product (product_id, start_date, end_date, addoper) VALUES
+  (94100, TIMESTAMP '2030-06-10 09:00', TIMESTAMP '2030-06-12 17:00', 'ADMIN');
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
+  ('HB0000000001', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Harbor Hotel', 'Harbor Hotel', 'HARBOR HOTEL', 'COMPANY', 'ACTIVE', 'ADMIN');
+INSERT INTO cus_facility (facility_mast_cust, facility_sub_cust, contact_mast_cust, contact_sub_cust, hotel_rooms, active_flag, addoper) VALUES
+  ('HB0000000001', 0, 'HB0000000001', 0, 300, 'Y', 'ADMIN');
+INSERT INTO cus_facility_hotel_room_type (facility_mast_cust, facility_sub_cust, hotel_room_type, descr, addoper) VALUES
+  ('HB0000000001', 0, 'KING', 'King room', 'ADMIN');
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MTG', 'MTG_BLOCK_TYPE', 'Block type', 'Y', 'Y', 'GROUP', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MTG', 'MTG_BLOCK_TYPE', 'GROUP', 'Group block', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
