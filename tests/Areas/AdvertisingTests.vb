@@ -35,7 +35,7 @@ Namespace Areas
       contract.FrequencyCommitment = 1D
       Assert.Equal(6D, contract.FrequencyCommitment)
       Assert.Equal(New Date(Date.Today.Year, 12, 31), contract.ExpirationDate)
-      Assert.True(contracts.Save(), ProductTests.Issues(contract))
+      Assert.True(contracts.Save(), AccountingTests.Issues(contract))
 
       Dim found As IAdvertisingContracts = NewContracts()
       found.Filter.Add("ContractId", CStr(contract.ContractId))

@@ -15,10 +15,6 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function NewProducts() As IProducts
-      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ProductInfo, "Products"), IProducts)
-    End Function
-
     ''' <summary>A new exhibition product of the XBT subsystem (its own parent).</summary>
     Private Shared Function AddExhibition(products As IProducts) As IProduct
       Dim exhibition As IProduct = products.AddNew()
@@ -32,7 +28,7 @@ Namespace Areas
 
     <Fact>
     Public Sub ExhibitionBoothIsSavedWithItsSize()
-      Dim products As IProducts = NewProducts()
+      Dim products As IProducts = ProductTests.NewProducts()
       Dim exhibition As IProduct = AddExhibition(products)
       Assert.Equal("EXHIBITION", exhibition.ProductTypeCodeString)
       With exhibition.ExhibitionProduct
@@ -42,7 +38,7 @@ Namespace Areas
         .LastRegistrationDate = Date.Today.AddDays(80)
         .LastRefundDate = Date.Today.AddDays(70)
       End With
-      Assert.True(products.Save(), ProductTests.Issues(exhibition) & " " & ProductTests.Issues(exhibition.ExhibitionProduct))
+      Assert.True(products.Save(), AccountingTests.Issues(exhibition) & " " & AccountingTests.Issues(exhibition.ExhibitionProduct))
 
       ' A booth product under the exhibition takes the exhibition's dates; its accounts are not copied.
       Dim boothProduct As IProduct = products.AddNew()
@@ -66,7 +62,7 @@ Namespace Areas
       booth.SquareUnits = 0D
       Assert.Contains("BoothSizeCanNotBeZeroIssue", booth.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name))
       booth.SquareUnits = 175D
-      Assert.True(products.Save(), ProductTests.Issues(booth) & " " & ProductTests.Issues(boothProduct))
+      Assert.True(products.Save(), AccountingTests.Issues(booth) & " " & AccountingTests.Issues(boothProduct))
 
       Dim booths As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ExhibitionInfo, "ExhibitionProductBooths")
       booths.Filter.Add("ProductId", CStr(exhibition.ProductId))

@@ -30,7 +30,7 @@ Namespace Areas
       product.ShortName = "Stock item"
       product.InventoryProduct.CogsAccount = New Code("5100")
       product.InventoryProduct.InventoryAccount = New Code("1300")
-      Assert.True(products.Save(), ProductTests.Issues(product))
+      Assert.True(products.Save(), AccountingTests.Issues(product))
       Dim found As IProducts = CType(Collection(NamespaceEnum.ProductInfo, "Products"), IProducts)
       found.Filter.Add("ProductCode", code)
       found.Fill()
@@ -42,8 +42,8 @@ Namespace Areas
       Dim product As IProduct = NewInventoryProduct()
       Dim inventory As IInventoryProduct = product.InventoryProduct
       Assert.True(inventory.InventoriedFlag)
-      Assert.True(inventory.ReceiveInventory("MAIN", "A1", Date.Today, 12, 2.5D), ProductTests.Issues(inventory))
-      Assert.True(CType(product.Container, IBusinessObjectCollection).Save(), ProductTests.Issues(inventory))
+      Assert.True(inventory.ReceiveInventory("MAIN", "A1", Date.Today, 12, 2.5D), AccountingTests.Issues(inventory))
+      Assert.True(CType(product.Container, IBusinessObjectCollection).Save(), AccountingTests.Issues(inventory))
 
       Dim details As IBusinessObjectCollection = Collection(NamespaceEnum.InventoriedProductInfo, "InventoryProductDetails")
       details.Filter.Add("ProductId", CStr(product.ProductId))
@@ -80,8 +80,8 @@ Namespace Areas
       Assert.False(inventory.AdjustInventory("MAIN", "A1", Date.Today, -21, "DAMAGED"))
       Assert.Equal({"OnShelfQuantityMustNotBeNegativeInfo"}, IssueKinds(inventory))
       inventory.ValidationIssues.RemoveAll()
-      Assert.True(inventory.AdjustInventory("MAIN", "A1", Date.Today, -5, "DAMAGED"), ProductTests.Issues(inventory))
-      Assert.True(CType(product.Container, IBusinessObjectCollection).Save(), ProductTests.Issues(inventory))
+      Assert.True(inventory.AdjustInventory("MAIN", "A1", Date.Today, -5, "DAMAGED"), AccountingTests.Issues(inventory))
+      Assert.True(CType(product.Container, IBusinessObjectCollection).Save(), AccountingTests.Issues(inventory))
       Assert.Equal(15L, inventory.GetCurrentTotalInventoryQuantity())
 
       Assert.False(inventory.ReceiveInventory("MAIN", "Z9", Date.Today, 0, 1D))

@@ -15,10 +15,6 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function NewProducts() As IProducts
-      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ProductInfo, "Products"), IProducts)
-    End Function
-
     ''' <summary>A new meeting product under the given parent code (its own code when Nothing).</summary>
     Private Shared Function AddMeeting(products As IProducts, Optional parent As String = Nothing) As IProduct
       Dim product As IProduct = products.AddNew()
@@ -36,7 +32,7 @@ Namespace Areas
 
     <Fact>
     Public Sub MeetingIsSavedWithItsDatesAndCapacity()
-      Dim products As IProducts = NewProducts()
+      Dim products As IProducts = ProductTests.NewProducts()
       Dim product As IProduct = AddMeeting(products)
       Dim code As String = product.ProductCode
       Assert.Equal("M", product.ProductTypeCodeString)
@@ -44,9 +40,9 @@ Namespace Areas
       meeting.StartDate = Date.Today.AddDays(60).AddHours(9)
       meeting.EndDate = Date.Today.AddDays(62).AddHours(17)
       meeting.Capacity = 200
-      Assert.True(products.Save(), ProductTests.Issues(product) & " " & ProductTests.Issues(meeting))
+      Assert.True(products.Save(), AccountingTests.Issues(product) & " " & AccountingTests.Issues(meeting))
 
-      Dim found As IProducts = NewProducts()
+      Dim found As IProducts = ProductTests.NewProducts()
       found.Filter.Add("ProductCode", code)
       found.Fill()
       Dim saved As IMeetingProduct = found(0).MeetingProduct
@@ -59,12 +55,12 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub MeetingTypesAndParentsAreChecked()
-      Dim topSession As IProduct = AddMeeting(NewProducts())
+      Dim topSession As IProduct = AddMeeting(ProductTests.NewProducts())
       topSession.ProductTypeCode = topSession.ProductTypeCode.List("S").ToCodeObject()
       topSession.Validate()
       Assert.Contains("InvalidMeetingProductTypeIssue", IssueKinds(topSession))
 
-      Dim orphan As IProduct = AddMeeting(NewProducts(), "NOMEETING")
+      Dim orphan As IProduct = AddMeeting(ProductTests.NewProducts(), "NOMEETING")
       orphan.ProductTypeCode = orphan.ProductTypeCode.List("S").ToCodeObject()
       orphan.Validate()
       Assert.Equal({"XBTParentProductIssues"}, IssueKinds(orphan))

@@ -50,10 +50,6 @@ Namespace Areas
       Return line
     End Function
 
-    Private Shared Function Issues(order As IOrderMaster) As String
-      Return String.Join(" | ", order.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name & ": " & i.Message))
-    End Function
-
     ''' <summary>
     ''' The job: the line ships to the order's customer, is priced from the product's rate, shipped
     ''' at once (the book is not kept in stock), invoiced on save with its due date 30 days on (the
@@ -65,8 +61,8 @@ Namespace Areas
       Dim orders As IOrderMasters = NewOrders()
       Dim order As IOrderMaster = NewOrder(orders, Handbook, 2)
       order.Validate()
-      Assert.True(order.ValidationIssues.Count = 0, Issues(order))
-      Assert.True(orders.Save(), Issues(order))
+      Assert.True(order.ValidationIssues.Count = 0, AccountingTests.Issues(order))
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
 
       Dim found As IOrderMasters = NewOrders()
       found.Fill(order.OrderNumber)
@@ -119,7 +115,7 @@ Namespace Areas
     Public Sub ProductIsRefusedWithItsReason()
       Dim web As IOrderMaster = NewOrder(NewOrders(), Handbook, 1, "WEB")
       Assert.True(web.Details(0).IsLineDirty)
-      Assert.Contains("Default rate code not available", Issues(web))
+      Assert.Contains("Default rate code not available", AccountingTests.Issues(web))
 
       Dim order As IOrderMaster = NewOrder(NewOrders(), Workbook, 1)
       order.Validate()
@@ -128,7 +124,7 @@ Namespace Areas
       Assert.EndsWith("BOOK-Handbook", missing.Message)
       AddLine(order, Handbook, 1)
       order.Validate()
-      Assert.True(order.ValidationIssues.Count = 0, Issues(order))
+      Assert.True(order.ValidationIssues.Count = 0, AccountingTests.Issues(order))
     End Sub
 
     ''' <summary>

@@ -14,13 +14,8 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function NewProducts() As IProducts
+    Friend Shared Function NewProducts() As IProducts
       Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ProductInfo, "Products"), IProducts)
-    End Function
-
-    ''' <summary>The messages of an object's validation issues, for an assertion's message.</summary>
-    Friend Shared Function Issues(item As IBusinessObject) As String
-      Return String.Join(" | ", item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message))
     End Function
 
     ''' <summary>
@@ -55,7 +50,7 @@ Namespace Areas
       Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
       Assert.True(rate.DefaultRateFlag)
       rate.PricingList.CreateNewPrice(Date.Today).Price = 25D
-      Assert.True(products.Save(), Issues(product))
+      Assert.True(products.Save(), AccountingTests.Issues(product))
 
       Dim found As IProduct = Find(product.ProductCode)
       Assert.Equal("Test product", found.ShortName)
@@ -72,9 +67,9 @@ Namespace Areas
       Dim product As IProduct = AddProduct(products)
       Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
       rate.PricingList.CreateNewPrice(Date.Today).Price = 25D
-      Assert.True(products.Save(), Issues(product))
+      Assert.True(products.Save(), AccountingTests.Issues(product))
       rate.PricingList.CreateNewPrice(Date.Today.AddDays(30)).Price = 30D
-      Assert.True(products.Save(), Issues(product))
+      Assert.True(products.Save(), AccountingTests.Issues(product))
 
       Dim prices As IProductPricingList = Find(product.ProductCode).PricingList
       Dim first As IProductPricing = prices.GetPrice("LIST", "STD", Date.Today.AddDays(29))

@@ -29,7 +29,7 @@ Namespace Areas
       profile.SubCustomerId = 0
       profile.StandardHonorarium = 500D
       profile.AllowRecordFlag = True
-      Assert.True(speakers.Save(), ProductTests.Issues(profile))
+      Assert.True(speakers.Save(), AccountingTests.Issues(profile))
 
       Dim appearances As ISpeakerAppearances = CType(Collection("SpeakerAppearances"), ISpeakerAppearances)
       Dim appearance As ISpeakerAppearance = appearances.AddNew()
@@ -39,7 +39,7 @@ Namespace Areas
       appearance.GroupEvent = "Annual meeting"
       appearance.Location = "Hall A"
       appearance.Title = "Keynote " & Guid.NewGuid().ToString("N")
-      Assert.True(appearances.Save(), ProductTests.Issues(appearance))
+      Assert.True(appearances.Save(), AccountingTests.Issues(appearance))
 
       Dim found As ISpeakerAppearances = CType(Collection("SpeakerAppearances"), ISpeakerAppearances)
       found.Filter.Add("Title", appearance.Title)

@@ -15,10 +15,6 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function NewProducts() As IProducts
-      Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ProductInfo, "Products"), IProducts)
-    End Function
-
     ''' <summary>
     ''' A new subscription product fulfilled by issue, with issues on 1 January and 1 February
     ''' 2031, mailed five days before.
@@ -40,13 +36,13 @@ Namespace Areas
 
     <Fact>
     Public Sub SubscriptionIsSavedWithItsIssuesAndASupplement()
-      Dim products As IProducts = NewProducts()
+      Dim products As IProducts = ProductTests.NewProducts()
       Dim product As IProduct = AddSubscription(products)
       Dim supplement As ISubscriptionIssue = product.SubscriptionProduct.Issues.CreateSupplement(1, New Date(2031, 1, 15))
       Assert.Equal("Supplement 1 for Issue 1", supplement.Description)
-      Assert.True(products.Save(), ProductTests.Issues(product))
+      Assert.True(products.Save(), AccountingTests.Issues(product))
 
-      Dim found As IProducts = NewProducts()
+      Dim found As IProducts = ProductTests.NewProducts()
       found.Filter.Add("ProductCode", product.ProductCode)
       found.Fill()
       Dim saved As ISubscriptionProduct = found(0).SubscriptionProduct
@@ -63,7 +59,7 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub SupplementsVolumesAndQuantitiesAreChecked()
-      Dim issues As ISubscriptionIssues = AddSubscription(NewProducts()).SubscriptionProduct.Issues
+      Dim issues As ISubscriptionIssues = AddSubscription(ProductTests.NewProducts()).SubscriptionProduct.Issues
       Assert.Null(issues.CreateSupplement(9, New Date(2031, 1, 15)))
       Assert.Null(issues.CreateSupplement(1, New Date(2030, 12, 31)))
       Assert.Null(issues.CreateSupplement(1, New Date(2031, 2, 1)))
