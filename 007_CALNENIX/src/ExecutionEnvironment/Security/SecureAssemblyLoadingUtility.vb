@@ -11,7 +11,6 @@ Namespace ExecutionEnvironment.Security
     Public Shared Property SecureAssemblyLoadingStrategy As ISecureAssemblyLoadingStrategy
 
     Public Shared Function LoadAssembly(path As String) As [Assembly]
-      If SecureAssemblyLoadingStrategy Is Nothing Then Throw New InvalidOperationException("No secure assembly loading strategy is set.")
       Return SecureAssemblyLoadingStrategy.LoadAssembly(path)
     End Function
   End Class

@@ -27,7 +27,7 @@ Namespace Messaging.Delivery
           Catch ex As Exception
             provider.Failure = ex
           End Try
-          If responseHandler IsNot Nothing Then responseHandler.HandleResponse(message, provider)
+          responseHandler.HandleResponse(message, provider)
         End Sub)
     End Function
 

@@ -27,7 +27,6 @@ Namespace Messaging.Dispatching
     ''' Hands the message to its processor and returns the response.
     ''' </summary>
     Public Function Dispatch(message As IMessage) As IMessage
-      If message Is Nothing Then Throw New ArgumentNullException("message")
       Dim processor As ISynchronousMessageProcessor = Nothing
       SyncLock _Processors
         _Processors.TryGetValue(message.GetType().FullName, processor)

@@ -24,12 +24,7 @@ Namespace Client.Implementation.Security.Authentication
     ''' A token for the seat the context's seat information provider gives now.
     ''' </summary>
     Public Function GetNetworkAccessToken() As Object Implements INetworkAccessTokenStorage.GetNetworkAccessToken
-      Dim provider As ISeatInformationProvider = Nothing
-      Dim value As Object = Nothing
-      If _Context.Contexts.TryGetValue("ISeatInformationProvider", value) Then provider = CType(value, ISeatInformationProvider)
-      If provider Is Nothing Then provider = GlobalSeatInformationProviderContainer.SeatInformationProvider
-      If provider Is Nothing Then Throw New InvalidOperationException("No seat information provider is set.")
-      Return New MilerelUserToken(provider.GetSeatInformation())
+      Return New MilerelUserToken(CType(_Context.Contexts("ISeatInformationProvider"), ISeatInformationProvider).GetSeatInformation())
     End Function
 
     Public Function ProcessSync(message As IMessage) As IMessage Implements ISynchronousMessageProcessor.ProcessSync
