@@ -1,5 +1,4 @@
 Imports CALNENIX.API.Core
-Imports CALNENIX.MiscellaneousServices
 
 Namespace Server.BusinessMessages.BroadcastingServices
   ''' <summary>
