@@ -38,7 +38,7 @@ Namespace CALNENIX.Stubs
 
     Private ReadOnly _Customers As New Dictionary(Of String, NameValueCollection)
 
-    Public Sub New(Optional port As Integer = 0)
+    Public Sub New(port As Integer)
       MyBase.New(port)
     End Sub
 

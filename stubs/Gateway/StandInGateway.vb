@@ -15,7 +15,7 @@ Namespace CALNENIX.Stubs
   ''' and token or profile charges can name them.
   ''' </summary>
   Public NotInheritable Class StandInGateway
-    Public Const AmountLimit As Decimal = 10000D
+    Private Const AmountLimit As Decimal = 10000D
 
     Private Shared ReadOnly Operations As String() = {"AUTHORIZE", "CAPTURE", "SALE", "CREDIT", "VOID", "INQUIRY", "PROFILE", "RECURRING", "ECHECK"}
     Private Shared ReadOnly MoneyOperations As String() = {"CAPTURE", "SALE", "CREDIT", "RECURRING", "ECHECK"}
@@ -72,7 +72,7 @@ Namespace CALNENIX.Stubs
     End Sub
 
     ''' <summary>The Luhn check digit test: "4111111111111111" passes, "4111111111111112" fails.</summary>
-    Public Shared Function PassesLuhn(number As String) As Boolean
+    Private Shared Function PassesLuhn(number As String) As Boolean
       If number.Length < 12 OrElse Not number.All(AddressOf Char.IsDigit) Then Return False
       Dim sum As Integer = 0
       For i As Integer = 0 To number.Length - 1
@@ -84,7 +84,7 @@ Namespace CALNENIX.Stubs
     End Function
 
     ''' <summary>The ABA check of a routing number, the account's first nine digits: "011000015" passes, "011000016" fails.</summary>
-    Public Shared Function IsRoutingNumber(account As String) As Boolean
+    Private Shared Function IsRoutingNumber(account As String) As Boolean
       If account.Length < 9 OrElse Not account.Take(9).All(AddressOf Char.IsDigit) Then Return False
       Dim sum As Integer = 0
       For i As Integer = 0 To 8
@@ -94,7 +94,7 @@ Namespace CALNENIX.Stubs
     End Function
 
     ''' <summary>True when month (1-12) and year (two or four digits) name this month or a later one.</summary>
-    Public Shared Function IsCurrent(month As String, year As String) As Boolean
+    Private Shared Function IsCurrent(month As String, year As String) As Boolean
       Dim m, y As Integer
       If Not Integer.TryParse(month, m) OrElse Not Integer.TryParse(year, y) OrElse m < 1 OrElse m > 12 Then Return False
       If year.Length <= 2 Then y += 2000

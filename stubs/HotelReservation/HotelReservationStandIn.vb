@@ -16,7 +16,7 @@ Namespace CALNENIX.Stubs
 
     Private ReadOnly _Bridges As New Dictionary(Of String, NameValueCollection)(StringComparer.OrdinalIgnoreCase)
 
-    Public Sub New(Optional port As Integer = 0)
+    Public Sub New(port As Integer)
       MyBase.New(port)
     End Sub
 

@@ -2,16 +2,15 @@
 ' servers (address quality, reporting, hotel reservation) answer on.
 Imports System.Collections.Specialized
 Imports System.Net
-Imports System.Net.Sockets
 Imports System.Text
 Imports System.Threading
 Imports System.Web
 
 Namespace CALNENIX.Stubs
   ''' <summary>
-  ''' Listens on http://localhost:Port/ and http://127.0.0.1:Port/ only. Each request's fields
+  ''' Listens on http://localhost:port/ and http://127.0.0.1:port/ only. Each request's fields
   ''' (query string and form-encoded body together) go to Answer with the request's path; a
-  ''' failure in Answer is answered with status 500 and the message. Port 0 picks a free port.
+  ''' failure in Answer is answered with status 500 and the message.
   ''' </summary>
   Public MustInherit Class StandInHttpService
     Implements IDisposable
@@ -19,16 +18,7 @@ Namespace CALNENIX.Stubs
     Private ReadOnly _Listener As New HttpListener
     Private _Worker As Thread
 
-    Public ReadOnly Property Port As Integer
-
     Protected Sub New(port As Integer)
-      If port = 0 Then
-        Dim probe As New TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        port = CType(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
-      End If
-      Me.Port = port
       _Listener.Prefixes.Add("http://localhost:" & port & "/")
       _Listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
     End Sub

@@ -25,7 +25,7 @@ Namespace CALNENIX.Stubs
     Private ReadOnly _Root As String
     Private ReadOnly _GroupMembers As New Dictionary(Of String, HashSet(Of String))(StringComparer.OrdinalIgnoreCase)
 
-    Public Sub New(repositoryFolder As String, Optional port As Integer = 0)
+    Public Sub New(repositoryFolder As String, port As Integer)
       MyBase.New(port)
       _Root = IO.Path.GetFullPath(repositoryFolder)
       IO.Directory.CreateDirectory(_Root)

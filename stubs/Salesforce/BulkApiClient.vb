@@ -32,7 +32,13 @@ Namespace SFBulkAPIConnector.Connection
         .label = CStr(answer.Element("label")),
         .fields = answer.Elements("fields").Select(Function(f) New Field With {
           .name = CStr(f.Element("name")), .label = CStr(f.Element("label")),
-          .type = Field.ParseType(CStr(f.Element("type"))), .length = If(CType(f.Element("length"), Integer?), 0)}).ToArray()}
+          .type = ParseType(CStr(f.Element("type"))), .length = If(CType(f.Element("length"), Integer?), 0)}).ToArray()}
+    End Function
+
+    ''' <summary>The fieldType of a Salesforce type name; names not listed are anyType.</summary>
+    Private Shared Function ParseType(typeName As String) As fieldType
+      Dim value As fieldType
+      Return If([Enum].TryParse(typeName, True, value), value, fieldType.anyType)
     End Function
 
     ''' <summary>Signs in once, then the data service's URL.</summary>

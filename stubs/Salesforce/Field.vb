@@ -8,11 +8,5 @@ Namespace SFBulkAPIConnector.BulkAPIConnector
     Public Property label As String
     Public Property type As fieldType
     Public Property length As Integer
-
-    ''' <summary>The fieldType of a Salesforce type name; names not listed are anyType.</summary>
-    Public Shared Function ParseType(typeName As String) As fieldType
-      Dim value As fieldType
-      Return If([Enum].TryParse(typeName, True, value), value, fieldType.anyType)
-    End Function
   End Class
 End Namespace

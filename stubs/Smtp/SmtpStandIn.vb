@@ -7,29 +7,20 @@ Imports System.Threading
 
 Namespace CALNENIX.Stubs
   ''' <summary>
-  ''' Listens on 127.0.0.1:Port (0 picks a free port) and speaks the plain SMTP a mail client
-  ''' needs: HELO/EHLO, MAIL FROM, RCPT TO, DATA, RSET, NOOP and QUIT; anything else is answered
-  ''' 502. MAIL needs HELO/EHLO first, RCPT needs MAIL, DATA needs a recipient (503 otherwise).
-  ''' Each accepted message is added to Messages and, when a folder is given, written there as
-  ''' &lt;n&gt;.eml.
+  ''' Listens on 127.0.0.1:port and speaks the plain SMTP a mail client needs: HELO/EHLO, MAIL
+  ''' FROM, RCPT TO, DATA, RSET, NOOP and QUIT; anything else is answered 502. MAIL needs HELO/EHLO
+  ''' first, RCPT needs MAIL, DATA needs a recipient (503 otherwise). Each accepted message is
+  ''' added to Messages.
   ''' </summary>
   Public Class SmtpStandIn
     Implements IDisposable
 
     Private ReadOnly _Listener As TcpListener
-    Private ReadOnly _Folder As String
     Private ReadOnly _Messages As New List(Of ReceivedMail)
 
-    Public Sub New(Optional port As Integer = 0, Optional folder As String = Nothing)
+    Public Sub New(port As Integer)
       _Listener = New TcpListener(IPAddress.Loopback, port)
-      _Folder = folder
     End Sub
-
-    Public ReadOnly Property Port As Integer
-      Get
-        Return CType(_Listener.LocalEndpoint, IPEndPoint).Port
-      End Get
-    End Property
 
     ''' <summary>The messages received so far, oldest first.</summary>
     Public ReadOnly Property Messages As ReceivedMail()
@@ -109,7 +100,9 @@ Namespace CALNENIX.Stubs
                   data.Append(line).Append(vbCrLf)
                 Loop
                 mail.Data = data.ToString()
-                Keep(mail)
+                SyncLock _Messages
+                  _Messages.Add(mail)
+                End SyncLock
                 mail = Nothing
                 writer.WriteLine("250 OK")
               End If
@@ -135,15 +128,5 @@ Namespace CALNENIX.Stubs
       If start < 0 OrElse finish < 0 Then Return line.Substring(line.IndexOf(":"c) + 1).Trim()
       Return line.Substring(start + 1, finish - start - 1)
     End Function
-
-    Private Sub Keep(mail As ReceivedMail)
-      SyncLock _Messages
-        _Messages.Add(mail)
-        If Not String.IsNullOrEmpty(_Folder) Then
-          IO.Directory.CreateDirectory(_Folder)
-          IO.File.WriteAllText(IO.Path.Combine(_Folder, _Messages.Count & ".eml"), mail.Data, Encoding.ASCII)
-        End If
-      End SyncLock
-    End Sub
   End Class
 End Namespace
