@@ -1531,17 +1531,17 @@ TryNewKey:
 		End Function
 
 		''' <summary>
-		''' Method to get values for current property
-		''' </summary>
-		''' <returns>Value to return back to calling context</returns>
-		''' <remarks>Overloaded. Value Property</remarks>
-		''' <summary>
 		''' Gets the value of the property at the given position in the schema
 		''' </summary>
 		Protected Overloads Function Getter(ByVal Index As Integer) As Object
 			Return Me.Getter(Me._Schema.Item(Index))
 		End Function
 
+		''' <summary>
+		''' Method to get values for current property
+		''' </summary>
+		''' <returns>Value to return back to calling context</returns>
+		''' <remarks>Overloaded. Value Property</remarks>
 		Protected Overloads Function Getter(ByVal oProperty As IPropertyInfo) As Object
 			Return Me.Getter(oProperty, False)
 		End Function
