@@ -1,4 +1,4 @@
-Namespace ThirdPartyInterfaces.PersonifyDataServices
+Namespace ThirdPartyInterfaces
   ''' <summary>
   ''' Posts requests to the methods of the remote data service.
   ''' </summary>
