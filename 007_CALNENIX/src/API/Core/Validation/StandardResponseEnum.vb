@@ -53,7 +53,6 @@ Public Enum StandardResponseEnum
     Proceed = 36
     ReactivateContinue = 37
     Rejected = 38
-    RentAnother = 39
     Response3 = 40
     Transfer = 41
     ValueChanged = 42
