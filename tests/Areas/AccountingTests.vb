@@ -17,13 +17,18 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function Collection(name As String) As IBusinessObjectCollection
+    Friend Shared Function Collection(name As String) As IBusinessObjectCollection
       Return [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.AccountingInfo, name)
     End Function
 
     ''' <summary>The issues of a business object, one line each, for an assertion's message.</summary>
     Friend Shared Function Issues(bo As IBusinessObject) As String
       Return String.Join(Environment.NewLine, bo.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name & ": " & i.Message & " " & i.AdditionalKey))
+    End Function
+
+    ''' <summary>The kinds of issue a business object holds, by class name.</summary>
+    Friend Shared Function IssueKinds(bo As IBusinessObject) As String()
+      Return bo.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name).ToArray()
     End Function
 
     Private Shared Function NewBatch() As IARBatch

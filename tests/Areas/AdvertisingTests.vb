@@ -1,7 +1,5 @@
 Imports Xunit
 Imports CALNENIX.API.AdvertisingInfo
-Imports CALNENIX.API.Core
-Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.Enumerations
 
 Namespace Areas
@@ -47,7 +45,7 @@ Namespace Areas
 
       saved.ExpirationDate = saved.EffectiveDate.AddDays(-1)
       Assert.False(found.Save())
-      Assert.Contains("InvalidExpirationDateIssue", saved.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name))
+      Assert.Contains("InvalidExpirationDateIssue", AccountingTests.IssueKinds(saved))
     End Sub
   End Class
 End Namespace

@@ -4,7 +4,6 @@ Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.AccountingInfo
 Imports CALNENIX.API.Base.AccountingInfo
 Imports CALNENIX.API.Base.CreditCardInfo
-Imports CALNENIX.Enumerations
 
 Namespace Areas
   ''' <summary>
@@ -19,13 +18,9 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function Collection(name As String) As IBusinessObjectCollection
-      Return [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.AccountingInfo, name)
-    End Function
-
     ''' <summary>A new batch listing the VISA receipt type, saved and opened for editing.</summary>
     Private Shared Function OpenCardBatch() As IARBatch
-      Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
+      Dim batches As IARBatches = CType(AccountingTests.Collection("ARBatches"), IARBatches)
       Dim batch As IARBatch = batches.AddNew()
       Dim detail As IARBatchDetail = batch.Details.AddNew()
       detail.ReceiptTypeCode = detail.ReceiptTypeCode.List("VISA").ToCodeObject()
@@ -63,9 +58,9 @@ Namespace Areas
     Public Sub CardReceiptIsAuthorizedAndSaved()
       Dim batch As IARBatch = OpenCardBatch()
       Try
-        Dim receipt As IARReceipt = CardReceipt(CType(Collection("ARReceipts"), IARReceipts), "4111111111111111", 25D)
+        Dim receipt As IARReceipt = CardReceipt(CType(AccountingTests.Collection("ARReceipts"), IARReceipts), "4111111111111111", 25D)
         Assert.True(receipt.AuthorizeCreditCardAndSave(), AccountingTests.Issues(receipt))
-        Dim saved As IBusinessObjectCollection = Collection("ARReceipts")
+        Dim saved As IBusinessObjectCollection = AccountingTests.Collection("ARReceipts")
         saved.Filter.Add("ReceiptNumber", receipt.ReceiptNumber.ToString())
         saved.Fill()
         Dim read As IARReceipt = CType(Assert.Single(saved), IARReceipt)
@@ -74,7 +69,7 @@ Namespace Areas
         Assert.Equal(25D, read.ActualAmount)
         Assert.Equal(-25D, Assert.Single(read.Transactions.Cast(Of IARTransaction)()).ActualAmount)
 
-        Dim declined As IARReceipt = CardReceipt(CType(Collection("ARReceipts"), IARReceipts), "4111111111111112", 25D)
+        Dim declined As IARReceipt = CardReceipt(CType(AccountingTests.Collection("ARReceipts"), IARReceipts), "4111111111111112", 25D)
         Assert.False(declined.AuthorizeCreditCardAndSave())
         Assert.Contains("Invalid card number", Assert.Single(declined.ValidationIssues.OfType(Of CreditCardAuthorizationFailedIssue)()).Message)
         Assert.Equal("P", declined.ReceiptStatusCodeString)
@@ -92,7 +87,7 @@ Namespace Areas
     Public Sub PendingAndExpiredCardsAreRefused()
       Dim batch As IARBatch = OpenCardBatch()
       Try
-        Dim receipts As IARReceipts = CType(Collection("ARReceipts"), IARReceipts)
+        Dim receipts As IARReceipts = CType(AccountingTests.Collection("ARReceipts"), IARReceipts)
         Dim receipt As IARReceipt = CardReceipt(receipts, "4111111111111111", 25D)
         Assert.False(CType(receipts, IBusinessObjectCollection).Save())
         Assert.Single(receipt.ValidationIssues.OfType(Of CannotSavePendingCreditCardReceipt)())

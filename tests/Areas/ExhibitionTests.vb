@@ -15,21 +15,10 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    ''' <summary>A new exhibition product of the XBT subsystem (its own parent).</summary>
-    Private Shared Function AddExhibition(products As IProducts) As IProduct
-      Dim exhibition As IProduct = products.AddNew()
-      exhibition.Subsystem = exhibition.Subsystem.List("XBT").ToCodeObject()
-      Dim code As String = "X" & exhibition.ProductId
-      exhibition.ParentProduct = code
-      exhibition.ProductCode = code
-      exhibition.ShortName = "Trade show"
-      Return exhibition
-    End Function
-
     <Fact>
     Public Sub ExhibitionBoothIsSavedWithItsSize()
       Dim products As IProducts = ProductTests.NewProducts()
-      Dim exhibition As IProduct = AddExhibition(products)
+      Dim exhibition As IProduct = ProductTests.AddProduct(products, "XBT", "Trade show")
       Assert.Equal("EXHIBITION", exhibition.ProductTypeCodeString)
       With exhibition.ExhibitionProduct
         Assert.Equal("SQUNIT", .BoothPricingCodeString)
@@ -41,11 +30,7 @@ Namespace Areas
       Assert.True(products.Save(), AccountingTests.Issues(exhibition) & " " & AccountingTests.Issues(exhibition.ExhibitionProduct))
 
       ' A booth product under the exhibition takes the exhibition's dates; its accounts are not copied.
-      Dim boothProduct As IProduct = products.AddNew()
-      boothProduct.Subsystem = boothProduct.Subsystem.List("XBT").ToCodeObject()
-      boothProduct.ParentProduct = exhibition.ProductCode
-      boothProduct.ProductCode = "B" & boothProduct.ProductId
-      boothProduct.ShortName = "Standard booth"
+      Dim boothProduct As IProduct = ProductTests.AddProduct(products, "XBT", "Standard booth", exhibition.ProductCode)
       boothProduct.ProductTypeCode = boothProduct.ProductTypeCode.List("BOOTH").ToCodeObject()
       Assert.False(products.Save())
       Dim copyAccounts As IIssue = Assert.Single(boothProduct.ValidationIssues.Cast(Of IIssue)())
@@ -60,7 +45,7 @@ Namespace Areas
       Assert.Equal(175D, booth.SquareUnits)
       ' A booth of no size is refused until it has one.
       booth.SquareUnits = 0D
-      Assert.Contains("BoothSizeCanNotBeZeroIssue", booth.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name))
+      Assert.Contains("BoothSizeCanNotBeZeroIssue", AccountingTests.IssueKinds(booth))
       booth.SquareUnits = 175D
       Assert.True(products.Save(), AccountingTests.Issues(booth) & " " & AccountingTests.Issues(boothProduct))
 

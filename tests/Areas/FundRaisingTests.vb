@@ -58,7 +58,7 @@ Namespace Areas
       campaign.EndDate = Today.AddDays(-1)
       campaign.ParentCampaign = "ANNUAL2000"
       campaign.Validate()
-      Assert.Equal({"InvalidParentCampaignIssue", "InvalidStartDateIssue"}, campaign.ValidationIssues.Cast(Of Object)().Select(Function(i) i.GetType().Name).OrderBy(Function(n) n))
+      Assert.Equal({"InvalidParentCampaignIssue", "InvalidStartDateIssue"}, AccountingTests.IssueKinds(campaign).OrderBy(Function(n) n))
       Assert.False(campaign.ActiveFlag)
       Assert.False(CType(all, IBusinessObjectCollection).Save())
     End Sub

@@ -1,6 +1,5 @@
 Imports Xunit
 Imports CALNENIX.API.Core
-Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.InventoriedProductInfo
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.Enumerations
@@ -15,26 +14,14 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function Collection(area As NamespaceEnum, name As String) As IBusinessObjectCollection
-      Return [Global].GetCollection("CALNENIX", "CALNENIX", area, name)
-    End Function
-
     ''' <summary>A new inventoried product of the INV subsystem, saved, read back.</summary>
     Private Shared Function NewInventoryProduct() As IProduct
-      Dim products As IProducts = CType(Collection(NamespaceEnum.ProductInfo, "Products"), IProducts)
-      Dim product As IProduct = products.AddNew()
-      product.Subsystem = product.Subsystem.List("INV").ToCodeObject()
-      Dim code As String = "I" & product.ProductId
-      product.ParentProduct = code
-      product.ProductCode = code
-      product.ShortName = "Stock item"
+      Dim products As IProducts = ProductTests.NewProducts()
+      Dim product As IProduct = ProductTests.AddProduct(products, "INV", "Stock item")
       product.InventoryProduct.CogsAccount = New Code("5100")
       product.InventoryProduct.InventoryAccount = New Code("1300")
       Assert.True(products.Save(), AccountingTests.Issues(product))
-      Dim found As IProducts = CType(Collection(NamespaceEnum.ProductInfo, "Products"), IProducts)
-      found.Filter.Add("ProductCode", code)
-      found.Fill()
-      Return found(0)
+      Return ProductTests.Find(product.ProductCode)
     End Function
 
     <Fact>
@@ -45,12 +32,12 @@ Namespace Areas
       Assert.True(inventory.ReceiveInventory("MAIN", "A1", Date.Today, 12, 2.5D), AccountingTests.Issues(inventory))
       Assert.True(CType(product.Container, IBusinessObjectCollection).Save(), AccountingTests.Issues(inventory))
 
-      Dim details As IBusinessObjectCollection = Collection(NamespaceEnum.InventoriedProductInfo, "InventoryProductDetails")
+      Dim details As IBusinessObjectCollection = ProgramTests.Area(NamespaceEnum.InventoriedProductInfo, "InventoryProductDetails")
       details.Filter.Add("ProductId", CStr(product.ProductId))
       details.Fill()
       Dim detail As IInventoryProductDetail = CType(Assert.Single(details), IInventoryProductDetail)
       Assert.Equal({12L, 12L, 12L}, {detail.OnBooksQuantity, detail.OnShelfQuantity, detail.AvailableQuantity})
-      Dim txns As IBusinessObjectCollection = Collection(NamespaceEnum.InventoriedProductInfo, "InventoryTransactions")
+      Dim txns As IBusinessObjectCollection = ProgramTests.Area(NamespaceEnum.InventoriedProductInfo, "InventoryTransactions")
       txns.Filter.Add("ProductId", CStr(product.ProductId))
       txns.Fill()
       Dim txn As IInventoryTransaction = CType(Assert.Single(txns), IInventoryTransaction)
@@ -58,11 +45,6 @@ Namespace Areas
       Assert.Equal(12L, txn.TransactionQuantity)
       Assert.Equal(30D, txn.TotalCost)
     End Sub
-
-    ''' <summary>The kinds of issue an object holds, by class name.</summary>
-    Private Shared Function IssueKinds(item As IBusinessObject) As String()
-      Return item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name).ToArray()
-    End Function
 
     ''' <summary>
     ''' A receipt re-averages the cost over the stock on the books; an adjustment that would take
@@ -78,14 +60,14 @@ Namespace Areas
       Assert.Equal(3.5D, inventory.AverageUnitCost)
 
       Assert.False(inventory.AdjustInventory("MAIN", "A1", Date.Today, -21, "DAMAGED"))
-      Assert.Equal({"OnShelfQuantityMustNotBeNegativeInfo"}, IssueKinds(inventory))
+      Assert.Equal({"OnShelfQuantityMustNotBeNegativeInfo"}, AccountingTests.IssueKinds(inventory))
       inventory.ValidationIssues.RemoveAll()
       Assert.True(inventory.AdjustInventory("MAIN", "A1", Date.Today, -5, "DAMAGED"), AccountingTests.Issues(inventory))
       Assert.True(CType(product.Container, IBusinessObjectCollection).Save(), AccountingTests.Issues(inventory))
       Assert.Equal(15L, inventory.GetCurrentTotalInventoryQuantity())
 
       Assert.False(inventory.ReceiveInventory("MAIN", "Z9", Date.Today, 0, 1D))
-      Assert.Equal({"InvalidBinLocationIssue", "QuantityMustBeGreaterThanZeroInfo"}, IssueKinds(inventory).OrderBy(Function(k) k))
+      Assert.Equal({"InvalidBinLocationIssue", "QuantityMustBeGreaterThanZeroInfo"}, AccountingTests.IssueKinds(inventory).OrderBy(Function(k) k))
     End Sub
   End Class
 End Namespace

@@ -1,9 +1,6 @@
 Imports Xunit
-Imports CALNENIX.API.Core
-Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.MeetingInfo
 Imports CALNENIX.API.ProductInfo
-Imports CALNENIX.Enumerations
 
 Namespace Areas
   ''' <summary>
@@ -15,25 +12,10 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    ''' <summary>A new meeting product under the given parent code (its own code when Nothing).</summary>
-    Private Shared Function AddMeeting(products As IProducts, Optional parent As String = Nothing) As IProduct
-      Dim product As IProduct = products.AddNew()
-      product.Subsystem = product.Subsystem.List("MTG").ToCodeObject()
-      Dim code As String = "M" & product.ProductId
-      product.ParentProduct = If(parent, code)
-      product.ProductCode = code
-      product.ShortName = "Annual meeting"
-      Return product
-    End Function
-
-    Private Shared Function IssueKinds(item As IBusinessObject) As IEnumerable(Of String)
-      Return item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name)
-    End Function
-
     <Fact>
     Public Sub MeetingIsSavedWithItsDatesAndCapacity()
       Dim products As IProducts = ProductTests.NewProducts()
-      Dim product As IProduct = AddMeeting(products)
+      Dim product As IProduct = ProductTests.AddProduct(products, "MTG", "Annual meeting")
       Dim code As String = product.ProductCode
       Assert.Equal("M", product.ProductTypeCodeString)
       Dim meeting As IMeetingProduct = product.MeetingProduct
@@ -42,10 +24,7 @@ Namespace Areas
       meeting.Capacity = 200
       Assert.True(products.Save(), AccountingTests.Issues(product) & " " & AccountingTests.Issues(meeting))
 
-      Dim found As IProducts = ProductTests.NewProducts()
-      found.Filter.Add("ProductCode", code)
-      found.Fill()
-      Dim saved As IMeetingProduct = found(0).MeetingProduct
+      Dim saved As IMeetingProduct = ProductTests.Find(code).MeetingProduct
       Assert.Equal(200, saved.Capacity)
       Assert.Equal(Date.Today.AddDays(60).AddHours(9), saved.StartDate)
     End Sub
@@ -55,15 +34,15 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub MeetingTypesAndParentsAreChecked()
-      Dim topSession As IProduct = AddMeeting(ProductTests.NewProducts())
+      Dim topSession As IProduct = ProductTests.AddProduct(ProductTests.NewProducts(), "MTG", "Annual meeting")
       topSession.ProductTypeCode = topSession.ProductTypeCode.List("S").ToCodeObject()
       topSession.Validate()
-      Assert.Contains("InvalidMeetingProductTypeIssue", IssueKinds(topSession))
+      Assert.Contains("InvalidMeetingProductTypeIssue", AccountingTests.IssueKinds(topSession))
 
-      Dim orphan As IProduct = AddMeeting(ProductTests.NewProducts(), "NOMEETING")
+      Dim orphan As IProduct = ProductTests.AddProduct(ProductTests.NewProducts(), "MTG", "Annual meeting", "NOMEETING")
       orphan.ProductTypeCode = orphan.ProductTypeCode.List("S").ToCodeObject()
       orphan.Validate()
-      Assert.Equal({"XBTParentProductIssues"}, IssueKinds(orphan))
+      Assert.Equal({"XBTParentProductIssues"}, AccountingTests.IssueKinds(orphan))
     End Sub
   End Class
 End Namespace

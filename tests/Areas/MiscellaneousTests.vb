@@ -1,6 +1,5 @@
 Imports Xunit
 Imports CALNENIX.API.Core
-Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.MiscellaneousInfo
 Imports CALNENIX.Enumerations
 
@@ -77,7 +76,7 @@ Namespace Areas
       room.RoomsReserved = 6
       room.RoomDate = #6/9/2030#
       blocking(0).Validate()
-      Dim issues As String() = blocking(0).ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name).ToArray()
+      Dim issues As String() = AccountingTests.IssueKinds(blocking(0))
       Assert.Contains("RoomsBlockedIssue", issues)
       Assert.Contains("RoomDateIssue", issues)
       Assert.Contains("CompensatoryPerIssue", issues)

@@ -1,6 +1,4 @@
 Imports Xunit
-Imports CALNENIX.API.Core
-Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.Enumerations
 
@@ -19,21 +17,27 @@ Namespace Areas
     End Function
 
     ''' <summary>
-    ''' A new miscellaneous product: the subsystem brings its defaults and the default rate code of
-    ''' the default rate structure.
+    ''' A new product of the subsystem under the given parent code (its own code when Nothing): the
+    ''' subsystem brings its defaults and the default rate code of the default rate structure.
     ''' </summary>
-    Private Shared Function AddProduct(products As IProducts) As IProduct
+    Friend Shared Function AddProduct(products As IProducts, subsystem As String, name As String, Optional parent As String = Nothing) As IProduct
       Dim product As IProduct = products.AddNew()
-      product.Subsystem = product.Subsystem.List("MISC").ToCodeObject()
+      product.Subsystem = product.Subsystem.List(subsystem).ToCodeObject()
       Dim code As String = "P" & product.ProductId
-      product.ParentProduct = code
+      product.ParentProduct = If(parent, code)
       product.ProductCode = code
-      product.ShortName = "Test product"
+      product.ShortName = name
+      Return product
+    End Function
+
+    ''' <summary>A new miscellaneous product.</summary>
+    Private Shared Function AddProduct(products As IProducts) As IProduct
+      Dim product As IProduct = AddProduct(products, "MISC", "Test product")
       product.ProductTypeCode = product.ProductTypeCode.List("MISC").ToCodeObject()
       Return product
     End Function
 
-    Private Shared Function Find(code As String) As IProduct
+    Friend Shared Function Find(code As String) As IProduct
       Dim found As IProducts = NewProducts()
       found.Filter.Add("ProductCode", code)
       found.Fill()
@@ -90,7 +94,7 @@ Namespace Areas
       Dim product As IProduct = AddProduct(products)
       product.ExpirationDate = product.AvailableDate.AddDays(-1)
       product.Validate()
-      Assert.Contains("InvalidDateIssue", product.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.GetType().Name))
+      Assert.Contains("InvalidDateIssue", AccountingTests.IssueKinds(product))
       Assert.False(products.Save())
 
       product.ExpirationDate = product.AvailableDate.AddDays(1)

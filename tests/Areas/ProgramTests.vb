@@ -20,7 +20,7 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function Area(ns As NamespaceEnum, name As String) As IBusinessObjectCollection
+    Friend Shared Function Area(ns As NamespaceEnum, name As String) As IBusinessObjectCollection
       Return [Global].GetCollection("CALNENIX", "CALNENIX", ns, name)
     End Function
 
@@ -31,8 +31,8 @@ Namespace Areas
     ''' <summary>Validates the item, which must raise no issue, and saves its collection.</summary>
     Private Shared Sub Saves(items As IBusinessObjectCollection, item As IBusinessObject)
       item.Validate()
-      Assert.True(item.ValidationIssues.Count = 0, String.Join("; ", item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
-      Assert.True(items.Save(), String.Join("; ", item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
+      Assert.True(item.ValidationIssues.Count = 0, AccountingTests.Issues(item))
+      Assert.True(items.Save(), AccountingTests.Issues(item))
     End Sub
 
     <Fact>

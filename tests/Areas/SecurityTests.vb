@@ -1,6 +1,4 @@
 Imports Xunit
-Imports CALNENIX.API.Core
-Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.PersonaSecurityInfo
 Imports CALNENIX.Enumerations
 
@@ -15,14 +13,6 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function Area(ns As NamespaceEnum, name As String) As IBusinessObjectCollection
-      Return [Global].GetCollection("CALNENIX", "CALNENIX", ns, name)
-    End Function
-
-    Private Shared Function Messages(item As IBusinessObject) As String
-      Return String.Join("; ", item.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message))
-    End Function
-
     ''' <summary>
     ''' A new user is saved with its user id as default password and read back; it changes the
     ''' password (refused with a wrong current one), and the web service then takes the new
@@ -30,16 +20,16 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub UserIsCreatedAndChangesItsPassword()
-      Dim users As IPersonaSecurityUsers = CType(Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
+      Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
       Dim user As IPersonaSecurityUser = users.AddNew()
       Dim id As String = "U" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
       user.UserId = id
       user.UserName = "Clerk " & id
       user.Validate()
-      Assert.True(user.ValidationIssues.Count = 0, Messages(user))
-      Assert.True(users.Save(), Messages(user))
+      Assert.True(user.ValidationIssues.Count = 0, AccountingTests.Issues(user))
+      Assert.True(users.Save(), AccountingTests.Issues(user))
 
-      Dim found As IPersonaSecurityUsers = CType(Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
+      Dim found As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
       found.Filter.Add("UserId", id)
       found.Fill()
       Dim saved As API.Base.PersonaSecurityInfo.PersonaSecurityUser = CType(Assert.Single(found.Cast(Of IPersonaSecurityUser)()), API.Base.PersonaSecurityInfo.PersonaSecurityUser)
@@ -51,10 +41,10 @@ Namespace Areas
       saved.NewPassword = "Secret-42"
       saved.NewPasswordConfirmed = "Secret-42"
       Assert.False(saved.ChangePassword())
-      Assert.Contains("Unable to complete change password request", Messages(saved))
+      Assert.Contains("Unable to complete change password request", AccountingTests.Issues(saved))
       saved.ValidationIssues.RemoveAll()
       saved.CurrentPassword = id
-      Assert.True(saved.ChangePassword(), Messages(saved))
+      Assert.True(saved.ChangePassword(), AccountingTests.Issues(saved))
       Assert.True(service.AuthorizeUser(id.ToLowerInvariant(), "Secret-42", "CALNENIX", "CALNENIX").Success)
       Assert.False(service.AuthorizeUser(id, id, "CALNENIX", "CALNENIX").Success)
     End Sub

@@ -1,5 +1,4 @@
 Imports Xunit
-Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.API.SubscriptionInfo
@@ -20,12 +19,7 @@ Namespace Areas
     ''' 2031, mailed five days before.
     ''' </summary>
     Private Shared Function AddSubscription(products As IProducts) As IProduct
-      Dim product As IProduct = products.AddNew()
-      product.Subsystem = product.Subsystem.List("SUB").ToCodeObject()
-      Dim code As String = "S" & product.ProductId
-      product.ParentProduct = code
-      product.ProductCode = code
-      product.ShortName = "Monthly journal"
+      Dim product As IProduct = ProductTests.AddProduct(products, "SUB", "Monthly journal")
       Dim subscription As ISubscriptionProduct = product.SubscriptionProduct
       subscription.FulfillmentTypeCodeString = "ISSUE"
       subscription.ShippingCountry = subscription.ShippingCountry.List("USA").ToCodeObject()
@@ -42,10 +36,7 @@ Namespace Areas
       Assert.Equal("Supplement 1 for Issue 1", supplement.Description)
       Assert.True(products.Save(), AccountingTests.Issues(product))
 
-      Dim found As IProducts = ProductTests.NewProducts()
-      found.Filter.Add("ProductCode", product.ProductCode)
-      found.Fill()
-      Dim saved As ISubscriptionProduct = found(0).SubscriptionProduct
+      Dim saved As ISubscriptionProduct = ProductTests.Find(product.ProductCode).SubscriptionProduct
       Assert.Equal("ISSUE", saved.FulfillmentTypeCodeString)
       Dim issues As ISubscriptionIssue() = saved.Issues.Cast(Of ISubscriptionIssue)().OrderBy(Function(i) i.IssueDate).ToArray()
       Assert.Equal({"1/0", "1/1", "2/0"}, issues.Select(Function(i) i.IssueSeq & "/" & i.SupplementSeq))
