@@ -99,6 +99,8 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MISC', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
   ('MISC', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
   ('MISC', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN');
+-- A customer status is active when its code's option 2 says ACTIVE (Customer.IsCustomerActive).
+UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
 
 INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'UNIVERSAL_ADDRESS', 'HOST', 'localhost', 'ADMIN'),
@@ -109,7 +111,8 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
 
 -- g2 (customers, membership, marketing, web, BI): the codes a new customer goes through (credit
--- terms, salutations, communications, record types, its ORG_UNIT segment member).
+-- terms, whose option 1 gives the days an invoice falls due after, salutations, communications,
+-- record types, its ORG_UNIT segment member).
 UPDATE app_organization SET default_credit_terms = 'NET30' WHERE org_id = 'CALNENIX';
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('CUS', 'CREDIT_TERMS', 'Credit terms', 'Y', 'Y', 'NET30', 'ADMIN'),
@@ -119,7 +122,7 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('CUS', 'CUSTOMER_TYPE', 'Customer record type', 'Y', 'Y', 'I', 'ADMIN'),
   ('CUS', 'SEGMENT_RULE', 'Segment rule', 'Y', 'Y', 'ORG_UNIT', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
-  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', '30', 'ADMIN'),
   ('CUS', 'CUS_SALUTATION', 'FORMAL', 'Formal', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUS_SALUTATION', 'INFORMAL', 'Informal', 2, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUS_SALUTATION', 'FAMILY', 'Family', 3, 'Y', 'Y', NULL, 'ADMIN'),
@@ -185,11 +188,6 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('COM', 'VOTING_STATUS', 'VOTING', 'Voting', 1, 'Y', 'Y', 'ADMIN'),
   ('VOL', 'EVENT_STATUS', 'OPEN', 'Open', 1, 'Y', 'Y', 'ADMIN'),
   ('VOL', 'EVENT_CATEGORY', 'COMMUNITY', 'Community', 1, 'Y', 'Y', 'ADMIN');
--- The individual record type (the customers' section may hold it too) and the customer status
--- that counts as active (Customer.IsCustomerActive reads its Option2).
-INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
-  ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
-UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, last_name, label_name, customer_status_code, customer_class_code, addoper) VALUES
   ('000000000901', 0, 'CALNENIX', 'CALNENIX', 'T', 'Program Committee', 'Program Committee', 'ACTIVE', 'INDIV', 'ADMIN'),
   ('000000000902', 0, 'CALNENIX', 'CALNENIX', 'I', 'Hopper', 'Grace Hopper', 'ACTIVE', 'INDIV', 'ADMIN');
@@ -261,9 +259,6 @@ INSERT INTO app_meta_view_column (application, view_name, column_key, column_nam
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Sub customer', 'SUB_CUSTOMER_ID', 3, 'ADMIN'),
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Amount', 'ACTUAL_AMOUNT', 4, 'ADMIN');
 
--- Business intelligence (g3): a member group that membership goals are set for.
-INSERT INTO mbr_group (org_id, org_unit_id, member_group, descr, active_flag, primary_flag, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'REGULAR', 'Regular members', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- Orders (tests/Areas/OrderTests): a customer who orders (and an inactive one), a handbook sold at
 -- 25.00 and a workbook at 10.00 on rate LIST/STD, not on the web.
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, can_place_order_flag, customer_class_code, customer_status_code, addoper) VALUES
@@ -278,18 +273,10 @@ INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sor
 INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
   (90001, 'LIST', 'STD', 'USD', DATE '2000-01-01', 25, 'ADMIN'),
   (90002, 'LIST', 'STD', 'USD', DATE '2000-01-01', 10, 'ADMIN');
--- A customer status is active when its code's option 2 says ACTIVE.
-UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
 INSERT INTO cus_address (cus_address_id, master_customer_id, sub_customer_id, address_1, city, state, postal_code, country_code, address_status_code, addoper) VALUES
   (90001, 'ORDERCUST001', 0, '1 Main St', 'Boston', 'MA', '02110', 'USA', 'GOOD', 'ADMIN');
 INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address_id, address_type_code, priority_seq, ship_to_flag, bill_to_flag, address_status_code, addoper) VALUES
   ('ORDERCUST001', 0, 90001, 'HOME', 0, 'Y', 'Y', 'GOOD', 'ADMIN');
--- Customer types (the record type): their address structures are looked up when addresses load.
-INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
-  ('CUS', 'CUSTOMER_TYPE', 'Customer type', 'Y', 'Y', 'I', 'ADMIN') ON CONFLICT DO NOTHING;
-INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
-  ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', 'ADMIN'),
-  ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- Order codes: the address types an order ships to, line types, the auto-pay method, the rate
 -- structure and rate of the products, and the fulfil statuses of an unshipped and a pre-shipped line.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
@@ -325,18 +312,7 @@ INSERT INTO product_revenue_distribution (product_id, effective_begin_date, reve
 -- The workbook is sold only with the handbook.
 INSERT INTO product_relation (product_id, related_product_id, relation_type_code, start_date, addoper) VALUES
   (90002, 90001, 'REQD', DATE '2000-01-01', 'ADMIN');
--- Invoices fall due on the organization's default credit terms (option 1: the days). The terms
--- and the salutation types a new customer gets are the customers' section's (g2) rows.
-UPDATE app_organization SET default_credit_terms = 'NET30' WHERE org_id = 'CALNENIX';
-INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
-  ('CUS', 'CREDIT_TERMS', 'Credit terms', 'Y', 'Y', 'NET30', 'ADMIN'),
-  ('CUS', 'CUS_SALUTATION', 'Salutation type', 'Y', 'Y', 'FORMAL', 'ADMIN') ON CONFLICT DO NOTHING;
-INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
-  ('CUS', 'CREDIT_TERMS', 'NET30', 'Net 30 days', 1, 'Y', 'Y', 'ADMIN'),
-  ('CUS', 'CUS_SALUTATION', 'FORMAL', 'Formal', 1, 'Y', 'Y', 'ADMIN'),
-  ('CUS', 'CUS_SALUTATION', 'INFORMAL', 'Informal', 2, 'Y', 'Y', 'ADMIN'),
-  ('CUS', 'CUS_SALUTATION', 'FAMILY', 'Family', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
-UPDATE app_code SET option_1 = '30' WHERE subsystem = 'CUS' AND type = 'CREDIT_TERMS' AND code = 'NET30';
+-- The list-price rate structure, the organization's default.
 INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'ADMIN');
 
@@ -357,15 +333,13 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'PASSKEY', 'PARTNER_ID', 'CALNENIX', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'PASSKEY', 'VERSION', '1', 'ADMIN');
 
--- Products and inventory, meetings, facilities, exhibitions, speakers, advertising: the list-price
--- rate structure (the organization's default) with each subsystem's default rate code, the codes
--- a new product, rate and price take.
+-- Products and inventory, meetings, facilities, exhibitions, speakers, advertising: each
+-- subsystem's default rate code in the list-price rate structure, the codes a new product, rate
+-- and price take.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('MTG', 'Meetings', 'Y', 'Y', 'Y', 'ADMIN'),
   ('XBT', 'Exhibitions', 'Y', 'Y', 'Y', 'ADMIN'),
   ('ADV', 'Advertising', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
-INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, member_price_flag, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'MISC', 'STD', 'Y', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'LIST', 'INV', 'STD', 'Y', 'ADMIN'),
@@ -380,7 +354,6 @@ INSERT INTO product_warehouse_bin (org_id, org_unit_id, warehouse_id, bin_locati
   ('CALNENIX', 'CALNENIX', 'MAIN', 'A1', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('MISC', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
-  ('INV', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
   ('MTG', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'M', 'ADMIN'),
   ('XBT', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
@@ -397,7 +370,6 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('ADV', 'CONTRACT_STATUS', 'Contract status', 'Y', 'Y', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MISC', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
-  ('INV', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'M', 'Meeting', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'S', 'Session', 2, 'Y', 'Y', 'ADMIN'),
@@ -419,8 +391,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- An advertising rate of six insertions (its frequency commitment in option 1).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
   ('ADV', 'RATE', 'X6', 'Six insertions', 1, 'Y', 'Y', '6', 'ADMIN') ON CONFLICT DO NOTHING;
--- A customer kept as a speaker and an advertiser; a customer status is active when its code's option 2 says ACTIVE.
-UPDATE app_code SET option_2 = 'ACTIVE' WHERE subsystem = 'CUS' AND type = 'CUSTOMER_STATUS' AND code = 'ACTIVE';
+-- A customer kept as a speaker and an advertiser.
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
   ('000000900002', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Acme Ads', 'Acme Ads', 'ACME ADS', 'COMPANY', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
