@@ -5,23 +5,15 @@
 Public Class SeatInformationProvider
   Implements Client.Implementation.Security.Authentication.ISeatInformationProvider
 
-  Private ReadOnly _Seat As Security.Network.SeatInformation
-
-  Public Sub New(seat As Security.Network.SeatInformation)
-    _Seat = seat
-  End Sub
-
   ''' <summary>
   ''' The seat in the appSettings of the program's configuration (App.config, or Web.config).
   ''' </summary>
-  Public Sub New()
-    Me.New(New Security.Network.SeatInformation With {
-      .AssociationName = System.Configuration.ConfigurationManager.AppSettings("AssociationName"),
-      .EnvironmentName = System.Configuration.ConfigurationManager.AppSettings("EnvironmentName"),
-      .AppTypeName = System.Configuration.ConfigurationManager.AppSettings("AppTypeName"),
-      .VersionName = System.Configuration.ConfigurationManager.AppSettings("VersionName"),
-      .Login = System.Configuration.ConfigurationManager.AppSettings("Login")})
-  End Sub
+  Private ReadOnly _Seat As New Security.Network.SeatInformation With {
+    .AssociationName = System.Configuration.ConfigurationManager.AppSettings("AssociationName"),
+    .EnvironmentName = System.Configuration.ConfigurationManager.AppSettings("EnvironmentName"),
+    .AppTypeName = System.Configuration.ConfigurationManager.AppSettings("AppTypeName"),
+    .VersionName = System.Configuration.ConfigurationManager.AppSettings("VersionName"),
+    .Login = System.Configuration.ConfigurationManager.AppSettings("Login")}
 
   Public Function GetSeatInformation() As Security.Network.SeatInformation Implements Client.Implementation.Security.Authentication.ISeatInformationProvider.GetSeatInformation
     Return _Seat
