@@ -5,7 +5,7 @@ Imports <xmlns:ws="http://tempuri.org/">
 Namespace Web
   ''' <summary>
   ''' The authentication web service as ASP.NET serves it from web/ (lighttpd with Mono's FastCGI
-  ''' server, as README.web.md runs it), called over HTTP POST on the CI database.
+  ''' server, as README.md runs it), called over HTTP POST on the CI database.
   ''' </summary>
   Public Class WebServiceTests
     <Fact>
