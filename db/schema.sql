@@ -20188,3 +20188,11 @@ CREATE VIEW systypes AS
   SELECT typname::citext AS name, oid::bigint AS xusertype, (CASE typtype WHEN 'd' THEN typbasetype ELSE oid END)::bigint AS xtype,
     NULL::integer AS prec, NULL::integer AS scale
   FROM pg_type WHERE typtype IN ('b', 'd') AND typcategory <> 'A' AND typnamespace IN ('pg_catalog'::regnamespace, 'public'::regnamespace);
+
+-- Accounting and order finance.
+
+-- Customers, orders, products, inventory, web and membership.
+
+-- Setup, security and the program areas.
+
+-- The views of the business objects' view schemas, over the tables their columns come from.
