@@ -6,10 +6,10 @@ Imports System.Text
 Namespace CALNENIX.Stubs
   ''' <summary>
   ''' Any path; the operation is the field OP. OP=CreateBridge needs PartnerID, EventID, LastName and
-  ''' OrderNumber and answers BridgeID: the same id again for the same event, order and line,
-  ''' else a new one "&lt;EventID&gt;-&lt;n&gt;"; a missing field is answered Status "F" with a
-  ''' StatusDescription. OP=GetForRedirectResWeb with BridgeID and LastName shows the bridged
-  ''' registrant's booking page, 404 when the pair is unknown. Bridges last for the process.
+  ''' OrderNumber and answers BridgeID: the same id again for the same event, order and line (each
+  ''' registrant of it kept by last name), else a new one "&lt;EventID&gt;-&lt;n&gt;"; a missing field is
+  ''' answered Status "F" with a StatusDescription. OP=GetForRedirectResWeb with BridgeID and LastName
+  ''' shows that registrant's booking page, 404 when the pair is unknown. Bridges last for the process.
   ''' </summary>
   Public Class HotelReservationStandIn
     Inherits StandInHttpService
@@ -32,18 +32,19 @@ Namespace CALNENIX.Stubs
           End If
           Dim key As String = fields("EventID") & "|" & fields("OrderNumber") & "|" & fields("OrderLineNumber")
           SyncLock _Bridges
-            Dim existing As KeyValuePair(Of String, NameValueCollection) = _Bridges.FirstOrDefault(Function(b) b.Value("Key") = key)
-            reply("BridgeID") = If(existing.Key, fields("EventID") & "-" & (_Bridges.Count + 1))
+            Dim existing As NameValueCollection = _Bridges.Values.FirstOrDefault(Function(b) b("Key") = key)
+            reply("BridgeID") = If(existing?("BridgeID"), fields("EventID") & "-" & (_Bridges.Count + 1))
             Dim registrant As New NameValueCollection(fields)
             registrant("Key") = key
-            _Bridges(reply("BridgeID")) = registrant
+            registrant("BridgeID") = reply("BridgeID")
+            _Bridges(reply("BridgeID") & "|" & fields("LastName")) = registrant
           End SyncLock
           reply("Status") = ""
           Return FormReply(reply)
         Case "GetForRedirectResWeb"
           Dim registrant As NameValueCollection = Nothing
           SyncLock _Bridges
-            If Not _Bridges.TryGetValue(If(fields("BridgeID"), ""), registrant) OrElse Not String.Equals(registrant("LastName"), fields("LastName"), StringComparison.OrdinalIgnoreCase) Then
+            If Not _Bridges.TryGetValue(fields("BridgeID") & "|" & fields("LastName"), registrant) Then
               Return StandInReply.NotFound("Bridge " & fields("BridgeID"))
             End If
           End SyncLock

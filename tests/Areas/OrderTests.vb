@@ -135,13 +135,7 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub HotelReservationBridgeRegistersTheShipCustomer()
-      Dim earlier As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderDetailHotels")
-      earlier.Filter.Add("OrderNumber", "HOTEL1")
-      earlier.Fill()
-      While earlier.Count > 0
-        earlier.Remove(earlier(0))
-      End While
-      Assert.True(earlier.Save())
+      RemoveHotelBridges()
       Dim host As New Uri([Global].InterfaceParameters.GetParamValue("PASSKEY", "TEST_HOST_URL"))
       Using system As New HotelReservationStandIn(host.Port)
         system.Start()
@@ -157,6 +151,42 @@ Namespace Areas
           Assert.Contains("Event EVT1: Olive Orders, order HOTEL1/1", client.DownloadString(hotel.HotelReservationURL))
         End Using
       End Using
+    End Sub
+
+    ''' <summary>
+    ''' Two registrants of one order line bridged with their registrant types: each row keeps its
+    ''' type, and each registrant's booking link answers, though both share the line's bridge id.
+    ''' </summary>
+    <Fact>
+    Public Sub HotelReservationBridgeKeepsEachRegistrantAndType()
+      RemoveHotelBridges()
+      Using system As New HotelReservationStandIn(New Uri([Global].InterfaceParameters.GetParamValue("PASSKEY", "TEST_HOST_URL")).Port)
+        system.Start()
+        For Each registrant As String() In {({"Sam", "Speaker", "SPEAKER"}), ({"Ann", "Attendee", "ATTENDEE"})}
+          Assert.True(New BridgeCreation().CreateBridge(New RegistrantDetails With {.OrgID = "CALNENIX", .OrgUnitID = "CALNENIX", .MeetingEventID = "EVT1",
+            .FirstName = registrant(0), .LastName = registrant(1), .RegistrantTypeCode = registrant(2), .OrderNumber = "HOTEL1", .OrderLineNumber = 1}))
+        Next
+        Dim hotels As IOrderDetailHotels = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderDetailHotels"), IOrderDetailHotels)
+        hotels.Filter.Add("OrderNumber", "HOTEL1")
+        hotels.Fill()
+        Dim rows As IOrderDetailHotel() = hotels.Cast(Of IOrderDetailHotel)().OrderBy(Function(h) h.LastName).ToArray()
+        Assert.Equal({"Attendee:ATTENDEE", "Speaker:SPEAKER"}, rows.Select(Function(h) h.LastName & ":" & h.RegistrantTypeCode))
+        Using client As New Net.WebClient()
+          Assert.Contains("Ann Attendee", client.DownloadString(rows(0).HotelReservationURL))
+          Assert.Contains("Sam Speaker", client.DownloadString(rows(1).HotelReservationURL))
+        End Using
+      End Using
+    End Sub
+
+    ''' <summary>Removes the hotel bridges of order HOTEL1 that an earlier run left.</summary>
+    Private Shared Sub RemoveHotelBridges()
+      Dim earlier As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderDetailHotels")
+      earlier.Filter.Add("OrderNumber", "HOTEL1")
+      earlier.Fill()
+      While earlier.Count > 0
+        earlier.Remove(earlier(0))
+      End While
+      Assert.True(earlier.Save())
     End Sub
   End Class
 End Namespace

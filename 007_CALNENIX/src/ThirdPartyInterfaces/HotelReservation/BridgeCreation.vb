@@ -77,6 +77,7 @@ Namespace ThirdPartyInterfaces.HotelReservation
       hotel.EmailAddress = EMail
       hotel.JobTitle = JobTitle
       hotel.Employer = Employer
+      hotel.RegistrantTypeCode = RegistrantTypeCode
       Return hotels.Save()
     End Function
 
