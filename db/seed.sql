@@ -434,14 +434,17 @@ INSERT INTO app_org_unit_sales_commission (org_id, org_unit_id, subsystem, defau
 INSERT INTO sfa_sales_territory (org_id, org_unit_id, sales_territory, sales_territory_descr, sales_territory_group_level_no, sales_territory_status_date, sales_territory_type_code, sales_territory_group_code, commission_pct_rule_code, sales_territory_status_code, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'H2CLOSED', 'Closed region', 1, DATE '2020-01-01', 'SALES', 'REGION', 'SALES_REP_PCT', 'INACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
 
--- Subscriptions and facilities (h1): the subscription subsystem and its issue fulfillment type;
--- a meeting room type; a company kept as a meeting facility and an individual who may not be one.
+-- Subscriptions and facilities (h1): the subscription subsystem, its product type and its issue
+-- fulfillment type; a meeting room type; a company kept as a meeting facility and an individual
+-- who may not be one.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('SUB', 'Subscriptions', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('SUB', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'SUB', 'ADMIN'),
   ('SUB', 'FULFILLMENT_TYPE', 'Fulfillment type', 'Y', 'Y', 'ISSUE', 'ADMIN'),
   ('MTG', 'ROOM_TYPE', 'Room type', 'Y', 'Y', 'HALL', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('SUB', 'PRODUCT_TYPE', 'SUB', 'Subscription', 1, 'Y', 'Y', 'ADMIN'),
   ('SUB', 'FULFILLMENT_TYPE', 'ISSUE', 'Issue', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'ROOM_TYPE', 'HALL', 'Hall', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES

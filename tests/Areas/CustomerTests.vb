@@ -64,5 +64,23 @@ Namespace Areas
       Assert.Equal("ada@example.org", Assert.Single(saved.Communications.Cast(Of ICustomerCommunication)()).FormattedPhoneAddress)
       Assert.Equal({"FAMILY", "FORMAL", "INFORMAL"}, saved.Salutations.Cast(Of ICustomerSalutation)().Select(Function(s) s.SalutationTypeCode.Code).OrderBy(Function(c) c))
     End Sub
+
+    ''' <summary>
+    ''' A new individual without a last name and a company without a name are refused, each with
+    ''' the message of its record type.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerWithoutANameIsRefusedWithItsRecordTypesMessage()
+      Dim customers As ICustomers = GetCustomers()
+      Dim individual As ICustomer = AddIndividual(customers, Nothing)
+      individual.LastName = ""
+      Dim company As ICustomer = customers.AddNew()
+      company.RecordType = "C"
+      Assert.False(customers.Save())
+      individual.Validate()
+      company.Validate()
+      Assert.Contains("The Individual requires a value for Last Name.", individual.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message))
+      Assert.Contains("The Company requires a value for Name.", company.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message))
+    End Sub
   End Class
 End Namespace

@@ -128,6 +128,24 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A line without a product is refused when the order is saved; without it the order saves.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderLineWithoutAProductIsRefused()
+      Dim orders As IOrderMasters = NewOrders()
+      Dim order As IOrderMaster = NewOrder(orders, Handbook, 1)
+      Dim blank As IOrderDetail = order.Details.AddNew()
+      blank.PreventRecursion = True
+      blank.OrderQuantity = 4
+      blank.PreventRecursion = False
+      Assert.False(orders.Save())
+      blank.Validate()
+      Assert.Contains("The Order Detail requires a value for Product Code.", blank.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message))
+      order.Details.Remove(blank)
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
+    End Sub
+
+    ''' <summary>
     ''' The hotel bridge (job 5): the registrant of order HOTEL1's conference line is sent to the
     ''' hotel reservation system at PASSKEY's test host, and the bridge id it answers is kept on
     ''' the line with a link to the booking page; a line once bridged is not bridged again. (A

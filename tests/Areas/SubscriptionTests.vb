@@ -20,6 +20,7 @@ Namespace Areas
     ''' </summary>
     Private Shared Function AddSubscription(products As IProducts) As IProduct
       Dim product As IProduct = ProductTests.AddProduct(products, "SUB", "Monthly journal")
+      product.ProductTypeCode = product.ProductTypeCode.List("SUB").ToCodeObject()
       Dim subscription As ISubscriptionProduct = product.SubscriptionProduct
       subscription.FulfillmentTypeCodeString = "ISSUE"
       subscription.ShippingCountry = subscription.ShippingCountry.List("USA").ToCodeObject()

@@ -140,6 +140,7 @@ Partial Public Class Customers
 			.Caption = "Label Name"
 			.Description = "Label Name"
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 80
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "varchar"
@@ -225,6 +226,7 @@ Partial Public Class Customers
 			.Caption = "Last Name"
 			.Description = "This value property displays the customer's last name."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 60
 			.Capitalization = CapitalizationRuleEnum.Capitalized
 			.AccessModifier = AccessModifiers.ReadWrite

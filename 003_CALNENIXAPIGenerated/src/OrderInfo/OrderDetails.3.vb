@@ -79,6 +79,7 @@ Partial Public Class OrderDetails
 			.Caption = "Product Id"
 			.Description = "This value property displays the Product Id."
 			.IsValueType = True
+			.IsRequired = True
 			.MinValue = 0
 			.MaxValue = 999999999999
 			.AccessModifier = AccessModifiers.ReadWrite
@@ -133,6 +134,7 @@ Partial Public Class OrderDetails
 			.Caption = "Parent Product"
 			.Description = "This value property displays the parent product."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 24
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "PRODUCT_CODE"
@@ -150,6 +152,7 @@ Partial Public Class OrderDetails
 			.Caption = "Product Code"
 			.Description = "This value property displays the product code."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 24
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "PRODUCT_CODE"
@@ -167,6 +170,7 @@ Partial Public Class OrderDetails
 			.Caption = "Subsystem"
 			.Description = "This value property displays the subsystem name."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 4
 			.Capitalization = CapitalizationRuleEnum.None
 			.AccessModifier = AccessModifiers.ReadWrite
@@ -457,6 +461,7 @@ Partial Public Class OrderDetails
 			.Caption = "Ship Master Customer Id"
 			.Description = "This value property displays the ship-to customer's master customer ID."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = App.ApplicationRuntimeParameters.CustomerIDLength
 			.Capitalization = CapitalizationRuleEnum.Uppercase
 			.AccessModifier = AccessModifiers.ReadWrite
@@ -589,6 +594,7 @@ Partial Public Class OrderDetails
 			.Caption = "Order Quantity"
 			.Description = "This value property displays the order quantity."
 			.IsValueType = True
+			.IsRequired = True
 			.MinValue = 0
 			.MaxValue = 9999999999
 			.AccessModifier = AccessModifiers.ReadWrite

@@ -45,6 +45,7 @@ Partial Public Class OrderMasters
 			.Caption = "Order Date"
 			.Description = "This value property displays the Order Date."
 			.IsValueType = True
+			.IsRequired = True
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "datetime"
 		End With
@@ -134,6 +135,7 @@ Partial Public Class OrderMasters
 			.Caption = "Bill Master Customer Id"
 			.Description = "This value property displays the Bill Master Customer Id."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 12
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "varchar"
@@ -235,6 +237,7 @@ Partial Public Class OrderMasters
 			.Caption = "Ship Master Customer Id"
 			.Description = "This value property displays the Ship Master Customer Id."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 12
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "varchar"

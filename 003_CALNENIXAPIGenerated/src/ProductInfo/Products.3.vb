@@ -84,6 +84,7 @@ Partial Public Class Products
 			.Caption = "Parent Product"
 			.Description = "This value property displays the parent product."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 24
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "PRODUCT_CODE"
@@ -101,6 +102,7 @@ Partial Public Class Products
 			.Caption = "Product Code"
 			.Description = "This value property displays the product code."
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 24
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "PRODUCT_CODE"
@@ -118,6 +120,7 @@ Partial Public Class Products
 			.Caption = "Short Name"
 			.Description = "Short Name"
 			.IsValueType = True
+			.IsRequired = True
 			.MaxLength = 500
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "PRODUCT_MEDIUM_DESCRIPTION"
@@ -165,6 +168,7 @@ Partial Public Class Products
 			.Name = "ProductTypeCode"
 			.ColumnName = "PRODUCT_TYPE_CODE"
 			.IsValueType = True
+			.IsRequired = True
 			.PropertyType = PropertyTypeEnum.AppCodeType
 			.Type = GetType(AppCode)
 			.Caption = "Product Type Code"
@@ -234,6 +238,7 @@ Partial Public Class Products
 			.Name = "ProductStatusCode"
 			.ColumnName = "PRODUCT_STATUS_CODE"
 			.IsValueType = True
+			.IsRequired = True
 			.PropertyType = PropertyTypeEnum.AppCodeType
 			.Type = GetType(AppCode)
 			.Caption = "Product Status Code"
@@ -815,6 +820,7 @@ Partial Public Class Products
 			.Name = "Subsystem"
 			.ColumnName = "SUBSYSTEM"
 			.IsValueType = True
+			.IsRequired = True
 			.PropertyType = PropertyTypeEnum.AppCodeType
 			.Type = GetType(AppSubsystem)
 			.Caption = "Subsystem"
