@@ -61,7 +61,7 @@ Public Class ApplicationStates
   ''' Arguments come country first, matching key positions 1 and 2 in the schema. The filter is
   ''' reset first so that criteria from an earlier Fill cannot narrow this one.
   ''' </summary>
-  Public Overridable Overloads Sub Fill(ByVal CountryCode As String, ByVal StateCode As String)
+  Public Overridable Overloads Sub Fill(ByVal CountryCode As String, ByVal StateCode As String) Implements CALNENIX.API.ApplicationInfo.IApplicationStates.Fill
     Filter.Reset()
     Filter.Add("StateCode", StateCode)
     Filter.Add("CountryCode", CountryCode)

@@ -97,7 +97,7 @@ Namespace CreditCardInfo
         ''' <summary>
         ''' Loads the record(s) whose CreditCardReqAnswerId equals the given value.
         ''' </summary>
-        Public Overridable Overloads Sub Fill(ByVal CreditCardReqAnswerId As Long)
+        Public Overridable Overloads Sub Fill(ByVal CreditCardReqAnswerId As Long) Implements CALNENIX.API.CreditCardInfo.ICreditCardReqAnswers.Fill
 
             ' Clears earlier criteria so that only the ID condition applies. Without the reset,
             ' conditions left from a previous fill would still narrow the result.

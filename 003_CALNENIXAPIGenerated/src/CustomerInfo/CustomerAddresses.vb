@@ -71,7 +71,7 @@ Public Class CustomerAddresses
 		End Get
 	End Property
 
-	Public Overridable Overloads Sub Fill(ByVal CustomerAddressId As Long)
+	Public Overridable Overloads Sub Fill(ByVal CustomerAddressId As Long) Implements CALNENIX.API.CustomerInfo.ICustomerAddresses.Fill
 		' Reset drops any criteria already on the filter, so this overload always loads by the
 		' single address id. For example, 42 becomes the filter value "42".
 		Filter.Reset()

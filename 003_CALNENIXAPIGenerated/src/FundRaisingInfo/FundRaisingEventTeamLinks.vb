@@ -96,7 +96,7 @@ Namespace FundRaisingInfo
       ''' </summary>
       ''' <param name="FundRaisingEventDetailId"></param>
       ''' <param name="FundRaisingEventTeamId"></param>
-      Public Overridable Overloads Sub Fill(FundRaisingEventDetailId As Long, FundRaisingEventTeamId As Long)
+      Public Overridable Overloads Sub Fill(FundRaisingEventDetailId As Long, FundRaisingEventTeamId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeamLinks.Fill
          ' Reset clears any earlier filter entries. Without it, the values from a previous Fill
          ' would stay in the filter along with the two keys added here.
          Filter.Reset()

@@ -93,7 +93,7 @@ Public Class FundRaisingEventTeams
   ''' <summary>
   ''' Loads the team whose id matches, replacing any criteria set earlier.
   ''' </summary>
-  Public Overridable Overloads Sub Fill(ByVal FundRaisingEventTeamId As Long)
+  Public Overridable Overloads Sub Fill(ByVal FundRaisingEventTeamId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingEventTeams.Fill
 
     ' Reset clears any earlier criteria first, so the fill is limited to this one team id and is
     ' not narrowed further by filters left from a previous call.

@@ -67,7 +67,7 @@ Public Class FundRaisingMovesPlanTemplates
     ''' Filter.Reset drops any earlier conditions, so the fill selects by this id alone; the decimal
     ''' is passed as text, e.g. 42D becomes "42".
     ''' </summary>
-    Public Overridable Overloads Sub Fill(ByVal FundRaisingMovesPlanTemplateId As Decimal)
+    Public Overridable Overloads Sub Fill(ByVal FundRaisingMovesPlanTemplateId As Decimal) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingMovesPlanTemplates.Fill
 
         Me.Filter.Reset()
         Me.Filter.Add("FundRaisingMovesPlanTemplateId", CStr(FundRaisingMovesPlanTemplateId))

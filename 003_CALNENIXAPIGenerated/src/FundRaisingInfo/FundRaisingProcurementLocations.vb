@@ -95,7 +95,7 @@ Namespace FundRaisingInfo
         ''' Loads a <see cref="FundRaisingProcurementLocations"></see> collection from the database.
         ''' </summary>
 #Enable Warning BC42301 ' XML comment block is not well-formed
-        Public Overridable Overloads Sub Fill(ByVal FundRaisingProcurementLocationId As Long)
+        Public Overridable Overloads Sub Fill(ByVal FundRaisingProcurementLocationId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingProcurementLocations.Fill
             ' Clearing first makes the id the only criterion for this load. Without it, filters
             ' left from an earlier Fill would be combined with the id.
             Filter.Reset()

@@ -90,7 +90,7 @@ Partial Public Class FundRaisingProcurements
     ''' <remarks>
     '''  Hydrates the collection object based on the retrieval/filter criteria set on the object.
     ''' </remarks>
-    Public Overridable Overloads Sub Fill(ByVal FundRaisingProcurementId As Long)
+    Public Overridable Overloads Sub Fill(ByVal FundRaisingProcurementId As Long) Implements CALNENIX.API.FundRaisingInfo.IFundRaisingProcurements.Fill
         ' Clear earlier criteria first. Otherwise criteria left from a previous fill would still
         ' be on the filter when Fill runs.
         Me.Filter.Reset()

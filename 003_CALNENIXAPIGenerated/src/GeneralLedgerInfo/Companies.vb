@@ -269,7 +269,7 @@ Protected Overrides Sub InitializeClass()
 	End Property
 
 'Begin seg_acct.FILL1 "seg_acct.FILL1"
-Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal Account As String)
+Public Overridable Overloads Sub Fill(ByVal OrganizationId As String, ByVal Account As String) Implements CALNENIX.API.GeneralLedgerInfo.IGLAccountMasters.Fill
 	' The filter is cleared first so criteria from an earlier Fill do not combine with these two.
 	Me.Filter.Reset()
 Me.Filter.Add("OrganizationId", OrganizationId)

@@ -93,7 +93,7 @@ Namespace OrderInfo
 
 #Region "IOrderDetails"
 
-        Public Overridable Overloads Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer)
+        Public Overridable Overloads Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer) Implements CALNENIX.API.OrderInfo.IOrderDetails.Fill
             ' Clearing the filter first stops criteria from an earlier fill from narrowing this
             ' load.
             Filter.Reset()

@@ -4,6 +4,7 @@ Namespace API.CustomerInfo
   ''' </summary>
   Public Interface ICustomers
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer)
     Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomer
     Overloads Function Add(ByVal Item As CALNENIX.API.CustomerInfo.ICustomer) As Integer
     Overloads Function AddNew() As CALNENIX.API.CustomerInfo.ICustomer

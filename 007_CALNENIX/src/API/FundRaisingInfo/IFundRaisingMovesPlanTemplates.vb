@@ -4,5 +4,6 @@ Namespace API.FundRaisingInfo
   ''' </summary>
   Public Interface IFundRaisingMovesPlanTemplates
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Sub Fill(ByVal FundRaisingMovesPlanTemplateId As Decimal)
   End Interface
 End Namespace

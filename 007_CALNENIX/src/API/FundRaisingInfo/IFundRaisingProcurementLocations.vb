@@ -4,6 +4,7 @@ Namespace API.FundRaisingInfo
   ''' </summary>
   Public Interface IFundRaisingProcurementLocations
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Sub Fill(ByVal FundRaisingProcurementLocationId As Long)
     Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurementLocation
     Overloads Function Add(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurementLocation) As Integer
     Overloads Function AddNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurementLocation

@@ -4,6 +4,7 @@ Namespace API.FundRaisingInfo
   ''' </summary>
   Public Interface IFundRaisingProcurements
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Sub Fill(ByVal FundRaisingProcurementId As Long)
     Overloads Function Add(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement) As Integer
     Function CreateNew() As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement
     Overloads Sub Remove(ByVal Item As CALNENIX.API.FundRaisingInfo.IFundRaisingProcurement)

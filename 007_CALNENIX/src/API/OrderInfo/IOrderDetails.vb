@@ -4,6 +4,7 @@ Namespace API.OrderInfo
   ''' </summary>
   Public Interface IOrderDetails
     Inherits CALNENIX.API.Core.IBusinessObjectCollection
+    Overloads Sub Fill(ByVal OrderNumber As String, ByVal OrderLineNumber As Integer)
     Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.OrderInfo.IOrderDetail
     Overloads Function Add(ByVal Item As CALNENIX.API.OrderInfo.IOrderDetail) As Integer
     Overloads Function AddNew() As CALNENIX.API.OrderInfo.IOrderDetail
