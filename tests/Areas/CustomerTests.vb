@@ -64,5 +64,27 @@ Namespace Areas
       Assert.Equal("ada@example.org", Assert.Single(saved.Communications.Cast(Of ICustomerCommunication)()).FormattedPhoneAddress)
       Assert.Equal({"FAMILY", "FORMAL", "INFORMAL"}, saved.Salutations.Cast(Of ICustomerSalutation)().Select(Function(s) s.SalutationTypeCode.Code).OrderBy(Function(c) c))
     End Sub
+
+    ''' <summary>
+    ''' A customer key is checked against that very customer, whatever its id looks like: an active
+    ''' one passes, an inactive one raises the inactive issue, an all-digit id no customer has is
+    ''' refused.
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerKeyIsCheckedAgainstThatCustomer()
+      Core.DataAccessTests.Connect()
+      Dim issues = Function(master As String) As String()
+                     Dim directories As ICustomerDirectories = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerDirectories"), ICustomerDirectories)
+                     Dim directory As ICustomerDirectory = directories.AddNew()
+                     directory.MasterCustomerId = master
+                     directory.SubCustomerId = 0
+                     directory.Validate()
+                     Return AccountingTests.IssueKinds(directory)
+                   End Function
+      Assert.Empty(issues("ORDERCUST001"))
+      Assert.Empty(issues("000000000902"))
+      Assert.Equal({"InActiveCustomerIssue"}, issues("ORDERCUST002"))
+      Assert.Equal({"InvalidPropertyValue"}, issues("999999999999"))
+    End Sub
   End Class
 End Namespace
