@@ -81,6 +81,9 @@ Namespace Areas
       company.Validate()
       Assert.Contains("The Individual requires a value for Last Name.", individual.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message))
       Assert.Contains("The Company requires a value for Name.", company.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message))
+    End Sub
+
+    ''' <summary>
     ''' A customer key is checked against that very customer, whatever its id looks like: an active
     ''' one passes, an inactive one raises the inactive issue, an all-digit id no customer has is
     ''' refused.
