@@ -7,36 +7,6 @@
 -- never sends ADDDATE and leaves out a concurrency id it has no value for.
 CREATE EXTENSION IF NOT EXISTS citext;
 
-CREATE TABLE abs_author_submissions_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  first_name citext,
-  last_name citext,
-  label_name citext,
-  email_address citext,
-  phone citext,
-  fax citext,
-  primary_author_flag citext,
-  abs_submission_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  abs_call_code citext,
-  submission_type_code citext,
-  submission_date timestamp,
-  external_status_date timestamp,
-  internal_status_date timestamp,
-  alternate_submission_number citext,
-  length_in_minutes integer,
-  title citext,
-  submission_average_score numeric(18,4),
-  abs_submission_author_id bigint,
-  call_type_code citext,
-  author_role_code citext,
-  external_status_code citext,
-  internal_status_code citext,
-  primary_topic_code citext,
-  category_code citext
-);
 CREATE TABLE abs_call_submission_type_author_disclosure_control (
   abs_call_submission_type_author_disclosure_control_id bigint NOT NULL,
   org_id citext,
@@ -572,36 +542,6 @@ CREATE TABLE abs_reviewer_expertise (
   expertise_subcode citext,
   expertise_level_code citext,
   PRIMARY KEY (abs_reviewer_expertise_id)
-);
-CREATE TABLE abs_reviewer_submissions_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  assignment_date timestamp,
-  assignment_status_date timestamp,
-  review_due_date timestamp,
-  review_received_date timestamp,
-  reviewer_average_score numeric(18,4),
-  abs_submission_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  abs_call_code citext,
-  submission_type_code citext,
-  submission_date timestamp,
-  external_status_date timestamp,
-  internal_status_date timestamp,
-  alternate_submission_number citext,
-  length_in_minutes integer,
-  title citext,
-  submission_average_score numeric(18,4),
-  abs_submission_reviewer_id bigint,
-  call_type_code citext,
-  assignment_status_code citext,
-  assignment_status_reason_code citext,
-  reviewer_role_code citext,
-  external_status_code citext,
-  internal_status_code citext,
-  primary_topic_code citext,
-  category_code citext
 );
 CREATE TABLE abs_reviewer_term (
   abs_reviewer_term_id bigint NOT NULL,
@@ -1669,13 +1609,6 @@ CREATE TABLE far610_master (
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (far610_master_id)
 );
-CREATE TABLE adv_media_adv_pages_vw (
-  org_id citext,
-  org_unit_id citext,
-  classified_ad_pages numeric(18,4),
-  display_ad_pages numeric(18,4),
-  media_code citext
-);
 CREATE TABLE adv_advertisement_contact (
   adv_advertisement_contact_id bigint NOT NULL,
   advertisement_id bigint,
@@ -1776,34 +1709,6 @@ CREATE TABLE adv_advertisement (
   page_orientation_code citext,
   PRIMARY KEY (advertisement_id)
 );
-CREATE TABLE adv_advertiserments_vw (
-  org_id citext,
-  org_unit_id citext,
-  advertisement_id bigint,
-  customer_ad_key_id citext,
-  active_flag citext,
-  ad_search_keyword citext,
-  ad_tag_line citext,
-  ad_campaign citext,
-  advertiser_mast_cust_id citext,
-  advertiser_sub_cust_id integer,
-  agency_mast_cust_id citext,
-  agency_sub_cust_id integer,
-  received_date timestamp,
-  ad_subject citext,
-  ad_caption citext,
-  file_size citext,
-  advertisement_text citext,
-  descr citext,
-  agency_label_name citext,
-  advertiser_label_name citext,
-  advertisement_type_code citext,
-  ad_category_code citext,
-  material_type_code citext,
-  application_type_code citext,
-  file_type_code citext,
-  media_section_code citext
-);
 CREATE TABLE adv_ad_color_webmedia (
   ad_color_webmedia_code citext NOT NULL,
   descr citext,
@@ -1898,56 +1803,6 @@ CREATE TABLE adv_contract_media (
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (contract_media_id, contract_id, media_code, org_id, org_unit_id)
 );
-CREATE TABLE adv_contract_media_vw (
-  contract_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  advertiser_mast_cust_id citext,
-  advertiser_sub_cust_id integer,
-  advertiser_cusmastsubid citext,
-  advertiser_label_name citext,
-  advertiser_search_name citext,
-  bill_mast_cust_id citext,
-  bill_sub_cust_id integer,
-  bill_cusmastsubid citext,
-  bill_label_name citext,
-  bill_search_name citext,
-  agency_mast_cust_id citext,
-  agency_sub_cust_id integer,
-  agency_cusmastsubid citext,
-  agency_label_name citext,
-  agency_search_name citext,
-  po_number citext,
-  contract_status_date timestamp,
-  effective_date timestamp,
-  expiration_date timestamp,
-  rate_card_year_code citext,
-  frequency_commitment numeric(18,4),
-  tear_sheet_advertiser_qty numeric(18,4),
-  tear_sheet_agency_qty numeric(18,4),
-  override_agency_discount_pct numeric(18,4),
-  actual_frequency numeric(18,4),
-  earned_pages numeric(18,4),
-  contract_media_id bigint,
-  media_code citext,
-  media_active_flag citext,
-  media_descr citext,
-  media_linked_product_id citext,
-  media_linked_parent_product citext,
-  media_linked_product_code citext,
-  media_linked_product_subsystem citext,
-  available_to_invoice_date timestamp,
-  contract_class_code citext,
-  contract_status_code citext,
-  rate_structure citext,
-  rate_code citext,
-  web_rate_code citext,
-  frequency_status_code citext,
-  frequency_rule_code citext,
-  media_type_code citext,
-  media_class_code citext,
-  invoice_rule_code citext
-);
 CREATE TABLE adv_contract_sales_rep (
   adv_contract_sales_rep_id bigint NOT NULL,
   org_id citext,
@@ -1965,27 +1820,6 @@ CREATE TABLE adv_contract_sales_rep (
   moddate timestamp,
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (adv_contract_sales_rep_id, contract_id, ord_sales_rep_customer_id)
-);
-CREATE TABLE adv_contract_vw (
-  contract_id bigint,
-  advertiser_mast_cust_id citext,
-  advertiser_sub_cust_id integer,
-  advertiserlastfirstname citext,
-  advertisername citext,
-  agency_mast_cust_id citext,
-  agency_sub_cust_id integer,
-  agencyname citext,
-  effective_date timestamp,
-  expiration_date timestamp,
-  billto_mast_cust_id citext,
-  billto_sub_cust_id integer,
-  billtoname citext,
-  current_contract_id bigint,
-  linked_to_contract_id bigint,
-  primary_contract_flag citext,
-  org_id citext,
-  org_unit_id citext,
-  contract_status_code citext
 );
 CREATE TABLE adv_contract (
   contract_id bigint NOT NULL,
@@ -2075,36 +1909,6 @@ CREATE TABLE adv_customer (
   address_type_code citext,
   PRIMARY KEY (master_customer_id, sub_customer_id)
 );
-CREATE TABLE adv_insertion_orders_vw (
-  order_no citext,
-  order_date timestamp,
-  org_id citext,
-  org_unit_id citext,
-  adv_contract_id bigint,
-  adv_rate_card_year_code citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  adv_agency_mast_cust_id citext,
-  adv_agency_sub_cust_id integer,
-  order_line_no numeric(18,4),
-  invoice_no citext,
-  invoice_date timestamp,
-  parent_product citext,
-  subsystem citext,
-  billto_label_name citext,
-  billto_last_first_name citext,
-  billto_search_name citext,
-  shipto_label_name citext,
-  shipto_last_first_name citext,
-  shipto_search_name citext,
-  agency_label_name citext,
-  agency_last_first_name citext,
-  agency_search_name citext,
-  order_status_code citext,
-  line_status_code citext
-);
 CREATE TABLE adv_media_contact (
   media_contact_id bigint NOT NULL,
   org_id citext,
@@ -2164,27 +1968,6 @@ CREATE TABLE adv_media (
   classified_ad_sale_unit_code citext,
   PRIMARY KEY (org_id, org_unit_id, media_code)
 );
-CREATE TABLE adv_media_product_pricing_rate_card_vw (
-  org_id citext,
-  org_unit_id citext,
-  media_descr citext,
-  report_sort_order integer,
-  product_code citext,
-  ad_type_code citext,
-  ad_size_code citext,
-  ad_color_webmedia_code citext,
-  ad_premium_position_code citext,
-  rate_code_display_order integer,
-  price numeric(18,4),
-  media_code citext,
-  currency_code citext,
-  rate_card_year citext,
-  media_type_code citext,
-  product_type_code citext,
-  rate_structure_sort_order citext,
-  rate_structure citext,
-  rate_code citext
-);
 CREATE TABLE adv_premium_position (
   premium_position_code citext NOT NULL,
   descr citext,
@@ -2199,45 +1982,6 @@ CREATE TABLE adv_premium_position (
   moddate timestamp,
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (premium_position_code)
-);
-CREATE TABLE adv_product_qty_by_issue_vw (
-  adv_product_id citext,
-  media_description citext,
-  product_code citext,
-  ad_type_code citext,
-  ad_type_descr citext,
-  ad_size_code citext,
-  ad_size_descr citext,
-  ad_color_webmedia_code citext,
-  ad_color_webmedia_descr citext,
-  is_a_premium_position_product_flag citext,
-  is_a_restricted_sale_product_flag citext,
-  is_a_surcharge_product_flag citext,
-  short_name citext,
-  long_name citext,
-  available_date timestamp,
-  expiration_date timestamp,
-  product_status_descr citext,
-  valid_flag citext,
-  master_product_flag citext,
-  product_type_descr citext,
-  product_class_descr citext,
-  sub_product_id citext,
-  issue_seq bigint,
-  supplement_seq bigint,
-  issue_date timestamp,
-  descr citext,
-  volume numeric(18,4),
-  fulfill_date timestamp,
-  is_fulfilled_flag citext,
-  restricted_sale_qty bigint,
-  restricted_sold_qty bigint,
-  ad_premium_position_code citext,
-  ad_premium_position_descr citext,
-  media_code citext,
-  product_status_code citext,
-  product_type_code citext,
-  product_class_code citext
 );
 CREATE TABLE adv_product (
   product_id bigint NOT NULL,
@@ -3672,32 +3416,6 @@ CREATE TABLE arc_purge_history (
   archive_runmode_code citext NOT NULL,
   PRIMARY KEY (application_name, run_date, archive_runmode_code)
 );
-CREATE TABLE awd_cus_activities_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  has_nominations citext,
-  has_assigned_reviews citext
-);
-CREATE TABLE awd_cus_history_vw (
-  award_id bigint,
-  award_year integer,
-  award_name citext,
-  award_category_descr citext,
-  award_program_type_descr citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  nominee_id bigint,
-  nominee_status_descr citext,
-  status citext,
-  status_date timestamp,
-  recognition_level_descr citext,
-  recognition citext,
-  award_date timestamp,
-  amount numeric(18,4),
-  award_category_code citext,
-  award_program_type citext,
-  recognition_level_code citext
-);
 CREATE TABLE awd_nomination_reviewer (
   award_nominee_reviewer_id bigint,
   award_nominee_nomination_id bigint,
@@ -3709,16 +3427,6 @@ CREATE TABLE awd_nomination_reviewer (
   concurrency_id integer DEFAULT 0,
   award_nomination_reviewer_id bigint NOT NULL,
   PRIMARY KEY (award_nomination_reviewer_id)
-);
-CREATE TABLE awd_nomination_reviewer_vw (
-  nominee_reviewer_id bigint,
-  nomination_id bigint,
-  nominator_last_first_name citext,
-  nomination_marked_as_read_flag citext,
-  award_id bigint,
-  nomination_reviewer_id bigint,
-  nominee_id bigint,
-  nomination_date timestamp
 );
 CREATE TABLE awd_nominee_condition (
   org_id citext,
@@ -3756,43 +3464,6 @@ CREATE TABLE awd_nominee_document (
   upload_subfolder citext,
   document_type_code citext,
   PRIMARY KEY (award_nominee_document_id)
-);
-CREATE TABLE awd_nominee_nomination_vw (
-  org_id citext,
-  org_unit_id citext,
-  award_id bigint,
-  award_nominee_id bigint,
-  nominee_created_online_flag citext,
-  award_nominee_nomination_id bigint,
-  nominee_master_customer_id citext,
-  nominee_sub_customer_id citext,
-  nominee_label_name citext,
-  nominee_first_name citext,
-  nominee_middle_name citext,
-  nominee_last_name citext,
-  nominee_last_first_name citext,
-  nominee_record_type citext,
-  nominator_master_customer_id citext,
-  nominator_sub_customer_id citext,
-  nominator_label_name citext,
-  nominator_first_name citext,
-  nominator_middle_name citext,
-  nominator_last_name citext,
-  nominator_last_first_name citext,
-  nominator_record_type citext,
-  nomination_date timestamp,
-  nominee_status_descr citext,
-  nominee_status_date timestamp,
-  first_nomination_flag citext,
-  average_score numeric(18,4),
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  total_score bigint,
-  median_score numeric(18,4),
-  nominee_status_code citext
 );
 CREATE TABLE awd_nominee_nomination (
   org_id citext,
@@ -3854,28 +3525,6 @@ CREATE TABLE awd_nominee_recognition (
   concurrency_id bigint DEFAULT 0,
   recognition_level_code citext,
   PRIMARY KEY (awd_nominee_recognition_id)
-);
-CREATE TABLE awd_nominee_reviewer_vw (
-  nominee_reviewer_id bigint,
-  review_due_date timestamp,
-  nominee_id bigint,
-  nominee_master_customer_id citext,
-  nominee_sub_customer_id integer,
-  nominee_label_name citext,
-  award_id bigint,
-  award_name citext,
-  award_reviewer_instructions citext,
-  award_use_point_of_contact_flag citext,
-  review_process_id bigint,
-  reviewer_master_customer_id citext,
-  reviewer_sub_customer_id integer,
-  award_reviewer_id bigint,
-  award_questions_required_flag citext,
-  award_attachments_required_flag citext,
-  review_process_begin_date timestamp,
-  review_process_end_date timestamp,
-  review_stage_code citext,
-  review_status_code citext
 );
 CREATE TABLE awd_nominee_reviewer (
   org_id citext,
@@ -4673,70 +4322,6 @@ CREATE TABLE crt_certification (
   expiration_date_mask citext,
   PRIMARY KEY (org_id, org_unit_id, certification_code)
 );
-CREATE TABLE com_member_list_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  com_committee_member_id bigint,
-  committee_customer_id citext,
-  committee_sub_id integer,
-  member_master_customer_id citext,
-  member_sub_customer_id integer,
-  member_name citext,
-  committee_name citext,
-  comments citext,
-  primary_email_address citext,
-  formatted_address citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  position_desc citext,
-  begin_date timestamp,
-  end_date timestamp,
-  representing_mast_cust citext,
-  representing_sub_cust integer,
-  participation_status citext,
-  com_last_first_name citext,
-  last_first_name citext,
-  org_id citext,
-  org_unit_id citext,
-  vip_committee_priority integer,
-  represent_name citext,
-  position_code citext,
-  participation_status_code citext,
-  position_subcode citext,
-  voting_status_code citext
-);
-CREATE TABLE com_member_list_vw (
-  committee_customer_id citext,
-  committee_sub_id integer,
-  member_master_customer_id citext,
-  member_sub_customer_id integer,
-  member_name citext,
-  committee_name citext,
-  comments citext,
-  primary_email_address citext,
-  formatted_address citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  begin_date timestamp,
-  end_date timestamp,
-  org_id citext,
-  org_unit_id citext,
-  last_first_name citext,
-  position_desc citext,
-  participation_status citext,
-  representing_mast_cust citext,
-  representing_sub_cust integer,
-  com_committee_member_id bigint,
-  com_last_first_name citext,
-  vip_committee_priority integer,
-  represent_name citext,
-  position_code citext,
-  position_subcode citext,
-  voting_status_code citext,
-  participation_status_code citext
-);
 CREATE TABLE com_committee_member (
   com_committee_member_id bigint NOT NULL,
   committee_mast_cust citext,
@@ -4762,45 +4347,6 @@ CREATE TABLE com_committee_member (
   position_subcode citext,
   member_address_type_code citext,
   PRIMARY KEY (com_committee_member_id)
-);
-CREATE TABLE com_nomination_vw (
-  com_nomination_id bigint,
-  committee_mast_cust citext,
-  committee_sub_cust integer,
-  member_mast_cust citext,
-  member_sub_cust integer,
-  term_begin_date timestamp,
-  term_end_date timestamp,
-  suggested_by_mast_cust citext,
-  suggested_by_sub_cust integer,
-  suggested_date timestamp,
-  nominated_by_mast_cust citext,
-  nominated_by_sub_cust integer,
-  representing_mast_cust citext,
-  representing_sub_cust integer,
-  nominated_date timestamp,
-  appointed_date timestamp,
-  comments citext,
-  filter_date timestamp,
-  committee_last_first_name citext,
-  committee_label_name citext,
-  member_last_first_name citext,
-  member_label_name citext,
-  suggested_by_last_first_name citext,
-  suggested_by_label_name citext,
-  nominated_by_last_first_name citext,
-  nominated_by_label_name citext,
-  representing_last_first_name citext,
-  representing_label_name citext,
-  nomination_descr citext,
-  position_descr citext,
-  field1 citext,
-  field2 citext,
-  field3 citext,
-  member_search_name citext,
-  position_code citext,
-  position_subcode citext,
-  nomination_code citext
 );
 CREATE TABLE com_nomination (
   com_nomination_id bigint NOT NULL,
@@ -4829,19 +4375,6 @@ CREATE TABLE com_nomination (
   position_subcode citext,
   nomination_code citext,
   PRIMARY KEY (com_nomination_id)
-);
-CREATE TABLE com_search_representing_customers_vw (
-  master_customer_id citext,
-  sub_customer_id citext,
-  class_code_descr citext,
-  label_name citext,
-  last_first_name citext,
-  search_name citext,
-  record_type citext,
-  city citext,
-  state citext,
-  primary_email_address citext,
-  customer_class_code citext
 );
 CREATE TABLE com_committee_struct_dtl (
   committee_mast_cust citext,
@@ -8449,27 +7982,6 @@ CREATE TABLE fnd_appeal_activity (
   appeal_activity_code citext,
   PRIMARY KEY (fnd_appeal_activity_id)
 );
-CREATE TABLE fnd_appeal_activity_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  cus_activity_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  activity_date timestamp,
-  fnd_appeal_activity_id bigint,
-  comments citext,
-  key_code citext,
-  description citext,
-  list_code citext,
-  market_code citext,
-  appeal_activity_code citext,
-  appeal citext,
-  campaign citext,
-  fund citext
-);
 CREATE TABLE fnd_appeal_premium (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -8567,22 +8079,6 @@ CREATE TABLE fnd_auction_item_default (
   map_type_code citext,
   PRIMARY KEY (fnd_auction_item_default_id)
 );
-CREATE TABLE fnd_auction_item_vw (
-  org_id citext,
-  org_unit_id citext,
-  auction_item_id citext,
-  event_detail_id citext,
-  map_category citext,
-  map_type citext,
-  procurement_item citext,
-  quantity bigint,
-  catalog_name citext,
-  catalog_number citext,
-  starting_bid_amount numeric(18,4),
-  min_bid_amount numeric(18,4),
-  guaranteed_bid_amount citext,
-  auction_type_code citext
-);
 CREATE TABLE fnd_auction_item (
   fnd_auction_item_id bigint NOT NULL,
   fnd_event_detail_id bigint,
@@ -8654,24 +8150,6 @@ CREATE TABLE fnd_campaign (
   default_salutation_code citext,
   default_ack_letter_signor_code citext,
   PRIMARY KEY (org_id, org_unit_id, campaign)
-);
-CREATE TABLE fnd_capability_score_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  fnd_customer_capability_score_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  date_from timestamp,
-  date_to timestamp,
-  comments citext,
-  active_flag citext,
-  capability_code citext,
-  inclination_code citext,
-  calculated_capability_score_code citext,
-  assigned_capability_score_code citext
 );
 CREATE TABLE fnd_customer_capability_score (
   fnd_customer_capability_score_id numeric(18,4) NOT NULL,
@@ -8813,15 +8291,6 @@ CREATE TABLE fnd_customer_goal (
   expected_donation_type_code citext,
   PRIMARY KEY (fnd_customer_goal_id)
 );
-CREATE TABLE fnd_customer_orders_vw (
-  org_id citext,
-  org_unit_id citext,
-  campaign citext,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  record_type citext,
-  fnd_total_amount citext
-);
 CREATE TABLE fnd_customer_recognition (
   customer_recognition_id bigint NOT NULL,
   org_id citext,
@@ -8898,41 +8367,6 @@ CREATE TABLE fnd_customer (
   donor_giving_class_code citext,
   external_wealth_code citext,
   PRIMARY KEY (org_id, org_unit_id, master_customer_id, sub_customer_id)
-);
-CREATE TABLE fnd_default_auction_item_default_vw (
-  fnd_auction_item_default_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  fnd_event_detail_id bigint,
-  min_bid_pct numeric(18,4),
-  gtd_bid_pct numeric(18,4),
-  bid_lines integer,
-  taxable_flag citext,
-  special_taxable_flag citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  map_category_code citext,
-  map_type_code citext
-);
-CREATE TABLE fnd_donor_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  first_name citext,
-  last_name citext,
-  search_name citext,
-  address1 citext,
-  city citext,
-  state citext,
-  zip citext,
-  number_of_gifts citext,
-  first_gift timestamp,
-  last_gift timestamp,
-  largest_gift citext,
-  avg_gift citext,
-  total_to_date citext
 );
 CREATE TABLE fnd_event_account (
   budget_account citext NOT NULL,
@@ -9020,13 +8454,6 @@ CREATE TABLE fnd_event_budget_template (
   template_code citext,
   PRIMARY KEY (fnd_event_budget_template_id)
 );
-CREATE TABLE fnd_event_budget_vw (
-  fnd_event_budget_id bigint,
-  description citext,
-  last_calculation_date timestamp,
-  fnd_event_detail_id bigint,
-  event_name citext
-);
 CREATE TABLE fnd_event_budget (
   fnd_event_budget_id bigint NOT NULL,
   description citext,
@@ -9078,44 +8505,6 @@ CREATE TABLE fnd_event_committee (
   committee_status_code citext,
   PRIMARY KEY (fnd_event_committee_id)
 );
-CREATE TABLE fnd_event_company_forecast_vw (
-  label_name citext,
-  fnd_event_forecasting_id bigint,
-  master_customer_id citext,
-  sub_customer_id integer,
-  fnd_event_team_id bigint,
-  fnd_event_detail_id bigint,
-  fnd_event_master_id bigint,
-  act_registrant_average_amount numeric(18,4),
-  act_number_of_registrants bigint,
-  act_corporate_other_amount numeric(18,4),
-  act_matching_gift_amount numeric(18,4),
-  act_sponsorship_amount numeric(18,4),
-  act_sneaker_sales_amount numeric(18,4),
-  act_total_revenue_amount numeric(18,4),
-  act_walker_money_amount numeric(18,4),
-  act_wrap_around_amount numeric(18,4),
-  for_registrant_average_amount numeric(18,4),
-  for_number_of_registrants bigint,
-  for_corporate_other_amount numeric(18,4),
-  for_matching_gift_amount numeric(18,4),
-  for_sponsorship_amount numeric(18,4),
-  for_sneaker_sales_amount numeric(18,4),
-  for_total_revenue_amount numeric(18,4),
-  for_walker_money_amount numeric(18,4),
-  for_wrap_around_amount numeric(18,4),
-  national_sneaker_rev_amount numeric(18,4),
-  national_sponsor_rev_amount numeric(18,4),
-  company_forecast_team_rollup_flag citext,
-  comments citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  manual_flag citext,
-  event_forecast_type_code citext
-);
 CREATE TABLE fnd_event_default_map (
   fnd_event_default_map_id bigint NOT NULL,
   org_id citext,
@@ -9137,56 +8526,6 @@ CREATE TABLE fnd_event_default_map (
   map_type_code citext,
   subsystem citext,
   PRIMARY KEY (fnd_event_default_map_id)
-);
-CREATE TABLE fnd_event_detail_vw (
-  fnd_event_master_id bigint,
-  fnd_event_detail_id bigint,
-  event_name citext,
-  event_status_date timestamp,
-  event_description citext,
-  alternate_description citext,
-  location_mast_cust_id citext,
-  location_sub_cust_id integer,
-  location_name citext,
-  tbd_start_date_flag citext,
-  start_date timestamp,
-  end_date timestamp,
-  project_number citext,
-  registrant_capacity bigint,
-  requires_registration_flag citext,
-  registration_cutoff_date timestamp,
-  check_in_date timestamp,
-  venue citext,
-  city citext,
-  state citext,
-  country_code citext,
-  distance numeric(18,4),
-  required_event_flag citext,
-  comments citext,
-  sort_order integer,
-  volunteers_event_flag citext,
-  auction_types citext,
-  taxable_flag citext,
-  special_taxable_flag citext,
-  chair_master_customer_id citext,
-  chair_sub_customer_id integer,
-  previous_fnd_event_master_id bigint,
-  previous_fnd_event_detail_id bigint,
-  capacity_total numeric(18,4),
-  capacity_other numeric(18,4),
-  active_flag citext,
-  national_flag citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  event_type_code citext,
-  event_type_subcode citext,
-  event_status_code citext,
-  event_season_code citext,
-  appeal_code citext,
-  fiscal_year_code citext
 );
 CREATE TABLE fnd_event_detail (
   fnd_event_detail_id bigint NOT NULL,
@@ -9548,20 +8887,6 @@ CREATE TABLE fnd_event_registrant_email_notification (
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (fnd_event_registrant_email_notification_id)
 );
-CREATE TABLE fnd_event_registrant_receipt_entry_vw (
-  fnd_event_registrant_id bigint,
-  fnd_event_detail_id bigint,
-  master_customer_id citext,
-  fnd_event_team_id bigint,
-  registration_date timestamp,
-  sub_customer_id integer,
-  walker_name citext,
-  team_name citext,
-  walk_name citext,
-  registered_as_code citext,
-  registrant_status_code citext,
-  event_type_subcode citext
-);
 CREATE TABLE fnd_event_registrant (
   fnd_event_registrant_id bigint NOT NULL,
   fnd_event_detail_id bigint,
@@ -9604,24 +8929,6 @@ CREATE TABLE fnd_event_registrant (
   bid_number_control_code citext,
   PRIMARY KEY (fnd_event_registrant_id)
 );
-CREATE TABLE fnd_event_registrants_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  label_name citext,
-  fnd_event_detail_id bigint,
-  event_name citext,
-  fnd_event_registrant_id bigint
-);
-CREATE TABLE fnd_event_related_customer_vw (
-  relatedcustomer citext,
-  fnd_event_related_customer_id bigint,
-  fnd_event_detail_id bigint,
-  master_customer_id citext,
-  sub_customer_id integer,
-  email_address citext,
-  relationship_type_code citext,
-  relationship_code citext
-);
 CREATE TABLE fnd_event_related_customer (
   fnd_event_related_customer_id bigint NOT NULL,
   fnd_event_detail_id bigint,
@@ -9641,21 +8948,6 @@ CREATE TABLE fnd_event_related_customer (
   relationship_status_code citext,
   cus_address_type_code citext,
   PRIMARY KEY (fnd_event_related_customer_id)
-);
-CREATE TABLE fnd_event_relationship_vw (
-  registrant_id citext,
-  related_registrant_id citext,
-  related_customer_id citext,
-  related_sub_id integer,
-  family_member_name citext,
-  name_prefix citext,
-  first_name citext,
-  middle_name citext,
-  last_name citext,
-  relationship_type citext,
-  relationship_code citext,
-  reciprocal_code citext,
-  event_name citext
 );
 CREATE TABLE fnd_event_task_activity (
   fnd_event_task_activity_id bigint NOT NULL,
@@ -9714,49 +9006,6 @@ CREATE TABLE fnd_event_task (
   task_priority_code citext,
   PRIMARY KEY (fnd_event_task_id)
 );
-CREATE TABLE fnd_event_tasks_vw (
-  event_id bigint,
-  sub_event_id bigint,
-  "TASK Id" bigint,
-  "Event Name" citext,
-  "TASK NAME" citext,
-  completed_flag citext,
-  assigned_master_customer_id citext,
-  assigned_sub_customer_id integer
-);
-CREATE TABLE fnd_event_team_link_history_vw (
-  fnd_event_detail_id bigint,
-  fnd_event_team_id bigint,
-  team_name citext,
-  team_goal_amount numeric(18,4),
-  team_message citext,
-  linked_company_mast_cust_id citext,
-  linked_company_sub_cust_id integer,
-  linked_company_name citext,
-  event_name citext,
-  linked_team_status_code citext,
-  linked_team_type_code citext,
-  fiscal_year citext
-);
-CREATE TABLE fnd_event_team_link_vw (
-  event_id bigint,
-  team_id bigint,
-  goal_amount numeric(18,4),
-  team_message citext,
-  team_name citext,
-  org_id citext,
-  org_unit_id citext,
-  transfer_to_detail_id integer,
-  transfer_to_team_id integer,
-  import_status citext,
-  chapter_id citext,
-  chapter_sub_id integer,
-  linked_company_id citext,
-  linked_company_sub_id integer,
-  linked_company_name citext,
-  team_type citext,
-  team_status_code citext
-);
 CREATE TABLE fnd_event_team_link (
   fnd_event_detail_id bigint NOT NULL,
   fnd_event_team_id bigint NOT NULL,
@@ -9777,15 +9026,6 @@ CREATE TABLE fnd_event_team_link (
   linked_constituent_name citext,
   linked_team_status_code citext,
   PRIMARY KEY (fnd_event_detail_id, fnd_event_team_id)
-);
-CREATE TABLE fnd_event_team_vw (
-  fnd_event_team_id bigint,
-  team_name citext,
-  linked_company_mast_cust_id citext,
-  linked_company_sub_cust_id integer,
-  linked_company_name citext,
-  fnd_event_detail_id bigint,
-  team_type_code citext
 );
 CREATE TABLE fnd_event_team (
   fnd_event_team_id bigint NOT NULL,
@@ -9847,26 +9087,6 @@ CREATE TABLE fnd_fund_product_account_default (
   deferred_revenue_account citext,
   PRIMARY KEY (org_id, org_unit_id, fund)
 );
-CREATE TABLE fnd_funding_disinterest_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  fnd_customer_disinterest_id bigint,
-  master_customer_id citext,
-  sub_customer_id integer,
-  comments citext,
-  funding_disinterest_code citext
-);
-CREATE TABLE fnd_funding_interest_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  fnd_customer_interest_id bigint,
-  master_customer_id citext,
-  sub_customer_id integer,
-  comments citext,
-  funding_interest_code citext
-);
 CREATE TABLE fnd_fund (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -9916,28 +9136,6 @@ CREATE TABLE fnd_generic_product_map (
   concurrency_id bigint DEFAULT 0,
   web_donation_type_code citext,
   PRIMARY KEY (fnd_generic_product_map_id, org_id, org_unit_id, product_id)
-);
-CREATE TABLE fnd_goal_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  fnd_customer_goal_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  begin_date timestamp,
-  goal_begin_date timestamp,
-  goal_end_date timestamp,
-  active_flag citext,
-  fiscal_year citext,
-  fund citext,
-  appeal citext,
-  campaign citext,
-  goal_amount numeric(18,4),
-  comments citext,
-  actual_donation_amount numeric(18,4),
-  expected_donation_type_code citext
 );
 CREATE TABLE fnd_hh_credit (
   fnd_hh_credit_id bigint NOT NULL,
@@ -9992,19 +9190,6 @@ CREATE TABLE fnd_hh_recognition (
   customer_type_code citext,
   recognition_level_code citext,
   PRIMARY KEY (fnd_hh_recognition_id)
-);
-CREATE TABLE fnd_matching_gift_order_vw (
-  org_id citext,
-  org_unit_id citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  order_no citext,
-  order_line_no numeric(18,4),
-  order_date timestamp,
-  base_total_amount numeric(18,4),
-  actual_total_amount numeric(18,4),
-  line_status_code citext,
-  product_type_code citext
 );
 CREATE TABLE fnd_moves_plan_task_template (
   fnd_moves_plan_template_id numeric(18,4) NOT NULL,
@@ -10223,12 +9408,6 @@ CREATE TABLE fnd_procurement_history (
   adjustment_reason_code citext,
   PRIMARY KEY (fnd_procurement_history_id)
 );
-CREATE TABLE fnd_procurement_location_vw (
-  fnd_procurement_location_id bigint,
-  location_name citext,
-  contact_name citext,
-  subgroup_name citext
-);
 CREATE TABLE fnd_procurement_location (
   fnd_procurement_location_id bigint NOT NULL,
   location_name citext,
@@ -10297,20 +9476,6 @@ CREATE TABLE fnd_product (
   tribute_donation_contact_ack_letter_id citext,
   PRIMARY KEY (product_id)
 );
-CREATE TABLE fnd_proposal_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  description citext,
-  submission_date timestamp,
-  requested_amount numeric(18,4),
-  proposal_id citext,
-  proposal_status_code citext
-);
 CREATE TABLE fnd_proposal (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -10351,23 +9516,6 @@ CREATE TABLE fnd_prospect_moves_plan_comment (
   modoper citext,
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (fnd_prospect_moves_plan_id, comment_seq)
-);
-CREATE TABLE fnd_prospect_moves_plan_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  fnd_prospect_moves_plan_id bigint,
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  moves_plan_start_date timestamp,
-  gift_goal_amount numeric(18,4),
-  gift_amount numeric(18,4),
-  gift_date timestamp,
-  moves_stage_code citext,
-  moves_plan_status_code citext,
-  moves_plan_type citext
 );
 CREATE TABLE fnd_prospect_moves_plan_stage (
   fnd_prospect_moves_plan_stage_id numeric(18,4) NOT NULL,
@@ -10442,40 +9590,6 @@ CREATE TABLE fnd_prospect_moves_plan (
   moves_plan_type citext,
   PRIMARY KEY (fnd_prospect_moves_plan_id)
 );
-CREATE TABLE fnd_prospects_appeal_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  appeal_date timestamp,
-  appeal_code citext,
-  activity citext,
-  description citext,
-  classification citext,
-  campaign citext,
-  fund citext,
-  comments citext,
-  fnd_appeal_activity_id bigint,
-  org_unit_id citext,
-  org_id citext
-);
-CREATE TABLE fnd_recognition_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  customer_recognition_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  campaign citext,
-  fund citext,
-  donation_amount numeric(18,4),
-  award_date timestamp,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  recognition_structure citext,
-  customer_type_code citext,
-  recognition_level_code citext
-);
 CREATE TABLE fnd_recognition_level (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -10532,44 +9646,6 @@ CREATE TABLE fnd_solicitor_goal (
   actual_donation_amount numeric(18,4),
   expected_donation_type_code citext,
   PRIMARY KEY (fnd_solicitor_goal_id)
-);
-CREATE TABLE fnd_solicitor_team_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  fnd_customer_solicitor_team_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  solicitor_mast_cust citext,
-  solicitor_sub_cust integer,
-  team citext,
-  begin_date timestamp,
-  end_date timestamp,
-  active_flag citext,
-  campaign citext,
-  appeal citext,
-  fund citext,
-  comments citext,
-  solicitor_last_first_name citext,
-  solicitor_label_name citext,
-  team_class_code citext
-);
-CREATE TABLE fnd_solicitor_vw (
-  master_customer_id citext,
-  sub_customer_id citext,
-  customer_label_name citext,
-  search_name citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  team citext,
-  team_description citext,
-  team_role_descr citext,
-  begin_date timestamp,
-  end_date timestamp,
-  team_role_code citext
 );
 CREATE TABLE fnd_solicitor (
   org_id citext NOT NULL,
@@ -10635,34 +9711,6 @@ CREATE TABLE fnd_temp_customer (
   relationship_type_code citext,
   address_type_code citext,
   PRIMARY KEY (fnd_temp_customer_id)
-);
-CREATE TABLE fnd_walker_transactions_vw (
-  fnd_event_registrant_id bigint,
-  order_date timestamp,
-  order_no citext,
-  order_line_no integer,
-  amount_pledged numeric(18,4),
-  amount_received numeric(18,4),
-  doner_name citext,
-  method_code citext,
-  fnd_event_detail_id bigint,
-  company_master_id citext,
-  company_sub_id integer,
-  comments citext,
-  record_type citext,
-  transaction_type citext,
-  revenue_type citext
-);
-CREATE TABLE fnd_prize_event_vw (
-  fnd_event_prize_id bigint,
-  prize_description citext,
-  amount_required_flag citext,
-  notification_pct numeric(18,4),
-  fnd_event_detail_id bigint,
-  event_name citext,
-  prize_level_amount numeric(18,4),
-  valid_to_date timestamp,
-  valid_from_date timestamp
 );
 CREATE TABLE fgl_account_master (
   org_id citext NOT NULL,
@@ -11601,55 +10649,6 @@ CREATE TABLE mkt_market_master (
   department_code citext,
   promotion_code citext,
   PRIMARY KEY (org_id, org_unit_id, market_code)
-);
-CREATE TABLE mkt_market_search_vw (
-  rownumber citext,
-  org_id citext,
-  org_unit_id citext,
-  market_code citext,
-  description citext,
-  active_flag citext,
-  valid_from timestamp,
-  valid_to timestamp,
-  market_date timestamp,
-  agency_mast_cust citext,
-  agency_sub_cust integer,
-  marketing_cost numeric(18,4),
-  subsystem citext,
-  parent_product citext,
-  product_code citext,
-  campaign_code citext,
-  department_code citext,
-  promotion_code citext
-);
-CREATE TABLE mkt_market_usage_vw (
-  process_date timestamp,
-  email_processed bigint,
-  fax_processed bigint,
-  phone_processed bigint,
-  merge_processed bigint,
-  label_processed bigint,
-  records_processed bigint,
-  list_cost numeric(18,4),
-  market_code citext,
-  list_code citext,
-  list_category citext,
-  org_id citext,
-  org_unit_id citext,
-  list_source_code citext
-);
-CREATE TABLE mkt_opt_in_options_vw (
-  option_type_code citext,
-  option_short_name citext,
-  option_short_subname citext,
-  product_id integer,
-  option_descr citext,
-  promotional_flag citext,
-  member_only_flag citext,
-  allow_email_flag citext,
-  allow_fax_flag citext,
-  allow_mail_flag citext,
-  default_communication_method_code citext
 );
 CREATE TABLE mkt_prospect_activity (
   prospect_activity_id bigint NOT NULL,
@@ -12930,14 +11929,6 @@ CREATE TABLE bpa_add_drop (
   state citext,
   PRIMARY KEY (trs_job_id, org_id, org_unit_id, publication, statement_date, issue_seq, master_customer_id, sub_customer_id, add_drop)
 );
-CREATE TABLE bpa_export_vw (
-  org_id citext,
-  org_unit_id citext,
-  publication citext,
-  statement_date timestamp,
-  issue_seq bigint,
-  issue_date timestamp
-);
 CREATE TABLE bpa_paragraph_10 (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -12986,14 +11977,6 @@ CREATE TABLE bpa_paragraph_1_2 (
   moddate timestamp,
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (org_id, org_unit_id, publication, statement_date, issue_seq)
-);
-CREATE TABLE bpa_paragraph_3a_1_vw (
-  secondary_desc citext,
-  total_qualified numeric(18,4),
-  org_id citext,
-  org_unit_id citext,
-  publication citext,
-  statement_date timestamp
 );
 CREATE TABLE bpa_paragraph_3a (
   org_id citext,
@@ -13133,50 +12116,6 @@ CREATE TABLE bpa_paragraph_8 (
   moddate timestamp,
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (org_id, org_unit_id, publication, statement_date, row_no)
-);
-CREATE TABLE bpa_paragraph_9_1_vw (
-  org_id citext,
-  org_unit_id citext,
-  publication citext,
-  statement_date timestamp,
-  average_annual_price numeric(18,4),
-  qualified_non_paid numeric(18,4),
-  qualified_paid numeric(18,4),
-  post_expire numeric(18,4),
-  circulation_claim_year citext
-);
-CREATE TABLE bpa_paragraph_9_2_vw (
-  org_id citext,
-  org_unit_id citext,
-  publication citext,
-  statement_date timestamp,
-  average_annual_price numeric(18,4),
-  qualified_non_paid numeric(18,4),
-  qualified_paid numeric(18,4),
-  post_expire numeric(18,4),
-  circulation_claim_year citext
-);
-CREATE TABLE bpa_paragraph_9_3_vw (
-  org_id citext,
-  org_unit_id citext,
-  publication citext,
-  statement_date timestamp,
-  average_annual_price numeric(18,4),
-  qualified_non_paid numeric(18,4),
-  qualified_paid numeric(18,4),
-  post_expire numeric(18,4),
-  circulation_claim_year citext
-);
-CREATE TABLE bpa_paragraph_9_4_vw (
-  org_id citext,
-  org_unit_id citext,
-  publication citext,
-  statement_date timestamp,
-  average_annual_price numeric(18,4),
-  qualified_non_paid numeric(18,4),
-  qualified_paid numeric(18,4),
-  post_expire numeric(18,4),
-  circulation_claim_year citext
 );
 CREATE TABLE bpa_paragraph_9 (
   org_id citext NOT NULL,
@@ -15712,36 +14651,6 @@ CREATE TABLE psm_application (
   application_type_code citext,
   PRIMARY KEY (application)
 );
-CREATE TABLE psm_group_by_user_vw (
-  user_id citext,
-  group_id citext,
-  group_name citext,
-  group_description citext,
-  active_flag citext,
-  use_app_designer_flag citext,
-  use_db_designer_flag citext,
-  use_toolbar_designer_flag citext,
-  publish_screens_flag citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  org_id citext,
-  org_unit_id citext,
-  use_debug_tools_flag citext,
-  use_style_designer_flag citext,
-  use_web_designer_flag citext
-);
-CREATE TABLE psm_group_member_vw (
-  user_id citext,
-  org_id citext,
-  org_unit_id citext,
-  group_id citext,
-  group_name citext,
-  selection citext,
-  active_flag citext
-);
 CREATE TABLE psm_group_member (
   group_id citext NOT NULL,
   user_id citext NOT NULL,
@@ -15776,14 +14685,6 @@ CREATE TABLE psm_group (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
   PRIMARY KEY (group_id, org_id, org_unit_id)
-);
-CREATE TABLE psm_online_report_vw (
-  report_id citext,
-  description citext,
-  screen_linked citext,
-  active_flag citext,
-  visible_in_ui_taskbar citext,
-  report_category_code citext
 );
 CREATE TABLE psm_online_report (
   report_id citext NOT NULL,
@@ -15830,29 +14731,6 @@ CREATE TABLE psm_persona_base (
   concurrency_id bigint DEFAULT 0,
   persona_code citext NOT NULL,
   PRIMARY KEY (persona_code)
-);
-CREATE TABLE psm_persona_by_user_vw (
-  user_id citext,
-  persona_descr citext,
-  active_flag citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  org_id citext,
-  org_unit_id citext,
-  persona_code citext
-);
-CREATE TABLE psm_persona_member_vw (
-  user_id citext,
-  org_id citext,
-  org_unit_id citext,
-  persona_descr citext,
-  selection citext,
-  persona_code citext,
-  default_flag citext,
-  active_flag citext
 );
 CREATE TABLE psm_persona_menu_base (
   menu_id bigint NOT NULL,
@@ -15924,41 +14802,6 @@ CREATE TABLE psm_screen_alias (
   concurrency_id bigint DEFAULT 0,
   persona_code citext,
   PRIMARY KEY (psm_screen_alias_id)
-);
-CREATE TABLE psm_standard_user_permitted_batch_process_vw (
-  org_id citext,
-  org_unit_id citext,
-  user_id citext,
-  application citext,
-  permission_code citext,
-  application_type_code citext
-);
-CREATE TABLE psm_user_by_user_vw (
-  user_id citext,
-  user_name citext,
-  description citext,
-  active_flag citext,
-  last_login_datetime timestamp,
-  last_logout_datetime timestamp,
-  segment_control_flag citext,
-  language_code citext,
-  super_user_flag citext,
-  broadcast_user_id citext,
-  broadcast_password citext,
-  email_address citext,
-  reply_to_email_address citext,
-  fax_email_address citext,
-  fax_name citext,
-  password_change_req_flag citext,
-  last_password_change_date timestamp,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  network_id citext,
-  org_unit_id citext,
-  org_id citext
 );
 CREATE TABLE psm_user_favorite_application (
   psm_user_favorite_application_id bigint NOT NULL,
@@ -17038,19 +15881,6 @@ CREATE TABLE rate_structure (
   can_purchase_member_products_flag citext,
   PRIMARY KEY (org_id, org_unit_id, rate_structure)
 );
-CREATE TABLE trs_appl_bo_security_vw (
-  application citext,
-  program_name citext,
-  submit_type_code citext
-);
-CREATE TABLE trs_appl_file_user_group_privilege_vw (
-  org_id citext,
-  org_unit_id citext,
-  operation_privilege integer,
-  group_id citext,
-  program_name citext,
-  submit_type_code citext
-);
 CREATE TABLE trs_appl_file (
   application citext NOT NULL,
   file_seq integer NOT NULL,
@@ -17157,14 +15987,6 @@ CREATE TABLE trs_job_parameter (
   addoper citext,
   adddate timestamp DEFAULT LOCALTIMESTAMP,
   PRIMARY KEY (trs_job_id, parameter_name)
-);
-CREATE TABLE trs_job_parameter_vw (
-  trs_job_id bigint,
-  parameter_name citext,
-  parameter_value citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  display_order integer
 );
 CREATE TABLE trs_job_queue (
   job_queue_name citext,
@@ -18487,25 +17309,6 @@ CREATE TABLE trn_course (
   status_code citext,
   PRIMARY KEY (org_id, org_unit_id, course_code)
 );
-CREATE TABLE trn_customer_ce_credits_summary_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  ce_credit_year citext,
-  total_ce_credits citext,
-  ce_credit_type citext
-);
-CREATE TABLE trn_customer_ce_credits_vw (
-  trn_cus_transcript_id bigint,
-  master_customer_id citext,
-  sub_customer_id integer,
-  program_title citext,
-  sub_program citext,
-  ce_credit_year citext,
-  ce_credit_date timestamp,
-  ce_credits numeric(18,4),
-  transcript_status_code citext,
-  ce_credit_type citext
-);
 CREATE TABLE trn_cus_control (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -18652,18 +17455,6 @@ CREATE TABLE trn_program_exam (
   exam_code citext NOT NULL,
   passing_grade_code citext,
   PRIMARY KEY (org_id, org_unit_id, program_id, exam_code)
-);
-CREATE TABLE trn_program_required_exams_vw (
-  org_id citext,
-  org_unit_id citext,
-  description citext,
-  expiration_date timestamp,
-  source citext,
-  program_id citext,
-  exam_code citext,
-  exam_type_code citext,
-  exam_status_code citext,
-  passing_grade_code citext
 );
 CREATE TABLE trn_program (
   org_id citext NOT NULL,
@@ -18917,540 +17708,6 @@ CREATE TABLE calmedor_web_curr_mtg_registrations_vw (
   product_type_code citext,
   PRIMARY KEY (order_no, order_line_no)
 );
-CREATE TABLE calmedor_web_member_directory_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  first_name citext,
-  last_name citext,
-  middle_name citext,
-  primary_job_title citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  primary_url citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  address_label citext,
-  member_group citext,
-  descr citext,
-  postalcodetrim citext,
-  distance numeric(18,4),
-  company_name citext,
-  country_code citext
-);
-CREATE TABLE calmedor_web_product_vw (
-  product_id bigint,
-  subsystem citext,
-  short_name citext,
-  long_name citext,
-  master_product_flag citext,
-  available_to_orders_flag citext,
-  available_date timestamp,
-  expiration_date timestamp,
-  members_only_flag citext,
-  add_to_cart_flag citext,
-  ecommerce_flag citext,
-  ecommerce_begin_date timestamp,
-  ecommerce_end_date timestamp,
-  small_image_file_name citext,
-  large_image_file_name citext,
-  special_promo_flag citext,
-  special_feature_flag citext,
-  special_feature_sort integer,
-  graphic_only_flag citext,
-  special_promo_sort integer,
-  special_promo_begin_date timestamp,
-  special_promo_end_date timestamp,
-  special_feature_begin_date timestamp,
-  special_feature_end_date timestamp,
-  require_login_for_purchase_flag citext,
-  allow_billme_flag citext,
-  product_status_date timestamp,
-  org_id citext,
-  org_unit_id citext,
-  parent_product citext,
-  product_code citext,
-  web_long_description citext,
-  web_short_description citext,
-  language_long citext,
-  language_short citext,
-  renewable_flag citext,
-  allow_backorders_flag citext,
-  end_date timestamp,
-  enforce_inventory_flag citext,
-  facility_mast_cust citext,
-  facility_sub_cust integer,
-  facilityname citext,
-  inventoried_flag citext,
-  last_registration_date timestamp,
-  mtg_length integer,
-  next_inventory_receipt_date timestamp,
-  session_track_code citext,
-  start_date timestamp,
-  totalavailableinventory integer,
-  unit_weight numeric(18,4),
-  wait_list_capacity integer,
-  wait_list_registrations integer,
-  capacity integer,
-  registrations integer,
-  currency_lock_code citext,
-  user_defined_field_1 citext,
-  user_defined_field_2 citext,
-  user_defined_field_3 citext,
-  max_tickets integer,
-  allow_recurring_gift_flag citext,
-  package_discount_pct numeric(18,4),
-  avg_rating numeric(18,4),
-  rating_count integer,
-  alt1_large_image_file_name citext,
-  alt1_small_image_file_name citext,
-  alt2_large_image_file_name citext,
-  alt2_small_image_file_name citext,
-  group_sale_end_date timestamp,
-  display_group_sale_price_flag citext,
-  list_comparison_price numeric(18,4),
-  member_comparison_price numeric(18,4),
-  your_comparison_price numeric(18,4),
-  your_sale_end_date timestamp,
-  member_sale_end_date timestamp,
-  list_sale_end_date timestamp,
-  min_group_list_comparison_price numeric(18,4),
-  max_group_list_comparison_price numeric(18,4),
-  min_group_member_comparison_price numeric(18,4),
-  max_group_member_comparison_price numeric(18,4),
-  preorder_available_date timestamp,
-  limited_seats_threshold integer,
-  limited_qty_threshold integer,
-  web_display_out_of_stock_flag citext,
-  print_edition_flag citext,
-  digital_edition_flag citext,
-  frequency citext,
-  inv_isbn citext,
-  ecd_isbn citext,
-  shopping_cart_tag citext,
-  allow_group_purchase_flag citext,
-  event_format_code citext,
-  location citext,
-  display_emergency_contact_info_flag citext,
-  display_special_needs_control_flag citext,
-  create_session_detail_page_flag citext,
-  shippable_flag citext,
-  time_zone_code citext,
-  daily_flag citext,
-  time_zone_id citext,
-  mtg_badge_config_master_id bigint,
-  display_badge_on_web_flag citext,
-  badge_format citext,
-  session_room citext,
-  twitter_hashtag citext,
-  available_for_all_daily_rates_flag citext,
-  questionnaire_title citext,
-  is_simple_meeting_flag citext,
-  repeated_event_id citext,
-  product_url citext,
-  facility_address citext,
-  web_display_registrant_contact_info_flag citext,
-  has_components_flag citext,
-  are_icons_available citext,
-  edu_ce_credit citext,
-  eligible_for_free_shipping_flag citext,
-  show_employees_to_non_managers_flag citext,
-  allow_registration_of_others_flag citext,
-  seo_title_content citext,
-  seo_description_content citext,
-  seo_twitter_username citext,
-  seo_keywords_content citext,
-  default_image_alt_text citext,
-  alt1_image_alt_text citext,
-  alt2_image_alt_text citext,
-  page_url_mask citext,
-  ecd_preorder_available_date timestamp,
-  product_type_code citext,
-  product_class_code citext,
-  product_status_code citext,
-  package_selection_type_code citext,
-  web_shipping_message_code citext
-);
-CREATE TABLE calmedor_web_searchproduct_vw (
-  product_id bigint,
-  product_code citext,
-  parent_product citext,
-  subsystem citext,
-  short_name citext,
-  long_name citext,
-  available_date timestamp,
-  web_short_description citext,
-  language_short citext,
-  keyword citext,
-  product_class_code citext,
-  product_type_code citext,
-  category citext
-);
-CREATE TABLE web_cus_committee_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  label_name citext,
-  search_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  allow_email_flag citext,
-  publish_primary_email_flag citext,
-  com_committee_member_id bigint,
-  committee_mast_cust citext,
-  committee_sub_cust integer,
-  begin_date timestamp,
-  end_date timestamp,
-  comments citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  formatted_address citext,
-  company_name citext,
-  job_title citext,
-  position_code citext,
-  voting_status_code citext,
-  position_subcode citext,
-  participation_status_code citext
-);
-CREATE TABLE web_customer_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  cus_org_id citext,
-  cus_org_unit_id citext,
-  label_name citext,
-  name_prefix citext,
-  first_name citext,
-  middle_name citext,
-  last_name citext,
-  last_first_name citext,
-  name_suffix citext,
-  primary_address citext,
-  primary_address_id citext,
-  primary_phone_address citext,
-  primary_phone_location citext,
-  primary_fax_address citext,
-  primary_fax_location citext,
-  primary_email_address citext,
-  primary_email_location citext,
-  user_defined_field_1 citext,
-  user_defined_field_2 citext,
-  user_defined_field_3 citext,
-  user_defined_field_4 citext,
-  user_defined_field_5 citext
-);
-CREATE TABLE web_cus_employment_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  label_name citext,
-  search_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  allow_email_flag citext,
-  publish_primary_email_flag citext,
-  cus_relationship_id bigint,
-  relationship_type citext,
-  reciprocal_id bigint,
-  related_master_customer_id citext,
-  related_sub_customer_id integer,
-  begin_date timestamp,
-  end_date timestamp,
-  primary_employer_flag citext,
-  supervisor_name citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  formatted_address citext,
-  company_name citext,
-  job_title citext,
-  full_time_flag citext,
-  relationship_code citext,
-  reciprocal_code citext,
-  job_function_code citext
-);
-CREATE TABLE web_cus_meeting_info_vw (
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  order_date timestamp,
-  product_id bigint,
-  parent_product citext,
-  product_code citext,
-  meetingdesc citext,
-  meetingstartdate timestamp,
-  cycle_end_date timestamp,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  currency_code citext,
-  last_registration_date timestamp,
-  webenabled citext,
-  subproductexists citext,
-  line_status_code citext
-);
-CREATE TABLE web_cus_membership_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  label_name citext,
-  search_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  publish_primary_email_flag citext,
-  allow_email_flag citext,
-  company_name citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  formatted_address citext,
-  order_date timestamp,
-  order_no citext,
-  order_line_no numeric(18,4),
-  initial_begin_date timestamp,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  grace_date timestamp,
-  short_name citext,
-  product_id bigint,
-  level1 citext,
-  fulfill_status_code citext,
-  country_code citext
-);
-CREATE TABLE web_cus_product_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  label_name citext,
-  search_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  allow_email_flag citext,
-  publish_primary_email_flag citext,
-  company_name citext,
-  job_title citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  formatted_address citext,
-  order_date timestamp,
-  short_name citext,
-  country_code citext
-);
-CREATE TABLE web_cus_segment_control_vw (
-  org_id citext,
-  org_unit_id citext,
-  segment_qualifier1 citext,
-  segment_qualifier2 citext,
-  segment_descr citext,
-  segment_actual_descr citext,
-  subsystem citext,
-  segment_owner_master_customer_id citext,
-  segment_owner_sub_customer_id citext,
-  read_only_flag citext,
-  can_add_member_flag citext,
-  can_remove_member_flag citext,
-  can_place_order_flag citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  can_edit_segment_owner_flag citext,
-  can_assign_group_mgr_flag citext,
-  cus_segment_control_id bigint,
-  segment_rule_code citext
-);
-CREATE TABLE web_cus_subscription_info_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  original_order_no citext,
-  org_id citext,
-  org_unit_id citext,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  expirationdate timestamp,
-  grace_date timestamp,
-  product_id bigint,
-  product_code citext,
-  parent_product citext,
-  short_name citext,
-  subsystem citext,
-  digital_edition_flag citext,
-  opted_out_date timestamp,
-  fulfill_status_code citext
-);
-CREATE TABLE web_mbr_join_products_vw (
-  product_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  product_code citext,
-  short_name citext,
-  web_short_description citext,
-  web_long_description citext,
-  small_image_file_name citext,
-  large_image_file_name citext,
-  language_short citext,
-  unique_id bigint,
-  currency_lock_code citext,
-  add_to_cart_flag citext,
-  questionnaire_title citext
-);
-CREATE TABLE web_mbr_renewal_order_detail_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  related_line_no numeric(18,4),
-  product_id bigint,
-  product_code citext,
-  description citext,
-  subsystem citext,
-  actual_total_amount numeric(18,4),
-  currency_code citext,
-  user_defined_field_1 citext,
-  user_defined_field_2 citext,
-  user_defined_field_3 citext,
-  user_defined_field_4 citext,
-  user_defined_field_5 citext,
-  small_image_file_name citext,
-  sort_order integer,
-  rate_structure citext,
-  rate_code citext
-);
-CREATE TABLE web_mbr_renewal_order_vw (
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  product_id integer,
-  descr citext,
-  parent_product citext,
-  currency_code citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  product_code citext,
-  user_defined_field_1 citext,
-  user_defined_field_2 citext,
-  user_defined_field_3 citext,
-  user_defined_field_4 citext,
-  user_defined_field_5 citext,
-  label_name citext,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  short_name citext,
-  member_group citext,
-  rate_structure citext,
-  rate_code citext
-);
-CREATE TABLE web_mbr_renewal_prod_alt_vw (
-  related_product_id bigint,
-  product_id bigint,
-  product_code citext,
-  short_name citext,
-  currency_code citext,
-  parent_product citext,
-  user_defined_field_1 citext,
-  user_defined_field_2 citext,
-  user_defined_field_3 citext,
-  user_defined_field_4 citext,
-  user_defined_field_5 citext,
-  sort_order_1 integer,
-  sort_order_2 numeric(18,4),
-  small_image_file_name citext,
-  large_image_file_name citext,
-  web_short_description citext
-);
-CREATE TABLE web_mbr_renewal_prod_price_vw (
-  product_id bigint,
-  currency_code citext,
-  price numeric(18,4),
-  user_defined_field_1 citext,
-  user_defined_field_2 citext,
-  user_defined_field_3 citext,
-  user_defined_field_4 citext,
-  user_defined_field_5 citext,
-  short_name citext,
-  product_code citext,
-  parent_product citext,
-  default_rate_web_flag citext,
-  rate_structure citext,
-  rate_code citext
-);
-CREATE TABLE web_mbr_renewal_related_product_vw (
-  related_product_id bigint,
-  product_id bigint,
-  product_code citext,
-  parent_product citext,
-  short_name citext,
-  subsystem citext,
-  currency_code citext,
-  small_image_file_name citext,
-  large_image_file_name citext,
-  user_defined_field_1 citext,
-  user_defined_field_2 citext,
-  user_defined_field_3 citext,
-  user_defined_field_4 citext,
-  user_defined_field_5 citext,
-  web_short_description citext,
-  rate_structure citext
-);
-CREATE TABLE web_mbr_renewal_sub_product_vw (
-  product_id bigint,
-  descr citext,
-  short_name citext,
-  currency_code citext,
-  price numeric(18,4),
-  user_defined_field_1 citext,
-  user_defined_field_2 citext,
-  user_defined_field_3 citext,
-  user_defined_field_4 citext,
-  user_defined_field_5 citext,
-  member_group citext,
-  small_image_file_name citext,
-  large_image_file_name citext,
-  web_short_description citext,
-  rate_structure citext,
-  rate_code citext,
-  record_type_code citext
-);
-CREATE TABLE web_mbr_renewals_vw (
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  order_date timestamp,
-  description citext,
-  order_qty bigint,
-  base_balance_amount numeric(18,4),
-  orderkey citext,
-  billcustomer citext,
-  shipcustomer citext,
-  pricing_currency_code citext
-);
 CREATE TABLE web_meta_table (
   web_meta_table_id bigint NOT NULL,
   web_page_name citext,
@@ -19485,39 +17742,6 @@ CREATE TABLE web_meta_field (
   control_type_code citext,
   datatype_code citext,
   PRIMARY KEY (web_meta_table_id, web_meta_object_name)
-);
-CREATE TABLE web_order_balance_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  product_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  parent_product citext,
-  product_code citext,
-  subsystem citext,
-  invoice_no citext,
-  invoice_date timestamp,
-  due_date timestamp,
-  no_of_days integer,
-  pay_priority numeric(18,4),
-  order_qty bigint,
-  description citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  pricing_currency_code citext,
-  xrate numeric(18,4),
-  xrate_date timestamp,
-  allow_payment_flag citext,
-  base_balance_amount citext,
-  base_deferred_amount citext,
-  actual_balance_amount citext,
-  order_currency citext,
-  line_status_code citext,
-  fulfill_status_code citext,
-  currency_code citext,
-  auto_pay_method_code citext
 );
 CREATE TABLE web_product_info (
   product_info_id integer NOT NULL,
@@ -19644,24 +17868,6 @@ CREATE TABLE web_pwf_parameter (
   system_flag citext,
   PRIMARY KEY (parameter_id)
 );
-CREATE TABLE web_renewallisting_vw (
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  description citext,
-  order_qty bigint,
-  base_amount numeric(18,4),
-  bill_master_customer_id citext,
-  ship_master_customer_id citext,
-  currency_code citext,
-  bill_sub_customer_id integer,
-  ship_sub_customer_id integer,
-  actual_amount numeric(18,4),
-  order_date timestamp,
-  subsystem citext,
-  product_id bigint
-);
 CREATE TABLE web_sec_question (
   question_id bigint,
   question citext,
@@ -19671,158 +17877,6 @@ CREATE TABLE web_sec_question (
   modoper citext,
   moddate citext,
   concurrency_id bigint DEFAULT 0
-);
-CREATE TABLE web_seg_committee_members_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  label_name citext,
-  search_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  allow_email_flag citext,
-  publish_primary_email_flag citext,
-  com_committee_member_id bigint,
-  committee_mast_cust citext,
-  committee_sub_cust integer,
-  begin_date timestamp,
-  end_date timestamp,
-  comments citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  formatted_address citext,
-  company_name citext,
-  job_title citext,
-  segment_rule_code citext,
-  segment_qualifier1 citext,
-  segment_qualifier2 citext,
-  segment_descr citext,
-  customerid citext,
-  rank citext,
-  position_code citext,
-  voting_status_code citext,
-  position_subcode citext
-);
-CREATE TABLE web_seg_employment_employees_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  label_name citext,
-  search_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  allow_email_flag citext,
-  publish_primary_email_flag citext,
-  cus_relationship_id bigint,
-  relationship_type citext,
-  reciprocal_id bigint,
-  related_master_customer_id citext,
-  related_sub_customer_id integer,
-  begin_date timestamp,
-  end_date timestamp,
-  primary_employer_flag citext,
-  supervisor_name citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  formatted_address citext,
-  company_name citext,
-  job_title citext,
-  segment_rule_code citext,
-  segment_qualifier1 citext,
-  segment_qualifier2 citext,
-  segment_descr citext,
-  customerid citext,
-  full_time_flag citext,
-  rank citext,
-  relationship_code citext,
-  reciprocal_code citext,
-  job_function_code citext
-);
-CREATE TABLE web_seg_product_membership_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  label_name citext,
-  search_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  publish_primary_email_flag citext,
-  allow_email_flag citext,
-  company_name citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  formatted_address citext,
-  order_date timestamp,
-  order_no citext,
-  order_line_no numeric(18,4),
-  initial_begin_date timestamp,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  grace_date timestamp,
-  short_name citext,
-  product_id bigint,
-  level1 citext,
-  segment_rule_code citext,
-  segment_qualifier1 citext,
-  segment_qualifier2 citext,
-  segment_descr citext,
-  customerid citext,
-  rank citext,
-  fulfill_status_code citext,
-  country_code citext
-);
-CREATE TABLE web_seg_product_others_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  label_name citext,
-  search_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  allow_email_flag citext,
-  publish_primary_email_flag citext,
-  company_name citext,
-  job_title citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  formatted_address citext,
-  order_date timestamp,
-  short_name citext,
-  segment_rule_code citext,
-  segment_qualifier1 citext,
-  segment_qualifier2 citext,
-  segment_descr citext,
-  customerid citext,
-  rank citext,
-  country_code citext
 );
 CREATE TABLE web_shopping_cart_item_badge (
   web_shopping_cart_item_badge_id bigint NOT NULL,
@@ -20196,3 +18250,978 @@ CREATE VIEW systypes AS
 -- Setup, security and the program areas.
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
+
+-- (program areas)
+-- Fundraising: household members' fundraising records, donors, events, teams and registrants.
+CREATE VIEW fnd_appeal_activity_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.cus_activity_id, x.org_id,
+    x.org_unit_id, h.master_customer_id, h.sub_customer_id, x.activity_date, x.fnd_appeal_activity_id,
+    x.comments, aa.key_code, aa.description, aa.list_code, aa.market_code, aa.appeal_activity_code,
+    aa.appeal, aa.campaign, aa.fund
+  FROM cus_hh_member h
+    JOIN cus_activity x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id
+    JOIN fnd_appeal_activity aa ON aa.fnd_appeal_activity_id = x.fnd_appeal_activity_id;
+CREATE VIEW fnd_capability_score_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name,
+    x.fnd_customer_capability_score_id::bigint AS fnd_customer_capability_score_id, x.org_id,
+    x.org_unit_id, h.master_customer_id, h.sub_customer_id, x.date_from, x.date_to, x.comments,
+    x.active_flag, x.capability_code, x.inclination_code, x.calculated_capability_score_code,
+    x.assigned_capability_score_code
+  FROM cus_hh_member h
+    JOIN fnd_customer_capability_score x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id;
+CREATE VIEW fnd_funding_disinterest_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.fnd_customer_disinterest_id,
+    h.master_customer_id, h.sub_customer_id, x.comments, x.funding_disinterest_code
+  FROM cus_hh_member h
+    JOIN fnd_customer_funding_disinterest x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id;
+CREATE VIEW fnd_funding_interest_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.fnd_customer_interest_id,
+    h.master_customer_id, h.sub_customer_id, x.comments, x.funding_interest_code
+  FROM cus_hh_member h
+    JOIN fnd_customer_funding_interest x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id;
+CREATE VIEW fnd_goal_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.fnd_customer_goal_id, x.org_id,
+    x.org_unit_id, h.master_customer_id, h.sub_customer_id, x.begin_date, x.goal_begin_date,
+    x.goal_end_date, x.active_flag, x.fiscal_year, x.fund, x.appeal, x.campaign, x.goal_amount,
+    x.comments, x.actual_donation_amount, x.expected_donation_type_code
+  FROM cus_hh_member h
+    JOIN fnd_customer_goal x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id;
+CREATE VIEW fnd_proposal_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.org_id, x.org_unit_id,
+    h.master_customer_id, h.sub_customer_id, x.description, x.submission_date, x.requested_amount,
+    x.proposal_id, x.proposal_status_code
+  FROM cus_hh_member h
+    JOIN fnd_proposal x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id;
+CREATE VIEW fnd_prospect_moves_plan_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.fnd_prospect_moves_plan_id,
+    h.master_customer_id, h.sub_customer_id, x.org_id, x.org_unit_id,
+    x.adddate AS moves_plan_start_date, x.gift_goal_amount, x.gift_amount, x.gift_date,
+    x.moves_stage_code, x.moves_plan_status_code, x.moves_plan_type
+  FROM cus_hh_member h
+    JOIN fnd_prospect_moves_plan x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id;
+CREATE VIEW fnd_recognition_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.customer_recognition_id, x.org_id,
+    x.org_unit_id, h.master_customer_id, h.sub_customer_id, x.campaign, x.fund, x.donation_amount,
+    x.award_date, x.addoper, x.adddate, x.recognition_structure, x.customer_type_code,
+    x.recognition_level_code
+  FROM cus_hh_member h
+    JOIN fnd_customer_recognition x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id;
+CREATE VIEW fnd_solicitor_team_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.fnd_customer_solicitor_team_id,
+    x.org_id, x.org_unit_id, h.master_customer_id, h.sub_customer_id, x.solicitor_mast_cust,
+    x.solicitor_sub_cust, x.team, x.begin_date, x.end_date, x.active_flag, x.campaign, x.appeal,
+    x.fund, x.comments, s.last_first_name AS solicitor_last_first_name,
+    s.label_name AS solicitor_label_name, x.team_class_code
+  FROM cus_hh_member h
+    JOIN fnd_customer_solicitor_team x ON x.master_customer_id = h.master_customer_id AND x.sub_customer_id = h.sub_customer_id
+    JOIN customer c ON c.master_customer_id = h.master_customer_id AND c.sub_customer_id = h.sub_customer_id
+    LEFT JOIN customer s ON s.master_customer_id = x.solicitor_mast_cust AND s.sub_customer_id = x.solicitor_sub_cust;
+CREATE VIEW fnd_auction_item_vw AS
+  SELECT ai.org_id, ai.org_unit_id, ai.fnd_auction_item_id::citext AS auction_item_id,
+    ai.fnd_event_detail_id::citext AS event_detail_id, ai.map_category_code AS map_category,
+    ai.map_type_code AS map_type, ai.auction_item_name AS procurement_item,
+    ((SELECT SUM(ic.quantity) FROM fnd_auction_item_component ic WHERE ic.fnd_auction_item_id = ai.fnd_auction_item_id))::bigint AS quantity,
+    ai.catalog_name, ai.catalog_number, ai.starting_bid_amount, ai.min_bid_amount,
+    ai.guaranteed_bid_amount::citext AS guaranteed_bid_amount, ai.auction_type_code
+  FROM fnd_auction_item ai;
+CREATE VIEW fnd_customer_orders_vw AS
+  SELECT od.org_id, od.org_unit_id, od.campaign, od.ship_master_customer_id, od.ship_sub_customer_id,
+    c.record_type, SUM(od.base_total_amount)::citext AS fnd_total_amount
+  FROM order_detail od
+    JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id
+  WHERE od.subsystem = 'FND'
+  GROUP BY od.org_id, od.org_unit_id, od.campaign, od.ship_master_customer_id, od.ship_sub_customer_id, c.record_type;
+CREATE VIEW fnd_default_auction_item_default_vw AS
+  SELECT ad.fnd_auction_item_default_id, ad.org_id, ad.org_unit_id, ad.fnd_event_detail_id, ad.min_bid_pct,
+    ad.guaranteed_bid_pct AS gtd_bid_pct, ad.bid_lines, ad.taxable_flag, ad.special_taxable_flag,
+    ad.addoper, ad.adddate, ad.modoper, ad.moddate, ad.concurrency_id, ad.map_category_code,
+    ad.map_type_code
+  FROM fnd_auction_item_default ad;
+CREATE VIEW fnd_donor_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.first_name, c.last_name, c.search_name,
+    a.address_1 AS address1, a.city, a.state, a.postal_code AS zip,
+    COUNT(*)::citext AS number_of_gifts, MIN(od.order_date)::timestamp AS first_gift,
+    MAX(od.order_date)::timestamp AS last_gift, MAX(od.base_total_amount)::citext AS largest_gift,
+    AVG(od.base_total_amount)::citext AS avg_gift, SUM(od.base_total_amount)::citext AS total_to_date
+  FROM customer c
+    JOIN order_detail od ON od.ship_master_customer_id = c.master_customer_id AND od.ship_sub_customer_id = c.sub_customer_id
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE od.subsystem = 'FND'
+  GROUP BY c.master_customer_id, c.sub_customer_id, c.first_name, c.last_name, c.search_name, a.address_1, a.city, a.state, a.postal_code;
+CREATE VIEW fnd_event_budget_vw AS
+  SELECT b.fnd_event_budget_id, b.description, b.last_calculation_date, b.fnd_event_detail_id, e.event_name
+  FROM fnd_event_budget b
+    JOIN fnd_event_detail e ON e.fnd_event_detail_id = b.fnd_event_detail_id;
+CREATE VIEW fnd_event_company_forecast_vw AS
+  SELECT c.label_name, f.fnd_event_forecasting_id, f.master_customer_id, f.sub_customer_id,
+    f.fnd_event_team_id, f.fnd_event_detail_id, f.fnd_event_master_id, f.act_registrant_average_amount,
+    f.act_number_of_registrants::bigint AS act_number_of_registrants, f.act_corporate_other_amount,
+    f.act_matching_gift_amount, f.act_sponsorship_amount, f.act_sneaker_sales_amount,
+    f.act_total_revenue_amount, f.act_walker_money_amount, f.act_wrap_around_amount,
+    f.for_registrant_average_amount, f.for_number_of_registrants::bigint AS for_number_of_registrants,
+    f.for_corporate_other_amount, f.for_matching_gift_amount, f.for_sponsorship_amount,
+    f.for_sneaker_sales_amount, f.for_total_revenue_amount, f.for_walker_money_amount,
+    f.for_wrap_around_amount, f.national_sneaker_rev_amount, f.national_sponsor_rev_amount,
+    f.company_forecast_team_rollup_flag, f.comments, f.addoper, f.adddate, f.modoper, f.moddate,
+    f.concurrency_id, f.manual_flag, f.forecast_type_code AS event_forecast_type_code
+  FROM fnd_event_forecast f
+    LEFT JOIN customer c ON c.master_customer_id = f.master_customer_id AND c.sub_customer_id = f.sub_customer_id;
+CREATE VIEW fnd_event_detail_vw AS
+  SELECT e.fnd_event_master_id, e.fnd_event_detail_id, e.event_name, e.event_status_date,
+    e.event_description, e.alternate_description, e.location_mast_cust_id, e.location_sub_cust_id,
+    e.location_name, e.tbd_start_date_flag, e.start_date, e.end_date, e.project_number,
+    e.registrant_capacity::bigint AS registrant_capacity, e.requires_registration_flag,
+    e.registration_cutoff_date, e.check_in_date, e.venue, e.city, e.state, e.country_code, e.distance,
+    e.required_event_flag, e.comments, e.sort_order, e.volunteers_event_flag, e.auction_types,
+    e.taxable_flag, e.special_taxable_flag, e.chair_master_customer_id, e.chair_sub_customer_id,
+    e.previous_fnd_event_master_id, e.previous_fnd_event_detail_id,
+    e.capacity_total::numeric(18,4) AS capacity_total,
+    e.capacity_other::numeric(18,4) AS capacity_other, e.active_flag, e.national_flag, e.addoper,
+    e.adddate, e.modoper, e.moddate, e.concurrency_id, e.event_type_code, e.event_type_subcode,
+    e.event_status_code, e.event_season_code, e.appeal_code, e.fiscal_year_code
+  FROM fnd_event_detail e;
+CREATE VIEW fnd_event_registrants_vw AS
+  SELECT r.master_customer_id, r.sub_customer_id, c.label_name, r.fnd_event_detail_id, e.event_name,
+    r.fnd_event_registrant_id
+  FROM fnd_event_registrant r
+    JOIN fnd_event_detail e ON e.fnd_event_detail_id = r.fnd_event_detail_id
+    LEFT JOIN customer c ON c.master_customer_id = r.master_customer_id AND c.sub_customer_id = r.sub_customer_id;
+CREATE VIEW fnd_event_registrant_receipt_entry_vw AS
+  SELECT r.fnd_event_registrant_id, r.fnd_event_detail_id, r.master_customer_id, r.fnd_event_team_id,
+    r.registration_date, r.sub_customer_id, c.label_name AS walker_name, t.team_name,
+    e.event_name AS walk_name, r.registered_as_code, r.registrant_status_code, e.event_type_subcode
+  FROM fnd_event_registrant r
+    JOIN fnd_event_detail e ON e.fnd_event_detail_id = r.fnd_event_detail_id
+    LEFT JOIN customer c ON c.master_customer_id = r.master_customer_id AND c.sub_customer_id = r.sub_customer_id
+    LEFT JOIN fnd_event_team t ON t.fnd_event_team_id = r.fnd_event_team_id;
+CREATE VIEW fnd_event_related_customer_vw AS
+  SELECT c.label_name AS relatedcustomer, rc.fnd_event_related_customer_id, rc.fnd_event_detail_id,
+    rc.master_customer_id, rc.sub_customer_id, c.primary_email_address AS email_address,
+    rc.relationship_type_code, rc.relationship_code
+  FROM fnd_event_related_customer rc
+    LEFT JOIN customer c ON c.master_customer_id = rc.master_customer_id AND c.sub_customer_id = rc.sub_customer_id;
+CREATE VIEW fnd_event_relationship_vw AS
+  SELECT r.fnd_event_registrant_id::citext AS registrant_id,
+    rr.fnd_event_registrant_id::citext AS related_registrant_id,
+    cr.related_master_customer_id AS related_customer_id, cr.related_sub_customer_id AS related_sub_id,
+    c.label_name AS family_member_name, c.name_prefix, c.first_name, c.middle_name, c.last_name,
+    cr.relationship_type, cr.relationship_code, cr.reciprocal_code, e.event_name
+  FROM fnd_event_registrant r
+    JOIN fnd_event_detail e ON e.fnd_event_detail_id = r.fnd_event_detail_id
+    JOIN cus_relationship cr ON cr.master_customer_id = r.master_customer_id AND cr.sub_customer_id = r.sub_customer_id
+    LEFT JOIN customer c ON c.master_customer_id = cr.related_master_customer_id AND c.sub_customer_id = cr.related_sub_customer_id
+    LEFT JOIN fnd_event_registrant rr ON rr.fnd_event_detail_id = r.fnd_event_detail_id AND rr.master_customer_id = cr.related_master_customer_id AND rr.sub_customer_id = cr.related_sub_customer_id;
+CREATE VIEW fnd_event_tasks_vw AS
+  SELECT t.fnd_event_master_id AS event_id, t.fnd_event_detail_id AS sub_event_id,
+    t.fnd_event_task_id AS "TASK Id", e.event_name AS "Event Name", t.task_description AS "TASK NAME",
+    t.completed_flag, t.assigned_master_customer_id, t.assigned_sub_customer_id
+  FROM fnd_event_task t
+    LEFT JOIN fnd_event_detail e ON e.fnd_event_detail_id = t.fnd_event_detail_id;
+CREATE VIEW fnd_event_team_link_history_vw AS
+  SELECT l.fnd_event_detail_id, l.fnd_event_team_id, l.team_name, l.team_goal_amount, l.team_message,
+    l.constituent_mast_cust_id AS linked_company_mast_cust_id,
+    l.constituent_sub_cust_id AS linked_company_sub_cust_id,
+    l.linked_constituent_name AS linked_company_name, e.event_name, l.linked_team_status_code,
+    t.team_type_code AS linked_team_type_code, e.fiscal_year_code AS fiscal_year
+  FROM fnd_event_team_link l
+    JOIN fnd_event_team t ON t.fnd_event_team_id = l.fnd_event_team_id
+    JOIN fnd_event_detail e ON e.fnd_event_detail_id = l.fnd_event_detail_id;
+CREATE VIEW fnd_event_team_link_vw AS
+  SELECT l.fnd_event_detail_id AS event_id, l.fnd_event_team_id AS team_id,
+    l.team_goal_amount AS goal_amount, l.team_message, l.team_name, t.org_id, t.org_unit_id,
+    l.transfer_to_fnd_event_detail_id::integer AS transfer_to_detail_id,
+    l.transfer_to_fnd_event_team_id::integer AS transfer_to_team_id, NULL::citext AS import_status,
+    t.chapter_mast_cust_id AS chapter_id, t.chapter_sub_cust_id AS chapter_sub_id,
+    l.constituent_mast_cust_id AS linked_company_id,
+    l.constituent_sub_cust_id AS linked_company_sub_id,
+    l.linked_constituent_name AS linked_company_name, t.team_type_code AS team_type,
+    l.linked_team_status_code AS team_status_code
+  FROM fnd_event_team_link l
+    JOIN fnd_event_team t ON t.fnd_event_team_id = l.fnd_event_team_id;
+CREATE VIEW fnd_event_team_vw AS
+  SELECT t.fnd_event_team_id, t.team_name, t.constituent_mast_cust_id AS linked_company_mast_cust_id,
+    t.constituent_sub_cust_id AS linked_company_sub_cust_id,
+    t.linked_constituent_name AS linked_company_name, l.fnd_event_detail_id, t.team_type_code
+  FROM fnd_event_team t
+    JOIN fnd_event_team_link l ON l.fnd_event_team_id = t.fnd_event_team_id;
+CREATE VIEW fnd_matching_gift_order_vw AS
+  SELECT od.org_id, od.org_unit_id, om.bill_master_customer_id, om.bill_sub_customer_id, od.order_no,
+    od.order_line_no::numeric(18,4) AS order_line_no, od.order_date, od.base_total_amount,
+    od.actual_total_amount, od.line_status_code, od.product_type_code
+  FROM order_detail od
+    JOIN order_master om ON om.order_no = od.order_no
+  WHERE od.subsystem = 'FND';
+CREATE VIEW fnd_prize_event_vw AS
+  SELECT p.fnd_event_prize_id, p.prize_description, p.amount_required_flag, p.notification_pct,
+    p.fnd_event_detail_id, e.event_name, p.prize_level_amount, p.valid_to_date, p.valid_from_date
+  FROM fnd_event_prize p
+    JOIN fnd_event_detail e ON e.fnd_event_detail_id = p.fnd_event_detail_id;
+CREATE VIEW fnd_procurement_location_vw AS
+  SELECT l.fnd_procurement_location_id, l.location_name, ct.label_name AS contact_name,
+    sg.label_name AS subgroup_name
+  FROM fnd_procurement_location l
+    LEFT JOIN customer ct ON ct.master_customer_id = l.contact_master_customer_id AND ct.sub_customer_id = l.contact_sub_customer_id
+    LEFT JOIN customer sg ON sg.master_customer_id = l.subgroup_master_customer_id AND sg.sub_customer_id = l.subgroup_sub_customer_id;
+CREATE VIEW fnd_prospects_appeal_vw AS
+  SELECT ca.master_customer_id, ca.sub_customer_id, ca.activity_date AS appeal_date,
+    aa.appeal AS appeal_code, aa.appeal_activity_code AS activity, aa.description,
+    ca.activity_code AS classification, aa.campaign, aa.fund, ca.comments, ca.fnd_appeal_activity_id,
+    ca.org_unit_id, ca.org_id
+  FROM cus_activity ca
+    JOIN fnd_appeal_activity aa ON aa.fnd_appeal_activity_id = ca.fnd_appeal_activity_id;
+CREATE VIEW fnd_solicitor_vw AS
+  SELECT st.solicitor_mast_cust AS master_customer_id, st.solicitor_sub_cust::citext AS sub_customer_id,
+    c.label_name AS customer_label_name, c.search_name, a.city, a.state, a.postal_code, st.team,
+    t.description AS team_description, t.team_class_code AS team_role_descr, st.begin_date,
+    st.end_date, st.team_class_code AS team_role_code
+  FROM fnd_customer_solicitor_team st
+    JOIN customer c ON c.master_customer_id = st.solicitor_mast_cust AND c.sub_customer_id = st.solicitor_sub_cust
+    LEFT JOIN fnd_team t ON t.org_id = st.org_id AND t.org_unit_id = st.org_unit_id AND t.team = st.team
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW fnd_walker_transactions_vw AS
+  SELECT r.fnd_event_registrant_id, cr.txn_date AS order_date, cr.order_no, cr.order_line_no,
+    od.base_total_amount AS amount_pledged, cr.credit_amount AS amount_received,
+    cr.donor_name AS doner_name, cr.credit_type_code AS method_code, r.fnd_event_detail_id,
+    NULL::citext AS company_master_id, NULL::integer AS company_sub_id, cr.comments,
+    cr.record_type_code AS record_type, cr.credit_role_code AS transaction_type,
+    cr.product_type_code AS revenue_type
+  FROM fnd_event_registrant r
+    JOIN fnd_credit cr ON cr.master_customer_id = r.master_customer_id AND cr.sub_customer_id = r.sub_customer_id
+    JOIN order_detail od ON od.order_no = cr.order_no AND od.order_line_no = cr.order_line_no;
+-- Persona security: users, groups, personas and what a user may run.
+CREATE VIEW psm_group_by_user_vw AS
+  SELECT gm.user_id, gm.group_id, g.group_name, g.group_description, g.active_flag, g.use_app_designer_flag,
+    g.use_db_designer_flag, NULL::citext AS use_toolbar_designer_flag, g.publish_screens_flag,
+    gm.addoper, gm.adddate, gm.modoper, gm.moddate, gm.concurrency_id, gm.org_id, gm.org_unit_id,
+    g.use_debug_tools_flag, g.use_style_designer_flag, g.use_web_designer_flag
+  FROM psm_group_member gm
+    JOIN psm_group g ON g.org_id = gm.org_id AND g.org_unit_id = gm.org_unit_id AND g.group_id = gm.group_id;
+CREATE VIEW psm_group_member_vw AS
+  SELECT u.user_id, g.org_id, g.org_unit_id, g.group_id, g.group_name,
+    (CASE WHEN EXISTS (SELECT 1 FROM psm_group_member gm WHERE gm.user_id = u.user_id AND gm.org_id = g.org_id AND gm.org_unit_id = g.org_unit_id AND gm.group_id = g.group_id) THEN 'Y' ELSE 'N' END)::citext AS selection,
+    g.active_flag
+  FROM psm_user u
+    CROSS JOIN psm_group g;
+CREATE VIEW psm_online_report_vw AS
+  SELECT r.report_id, pa.application_descr AS description, r.application AS screen_linked, r.active_flag,
+    'Y'::citext AS visible_in_ui_taskbar, r.report_category_code
+  FROM psm_online_report r
+    LEFT JOIN trs_application ta ON ta.application = r.application
+    LEFT JOIN psm_application pa ON pa.application = r.application;
+CREATE VIEW psm_persona_by_user_vw AS
+  SELECT pm.user_id, p.persona_descr, p.active_flag, pm.addoper, pm.adddate, pm.modoper, pm.moddate,
+    pm.concurrency_id, pm.org_id, pm.org_unit_id, pm.persona_code
+  FROM psm_persona_member pm
+    JOIN psm_persona p ON p.org_id = pm.org_id AND p.org_unit_id = pm.org_unit_id AND p.persona_code = pm.persona_code;
+CREATE VIEW psm_persona_member_vw AS
+  SELECT u.user_id, p.org_id, p.org_unit_id, p.persona_descr,
+    (CASE WHEN pm.user_id IS NULL THEN 'N' ELSE 'Y' END)::citext AS selection, p.persona_code,
+    COALESCE(pm.default_flag, 'N')::citext AS default_flag, p.active_flag
+  FROM psm_user u
+    CROSS JOIN psm_persona p
+    LEFT JOIN psm_persona_member pm ON pm.user_id = u.user_id AND pm.org_id = p.org_id AND pm.org_unit_id = p.org_unit_id AND pm.persona_code = p.persona_code;
+CREATE VIEW psm_standard_user_permitted_batch_process_vw AS
+  SELECT gm.org_id, gm.org_unit_id, gm.user_id, ap.application, ap.permission_code, a.application_type_code
+  FROM psm_group_member gm
+    JOIN psm_application_permission ap ON ap.org_id = gm.org_id AND ap.org_unit_id = gm.org_unit_id AND ap.group_id = gm.group_id
+    JOIN psm_application a ON a.application = ap.application;
+CREATE VIEW psm_user_by_user_vw AS
+  SELECT u.user_id, u.user_name, u.description, u.active_flag,
+    ((SELECT MAX(lh.login_timestamp) FROM psm_user_login_history lh WHERE lh.user_id = u.user_id))::timestamp AS last_login_datetime,
+    ((SELECT MAX(lh.logout_timestamp) FROM psm_user_login_history lh WHERE lh.user_id = u.user_id))::timestamp AS last_logout_datetime,
+    'N'::citext AS segment_control_flag, u.language_code, u.super_user_flag, u.broadcast_user_id,
+    u.broadcast_password, u.email_address, u.reply_to_email_address, u.fax_email_address, u.fax_name,
+    u.password_change_req_flag, u.last_password_change_date, u.addoper, u.adddate, u.modoper,
+    u.moddate, u.concurrency_id, u.network_id, om.org_unit_id, om.org_id
+  FROM psm_user u
+    JOIN psm_orgunit_member om ON om.user_id = u.user_id;
+-- Web: the customer, membership, renewal, product and segment views of the web site.
+CREATE VIEW web_customer_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id AS cus_org_id, c.org_unit_id AS cus_org_unit_id,
+    c.label_name, c.name_prefix, c.first_name, c.middle_name, c.last_name, c.last_first_name,
+    c.name_suffix, a.formatted_address AS primary_address,
+    d.cus_address_id::citext AS primary_address_id, c.primary_phone AS primary_phone_address,
+    c.primary_phone_location_code AS primary_phone_location, c.primary_fax AS primary_fax_address,
+    c.primary_fax_location_code AS primary_fax_location, c.primary_email_address,
+    c.primary_email_location_code AS primary_email_location, NULL::citext AS user_defined_field_1,
+    NULL::citext AS user_defined_field_2, NULL::citext AS user_defined_field_3,
+    NULL::citext AS user_defined_field_4, NULL::citext AS user_defined_field_5
+  FROM customer c
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW web_cus_committee_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.allow_email_flag,
+    c.publish_primary_email_flag, m.com_committee_member_id, m.committee_mast_cust,
+    m.committee_sub_cust, m.begin_date, m.end_date, m.comments, a.address_1, a.address_2, a.address_3,
+    a.address_4, a.city, a.state, a.postal_code, a.formatted_address, d.company_name, d.job_title,
+    m.position_code, m.voting_status_code, m.position_subcode, m.participation_status_code
+  FROM com_committee_member m
+    JOIN customer c ON c.master_customer_id = m.member_mast_cust AND c.sub_customer_id = m.member_sub_cust
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW web_cus_employment_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.allow_email_flag,
+    c.publish_primary_email_flag, r.cus_relationship_id, r.relationship_type, r.reciprocal_id,
+    r.related_master_customer_id, r.related_sub_customer_id, r.begin_date, r.end_date,
+    r.primary_employer_flag, r.supervisor_name, a.address_1, a.address_2, a.address_3, a.address_4,
+    a.city, a.state, a.postal_code, a.formatted_address, r.related_name AS company_name, d.job_title,
+    r.full_time_flag, r.relationship_code, r.reciprocal_code, r.job_function_code
+  FROM cus_relationship r
+    JOIN customer c ON c.master_customer_id = r.master_customer_id AND c.sub_customer_id = r.sub_customer_id
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE r.relationship_type = 'EMPLOYMENT';
+CREATE VIEW web_cus_meeting_info_vw AS
+  SELECT od.org_id, od.org_unit_id, od.order_no, od.order_line_no::numeric(18,4) AS order_line_no,
+    od.order_date, od.product_id, od.parent_product, od.product_code, p.short_name AS meetingdesc,
+    m.start_date AS meetingstartdate, m.end_date AS cycle_end_date, od.ship_master_customer_id,
+    od.ship_sub_customer_id, od.currency_code, m.last_registration_date,
+    COALESCE(w.ecommerce_flag, 'N')::citext AS webenabled,
+    (CASE WHEN EXISTS (SELECT 1 FROM product sp WHERE sp.org_id = p.org_id AND sp.org_unit_id = p.org_unit_id AND sp.parent_product = p.product_code AND sp.product_id <> p.product_id) THEN 'Y' ELSE 'N' END)::citext AS subproductexists,
+    od.line_status_code
+  FROM order_detail od
+    JOIN product p ON p.product_id = od.product_id
+    JOIN mtg_product m ON m.product_id = od.product_id
+    LEFT JOIN product_web_control w ON w.product_id = od.product_id
+  WHERE od.subsystem = 'MTG';
+CREATE VIEW web_cus_membership_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.publish_primary_email_flag,
+    c.allow_email_flag, d.company_name, a.address_1, a.address_2, a.address_3, a.address_4, a.city,
+    a.state, a.postal_code, a.formatted_address, od.order_date, od.order_no,
+    od.order_line_no::numeric(18,4) AS order_line_no, od.initial_begin_date, od.cycle_begin_date,
+    od.cycle_end_date, od.grace_date, p.short_name, od.product_id, mp.level1, od.fulfill_status_code,
+    a.country_code
+  FROM order_detail od
+    JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id
+    JOIN product p ON p.product_id = od.product_id
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+    LEFT JOIN mbr_product mp ON mp.product_id = od.product_id
+  WHERE od.subsystem = 'MBR';
+CREATE VIEW web_cus_product_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.allow_email_flag,
+    c.publish_primary_email_flag, d.company_name, d.job_title, a.address_1, a.address_2, a.address_3,
+    a.address_4, a.city, a.state, a.postal_code, a.formatted_address, od.order_date, p.short_name,
+    a.country_code
+  FROM order_detail od
+    JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id
+    JOIN product p ON p.product_id = od.product_id
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW web_cus_segment_control_vw AS
+  SELECT sc.org_id, sc.org_unit_id, sc.segment_qualifier1, sc.segment_qualifier2, s.segment_descr,
+    s.segment_descr AS segment_actual_descr, NULL::citext AS subsystem,
+    s.master_customer_id AS segment_owner_master_customer_id,
+    s.sub_customer_id::citext AS segment_owner_sub_customer_id, sc.read_only_flag,
+    sc.can_add_member_flag, sc.can_remove_member_flag, sc.can_place_order_flag, sc.master_customer_id,
+    sc.sub_customer_id, sc.can_edit_segment_owner_flag, sc.can_assign_group_mgr_flag,
+    sc.cus_segment_control_id, sc.segment_rule_code
+  FROM cus_segment_control sc
+    LEFT JOIN customer s ON s.segment_rule_code = sc.segment_rule_code AND s.segment_qualifier1 = sc.segment_qualifier1 AND s.segment_qualifier2 IS NOT DISTINCT FROM sc.segment_qualifier2;
+CREATE VIEW web_cus_subscription_info_vw AS
+  SELECT od.order_no, od.order_line_no::numeric(18,4) AS order_line_no, od.original_order_no, od.org_id,
+    od.org_unit_id, od.ship_master_customer_id, od.ship_sub_customer_id, od.cycle_begin_date,
+    od.cycle_end_date, od.cycle_end_date AS expirationdate, od.grace_date, od.product_id,
+    od.product_code, od.parent_product, p.short_name, od.subsystem, sp.digital_edition_flag,
+    NULL::timestamp AS opted_out_date, od.fulfill_status_code
+  FROM order_detail od
+    JOIN product p ON p.product_id = od.product_id
+    LEFT JOIN sub_product sp ON sp.product_id = od.product_id
+  WHERE od.subsystem = 'SUB';
+CREATE VIEW web_mbr_join_products_vw AS
+  SELECT p.product_id, p.org_id, p.org_unit_id, p.product_code, p.short_name,
+    ts.text AS web_short_description, tl.text AS web_long_description, w.small_image_file_name,
+    w.large_image_file_name, ts.language AS language_short, p.product_id AS unique_id,
+    p.currency_lock_code, w.add_to_cart_flag, p.questionnaire_title
+  FROM product p
+    JOIN mbr_product mp ON mp.product_id = p.product_id
+    LEFT JOIN product_web_control w ON w.product_id = p.product_id
+    LEFT JOIN product_text ts ON ts.product_text_id = w.web_short_text_id
+    LEFT JOIN product_text tl ON tl.product_text_id = w.web_long_text_id;
+CREATE VIEW web_mbr_renewals_vw AS
+  SELECT od.org_id, od.org_unit_id, om.order_no, od.order_line_no::numeric(18,4) AS order_line_no,
+    om.order_date, od.description, od.order_qty, od.base_total_amount AS base_balance_amount,
+    (od.order_no || '-' || od.order_line_no)::citext AS orderkey,
+    (om.bill_master_customer_id || '-' || om.bill_sub_customer_id)::citext AS billcustomer,
+    (od.ship_master_customer_id || '-' || od.ship_sub_customer_id)::citext AS shipcustomer,
+    od.pricing_currency_code
+  FROM order_master om
+    JOIN order_detail od ON od.order_no = om.order_no
+  WHERE od.subsystem = 'MBR';
+CREATE VIEW web_mbr_renewal_order_detail_vw AS
+  SELECT od.order_no, od.order_line_no::numeric(18,4) AS order_line_no,
+    od.related_line_no::numeric(18,4) AS related_line_no, od.product_id, od.product_code,
+    od.description, od.subsystem, od.actual_total_amount, od.currency_code,
+    NULL::citext AS user_defined_field_1, NULL::citext AS user_defined_field_2,
+    NULL::citext AS user_defined_field_3, NULL::citext AS user_defined_field_4,
+    NULL::citext AS user_defined_field_5, w.small_image_file_name, od.order_line_no AS sort_order,
+    od.rate_structure, od.rate_code
+  FROM order_detail od
+    JOIN product p ON p.product_id = od.product_id
+    LEFT JOIN product_web_control w ON w.product_id = od.product_id;
+CREATE VIEW web_mbr_renewal_order_vw AS
+  SELECT od.org_id, od.org_unit_id, om.order_no, od.ship_master_customer_id, od.ship_sub_customer_id,
+    od.product_id::integer, mp.descr, od.parent_product, od.currency_code, om.bill_master_customer_id,
+    om.bill_sub_customer_id, od.product_code, NULL::citext AS user_defined_field_1,
+    NULL::citext AS user_defined_field_2, NULL::citext AS user_defined_field_3,
+    NULL::citext AS user_defined_field_4, NULL::citext AS user_defined_field_5, c.label_name,
+    od.cycle_begin_date, od.cycle_end_date, p.short_name, mp.member_group, od.rate_structure,
+    od.rate_code
+  FROM order_master om
+    JOIN order_detail od ON od.order_no = om.order_no
+    JOIN product p ON p.product_id = od.product_id
+    JOIN mbr_product mp ON mp.product_id = od.product_id
+    LEFT JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id;
+CREATE VIEW web_mbr_renewal_prod_alt_vw AS
+  SELECT DISTINCT r.product_id AS related_product_id, p.product_id, p.product_code, p.short_name,
+    ((SELECT MIN(pp.currency_code) FROM product_pricing pp WHERE pp.product_id = p.product_id))::citext AS currency_code,
+    p.parent_product, NULL::citext AS user_defined_field_1, NULL::citext AS user_defined_field_2,
+    NULL::citext AS user_defined_field_3, NULL::citext AS user_defined_field_4,
+    NULL::citext AS user_defined_field_5, NULL::integer AS sort_order_1,
+    NULL::numeric(18,4) AS sort_order_2, w.small_image_file_name, w.large_image_file_name,
+    ts.text AS web_short_description
+  FROM product_relation r
+    JOIN product p ON p.product_id = r.related_product_id
+    LEFT JOIN product_web_control w ON w.product_id = p.product_id
+    LEFT JOIN product_text ts ON ts.product_text_id = w.web_short_text_id
+    LEFT JOIN product_text tl ON tl.product_text_id = w.web_long_text_id;
+CREATE VIEW web_mbr_renewal_prod_price_vw AS
+  SELECT p.product_id, pp.currency_code, pp.price, NULL::citext AS user_defined_field_1,
+    NULL::citext AS user_defined_field_2, NULL::citext AS user_defined_field_3,
+    NULL::citext AS user_defined_field_4, NULL::citext AS user_defined_field_5, p.short_name,
+    p.product_code, p.parent_product, rc.default_rate_web_flag, pp.rate_structure, pp.rate_code
+  FROM product p
+    JOIN product_pricing pp ON pp.product_id = p.product_id
+    LEFT JOIN product_rate_code rc ON rc.product_id = pp.product_id AND rc.rate_structure = pp.rate_structure AND rc.rate_code = pp.rate_code;
+CREATE VIEW web_mbr_renewal_related_product_vw AS
+  SELECT DISTINCT r.product_id AS related_product_id, p.product_id, p.product_code, p.parent_product, p.short_name,
+    p.subsystem, pp.currency_code, w.small_image_file_name, w.large_image_file_name,
+    NULL::citext AS user_defined_field_1, NULL::citext AS user_defined_field_2,
+    NULL::citext AS user_defined_field_3, NULL::citext AS user_defined_field_4,
+    NULL::citext AS user_defined_field_5, ts.text AS web_short_description, pp.rate_structure
+  FROM product_relation r
+    JOIN product p ON p.product_id = r.related_product_id
+    LEFT JOIN product_pricing pp ON pp.product_id = p.product_id
+    LEFT JOIN product_web_control w ON w.product_id = p.product_id
+    LEFT JOIN product_text ts ON ts.product_text_id = w.web_short_text_id
+    LEFT JOIN product_text tl ON tl.product_text_id = w.web_long_text_id;
+CREATE VIEW web_mbr_renewal_sub_product_vw AS
+  SELECT p.product_id, mp.descr, p.short_name, pp.currency_code, pp.price,
+    NULL::citext AS user_defined_field_1, NULL::citext AS user_defined_field_2,
+    NULL::citext AS user_defined_field_3, NULL::citext AS user_defined_field_4,
+    NULL::citext AS user_defined_field_5, mp.member_group, w.small_image_file_name,
+    w.large_image_file_name, ts.text AS web_short_description, pp.rate_structure, pp.rate_code,
+    sg.customer_class_code AS record_type_code
+  FROM product p
+    JOIN mbr_product mp ON mp.product_id = p.product_id
+    LEFT JOIN product_pricing pp ON pp.product_id = p.product_id
+    LEFT JOIN product_web_control w ON w.product_id = p.product_id
+    LEFT JOIN product_text ts ON ts.product_text_id = w.web_short_text_id
+    LEFT JOIN product_text tl ON tl.product_text_id = w.web_long_text_id
+    LEFT JOIN customer sg ON sg.master_customer_id = mp.subgroup_mast_cust AND sg.sub_customer_id = mp.subgroup_sub_cust;
+CREATE VIEW web_order_balance_vw AS
+  SELECT ob.order_no, ob.order_line_no::numeric(18,4) AS order_line_no, ob.product_id, ob.org_id,
+    ob.org_unit_id, ob.parent_product, ob.product_code, ob.subsystem, ob.invoice_no, ob.invoice_date,
+    ob.due_date, ob.no_of_days, ob.pay_priority, ob.order_qty, ob.description,
+    ob.bill_master_customer_id, ob.bill_sub_customer_id, ob.ship_master_customer_id,
+    ob.ship_sub_customer_id, ob.pricing_currency_code, ob.xrate, ob.xrate_date, ob.allow_payment_flag,
+    ob.base_balance_amount::citext, ob.base_deferred_amount::citext,
+    ob.actual_balance_amount::citext AS actual_balance_amount, NULL::citext AS order_currency,
+    ob.line_status_code, ob.fulfill_status_code, ob.currency_code, ob.auto_pay_method_code
+  FROM order_balance_vw ob;
+CREATE VIEW web_renewallisting_vw AS
+  SELECT od.org_id, od.org_unit_id, om.order_no, od.order_line_no::numeric(18,4) AS order_line_no,
+    od.description, od.order_qty, od.base_total_amount AS base_amount, om.bill_master_customer_id,
+    om.ship_master_customer_id, od.currency_code, om.bill_sub_customer_id, om.ship_sub_customer_id,
+    od.actual_total_amount AS actual_amount, om.order_date, od.subsystem, od.product_id
+  FROM order_master om
+    JOIN order_detail od ON od.order_no = om.order_no;
+CREATE VIEW web_seg_committee_members_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.allow_email_flag,
+    c.publish_primary_email_flag, m.com_committee_member_id, m.committee_mast_cust,
+    m.committee_sub_cust, m.begin_date, m.end_date, m.comments, a.address_1, a.address_2, a.address_3,
+    a.address_4, a.city, a.state, a.postal_code, a.formatted_address, d.company_name, d.job_title,
+    s.segment_rule_code, s.segment_qualifier1, s.segment_qualifier2, s.segment_descr,
+    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid,
+    c.vip_committee_priority::citext AS rank, m.position_code, m.voting_status_code,
+    m.position_subcode
+  FROM com_committee_member m
+    JOIN customer c ON c.master_customer_id = m.member_mast_cust AND c.sub_customer_id = m.member_sub_cust
+    JOIN customer s ON s.master_customer_id = m.committee_mast_cust AND s.sub_customer_id = m.committee_sub_cust
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW web_seg_employment_employees_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.allow_email_flag,
+    c.publish_primary_email_flag, r.cus_relationship_id, r.relationship_type, r.reciprocal_id,
+    r.related_master_customer_id, r.related_sub_customer_id, r.begin_date, r.end_date,
+    r.primary_employer_flag, r.supervisor_name, a.address_1, a.address_2, a.address_3, a.address_4,
+    a.city, a.state, a.postal_code, a.formatted_address, r.related_name AS company_name, d.job_title,
+    s.segment_rule_code, s.segment_qualifier1, s.segment_qualifier2, s.segment_descr,
+    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid, r.full_time_flag,
+    NULL::citext AS rank, r.relationship_code, r.reciprocal_code, r.job_function_code
+  FROM cus_relationship r
+    JOIN customer c ON c.master_customer_id = r.master_customer_id AND c.sub_customer_id = r.sub_customer_id
+    JOIN customer s ON s.master_customer_id = r.related_master_customer_id AND s.sub_customer_id = r.related_sub_customer_id
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE r.relationship_type = 'EMPLOYMENT';
+CREATE VIEW web_seg_product_membership_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.publish_primary_email_flag,
+    c.allow_email_flag, d.company_name, a.address_1, a.address_2, a.address_3, a.address_4, a.city,
+    a.state, a.postal_code, a.formatted_address, od.order_date, od.order_no,
+    od.order_line_no::numeric(18,4) AS order_line_no, od.initial_begin_date, od.cycle_begin_date,
+    od.cycle_end_date, od.grace_date, p.short_name, od.product_id, mp.level1, p.segment_rule_code,
+    p.segment_qualifier1, p.segment_qualifier2, p.segment_descr,
+    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid, NULL::citext AS rank,
+    od.fulfill_status_code, a.country_code
+  FROM order_detail od
+    JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id
+    JOIN product p ON p.product_id = od.product_id
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+    LEFT JOIN mbr_product mp ON mp.product_id = od.product_id
+  WHERE od.subsystem = 'MBR';
+CREATE VIEW web_seg_product_others_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.allow_email_flag,
+    c.publish_primary_email_flag, d.company_name, d.job_title, a.address_1, a.address_2, a.address_3,
+    a.address_4, a.city, a.state, a.postal_code, a.formatted_address, od.order_date, p.short_name,
+    p.segment_rule_code, p.segment_qualifier1, p.segment_qualifier2, p.segment_descr,
+    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid, NULL::citext AS rank,
+    a.country_code
+  FROM order_detail od
+    JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id
+    JOIN product p ON p.product_id = od.product_id
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE od.subsystem <> 'MBR';
+CREATE VIEW calmedor_web_member_directory_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.first_name, c.last_name, c.middle_name,
+    c.primary_job_title, c.primary_phone, c.primary_fax, c.primary_email_address, c.primary_url,
+    a.city, a.state, a.postal_code, a.formatted_address AS address_label, NULL::citext AS member_group,
+    NULL::citext AS descr, LEFT(a.postal_code, 5)::citext AS postalcodetrim,
+    NULL::numeric(18,4) AS distance, d.company_name, a.country_code
+  FROM customer c
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE c.record_type = 'I';
+CREATE VIEW calmedor_web_product_vw AS
+  SELECT p.product_id, p.subsystem, p.short_name, p.long_name, p.master_product_flag,
+    p.available_to_orders_flag, p.available_date, p.expiration_date, p.members_only_flag,
+    w.add_to_cart_flag, w.ecommerce_flag, w.ecommerce_begin_date, w.ecommerce_end_date,
+    w.small_image_file_name, w.large_image_file_name, w.special_promo_flag, w.special_feature_flag,
+    w.special_feature_sort, w.graphic_only_flag, w.special_promo_sort, w.special_promo_begin_date,
+    w.special_promo_end_date, w.special_feature_begin_date, w.special_feature_end_date,
+    w.require_login_for_purchase_flag, w.allow_billme_flag, p.product_status_date, p.org_id,
+    p.org_unit_id, p.parent_product, p.product_code, tl.text AS web_long_description,
+    ts.text AS web_short_description, tl.language AS language_long, ts.language AS language_short,
+    p.renewable_flag, NULL::citext AS allow_backorders_flag, m.end_date, m.enforce_inventory_flag,
+    m.facility_mast_cust, m.facility_sub_cust, fc.label_name AS facilityname,
+    NULL::citext AS inventoried_flag, m.last_registration_date, m.mtg_length,
+    NULL::timestamp AS next_inventory_receipt_date, m.session_track_code, m.start_date,
+    NULL::integer AS totalavailableinventory, NULL::numeric(18,4) AS unit_weight, m.wait_list_capacity,
+    m.wait_list_registrations, m.capacity, m.registrations, p.currency_lock_code,
+    NULL::citext AS user_defined_field_1, NULL::citext AS user_defined_field_2,
+    NULL::citext AS user_defined_field_3, m.max_tickets, fp.allow_recurring_gift_flag,
+    p.package_discount_pct, NULL::numeric(18,4) AS avg_rating, NULL::integer AS rating_count,
+    w.alt1_large_image_file_name, w.alt1_small_image_file_name, w.alt2_large_image_file_name,
+    w.alt2_small_image_file_name, w.group_sale_end_date, w.display_group_sale_price_flag,
+    NULL::numeric(18,4) AS list_comparison_price, NULL::numeric(18,4) AS member_comparison_price,
+    NULL::numeric(18,4) AS your_comparison_price, NULL::timestamp AS your_sale_end_date,
+    NULL::timestamp AS member_sale_end_date, NULL::timestamp AS list_sale_end_date,
+    w.min_group_list_comparison_price, w.max_group_list_comparison_price,
+    w.min_group_member_comparison_price, w.max_group_member_comparison_price,
+    NULL::timestamp AS preorder_available_date, m.limited_seats_threshold,
+    NULL::integer AS limited_qty_threshold, NULL::citext AS web_display_out_of_stock_flag,
+    s.print_edition_flag, s.digital_edition_flag, NULL::citext AS frequency, NULL::citext AS inv_isbn,
+    NULL::citext AS ecd_isbn, NULL::citext AS shopping_cart_tag, w.allow_group_purchase_flag,
+    m.event_format_code, m.location, m.display_emergency_contact_info_flag,
+    m.display_special_needs_control_flag, m.create_session_detail_page_flag, w.shippable_flag,
+    m.time_zone_code, m.daily_flag, NULL::citext AS time_zone_id, p.mtg_badge_config_master_id,
+    NULL::citext AS display_badge_on_web_flag, NULL::citext AS badge_format,
+    NULL::citext AS session_room, m.twitter_hashtag, m.available_for_all_daily_rates_flag,
+    p.questionnaire_title, NULL::citext AS is_simple_meeting_flag, m.repeated_event_id, p.product_url,
+    NULL::citext AS facility_address, m.web_display_registrant_contact_info_flag,
+    NULL::citext AS has_components_flag, NULL::citext AS are_icons_available,
+    NULL::citext AS edu_ce_credit, p.eligible_for_free_shipping_flag,
+    w.show_employees_to_non_managers_flag, m.allow_registration_of_others_flag,
+    NULL::citext AS seo_title_content, NULL::citext AS seo_description_content,
+    NULL::citext AS seo_twitter_username, NULL::citext AS seo_keywords_content,
+    w.default_image_alt_text, w.alt1_image_alt_text, w.alt2_image_alt_text,
+    NULL::citext AS page_url_mask, NULL::timestamp AS ecd_preorder_available_date, p.product_type_code,
+    p.product_class_code, p.product_status_code, p.package_selection_type_code,
+    w.web_shipping_message_code
+  FROM product p
+    LEFT JOIN mtg_product m ON m.product_id = p.product_id
+    LEFT JOIN sub_product s ON s.product_id = p.product_id
+    LEFT JOIN fnd_product fp ON fp.product_id = p.product_id
+    LEFT JOIN product_web_control w ON w.product_id = p.product_id
+    LEFT JOIN product_text ts ON ts.product_text_id = w.web_short_text_id
+    LEFT JOIN product_text tl ON tl.product_text_id = w.web_long_text_id
+    LEFT JOIN customer fc ON fc.master_customer_id = m.facility_mast_cust AND fc.sub_customer_id = m.facility_sub_cust;
+CREATE VIEW calmedor_web_searchproduct_vw AS
+  SELECT p.product_id, p.product_code, p.parent_product, p.subsystem, p.short_name, p.long_name,
+    p.available_date, ts.text AS web_short_description, ts.language AS language_short, k.keyword,
+    p.product_class_code, p.product_type_code, pc.category
+  FROM product p
+    LEFT JOIN product_keyword k ON k.product_id = p.product_id
+    LEFT JOIN product_category pc ON pc.product_id = p.product_id
+    LEFT JOIN product_web_control w ON w.product_id = p.product_id
+    LEFT JOIN product_text ts ON ts.product_text_id = w.web_short_text_id
+    LEFT JOIN product_text tl ON tl.product_text_id = w.web_long_text_id;
+-- Committees: members, household members, nominations and the customers a member may represent.
+CREATE VIEW com_member_list_vw AS
+  SELECT m.committee_mast_cust AS committee_customer_id, m.committee_sub_cust AS committee_sub_id,
+    m.member_mast_cust AS member_master_customer_id, m.member_sub_cust AS member_sub_customer_id,
+    mc.label_name AS member_name, cc.label_name AS committee_name, m.comments,
+    mc.primary_email_address, a.formatted_address, a.city, a.state, a.postal_code, m.begin_date,
+    m.end_date, cc.org_id, cc.org_unit_id, mc.last_first_name, m.position_code AS position_desc,
+    m.participation_status_code AS participation_status, m.representing_mast_cust,
+    m.representing_sub_cust, m.com_committee_member_id, cc.last_first_name AS com_last_first_name,
+    mc.vip_committee_priority, rc.label_name AS represent_name, m.position_code, m.position_subcode,
+    m.voting_status_code, m.participation_status_code
+  FROM com_committee_member m
+    JOIN customer mc ON mc.master_customer_id = m.member_mast_cust AND mc.sub_customer_id = m.member_sub_cust
+    JOIN customer cc ON cc.master_customer_id = m.committee_mast_cust AND cc.sub_customer_id = m.committee_sub_cust
+    LEFT JOIN customer rc ON rc.master_customer_id = m.representing_mast_cust AND rc.sub_customer_id = m.representing_sub_cust
+    LEFT JOIN cus_address a ON a.cus_address_id = m.member_address_id;
+CREATE VIEW com_member_list_hh_member_vw AS
+  SELECT h.cus_hh_member_id, h.cus_household_id, m.com_committee_member_id,
+    m.committee_mast_cust AS committee_customer_id, m.committee_sub_cust AS committee_sub_id,
+    m.member_mast_cust AS member_master_customer_id, m.member_sub_cust AS member_sub_customer_id,
+    mc.label_name AS member_name, cc.label_name AS committee_name, m.comments,
+    mc.primary_email_address, a.formatted_address, a.city, a.state, a.postal_code,
+    m.position_code AS position_desc, m.begin_date, m.end_date, m.representing_mast_cust,
+    m.representing_sub_cust, m.participation_status_code AS participation_status,
+    cc.last_first_name AS com_last_first_name, mc.last_first_name, cc.org_id, cc.org_unit_id,
+    mc.vip_committee_priority, rc.label_name AS represent_name, m.position_code,
+    m.participation_status_code, m.position_subcode, m.voting_status_code
+  FROM com_committee_member m
+    JOIN customer mc ON mc.master_customer_id = m.member_mast_cust AND mc.sub_customer_id = m.member_sub_cust
+    JOIN customer cc ON cc.master_customer_id = m.committee_mast_cust AND cc.sub_customer_id = m.committee_sub_cust
+    LEFT JOIN customer rc ON rc.master_customer_id = m.representing_mast_cust AND rc.sub_customer_id = m.representing_sub_cust
+    LEFT JOIN cus_address a ON a.cus_address_id = m.member_address_id
+    JOIN cus_hh_member h ON h.master_customer_id = m.member_mast_cust AND h.sub_customer_id = m.member_sub_cust;
+CREATE VIEW com_nomination_vw AS
+  SELECT n.com_nomination_id, n.committee_mast_cust, n.committee_sub_cust, n.member_mast_cust,
+    n.member_sub_cust, n.term_begin_date, n.term_end_date, n.suggested_by_mast_cust,
+    n.suggested_by_sub_cust, n.suggested_date, n.nominated_by_mast_cust, n.nominated_by_sub_cust,
+    n.representing_mast_cust, n.representing_sub_cust, n.nominated_date, n.appointed_date, n.comments,
+    COALESCE(n.nominated_date, n.suggested_date)::timestamp AS filter_date,
+    cc.last_first_name AS committee_last_first_name, cc.label_name AS committee_label_name,
+    mc.last_first_name AS member_last_first_name, mc.label_name AS member_label_name,
+    sc.last_first_name AS suggested_by_last_first_name, sc.label_name AS suggested_by_label_name,
+    nc.last_first_name AS nominated_by_last_first_name, nc.label_name AS nominated_by_label_name,
+    rc.last_first_name AS representing_last_first_name, rc.label_name AS representing_label_name,
+    n.nomination_code AS nomination_descr, n.position_code AS position_descr, NULL::citext AS field1,
+    NULL::citext AS field2, NULL::citext AS field3, mc.search_name AS member_search_name,
+    n.position_code, n.position_subcode, n.nomination_code
+  FROM com_nomination n
+    JOIN customer cc ON cc.master_customer_id = n.committee_mast_cust AND cc.sub_customer_id = n.committee_sub_cust
+    JOIN customer mc ON mc.master_customer_id = n.member_mast_cust AND mc.sub_customer_id = n.member_sub_cust
+    LEFT JOIN customer sc ON sc.master_customer_id = n.suggested_by_mast_cust AND sc.sub_customer_id = n.suggested_by_sub_cust
+    LEFT JOIN customer nc ON nc.master_customer_id = n.nominated_by_mast_cust AND nc.sub_customer_id = n.nominated_by_sub_cust
+    LEFT JOIN customer rc ON rc.master_customer_id = n.representing_mast_cust AND rc.sub_customer_id = n.representing_sub_cust;
+CREATE VIEW com_search_representing_customers_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id::citext AS sub_customer_id,
+    c.customer_class_code AS class_code_descr, c.label_name, c.last_first_name, c.search_name,
+    c.record_type, a.city, a.state, c.primary_email_address, c.customer_class_code
+  FROM customer c
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+-- Awards: nominees, nominations, reviewers and a customer's award history.
+CREATE VIEW awd_cus_activities_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id,
+    (CASE WHEN EXISTS (SELECT 1 FROM awd_nominee_nomination nn WHERE nn.master_customer_id = c.master_customer_id AND nn.sub_customer_id = c.sub_customer_id) THEN 'Y' ELSE 'N' END)::citext AS has_nominations,
+    (CASE WHEN EXISTS (SELECT 1 FROM awd_nominee_reviewer nr WHERE nr.master_customer_id = c.master_customer_id AND nr.sub_customer_id = c.sub_customer_id) THEN 'Y' ELSE 'N' END)::citext AS has_assigned_reviews
+  FROM customer c;
+CREATE VIEW awd_cus_history_vw AS
+  SELECT n.award_id, p.award_year, p.award_name, p.award_category_code AS award_category_descr,
+    pm.award_program_type_code AS award_program_type_descr, n.master_customer_id, n.sub_customer_id,
+    n.award_nominee_id AS nominee_id, n.nominee_status_code AS nominee_status_descr,
+    n.nominee_status_code AS status, n.nominee_status_date AS status_date,
+    r.recognition_level_code AS recognition_level_descr, pr.description AS recognition, r.award_date,
+    pr.amount, p.award_category_code, pm.award_program_type_code AS award_program_type,
+    r.recognition_level_code
+  FROM awd_nominee n
+    JOIN awd_program p ON p.award_id = n.award_id
+    LEFT JOIN awd_program_master pm ON pm.awd_program_id = p.awd_program_id
+    LEFT JOIN awd_nominee_recognition r ON r.award_nominee_id = n.award_nominee_id
+    LEFT JOIN awd_program_recognition pr ON pr.award_recognition_id = r.award_recognition_id;
+CREATE VIEW awd_nomination_reviewer_vw AS
+  SELECT nr.award_nominee_reviewer_id AS nominee_reviewer_id,
+    nr.award_nominee_nomination_id AS nomination_id, c.last_first_name AS nominator_last_first_name,
+    nr.marked_as_read_flag AS nomination_marked_as_read_flag, nn.award_id,
+    nr.award_nomination_reviewer_id AS nomination_reviewer_id, nn.award_nominee_id AS nominee_id,
+    nn.nomination_date
+  FROM awd_nomination_reviewer nr
+    JOIN awd_nominee_nomination nn ON nn.award_nominee_nomination_id = nr.award_nominee_nomination_id
+    LEFT JOIN customer c ON c.master_customer_id = nn.master_customer_id AND c.sub_customer_id = nn.sub_customer_id;
+CREATE VIEW awd_nominee_nomination_vw AS
+  SELECT nn.org_id, nn.org_unit_id, nn.award_id, nn.award_nominee_id, n.nominee_created_online_flag,
+    nn.award_nominee_nomination_id, n.master_customer_id AS nominee_master_customer_id,
+    n.sub_customer_id::citext AS nominee_sub_customer_id, ne.label_name AS nominee_label_name,
+    ne.first_name AS nominee_first_name, ne.middle_name AS nominee_middle_name,
+    ne.last_name AS nominee_last_name, ne.last_first_name AS nominee_last_first_name,
+    ne.record_type AS nominee_record_type, nn.master_customer_id AS nominator_master_customer_id,
+    nn.sub_customer_id::citext AS nominator_sub_customer_id, nr.label_name AS nominator_label_name,
+    nr.first_name AS nominator_first_name, nr.middle_name AS nominator_middle_name,
+    nr.last_name AS nominator_last_name, nr.last_first_name AS nominator_last_first_name,
+    nr.record_type AS nominator_record_type, nn.nomination_date,
+    n.nominee_status_code AS nominee_status_descr, n.nominee_status_date, nn.first_nomination_flag,
+    n.average_score, nn.addoper, nn.adddate, nn.modoper, nn.moddate, nn.concurrency_id, n.total_score,
+    n.median_score, n.nominee_status_code
+  FROM awd_nominee_nomination nn
+    JOIN awd_nominee n ON n.award_nominee_id = nn.award_nominee_id
+    LEFT JOIN customer ne ON ne.master_customer_id = n.master_customer_id AND ne.sub_customer_id = n.sub_customer_id
+    LEFT JOIN customer nr ON nr.master_customer_id = nn.master_customer_id AND nr.sub_customer_id = nn.sub_customer_id;
+CREATE VIEW awd_nominee_reviewer_vw AS
+  SELECT r.award_nominee_reviewer_id AS nominee_reviewer_id, r.review_due_date,
+    r.award_nominee_id AS nominee_id, n.master_customer_id AS nominee_master_customer_id,
+    n.sub_customer_id AS nominee_sub_customer_id, c.label_name AS nominee_label_name, r.award_id,
+    p.award_name, p.reviewer_instructions AS award_reviewer_instructions,
+    p.use_point_of_contact_flag AS award_use_point_of_contact_flag,
+    rp.awd_program_award_review_process_id AS review_process_id,
+    r.master_customer_id AS reviewer_master_customer_id, r.sub_customer_id AS reviewer_sub_customer_id,
+    r.award_reviewer_id,
+    (CASE WHEN rp.use_scoring_questions_flag = 'Y' THEN 'Y' ELSE 'N' END)::citext AS award_questions_required_flag,
+    (CASE WHEN EXISTS (SELECT 1 FROM awd_program_document pd WHERE pd.award_id = r.award_id AND pd.required_flag = 'Y') THEN 'Y' ELSE 'N' END)::citext AS award_attachments_required_flag,
+    rp.begin_date AS review_process_begin_date, rp.end_date AS review_process_end_date,
+    r.review_stage_code, r.review_status_code
+  FROM awd_nominee_reviewer r
+    JOIN awd_nominee n ON n.award_nominee_id = r.award_nominee_id
+    JOIN awd_program p ON p.award_id = r.award_id
+    LEFT JOIN customer c ON c.master_customer_id = n.master_customer_id AND c.sub_customer_id = n.sub_customer_id
+    LEFT JOIN awd_program_award_review_process rp ON rp.award_id = r.award_id AND rp.review_stage_code = r.review_stage_code;
+-- Abstracts: the submissions of an author and of a reviewer.
+CREATE VIEW abs_author_submissions_vw AS
+  SELECT au.master_customer_id, au.sub_customer_id, au.first_name, au.last_name, au.label_name,
+    au.email_address, au.phone, au.fax, au.primary_author_flag, s.abs_submission_id, s.org_id,
+    s.org_unit_id, s.abs_call_code, s.submission_type_code, s.submission_date, s.external_status_date,
+    s.internal_status_date, s.alternate_submission_number, s.length_in_minutes, s.title,
+    s.submission_average_score, au.abs_submission_author_id, cl.call_type_code, au.author_role_code,
+    s.external_status_code, s.internal_status_code, s.primary_topic_code, s.category_code
+  FROM abs_submission_author au
+    JOIN abs_submission s ON s.abs_submission_id = au.abs_submission_id
+    LEFT JOIN abs_call cl ON cl.org_id = s.org_id AND cl.org_unit_id = s.org_unit_id AND cl.abs_call_code = s.abs_call_code;
+CREATE VIEW abs_reviewer_submissions_vw AS
+  SELECT r.master_customer_id, r.sub_customer_id, r.assignment_date, r.assignment_status_date,
+    r.review_due_date, r.review_received_date, r.reviewer_average_score, s.abs_submission_id, s.org_id,
+    s.org_unit_id, s.abs_call_code, s.submission_type_code, s.submission_date, s.external_status_date,
+    s.internal_status_date, s.alternate_submission_number, s.length_in_minutes, s.title,
+    s.submission_average_score, r.abs_submission_reviewer_id, cl.call_type_code,
+    r.assignment_status_code, r.assignment_status_reason_code, r.reviewer_role_code,
+    s.external_status_code, s.internal_status_code, s.primary_topic_code, s.category_code
+  FROM abs_submission_reviewer r
+    JOIN abs_submission s ON s.abs_submission_id = r.abs_submission_id
+    LEFT JOIN abs_call cl ON cl.org_id = s.org_id AND cl.org_unit_id = s.org_unit_id AND cl.abs_call_code = s.abs_call_code;
+-- Advertising: advertisements, contracts, insertion orders, media pages and rate cards.
+CREATE VIEW adv_advertiserments_vw AS
+  SELECT ad.org_id, ad.org_unit_id, ad.advertisement_id, ad.customer_ad_key_id, ad.active_flag,
+    ad.ad_search_keyword, ad.ad_tag_line, ad.ad_campaign, ad.advertiser_mast_cust_id,
+    ad.advertiser_sub_cust_id, ad.agency_mast_cust_id, ad.agency_sub_cust_id, ad.received_date,
+    ad.ad_subject, ad.ad_caption, ad.file_size, ad.advertisement_text, ad.descr,
+    ag.label_name AS agency_label_name, av.label_name AS advertiser_label_name,
+    ad.advertisement_type_code, ad.ad_category_code, ad.material_type_code, ad.application_type_code,
+    ad.file_type_code, ad.media_section_code
+  FROM adv_advertisement ad
+    LEFT JOIN customer ag ON ag.master_customer_id = ad.agency_mast_cust_id AND ag.sub_customer_id = ad.agency_sub_cust_id
+    LEFT JOIN customer av ON av.master_customer_id = ad.advertiser_mast_cust_id AND av.sub_customer_id = ad.advertiser_sub_cust_id;
+CREATE VIEW adv_contract_media_vw AS
+  SELECT ct.contract_id, ct.org_id, ct.org_unit_id, ct.advertiser_mast_cust_id, ct.advertiser_sub_cust_id,
+    (av.master_customer_id || '-' || av.sub_customer_id)::citext AS advertiser_cusmastsubid,
+    av.label_name AS advertiser_label_name, av.search_name AS advertiser_search_name,
+    ct.bill_mast_cust_id, ct.bill_sub_cust_id,
+    (bc.master_customer_id || '-' || bc.sub_customer_id)::citext AS bill_cusmastsubid,
+    bc.label_name AS bill_label_name, bc.search_name AS bill_search_name, ct.agency_mast_cust_id,
+    ct.agency_sub_cust_id,
+    (ag.master_customer_id || '-' || ag.sub_customer_id)::citext AS agency_cusmastsubid,
+    ag.label_name AS agency_label_name, ag.search_name AS agency_search_name, ct.po_number,
+    ct.contract_status_date, ct.effective_date, ct.expiration_date, ct.rate_card_year_code,
+    ct.frequency_commitment, ct.tear_sheet_advertiser_qty, ct.tear_sheet_agency_qty,
+    ct.override_agency_discount_pct, ct.actual_frequency, ct.earned_pages, cm.contract_media_id,
+    cm.media_code, m.active_flag AS media_active_flag, m.descr AS media_descr,
+    m.linked_product_id::citext AS media_linked_product_id,
+    m.linked_parent_product AS media_linked_parent_product,
+    m.linked_product_code AS media_linked_product_code,
+    m.linked_product_subsystem AS media_linked_product_subsystem, m.available_to_invoice_date,
+    ct.contract_class_code, ct.contract_status_code, ct.rate_structure, ct.rate_code, ct.web_rate_code,
+    ct.frequency_status_code, ct.frequency_rule_code, m.media_type_code, m.media_class_code,
+    m.invoice_rule_code
+  FROM adv_contract ct
+    JOIN adv_contract_media cm ON cm.contract_id = ct.contract_id
+    LEFT JOIN adv_media m ON m.org_id = cm.org_id AND m.org_unit_id = cm.org_unit_id AND m.media_code = cm.media_code
+    LEFT JOIN customer av ON av.master_customer_id = ct.advertiser_mast_cust_id AND av.sub_customer_id = ct.advertiser_sub_cust_id
+    LEFT JOIN customer bc ON bc.master_customer_id = ct.bill_mast_cust_id AND bc.sub_customer_id = ct.bill_sub_cust_id
+    LEFT JOIN customer ag ON ag.master_customer_id = ct.agency_mast_cust_id AND ag.sub_customer_id = ct.agency_sub_cust_id;
+CREATE VIEW adv_contract_vw AS
+  SELECT ct.contract_id, ct.advertiser_mast_cust_id, ct.advertiser_sub_cust_id,
+    av.last_first_name AS advertiserlastfirstname, av.label_name AS advertisername,
+    ct.agency_mast_cust_id, ct.agency_sub_cust_id, ag.label_name AS agencyname, ct.effective_date,
+    ct.expiration_date, ct.bill_mast_cust_id AS billto_mast_cust_id,
+    ct.bill_sub_cust_id AS billto_sub_cust_id, bc.label_name AS billtoname,
+    ct.contract_id AS current_contract_id, ct.linked_to_contract_id,
+    ct.primary_contract_for_grouped_contracts_flag AS primary_contract_flag, ct.org_id, ct.org_unit_id,
+    ct.contract_status_code
+  FROM adv_contract ct
+    LEFT JOIN customer av ON av.master_customer_id = ct.advertiser_mast_cust_id AND av.sub_customer_id = ct.advertiser_sub_cust_id
+    LEFT JOIN customer bc ON bc.master_customer_id = ct.bill_mast_cust_id AND bc.sub_customer_id = ct.bill_sub_cust_id
+    LEFT JOIN customer ag ON ag.master_customer_id = ct.agency_mast_cust_id AND ag.sub_customer_id = ct.agency_sub_cust_id;
+CREATE VIEW adv_insertion_orders_vw AS
+  SELECT om.order_no, om.order_date, om.org_id, om.org_unit_id, om.adv_contract_id,
+    om.adv_rate_card_year_code, om.bill_master_customer_id, om.bill_sub_customer_id,
+    od.ship_master_customer_id, od.ship_sub_customer_id, om.adv_agency_mast_cust_id,
+    om.adv_agency_sub_cust_id, od.order_line_no::numeric(18,4) AS order_line_no, od.invoice_no,
+    od.invoice_date, od.parent_product, od.subsystem, bc.label_name AS billto_label_name,
+    bc.last_first_name AS billto_last_first_name, bc.search_name AS billto_search_name,
+    sc.label_name AS shipto_label_name, sc.last_first_name AS shipto_last_first_name,
+    sc.search_name AS shipto_search_name, ag.label_name AS agency_label_name,
+    ag.last_first_name AS agency_last_first_name, ag.search_name AS agency_search_name,
+    om.order_status_code, od.line_status_code
+  FROM order_master om
+    JOIN order_detail od ON od.order_no = om.order_no
+    LEFT JOIN customer bc ON bc.master_customer_id = om.bill_master_customer_id AND bc.sub_customer_id = om.bill_sub_customer_id
+    LEFT JOIN customer sc ON sc.master_customer_id = od.ship_master_customer_id AND sc.sub_customer_id = od.ship_sub_customer_id
+    LEFT JOIN customer ag ON ag.master_customer_id = om.adv_agency_mast_cust_id AND ag.sub_customer_id = om.adv_agency_sub_cust_id
+  WHERE od.subsystem = 'ADV';
+CREATE VIEW adv_media_adv_pages_vw AS
+  SELECT m.org_id, m.org_unit_id, m.adv_classified_ad_pages::numeric(18,4) AS classified_ad_pages,
+    m.adv_display_ad_pages::numeric(18,4) AS display_ad_pages, m.media_code
+  FROM adv_media m;
+CREATE VIEW adv_media_product_pricing_rate_card_vw AS
+  SELECT m.org_id, m.org_unit_id, m.descr AS media_descr,
+    ap.report_sort_order::integer AS report_sort_order, p.product_code, ap.ad_type_code,
+    ap.ad_size_code, ap.ad_color_webmedia_code, ap.ad_premium_position_code,
+    rc.sort_order AS rate_code_display_order, pp.price, m.media_code, pp.currency_code,
+    pp.adv_rate_card_begin_year_code AS rate_card_year, m.media_type_code, p.product_type_code,
+    NULL::citext AS rate_structure_sort_order, pp.rate_structure, pp.rate_code
+  FROM adv_media m
+    JOIN product p ON p.org_id = m.org_id AND p.org_unit_id = m.org_unit_id AND p.parent_product = m.linked_product_code AND p.product_id <> m.linked_product_id
+    JOIN adv_product ap ON ap.product_id = p.product_id
+    JOIN product_pricing pp ON pp.product_id = p.product_id
+    LEFT JOIN product_rate_code rc ON rc.product_id = pp.product_id AND rc.rate_structure = pp.rate_structure AND rc.rate_code = pp.rate_code;
+CREATE VIEW adv_product_qty_by_issue_vw AS
+  SELECT ap.product_id::citext AS adv_product_id, m.descr AS media_description, p.product_code,
+    ap.ad_type_code, aty.descr AS ad_type_descr, ap.ad_size_code, asz.descr AS ad_size_descr,
+    ap.ad_color_webmedia_code, acw.descr AS ad_color_webmedia_descr,
+    (CASE WHEN ap.ad_premium_position_code IS NULL THEN 'N' ELSE 'Y' END)::citext AS is_a_premium_position_product_flag,
+    (CASE WHEN ap.restricted_sale_qty > 0 THEN 'Y' ELSE 'N' END)::citext AS is_a_restricted_sale_product_flag,
+    'N'::citext AS is_a_surcharge_product_flag, p.short_name, p.long_name, p.available_date,
+    p.expiration_date, p.product_status_code AS product_status_descr, p.valid_flag,
+    p.master_product_flag, p.product_type_code AS product_type_descr,
+    p.product_class_code AS product_class_descr, si.product_id::citext AS sub_product_id, si.issue_seq,
+    si.supplement_seq, si.issue_date, si.descr, si.volume::numeric(18,4), si.fulfill_date,
+    (CASE WHEN si.fulfill_date IS NULL THEN 'N' ELSE 'Y' END)::citext AS is_fulfilled_flag,
+    ap.restricted_sale_qty, ap.restricted_sold_qty, ap.ad_premium_position_code,
+    app.descr AS ad_premium_position_descr, m.media_code, p.product_status_code, p.product_type_code,
+    p.product_class_code
+  FROM adv_product ap
+    JOIN product p ON p.product_id = ap.product_id
+    JOIN adv_media m ON m.org_id = p.org_id AND m.org_unit_id = p.org_unit_id AND m.linked_product_code = p.parent_product
+    JOIN sub_issue si ON si.product_id = m.linked_product_id
+    LEFT JOIN adv_ad_type aty ON aty.ad_type_code = ap.ad_type_code
+    LEFT JOIN adv_ad_size asz ON asz.ad_size_code = ap.ad_size_code
+    LEFT JOIN adv_ad_color_webmedia acw ON acw.ad_color_webmedia_code = ap.ad_color_webmedia_code
+    LEFT JOIN adv_premium_position app ON app.premium_position_code = ap.ad_premium_position_code;
+-- Transcripts: a customer's CE credits and the exams a program requires.
+CREATE VIEW trn_customer_ce_credits_vw AS
+  SELECT t.trn_cus_transcript_id, t.master_customer_id, t.sub_customer_id, t.program_title, t.sub_program,
+    to_char(t.ce_credit_date, 'YYYY')::citext AS ce_credit_year, t.ce_credit_date, t.ce_credits,
+    t.transcript_status_code, t.ce_credit_type_code AS ce_credit_type
+  FROM trn_cus_transcript t;
+CREATE VIEW trn_customer_ce_credits_summary_vw AS
+  SELECT t.master_customer_id, t.sub_customer_id,
+    to_char(t.ce_credit_date, 'YYYY')::citext AS ce_credit_year,
+    SUM(t.ce_credits)::citext AS total_ce_credits, t.ce_credit_type_code AS ce_credit_type
+  FROM trn_cus_transcript t
+  GROUP BY t.master_customer_id, t.sub_customer_id, to_char(t.ce_credit_date, 'YYYY'), t.ce_credit_type_code;
+CREATE VIEW trn_program_required_exams_vw AS
+  SELECT pe.org_id, pe.org_unit_id, e.description, e.expiration_date, 'PROGRAM'::citext AS source,
+    pe.program_id, pe.exam_code, e.exam_type_code, e.exam_status_code, pe.passing_grade_code
+  FROM trn_program_exam pe
+    JOIN trn_exam e ON e.org_id = pe.org_id AND e.org_unit_id = pe.org_unit_id AND e.exam_code = pe.exam_code;
+-- Reporting: the applications a group may run and a job's parameters.
+CREATE VIEW trs_appl_bo_security_vw AS
+  SELECT ta.application, ta.program_name, ta.submit_type_code
+  FROM trs_application ta;
+CREATE VIEW trs_appl_file_user_group_privilege_vw AS
+  SELECT ap.org_id, ap.org_unit_id,
+    (CASE WHEN ap.permission_code IS NULL THEN 0 ELSE 1 END)::integer AS operation_privilege,
+    ap.group_id, ta.program_name, ta.submit_type_code
+  FROM psm_application_permission ap
+    JOIN trs_application ta ON ta.application = ap.application;
+CREATE VIEW trs_job_parameter_vw AS
+  SELECT jp.trs_job_id, jp.parameter_name, jp.parameter_value, jp.addoper, jp.adddate, pa.display_order
+  FROM trs_job_parameter jp
+    JOIN trs_job j ON j.trs_job_id = jp.trs_job_id
+    LEFT JOIN trs_appl_parameter pa ON pa.application = j.application AND pa.parameter_name = jp.parameter_name;
+-- Marketing: markets, market usage and the opt-in lists.
+CREATE VIEW mkt_market_search_vw AS
+  SELECT (row_number() OVER (ORDER BY mm.market_code, md.mkt_market_detail_id))::citext AS rownumber,
+    mm.org_id, mm.org_unit_id, mm.market_code, mm.description, mm.active_flag, mm.valid_from,
+    mm.valid_to, mm.market_date, mm.agency_mast_cust, mm.agency_sub_cust, mm.marketing_cost,
+    md.subsystem, md.parent_product, md.product_code, mm.campaign_code, mm.department_code,
+    mm.promotion_code
+  FROM mkt_market_master mm
+    LEFT JOIN mkt_market_detail md ON md.org_id = mm.org_id AND md.org_unit_id = mm.org_unit_id AND md.market_code = mm.market_code;
+CREATE VIEW mkt_market_usage_vw AS
+  SELECT mm.process_date, mm.email_processed, mm.fax_processed, mm.phone_processed, mm.merge_processed,
+    mm.label_processed, mm.records_processed, l.list_cost, mm.market_code, mm.list_code,
+    l.list_category, mm.org_id, mm.org_unit_id, l.list_source_code
+  FROM mkt_mail_master mm
+    LEFT JOIN mkt_list_master l ON l.org_id = mm.org_id AND l.org_unit_id = mm.org_unit_id AND l.list_code = mm.list_code;
+CREATE VIEW mkt_opt_in_options_vw AS
+  SELECT l.opt_in_interest_area_code AS option_type_code, l.list_code AS option_short_name,
+    l.opt_in_interest_area_subcode AS option_short_subname, NULL::integer AS product_id,
+    l.description AS option_descr, l.promotional_communication_list_flag AS promotional_flag,
+    l.member_only_flag, l.email_use_flag AS allow_email_flag, l.fax_use_flag AS allow_fax_flag,
+    l.mail_use_flag AS allow_mail_flag,
+    l.communication_purpose_code AS default_communication_method_code
+  FROM mkt_list_master l
+  WHERE l.opt_in_interest_area_code IS NOT NULL;
+-- Audit statements (BPA): the statements to export and the paragraphs 3a and 9 that total them.
+CREATE VIEW bpa_export_vw AS
+  SELECT DISTINCT b.org_id, b.org_unit_id, b.publication, b.statement_date, b.issue_seq, b.issue_date
+  FROM bpa_paragraph_1_2 b;
+CREATE VIEW bpa_paragraph_3a_1_vw AS
+  SELECT b.secondary_desc, SUM(b.total_qualified)::numeric(18,4) AS total_qualified, b.org_id,
+    b.org_unit_id, b.publication, b.statement_date
+  FROM bpa_paragraph_3a b
+  GROUP BY b.secondary_desc, b.org_id, b.org_unit_id, b.publication, b.statement_date;
+CREATE VIEW bpa_paragraph_9_1_vw AS
+  SELECT b.org_id, b.org_unit_id, b.publication, b.statement_date, b.average_annual_price,
+    b.qualified_non_paid, b.qualified_paid, b.post_expire, b.circulation_claim_year
+  FROM (SELECT b.*, row_number() OVER (PARTITION BY b.org_id, b.org_unit_id, b.publication, b.statement_date ORDER BY b.circulation_claim_year DESC) AS claim_rank FROM bpa_paragraph_9 b) b
+  WHERE b.claim_rank = 1;
+CREATE VIEW bpa_paragraph_9_2_vw AS
+  SELECT b.org_id, b.org_unit_id, b.publication, b.statement_date, b.average_annual_price,
+    b.qualified_non_paid, b.qualified_paid, b.post_expire, b.circulation_claim_year
+  FROM (SELECT b.*, row_number() OVER (PARTITION BY b.org_id, b.org_unit_id, b.publication, b.statement_date ORDER BY b.circulation_claim_year DESC) AS claim_rank FROM bpa_paragraph_9 b) b
+  WHERE b.claim_rank = 2;
+CREATE VIEW bpa_paragraph_9_3_vw AS
+  SELECT b.org_id, b.org_unit_id, b.publication, b.statement_date, b.average_annual_price,
+    b.qualified_non_paid, b.qualified_paid, b.post_expire, b.circulation_claim_year
+  FROM (SELECT b.*, row_number() OVER (PARTITION BY b.org_id, b.org_unit_id, b.publication, b.statement_date ORDER BY b.circulation_claim_year DESC) AS claim_rank FROM bpa_paragraph_9 b) b
+  WHERE b.claim_rank = 3;
+CREATE VIEW bpa_paragraph_9_4_vw AS
+  SELECT b.org_id, b.org_unit_id, b.publication, b.statement_date, b.average_annual_price,
+    b.qualified_non_paid, b.qualified_paid, b.post_expire, b.circulation_claim_year
+  FROM (SELECT b.*, row_number() OVER (PARTITION BY b.org_id, b.org_unit_id, b.publication, b.statement_date ORDER BY b.circulation_claim_year DESC) AS claim_rank FROM bpa_paragraph_9 b) b
+  WHERE b.claim_rank = 4;
