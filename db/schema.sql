@@ -18549,16 +18549,21 @@ CREATE VIEW psm_user_by_user_vw AS
 CREATE VIEW web_customer_vw AS
   SELECT c.master_customer_id, c.sub_customer_id, c.org_id AS cus_org_id, c.org_unit_id AS cus_org_unit_id,
     c.label_name, c.name_prefix, c.first_name, c.middle_name, c.last_name, c.last_first_name,
-    c.name_suffix, a.formatted_address AS primary_address,
-    d.cus_address_id::citext AS primary_address_id, c.primary_phone AS primary_phone_address,
-    c.primary_phone_location_code AS primary_phone_location, c.primary_fax AS primary_fax_address,
-    c.primary_fax_location_code AS primary_fax_location, c.primary_email_address,
-    c.primary_email_location_code AS primary_email_location, NULL::citext AS user_defined_field_1,
+    c.name_suffix,
+    (COALESCE(NULLIF(a.formatted_address, ''), concat_ws(', ', a.address_1, a.city, a.state, a.postal_code)))::citext AS primary_address,
+    d.cus_address_id::citext AS primary_address_id,
+    ph.formatted_phone_address AS primary_phone_address,
+    ph.comm_location_code AS primary_phone_location, fx.formatted_phone_address AS primary_fax_address,
+    fx.comm_location_code AS primary_fax_location, em.formatted_phone_address AS primary_email_address,
+    em.comm_location_code AS primary_email_location, NULL::citext AS user_defined_field_1,
     NULL::citext AS user_defined_field_2, NULL::citext AS user_defined_field_3,
     NULL::citext AS user_defined_field_4, NULL::citext AS user_defined_field_5
   FROM customer c
     LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
-    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+    LEFT JOIN cus_communication ph ON ph.master_customer_id = c.master_customer_id AND ph.sub_customer_id = c.sub_customer_id AND ph.comm_type_code = 'PHONE' AND ph.primary_flag = 'Y'
+    LEFT JOIN cus_communication fx ON fx.master_customer_id = c.master_customer_id AND fx.sub_customer_id = c.sub_customer_id AND fx.comm_type_code = 'FAX' AND fx.primary_flag = 'Y'
+    LEFT JOIN cus_communication em ON em.master_customer_id = c.master_customer_id AND em.sub_customer_id = c.sub_customer_id AND em.comm_type_code = 'EMAIL' AND em.primary_flag = 'Y';
 CREATE VIEW web_cus_committee_info_vw AS
   SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
     c.primary_phone, c.primary_fax, c.primary_email_address, c.allow_email_flag,
