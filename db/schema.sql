@@ -17687,27 +17687,6 @@ CREATE TABLE web_cus_segment_employee_roster_vw (
   segment_link_id1 citext,
   PRIMARY KEY (cus_segment_id, org_id, org_unit_id, employer_master_customer_id, employer_sub_customer_id, master_customer_id, sub_customer_id)
 );
-CREATE TABLE calmedor_web_curr_mtg_registrations_vw (
-  org_id citext,
-  org_unit_id citext,
-  order_no citext NOT NULL,
-  order_line_no numeric(18,4) NOT NULL,
-  order_date timestamp,
-  product_id bigint,
-  parent_product citext,
-  product_code citext,
-  meetingdesc citext,
-  meetingstartdate timestamp,
-  cycle_end_date timestamp,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  related_line_no integer,
-  line_level integer,
-  line_type_code citext,
-  line_status_code citext,
-  product_type_code citext,
-  PRIMARY KEY (order_no, order_line_no)
-);
 CREATE TABLE web_meta_table (
   web_meta_table_id bigint NOT NULL,
   web_page_name citext,
@@ -18600,6 +18579,16 @@ CREATE VIEW web_cus_meeting_info_vw AS
     JOIN product p ON p.product_id = od.product_id
     JOIN mtg_product m ON m.product_id = od.product_id
     LEFT JOIN product_web_control w ON w.product_id = od.product_id
+  WHERE od.subsystem = 'MTG';
+CREATE VIEW calmedor_web_curr_mtg_registrations_vw AS
+  SELECT od.org_id, od.org_unit_id, od.order_no, od.order_line_no::numeric(18,4) AS order_line_no,
+    od.order_date, od.product_id, od.parent_product, od.product_code, p.short_name AS meetingdesc,
+    m.start_date AS meetingstartdate, m.end_date AS cycle_end_date, od.ship_master_customer_id,
+    od.ship_sub_customer_id, od.related_line_no, od.line_level, od.line_type_code, od.line_status_code,
+    od.product_type_code
+  FROM order_detail od
+    JOIN product p ON p.product_id = od.product_id
+    JOIN mtg_product m ON m.product_id = od.product_id
   WHERE od.subsystem = 'MTG';
 CREATE VIEW web_cus_membership_info_vw AS
   SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
