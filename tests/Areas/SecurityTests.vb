@@ -48,5 +48,40 @@ Namespace Areas
       Assert.True(service.AuthorizeUser(id.ToLowerInvariant(), "Secret-42", "CALNENIX", "CALNENIX").Success)
       Assert.False(service.AuthorizeUser(id, id, "CALNENIX", "CALNENIX").Success)
     End Sub
+
+    ''' <summary>
+    ''' The group assignment of two new users, one a member of the seed's ADMIN group: the user's
+    ''' group view (PSM_GROUP_MEMBER_VW) lists every group, selected where the user is a member, and
+    ''' the user screen's assignment query over the view answers the same.
+    ''' </summary>
+    <Fact>
+    Public Sub GroupViewSelectsTheGroupsAUserBelongsTo()
+      Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
+      Dim ids As New List(Of String)
+      For Each member As Boolean In {True, False}
+        Dim user As IPersonaSecurityUser = users.AddNew()
+        user.UserId = "G" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
+        user.UserName = "Clerk " & user.UserId
+        ids.Add(user.UserId)
+        If member Then
+          Dim group As IPersonaSecurityGroupMember = user.MemberGroups.AddNew()
+          group.GroupId = "ADMIN"
+          group.OrganizationId = "CALNENIX"
+          group.OrganizationUnitId = "CALNENIX"
+        End If
+      Next
+      Assert.True(users.Save(), AccountingTests.Issues(users(0)))
+
+      For Each expected As String In {"Y", "N"}
+        Dim found As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
+        found.Filter.Add("UserId", ids(If(expected = "Y", 0, 1)))
+        found.Fill()
+        Dim user As API.Base.PersonaSecurityInfo.PersonaSecurityUser = CType(Assert.Single(found.Cast(Of IPersonaSecurityUser)()), API.Base.PersonaSecurityInfo.PersonaSecurityUser)
+        Dim view As API.Generated.PersonaSecurityInfo.PersonaSecurityGroupMemberView = CType(user.MemberGroupViewOnly, IEnumerable).Cast(Of API.Generated.PersonaSecurityInfo.PersonaSecurityGroupMemberView)().Single(Function(g) g.GroupId = "ADMIN")
+        Assert.Equal({user.UserId, "ADMIN", "Administrators", expected}, {view.UserId, view.GroupId, view.GroupName, view.Selection})
+        Dim assignment As System.Data.DataRow = user.GetMemberGroupAssignment().Rows.Cast(Of System.Data.DataRow)().Single(Function(r) r("GROUP_ID").ToString() = "ADMIN")
+        Assert.Equal(expected, assignment("Selection").ToString())
+      Next
+    End Sub
   End Class
 End Namespace
