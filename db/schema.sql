@@ -18681,8 +18681,7 @@ CREATE VIEW web_mbr_renewal_order_vw AS
     JOIN mbr_product mp ON mp.product_id = od.product_id
     LEFT JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id;
 CREATE VIEW web_mbr_renewal_prod_alt_vw AS
-  SELECT DISTINCT r.product_id AS related_product_id, p.product_id, p.product_code, p.short_name,
-    ((SELECT MIN(pp.currency_code) FROM product_pricing pp WHERE pp.product_id = p.product_id))::citext AS currency_code,
+  SELECT DISTINCT r.product_id AS related_product_id, p.product_id, p.product_code, p.short_name, pp.currency_code,
     p.parent_product, NULL::citext AS user_defined_field_1, NULL::citext AS user_defined_field_2,
     NULL::citext AS user_defined_field_3, NULL::citext AS user_defined_field_4,
     NULL::citext AS user_defined_field_5, NULL::integer AS sort_order_1,
@@ -18690,6 +18689,7 @@ CREATE VIEW web_mbr_renewal_prod_alt_vw AS
     ts.text AS web_short_description
   FROM product_relation r
     JOIN product p ON p.product_id = r.related_product_id
+    LEFT JOIN product_pricing pp ON pp.product_id = p.product_id
     LEFT JOIN product_web_control w ON w.product_id = p.product_id
     LEFT JOIN product_text ts ON ts.product_text_id = w.web_short_text_id
     LEFT JOIN product_text tl ON tl.product_text_id = w.web_long_text_id;
