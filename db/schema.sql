@@ -18681,15 +18681,16 @@ CREATE VIEW web_mbr_renewal_order_vw AS
     JOIN mbr_product mp ON mp.product_id = od.product_id
     LEFT JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id;
 CREATE VIEW web_mbr_renewal_prod_alt_vw AS
-  SELECT DISTINCT r.product_id AS related_product_id, p.product_id, p.product_code, p.short_name, pp.currency_code,
-    p.parent_product, NULL::citext AS user_defined_field_1, NULL::citext AS user_defined_field_2,
-    NULL::citext AS user_defined_field_3, NULL::citext AS user_defined_field_4,
-    NULL::citext AS user_defined_field_5, NULL::integer AS sort_order_1,
-    NULL::numeric(18,4) AS sort_order_2, w.small_image_file_name, w.large_image_file_name,
+  SELECT ra.related_product_id::bigint, ra.product_id::bigint, p.product_code, p.short_name,
+    ra.currency_code::citext, p.parent_product, NULL::citext AS user_defined_field_1,
+    NULL::citext AS user_defined_field_2, NULL::citext AS user_defined_field_3,
+    NULL::citext AS user_defined_field_4, NULL::citext AS user_defined_field_5,
+    (row_number() OVER (ORDER BY ra.related_product_id, ra.product_id, ra.currency_code))::integer AS sort_order_1,
+    (0)::numeric(18,4) AS sort_order_2, w.small_image_file_name, w.large_image_file_name,
     ts.text AS web_short_description
-  FROM product_relation r
-    JOIN product p ON p.product_id = r.related_product_id
-    LEFT JOIN product_pricing pp ON pp.product_id = p.product_id
+  FROM (SELECT DISTINCT r.product_id AS related_product_id, r.related_product_id AS product_id, pp.currency_code FROM product_relation r
+    LEFT JOIN product_pricing pp ON pp.product_id = r.related_product_id) ra
+    JOIN product p ON p.product_id = ra.product_id
     LEFT JOIN product_web_control w ON w.product_id = p.product_id
     LEFT JOIN product_text ts ON ts.product_text_id = w.web_short_text_id
     LEFT JOIN product_text tl ON tl.product_text_id = w.web_long_text_id;
@@ -18752,8 +18753,8 @@ CREATE VIEW web_seg_committee_members_info_vw AS
     a.address_4, a.city, a.state, a.postal_code, a.formatted_address, d.company_name, d.job_title,
     s.segment_rule_code, s.segment_qualifier1, s.segment_qualifier2, s.segment_descr,
     (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid,
-    c.vip_committee_priority::citext AS rank, m.position_code, m.voting_status_code,
-    m.position_subcode
+    (row_number() OVER (ORDER BY m.com_committee_member_id))::citext AS rank, m.position_code,
+    m.voting_status_code, m.position_subcode
   FROM com_committee_member m
     JOIN customer c ON c.master_customer_id = m.member_mast_cust AND c.sub_customer_id = m.member_sub_cust
     JOIN customer s ON s.master_customer_id = m.committee_mast_cust AND s.sub_customer_id = m.committee_sub_cust
@@ -18768,7 +18769,8 @@ CREATE VIEW web_seg_employment_employees_info_vw AS
     a.city, a.state, a.postal_code, a.formatted_address, r.related_name AS company_name, d.job_title,
     s.segment_rule_code, s.segment_qualifier1, s.segment_qualifier2, s.segment_descr,
     (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid, r.full_time_flag,
-    NULL::citext AS rank, r.relationship_code, r.reciprocal_code, r.job_function_code
+    (row_number() OVER (ORDER BY r.cus_relationship_id))::citext AS rank, r.relationship_code,
+    r.reciprocal_code, r.job_function_code
   FROM cus_relationship r
     JOIN customer c ON c.master_customer_id = r.master_customer_id AND c.sub_customer_id = r.sub_customer_id
     JOIN customer s ON s.master_customer_id = r.related_master_customer_id AND s.sub_customer_id = r.related_sub_customer_id
@@ -18783,7 +18785,8 @@ CREATE VIEW web_seg_product_membership_info_vw AS
     od.order_line_no::numeric(18,4) AS order_line_no, od.initial_begin_date, od.cycle_begin_date,
     od.cycle_end_date, od.grace_date, p.short_name, od.product_id, mp.level1, p.segment_rule_code,
     p.segment_qualifier1, p.segment_qualifier2, p.segment_descr,
-    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid, NULL::citext AS rank,
+    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid,
+    (row_number() OVER (ORDER BY od.order_no, od.order_line_no))::citext AS rank,
     od.fulfill_status_code, a.country_code
   FROM order_detail od
     JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id
@@ -18798,8 +18801,8 @@ CREATE VIEW web_seg_product_others_info_vw AS
     c.publish_primary_email_flag, d.company_name, d.job_title, a.address_1, a.address_2, a.address_3,
     a.address_4, a.city, a.state, a.postal_code, a.formatted_address, od.order_date, p.short_name,
     p.segment_rule_code, p.segment_qualifier1, p.segment_qualifier2, p.segment_descr,
-    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid, NULL::citext AS rank,
-    a.country_code
+    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid,
+    (row_number() OVER (ORDER BY od.order_no, od.order_line_no))::citext AS rank, a.country_code
   FROM order_detail od
     JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id
     JOIN product p ON p.product_id = od.product_id
@@ -18807,14 +18810,16 @@ CREATE VIEW web_seg_product_others_info_vw AS
     LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
   WHERE od.subsystem <> 'MBR';
 CREATE VIEW calmedor_web_member_directory_vw AS
-  SELECT c.master_customer_id, c.sub_customer_id, c.first_name, c.last_name, c.middle_name,
+  SELECT DISTINCT c.master_customer_id, c.sub_customer_id, c.first_name, c.last_name, c.middle_name,
     c.primary_job_title, c.primary_phone, c.primary_fax, c.primary_email_address, c.primary_url,
-    a.city, a.state, a.postal_code, a.formatted_address AS address_label, NULL::citext AS member_group,
-    NULL::citext AS descr, LEFT(a.postal_code, 5)::citext AS postalcodetrim,
-    NULL::numeric(18,4) AS distance, d.company_name, a.country_code
+    a.city, a.state, a.postal_code, a.formatted_address AS address_label, mp.member_group, mp.descr,
+    LEFT(a.postal_code, 5)::citext AS postalcodetrim, NULL::numeric(18,4) AS distance, d.company_name,
+    a.country_code
   FROM customer c
     LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
     LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+    JOIN order_detail od ON od.ship_master_customer_id = c.master_customer_id AND od.ship_sub_customer_id = c.sub_customer_id
+    JOIN mbr_product mp ON mp.product_id = od.product_id
   WHERE c.record_type = 'I';
 CREATE VIEW calmedor_web_product_vw AS
   SELECT p.product_id, p.subsystem, p.short_name, p.long_name, p.master_product_flag,
