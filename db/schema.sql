@@ -1,6 +1,7 @@
 -- The tables of the business objects, made from their own schemas (InitializeSchema in 003, 006 and 007):
--- one table per table or view name, its columns with their types, its key. Views stand as tables so
--- their collections can be filled and read back. Regenerated, not edited.
+-- one table per table name, its columns with their types, its key. The view schemas are views in the
+-- file's last section; those whose columns no other table holds stand here as tables (README, Database).
+-- Edited by hand.
 -- Text is citext: SQL Server, which the given SQL is written for, compares text without regard to
 -- case, so a filter or key lookup in another case finds the row there and does here too. ADDDATE
 -- and CONCURRENCY_ID default as the database the program was written for fills them: an insert
@@ -974,43 +975,6 @@ CREATE TABLE far_batch_detail (
   payment_handler_code citext,
   PRIMARY KEY (org_id, org_unit_id, batch, receipt_type_code, currency_code)
 );
-CREATE TABLE far_batch_receipt_order_vw (
-  org_id citext,
-  org_unit_id citext,
-  receipt_no bigint,
-  batch citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  base_amount numeric(18,4),
-  invoice_no citext,
-  invoice_date timestamp,
-  product_code citext,
-  short_name citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  bill_label_name citext,
-  ship_label_name citext,
-  actual_amount numeric(18,4)
-);
-CREATE TABLE far_batch_receipt_vw (
-  batch citext,
-  receipt_no bigint,
-  base_amount numeric(18,4),
-  master_customer_id citext,
-  sub_customer_id integer,
-  label_name citext,
-  currency_code citext,
-  xrate numeric(18,4),
-  actual_amount numeric(18,4),
-  check_reference citext,
-  cc_reference citext,
-  org_id citext,
-  org_unit_id citext,
-  receipt_type_code citext,
-  receipt_status_code citext
-);
 CREATE TABLE far_batch (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -1140,78 +1104,6 @@ CREATE TABLE far_interface_map_master (
   cr_dr_display_code citext,
   PRIMARY KEY (setup_code, org_id, org_unit_id)
 );
-CREATE TABLE far_orderline_summary_vw (
-  receipt_no bigint,
-  order_no citext,
-  order_line_no numeric(18,4),
-  invoice_no citext,
-  base_amount numeric(18,4),
-  order_date timestamp,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  short_name citext,
-  invoice_date timestamp,
-  base_total_amount numeric(18,4),
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  addoper citext,
-  moddate timestamp,
-  modoper citext,
-  txn_date timestamp,
-  actual_amount numeric(18,4),
-  actual_currency_code citext
-);
-CREATE TABLE far_receipt_info_vw (
-  receipt_no bigint,
-  org_id citext,
-  org_unit_id citext,
-  batch citext,
-  base_amount numeric(18,4),
-  currency_code citext,
-  actual_amount numeric(18,4),
-  master_customer_id citext,
-  sub_customer_id integer,
-  payor_label_name citext,
-  payor_search_name citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  order_no citext,
-  order_line_no numeric(18,4),
-  order_base_amount citext,
-  order_bill_mast_cust citext,
-  order_bill_sub_cust citext,
-  order_bill_label_name citext,
-  order_bill_search_name citext,
-  order_ship_mast_cust citext,
-  order_ship_sub_cust citext,
-  receipt_status_date timestamp,
-  application citext,
-  posted_flag citext,
-  receipt_reference citext,
-  po_reference citext,
-  check_reference citext,
-  cc_reference citext,
-  cc_expiration_date timestamp,
-  cc_name citext,
-  cc_city citext,
-  cc_state citext,
-  cc_postal_code citext,
-  cc_country_code citext,
-  cc_authorization citext,
-  cc_manual_auth_flag citext,
-  cc_issuer_no numeric(18,4),
-  cc_start_date timestamp,
-  cc_settlement_no citext,
-  order_ship_label_name citext,
-  receipt_date timestamp,
-  xrate numeric(18,4),
-  xrate_date timestamp,
-  payment_amount numeric(18,4),
-  cc_address_1 citext,
-  receipt_type_code citext,
-  receipt_status_code citext
-);
 CREATE TABLE far_receipt_type (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -1236,64 +1128,6 @@ CREATE TABLE far_receipt_type (
   payment_handler_code citext,
   credit_card_type_code citext,
   PRIMARY KEY (org_id, org_unit_id, receipt_type_code)
-);
-CREATE TABLE far_receipt_vw (
-  receipt_no bigint,
-  org_id citext,
-  org_unit_id citext,
-  batch citext,
-  currency_code citext,
-  application citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  receipt_date timestamp,
-  receipt_status_date timestamp,
-  posted_flag citext,
-  base_amount numeric(18,4),
-  actual_amount numeric(18,4),
-  xrate numeric(18,4),
-  xrate_date timestamp,
-  receipt_reference citext,
-  po_reference citext,
-  check_reference citext,
-  cc_reference citext,
-  cc_expiration_date timestamp,
-  cc_name citext,
-  cc_address_1 citext,
-  cc_city citext,
-  cc_state citext,
-  cc_postal_code citext,
-  cc_country_code citext,
-  cc_authorization citext,
-  cc_manual_auth_flag citext,
-  cc_reject_reason citext,
-  cc_batch citext,
-  cc_issuer_no numeric(18,4),
-  cc_start_date timestamp,
-  cc_settlement_no citext,
-  cc_txn_id citext,
-  comments citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  deferred_cc_auth_exp_date timestamp,
-  credit_card_flag citext,
-  base_deferred_amount numeric(18,4),
-  actual_deferred_amount numeric(18,4),
-  base_deposit_amount numeric(18,4),
-  actual_deposit_amount numeric(18,4),
-  nacha_trace_no bigint,
-  partial_cc_acct_no citext,
-  original_cc_reference citext,
-  cc_reference_start_digits citext,
-  cc_reference_end_digits citext,
-  cc_settled_flag citext,
-  receipt_type_code citext,
-  receipt_status_code citext
 );
 CREATE TABLE far_receipt (
   receipt_no bigint NOT NULL,
@@ -1360,32 +1194,6 @@ CREATE TABLE far_receipt (
   receipt_status_code citext,
   check_type_code citext,
   PRIMARY KEY (receipt_no)
-);
-CREATE TABLE far_refund_info_vw (
-  txn_date timestamp,
-  voucher_no bigint,
-  refund_amount numeric(18,4),
-  voucher_label_name citext,
-  comments citext,
-  voucher_master_customer_id citext,
-  voucher_sub_customer_id citext,
-  check_date timestamp,
-  check_no citext,
-  credit_card_flag citext,
-  cc_authorization citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  addoper citext,
-  moddate timestamp,
-  modoper citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  order_no citext,
-  invoice_no citext,
-  receipt_master_customer_id citext,
-  receipt_sub_customer_id citext,
-  voucher_status_code citext
 );
 CREATE TABLE far_txn_bill_ship_info_vw (
   org_id citext,
@@ -1492,22 +1300,6 @@ CREATE TABLE far_unapplied_detail_vw (
   xrate numeric(18,4),
   comments citext,
   txn_type_code citext
-);
-CREATE TABLE far_unapplied_receipt_vw (
-  far_txn_no bigint,
-  txn_date timestamp,
-  order_no citext,
-  receipt_no bigint,
-  base_amount numeric(18,4),
-  actual_amount numeric(18,4),
-  actual_currency_code citext,
-  xrate numeric(18,4),
-  available_for_transfer citext,
-  batch citext,
-  payor_id citext,
-  label_name citext,
-  credit_card_flag citext,
-  receipt_status_code citext
 );
 CREATE TABLE far_voucher (
   voucher_no bigint NOT NULL,
@@ -4963,96 +4755,6 @@ CREATE TABLE ccp_pccharge_txn (
   adddate timestamp DEFAULT LOCALTIMESTAMP,
   PRIMARY KEY (pcc_txn_id)
 );
-CREATE TABLE ccp_req_ans_vw (
-  ccp_req_ans_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  requester citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  address_1 citext,
-  postal_code citext,
-  batch citext,
-  receipt_no bigint,
-  voucher_no bigint,
-  cc_acct_no citext,
-  cc_exp_date timestamp,
-  currency_code citext,
-  actual_amount numeric(18,4),
-  base_amount numeric(18,4),
-  merchant_id citext,
-  application citext,
-  comments citext,
-  req_timestamp timestamp,
-  ans_timestamp timestamp,
-  req_status_date timestamp,
-  log_message citext,
-  reject_reason citext,
-  cc_authorization citext,
-  auth_reference citext,
-  settlement_no bigint,
-  icv_file_moved_flag citext,
-  pcc_txn_id citext,
-  item_number bigint,
-  original_receipt_no bigint,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  deferred_cc_auth_exp_date timestamp,
-  approved_flag citext,
-  original_auth_reference citext,
-  req_type_code citext,
-  req_status_code citext,
-  cc_name citext,
-  city citext,
-  state citext,
-  country_code citext,
-  country_descr citext,
-  first_name citext,
-  last_name citext,
-  home_phone citext,
-  email_address citext,
-  customer_ip_address citext,
-  partial_cc_acct_no citext,
-  cc_issuer_no integer,
-  payment_handler citext,
-  cc_start_date timestamp,
-  avs_result citext,
-  cvv_result citext,
-  error_code citext,
-  request_token citext,
-  original_request_token citext,
-  original_req_type_code citext,
-  processor_response_code citext,
-  processor_response_message citext,
-  response_code citext,
-  response_message citext,
-  zip_result citext,
-  credit_card_billing_descr citext,
-  credit_card_phone_billing_descr citext,
-  credit_card_url_billing_descr citext,
-  credit_card_city_billing_descr citext,
-  original_actual_amount numeric(18,4),
-  card_type_code citext,
-  new_cc_acct_no citext,
-  new_cc_exp_date timestamp,
-  new_request_token citext,
-  new_card_type_code citext,
-  prepaid_card_flag citext,
-  affluence_indicator_code citext,
-  cardholder_type_code citext,
-  source_country_code citext,
-  has_matching_receipt_flag citext,
-  cc_reference_start_digits citext,
-  cc_reference_end_digits citext,
-  paypal_payor_id citext,
-  paypal_token citext,
-  paypal_transaction_id citext,
-  original_cc_acct_no citext,
-  receipt_type_code citext
-);
 CREATE TABLE ccp_req_ans (
   ccp_req_ans_id bigint NOT NULL,
   org_id citext,
@@ -5300,92 +5002,6 @@ CREATE TABLE cus_activity_text (
   activity_text citext,
   PRIMARY KEY (cus_activity_id)
 );
-CREATE TABLE cus_activity_vw (
-  cus_activity_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  order_no citext,
-  order_line_no integer,
-  activity_date timestamp,
-  activity_text citext,
-  address_label citext,
-  person_contacted citext,
-  resolved_flag citext,
-  reference_mast_cust citext,
-  reference_sub_cust integer,
-  followup_date timestamp,
-  followup_action_date timestamp,
-  parent_activity_id bigint,
-  comments citext,
-  market_code citext,
-  list_code citext,
-  prospect_id citext,
-  detail_display_flag citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  employer_mast_cust citext,
-  employer_sub_cust integer,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  parent_product citext,
-  product_code citext,
-  base_total_amount numeric(18,4),
-  private_contact_flag citext,
-  order_qty bigint,
-  letter_id citext,
-  key_code citext,
-  com_committee_member_id bigint,
-  committee_term_begin_date timestamp,
-  committee_term_end_date timestamp,
-  representing_mast_cust citext,
-  representing_sub_cust integer,
-  resolved_date timestamp,
-  cus_activity_msg_id integer,
-  plan_id citext,
-  abs_submission_id bigint,
-  nts_sent_message_unique_id citext,
-  outlook_activity_id citext,
-  outlook_conversation_id citext,
-  fnd_prospect_moves_plan_id bigint,
-  fnd_prospect_moves_plan_task_name citext,
-  fnd_appeal_activity_id bigint,
-  resolution citext,
-  on_behalf_mast_cust citext,
-  on_behalf_sub_cust integer,
-  last_first_name citext,
-  label_name citext,
-  search_name citext,
-  child_count integer,
-  email_header citext,
-  email_file citext,
-  parent_activity_flag citext,
-  contact_tracking_flag citext,
-  anonymous_flag citext,
-  mkt800_email_message_code citext,
-  call_type_code citext,
-  call_topic_code citext,
-  call_topic_subcode citext,
-  customer_class_code citext,
-  customer_status_code citext,
-  rate_structure citext,
-  rate_code citext,
-  activity_code citext,
-  activity_subcode citext,
-  committee_position_code citext,
-  committee_position_subcode citext,
-  staff_user_id citext,
-  subsystem citext,
-  author_role_code citext,
-  campaign citext,
-  fund citext,
-  appeal citext,
-  appeal_activity_code citext
-);
 CREATE TABLE cus_address_detail_structure (
   record_type citext NOT NULL,
   field_name citext NOT NULL,
@@ -5475,58 +5091,6 @@ CREATE TABLE cus_address_structure (
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (country_code, field_name)
 );
-CREATE TABLE cus_address_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  cus_address_id bigint,
-  priority_seq integer,
-  label_name citext,
-  company_name citext,
-  attention_line citext,
-  personal_line citext,
-  job_title citext,
-  mail_stop citext,
-  address_label citext,
-  formatted_detail citext,
-  formatted_address citext,
-  ap_flag citext,
-  ship_to_flag citext,
-  bill_to_flag citext,
-  directory_flag citext,
-  confidential_flag citext,
-  directory_priority numeric(18,4),
-  address_status_change_date timestamp,
-  recur_flag citext,
-  seasonal_start_date timestamp,
-  seasonal_end_date timestamp,
-  one_time_use_flag citext,
-  one_time_use_order_no citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  country_code citext,
-  country_descr citext,
-  county citext,
-  postal_carrier_route citext,
-  postal_delivery_point citext,
-  congressional_district citext,
-  school_district citext,
-  commission_district citext,
-  ward_district citext,
-  assembly_district citext,
-  owner_mast_cust citext,
-  owner_sub_cust citext,
-  web_mobile_directory_flag citext,
-  formatted_city_state_postal citext,
-  address_type_code citext,
-  address_status_code citext,
-  postal_override_code citext,
-  postal_error_code citext
-);
 CREATE TABLE cus_address (
   cus_address_id bigint NOT NULL,
   master_customer_id citext,
@@ -5604,27 +5168,6 @@ CREATE TABLE cus_alias (
   alias_code citext,
   PRIMARY KEY (master_customer_id, sub_customer_id, cus_alias_seq)
 );
-CREATE TABLE cus_appearance_vw (
-  table_name citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  evaluation citext,
-  product_id bigint,
-  parent_product citext,
-  product_code citext,
-  long_name citext,
-  start_date timestamp,
-  start_time timestamp,
-  abstract_id bigint,
-  title citext,
-  start_time_offset integer,
-  duration integer,
-  cusrelation_code citext,
-  product_class_code citext,
-  grade_code citext,
-  relation_status_code citext,
-  abstract_version_code citext
-);
 CREATE TABLE cus_audit_default (
   master_customer_id citext NOT NULL,
   sub_customer_id integer NOT NULL,
@@ -5692,18 +5235,6 @@ CREATE TABLE cus_balance_info (
   moddate timestamp,
   proforma_balance numeric(18,4),
   PRIMARY KEY (master_customer_id, sub_customer_id, org_id, org_unit_id)
-);
-CREATE TABLE cus_bank_account_chooser_vw (
-  cus_eft_info_id bigint,
-  master_customer_id citext,
-  sub_customer_id integer,
-  last_first_name citext,
-  bank_name citext,
-  last_4_digitbank_account_number citext,
-  bank_account_status_date timestamp,
-  end_date timestamp,
-  account_type_code citext,
-  bank_account_status_code citext
 );
 CREATE TABLE cus_basis_history (
   master_customer_id citext NOT NULL,
@@ -5838,21 +5369,6 @@ CREATE TABLE cus_chapter_history (
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (cus_chapter_history_id)
 );
-CREATE TABLE cus_comment_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  comments citext,
-  usernamewithid citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  cus_comment_id bigint,
-  addoper citext,
-  comment_type_code citext
-);
 CREATE TABLE cus_comment (
   cus_comment_id bigint NOT NULL,
   org_id citext,
@@ -5966,44 +5482,6 @@ CREATE TABLE cus_constituent_role (
   display_order integer,
   constituent_role_code citext,
   PRIMARY KEY (cus_constituent_role_id)
-);
-CREATE TABLE cus_coupon_vw (
-  coupon_code citext,
-  description citext,
-  status citext,
-  amount citext,
-  percentage citext,
-  instructions citext,
-  subsystem citext,
-  parent_product citext,
-  product_code citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  target_order_no citext,
-  target_line_no citext,
-  expiration_date timestamp,
-  coupon_scope_rule_code citext,
-  product_type citext
-);
-CREATE TABLE cus_coupon_with_amount_vw (
-  coupon_id citext,
-  coupon_code citext,
-  master_customer_id citext,
-  sub_customer_id citext,
-  original_order_no citext,
-  original_order_line_no numeric(18,4),
-  target_order_no citext,
-  target_order_line_no numeric(18,4),
-  status_date timestamp,
-  expiration_date timestamp,
-  value_pct citext,
-  value_amount numeric(18,4),
-  description citext,
-  earned_date timestamp,
-  consumed_date timestamp,
-  status_code citext,
-  value_rule_code citext,
-  order_scope_rule_code citext
 );
 CREATE TABLE cus_coupon (
   org_id citext,
@@ -6161,20 +5639,6 @@ CREATE TABLE cus_current_membership_info (
   fulfill_status_code citext,
   PRIMARY KEY (master_customer_id, sub_customer_id, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id)
 );
-CREATE TABLE cus_demographic_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  user_d1 timestamp,
-  user_d2 timestamp,
-  user_n1 numeric(18,4),
-  comments citext,
-  cus_demographic_id bigint,
-  demographic_code citext,
-  demographic_subcode citext
-);
 CREATE TABLE cus_demographic (
   cus_demographic_id bigint NOT NULL,
   master_customer_id citext,
@@ -6283,14 +5747,6 @@ CREATE TABLE cus_dup_merge_table (
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (table_name)
 );
-CREATE TABLE customer_dup_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  last_first_name citext,
-  record_type citext
-);
 CREATE TABLE cus_education (
   cus_education_id bigint NOT NULL,
   master_customer_id citext,
@@ -6308,57 +5764,6 @@ CREATE TABLE cus_education (
   prog_degree_code citext,
   prog_type_code citext,
   PRIMARY KEY (cus_education_id)
-);
-CREATE TABLE cus_employee_search_by_company_vw (
-  employer_master_customer_id citext,
-  employer_sub_customer_id integer,
-  employer_search_name citext,
-  employer_label_name citext,
-  employer_name_prefix citext,
-  employer_first_name citext,
-  employer_middle_name citext,
-  employer_last_name citext,
-  employer_name_suffix citext,
-  employer_name_credentials citext,
-  employer_nickname citext,
-  employer_formal_salutation citext,
-  employer_informal_salutation citext,
-  employer_customer_status_date timestamp,
-  employer_record_type citext,
-  employer_primary_phone citext,
-  employer_primary_url citext,
-  employer_city citext,
-  employer_state citext,
-  employer_postal_code citext,
-  employer_country_code citext,
-  employee_master_customer_id citext,
-  employee_sub_customer_id integer,
-  employee_search_name citext,
-  employee_label_name citext,
-  employee_name_prefix citext,
-  employee_first_name citext,
-  employee_middle_name citext,
-  employee_last_name citext,
-  employee_name_suffix citext,
-  employee_name_credentials citext,
-  employee_nickname citext,
-  employee_formal_salutation citext,
-  employee_informal_salutation citext,
-  employee_primary_job_title citext,
-  employee_customer_status_date timestamp,
-  employee_record_type citext,
-  employee_reciprocal_code citext,
-  primary_employer_flag citext,
-  employment_begin_date timestamp,
-  employment_end_date timestamp,
-  current_employment_flag citext,
-  employee_primary_search_group citext,
-  employer_primary_search_group citext,
-  employer_customer_class_code citext,
-  employer_customer_status_code citext,
-  employee_job_function_code citext,
-  employee_customer_class_code citext,
-  employee_customer_status_code citext
 );
 CREATE TABLE cus_facility (
   facility_mast_cust citext NOT NULL,
@@ -6392,177 +5797,6 @@ CREATE TABLE cus_facility_hotel_room_type (
   concurrency_id bigint DEFAULT 0,
   hotel_room_type citext NOT NULL,
   PRIMARY KEY (facility_mast_cust, facility_sub_cust, hotel_room_type)
-);
-CREATE TABLE cus_facility_search_vw (
-  facility_mast_cust citext,
-  facility_sub_cust integer,
-  facility_search_name citext,
-  city citext,
-  status citext,
-  contact_search_name citext,
-  contact_mast_cust citext,
-  contact_sub_cust integer,
-  facility_label_name citext,
-  contact_last_first_name citext,
-  state citext,
-  country citext
-);
-CREATE TABLE cus_formatted_address_vw (
-  adr_owner_mast_cust citext,
-  adr_owner_sub_cust citext,
-  cus_address_id bigint,
-  company_name citext,
-  attention_line citext,
-  personal_line citext,
-  job_title citext,
-  mail_stop citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  country_code citext,
-  country_descr citext,
-  short_address citext,
-  address_label citext,
-  formatted_detailinternal citext,
-  formatted_detailexternal citext,
-  formatted_detaildirexternal citext,
-  formatted_addressinternal citext,
-  formatted_addressexternal citext,
-  formatted_addressdirexternal citext,
-  postal_carrier_route citext,
-  postal_delivery_point citext,
-  county citext,
-  congressional_district citext,
-  school_district citext,
-  commission_district citext,
-  ward_district citext,
-  assembly_district citext,
-  ap_flag citext,
-  ship_to_flag citext,
-  bill_to_flag citext,
-  adr_directory_flag citext,
-  adr_confidential_flag citext,
-  adr_directory_priority citext,
-  adr_status_code citext,
-  adr_status_change_date timestamp,
-  recur_flag citext,
-  seasonal_start_date timestamp,
-  seasonal_end_date timestamp,
-  one_time_use_flag citext,
-  one_time_use_order_no citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  cus_org_id citext,
-  cus_org_unit_id citext,
-  record_type citext,
-  search_name citext,
-  label_name citext,
-  name_prefix citext,
-  first_name citext,
-  middle_name citext,
-  last_name citext,
-  name_suffix citext,
-  name_credentials citext,
-  nickname citext,
-  formal_salutation citext,
-  informal_salutation citext,
-  customer_status_date timestamp,
-  allow_fax_flag citext,
-  allow_email_flag citext,
-  allow_phone_flag citext,
-  allow_label_sales_flag citext,
-  allow_solicitation_flag citext,
-  allow_internal_mail_flag citext,
-  solicitation_removal_date timestamp,
-  can_place_order_flag citext,
-  bill_primary_account_flag citext,
-  bill_primary_employer_flag citext,
-  taxable_flag citext,
-  federal_tax_id citext,
-  vat_id citext,
-  tax_exempt_id citext,
-  ssn citext,
-  birth_date timestamp,
-  primary_job_title citext,
-  foundation_flag citext,
-  fnd_matching_flag citext,
-  fnd_matching_percent numeric(18,4),
-  fnd_matching_limit numeric(18,4),
-  enforce_com_struct_flag citext,
-  not_a_duplicate_flag citext,
-  merged_to_mast_cust citext,
-  merged_to_sub_cust integer,
-  exhibitor_flag citext,
-  vip_committee_priority integer,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  primary_url citext,
-  home_phone citext,
-  work_phone citext,
-  publish_primary_phone_flag citext,
-  publish_primary_fax_flag citext,
-  publish_primary_email_flag citext,
-  publish_home_phone_flag citext,
-  publish_work_phone_flag citext,
-  default_language_code citext,
-  image_id bigint,
-  last_first_name citext,
-  last_first_full_name citext,
-  cusmastsubid citext,
-  cusmastsubidnozeros citext,
-  cusmastsubidnozerosparen citext,
-  customerclassstatuscaption citext,
-  age integer,
-  age_classification citext,
-  primaryphone_internal citext,
-  primaryphone_internalcaption citext,
-  primaryphone_external citext,
-  primaryphone_externalcaption citext,
-  email_internalcaption citext,
-  email_external citext,
-  email_externalcaption citext,
-  fax_internalcaption citext,
-  fax_external citext,
-  fax_externalcaption citext,
-  web_caption citext,
-  home_phnotpriminternal citext,
-  home_phnotprimintcaption citext,
-  home_phinternalcaption citext,
-  home_phnotprimexternal citext,
-  home_phnotprimextcaption citext,
-  home_phexternalcaption citext,
-  work_phnotpriminternal citext,
-  work_phnotprimintcaption citext,
-  work_phinternalcaption citext,
-  work_phnotprimexternal citext,
-  work_phnotprimextcaption citext,
-  work_phexternalcaption citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  address_type_code citext,
-  address_status_code citext,
-  postal_override_code citext,
-  postal_error_code citext,
-  customer_class_code citext,
-  customer_status_code citext,
-  gender_code citext,
-  ethnicity_code citext,
-  annual_income_range_code citext,
-  job_function_code citext,
-  revenue_range_code citext,
-  staff_range_code citext,
-  list_code citext,
-  primary_phone_location_code citext,
-  primary_fax_location_code citext,
-  primary_email_location_code citext,
-  preferred_comm_method_code citext
 );
 CREATE TABLE cus_fnd_matching_gift_plan (
   cus_fnd_matching_gift_plan_id bigint NOT NULL,
@@ -6614,24 +5848,6 @@ CREATE TABLE cus_gdpr_activity (
   gdpr_activity_code citext,
   PRIMARY KEY (cus_gdpr_activity_id)
 );
-CREATE TABLE cus_hh_member_relationship_vw (
-  cus_household_id citext,
-  cus_hh_member_id citext,
-  master_customer_id citext,
-  sub_customer_id citext,
-  last_first_name citext,
-  cus_relationship_id citext,
-  relationship_type_descr citext,
-  relationship_code_descr citext,
-  reciprocal_code_descr citext,
-  related_name citext,
-  begin_date timestamp,
-  end_date timestamp,
-  active_flag citext,
-  relationship_code citext,
-  reciprocal_code citext,
-  relationship_type citext
-);
 CREATE TABLE cus_hh_member (
   cus_hh_member_id bigint NOT NULL,
   cus_household_id citext,
@@ -6668,18 +5884,6 @@ CREATE TABLE cus_hh_system_activity_vw (
   activity_subcode citext,
   subsystem citext,
   PRIMARY KEY (cus_activity_id, cus_household_id)
-);
-CREATE TABLE cus_household_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  begin_date timestamp,
-  end_date timestamp,
-  cus_household_id citext,
-  household_name citext,
-  mkt800_email_message_code citext,
-  household_only_flag citext,
-  household_role_code citext,
-  household_class_code citext
 );
 CREATE TABLE cus_household (
   cus_household_id citext NOT NULL,
@@ -6720,35 +5924,6 @@ CREATE TABLE cus_eft_info (
   bank_account_status_code citext,
   PRIMARY KEY (cus_eft_info_id)
 );
-CREATE TABLE cus_job_assignment_vw (
-  vol_customer_job_assignment_id bigint,
-  job_location citext,
-  job_start_date timestamp,
-  job_end_date timestamp,
-  event_descr citext,
-  assignment_status_descr citext,
-  job_descr citext,
-  mon citext,
-  tue citext,
-  wed citext,
-  thu citext,
-  fri citext,
-  sat citext,
-  sun citext,
-  fulfilling_job_percentage numeric(18,4),
-  master_customer_id citext,
-  sub_customer_id integer,
-  vol_event_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  job_assignment_comments citext,
-  vol_event_job_id bigint,
-  event_code citext,
-  job_code citext,
-  job_category_code citext,
-  assignment_status_code citext,
-  volunteer_level_code citext
-);
 CREATE TABLE cus_mtg_agenda (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -6778,47 +5953,6 @@ CREATE TABLE cus_mtg_agenda (
   concurrency_id bigint DEFAULT 0,
   appointment_type_code citext,
   PRIMARY KEY (appointment_id, org_id, org_unit_id, master_customer_id, sub_customer_id)
-);
-CREATE TABLE cus_meeting_info_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  product_id bigint,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  short_name citext,
-  product_url citext,
-  start_date timestamp,
-  facility_state citext,
-  facility_city citext,
-  location citext,
-  end_date timestamp,
-  web_enabled_flag citext,
-  ecommerce_end_date timestamp,
-  org_id citext,
-  org_unit_id citext,
-  time_zone_code citext
-);
-CREATE TABLE cus_opt_in_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  option_short_name citext,
-  option_short_subname citext,
-  option_descr citext,
-  opted_in_flag citext,
-  opted_in_date timestamp,
-  opt_in_expiration_date timestamp,
-  opted_out_date timestamp,
-  comments citext,
-  delivery_method_code citext,
-  cus_opt_in_id bigint,
-  delivery_method_full_formatted_address citext,
-  option_type_code citext,
-  opt_out_reason_code citext
 );
 CREATE TABLE cus_opt_in (
   cus_opt_in_id bigint NOT NULL,
@@ -6850,113 +5984,6 @@ CREATE TABLE cus_opt_in (
   option_short_name citext,
   option_short_subname citext,
   PRIMARY KEY (cus_opt_in_id)
-);
-CREATE TABLE cus_order_batch_credit_card_vw (
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  batch citext,
-  cus_credit_card_profile_id bigint,
-  profile_date timestamp,
-  merchant_id citext,
-  cc_reference citext,
-  cc_expiration_date timestamp,
-  partial_cc_acct_no citext,
-  cc_name citext,
-  cc_address_1 citext,
-  cc_city citext,
-  cc_state citext,
-  cc_postal_code citext,
-  cc_country_code citext,
-  cc_start_date timestamp,
-  cc_issuer_no numeric(18,4),
-  credit_card_type citext,
-  used_in_order citext,
-  currency_code citext,
-  exp_date citext,
-  receipt_type_description citext,
-  payment_handler citext,
-  receipt_type_code citext
-);
-CREATE TABLE cus_order_batch_detail_credit_card_vw (
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  batch citext,
-  cus_credit_card_profile_id bigint,
-  profile_date timestamp,
-  merchant_id citext,
-  cc_reference citext,
-  cc_expiration_date timestamp,
-  partial_cc_acct_no citext,
-  cc_name citext,
-  cc_address_1 citext,
-  cc_city citext,
-  cc_state citext,
-  cc_postal_code citext,
-  cc_country_code citext,
-  cc_start_date timestamp,
-  cc_issuer_no integer,
-  exp_date citext,
-  payment_handler citext,
-  receipt_type_code citext
-);
-CREATE TABLE cus_order_credit_card_detail_vw (
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  cus_credit_card_profile_id bigint,
-  profile_date timestamp,
-  merchant_id citext,
-  cc_reference citext,
-  cc_expiration_date timestamp,
-  partial_cc_acct_no citext,
-  cc_name citext,
-  cc_address_1 citext,
-  cc_city citext,
-  cc_state citext,
-  cc_postal_code citext,
-  cc_country_code citext,
-  cc_start_date timestamp,
-  cc_issuer_no integer,
-  prepaid_card_flag citext,
-  affluence_indicator_code citext,
-  cardholder_type_code citext,
-  source_country_code citext,
-  used_in_order citext,
-  valid_flag citext,
-  exp_date citext,
-  payment_handler citext,
-  receipt_type_code citext
-);
-CREATE TABLE cus_order_credit_card_vw (
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  cus_credit_card_profile_id bigint,
-  profile_date timestamp,
-  merchant_id citext,
-  cc_reference citext,
-  cc_expiration_date timestamp,
-  partial_cc_acct_no citext,
-  cc_name citext,
-  cc_address_1 citext,
-  cc_city citext,
-  cc_state citext,
-  cc_postal_code citext,
-  cc_country_code citext,
-  cc_start_date timestamp,
-  cc_issuer_no integer,
-  credit_card_type citext,
-  used_in_order citext,
-  valid_flag citext,
-  receipt_type_description citext,
-  payment_handler citext,
-  receipt_type_code citext
 );
 CREATE TABLE cus_phone_structure (
   country_code citext NOT NULL,
@@ -7001,122 +6028,6 @@ CREATE TABLE cus_potential_oneclick_duplicate (
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (master_customer_id, sub_customer_id, dup_master_customer_id, dup_sub_customer_id)
 );
-CREATE TABLE cus_primary_info_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  cusmastsubid citext,
-  record_type citext,
-  customer_label_name citext,
-  search_name citext,
-  name_prefix citext,
-  first_name citext,
-  middle_name citext,
-  last_name citext,
-  name_suffix citext,
-  name_credentials citext,
-  nickname citext,
-  formal_salutation citext,
-  informal_salutation citext,
-  allow_fax_flag citext,
-  allow_email_flag citext,
-  allow_phone_flag citext,
-  allow_label_sales_flag citext,
-  allow_solicitation_flag citext,
-  allow_internal_mail_flag citext,
-  taxable_flag citext,
-  federal_tax_id citext,
-  vat_id citext,
-  tax_exempt_id citext,
-  ssn citext,
-  birth_date timestamp,
-  foundation_flag citext,
-  fnd_matching_flag citext,
-  fnd_matching_percent numeric(18,4),
-  fnd_matching_limit numeric(18,4),
-  can_place_order_flag citext,
-  home_phone citext,
-  work_phone citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  primary_url citext,
-  bill_primary_employer_flag citext,
-  last_first_name citext,
-  label_name citext,
-  cus_address_id bigint,
-  formatted_detail citext,
-  company_name citext,
-  job_title citext,
-  mail_stop citext,
-  attention_line citext,
-  personal_line citext,
-  ship_to_flag citext,
-  bill_to_flag citext,
-  confidential_flag citext,
-  one_time_use_flag citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  country_code citext,
-  country_descr citext,
-  county citext,
-  formatted_address citext,
-  address_label citext,
-  address_label_reversed citext,
-  display_address_detail_first_flag citext,
-  org_id citext,
-  org_unit_id citext,
-  customer_class_code citext,
-  customer_status_code citext,
-  gender_code citext,
-  ethnicity_code citext,
-  annual_income_range_code citext,
-  job_function_code citext,
-  revenue_range_code citext,
-  staff_range_code citext,
-  primary_phone_location_code citext,
-  address_type_code citext,
-  address_status_code citext
-);
-CREATE TABLE cus_primary_search_group_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  search_name citext,
-  label_name citext,
-  last_name citext,
-  last_first_name citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  primary_url citext,
-  primary_search_group citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  cus_address_id bigint,
-  customer_class_code citext,
-  customer_status_code citext,
-  country_code citext
-);
-CREATE TABLE cus_product_relationships_vw (
-  product_id bigint,
-  parent_product citext,
-  short_name citext,
-  subsystem citext,
-  product_code citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  evaluation citext,
-  org_id citext,
-  org_unit_id citext,
-  cusrelation_code citext,
-  relation_status_code citext,
-  grade_code citext
-);
 CREATE TABLE cus_product (
   cus_product_id bigint NOT NULL,
   master_customer_id citext,
@@ -7133,21 +6044,6 @@ CREATE TABLE cus_product (
   product_category_code citext,
   product_category_subcode citext,
   PRIMARY KEY (cus_product_id)
-);
-CREATE TABLE cus_related_doc_hh_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  cus_related_doc_id bigint,
-  master_customer_id citext,
-  sub_customer_id integer,
-  related_doc_descr citext,
-  related_doc_path citext,
-  related_doc_date timestamp,
-  comments citext,
-  related_doc_year integer,
-  related_doc_code citext,
-  related_doc_subcode citext
 );
 CREATE TABLE cus_related_doc (
   cus_related_doc_id bigint NOT NULL,
@@ -7227,23 +6123,6 @@ CREATE TABLE cus_relationship (
   relationship_type citext,
   reciprocal_code citext,
   PRIMARY KEY (cus_relationship_id)
-);
-CREATE TABLE cus_roles_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  display_order integer,
-  primary_flag citext,
-  begin_date timestamp,
-  end_date timestamp,
-  active_flag citext,
-  comments citext,
-  cus_constituent_role_id bigint,
-  constituent_role_code citext
 );
 CREATE TABLE cus_sales_assignment (
   cus_sales_assignment_id bigint NOT NULL,
@@ -7435,16 +6314,6 @@ CREATE TABLE cus_segment_control (
   segment_rule_code citext,
   PRIMARY KEY (cus_segment_control_id)
 );
-CREATE TABLE cus_segment_member_vw (
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  segment_qualifier1 citext,
-  segment_qualifier2 citext,
-  segment_descr citext,
-  segment_rule_code citext
-);
 CREATE TABLE cus_segment_member (
   cus_segment_id bigint NOT NULL,
   master_customer_id citext,
@@ -7462,14 +6331,6 @@ CREATE TABLE cus_segment_member (
   segment_link_id2 citext,
   segment_rule_code citext,
   PRIMARY KEY (cus_segment_id)
-);
-CREATE TABLE cus_segments_vw (
-  org_id citext,
-  org_unit_id citext,
-  segment_qualifier1 citext,
-  segment_qualifier2 citext,
-  segment_descr citext,
-  segment_rule_code citext
 );
 CREATE TABLE cus_social_score (
   cus_social_score_id citext NOT NULL,
@@ -7539,46 +6400,6 @@ CREATE TABLE cus_state_chapter_map (
   concurrency_id bigint DEFAULT 0,
   country_code citext NOT NULL,
   PRIMARY KEY (country_code, state_code)
-);
-CREATE TABLE cus_status_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  active_flag citext
-);
-CREATE TABLE cus_subgroup_member_vw (
-  subgroup_mast_cust citext,
-  subgroup_sub_cust integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  order_no citext,
-  order_line_no numeric(18,4),
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  label_name citext,
-  last_first_name citext,
-  line_status_code citext
-);
-CREATE TABLE cus_subscription_info_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  product_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  subsystem citext,
-  short_name citext,
-  digital_edition_flag citext,
-  print_edition_flag citext,
-  opted_out_date timestamp,
-  digital_delivery_email citext,
-  sub_product_id bigint,
-  proforma_exists_flag citext,
-  alternate_product_exists_flag citext,
-  fulfill_status_code citext,
-  line_status_code citext
 );
 CREATE TABLE cus_tax_exempt_info (
   master_customer_id citext,
@@ -7757,25 +6578,6 @@ CREATE TABLE cus_volunteer_service_history (
   termination_reason_code citext,
   volunteer_service_source_code citext,
   PRIMARY KEY (cus_volunteer_service_history_id)
-);
-CREATE TABLE cus_volunteer_service_history_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  cus_volunteer_service_history_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  service_start_date timestamp,
-  service_end_date timestamp,
-  comments citext,
-  volunteer_type_code citext,
-  volunteer_class_code citext,
-  security_level_code citext,
-  volunteer_level_code citext,
-  termination_reason_code citext,
-  volunteer_service_source_code citext
 );
 CREATE TABLE cus_volunteer_skill (
   master_customer_id citext NOT NULL,
@@ -8411,22 +7213,6 @@ CREATE TABLE fac_room_schedule_option (
   requirement_code citext,
   requirement_subcode citext,
   PRIMARY KEY (fac_room_schedule_option_id)
-);
-CREATE TABLE facility_vw (
-  facility_mast_cust citext,
-  facility_sub_cust integer,
-  label_name citext,
-  address_1 citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  contact_mast_cust citext,
-  contact_sub_cust integer,
-  contact_name citext,
-  active_flag citext,
-  internal_scheduling_flag citext,
-  contact_search_name citext,
-  search_name citext
 );
 CREATE TABLE fnd_appeal_activity (
   fnd_appeal_activity_id bigint NOT NULL,
@@ -10694,23 +9480,6 @@ CREATE TABLE fgl_ar_account_pair (
   subsystem citext NOT NULL,
   PRIMARY KEY (org_id, org_unit_id, subsystem, ar_account, ppl_account)
 );
-CREATE TABLE fgl_ar_ppl_account_vw (
-  org_id citext,
-  org_unit_id citext,
-  subsystem citext,
-  ar_account citext,
-  ar_account_descr citext,
-  ar_company_number citext,
-  ar_account_class_descr citext,
-  ppl_account citext,
-  ppl_account_descr citext,
-  ppl_company_number citext,
-  ppl_account_class citext,
-  ppl_account_class_descr citext,
-  purpose citext,
-  active_flag citext,
-  account_class_code citext
-);
 CREATE TABLE fgl_account_detail (
   org_id citext NOT NULL,
   segment_no bigint NOT NULL,
@@ -10738,18 +9507,6 @@ CREATE TABLE fgl_account_structure (
   company_segment_flag citext,
   gl_segment_type_code citext,
   PRIMARY KEY (org_id, segment_no)
-);
-CREATE TABLE fgl_cash_account_vw (
-  org_id citext,
-  org_unit_id citext,
-  debit_account citext,
-  debit_account_descr citext,
-  default_flag citext,
-  default_for_web_flag citext,
-  merchant_id citext,
-  debit_company_number citext,
-  active_flag citext,
-  receipt_type_code citext
 );
 CREATE TABLE fgl_cash_account (
   org_id citext NOT NULL,
@@ -10833,18 +9590,6 @@ CREATE TABLE fgl_revenue_account_pair (
   revenue_company_account citext,
   subsystem citext NOT NULL,
   PRIMARY KEY (org_id, org_unit_id, subsystem, revenue_account, deferred_account)
-);
-CREATE TABLE fgl_revenue_account_vw (
-  org_id citext,
-  org_unit_id citext,
-  subsystem citext,
-  revenue_account citext,
-  rev_account_descr citext,
-  rev_company_number citext,
-  deferred_account citext,
-  def_account_descr citext,
-  def_company_number citext,
-  active_flag citext
 );
 CREATE TABLE fgl_shipping_account (
   org_id citext NOT NULL,
@@ -11030,11 +9775,6 @@ CREATE TABLE inv_txn (
   ship_via_code citext,
   PRIMARY KEY (inv_txn_no)
 );
-CREATE TABLE lck_file_list_vw (
-  org_id citext,
-  org_unit_id citext,
-  file_id bigint
-);
 CREATE TABLE lck_holding_detail (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -11066,38 +9806,6 @@ CREATE TABLE lck_holding_detail (
   status_code citext,
   currency_code citext,
   PRIMARY KEY (org_id, org_unit_id, batch, file_id, bank_seq)
-);
-CREATE TABLE lck_holding_master_info_vw (
-  status citext,
-  error_count bigint,
-  error_amount numeric(18,4),
-  posted_count bigint,
-  posted_amount numeric(18,4),
-  unposted_count bigint,
-  unposted_amount numeric(18,4),
-  validated_count bigint,
-  validated_amount numeric(18,4),
-  org_id citext,
-  org_unit_id citext,
-  batch citext,
-  file_id bigint,
-  file_name citext,
-  calculated_count bigint,
-  base_calculated_amount numeric(18,4),
-  actual_calculated_amount numeric(18,4),
-  posted_flag citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  donation_parent_product citext,
-  donation_product_code citext,
-  batch_date timestamp,
-  post_date timestamp,
-  posted_batch_flag citext,
-  donation_rate_code citext,
-  donation_rate_structure citext
 );
 CREATE TABLE lck_holding_master (
   org_id citext NOT NULL,
@@ -11841,69 +10549,6 @@ CREATE TABLE mtg_product_location (
   location citext,
   PRIMARY KEY (product_id, master_customer_id, sub_customer_id)
 );
-CREATE TABLE mtg_product_vw (
-  product_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  parent_product citext,
-  product_code citext,
-  subsystem citext,
-  short_name citext,
-  long_name citext,
-  master_product_flag citext,
-  package_discount_pct numeric(18,4),
-  product_status_date timestamp,
-  quantity_per_unit numeric(18,4),
-  available_to_orders_flag citext,
-  available_date timestamp,
-  expiration_date timestamp,
-  renewable_flag citext,
-  returnable_flag citext,
-  standing_order_backiss_flag citext,
-  last_sold_date timestamp,
-  cum_sold_qty bigint,
-  ytd_sold_qty bigint,
-  description_text_id bigint,
-  fund citext,
-  campaign citext,
-  appeal citext,
-  campaign_exclusive_flag citext,
-  fund_exclusive_flag citext,
-  appeal_exclusive_flag citext,
-  product_url citext,
-  start_date timestamp,
-  end_date timestamp,
-  tolerance_before numeric(18,4),
-  tolerance_after numeric(18,4),
-  last_registration_date timestamp,
-  last_refund_date timestamp,
-  capacity numeric(18,4),
-  registrations numeric(18,4),
-  fill_date timestamp,
-  wait_list_capacity numeric(18,4),
-  wait_list_registrations numeric(18,4),
-  max_tickets numeric(18,4),
-  coordinator citext,
-  committee citext,
-  multi_day_id citext,
-  repeated_event_id citext,
-  allow_session_conflict_flag citext,
-  enforce_master_block_flag citext,
-  enforce_inventory_flag citext,
-  facility_mast_cust citext,
-  facility_sub_cust integer,
-  tracks citext,
-  start_date_part citext,
-  valid_flag citext,
-  product_type_code citext,
-  pricing_method_code citext,
-  product_class_code citext,
-  product_status_code citext,
-  unit_of_measure_code citext,
-  course_code citext,
-  exam_code citext,
-  session_track_code citext
-);
 CREATE TABLE mtg_product (
   product_id bigint NOT NULL,
   start_date timestamp,
@@ -12099,28 +10744,6 @@ CREATE TABLE mtg_room_schedule_master (
   configuration_code citext,
   room_reservation_status_code citext,
   PRIMARY KEY (mtg_room_schedule_master_id)
-);
-CREATE TABLE mtg_room_schedule_search_vw (
-  mtg_room_schedule_master_id bigint,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  customer_name citext,
-  customer_last_first_name citext,
-  primary_contact citext,
-  start_datetime timestamp,
-  reservation_start_date timestamp,
-  end_datetime timestamp,
-  reservation_end_date timestamp,
-  facility_mast_cust citext,
-  facility_sub_cust integer,
-  facility_name citext,
-  facility_last_first_name citext,
-  facility_room_id citext,
-  room_name citext,
-  room_reservation_status_code citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  line_status_code citext
 );
 CREATE TABLE mtg_schedule_parameter (
   mtg_schedule_parameter_id bigint NOT NULL,
@@ -12396,69 +11019,6 @@ CREATE TABLE mbr_group (
   default_end_mask citext,
   PRIMARY KEY (org_id, org_unit_id, member_group)
 );
-CREATE TABLE mbr_membership_info_vw (
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  order_no citext,
-  order_line_no numeric(18,4),
-  order_date timestamp,
-  batch citext,
-  initial_begin_date timestamp,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  grace_date timestamp,
-  renewal_date_this_order timestamp,
-  renewal_date_next_order timestamp,
-  renewal_date timestamp,
-  invoice_no citext,
-  invoice_date timestamp,
-  due_date timestamp,
-  org_id citext,
-  org_unit_id citext,
-  primary_member_group_flag citext,
-  mbr_group_descr citext,
-  subsystem citext,
-  primary_level1_flag citext,
-  active_level1_flag citext,
-  level1 citext,
-  level1_descr citext,
-  level2 citext,
-  level3 citext,
-  subgroup_mast_cust citext,
-  subgroup_sub_cust integer,
-  fulfill_date timestamp,
-  line_status_date timestamp,
-  original_order_no citext,
-  original_order_line_no numeric(18,4),
-  package_flag citext,
-  package_product_id bigint,
-  pricing_currency_code citext,
-  price_begin_date timestamp,
-  product_code citext,
-  parent_product citext,
-  product_id bigint,
-  product_short_name citext,
-  product_long_name citext,
-  master_product_flag citext,
-  package_discount_pct numeric(18,4),
-  product_status_date timestamp,
-  currency_code citext,
-  member_group citext,
-  record_type_code citext,
-  fulfill_status_code citext,
-  line_status_code citext,
-  line_status_reason_code citext,
-  line_type_code citext,
-  rate_structure citext,
-  rate_code citext,
-  market_code citext,
-  list_code citext,
-  key_code citext,
-  product_type_code citext,
-  pricing_method_code citext,
-  product_class_code citext,
-  product_status_code citext
-);
 CREATE TABLE mbr_product_postal_link (
   mbr_product_postal_link_id bigint NOT NULL,
   product_id bigint,
@@ -12472,46 +11032,6 @@ CREATE TABLE mbr_product_postal_link (
   state citext,
   country_code citext,
   PRIMARY KEY (mbr_product_postal_link_id)
-);
-CREATE TABLE mbr_product_vw (
-  product_id citext,
-  org_id citext,
-  org_unit_id citext,
-  parent_product citext,
-  product_code citext,
-  subsystem citext,
-  short_name citext,
-  long_name citext,
-  master_product_flag citext,
-  package_discount_pct citext,
-  product_status_date timestamp,
-  available_date timestamp,
-  expiration_date timestamp,
-  quantity_per_unit numeric(18,4),
-  available_to_orders_flag citext,
-  renewable_flag citext,
-  returnable_flag citext,
-  standing_order_backiss_flag citext,
-  last_sold_date timestamp,
-  cum_sold_qty citext,
-  ytd_sold_qty citext,
-  description_text_id citext,
-  product_url citext,
-  level1 citext,
-  level2 citext,
-  level3 citext,
-  descr citext,
-  subgroup_mast_cust citext,
-  subgroup_sub_cust citext,
-  recalculate_renewal_flag citext,
-  renew_all_components_flag citext,
-  product_type_code citext,
-  pricing_method_code citext,
-  product_class_code citext,
-  product_status_code citext,
-  unit_of_measure_code citext,
-  member_group citext,
-  default_end_mask citext
 );
 CREATE TABLE mbr_product (
   product_id bigint NOT NULL,
@@ -13712,14 +12232,6 @@ CREATE TABLE nts_notification_footer (
   org_id citext,
   org_unit_id citext
 );
-CREATE TABLE order_balance_ebiz_vw (
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  base_balance_amount numeric(18,4),
-  org_id citext,
-  org_unit_id citext,
-  currency_code citext
-);
 CREATE TABLE ord_shipping_account (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -13750,42 +12262,6 @@ CREATE TABLE order_address_history (
   address_type_code citext,
   address_use_code citext,
   PRIMARY KEY (order_address_history_id)
-);
-CREATE TABLE order_adv_far_detail_vw (
-  adv_contract_id bigint,
-  order_no citext,
-  order_line_no numeric(18,4),
-  product_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  parent_product citext,
-  product_code citext,
-  invoice_no citext,
-  invoice_date timestamp,
-  due_date timestamp,
-  pay_priority numeric(18,4),
-  order_qty bigint,
-  description citext,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  base_unit_price numeric(18,4),
-  agency_unit_discount numeric(18,4),
-  base_unit_discount numeric(18,4),
-  base_coupon_amount numeric(18,4),
-  base_adjustment numeric(18,4),
-  base_total_amount numeric(18,4),
-  adv_agency_mast_cust_id citext,
-  adv_agency_sub_cust_id integer,
-  issue_date timestamp,
-  issue_descr citext,
-  ad_date timestamp,
-  tax_ship_cancel_fee citext,
-  base_paid_amount numeric(18,4),
-  master_product_flag citext,
-  uninvoiced_base_balance citext,
-  invoiced_base_balance citext,
-  line_status_code citext,
-  fulfill_status_code citext
 );
 CREATE TABLE order_adv_detail (
   order_no citext NOT NULL,
@@ -13922,50 +12398,6 @@ CREATE TABLE order_balance_vw (
   auto_pay_method_code citext,
   line_type_code citext
 );
-CREATE TABLE ord_batch_order_detail_vw (
-  batch citext,
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  base_total_amount numeric(18,4),
-  bill_to_label_name citext,
-  ship_to_label_name citext,
-  short_name citext
-);
-CREATE TABLE cpn_ord_coupon_vw (
-  org_id citext,
-  org_unit_id citext,
-  coupon_code citext,
-  description citext,
-  status_description citext,
-  status_date timestamp,
-  coupon_type_description citext,
-  members_only_flag citext,
-  effective_begin_date timestamp,
-  effective_end_date timestamp,
-  expiration_rule_description citext,
-  expiration_number numeric(18,4),
-  cus_expiration_date timestamp,
-  coupon_scope_rule_description citext,
-  subsystem citext,
-  parent_product citext,
-  product_code citext,
-  value_rule_description citext,
-  value_pct numeric(18,4),
-  value_amount numeric(18,4),
-  order_scope_rule_description citext,
-  discount_account citext,
-  combine_with_discounts_flag citext,
-  instructions citext,
-  status_code citext,
-  coupon_type_code citext,
-  expiration_rule_code citext,
-  coupon_scope_rule_code citext,
-  product_type citext,
-  value_rule_code citext,
-  order_scope_rule_code citext
-);
 CREATE TABLE ord_coupon (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -14001,24 +12433,6 @@ CREATE TABLE ord_coupon (
   order_scope_rule_code citext,
   subsystem citext,
   PRIMARY KEY (org_id, org_unit_id, coupon_code)
-);
-CREATE TABLE cpn_customer_coupon_vw (
-  org_id citext,
-  org_unit_id citext,
-  coupon_code citext,
-  description citext,
-  effective_begin_date timestamp,
-  effective_end_date timestamp,
-  status_code citext,
-  coupon_type_code citext,
-  product_code citext,
-  expiration_rule_code citext,
-  order_scope_rule_code citext,
-  master_customer_id citext,
-  sub_customer_id integer,
-  members_only_flag citext,
-  cus_expiration_date timestamp,
-  available_qty bigint
 );
 CREATE TABLE order_deferred_receipts (
   deferred_auth_reference citext NOT NULL,
@@ -14115,12 +12529,6 @@ CREATE TABLE order_detail_award_nomination (
   moddate timestamp,
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (order_no, order_line_no)
-);
-CREATE TABLE order_detail_award_nomination_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  award_nominee_nomination_id bigint,
-  nominee_last_first_name citext
 );
 CREATE TABLE order_detail_badge (
   order_no citext NOT NULL,
@@ -14235,23 +12643,6 @@ CREATE TABLE order_detail_commission (
   commission_split_calc_code citext,
   PRIMARY KEY (order_detail_commission_id)
 );
-CREATE TABLE order_detail_credit_card_vw (
-  org_id citext,
-  org_unit_id citext,
-  master_customer_id citext,
-  sub_customer_id citext,
-  cc_reference citext,
-  order_no citext,
-  order_line_no integer,
-  subsystem citext,
-  order_date timestamp,
-  description citext,
-  line_status_code citext,
-  line_status citext,
-  payment_scheduled_flag citext,
-  renew_to_cc_flag citext,
-  next_payment_date timestamp
-);
 CREATE TABLE ord_detail_distribution_summary_vw (
   order_no citext,
   order_line_no numeric(18,4),
@@ -14309,20 +12700,6 @@ CREATE TABLE order_detail_eft_rejected_pymt_detail (
   ach_return_code citext,
   PRIMARY KEY (order_detail_eft_rejected_pymt_detail_id)
 );
-CREATE TABLE order_detail_eft_rejected_pymt_vw (
-  order_detail_eft_rejected_pymt_id bigint,
-  order_no citext,
-  order_line_no integer,
-  description citext,
-  due_date timestamp,
-  due_amount citext,
-  account_descr citext,
-  rejected_pymt_collection_attempts integer,
-  collected citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  subsystem citext
-);
 CREATE TABLE order_detail_eft_rejected_pymt (
   order_detail_eft_rejected_pymt_id bigint NOT NULL,
   order_no citext,
@@ -14379,73 +12756,6 @@ CREATE TABLE order_detail_hotel (
   hotel_reservation_status citext,
   PRIMARY KEY (order_no, order_line_no, hotel_reservation_bridge_id, last_name)
 );
-CREATE TABLE ord_order_detail_info_vw (
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  batch citext,
-  base_total_amount numeric(18,4),
-  bill_to_label_name citext,
-  ship_to_label_name citext,
-  description citext,
-  order_date timestamp,
-  pay_priority numeric(18,4),
-  order_qty bigint,
-  invoice_no citext,
-  invoice_date timestamp,
-  product_id bigint,
-  parent_product citext,
-  product_code citext,
-  actual_total_amount numeric(18,4),
-  subsystem citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  short_name citext,
-  line_status_code citext,
-  currency_code citext
-);
-CREATE TABLE order_detail_mtg_attendance_vw (
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  product_id bigint,
-  product_code citext,
-  parent_product citext,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  productshortname citext,
-  parentshortname citext,
-  first_name citext,
-  last_name citext,
-  last_first_name citext,
-  attendance_flag citext,
-  employer citext,
-  orderdate timestamp,
-  balancedue citext,
-  "OrderNumber/LineNo" citext,
-  registrantid citext,
-  employerid citext,
-  transcript_created_flag citext,
-  exam_id citext,
-  program_id citext,
-  course_code citext,
-  exam_code citext,
-  program_title citext,
-  location_name citext,
-  start_date timestamp,
-  end_date timestamp,
-  test_code citext,
-  mtg_start_date timestamp,
-  mtg_end_date timestamp,
-  rate_structure citext,
-  rate_code citext,
-  product_type_code citext,
-  grade_code citext
-);
 CREATE TABLE order_detail_sales_rep (
   order_detail_sales_rep_id bigint NOT NULL,
   ord_sales_rep_customer_id bigint,
@@ -14467,33 +12777,6 @@ CREATE TABLE order_detail_sales_rep (
   ord640_oper citext,
   commission_type_code citext,
   PRIMARY KEY (order_detail_sales_rep_id)
-);
-CREATE TABLE ord_detail_ship_summary_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  product_description citext,
-  order_qty bigint,
-  due_date timestamp,
-  invoice_no citext,
-  invoice_date timestamp,
-  fulfill_date timestamp,
-  batch citext,
-  package_product_id bigint,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  ship_label_name citext,
-  base_balance_amount numeric(18,4),
-  base_billed_amount numeric(18,4),
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  addoper citext,
-  moddate timestamp,
-  modoper citext,
-  org_id citext,
-  actual_billed_amount numeric(18,4),
-  actual_balance_amount numeric(18,4),
-  line_status_code citext,
-  fulfill_status_code citext,
-  currency_code citext
 );
 CREATE TABLE order_detail (
   order_no citext NOT NULL,
@@ -14685,13 +12968,6 @@ CREATE TABLE order_detail (
   authorization_recycling_end_date timestamp,
   PRIMARY KEY (order_no, order_line_no)
 );
-CREATE TABLE ord_order_distribution_summary_vw (
-  order_no citext,
-  company_number citext,
-  account citext,
-  description citext,
-  amount numeric(18,4)
-);
 CREATE TABLE ord_domestic_ship_country (
   org_id citext NOT NULL,
   org_unit_id citext NOT NULL,
@@ -14702,47 +12978,6 @@ CREATE TABLE ord_domestic_ship_country (
   moddate timestamp,
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (org_id, org_unit_id, country_code)
-);
-CREATE TABLE ord_employee_order_history_vw (
-  order_date timestamp,
-  parent_product citext,
-  product_code citext,
-  subsystem citext,
-  short_name citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  actual_total_amount citext,
-  open_balance citext,
-  bal_less_def_rcpt citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  line_status_desc citext,
-  fulfill_status_desc citext,
-  invoice_no citext,
-  org_id citext,
-  org_unit_id citext,
-  fulfill_status_code citext,
-  line_status_code citext,
-  order_status_code citext,
-  product_id bigint,
-  cycle_begin_date timestamp,
-  label_name citext,
-  adv_contract_id bigint,
-  bill_label_name citext,
-  rate_structure citext,
-  rate_code citext,
-  donation_flag citext,
-  issues_archived_flag citext,
-  product_type_code citext,
-  product_type_desc citext,
-  record_type citext,
-  employer_name citext,
-  order_qty bigint,
-  invoice_date timestamp,
-  employer_master_customer_id citext,
-  employer_sub_customer_id integer
 );
 CREATE TABLE order_xbt_booth_contact (
   order_xbt_booth_contact_id bigint NOT NULL,
@@ -14804,25 +13039,6 @@ CREATE TABLE order_xbt_booth_product (
   product_category_code citext,
   product_category_subcode citext,
   PRIMARY KEY (order_xbt_booth_product_id)
-);
-CREATE TABLE ord_free_shipping_info_vw (
-  org_id citext,
-  org_unit_id citext,
-  use_free_shipping_flag citext,
-  free_shipping_online_only_flag citext,
-  free_shipping_domestic_only_flag citext,
-  web_line_1_text citext,
-  web_line_2_text citext,
-  web_shipping_detail_url citext,
-  mobile_line_1_text citext,
-  mobile_line_2_text citext,
-  mobile_shipping_detail_url citext,
-  free_shipping_domestic_ship_via_descr citext,
-  free_shipping_foreign_ship_via_descr citext,
-  currency_code citext,
-  currency_symbol citext,
-  currency_precision numeric(18,4),
-  free_shipping_text_id bigint
 );
 CREATE TABLE ord_free_shipping_text (
   free_shipping_text_id bigint NOT NULL,
@@ -14944,153 +13160,6 @@ CREATE TABLE order_fnd_detail (
   tribute_donation_contact_ack_letter_id citext,
   PRIMARY KEY (order_no, order_line_no)
 );
-CREATE TABLE ord_order_history_vw (
-  order_date timestamp,
-  parent_product citext,
-  product_code citext,
-  subsystem citext,
-  short_name citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  actual_total_amount numeric(18,4),
-  open_balance numeric(18,4),
-  bal_less_def_rcpt numeric(18,4),
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  line_status_desc citext,
-  fulfill_status_desc citext,
-  invoice_no citext,
-  org_id citext,
-  org_unit_id citext,
-  fulfill_status_code citext,
-  line_status_code citext,
-  order_status_code citext,
-  product_id bigint,
-  cycle_begin_date timestamp,
-  label_name citext,
-  adv_contract_id bigint,
-  bill_label_name citext,
-  rate_structure citext,
-  rate_code citext,
-  donation_flag citext,
-  issues_archived_flag citext,
-  product_type_code citext,
-  product_type_desc citext,
-  record_type citext,
-  employer_name citext,
-  order_qty bigint,
-  invoice_date timestamp,
-  line_balance numeric(18,4)
-);
-CREATE TABLE ord_household_history_vw (
-  order_date timestamp,
-  product_id citext,
-  parent_product citext,
-  product_code citext,
-  subsystem citext,
-  short_name citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  actual_total_amount numeric(18,4),
-  open_balance numeric(18,4),
-  bal_less_def_rcpt numeric(18,4),
-  bill_master_customer_id citext,
-  bill_sub_customer_id citext,
-  ship_master_customer_id citext,
-  ship_sub_customer_id citext,
-  line_status_desc citext,
-  fulfill_status_desc citext,
-  invoice_no citext,
-  org_id citext,
-  org_unit_id citext,
-  cycle_begin_date timestamp,
-  last_first_name citext,
-  adv_contract_id citext,
-  bill_label_name citext,
-  donation_flag citext,
-  issues_archived_flag citext,
-  product_type_desc citext,
-  order_qty citext,
-  invoice_date timestamp,
-  cus_household_id citext,
-  order_status_code citext,
-  line_status_code citext,
-  fulfill_status_code citext,
-  rate_structure citext,
-  rate_code citext,
-  product_type_code citext
-);
-CREATE TABLE ord_invoice_summary_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  invoice_no citext,
-  description citext,
-  base_net_billed_amount numeric(18,4),
-  base_posted_paid_amount numeric(18,4),
-  base_balance_amount numeric(18,4),
-  pay_priority numeric(18,4),
-  actual_balance_amount numeric(18,4),
-  actual_net_billed_amount numeric(18,4),
-  actual_posted_paid_amount numeric(18,4),
-  invoice_date timestamp,
-  line_status_code citext,
-  currency_code citext
-);
-CREATE TABLE ord_master_async_batch_vw (
-  org_id citext,
-  org_unit_id citext,
-  batch citext,
-  batch_date timestamp,
-  post_date timestamp,
-  cc_settled_flag citext,
-  comments citext,
-  batch_status_code citext,
-  editing_operator citext,
-  editing_user_group citext
-);
-CREATE TABLE ord_master_async_details_vw (
-  order_master_async_id bigint,
-  batch citext,
-  org_id citext,
-  org_unit_id citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  order_date timestamp,
-  processed_to_production_flag citext,
-  processed_to_production_date timestamp,
-  check_reference citext,
-  cc_txn_id citext,
-  payor_master_customer_id citext,
-  payor_sub_customer_id integer,
-  product_id bigint,
-  description citext,
-  amount numeric(18,4),
-  received_at_site_flag citext,
-  comments citext,
-  campaign citext,
-  fund citext,
-  appeal citext,
-  fnd_event_id bigint,
-  fnd_event_detail_id bigint,
-  bill_customer_name citext,
-  onsite_order_line_no integer,
-  product_code citext,
-  order_no citext,
-  order_reject_reason citext,
-  recurring_gift_flag citext,
-  next_recurring_gift_date timestamp,
-  receipt_type_code citext,
-  processing_status_code citext,
-  market_code citext,
-  list_code citext,
-  key_code citext,
-  recurring_gift_status_code citext,
-  gift_frequency_code citext
-);
 CREATE TABLE order_master_async (
   order_master_async_id bigint NOT NULL,
   org_id citext,
@@ -15204,88 +13273,6 @@ CREATE TABLE order_mbr_associate (
   associate_class_code citext,
   associate_status_code citext,
   PRIMARY KEY (order_no, order_line_no, master_customer_id, sub_customer_id)
-);
-CREATE TABLE ord_membership_info_hh_member_vw (
-  cus_hh_member_id bigint,
-  cus_household_id citext,
-  last_first_name citext,
-  association citext,
-  primaryassociationflag citext,
-  membership citext,
-  initial_begin_date timestamp,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  grace_date timestamp,
-  line_status_descr citext,
-  fulfill_status_descr citext,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  order_line_no integer,
-  order_date timestamp,
-  product_id bigint,
-  product_code citext,
-  parent_product citext,
-  primarylevelflag citext,
-  corp_mast_cust_id citext,
-  corp_sub_cust_id integer,
-  corp_name citext,
-  associate_class_code citext,
-  donation_flag citext,
-  associate_class_desc citext,
-  associate_status_desc citext,
-  associate_status_date timestamp,
-  include_in_member_counts_flag citext,
-  currency_code citext,
-  is_associate_flag citext,
-  line_status_code citext,
-  fulfill_status_code citext,
-  record_type_code citext
-);
-CREATE TABLE ord_membership_info_vw (
-  association citext,
-  membership citext,
-  initial_begin_date timestamp,
-  cycle_begin_date timestamp,
-  cycle_end_date timestamp,
-  grace_date timestamp,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  org_id citext,
-  org_unit_id citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  product_id bigint,
-  product_code citext,
-  parent_product citext,
-  fulfill_status_code citext,
-  line_status_code citext,
-  order_date citext,
-  primarylevelflag citext,
-  primaryassociationflag citext,
-  corp_mast_cust_id citext,
-  corp_sub_cust_id integer,
-  currency_code citext,
-  associate_class_code citext,
-  fulfill_status_descr citext,
-  line_status_descr citext,
-  corp_name citext,
-  associate_class_desc citext,
-  associate_status_desc citext,
-  associate_status_date timestamp,
-  include_in_member_counts_flag citext,
-  donation_flag citext,
-  product_url citext,
-  record_type_code citext,
-  record_type_descr citext,
-  related_line_no numeric(18,4),
-  original_order_no citext,
-  renewal_date_next_order timestamp,
-  renew_to_cc_flag citext,
-  renewable_flag citext,
-  cus_credit_card_profile_id bigint
 );
 CREATE TABLE order_mbr_subscription (
   order_no citext NOT NULL,
@@ -15433,57 +13420,6 @@ CREATE TABLE ord_purchasing_group (
   purchasing_group citext NOT NULL,
   list_code citext,
   PRIMARY KEY (org_id, org_unit_id, purchasing_group)
-);
-CREATE TABLE ord_receipt_info_vw (
-  receiptnumber citext,
-  ordernumber citext,
-  orderlinenumber citext,
-  transactiontypecode citext,
-  batch citext,
-  organizationid citext,
-  organizationunitid citext,
-  receipttypecode citext,
-  currencycode citext,
-  application citext,
-  shipmastercustomer citext,
-  shipsubcustomer citext,
-  billmastercustomer citext,
-  billsubcustomer citext,
-  receiptdate timestamp,
-  receiptstatuscode citext,
-  postedflag citext,
-  baseamount citext,
-  exchangerate citext,
-  exchangeratedate timestamp,
-  receiptreference citext,
-  purchaseorderreference citext,
-  checkreference citext,
-  creditcardreference citext,
-  creditcardexpirationdate timestamp,
-  creditcardname citext,
-  creditcardaddress1 citext,
-  creditcardcity citext,
-  creditcardstate citext,
-  creditcardpostalcode citext,
-  creditcardcountrycode citext,
-  creditcardauthorization citext,
-  creditcardmanualauthorizationflag citext,
-  creditcardrejectreason citext,
-  creditcardbatch citext,
-  creditcardissuernumber citext,
-  creditcardstartdate timestamp,
-  creditcardsettlementnumber citext,
-  creditcardtransactionid citext,
-  deferredccauthorizationexpirydate timestamp,
-  creditcardflag citext,
-  basedeferredamount citext,
-  basedepositamount citext,
-  actualdepositamount citext,
-  comments citext,
-  actualdeferredamount citext,
-  shipcustomerlabelname citext,
-  actualcurrencycode citext,
-  paymentamount numeric(18,4)
 );
 CREATE TABLE ord_sales_rep_customer (
   ord_sales_rep_customer_id bigint NOT NULL,
@@ -16119,70 +14055,6 @@ CREATE TABLE product_cancel_fee (
   currency_code citext NOT NULL,
   PRIMARY KEY (product_id, rate_structure, rate_code, currency_code, effective_begin_date)
 );
-CREATE TABLE product_chooser_vw (
-  product_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  parent_product citext,
-  product_code citext,
-  short_name citext,
-  long_name citext,
-  master_product_flag citext,
-  package_discount_pct numeric(18,4),
-  product_status_date timestamp,
-  quantity_per_unit integer,
-  available_to_orders_flag citext,
-  available_date timestamp,
-  expiration_date timestamp,
-  renewable_flag citext,
-  returnable_flag citext,
-  standing_order_backiss_flag citext,
-  last_sold_date timestamp,
-  cum_sold_qty bigint,
-  ytd_sold_qty bigint,
-  available_qty bigint,
-  description_text_id bigint,
-  campaign_exclusive_flag citext,
-  fund_exclusive_flag citext,
-  appeal_exclusive_flag citext,
-  valid_flag citext,
-  addoper citext,
-  adddate timestamp DEFAULT LOCALTIMESTAMP,
-  modoper citext,
-  moddate timestamp,
-  concurrency_id bigint DEFAULT 0,
-  course_code citext,
-  exam_code citext,
-  create_transaction_flag citext,
-  members_only_flag citext,
-  direct_price_update_flag citext,
-  eligible_for_commission_flag citext,
-  segment_qualifier1 citext,
-  segment_qualifier2 citext,
-  segment_control_flag citext,
-  segment_descr citext,
-  zeroprice_flag citext,
-  product_sub_line citext,
-  eligible_for_agency_commission_flag citext,
-  product_mgr_email citext,
-  has_assigned_sales_rep_flag citext,
-  donation_flag citext,
-  exclude_from_discount_flag citext,
-  one_price_only_flag citext,
-  primary_search_group citext,
-  subsystem citext,
-  product_type_code citext,
-  pricing_method_code citext,
-  product_class_code citext,
-  product_status_code citext,
-  unit_of_measure_code citext,
-  appeal citext,
-  campaign citext,
-  fund citext,
-  package_selection_type_code citext,
-  segment_rule_code citext,
-  currency_lock_code citext
-);
 CREATE TABLE product_class_text (
   order_confirmation_text citext,
   addoper citext,
@@ -16647,29 +14519,6 @@ CREATE TABLE product_revenue_distribution (
   distribution_method_code citext,
   PRIMARY KEY (product_id, effective_begin_date, revenue_account, linked_product_id)
 );
-CREATE TABLE product_review_advertiser_vw (
-  product_id bigint,
-  product_code citext,
-  short_name citext,
-  master_product_flag citext,
-  order_no citext,
-  order_line_no numeric(18,4),
-  order_date timestamp,
-  order_no_line_no citext,
-  invoice_no citext,
-  order_qty bigint,
-  base_total_amount numeric(18,4),
-  master_customer_id citext,
-  sub_customer_id integer,
-  last_first_name citext,
-  label_name citext,
-  total_paid numeric(18,4),
-  balance numeric(18,4),
-  adv_product_id bigint,
-  media_code citext,
-  search_name citext,
-  line_status_code citext
-);
 CREATE TABLE product_seo (
   product_id bigint NOT NULL,
   page_url_mask citext,
@@ -16720,37 +14569,6 @@ CREATE TABLE product_social_control_usage (
   adddate timestamp DEFAULT LOCALTIMESTAMP,
   social_control citext,
   PRIMARY KEY (product_social_control_usage_id)
-);
-CREATE TABLE product_star_rating_appropriate_summary_vw (
-  product_id bigint,
-  total_reviews integer,
-  average_stars numeric(18,4)
-);
-CREATE TABLE product_star_rating_appropriate_vw (
-  product_star_rating_id bigint,
-  product_id bigint,
-  star_rating integer,
-  reviewer_name citext,
-  review_date timestamp,
-  comments citext,
-  rating_title citext
-);
-CREATE TABLE product_star_rating_summary_vw (
-  org_id citext,
-  org_unit_id citext,
-  product_id bigint,
-  product_code citext,
-  parent_product citext,
-  subsystem citext,
-  short_name citext,
-  available_to_orders_flag citext,
-  active_flag citext,
-  ecommerce_flag citext,
-  ecommerce_begin_date timestamp,
-  ecommerce_end_date timestamp,
-  total_reviews integer,
-  average_stars numeric(18,4),
-  product_status_code citext
 );
 CREATE TABLE product_star_rating (
   product_star_rating_id bigint NOT NULL,
@@ -18206,56 +16024,6 @@ CREATE TABLE sub_audit_stats_detail (
   moddate timestamp,
   concurrency_id bigint DEFAULT 0,
   PRIMARY KEY (sub_audit_stats_detail_id)
-);
-CREATE TABLE sub_audit_vw (
-  master_customer_id citext,
-  sub_customer_id integer,
-  publication citext,
-  audited_issue_number citext,
-  audited_issue_date timestamp,
-  customer_type citext,
-  customer_name citext,
-  job_title citext,
-  address_1 citext,
-  address_2 citext,
-  address_3 citext,
-  address_4 citext,
-  city citext,
-  state citext,
-  zip citext,
-  country citext,
-  order_no citext,
-  order_start_issue_date timestamp,
-  order_end_issue_date timestamp,
-  order_line_no numeric(18,4),
-  subscription_length numeric(18,4),
-  order_start_issue_number citext,
-  order_end_issue_number citext,
-  no_of_issues citext,
-  copies citext,
-  order_price citext,
-  qualification_status citext,
-  qualification_type citext,
-  qualification_date timestamp,
-  subqualmeth citext,
-  subindustry citext,
-  subjobfun citext,
-  sunjobtitle citext,
-  subsiccode citext,
-  subcompsize citext,
-  paid_flag citext,
-  process_date timestamp,
-  address_analysis_code citext
-);
-CREATE TABLE sub_issue_adv_ad_pages_vw (
-  org_id citext,
-  org_unit_id citext,
-  product_id bigint,
-  issue_seq bigint,
-  supplement_seq bigint,
-  classified_ad_pages numeric(18,4),
-  display_ad_pages numeric(18,4),
-  media_code citext
 );
 CREATE TABLE sub_issue_fulfillment (
   sub_issue_fulfillment_id bigint NOT NULL,
@@ -20196,3 +17964,922 @@ CREATE VIEW systypes AS
 -- Setup, security and the program areas.
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
+-- Customers: the customer and its address (cus_address_detail joins a customer to a cus_address), household members' records, relationships, coupons, credit cards and bank accounts.
+CREATE VIEW cus_formatted_address_vw AS
+  SELECT a.master_customer_id AS adr_owner_mast_cust, a.sub_customer_id::citext AS adr_owner_sub_cust,
+    d.cus_address_id, d.company_name, d.attention_line, d.personal_line, d.job_title, d.mail_stop, a.address_1,
+    a.address_2, a.address_3, a.address_4, a.city, a.state, a.postal_code, a.country_code, a.country_descr,
+    concat_ws(', ', a.city, a.state)::citext AS short_address,
+    concat_ws(E'\n', NULLIF(d.formatted_detail, ''), a.formatted_address)::citext AS address_label,
+    d.formatted_detail AS formatted_detailinternal, d.formatted_detail AS formatted_detailexternal,
+    d.formatted_detail AS formatted_detaildirexternal, a.formatted_address AS formatted_addressinternal,
+    a.formatted_address AS formatted_addressexternal, a.formatted_address AS formatted_addressdirexternal,
+    a.postal_carrier_route, a.postal_delivery_point, a.county, a.congressional_district, a.school_district,
+    a.commission_district, a.ward_district, a.assembly_district, d.ap_flag, d.ship_to_flag, d.bill_to_flag,
+    d.directory_flag AS adr_directory_flag, d.confidential_flag AS adr_confidential_flag,
+    d.directory_priority::citext AS adr_directory_priority, d.address_status_code AS adr_status_code,
+    d.address_status_change_date AS adr_status_change_date, d.recur_flag, d.seasonal_start_date,
+    d.seasonal_end_date, d.one_time_use_flag, d.one_time_use_order_no, d.master_customer_id, d.sub_customer_id,
+    c.org_id AS cus_org_id, c.org_unit_id AS cus_org_unit_id, c.record_type, c.search_name, c.label_name,
+    c.name_prefix, c.first_name, c.middle_name, c.last_name, c.name_suffix, c.name_credentials, c.nickname,
+    c.formal_salutation, c.informal_salutation, c.customer_status_date, c.allow_fax_flag, c.allow_email_flag,
+    c.allow_phone_flag, c.allow_label_sales_flag, c.allow_solicitation_flag, c.allow_internal_mail_flag,
+    c.solicitation_removal_date, c.can_place_order_flag, c.bill_primary_account_flag,
+    c.bill_primary_employer_flag, c.taxable_flag, c.federal_tax_id, c.vat_id, c.tax_exempt_id, c.ssn,
+    c.birth_date, c.primary_job_title, c.foundation_flag, c.fnd_matching_flag, c.fnd_matching_percent,
+    c.fnd_matching_limit::numeric(18,4) AS fnd_matching_limit, c.enforce_com_struct_flag, c.not_a_duplicate_flag,
+    c.merged_to_mast_cust, c.merged_to_sub_cust, c.exhibitor_flag, c.vip_committee_priority, c.primary_phone,
+    c.primary_fax, c.primary_email_address, c.primary_url, c.home_phone, c.work_phone,
+    c.publish_primary_phone_flag, c.publish_primary_fax_flag, c.publish_primary_email_flag,
+    c.publish_home_phone_flag, c.publish_work_phone_flag, c.default_language_code, c.image_id, c.last_first_name,
+    c.last_first_name AS last_first_full_name,
+    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS cusmastsubid,
+    (ltrim(c.master_customer_id, '0') || '-' || c.sub_customer_id)::citext AS cusmastsubidnozeros,
+    ('(' || ltrim(c.master_customer_id, '0') || '-' || c.sub_customer_id || ')')::citext AS cusmastsubidnozerosparen,
+    NULL::citext AS customerclassstatuscaption, date_part('year', age(c.birth_date))::integer AS age,
+    NULL::citext AS age_classification, c.primary_phone AS primaryphone_internal,
+    NULL::citext AS primaryphone_internalcaption, c.primary_phone AS primaryphone_external,
+    NULL::citext AS primaryphone_externalcaption, NULL::citext AS email_internalcaption,
+    c.primary_email_address AS email_external, NULL::citext AS email_externalcaption,
+    NULL::citext AS fax_internalcaption, c.primary_fax AS fax_external, NULL::citext AS fax_externalcaption,
+    NULL::citext AS web_caption, c.home_phone AS home_phnotpriminternal,
+    NULL::citext AS home_phnotprimintcaption, NULL::citext AS home_phinternalcaption,
+    c.home_phone AS home_phnotprimexternal, NULL::citext AS home_phnotprimextcaption,
+    NULL::citext AS home_phexternalcaption, c.work_phone AS work_phnotpriminternal,
+    NULL::citext AS work_phnotprimintcaption, NULL::citext AS work_phinternalcaption,
+    c.work_phone AS work_phnotprimexternal, NULL::citext AS work_phnotprimextcaption,
+    NULL::citext AS work_phexternalcaption, c.addoper, c.adddate, c.modoper, c.moddate, d.address_type_code,
+    d.address_status_code, a.postal_override_code, a.postal_error_code, c.customer_class_code,
+    c.customer_status_code, c.gender_code, c.ethnicity_code, c.annual_income_range_code, c.job_function_code,
+    c.revenue_range_code, c.staff_range_code, c.list_code, c.primary_phone_location_code,
+    c.primary_fax_location_code, c.primary_email_location_code, c.preferred_comm_method_code
+  FROM cus_address_detail d JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  JOIN customer c ON c.master_customer_id = d.master_customer_id AND c.sub_customer_id = d.sub_customer_id;
+CREATE VIEW cus_primary_info_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id,
+    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS cusmastsubid, c.record_type,
+    c.label_name AS customer_label_name, c.search_name, c.name_prefix, c.first_name, c.middle_name, c.last_name,
+    c.name_suffix, c.name_credentials, c.nickname, c.formal_salutation, c.informal_salutation, c.allow_fax_flag,
+    c.allow_email_flag, c.allow_phone_flag, c.allow_label_sales_flag, c.allow_solicitation_flag,
+    c.allow_internal_mail_flag, c.taxable_flag, c.federal_tax_id, c.vat_id, c.tax_exempt_id, c.ssn, c.birth_date,
+    c.foundation_flag, c.fnd_matching_flag, c.fnd_matching_percent,
+    c.fnd_matching_limit::numeric(18,4) AS fnd_matching_limit, c.can_place_order_flag, c.home_phone,
+    c.work_phone, c.primary_phone, c.primary_fax, c.primary_email_address, c.primary_url,
+    c.bill_primary_employer_flag, c.last_first_name, d.label_name, d.cus_address_id,
+    COALESCE(d.formatted_detail, '')::citext AS formatted_detail, d.company_name, d.job_title, d.mail_stop,
+    d.attention_line, d.personal_line, d.ship_to_flag, d.bill_to_flag, d.confidential_flag, d.one_time_use_flag,
+    a.address_1, a.address_2, a.address_3, a.address_4, a.city, a.state, a.postal_code, a.country_code,
+    a.country_descr, a.county, a.formatted_address,
+    concat_ws(E'\n', NULLIF(d.formatted_detail, ''), a.formatted_address)::citext AS address_label,
+    concat_ws(E'\n', a.formatted_address, NULLIF(d.formatted_detail, ''))::citext AS address_label_reversed,
+    'Y'::citext AS display_address_detail_first_flag, u.org_id, u.org_unit_id, c.customer_class_code,
+    c.customer_status_code, c.gender_code, c.ethnicity_code, c.annual_income_range_code, c.job_function_code,
+    c.revenue_range_code, c.staff_range_code, c.primary_phone_location_code, d.address_type_code,
+    d.address_status_code
+  FROM customer c JOIN app_org_unit u ON u.org_id = COALESCE(c.org_id, u.org_id) AND u.org_unit_id = COALESCE(c.org_unit_id, u.org_unit_id)
+  JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+  JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW cus_primary_search_group_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, c.search_name, c.label_name, c.last_name, c.last_first_name,
+    c.primary_phone, c.primary_fax, c.primary_email_address, c.primary_url, c.primary_search_group, a.city,
+    a.state, a.postal_code, d.cus_address_id, c.customer_class_code, c.customer_status_code, a.country_code
+  FROM customer c
+  JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+  JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW cus_address_vw AS
+  SELECT d.master_customer_id, d.sub_customer_id, d.cus_address_id, d.priority_seq, d.label_name, d.company_name,
+    d.attention_line, d.personal_line, d.job_title, d.mail_stop,
+    concat_ws(E'\n', NULLIF(d.formatted_detail, ''), a.formatted_address)::citext AS address_label,
+    COALESCE(d.formatted_detail, '')::citext AS formatted_detail, a.formatted_address, d.ap_flag, d.ship_to_flag,
+    d.bill_to_flag, d.directory_flag, d.confidential_flag,
+    COALESCE(d.directory_priority, 0)::numeric(18,4) AS directory_priority, d.address_status_change_date,
+    d.recur_flag, d.seasonal_start_date, d.seasonal_end_date, d.one_time_use_flag, d.one_time_use_order_no,
+    a.address_1, a.address_2, a.address_3, a.address_4, a.city, a.state, a.postal_code, a.country_code,
+    a.country_descr, a.county, a.postal_carrier_route, a.postal_delivery_point, a.congressional_district,
+    a.school_district, a.commission_district, a.ward_district, a.assembly_district,
+    a.master_customer_id AS owner_mast_cust, a.sub_customer_id::citext AS owner_sub_cust,
+    d.web_mobile_directory_flag, a.formatted_city_state_postal, d.address_type_code, d.address_status_code,
+    a.postal_override_code, a.postal_error_code
+  FROM cus_address_detail d JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW customer_dup_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, u.org_id, u.org_unit_id, c.last_first_name, c.record_type
+  FROM customer c JOIN app_org_unit u ON u.org_id = COALESCE(c.org_id, u.org_id) AND u.org_unit_id = COALESCE(c.org_unit_id, u.org_unit_id);
+CREATE VIEW cus_status_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id,
+    CASE WHEN c.customer_status_code = 'ACTIVE' THEN 'Y' ELSE 'N' END::citext AS active_flag
+  FROM customer c;
+CREATE VIEW cus_segment_member_vw AS
+  SELECT s.org_id, s.org_unit_id, s.master_customer_id, s.sub_customer_id, s.segment_qualifier1, s.segment_qualifier2,
+    COALESCE((SELECT max(x.segment_descr) FROM customer x WHERE x.segment_rule_code = s.segment_rule_code AND x.segment_qualifier1 = s.segment_qualifier1 AND x.segment_qualifier2 IS NOT DISTINCT FROM s.segment_qualifier2), s.segment_qualifier1)::citext AS segment_descr,
+    s.segment_rule_code
+  FROM cus_segment_member s;
+CREATE VIEW cus_segments_vw AS
+  SELECT c.org_id, c.org_unit_id, c.segment_qualifier1, c.segment_qualifier2, c.segment_descr, c.segment_rule_code
+  FROM customer c WHERE c.segment_rule_code IS NOT NULL;
+CREATE VIEW cus_activity_vw AS
+  SELECT x.cus_activity_id, x.org_id, x.org_unit_id, x.master_customer_id, x.sub_customer_id, x.order_no,
+    x.order_line_no, x.activity_date, x.activity_text, x.address_label, x.person_contacted, x.resolved_flag,
+    x.reference_mast_cust, x.reference_sub_cust, x.followup_date, x.followup_action_date, x.parent_activity_id,
+    x.comments, x.market_code, x.list_code, x.prospect_id, x.detail_display_flag, x.addoper, x.adddate,
+    x.modoper, x.moddate, x.concurrency_id, x.employer_mast_cust, x.employer_sub_cust, x.bill_master_customer_id,
+    x.bill_sub_customer_id, x.parent_product, x.product_code, x.base_total_amount, x.private_contact_flag,
+    x.order_qty, x.letter_id, x.key_code, x.com_committee_member_id, x.committee_term_begin_date,
+    x.committee_term_end_date, x.representing_mast_cust, x.representing_sub_cust, x.resolved_date,
+    x.cus_activity_msg_id, x.plan_id, x.abs_submission_id, x.nts_sent_message_unique_id, x.outlook_activity_id,
+    x.outlook_conversation_id, x.fnd_prospect_moves_plan_id, x.fnd_prospect_moves_plan_task_name,
+    x.fnd_appeal_activity_id, x.resolution, x.on_behalf_mast_cust, x.on_behalf_sub_cust, c.last_first_name,
+    c.label_name, c.search_name,
+    (SELECT count(*) FROM cus_activity y WHERE y.parent_activity_id = x.cus_activity_id)::integer AS child_count,
+    x.email_header, x.email_file,
+    CASE WHEN x.parent_activity_id IS NULL THEN 'Y' ELSE 'N' END::citext AS parent_activity_flag,
+    NULL::citext AS contact_tracking_flag, NULL::citext AS anonymous_flag, x.mkt800_email_message_code,
+    x.call_type_code, x.call_topic_code, x.call_topic_subcode, x.customer_class_code, x.customer_status_code,
+    x.rate_structure, x.rate_code, x.activity_code, x.activity_subcode, x.committee_position_code,
+    x.committee_position_subcode, x.staff_user_id, x.subsystem, x.author_role_code, x.campaign, x.fund, x.appeal,
+    x.appeal_activity_code
+  FROM cus_activity x LEFT JOIN customer c ON c.master_customer_id = x.master_customer_id AND c.sub_customer_id = x.sub_customer_id;
+CREATE VIEW cus_appearance_vw AS
+  SELECT 'PRODUCT_RELATED_CUSTOMER'::citext AS table_name, r.master_customer_id, r.sub_customer_id, r.evaluation,
+    r.product_id, p.parent_product, p.product_code, p.long_name, m.start_date, m.start_date AS start_time,
+    r.abstract_id, r.presentation_title AS title, r.start_time_offset, r.duration, r.cusrelation_code,
+    p.product_class_code, r.grade_code, r.relation_status_code, r.abstract_version_code
+  FROM product_related_customer r JOIN product p ON p.product_id = r.product_id
+  LEFT JOIN mtg_product m ON m.product_id = r.product_id;
+CREATE VIEW cus_product_relationships_vw AS
+  SELECT r.product_id, p.parent_product, p.short_name, r.subsystem, p.product_code, r.master_customer_id,
+    r.sub_customer_id, r.evaluation, p.org_id, p.org_unit_id, r.cusrelation_code, r.relation_status_code,
+    r.grade_code
+  FROM product_related_customer r JOIN product p ON p.product_id = r.product_id;
+CREATE VIEW cus_household_vw AS
+  SELECT m.master_customer_id, m.sub_customer_id, m.begin_date, m.end_date, m.cus_household_id, h.household_name,
+    NULL::citext AS mkt800_email_message_code, NULL::citext AS household_only_flag, m.household_role_code,
+    h.household_class_code
+  FROM cus_hh_member m JOIN cus_household h ON h.cus_household_id = m.cus_household_id;
+CREATE VIEW cus_comment_hh_member_vw AS
+  SELECT m.cus_hh_member_id, m.cus_household_id, c.last_first_name, x.org_id, x.org_unit_id, m.master_customer_id,
+    m.sub_customer_id, x.comments, x.addoper AS usernamewithid, x.adddate, x.cus_comment_id, x.addoper,
+    x.comment_type_code
+  FROM cus_hh_member m JOIN customer c ON c.master_customer_id = m.master_customer_id AND c.sub_customer_id = m.sub_customer_id
+  JOIN cus_comment x ON x.master_customer_id = m.master_customer_id AND x.sub_customer_id = m.sub_customer_id;
+CREATE VIEW cus_demographic_hh_member_vw AS
+  SELECT m.cus_hh_member_id, m.cus_household_id, c.last_first_name, m.master_customer_id, m.sub_customer_id,
+    x.user_d1, x.user_d2, x.user_n1::numeric(18,4) AS user_n1, x.comments, x.cus_demographic_id,
+    x.demographic_code, x.demographic_subcode
+  FROM cus_hh_member m JOIN customer c ON c.master_customer_id = m.master_customer_id AND c.sub_customer_id = m.sub_customer_id
+  JOIN cus_demographic x ON x.master_customer_id = m.master_customer_id AND x.sub_customer_id = m.sub_customer_id;
+CREATE VIEW cus_related_doc_hh_vw AS
+  SELECT m.cus_hh_member_id, m.cus_household_id, c.last_first_name, x.cus_related_doc_id, m.master_customer_id,
+    m.sub_customer_id, x.related_doc_descr, x.related_doc_path, x.related_doc_date, x.comments,
+    x.related_doc_year, x.related_doc_code, x.related_doc_subcode
+  FROM cus_hh_member m JOIN customer c ON c.master_customer_id = m.master_customer_id AND c.sub_customer_id = m.sub_customer_id
+  JOIN cus_related_doc x ON x.master_customer_id = m.master_customer_id AND x.sub_customer_id = m.sub_customer_id;
+CREATE VIEW cus_roles_hh_member_vw AS
+  SELECT m.cus_hh_member_id, m.cus_household_id, c.last_first_name, x.org_id, x.org_unit_id, m.master_customer_id,
+    m.sub_customer_id, x.display_order, x.primary_flag, x.begin_date, x.end_date, x.active_flag, x.comments,
+    x.cus_constituent_role_id, x.constituent_role_code
+  FROM cus_hh_member m JOIN customer c ON c.master_customer_id = m.master_customer_id AND c.sub_customer_id = m.sub_customer_id
+  JOIN cus_constituent_role x ON x.master_customer_id = m.master_customer_id AND x.sub_customer_id = m.sub_customer_id;
+CREATE VIEW cus_opt_in_hh_member_vw AS
+  SELECT m.cus_hh_member_id, m.cus_household_id, c.last_first_name, x.org_id, x.org_unit_id, m.master_customer_id,
+    m.sub_customer_id, x.option_short_name, x.option_short_subname, x.option_descr, x.opted_in_flag,
+    x.opted_in_date, x.opt_in_expiration_date, x.opted_out_date, x.comments,
+    x.preferred_communication_method_code AS delivery_method_code, x.cus_opt_in_id,
+    NULL::citext AS delivery_method_full_formatted_address, x.option_type_code, x.opt_out_reason_code
+  FROM cus_hh_member m JOIN customer c ON c.master_customer_id = m.master_customer_id AND c.sub_customer_id = m.sub_customer_id
+  JOIN cus_opt_in x ON x.master_customer_id = m.master_customer_id AND x.sub_customer_id = m.sub_customer_id;
+CREATE VIEW cus_volunteer_service_history_hh_member_vw AS
+  SELECT m.cus_hh_member_id, m.cus_household_id, c.last_first_name, x.cus_volunteer_service_history_id, x.org_id,
+    x.org_unit_id, m.master_customer_id, m.sub_customer_id, x.service_start_date, x.service_end_date, x.comments,
+    x.volunteer_type_code, x.volunteer_class_code, x.security_level_code, x.volunteer_level_code,
+    x.termination_reason_code, x.volunteer_service_source_code
+  FROM cus_hh_member m JOIN customer c ON c.master_customer_id = m.master_customer_id AND c.sub_customer_id = m.sub_customer_id
+  JOIN cus_volunteer_service_history x ON x.master_customer_id = m.master_customer_id AND x.sub_customer_id = m.sub_customer_id;
+CREATE VIEW cus_hh_member_relationship_vw AS
+  SELECT m.cus_household_id, m.cus_hh_member_id::citext AS cus_hh_member_id, m.master_customer_id,
+    m.sub_customer_id::citext AS sub_customer_id, c.last_first_name,
+    x.cus_relationship_id::citext AS cus_relationship_id,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = 'CUS' AND ac.type = 'RELATIONSHIP_TYPE' AND ac.code = x.relationship_type)::citext AS relationship_type_descr,
+    k.relationship_code_descr::citext AS relationship_code_descr,
+    k.reciprocal_code_descr::citext AS reciprocal_code_descr, x.related_name, x.begin_date, x.end_date,
+    x.active_flag, x.relationship_code, x.reciprocal_code, x.relationship_type
+  FROM cus_hh_member m JOIN customer c ON c.master_customer_id = m.master_customer_id AND c.sub_customer_id = m.sub_customer_id
+  JOIN cus_relationship x ON x.master_customer_id = m.master_customer_id AND x.sub_customer_id = m.sub_customer_id
+  JOIN cus_relationship_code k ON k.relationship_type = x.relationship_type AND k.relationship_code = x.relationship_code;
+CREATE VIEW cus_employee_search_by_company_vw AS
+  SELECT er.master_customer_id::citext AS employer_master_customer_id,
+    er.sub_customer_id::integer AS employer_sub_customer_id, er.search_name::citext AS employer_search_name,
+    er.label_name::citext AS employer_label_name, er.name_prefix::citext AS employer_name_prefix,
+    er.first_name::citext AS employer_first_name, er.middle_name::citext AS employer_middle_name,
+    er.last_name::citext AS employer_last_name, er.name_suffix::citext AS employer_name_suffix,
+    er.name_credentials::citext AS employer_name_credentials, er.nickname::citext AS employer_nickname,
+    er.formal_salutation::citext AS employer_formal_salutation,
+    er.informal_salutation::citext AS employer_informal_salutation,
+    er.customer_status_date::timestamp AS employer_customer_status_date,
+    er.record_type::citext AS employer_record_type, er.primary_phone::citext AS employer_primary_phone,
+    er.primary_url::citext AS employer_primary_url, a.city::citext AS employer_city,
+    a.state::citext AS employer_state, a.postal_code::citext AS employer_postal_code,
+    a.country_code::citext AS employer_country_code, e.master_customer_id::citext AS employee_master_customer_id,
+    e.sub_customer_id::integer AS employee_sub_customer_id, e.search_name::citext AS employee_search_name,
+    e.label_name::citext AS employee_label_name, e.name_prefix::citext AS employee_name_prefix,
+    e.first_name::citext AS employee_first_name, e.middle_name::citext AS employee_middle_name,
+    e.last_name::citext AS employee_last_name, e.name_suffix::citext AS employee_name_suffix,
+    e.name_credentials::citext AS employee_name_credentials, e.nickname::citext AS employee_nickname,
+    e.formal_salutation::citext AS employee_formal_salutation,
+    e.informal_salutation::citext AS employee_informal_salutation,
+    e.primary_job_title::citext AS employee_primary_job_title,
+    e.customer_status_date::timestamp AS employee_customer_status_date,
+    e.record_type::citext AS employee_record_type, r.reciprocal_code AS employee_reciprocal_code,
+    r.primary_employer_flag, r.begin_date AS employment_begin_date, r.end_date AS employment_end_date,
+    r.active_flag AS current_employment_flag, e.primary_search_group::citext AS employee_primary_search_group,
+    er.primary_search_group::citext AS employer_primary_search_group,
+    er.customer_class_code::citext AS employer_customer_class_code,
+    er.customer_status_code::citext AS employer_customer_status_code,
+    e.job_function_code::citext AS employee_job_function_code,
+    e.customer_class_code::citext AS employee_customer_class_code,
+    e.customer_status_code::citext AS employee_customer_status_code
+  FROM cus_relationship r
+  JOIN customer e ON e.master_customer_id = r.master_customer_id AND e.sub_customer_id = r.sub_customer_id
+  JOIN customer er ON er.master_customer_id = r.related_master_customer_id AND er.sub_customer_id = r.related_sub_customer_id
+  LEFT JOIN cus_address_detail d ON d.master_customer_id = er.master_customer_id AND d.sub_customer_id = er.sub_customer_id AND d.priority_seq = 0
+  LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE r.relationship_type = 'EMPLOYMENT' AND e.record_type = 'I';
+CREATE VIEW cus_facility_search_vw AS
+  SELECT f.facility_mast_cust, f.facility_sub_cust, fc.search_name::citext AS facility_search_name, a.city,
+    f.active_flag AS status, cc.search_name::citext AS contact_search_name, f.contact_mast_cust,
+    f.contact_sub_cust, fc.label_name::citext AS facility_label_name,
+    cc.last_first_name::citext AS contact_last_first_name, a.state, a.country_code AS country
+  FROM cus_facility f
+  JOIN customer fc ON fc.master_customer_id = f.facility_mast_cust AND fc.sub_customer_id = f.facility_sub_cust
+  LEFT JOIN customer cc ON cc.master_customer_id = f.contact_mast_cust AND cc.sub_customer_id = f.contact_sub_cust
+  LEFT JOIN cus_address_detail d ON d.master_customer_id = fc.master_customer_id AND d.sub_customer_id = fc.sub_customer_id AND d.priority_seq = 0
+  LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW cus_job_assignment_vw AS
+  SELECT j.vol_customer_job_assignment_id, v.job_location, v.job_start_date, v.job_end_date, e.event_descr,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = 'VOL' AND ac.type = 'ASSIGNMENT_STATUS' AND ac.code = j.assignment_status_code)::citext AS assignment_status_descr,
+    v.job_descr, j.monday_flag AS mon, j.tuesday_flag AS tue, j.wednesday_flag AS wed, j.thursday_flag AS thu,
+    j.friday_flag AS fri, j.saturday_flag AS sat, j.sunday_flag AS sun, j.fulfilling_job_percentage,
+    j.master_customer_id, j.sub_customer_id, j.vol_event_id, j.org_id, j.org_unit_id, j.job_assignment_comments,
+    j.vol_event_job_id, v.event_code, j.job_code, v.job_category_code, j.assignment_status_code,
+    v.volunteer_level_code
+  FROM cus_volunteer_job_assignment j JOIN vol_event_job v ON v.vol_event_job_id = j.vol_event_job_id
+  JOIN vol_event e ON e.vol_event_id = j.vol_event_id;
+CREATE VIEW cus_meeting_info_vw AS
+  SELECT d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.product_id, d.ship_master_customer_id,
+    d.ship_sub_customer_id, p.short_name, p.product_url, m.start_date, a.state::citext AS facility_state,
+    a.city::citext AS facility_city, m.location, m.end_date, w.ecommerce_flag AS web_enabled_flag,
+    w.ecommerce_end_date, d.org_id, d.org_unit_id, m.time_zone_code
+  FROM order_detail d JOIN mtg_product m ON m.product_id = d.product_id JOIN product p ON p.product_id = d.product_id
+  LEFT JOIN web_product_info w ON w.product_id = d.product_id
+  LEFT JOIN cus_address_detail fd ON fd.master_customer_id = m.facility_mast_cust AND fd.sub_customer_id = m.facility_sub_cust AND fd.priority_seq = 0
+  LEFT JOIN cus_address a ON a.cus_address_id = fd.cus_address_id;
+CREATE VIEW cus_subscription_info_vw AS
+  SELECT d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.product_id, d.org_id, d.org_unit_id,
+    d.ship_master_customer_id, d.ship_sub_customer_id, d.cycle_begin_date, d.cycle_end_date, d.subsystem,
+    p.short_name, s.digital_edition_flag, s.print_edition_flag, NULL::timestamp AS opted_out_date,
+    NULL::citext AS digital_delivery_email, d.product_id AS sub_product_id, 'N'::citext AS proforma_exists_flag,
+    'N'::citext AS alternate_product_exists_flag, d.fulfill_status_code, d.line_status_code
+  FROM order_detail d JOIN product p ON p.product_id = d.product_id LEFT JOIN sub_product s ON s.product_id = d.product_id
+  WHERE d.subsystem = 'SUB';
+CREATE VIEW cus_subgroup_member_vw AS
+  SELECT b.subgroup_mast_cust, b.subgroup_sub_cust, d.ship_master_customer_id, d.ship_sub_customer_id, d.order_no,
+    d.order_line_no::numeric(18,4) AS order_line_no, d.cycle_begin_date, d.cycle_end_date, c.label_name,
+    c.last_first_name, d.line_status_code
+  FROM order_detail d JOIN mbr_product b ON b.product_id = d.product_id
+  JOIN customer c ON c.master_customer_id = d.ship_master_customer_id AND c.sub_customer_id = d.ship_sub_customer_id
+  WHERE b.subgroup_mast_cust IS NOT NULL;
+CREATE VIEW cus_coupon_vw AS
+  SELECT cc.coupon_code, o.description, cc.status_code AS status, o.value_amount::citext AS amount,
+    o.value_pct::citext AS percentage, o.instructions, o.subsystem, o.parent_product, o.product_code,
+    cc.master_customer_id, cc.sub_customer_id, cc.target_order_no,
+    cc.target_order_line_no::citext AS target_line_no, cc.expiration_date, o.coupon_scope_rule_code,
+    o.product_type
+  FROM cus_coupon cc JOIN ord_coupon o ON o.org_id = cc.org_id AND o.org_unit_id = cc.org_unit_id AND o.coupon_code = cc.coupon_code;
+CREATE VIEW cus_coupon_with_amount_vw AS
+  SELECT cc.coupon_id::citext AS coupon_id, cc.coupon_code, cc.master_customer_id,
+    cc.sub_customer_id::citext AS sub_customer_id, cc.original_order_no, cc.original_order_line_no,
+    cc.target_order_no, cc.target_order_line_no, cc.status_date, cc.expiration_date,
+    o.value_pct::citext AS value_pct, o.value_amount, o.description, cc.adddate AS earned_date,
+    CASE WHEN cc.target_order_no IS NOT NULL THEN cc.status_date END::timestamp AS consumed_date, cc.status_code,
+    o.value_rule_code, o.order_scope_rule_code
+  FROM cus_coupon cc JOIN ord_coupon o ON o.org_id = cc.org_id AND o.org_unit_id = cc.org_unit_id AND o.coupon_code = cc.coupon_code;
+CREATE VIEW cus_bank_account_chooser_vw AS
+  SELECT e.cus_eft_info_id, e.master_customer_id, e.sub_customer_id, c.last_first_name, e.bank_name,
+    right(e.bank_account_number, 4)::citext AS last_4_digitbank_account_number, e.bank_account_status_date,
+    e.end_date, e.account_type_code, e.bank_account_status_code
+  FROM cus_eft_info e JOIN customer c ON c.master_customer_id = e.master_customer_id AND c.sub_customer_id = e.sub_customer_id;
+CREATE VIEW cus_order_credit_card_vw AS
+  SELECT u.org_id, u.org_unit_id, p.master_customer_id, p.sub_customer_id, p.cus_credit_card_profile_id,
+    p.profile_date, p.merchant_id, p.cc_reference, p.cc_expiration_date, p.partial_cc_acct_no, p.cc_name,
+    p.cc_address_1, p.cc_city, p.cc_state, p.cc_postal_code, p.cc_country_code, p.cc_start_date,
+    p.cc_issuer_no::integer AS cc_issuer_no, p.card_type_code AS credit_card_type,
+    CASE WHEN EXISTS (SELECT 1 FROM far_receipt x WHERE x.master_customer_id = p.master_customer_id AND x.sub_customer_id = p.sub_customer_id AND x.cc_reference = p.cc_reference) THEN 'Y' ELSE 'N' END::citext AS used_in_order,
+    CASE WHEN p.cc_expiration_date >= date_trunc('month', LOCALTIMESTAMP) THEN 'Y' ELSE 'N' END::citext AS valid_flag,
+    t.descr AS receipt_type_description, p.payment_handler, t.receipt_type_code
+  FROM cus_credit_card_profile p JOIN customer c ON c.master_customer_id = p.master_customer_id AND c.sub_customer_id = p.sub_customer_id
+  JOIN app_org_unit u ON u.org_id = COALESCE(c.org_id, u.org_id) AND u.org_unit_id = COALESCE(c.org_unit_id, u.org_unit_id)
+  JOIN far_receipt_type t ON t.org_id = u.org_id AND t.org_unit_id = u.org_unit_id AND t.credit_card_type_code = p.card_type_code;
+CREATE VIEW cus_order_credit_card_detail_vw AS
+  SELECT u.org_id, u.org_unit_id, p.master_customer_id, p.sub_customer_id, p.cus_credit_card_profile_id,
+    p.profile_date, p.merchant_id, p.cc_reference, p.cc_expiration_date, p.partial_cc_acct_no, p.cc_name,
+    p.cc_address_1, p.cc_city, p.cc_state, p.cc_postal_code, p.cc_country_code, p.cc_start_date,
+    p.cc_issuer_no::integer AS cc_issuer_no, p.prepaid_card_flag, p.affluence_indicator_code,
+    p.cardholder_type_code, p.source_country_code,
+    CASE WHEN EXISTS (SELECT 1 FROM far_receipt x WHERE x.master_customer_id = p.master_customer_id AND x.sub_customer_id = p.sub_customer_id AND x.cc_reference = p.cc_reference) THEN 'Y' ELSE 'N' END::citext AS used_in_order,
+    CASE WHEN p.cc_expiration_date >= date_trunc('month', LOCALTIMESTAMP) THEN 'Y' ELSE 'N' END::citext AS valid_flag,
+    to_char(p.cc_expiration_date, 'MM/YY')::citext AS exp_date, p.payment_handler, t.receipt_type_code
+  FROM cus_credit_card_profile p JOIN customer c ON c.master_customer_id = p.master_customer_id AND c.sub_customer_id = p.sub_customer_id
+  JOIN app_org_unit u ON u.org_id = COALESCE(c.org_id, u.org_id) AND u.org_unit_id = COALESCE(c.org_unit_id, u.org_unit_id)
+  JOIN far_receipt_type t ON t.org_id = u.org_id AND t.org_unit_id = u.org_unit_id AND t.credit_card_type_code = p.card_type_code;
+CREATE VIEW cus_order_batch_credit_card_vw AS
+  SELECT r.org_id, r.org_unit_id, p.master_customer_id, p.sub_customer_id, r.batch, p.cus_credit_card_profile_id,
+    p.profile_date, p.merchant_id, p.cc_reference, p.cc_expiration_date, p.partial_cc_acct_no, p.cc_name,
+    p.cc_address_1, p.cc_city, p.cc_state, p.cc_postal_code, p.cc_country_code, p.cc_start_date, p.cc_issuer_no,
+    p.card_type_code AS credit_card_type,
+    CASE WHEN EXISTS (SELECT 1 FROM far_receipt x WHERE x.master_customer_id = p.master_customer_id AND x.sub_customer_id = p.sub_customer_id AND x.cc_reference = p.cc_reference) THEN 'Y' ELSE 'N' END::citext AS used_in_order,
+    r.currency_code, to_char(p.cc_expiration_date, 'MM/YY')::citext AS exp_date,
+    t.descr AS receipt_type_description, p.payment_handler, r.receipt_type_code
+  FROM cus_credit_card_profile p JOIN customer c ON c.master_customer_id = p.master_customer_id AND c.sub_customer_id = p.sub_customer_id
+  JOIN far_receipt r ON r.master_customer_id = p.master_customer_id AND r.sub_customer_id = p.sub_customer_id AND r.cc_reference = p.cc_reference
+  LEFT JOIN far_receipt_type t ON t.org_id = r.org_id AND t.org_unit_id = r.org_unit_id AND t.credit_card_type_code = p.card_type_code;
+CREATE VIEW cus_order_batch_detail_credit_card_vw AS
+  SELECT r.org_id, r.org_unit_id, p.master_customer_id, p.sub_customer_id, r.batch, p.cus_credit_card_profile_id,
+    p.profile_date, p.merchant_id, p.cc_reference, p.cc_expiration_date, p.partial_cc_acct_no, p.cc_name,
+    p.cc_address_1, p.cc_city, p.cc_state, p.cc_postal_code, p.cc_country_code, p.cc_start_date,
+    p.cc_issuer_no::integer AS cc_issuer_no, to_char(p.cc_expiration_date, 'MM/YY')::citext AS exp_date,
+    p.payment_handler, r.receipt_type_code
+  FROM cus_credit_card_profile p JOIN customer c ON c.master_customer_id = p.master_customer_id AND c.sub_customer_id = p.sub_customer_id
+  JOIN far_receipt r ON r.master_customer_id = p.master_customer_id AND r.sub_customer_id = p.sub_customer_id AND r.cc_reference = p.cc_reference
+  LEFT JOIN far_receipt_type t ON t.org_id = r.org_id AND t.org_unit_id = r.org_unit_id AND t.credit_card_type_code = p.card_type_code;
+
+-- Orders: order lines (order_detail) with their order (order_master), product and customers; balances are the sums of the lines' AR transactions (far_txn).
+CREATE VIEW ord_order_detail_info_vw AS
+  SELECT d.org_id, d.org_unit_id, d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.batch,
+    d.base_total_amount,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS bill_to_label_name,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS ship_to_label_name,
+    d.description, d.order_date, d.pay_priority::numeric(18,4) AS pay_priority, d.order_qty, d.invoice_no,
+    d.invoice_date, d.product_id, d.parent_product, d.product_code, d.actual_total_amount, d.subsystem,
+    o.bill_master_customer_id, o.bill_sub_customer_id, d.ship_master_customer_id, d.ship_sub_customer_id,
+    p.short_name, d.line_status_code, d.currency_code
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  JOIN product p ON p.product_id = d.product_id;
+CREATE VIEW ord_batch_order_detail_vw AS
+  SELECT d.batch, d.org_id, d.org_unit_id, d.order_no, d.order_line_no::numeric(18,4) AS order_line_no,
+    d.base_total_amount,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS bill_to_label_name,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS ship_to_label_name,
+    p.short_name
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  JOIN product p ON p.product_id = d.product_id;
+CREATE VIEW ord_order_history_vw AS
+  SELECT d.order_date, d.parent_product, d.product_code, d.subsystem, p.short_name, d.order_no,
+    d.order_line_no::numeric(18,4) AS order_line_no, d.actual_total_amount,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS open_balance,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS bal_less_def_rcpt,
+    o.bill_master_customer_id, o.bill_sub_customer_id, d.ship_master_customer_id, d.ship_sub_customer_id,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'LINE_STATUS' AND ac.code = d.line_status_code)::citext AS line_status_desc,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'FULFILL_STATUS' AND ac.code = d.fulfill_status_code)::citext AS fulfill_status_desc,
+    d.invoice_no, d.org_id, d.org_unit_id, d.fulfill_status_code, d.line_status_code, o.order_status_code,
+    d.product_id, d.cycle_begin_date,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS label_name,
+    o.adv_contract_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS bill_label_name,
+    d.rate_structure, d.rate_code, p.donation_flag, d.issues_archived_flag, d.product_type_code,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'PRODUCT_TYPE' AND ac.code = d.product_type_code)::citext AS product_type_desc,
+    (SELECT lc.record_type FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS record_type,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.employer_master_customer_id AND lc.sub_customer_id = o.employer_sub_customer_id)::citext AS employer_name,
+    d.order_qty, d.invoice_date,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS line_balance
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  JOIN product p ON p.product_id = d.product_id;
+CREATE VIEW ord_employee_order_history_vw AS
+  SELECT d.order_date, d.parent_product, d.product_code, d.subsystem, p.short_name, d.order_no,
+    d.order_line_no::numeric(18,4) AS order_line_no, d.actual_total_amount::citext AS actual_total_amount,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::citext AS open_balance,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::citext AS bal_less_def_rcpt,
+    o.bill_master_customer_id, o.bill_sub_customer_id, d.ship_master_customer_id, d.ship_sub_customer_id,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'LINE_STATUS' AND ac.code = d.line_status_code)::citext AS line_status_desc,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'FULFILL_STATUS' AND ac.code = d.fulfill_status_code)::citext AS fulfill_status_desc,
+    d.invoice_no, d.org_id, d.org_unit_id, d.fulfill_status_code, d.line_status_code, o.order_status_code,
+    d.product_id, d.cycle_begin_date,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS label_name,
+    o.adv_contract_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS bill_label_name,
+    d.rate_structure, d.rate_code, p.donation_flag, d.issues_archived_flag, d.product_type_code,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'PRODUCT_TYPE' AND ac.code = d.product_type_code)::citext AS product_type_desc,
+    (SELECT lc.record_type FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS record_type,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.employer_master_customer_id AND lc.sub_customer_id = o.employer_sub_customer_id)::citext AS employer_name,
+    d.order_qty, d.invoice_date, o.employer_master_customer_id, o.employer_sub_customer_id
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  JOIN product p ON p.product_id = d.product_id;
+CREATE VIEW ord_household_history_vw AS
+  SELECT d.order_date, d.product_id::citext AS product_id, d.parent_product, d.product_code, d.subsystem,
+    p.short_name, d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.actual_total_amount,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS open_balance,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS bal_less_def_rcpt,
+    o.bill_master_customer_id, o.bill_sub_customer_id::citext AS bill_sub_customer_id, d.ship_master_customer_id,
+    d.ship_sub_customer_id::citext AS ship_sub_customer_id,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'LINE_STATUS' AND ac.code = d.line_status_code)::citext AS line_status_desc,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'FULFILL_STATUS' AND ac.code = d.fulfill_status_code)::citext AS fulfill_status_desc,
+    d.invoice_no, d.org_id, d.org_unit_id, d.cycle_begin_date,
+    (SELECT lc.last_first_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS last_first_name,
+    o.adv_contract_id::citext AS adv_contract_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS bill_label_name,
+    p.donation_flag, d.issues_archived_flag,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'PRODUCT_TYPE' AND ac.code = d.product_type_code)::citext AS product_type_desc,
+    d.order_qty::citext AS order_qty, d.invoice_date, m.cus_household_id, o.order_status_code,
+    d.line_status_code, d.fulfill_status_code, d.rate_structure, d.rate_code, d.product_type_code
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  JOIN product p ON p.product_id = d.product_id
+  JOIN cus_hh_member m ON m.master_customer_id = d.ship_master_customer_id AND m.sub_customer_id = d.ship_sub_customer_id;
+CREATE VIEW ord_invoice_summary_vw AS
+  SELECT d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.invoice_no, d.description,
+    d.base_total_amount AS base_net_billed_amount,
+    (d.base_total_amount - (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no))::numeric(18,4) AS base_posted_paid_amount,
+    (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS base_balance_amount,
+    d.pay_priority::numeric(18,4) AS pay_priority,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS actual_balance_amount,
+    d.actual_total_amount AS actual_net_billed_amount,
+    (d.actual_total_amount - (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no))::numeric(18,4) AS actual_posted_paid_amount,
+    d.invoice_date, d.line_status_code, d.currency_code
+  FROM order_detail d WHERE d.invoice_no IS NOT NULL;
+CREATE VIEW ord_detail_ship_summary_vw AS
+  SELECT d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.description AS product_description,
+    d.order_qty, d.due_date, d.invoice_no, d.invoice_date, d.fulfill_date, d.batch, d.package_product_id,
+    d.ship_master_customer_id, d.ship_sub_customer_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS ship_label_name,
+    (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS base_balance_amount,
+    d.base_total_amount AS base_billed_amount, d.adddate, d.addoper, d.moddate, d.modoper, d.org_id,
+    d.actual_total_amount AS actual_billed_amount,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS actual_balance_amount,
+    d.line_status_code, d.fulfill_status_code, d.currency_code
+  FROM order_detail d;
+CREATE VIEW order_adv_far_detail_vw AS
+  SELECT o.adv_contract_id, d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.product_id, d.org_id,
+    d.org_unit_id, d.parent_product, d.product_code, d.invoice_no, d.invoice_date, d.due_date,
+    d.pay_priority::numeric(18,4) AS pay_priority, d.order_qty, d.description, d.cycle_begin_date,
+    d.cycle_end_date, d.base_unit_price, d.agency_unit_discount, d.base_unit_discount, d.base_coupon_amount,
+    d.base_adjustment, d.base_total_amount, o.adv_agency_mast_cust_id, o.adv_agency_sub_cust_id, v.issue_date,
+    v.issue_descr, v.ad_date,
+    (COALESCE(d.base_tax_amount, 0) + COALESCE(d.base_ship_amount, 0) + COALESCE(d.base_cancellation_amount, 0))::citext AS tax_ship_cancel_fee,
+    (d.base_total_amount - (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no))::numeric(18,4) AS base_paid_amount,
+    v.master_product_flag,
+    CASE WHEN d.invoice_no IS NULL THEN d.base_total_amount ELSE 0 END::citext AS uninvoiced_base_balance,
+    CASE WHEN d.invoice_no IS NULL THEN 0 ELSE (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no) END::citext AS invoiced_base_balance,
+    d.line_status_code, d.fulfill_status_code
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  JOIN order_adv_detail v ON v.order_no = d.order_no AND v.order_line_no = d.order_line_no
+  JOIN product p ON p.product_id = d.product_id;
+CREATE VIEW ord_membership_info_vw AS
+  SELECT d.org_unit_id AS association, p.short_name AS membership, d.initial_begin_date, d.cycle_begin_date,
+    d.cycle_end_date, d.grace_date, d.ship_master_customer_id, d.ship_sub_customer_id, d.org_id, d.org_unit_id,
+    d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.product_id, d.product_code, d.parent_product,
+    d.fulfill_status_code, d.line_status_code, d.order_date::citext AS order_date,
+    'Y'::citext AS primarylevelflag, 'Y'::citext AS primaryassociationflag, NULL::citext AS corp_mast_cust_id,
+    NULL::integer AS corp_sub_cust_id, d.currency_code, b.associate_class_code,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'FULFILL_STATUS' AND ac.code = d.fulfill_status_code)::citext AS fulfill_status_descr,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'LINE_STATUS' AND ac.code = d.line_status_code)::citext AS line_status_descr,
+    NULL::citext AS corp_name, NULL::citext AS associate_class_desc, NULL::citext AS associate_status_desc,
+    NULL::timestamp AS associate_status_date, b.include_in_count_flag AS include_in_member_counts_flag,
+    p.donation_flag, p.product_url,
+    (SELECT lc.record_type FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS record_type_code,
+    NULL::citext AS record_type_descr, d.related_line_no::numeric(18,4) AS related_line_no, d.original_order_no,
+    d.renewal_date_next_order, d.renew_to_cc_flag, p.renewable_flag,
+    (SELECT x.cus_credit_card_profile_id FROM order_detail_cc_info x WHERE x.order_no = d.order_no AND x.order_line_no = d.order_line_no)::bigint AS cus_credit_card_profile_id
+  FROM order_detail d JOIN mbr_product b ON b.product_id = d.product_id JOIN product p ON p.product_id = d.product_id;
+CREATE VIEW ord_membership_info_hh_member_vw AS
+  SELECT m.cus_hh_member_id, m.cus_household_id,
+    (SELECT lc.last_first_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS last_first_name,
+    d.org_unit_id AS association, 'Y'::citext AS primaryassociationflag, p.short_name AS membership,
+    d.initial_begin_date, d.cycle_begin_date, d.cycle_end_date, d.grace_date,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'LINE_STATUS' AND ac.code = d.line_status_code)::citext AS line_status_descr,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'FULFILL_STATUS' AND ac.code = d.fulfill_status_code)::citext AS fulfill_status_descr,
+    d.ship_master_customer_id, d.ship_sub_customer_id, d.org_id, d.org_unit_id, d.order_no, d.order_line_no,
+    d.order_date, d.product_id, d.product_code, d.parent_product, 'Y'::citext AS primarylevelflag,
+    NULL::citext AS corp_mast_cust_id, NULL::integer AS corp_sub_cust_id, NULL::citext AS corp_name,
+    b.associate_class_code, p.donation_flag, NULL::citext AS associate_class_desc,
+    NULL::citext AS associate_status_desc, NULL::timestamp AS associate_status_date,
+    b.include_in_count_flag AS include_in_member_counts_flag, d.currency_code, 'N'::citext AS is_associate_flag,
+    d.line_status_code, d.fulfill_status_code,
+    (SELECT lc.record_type FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS record_type_code
+  FROM order_detail d JOIN mbr_product b ON b.product_id = d.product_id JOIN product p ON p.product_id = d.product_id
+  JOIN cus_hh_member m ON m.master_customer_id = d.ship_master_customer_id AND m.sub_customer_id = d.ship_sub_customer_id;
+CREATE VIEW ord_receipt_info_vw AS
+  SELECT r.receipt_no::citext AS receiptnumber, t.order_no AS ordernumber, t.order_line_no::citext AS orderlinenumber,
+    t.txn_type_code AS transactiontypecode, t.batch, r.org_id AS organizationid,
+    r.org_unit_id AS organizationunitid, r.receipt_type_code AS receipttypecode, r.currency_code AS currencycode,
+    r.application, t.ship_master_customer_id AS shipmastercustomer,
+    t.ship_sub_customer_id::citext AS shipsubcustomer, t.bill_master_customer_id AS billmastercustomer,
+    t.bill_sub_customer_id::citext AS billsubcustomer, r.receipt_date AS receiptdate,
+    r.receipt_status_code AS receiptstatuscode, r.posted_flag AS postedflag, t.base_amount::citext AS baseamount,
+    r.xrate::citext AS exchangerate, r.xrate_date AS exchangeratedate, r.receipt_reference AS receiptreference,
+    r.po_reference AS purchaseorderreference, r.check_reference AS checkreference,
+    r.cc_reference AS creditcardreference, r.cc_expiration_date AS creditcardexpirationdate,
+    r.cc_name AS creditcardname, r.cc_address_1 AS creditcardaddress1, r.cc_city AS creditcardcity,
+    r.cc_state AS creditcardstate, r.cc_postal_code AS creditcardpostalcode,
+    r.cc_country_code AS creditcardcountrycode, r.cc_authorization AS creditcardauthorization,
+    r.cc_manual_auth_flag AS creditcardmanualauthorizationflag, r.cc_reject_reason AS creditcardrejectreason,
+    r.cc_batch AS creditcardbatch, r.cc_issuer_no::citext AS creditcardissuernumber,
+    r.cc_start_date AS creditcardstartdate, r.cc_settlement_no AS creditcardsettlementnumber,
+    r.cc_txn_id AS creditcardtransactionid, r.deferred_cc_auth_exp_date AS deferredccauthorizationexpirydate,
+    r.credit_card_flag AS creditcardflag, r.base_deferred_amount::citext AS basedeferredamount,
+    r.base_deposit_amount::citext AS basedepositamount, r.actual_deposit_amount::citext AS actualdepositamount,
+    r.comments, r.actual_deferred_amount::citext AS actualdeferredamount,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = t.ship_master_customer_id AND lc.sub_customer_id = t.ship_sub_customer_id)::citext AS shipcustomerlabelname,
+    t.actual_currency_code AS actualcurrencycode, t.payment_amount AS paymentamount
+  FROM far_txn t JOIN far_receipt r ON r.receipt_no = t.receipt_no;
+CREATE VIEW order_balance_ebiz_vw AS
+  SELECT t.bill_master_customer_id, t.bill_sub_customer_id, SUM(t.base_amount)::numeric(18,4) AS base_balance_amount,
+    t.org_id, t.org_unit_id, t.actual_currency_code AS currency_code
+  FROM far_txn t GROUP BY t.bill_master_customer_id, t.bill_sub_customer_id, t.org_id, t.org_unit_id, t.actual_currency_code;
+CREATE VIEW ord_order_distribution_summary_vw AS
+  SELECT t.order_no, t.company_number, t.account, g.description, SUM(t.base_amount)::numeric(18,4) AS amount
+  FROM far_txn_detail t LEFT JOIN fgl_account_master g ON g.org_id = t.org_id AND g.account = t.account
+  GROUP BY t.order_no, t.company_number, t.account, g.description;
+CREATE VIEW order_detail_credit_card_vw AS
+  SELECT d.org_id, d.org_unit_id, p.master_customer_id, p.sub_customer_id::citext AS sub_customer_id, p.cc_reference,
+    d.order_no, d.order_line_no, d.subsystem, d.order_date, d.description, d.line_status_code,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'LINE_STATUS' AND ac.code = d.line_status_code)::citext AS line_status,
+    'N'::citext AS payment_scheduled_flag, d.renew_to_cc_flag, d.cycle_end_date AS next_payment_date
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  JOIN order_detail_cc_info i ON i.order_no = d.order_no AND i.order_line_no = d.order_line_no
+  JOIN cus_credit_card_profile p ON p.cus_credit_card_profile_id = i.cus_credit_card_profile_id;
+CREATE VIEW order_detail_eft_rejected_pymt_vw AS
+  SELECT x.order_detail_eft_rejected_pymt_id, x.order_no, x.order_line_no, d.description, x.due_date, x.due_amount,
+    e.account_descr, x.rejected_pymt_collection_attempts, 'N'::citext AS collected, o.bill_master_customer_id,
+    o.bill_sub_customer_id, d.subsystem
+  FROM order_detail_eft_rejected_pymt x JOIN order_detail d ON d.order_no = x.order_no AND d.order_line_no = x.order_line_no
+  JOIN order_master o ON o.order_no = d.order_no
+  JOIN cus_eft_info e ON e.cus_eft_info_id = x.cus_eft_info_id;
+CREATE VIEW order_detail_award_nomination_vw AS
+  SELECT n.order_no, n.order_line_no, n.award_nominee_nomination_id,
+    (SELECT lc.last_first_name FROM customer lc WHERE lc.master_customer_id = w.master_customer_id AND lc.sub_customer_id = w.sub_customer_id)::citext AS nominee_last_first_name
+  FROM order_detail_award_nomination n
+  LEFT JOIN awd_nominee_nomination w ON w.award_nominee_nomination_id = n.award_nominee_nomination_id;
+CREATE VIEW order_detail_mtg_attendance_vw AS
+  SELECT d.org_id, d.org_unit_id, d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.product_id,
+    d.product_code, d.parent_product, d.ship_master_customer_id, d.ship_sub_customer_id,
+    p.short_name::citext AS productshortname,
+    (SELECT x.short_name FROM product x WHERE x.org_id = d.org_id AND x.org_unit_id = d.org_unit_id AND x.product_code = d.parent_product AND x.parent_product = d.parent_product)::citext AS parentshortname,
+    c.first_name, c.last_name, c.last_first_name, d.attendance_flag,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.employer_master_customer_id AND lc.sub_customer_id = o.employer_sub_customer_id)::citext AS employer,
+    d.order_date AS orderdate,
+    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::citext AS balancedue,
+    (d.order_no || '/' || d.order_line_no)::citext AS "OrderNumber/LineNo",
+    (d.ship_master_customer_id || '-' || d.ship_sub_customer_id)::citext AS registrantid,
+    COALESCE(o.employer_master_customer_id || '-' || o.employer_sub_customer_id, '')::citext AS employerid,
+    d.transcript_created_flag, d.exam_id::citext AS exam_id, t.program_id, d.course_code, d.exam_code,
+    t.program_title, t.location_name, t.start_date, t.end_date, t.test_code, m.start_date AS mtg_start_date,
+    m.end_date AS mtg_end_date, d.rate_structure, d.rate_code, d.product_type_code, d.grade_code
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  JOIN mtg_product m ON m.product_id = d.product_id JOIN product p ON p.product_id = d.product_id
+  JOIN customer c ON c.master_customer_id = d.ship_master_customer_id AND c.sub_customer_id = d.ship_sub_customer_id
+  LEFT JOIN trn_program t ON t.product_id = d.product_id;
+CREATE VIEW ord_free_shipping_info_vw AS
+  SELECT f.org_id, f.org_unit_id, u.use_free_shipping_flag,
+    u.free_shipping_online_only AS free_shipping_online_only_flag,
+    u.free_shipping_domestic_only AS free_shipping_domestic_only_flag, f.web_line_1_text, f.web_line_2_text,
+    f.web_shipping_detail_url, f.mobile_line_1_text, f.mobile_line_2_text, f.mobile_shipping_detail_url,
+    u.free_shipping_domestic_ship_via_descr, u.free_shipping_foreign_ship_via_descr,
+    NULL::citext AS currency_code, NULL::citext AS currency_symbol, NULL::numeric(18,4) AS currency_precision,
+    f.free_shipping_text_id
+  FROM ord_free_shipping_text f JOIN app_org_unit u ON u.org_id = f.org_id AND u.org_unit_id = f.org_unit_id;
+CREATE VIEW ord_master_async_batch_vw AS
+  SELECT b.org_id, b.org_unit_id, b.batch, b.batch_date, b.post_date, b.cc_settled_flag, b.comments,
+    b.batch_status_code, b.editing_operator, b.editing_user_group
+  FROM far_batch b;
+CREATE VIEW ord_master_async_details_vw AS
+  SELECT m.order_master_async_id, m.batch, m.org_id, m.org_unit_id, m.bill_master_customer_id, m.bill_sub_customer_id,
+    m.ship_master_customer_id, m.ship_sub_customer_id, m.order_date, m.processed_to_production_flag,
+    m.processed_to_production_date, m.check_reference, m.cc_txn_id, m.payor_master_customer_id,
+    m.payor_sub_customer_id, d.product_id, d.description, d.amount, d.received_at_site_flag, d.comments,
+    d.campaign, d.fund, d.appeal, d.fnd_event_id, d.fnd_event_detail_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = m.bill_master_customer_id AND lc.sub_customer_id = m.bill_sub_customer_id)::citext AS bill_customer_name,
+    d.onsite_order_line_no::integer AS onsite_order_line_no, p.product_code, m.order_no, m.order_reject_reason,
+    d.recurring_gift_flag, d.next_recurring_gift_date, m.receipt_type_code, m.processing_status_code,
+    d.market_code, d.list_code, d.key_code, d.recurring_gift_status_code, d.gift_frequency_code
+  FROM order_master_async m JOIN order_detail_async d ON d.order_master_async_id = m.order_master_async_id
+  LEFT JOIN product p ON p.product_id = d.product_id;
+CREATE VIEW cpn_customer_coupon_vw AS
+  SELECT cc.org_id, cc.org_unit_id, cc.coupon_code, o.description, o.effective_begin_date, o.effective_end_date,
+    cc.status_code, o.coupon_type_code, o.product_code, o.expiration_rule_code, o.order_scope_rule_code,
+    cc.master_customer_id, cc.sub_customer_id, o.members_only_flag, cc.expiration_date AS cus_expiration_date,
+    1::bigint AS available_qty
+  FROM cus_coupon cc JOIN ord_coupon o ON o.org_id = cc.org_id AND o.org_unit_id = cc.org_unit_id AND o.coupon_code = cc.coupon_code;
+CREATE VIEW cpn_ord_coupon_vw AS
+  SELECT o.org_id, o.org_unit_id, o.coupon_code, o.description, NULL::citext AS status_description, o.status_date,
+    NULL::citext AS coupon_type_description, o.members_only_flag, o.effective_begin_date, o.effective_end_date,
+    NULL::citext AS expiration_rule_description, o.expiration_number, o.cus_expiration_date,
+    NULL::citext AS coupon_scope_rule_description, o.subsystem, o.parent_product, o.product_code,
+    NULL::citext AS value_rule_description, o.value_pct, o.value_amount,
+    NULL::citext AS order_scope_rule_description, o.discount_account, o.combine_with_discounts_flag,
+    o.instructions, o.status_code, o.coupon_type_code, o.expiration_rule_code, o.coupon_scope_rule_code,
+    o.product_type, o.value_rule_code, o.order_scope_rule_code
+  FROM ord_coupon o;
+
+-- Products: the product with its inventory, web details and star ratings (only those not flagged inappropriate).
+CREATE VIEW product_chooser_vw AS
+  SELECT p.product_id, p.org_id, p.org_unit_id, p.parent_product, p.product_code, p.short_name, p.long_name,
+    p.master_product_flag, p.package_discount_pct, p.product_status_date, p.quantity_per_unit,
+    p.available_to_orders_flag, p.available_date, p.expiration_date, p.renewable_flag, p.returnable_flag,
+    p.standing_order_backiss_flag, p.last_sold_date, p.cum_sold_qty, p.ytd_sold_qty,
+    (SELECT sum(x.available_qty) FROM inv_product_detail x WHERE x.product_id = p.product_id)::bigint AS available_qty,
+    p.description_text_id, p.campaign_exclusive_flag, p.fund_exclusive_flag, p.appeal_exclusive_flag,
+    p.valid_flag, p.addoper, p.adddate, p.modoper, p.moddate, p.concurrency_id, p.course_code, p.exam_code,
+    p.create_transaction_flag, p.members_only_flag, p.direct_price_update_flag, p.eligible_for_commission_flag,
+    p.segment_qualifier1, p.segment_qualifier2, p.segment_control_flag, p.segment_descr, p.zeroprice_flag,
+    p.product_sub_line, p.eligible_for_agency_commission_flag, p.product_mgr_email,
+    p.has_assigned_sales_rep_flag, p.donation_flag, p.exclude_from_discount_flag, p.one_price_only_flag,
+    p.primary_search_group, p.subsystem, p.product_type_code, p.pricing_method_code, p.product_class_code,
+    p.product_status_code, p.unit_of_measure_code, p.appeal, p.campaign, p.fund, p.package_selection_type_code,
+    p.segment_rule_code, p.currency_lock_code
+  FROM product p;
+CREATE VIEW product_star_rating_appropriate_vw AS
+  SELECT r.product_star_rating_id, r.product_id, r.star_rating::integer AS star_rating,
+    r.reviewer_last_first_name AS reviewer_name, r.review_date, r.comments, r.rating_title
+  FROM product_star_rating r WHERE COALESCE(r.inappropriate_flag, 'N') <> 'Y';
+CREATE VIEW product_star_rating_appropriate_summary_vw AS
+  SELECT r.product_id, count(*)::integer AS total_reviews, avg(r.star_rating)::numeric(18,4) AS average_stars
+  FROM product_star_rating r WHERE COALESCE(r.inappropriate_flag, 'N') <> 'Y' GROUP BY r.product_id;
+CREATE VIEW product_star_rating_summary_vw AS
+  SELECT p.org_id, p.org_unit_id, p.product_id, p.product_code, p.parent_product, p.subsystem, p.short_name,
+    p.available_to_orders_flag, p.available_to_orders_flag AS active_flag, w.ecommerce_flag,
+    w.ecommerce_begin_date, w.ecommerce_end_date,
+    (SELECT count(*) FROM product_star_rating x WHERE x.product_id = p.product_id AND COALESCE(x.inappropriate_flag, 'N') <> 'Y')::integer AS total_reviews,
+    (SELECT avg(x.star_rating) FROM product_star_rating x WHERE x.product_id = p.product_id AND COALESCE(x.inappropriate_flag, 'N') <> 'Y')::numeric(18,4) AS average_stars,
+    p.product_status_code
+  FROM product p LEFT JOIN web_product_info w ON w.product_id = p.product_id;
+CREATE VIEW product_review_advertiser_vw AS
+  SELECT d.product_id, d.product_code, p.short_name, p.master_product_flag, d.order_no,
+    d.order_line_no::numeric(18,4) AS order_line_no, d.order_date,
+    (d.order_no || '/' || d.order_line_no)::citext AS order_no_line_no, d.invoice_no, d.order_qty,
+    d.base_total_amount, c.master_customer_id, c.sub_customer_id, c.last_first_name, c.label_name,
+    (d.base_total_amount - (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no))::numeric(18,4) AS total_paid,
+    (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS balance,
+    v.linked_product_id::bigint AS adv_product_id, d.adv_media AS media_code, c.search_name, d.line_status_code
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no JOIN product p ON p.product_id = d.product_id
+  JOIN customer c ON c.master_customer_id = o.bill_master_customer_id AND c.sub_customer_id = o.bill_sub_customer_id
+  JOIN order_adv_detail v ON v.order_no = d.order_no AND v.order_line_no = d.order_line_no;
+
+-- Accounting: receipts (far_receipt) and the AR transactions (far_txn) that apply them to order lines, refund vouchers.
+CREATE VIEW far_receipt_vw AS
+  SELECT r.receipt_no, r.org_id, r.org_unit_id, r.batch, r.currency_code, r.application, r.master_customer_id,
+    r.sub_customer_id, r.bill_master_customer_id, r.bill_sub_customer_id, r.receipt_date, r.receipt_status_date,
+    r.posted_flag, r.base_amount, r.actual_amount, r.xrate, r.xrate_date, r.receipt_reference, r.po_reference,
+    r.check_reference, r.cc_reference, r.cc_expiration_date, r.cc_name, r.cc_address_1, r.cc_city, r.cc_state,
+    r.cc_postal_code, r.cc_country_code, r.cc_authorization, r.cc_manual_auth_flag, r.cc_reject_reason,
+    r.cc_batch, r.cc_issuer_no::numeric(18,4) AS cc_issuer_no, r.cc_start_date, r.cc_settlement_no, r.cc_txn_id,
+    r.comments, r.addoper, r.adddate, r.modoper, r.moddate, r.concurrency_id, r.deferred_cc_auth_exp_date,
+    r.credit_card_flag, r.base_deferred_amount, r.actual_deferred_amount, r.base_deposit_amount,
+    r.actual_deposit_amount, NULL::bigint AS nacha_trace_no, r.partial_cc_acct_no,
+    r.cc_reference AS original_cc_reference, left(r.cc_reference, 4)::citext AS cc_reference_start_digits,
+    right(r.cc_reference, 4)::citext AS cc_reference_end_digits, b.cc_settled_flag, r.receipt_type_code,
+    r.receipt_status_code
+  FROM far_receipt r LEFT JOIN far_batch b ON b.org_id = r.org_id AND b.org_unit_id = r.org_unit_id AND b.batch = r.batch;
+CREATE VIEW far_batch_receipt_vw AS
+  SELECT r.batch, r.receipt_no, r.base_amount, r.master_customer_id, r.sub_customer_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = r.master_customer_id AND lc.sub_customer_id = r.sub_customer_id)::citext AS label_name,
+    r.currency_code, r.xrate, r.actual_amount, r.check_reference, r.cc_reference, r.org_id, r.org_unit_id,
+    r.receipt_type_code, r.receipt_status_code
+  FROM far_receipt r;
+CREATE VIEW far_receipt_info_vw AS
+  SELECT r.receipt_no, r.org_id, r.org_unit_id, r.batch, r.base_amount, r.currency_code, r.actual_amount,
+    r.master_customer_id, r.sub_customer_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = r.master_customer_id AND lc.sub_customer_id = r.sub_customer_id)::citext AS payor_label_name,
+    (SELECT lc.search_name FROM customer lc WHERE lc.master_customer_id = r.master_customer_id AND lc.sub_customer_id = r.sub_customer_id)::citext AS payor_search_name,
+    r.bill_master_customer_id, r.bill_sub_customer_id, t.order_no,
+    t.order_line_no::numeric(18,4) AS order_line_no, d.base_total_amount::citext AS order_base_amount,
+    o.bill_master_customer_id::citext AS order_bill_mast_cust,
+    o.bill_sub_customer_id::citext AS order_bill_sub_cust,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS order_bill_label_name,
+    (SELECT lc.search_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS order_bill_search_name,
+    d.ship_master_customer_id::citext AS order_ship_mast_cust,
+    d.ship_sub_customer_id::citext AS order_ship_sub_cust, r.receipt_status_date, r.application, r.posted_flag,
+    r.receipt_reference, r.po_reference, r.check_reference, r.cc_reference, r.cc_expiration_date, r.cc_name,
+    r.cc_city, r.cc_state, r.cc_postal_code, r.cc_country_code, r.cc_authorization, r.cc_manual_auth_flag,
+    r.cc_issuer_no::numeric(18,4) AS cc_issuer_no, r.cc_start_date, r.cc_settlement_no,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS order_ship_label_name,
+    r.receipt_date, r.xrate, r.xrate_date, t.payment_amount, r.cc_address_1, r.receipt_type_code,
+    r.receipt_status_code
+  FROM far_receipt r JOIN far_txn t ON t.receipt_no = r.receipt_no
+  LEFT JOIN order_detail d ON d.order_no = t.order_no AND d.order_line_no = t.order_line_no
+  LEFT JOIN order_master o ON o.order_no = t.order_no;
+CREATE VIEW far_batch_receipt_order_vw AS
+  SELECT t.org_id, t.org_unit_id, t.receipt_no, t.batch, t.order_no, t.order_line_no::numeric(18,4) AS order_line_no,
+    t.base_amount, t.invoice_no, t.invoice_date, d.product_code, p.short_name, t.bill_master_customer_id,
+    t.bill_sub_customer_id, t.ship_master_customer_id, t.ship_sub_customer_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = t.bill_master_customer_id AND lc.sub_customer_id = t.bill_sub_customer_id)::citext AS bill_label_name,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = t.ship_master_customer_id AND lc.sub_customer_id = t.ship_sub_customer_id)::citext AS ship_label_name,
+    t.actual_amount
+  FROM far_txn t JOIN order_detail d ON d.order_no = t.order_no AND d.order_line_no = t.order_line_no
+  JOIN product p ON p.product_id = d.product_id
+  WHERE t.receipt_no IS NOT NULL;
+CREATE VIEW far_orderline_summary_vw AS
+  SELECT t.receipt_no, t.order_no, t.order_line_no::numeric(18,4) AS order_line_no, t.invoice_no, t.base_amount,
+    d.order_date, t.bill_master_customer_id, t.bill_sub_customer_id, t.ship_master_customer_id,
+    t.ship_sub_customer_id, p.short_name, t.invoice_date, d.base_total_amount, t.adddate, t.addoper, t.moddate,
+    t.modoper, t.txn_date, t.actual_amount, t.actual_currency_code
+  FROM far_txn t JOIN order_detail d ON d.order_no = t.order_no AND d.order_line_no = t.order_line_no
+  JOIN product p ON p.product_id = d.product_id
+  WHERE t.receipt_no IS NOT NULL;
+CREATE VIEW far_unapplied_receipt_vw AS
+  SELECT t.far_txn_no, t.txn_date, t.order_no, t.receipt_no, t.base_amount, t.actual_amount, t.actual_currency_code,
+    t.xrate, (-t.actual_amount)::citext AS available_for_transfer, t.batch,
+    (r.master_customer_id || '-' || r.sub_customer_id)::citext AS payor_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = r.master_customer_id AND lc.sub_customer_id = r.sub_customer_id)::citext AS label_name,
+    r.credit_card_flag, r.receipt_status_code, t.bill_master_customer_id, t.bill_sub_customer_id,
+    t.ship_master_customer_id, t.ship_sub_customer_id, r.master_customer_id AS receipt_master_customer_id,
+    r.sub_customer_id AS receipt_sub_customer_id, t.org_id, t.org_unit_id,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = r.master_customer_id AND lc.sub_customer_id = r.sub_customer_id) AS receipt_label_name
+  FROM far_txn t JOIN far_receipt r ON r.receipt_no = t.receipt_no
+  WHERE COALESCE(t.order_no, '') = '';
+CREATE VIEW far_refund_info_vw AS
+  SELECT v.txn_date, v.voucher_no, v.refund_amount,
+    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = v.master_customer_id AND lc.sub_customer_id = v.sub_customer_id)::citext AS voucher_label_name,
+    v.comments, v.master_customer_id AS voucher_master_customer_id,
+    v.sub_customer_id::citext AS voucher_sub_customer_id, v.check_date, v.check_no, v.credit_card_flag,
+    v.cc_authorization, v.adddate, v.addoper, v.moddate, v.modoper, t.bill_master_customer_id,
+    t.bill_sub_customer_id, t.ship_master_customer_id, t.ship_sub_customer_id, t.order_no, t.invoice_no,
+    r.master_customer_id::citext AS receipt_master_customer_id,
+    r.sub_customer_id::citext AS receipt_sub_customer_id, v.voucher_status_code, v.actual_refund_amount,
+    v.paypal_flag, v.org_id, v.org_unit_id, t.subsystem
+  FROM far_voucher v JOIN far_txn t ON t.voucher_no = v.voucher_no
+  LEFT JOIN far_receipt r ON r.receipt_no = t.receipt_no;
+
+-- Credit cards: the payment requests and answers.
+CREATE VIEW ccp_req_ans_vw AS
+  SELECT q.ccp_req_ans_id, q.org_id, q.org_unit_id, q.requester, q.master_customer_id, q.sub_customer_id, q.address_1,
+    q.postal_code, q.batch, q.receipt_no, q.voucher_no, q.cc_acct_no, q.cc_exp_date, q.currency_code,
+    q.actual_amount, q.base_amount, q.merchant_id, q.application, q.comments, q.req_timestamp, q.ans_timestamp,
+    q.req_status_date, q.log_message, q.reject_reason, q.cc_authorization, q.auth_reference, q.settlement_no,
+    q.icv_file_moved_flag, q.pcc_txn_id, q.item_number, q.original_receipt_no, q.addoper, q.adddate, q.modoper,
+    q.moddate, q.concurrency_id, q.deferred_cc_auth_exp_date, q.approved_flag, q.original_auth_reference,
+    q.req_type_code, q.req_status_code, q.cc_name, q.city, q.state, q.country_code, q.country_descr,
+    q.first_name, q.last_name, q.home_phone, q.email_address, q.customer_ip_address, q.partial_cc_acct_no,
+    q.cc_issuer_no, q.payment_handler, q.cc_start_date, q.avs_result, q.cvv_result, q.error_code,
+    q.request_token, q.original_request_token, q.original_req_type_code, q.processor_response_code,
+    q.processor_response_message, q.response_code, q.response_message, q.zip_result, q.credit_card_billing_descr,
+    q.credit_card_phone_billing_descr, q.credit_card_url_billing_descr, q.credit_card_city_billing_descr,
+    q.original_actual_amount, q.card_type_code, q.new_cc_acct_no, q.new_cc_exp_date, q.new_request_token,
+    q.new_card_type_code, q.prepaid_card_flag, q.affluence_indicator_code, q.cardholder_type_code,
+    q.source_country_code,
+    CASE WHEN r.receipt_no IS NULL THEN 'N' ELSE 'Y' END::citext AS has_matching_receipt_flag,
+    left(q.cc_acct_no, 4)::citext AS cc_reference_start_digits,
+    right(q.cc_acct_no, 4)::citext AS cc_reference_end_digits, q.paypal_payor_id, q.paypal_token,
+    q.paypal_transaction_id, q.cc_acct_no AS original_cc_acct_no, r.receipt_type_code
+  FROM ccp_req_ans q LEFT JOIN far_receipt r ON r.receipt_no = q.receipt_no;
+
+-- General ledger: account pairs and cash accounts with their accounts' descriptions (fgl_account_master).
+CREATE VIEW fgl_cash_account_vw AS
+  SELECT a.org_id, a.org_unit_id, a.debit_account, g.description AS debit_account_descr, a.default_flag,
+    a.default_for_web_flag, a.merchant_id, a.company_number AS debit_company_number, g.active_flag,
+    a.receipt_type_code
+  FROM fgl_cash_account a LEFT JOIN fgl_account_master g ON g.org_id = a.org_id AND g.account = a.debit_account;
+CREATE VIEW fgl_revenue_account_vw AS
+  SELECT a.org_id, a.org_unit_id, a.subsystem, a.revenue_account, r.description::citext AS rev_account_descr,
+    a.revenue_company_account AS rev_company_number, a.deferred_account,
+    f.description::citext AS def_account_descr, a.deferred_company_account AS def_company_number, a.active_flag
+  FROM fgl_revenue_account_pair a
+  LEFT JOIN fgl_account_master r ON r.org_id = a.org_id AND r.account = a.revenue_account
+  LEFT JOIN fgl_account_master f ON f.org_id = a.org_id AND f.account = a.deferred_account;
+CREATE VIEW fgl_ar_ppl_account_vw AS
+  SELECT a.org_id, a.org_unit_id, a.subsystem, a.ar_account, r.description::citext AS ar_account_descr,
+    r.company_number::citext AS ar_company_number,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = 'FGL' AND ac.type = 'ACCOUNT_CLASS' AND ac.code = r.account_class_code)::citext AS ar_account_class_descr,
+    a.ppl_account, p.description::citext AS ppl_account_descr, p.company_number::citext AS ppl_company_number,
+    p.account_class_code::citext AS ppl_account_class,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = 'FGL' AND ac.type = 'ACCOUNT_CLASS' AND ac.code = p.account_class_code)::citext AS ppl_account_class_descr,
+    a.purpose, r.active_flag::citext AS active_flag, r.account_class_code::citext AS account_class_code
+  FROM fgl_ar_account_pair a
+  LEFT JOIN fgl_account_master r ON r.org_id = a.org_id AND r.account = a.ar_account
+  LEFT JOIN fgl_account_master p ON p.org_id = a.org_id AND p.account = a.ppl_account;
+
+-- Lockbox: the holding files with their details counted by status (E error, P posted, V validated).
+CREATE VIEW lck_holding_master_info_vw AS
+  SELECT CASE WHEN h.posted_flag = 'Y' THEN 'P' WHEN s.error_count > 0 THEN 'E' ELSE 'U' END::citext AS status,
+    s.error_count::bigint AS error_count, s.error_amount::numeric(18,4) AS error_amount,
+    s.posted_count::bigint AS posted_count, s.posted_amount::numeric(18,4) AS posted_amount,
+    s.unposted_count::bigint AS unposted_count, s.unposted_amount::numeric(18,4) AS unposted_amount,
+    s.validated_count::bigint AS validated_count, s.validated_amount::numeric(18,4) AS validated_amount,
+    h.org_id, h.org_unit_id, h.batch, h.file_id, h.file_name, h.calculated_count, h.base_calculated_amount,
+    h.actual_calculated_amount, h.posted_flag, h.addoper, h.adddate, h.modoper, h.moddate, h.concurrency_id,
+    h.donation_parent_product, h.donation_product_code, b.batch_date, b.post_date,
+    CASE WHEN b.batch_status_code = 'P' THEN 'Y' ELSE 'N' END::citext AS posted_batch_flag, h.donation_rate_code,
+    h.donation_rate_structure
+  FROM lck_holding_master h LEFT JOIN far_batch b ON b.org_id = h.org_id AND b.org_unit_id = h.org_unit_id AND b.batch = h.batch
+  LEFT JOIN (SELECT org_id, org_unit_id, batch, file_id, max(post_date) AS post_date,
+      count(*) FILTER (WHERE status_code = 'E') AS error_count, sum(base_amount) FILTER (WHERE status_code = 'E') AS error_amount,
+      count(*) FILTER (WHERE status_code = 'P') AS posted_count, sum(base_amount) FILTER (WHERE status_code = 'P') AS posted_amount,
+      count(*) FILTER (WHERE status_code IS DISTINCT FROM 'P') AS unposted_count, sum(base_amount) FILTER (WHERE status_code IS DISTINCT FROM 'P') AS unposted_amount,
+      count(*) FILTER (WHERE status_code = 'V') AS validated_count, sum(base_amount) FILTER (WHERE status_code = 'V') AS validated_amount
+    FROM lck_holding_detail GROUP BY org_id, org_unit_id, batch, file_id) s ON s.org_id = h.org_id AND s.org_unit_id = h.org_unit_id AND s.batch = h.batch AND s.file_id = h.file_id;
+CREATE VIEW lck_file_list_vw AS
+  SELECT h.org_id, h.org_unit_id, h.file_id
+  FROM lck_holding_master h GROUP BY h.org_id, h.org_unit_id, h.file_id;
+
+-- Facilities: a facility customer (cus_facility) with its primary address and contact.
+CREATE VIEW facility_vw AS
+  SELECT f.facility_mast_cust, f.facility_sub_cust, fc.label_name::citext AS label_name, a.address_1, a.city, a.state,
+    a.postal_code, f.contact_mast_cust, f.contact_sub_cust, cc.label_name::citext AS contact_name, f.active_flag,
+    f.internal_scheduling_flag, cc.search_name::citext AS contact_search_name,
+    fc.search_name::citext AS search_name
+  FROM cus_facility f
+  JOIN customer fc ON fc.master_customer_id = f.facility_mast_cust AND fc.sub_customer_id = f.facility_sub_cust
+  JOIN customer cc ON cc.master_customer_id = f.contact_mast_cust AND cc.sub_customer_id = f.contact_sub_cust
+  JOIN cus_address_detail d ON d.master_customer_id = fc.master_customer_id AND d.sub_customer_id = fc.sub_customer_id AND d.priority_seq = 0
+  JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+CREATE VIEW mtg_room_schedule_search_vw AS
+  SELECT s.mtg_room_schedule_master_id, s.ship_master_customer_id, s.ship_sub_customer_id,
+    c.label_name::citext AS customer_name, c.last_first_name::citext AS customer_last_first_name,
+    s.primary_contact, s.start_date AS start_datetime, s.start_date AS reservation_start_date,
+    s.end_date AS end_datetime, s.end_date AS reservation_end_date, s.facility_mast_cust, s.facility_sub_cust,
+    f.label_name::citext AS facility_name, f.last_first_name::citext AS facility_last_first_name,
+    s.facility_room_id, r.description::citext AS room_name, s.room_reservation_status_code, s.order_no,
+    s.order_line_no::numeric(18,4) AS order_line_no, d.line_status_code
+  FROM mtg_room_schedule_master s
+  LEFT JOIN customer c ON c.master_customer_id = s.ship_master_customer_id AND c.sub_customer_id = s.ship_sub_customer_id
+  LEFT JOIN customer f ON f.master_customer_id = s.facility_mast_cust AND f.sub_customer_id = s.facility_sub_cust
+  LEFT JOIN mtg_facility_room r ON r.facility_mast_cust = s.facility_mast_cust AND r.facility_sub_cust = s.facility_sub_cust AND r.facility_room_id = s.facility_room_id
+  LEFT JOIN order_detail d ON d.order_no = s.order_no AND d.order_line_no = s.order_line_no;
+
+-- Meetings and membership: the product with its meeting or membership part.
+CREATE VIEW mtg_product_vw AS
+  SELECT p.product_id, p.org_id, p.org_unit_id, p.parent_product, p.product_code, p.subsystem, p.short_name,
+    p.long_name, p.master_product_flag, p.package_discount_pct, p.product_status_date,
+    p.quantity_per_unit::numeric(18,4) AS quantity_per_unit, p.available_to_orders_flag, p.available_date,
+    p.expiration_date, p.renewable_flag, p.returnable_flag, p.standing_order_backiss_flag, p.last_sold_date,
+    p.cum_sold_qty, p.ytd_sold_qty, p.description_text_id, p.fund, p.campaign, p.appeal,
+    p.campaign_exclusive_flag, p.fund_exclusive_flag, p.appeal_exclusive_flag, p.product_url, m.start_date,
+    m.end_date, m.tolerance_before::numeric(18,4) AS tolerance_before,
+    m.tolerance_after::numeric(18,4) AS tolerance_after, m.last_registration_date, m.last_refund_date,
+    m.capacity::numeric(18,4) AS capacity, m.registrations::numeric(18,4) AS registrations, m.fill_date,
+    m.wait_list_capacity::numeric(18,4) AS wait_list_capacity,
+    m.wait_list_registrations::numeric(18,4) AS wait_list_registrations,
+    m.max_tickets::numeric(18,4) AS max_tickets, m.coordinator, m.committee, m.multi_day_id, m.repeated_event_id,
+    m.allow_session_conflict_flag, m.enforce_master_block_flag, m.enforce_inventory_flag, m.facility_mast_cust,
+    m.facility_sub_cust, m.session_track_code AS tracks,
+    date_trunc('day', m.start_date)::citext AS start_date_part, p.valid_flag, p.product_type_code,
+    p.pricing_method_code, p.product_class_code, p.product_status_code, p.unit_of_measure_code, p.course_code,
+    p.exam_code, m.session_track_code
+  FROM product p JOIN mtg_product m ON m.product_id = p.product_id;
+CREATE VIEW mbr_product_vw AS
+  SELECT p.product_id::citext AS product_id, p.org_id, p.org_unit_id, p.parent_product, p.product_code, p.subsystem,
+    p.short_name, p.long_name, p.master_product_flag, p.package_discount_pct::citext AS package_discount_pct,
+    p.product_status_date, p.available_date, p.expiration_date,
+    p.quantity_per_unit::numeric(18,4) AS quantity_per_unit, p.available_to_orders_flag, p.renewable_flag,
+    p.returnable_flag, p.standing_order_backiss_flag, p.last_sold_date, p.cum_sold_qty::citext AS cum_sold_qty,
+    p.ytd_sold_qty::citext AS ytd_sold_qty, p.description_text_id::citext AS description_text_id, p.product_url,
+    b.level1, b.level2, b.level3, b.descr, b.subgroup_mast_cust,
+    b.subgroup_sub_cust::citext AS subgroup_sub_cust, b.recalculate_renewal_flag, b.renew_all_components_flag,
+    p.product_type_code, p.pricing_method_code, p.product_class_code, p.product_status_code,
+    p.unit_of_measure_code, b.member_group, b.default_end_mask
+  FROM product p JOIN mbr_product b ON b.product_id = p.product_id;
+CREATE VIEW mbr_membership_info_vw AS
+  SELECT d.ship_master_customer_id, d.ship_sub_customer_id, d.order_no,
+    d.order_line_no::numeric(18,4) AS order_line_no, d.order_date, d.batch, d.initial_begin_date,
+    d.cycle_begin_date, d.cycle_end_date, d.grace_date, d.renewal_date_this_order, d.renewal_date_next_order,
+    d.renewal_date_next_order AS renewal_date, d.invoice_no, d.invoice_date, d.due_date, d.org_id, d.org_unit_id,
+    'Y'::citext AS primary_member_group_flag,
+    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = 'MBR' AND ac.type = 'MEMBER_GROUP' AND ac.code = b.member_group)::citext AS mbr_group_descr,
+    d.subsystem, 'Y'::citext AS primary_level1_flag, 'Y'::citext AS active_level1_flag, b.level1,
+    b.descr AS level1_descr, b.level2, b.level3, b.subgroup_mast_cust, b.subgroup_sub_cust, d.fulfill_date,
+    d.line_status_date, d.original_order_no, d.original_order_line_no::numeric(18,4) AS original_order_line_no,
+    d.package_flag, d.package_product_id, d.pricing_currency_code, d.price_begin_date, d.product_code,
+    d.parent_product, d.product_id, p.short_name AS product_short_name, p.long_name AS product_long_name,
+    p.master_product_flag, p.package_discount_pct, p.product_status_date, d.currency_code, b.member_group,
+    (SELECT lc.record_type FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS record_type_code,
+    d.fulfill_status_code, d.line_status_code, d.line_status_reason_code, d.line_type_code, d.rate_structure,
+    d.rate_code, d.market_code, d.list_code, d.key_code, d.product_type_code, p.pricing_method_code,
+    p.product_class_code, p.product_status_code
+  FROM order_detail d JOIN mbr_product b ON b.product_id = d.product_id JOIN product p ON p.product_id = d.product_id
+  JOIN order_master o ON o.order_no = d.order_no;
+
+-- Subscriptions: audit rows of subscription lines and their subscribers, ad pages per issue.
+CREATE VIEW sub_audit_vw AS
+  SELECT c.master_customer_id, c.sub_customer_id, d.product_code AS publication, NULL::citext AS audited_issue_number,
+    NULL::timestamp AS audited_issue_date, c.record_type AS customer_type, c.label_name AS customer_name,
+    c.primary_job_title AS job_title, a.address_1, a.address_2, a.address_3, a.address_4, a.city, a.state,
+    a.postal_code AS zip, a.country_code AS country, d.order_no, d.cycle_begin_date AS order_start_issue_date,
+    d.cycle_end_date AS order_end_issue_date, d.order_line_no::numeric(18,4) AS order_line_no,
+    date_part('month', age(d.cycle_end_date, d.cycle_begin_date))::numeric(18,4) AS subscription_length,
+    d.start_issue::citext AS order_start_issue_number, d.end_issue::citext AS order_end_issue_number,
+    (d.end_issue - d.start_issue + 1)::citext AS no_of_issues, d.order_qty::citext AS copies,
+    d.base_total_amount::citext AS order_price, NULL::citext AS qualification_status,
+    q.qualification_source_code::citext AS qualification_type,
+    q.qualification_date::timestamp AS qualification_date, q.qualification_method_code::citext AS subqualmeth,
+    q.industry_code::citext AS subindustry, q.job_function_code::citext AS subjobfun,
+    q.job_title_code::citext AS sunjobtitle, q.sic_code::citext AS subsiccode,
+    q.company_size_code::citext AS subcompsize,
+    CASE WHEN d.base_total_amount > 0 THEN 'Y' ELSE 'N' END::citext AS paid_flag,
+    NULL::timestamp AS process_date, a.address_status_code AS address_analysis_code
+  FROM order_detail d JOIN customer c ON c.master_customer_id = d.ship_master_customer_id AND c.sub_customer_id = d.ship_sub_customer_id
+  LEFT JOIN cus_address a ON a.cus_address_id = d.ship_address_id
+  LEFT JOIN sub_qual_master q ON q.master_customer_id = d.ship_master_customer_id AND q.sub_customer_id = d.ship_sub_customer_id AND q.product_id = d.product_id
+  WHERE d.subsystem = 'SUB';
+CREATE VIEW sub_issue_adv_ad_pages_vw AS
+  SELECT v.org_id, v.org_unit_id, v.linked_product_id AS product_id, v.issue_seq, v.supplement_seq,
+    COALESCE(sum(CASE WHEN v.ad_type_code = 'CLASSIFIED' THEN v.ad_size_pct END), 0)::numeric(18,4) AS classified_ad_pages,
+    COALESCE(sum(CASE WHEN v.ad_type_code = 'CLASSIFIED' THEN NULL ELSE v.ad_size_pct END), 0)::numeric(18,4) AS display_ad_pages,
+    d.adv_media::citext AS media_code
+  FROM order_adv_detail v JOIN order_detail d ON d.order_no = v.order_no AND d.order_line_no = v.order_line_no
+  GROUP BY v.org_id, v.org_unit_id, v.linked_product_id, v.issue_seq, v.supplement_seq, d.adv_media;

@@ -64,5 +64,28 @@ Namespace Areas
       Assert.Equal("ada@example.org", Assert.Single(saved.Communications.Cast(Of ICustomerCommunication)()).FormattedPhoneAddress)
       Assert.Equal({"FAMILY", "FORMAL", "INFORMAL"}, saved.Salutations.Cast(Of ICustomerSalutation)().Select(Function(s) s.SalutationTypeCode.Code).OrderBy(Function(c) c))
     End Sub
+
+    ''' <summary>
+    ''' Each new customer with an address shows in the primary-info view (a view over the customer
+    ''' and its primary address), with its own name and address.
+    ''' </summary>
+    <Fact>
+    Public Sub NewCustomersShowInThePrimaryInfoViewWithTheirAddresses()
+      Dim customers As ICustomers = GetCustomers()
+      Dim ada As ICustomer = AddIndividual(customers, Nothing)
+      Dim bob As ICustomer = AddIndividual(customers, Nothing)
+      bob.FirstName = "Bob"
+      bob.PrimaryAddress.Address.City = "Shelbyville"
+      AssertSaved(customers)
+
+      For Each customer As ICustomer In {ada, bob}
+        Dim views As ICustomerPrimaryInfoViewList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerPrimaryInfoViewList"), ICustomerPrimaryInfoViewList)
+        views.Filter.Add("MasterCustomerId", customer.MasterCustomerId)
+        views.Fill()
+        Dim view As ICustomerPrimaryInfoView = Assert.Single(views.Cast(Of ICustomerPrimaryInfoView)())
+        Assert.Equal(customer.LabelName, view.CustomerLabelName)
+        Assert.Equal(customer.PrimaryAddress.Address.City, view.City)
+      Next
+    End Sub
   End Class
 End Namespace

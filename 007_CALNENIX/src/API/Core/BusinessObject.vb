@@ -121,8 +121,9 @@ Namespace API.Core
 
 					' If a row with the same key values is already in the table, that row is
 					' overwritten rather than a second one being added. Going through a clone lets
-					' ImportRow run against a table with no key clash.
-					If Container.Table.Rows.Find(Me.GetPrimaryKeyValues(Row)) IsNot Nothing Then
+					' ImportRow run against a table with no key clash. A schema without key columns
+					' (some view schemas) has nothing to match on, so its row is always added.
+					If Container.Table.PrimaryKey.Length > 0 AndAlso Container.Table.Rows.Find(Me.GetPrimaryKeyValues(Row)) IsNot Nothing Then
 						Dim oTemp As DataTable = Container.Table.Clone()
 						oTemp.ImportRow(Row)
 						' LoadOption.OverwriteChanges replaces both the current and the original
