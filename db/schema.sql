@@ -17964,7 +17964,7 @@ CREATE VIEW systypes AS
 -- Setup, security and the program areas.
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
--- Customers: the customer and its address (cus_address_detail joins a customer to a cus_address), household members' records, relationships, coupons, credit cards and bank accounts.
+-- Customers: the customer, its addresses (cus_address_detail to cus_address), household, coupons and cards.
 CREATE VIEW cus_formatted_address_vw AS
   SELECT a.master_customer_id AS adr_owner_mast_cust, a.sub_customer_id::citext AS adr_owner_sub_cust,
     d.cus_address_id, d.company_name, d.attention_line, d.personal_line, d.job_title, d.mail_stop, a.address_1,
@@ -18015,6 +18015,8 @@ CREATE VIEW cus_formatted_address_vw AS
     c.primary_fax_location_code, c.primary_email_location_code, c.preferred_comm_method_code
   FROM cus_address_detail d JOIN cus_address a ON a.cus_address_id = d.cus_address_id
   JOIN customer c ON c.master_customer_id = d.master_customer_id AND c.sub_customer_id = d.sub_customer_id;
+-- A customer of no organization (org_id NULL) shows in every organization unit, here, in customer_dup_vw
+-- and in the credit card views.
 CREATE VIEW cus_primary_info_vw AS
   SELECT c.master_customer_id, c.sub_customer_id,
     (c.master_customer_id || '-' || c.sub_customer_id)::citext AS cusmastsubid, c.record_type,
@@ -18159,44 +18161,37 @@ CREATE VIEW cus_hh_member_relationship_vw AS
     m.sub_customer_id::citext AS sub_customer_id, c.last_first_name,
     x.cus_relationship_id::citext AS cus_relationship_id,
     (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = 'CUS' AND ac.type = 'RELATIONSHIP_TYPE' AND ac.code = x.relationship_type)::citext AS relationship_type_descr,
-    k.relationship_code_descr::citext AS relationship_code_descr,
-    k.reciprocal_code_descr::citext AS reciprocal_code_descr, x.related_name, x.begin_date, x.end_date,
-    x.active_flag, x.relationship_code, x.reciprocal_code, x.relationship_type
+    k.relationship_code_descr, k.reciprocal_code_descr, x.related_name, x.begin_date, x.end_date, x.active_flag,
+    x.relationship_code, x.reciprocal_code, x.relationship_type
   FROM cus_hh_member m JOIN customer c ON c.master_customer_id = m.master_customer_id AND c.sub_customer_id = m.sub_customer_id
   JOIN cus_relationship x ON x.master_customer_id = m.master_customer_id AND x.sub_customer_id = m.sub_customer_id
   JOIN cus_relationship_code k ON k.relationship_type = x.relationship_type AND k.relationship_code = x.relationship_code;
 CREATE VIEW cus_employee_search_by_company_vw AS
-  SELECT er.master_customer_id::citext AS employer_master_customer_id,
-    er.sub_customer_id::integer AS employer_sub_customer_id, er.search_name::citext AS employer_search_name,
-    er.label_name::citext AS employer_label_name, er.name_prefix::citext AS employer_name_prefix,
-    er.first_name::citext AS employer_first_name, er.middle_name::citext AS employer_middle_name,
-    er.last_name::citext AS employer_last_name, er.name_suffix::citext AS employer_name_suffix,
-    er.name_credentials::citext AS employer_name_credentials, er.nickname::citext AS employer_nickname,
-    er.formal_salutation::citext AS employer_formal_salutation,
-    er.informal_salutation::citext AS employer_informal_salutation,
-    er.customer_status_date::timestamp AS employer_customer_status_date,
-    er.record_type::citext AS employer_record_type, er.primary_phone::citext AS employer_primary_phone,
-    er.primary_url::citext AS employer_primary_url, a.city::citext AS employer_city,
-    a.state::citext AS employer_state, a.postal_code::citext AS employer_postal_code,
-    a.country_code::citext AS employer_country_code, e.master_customer_id::citext AS employee_master_customer_id,
-    e.sub_customer_id::integer AS employee_sub_customer_id, e.search_name::citext AS employee_search_name,
-    e.label_name::citext AS employee_label_name, e.name_prefix::citext AS employee_name_prefix,
-    e.first_name::citext AS employee_first_name, e.middle_name::citext AS employee_middle_name,
-    e.last_name::citext AS employee_last_name, e.name_suffix::citext AS employee_name_suffix,
-    e.name_credentials::citext AS employee_name_credentials, e.nickname::citext AS employee_nickname,
-    e.formal_salutation::citext AS employee_formal_salutation,
-    e.informal_salutation::citext AS employee_informal_salutation,
-    e.primary_job_title::citext AS employee_primary_job_title,
-    e.customer_status_date::timestamp AS employee_customer_status_date,
-    e.record_type::citext AS employee_record_type, r.reciprocal_code AS employee_reciprocal_code,
-    r.primary_employer_flag, r.begin_date AS employment_begin_date, r.end_date AS employment_end_date,
-    r.active_flag AS current_employment_flag, e.primary_search_group::citext AS employee_primary_search_group,
-    er.primary_search_group::citext AS employer_primary_search_group,
-    er.customer_class_code::citext AS employer_customer_class_code,
-    er.customer_status_code::citext AS employer_customer_status_code,
-    e.job_function_code::citext AS employee_job_function_code,
-    e.customer_class_code::citext AS employee_customer_class_code,
-    e.customer_status_code::citext AS employee_customer_status_code
+  SELECT er.master_customer_id AS employer_master_customer_id, er.sub_customer_id AS employer_sub_customer_id,
+    er.search_name AS employer_search_name, er.label_name AS employer_label_name,
+    er.name_prefix AS employer_name_prefix, er.first_name AS employer_first_name,
+    er.middle_name AS employer_middle_name, er.last_name AS employer_last_name,
+    er.name_suffix AS employer_name_suffix, er.name_credentials AS employer_name_credentials,
+    er.nickname AS employer_nickname, er.formal_salutation AS employer_formal_salutation,
+    er.informal_salutation AS employer_informal_salutation,
+    er.customer_status_date AS employer_customer_status_date, er.record_type AS employer_record_type,
+    er.primary_phone AS employer_primary_phone, er.primary_url AS employer_primary_url, a.city AS employer_city,
+    a.state AS employer_state, a.postal_code AS employer_postal_code, a.country_code AS employer_country_code,
+    e.master_customer_id AS employee_master_customer_id, e.sub_customer_id AS employee_sub_customer_id,
+    e.search_name AS employee_search_name, e.label_name AS employee_label_name,
+    e.name_prefix AS employee_name_prefix, e.first_name AS employee_first_name,
+    e.middle_name AS employee_middle_name, e.last_name AS employee_last_name,
+    e.name_suffix AS employee_name_suffix, e.name_credentials AS employee_name_credentials,
+    e.nickname AS employee_nickname, e.formal_salutation AS employee_formal_salutation,
+    e.informal_salutation AS employee_informal_salutation, e.primary_job_title AS employee_primary_job_title,
+    e.customer_status_date AS employee_customer_status_date, e.record_type AS employee_record_type,
+    r.reciprocal_code AS employee_reciprocal_code, r.primary_employer_flag,
+    r.begin_date AS employment_begin_date, r.end_date AS employment_end_date,
+    r.active_flag AS current_employment_flag, e.primary_search_group AS employee_primary_search_group,
+    er.primary_search_group AS employer_primary_search_group,
+    er.customer_class_code AS employer_customer_class_code,
+    er.customer_status_code AS employer_customer_status_code, e.job_function_code AS employee_job_function_code,
+    e.customer_class_code AS employee_customer_class_code, e.customer_status_code AS employee_customer_status_code
   FROM cus_relationship r
   JOIN customer e ON e.master_customer_id = r.master_customer_id AND e.sub_customer_id = r.sub_customer_id
   JOIN customer er ON er.master_customer_id = r.related_master_customer_id AND er.sub_customer_id = r.related_sub_customer_id
@@ -18204,10 +18199,10 @@ CREATE VIEW cus_employee_search_by_company_vw AS
   LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
   WHERE r.relationship_type = 'EMPLOYMENT' AND e.record_type = 'I';
 CREATE VIEW cus_facility_search_vw AS
-  SELECT f.facility_mast_cust, f.facility_sub_cust, fc.search_name::citext AS facility_search_name, a.city,
-    f.active_flag AS status, cc.search_name::citext AS contact_search_name, f.contact_mast_cust,
-    f.contact_sub_cust, fc.label_name::citext AS facility_label_name,
-    cc.last_first_name::citext AS contact_last_first_name, a.state, a.country_code AS country
+  SELECT f.facility_mast_cust, f.facility_sub_cust, fc.search_name AS facility_search_name, a.city,
+    f.active_flag AS status, cc.search_name AS contact_search_name, f.contact_mast_cust, f.contact_sub_cust,
+    fc.label_name AS facility_label_name, cc.last_first_name AS contact_last_first_name, a.state,
+    a.country_code AS country
   FROM cus_facility f
   JOIN customer fc ON fc.master_customer_id = f.facility_mast_cust AND fc.sub_customer_id = f.facility_sub_cust
   LEFT JOIN customer cc ON cc.master_customer_id = f.contact_mast_cust AND cc.sub_customer_id = f.contact_sub_cust
@@ -18225,9 +18220,9 @@ CREATE VIEW cus_job_assignment_vw AS
   JOIN vol_event e ON e.vol_event_id = j.vol_event_id;
 CREATE VIEW cus_meeting_info_vw AS
   SELECT d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.product_id, d.ship_master_customer_id,
-    d.ship_sub_customer_id, p.short_name, p.product_url, m.start_date, a.state::citext AS facility_state,
-    a.city::citext AS facility_city, m.location, m.end_date, w.ecommerce_flag AS web_enabled_flag,
-    w.ecommerce_end_date, d.org_id, d.org_unit_id, m.time_zone_code
+    d.ship_sub_customer_id, p.short_name, p.product_url, m.start_date, a.state AS facility_state,
+    a.city AS facility_city, m.location, m.end_date, w.ecommerce_flag AS web_enabled_flag, w.ecommerce_end_date,
+    d.org_id, d.org_unit_id, m.time_zone_code
   FROM order_detail d JOIN mtg_product m ON m.product_id = d.product_id JOIN product p ON p.product_id = d.product_id
   LEFT JOIN web_product_info w ON w.product_id = d.product_id
   LEFT JOIN cus_address_detail fd ON fd.master_customer_id = m.facility_mast_cust AND fd.sub_customer_id = m.facility_sub_cust AND fd.priority_seq = 0
@@ -18311,7 +18306,7 @@ CREATE VIEW cus_order_batch_detail_credit_card_vw AS
   JOIN far_receipt r ON r.master_customer_id = p.master_customer_id AND r.sub_customer_id = p.sub_customer_id AND r.cc_reference = p.cc_reference
   LEFT JOIN far_receipt_type t ON t.org_id = r.org_id AND t.org_unit_id = r.org_unit_id AND t.credit_card_type_code = p.card_type_code;
 
--- Orders: order lines (order_detail) with their order (order_master), product and customers; balances are the sums of the lines' AR transactions (far_txn).
+-- Orders: order lines with their order, product and customers; a balance is the sum of the line's far_txn.
 CREATE VIEW ord_order_detail_info_vw AS
   SELECT d.org_id, d.org_unit_id, d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.batch,
     d.base_total_amount,
@@ -18519,7 +18514,7 @@ CREATE VIEW order_detail_award_nomination_vw AS
 CREATE VIEW order_detail_mtg_attendance_vw AS
   SELECT d.org_id, d.org_unit_id, d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.product_id,
     d.product_code, d.parent_product, d.ship_master_customer_id, d.ship_sub_customer_id,
-    p.short_name::citext AS productshortname,
+    p.short_name AS productshortname,
     (SELECT x.short_name FROM product x WHERE x.org_id = d.org_id AND x.org_unit_id = d.org_unit_id AND x.product_code = d.parent_product AND x.parent_product = d.parent_product)::citext AS parentshortname,
     c.first_name, c.last_name, c.last_first_name, d.attendance_flag,
     (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.employer_master_customer_id AND lc.sub_customer_id = o.employer_sub_customer_id)::citext AS employer,
@@ -18577,7 +18572,7 @@ CREATE VIEW cpn_ord_coupon_vw AS
     o.product_type, o.value_rule_code, o.order_scope_rule_code
   FROM ord_coupon o;
 
--- Products: the product with its inventory, web details and star ratings (only those not flagged inappropriate).
+-- Products: the product, its inventory, web details and star ratings not flagged inappropriate.
 CREATE VIEW product_chooser_vw AS
   SELECT p.product_id, p.org_id, p.org_unit_id, p.parent_product, p.product_code, p.short_name, p.long_name,
     p.master_product_flag, p.package_discount_pct, p.product_status_date, p.quantity_per_unit,
@@ -18616,12 +18611,12 @@ CREATE VIEW product_review_advertiser_vw AS
     d.base_total_amount, c.master_customer_id, c.sub_customer_id, c.last_first_name, c.label_name,
     (d.base_total_amount - (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no))::numeric(18,4) AS total_paid,
     (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::numeric(18,4) AS balance,
-    v.linked_product_id::bigint AS adv_product_id, d.adv_media AS media_code, c.search_name, d.line_status_code
+    v.linked_product_id AS adv_product_id, d.adv_media AS media_code, c.search_name, d.line_status_code
   FROM order_detail d JOIN order_master o ON o.order_no = d.order_no JOIN product p ON p.product_id = d.product_id
   JOIN customer c ON c.master_customer_id = o.bill_master_customer_id AND c.sub_customer_id = o.bill_sub_customer_id
   JOIN order_adv_detail v ON v.order_no = d.order_no AND v.order_line_no = d.order_line_no;
 
--- Accounting: receipts (far_receipt) and the AR transactions (far_txn) that apply them to order lines, refund vouchers.
+-- Accounting: receipts and the AR transactions (far_txn) applying them, refund vouchers.
 CREATE VIEW far_receipt_vw AS
   SELECT r.receipt_no, r.org_id, r.org_unit_id, r.batch, r.currency_code, r.application, r.master_customer_id,
     r.sub_customer_id, r.bill_master_customer_id, r.bill_sub_customer_id, r.receipt_date, r.receipt_status_date,
@@ -18649,15 +18644,14 @@ CREATE VIEW far_receipt_info_vw AS
     (SELECT lc.search_name FROM customer lc WHERE lc.master_customer_id = r.master_customer_id AND lc.sub_customer_id = r.sub_customer_id)::citext AS payor_search_name,
     r.bill_master_customer_id, r.bill_sub_customer_id, t.order_no,
     t.order_line_no::numeric(18,4) AS order_line_no, d.base_total_amount::citext AS order_base_amount,
-    o.bill_master_customer_id::citext AS order_bill_mast_cust,
-    o.bill_sub_customer_id::citext AS order_bill_sub_cust,
+    o.bill_master_customer_id AS order_bill_mast_cust, o.bill_sub_customer_id::citext AS order_bill_sub_cust,
     (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS order_bill_label_name,
     (SELECT lc.search_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS order_bill_search_name,
-    d.ship_master_customer_id::citext AS order_ship_mast_cust,
-    d.ship_sub_customer_id::citext AS order_ship_sub_cust, r.receipt_status_date, r.application, r.posted_flag,
-    r.receipt_reference, r.po_reference, r.check_reference, r.cc_reference, r.cc_expiration_date, r.cc_name,
-    r.cc_city, r.cc_state, r.cc_postal_code, r.cc_country_code, r.cc_authorization, r.cc_manual_auth_flag,
-    r.cc_issuer_no::numeric(18,4) AS cc_issuer_no, r.cc_start_date, r.cc_settlement_no,
+    d.ship_master_customer_id AS order_ship_mast_cust, d.ship_sub_customer_id::citext AS order_ship_sub_cust,
+    r.receipt_status_date, r.application, r.posted_flag, r.receipt_reference, r.po_reference, r.check_reference,
+    r.cc_reference, r.cc_expiration_date, r.cc_name, r.cc_city, r.cc_state, r.cc_postal_code, r.cc_country_code,
+    r.cc_authorization, r.cc_manual_auth_flag, r.cc_issuer_no::numeric(18,4) AS cc_issuer_no, r.cc_start_date,
+    r.cc_settlement_no,
     (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS order_ship_label_name,
     r.receipt_date, r.xrate, r.xrate_date, t.payment_amount, r.cc_address_1, r.receipt_type_code,
     r.receipt_status_code
@@ -18682,6 +18676,7 @@ CREATE VIEW far_orderline_summary_vw AS
   FROM far_txn t JOIN order_detail d ON d.order_no = t.order_no AND d.order_line_no = t.order_line_no
   JOIN product p ON p.product_id = d.product_id
   WHERE t.receipt_no IS NOT NULL;
+-- This view and the next also hold the columns the given SQL (UnappliedReceiptList, RefundAnalysisList) reads.
 CREATE VIEW far_unapplied_receipt_vw AS
   SELECT t.far_txn_no, t.txn_date, t.order_no, t.receipt_no, t.base_amount, t.actual_amount, t.actual_currency_code,
     t.xrate, (-t.actual_amount)::citext AS available_for_transfer, t.batch,
@@ -18700,9 +18695,8 @@ CREATE VIEW far_refund_info_vw AS
     v.sub_customer_id::citext AS voucher_sub_customer_id, v.check_date, v.check_no, v.credit_card_flag,
     v.cc_authorization, v.adddate, v.addoper, v.moddate, v.modoper, t.bill_master_customer_id,
     t.bill_sub_customer_id, t.ship_master_customer_id, t.ship_sub_customer_id, t.order_no, t.invoice_no,
-    r.master_customer_id::citext AS receipt_master_customer_id,
-    r.sub_customer_id::citext AS receipt_sub_customer_id, v.voucher_status_code, v.actual_refund_amount,
-    v.paypal_flag, v.org_id, v.org_unit_id, t.subsystem
+    r.master_customer_id AS receipt_master_customer_id, r.sub_customer_id::citext AS receipt_sub_customer_id,
+    v.voucher_status_code, v.actual_refund_amount, v.paypal_flag, v.org_id, v.org_unit_id, t.subsystem
   FROM far_voucher v JOIN far_txn t ON t.voucher_no = v.voucher_no
   LEFT JOIN far_receipt r ON r.receipt_no = t.receipt_no;
 
@@ -18729,32 +18723,32 @@ CREATE VIEW ccp_req_ans_vw AS
     q.paypal_transaction_id, q.cc_acct_no AS original_cc_acct_no, r.receipt_type_code
   FROM ccp_req_ans q LEFT JOIN far_receipt r ON r.receipt_no = q.receipt_no;
 
--- General ledger: account pairs and cash accounts with their accounts' descriptions (fgl_account_master).
+-- General ledger: account pairs and cash accounts with their accounts' descriptions.
 CREATE VIEW fgl_cash_account_vw AS
   SELECT a.org_id, a.org_unit_id, a.debit_account, g.description AS debit_account_descr, a.default_flag,
     a.default_for_web_flag, a.merchant_id, a.company_number AS debit_company_number, g.active_flag,
     a.receipt_type_code
   FROM fgl_cash_account a LEFT JOIN fgl_account_master g ON g.org_id = a.org_id AND g.account = a.debit_account;
 CREATE VIEW fgl_revenue_account_vw AS
-  SELECT a.org_id, a.org_unit_id, a.subsystem, a.revenue_account, r.description::citext AS rev_account_descr,
-    a.revenue_company_account AS rev_company_number, a.deferred_account,
-    f.description::citext AS def_account_descr, a.deferred_company_account AS def_company_number, a.active_flag
+  SELECT a.org_id, a.org_unit_id, a.subsystem, a.revenue_account, r.description AS rev_account_descr,
+    a.revenue_company_account AS rev_company_number, a.deferred_account, f.description AS def_account_descr,
+    a.deferred_company_account AS def_company_number, a.active_flag
   FROM fgl_revenue_account_pair a
   LEFT JOIN fgl_account_master r ON r.org_id = a.org_id AND r.account = a.revenue_account
   LEFT JOIN fgl_account_master f ON f.org_id = a.org_id AND f.account = a.deferred_account;
 CREATE VIEW fgl_ar_ppl_account_vw AS
-  SELECT a.org_id, a.org_unit_id, a.subsystem, a.ar_account, r.description::citext AS ar_account_descr,
-    r.company_number::citext AS ar_company_number,
+  SELECT a.org_id, a.org_unit_id, a.subsystem, a.ar_account, r.description AS ar_account_descr,
+    r.company_number AS ar_company_number,
     (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = 'FGL' AND ac.type = 'ACCOUNT_CLASS' AND ac.code = r.account_class_code)::citext AS ar_account_class_descr,
-    a.ppl_account, p.description::citext AS ppl_account_descr, p.company_number::citext AS ppl_company_number,
-    p.account_class_code::citext AS ppl_account_class,
+    a.ppl_account, p.description AS ppl_account_descr, p.company_number AS ppl_company_number,
+    p.account_class_code AS ppl_account_class,
     (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = 'FGL' AND ac.type = 'ACCOUNT_CLASS' AND ac.code = p.account_class_code)::citext AS ppl_account_class_descr,
-    a.purpose, r.active_flag::citext AS active_flag, r.account_class_code::citext AS account_class_code
+    a.purpose, r.active_flag, r.account_class_code
   FROM fgl_ar_account_pair a
   LEFT JOIN fgl_account_master r ON r.org_id = a.org_id AND r.account = a.ar_account
   LEFT JOIN fgl_account_master p ON p.org_id = a.org_id AND p.account = a.ppl_account;
 
--- Lockbox: the holding files with their details counted by status (E error, P posted, V validated).
+-- Lockbox: the holding files, their details counted by status (E error, P posted, V validated).
 CREATE VIEW lck_holding_master_info_vw AS
   SELECT CASE WHEN h.posted_flag = 'Y' THEN 'P' WHEN s.error_count > 0 THEN 'E' ELSE 'U' END::citext AS status,
     s.error_count::bigint AS error_count, s.error_amount::numeric(18,4) AS error_amount,
@@ -18777,12 +18771,13 @@ CREATE VIEW lck_file_list_vw AS
   SELECT h.org_id, h.org_unit_id, h.file_id
   FROM lck_holding_master h GROUP BY h.org_id, h.org_unit_id, h.file_id;
 
--- Facilities: a facility customer (cus_facility) with its primary address and contact.
+-- Facilities: a facility with its primary address and contact, room schedules.
 CREATE VIEW facility_vw AS
-  SELECT f.facility_mast_cust, f.facility_sub_cust, fc.label_name::citext AS label_name, a.address_1, a.city, a.state,
-    a.postal_code, f.contact_mast_cust, f.contact_sub_cust, cc.label_name::citext AS contact_name, f.active_flag,
-    f.internal_scheduling_flag, cc.search_name::citext AS contact_search_name,
-    fc.search_name::citext AS search_name
+  SELECT f.facility_mast_cust, f.facility_sub_cust, fc.label_name, a.address_1, a.city, a.state, a.postal_code,
+    f.contact_mast_cust, f.contact_sub_cust, cc.label_name AS contact_name,
+    COALESCE(f.active_flag, 'N')::citext AS active_flag,
+    COALESCE(f.internal_scheduling_flag, 'N')::citext AS internal_scheduling_flag,
+    cc.search_name AS contact_search_name, fc.search_name
   FROM cus_facility f
   JOIN customer fc ON fc.master_customer_id = f.facility_mast_cust AND fc.sub_customer_id = f.facility_sub_cust
   JOIN customer cc ON cc.master_customer_id = f.contact_mast_cust AND cc.sub_customer_id = f.contact_sub_cust
@@ -18790,19 +18785,19 @@ CREATE VIEW facility_vw AS
   JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
 CREATE VIEW mtg_room_schedule_search_vw AS
   SELECT s.mtg_room_schedule_master_id, s.ship_master_customer_id, s.ship_sub_customer_id,
-    c.label_name::citext AS customer_name, c.last_first_name::citext AS customer_last_first_name,
-    s.primary_contact, s.start_date AS start_datetime, s.start_date AS reservation_start_date,
-    s.end_date AS end_datetime, s.end_date AS reservation_end_date, s.facility_mast_cust, s.facility_sub_cust,
-    f.label_name::citext AS facility_name, f.last_first_name::citext AS facility_last_first_name,
-    s.facility_room_id, r.description::citext AS room_name, s.room_reservation_status_code, s.order_no,
-    s.order_line_no::numeric(18,4) AS order_line_no, d.line_status_code
+    c.label_name AS customer_name, c.last_first_name AS customer_last_first_name, s.primary_contact,
+    s.start_date AS start_datetime, s.start_date AS reservation_start_date, s.end_date AS end_datetime,
+    s.end_date AS reservation_end_date, s.facility_mast_cust, s.facility_sub_cust, f.label_name AS facility_name,
+    f.last_first_name AS facility_last_first_name, s.facility_room_id, r.description AS room_name,
+    s.room_reservation_status_code, s.order_no, s.order_line_no::numeric(18,4) AS order_line_no,
+    d.line_status_code
   FROM mtg_room_schedule_master s
   LEFT JOIN customer c ON c.master_customer_id = s.ship_master_customer_id AND c.sub_customer_id = s.ship_sub_customer_id
   LEFT JOIN customer f ON f.master_customer_id = s.facility_mast_cust AND f.sub_customer_id = s.facility_sub_cust
   LEFT JOIN mtg_facility_room r ON r.facility_mast_cust = s.facility_mast_cust AND r.facility_sub_cust = s.facility_sub_cust AND r.facility_room_id = s.facility_room_id
   LEFT JOIN order_detail d ON d.order_no = s.order_no AND d.order_line_no = s.order_line_no;
 
--- Meetings and membership: the product with its meeting or membership part.
+-- Meetings and membership: the product with its meeting or membership part, membership order lines.
 CREATE VIEW mtg_product_vw AS
   SELECT p.product_id, p.org_id, p.org_unit_id, p.parent_product, p.product_code, p.subsystem, p.short_name,
     p.long_name, p.master_product_flag, p.package_discount_pct, p.product_status_date,
@@ -18854,7 +18849,7 @@ CREATE VIEW mbr_membership_info_vw AS
   FROM order_detail d JOIN mbr_product b ON b.product_id = d.product_id JOIN product p ON p.product_id = d.product_id
   JOIN order_master o ON o.order_no = d.order_no;
 
--- Subscriptions: audit rows of subscription lines and their subscribers, ad pages per issue.
+-- Subscriptions: subscription lines with their subscribers, ad pages per issue.
 CREATE VIEW sub_audit_vw AS
   SELECT c.master_customer_id, c.sub_customer_id, d.product_code AS publication, NULL::citext AS audited_issue_number,
     NULL::timestamp AS audited_issue_date, c.record_type AS customer_type, c.label_name AS customer_name,
@@ -18865,11 +18860,9 @@ CREATE VIEW sub_audit_vw AS
     d.start_issue::citext AS order_start_issue_number, d.end_issue::citext AS order_end_issue_number,
     (d.end_issue - d.start_issue + 1)::citext AS no_of_issues, d.order_qty::citext AS copies,
     d.base_total_amount::citext AS order_price, NULL::citext AS qualification_status,
-    q.qualification_source_code::citext AS qualification_type,
-    q.qualification_date::timestamp AS qualification_date, q.qualification_method_code::citext AS subqualmeth,
-    q.industry_code::citext AS subindustry, q.job_function_code::citext AS subjobfun,
-    q.job_title_code::citext AS sunjobtitle, q.sic_code::citext AS subsiccode,
-    q.company_size_code::citext AS subcompsize,
+    q.qualification_source_code AS qualification_type, q.qualification_date,
+    q.qualification_method_code AS subqualmeth, q.industry_code AS subindustry, q.job_function_code AS subjobfun,
+    q.job_title_code AS sunjobtitle, q.sic_code AS subsiccode, q.company_size_code AS subcompsize,
     CASE WHEN d.base_total_amount > 0 THEN 'Y' ELSE 'N' END::citext AS paid_flag,
     NULL::timestamp AS process_date, a.address_status_code AS address_analysis_code
   FROM order_detail d JOIN customer c ON c.master_customer_id = d.ship_master_customer_id AND c.sub_customer_id = d.ship_sub_customer_id
@@ -18880,6 +18873,6 @@ CREATE VIEW sub_issue_adv_ad_pages_vw AS
   SELECT v.org_id, v.org_unit_id, v.linked_product_id AS product_id, v.issue_seq, v.supplement_seq,
     COALESCE(sum(CASE WHEN v.ad_type_code = 'CLASSIFIED' THEN v.ad_size_pct END), 0)::numeric(18,4) AS classified_ad_pages,
     COALESCE(sum(CASE WHEN v.ad_type_code = 'CLASSIFIED' THEN NULL ELSE v.ad_size_pct END), 0)::numeric(18,4) AS display_ad_pages,
-    d.adv_media::citext AS media_code
+    d.adv_media AS media_code
   FROM order_adv_detail v JOIN order_detail d ON d.order_no = v.order_no AND d.order_line_no = v.order_line_no
   GROUP BY v.org_id, v.org_unit_id, v.linked_product_id, v.issue_seq, v.supplement_seq, d.adv_media;
