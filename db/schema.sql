@@ -18293,18 +18293,17 @@ CREATE VIEW cus_order_batch_credit_card_vw AS
     CASE WHEN EXISTS (SELECT 1 FROM far_receipt x WHERE x.master_customer_id = p.master_customer_id AND x.sub_customer_id = p.sub_customer_id AND x.cc_reference = p.cc_reference) THEN 'Y' ELSE 'N' END::citext AS used_in_order,
     r.currency_code, to_char(p.cc_expiration_date, 'MM/YY')::citext AS exp_date,
     t.descr AS receipt_type_description, p.payment_handler, r.receipt_type_code
-  FROM cus_credit_card_profile p JOIN customer c ON c.master_customer_id = p.master_customer_id AND c.sub_customer_id = p.sub_customer_id
+  FROM cus_credit_card_profile p
   JOIN far_receipt r ON r.master_customer_id = p.master_customer_id AND r.sub_customer_id = p.sub_customer_id AND r.cc_reference = p.cc_reference
-  LEFT JOIN far_receipt_type t ON t.org_id = r.org_id AND t.org_unit_id = r.org_unit_id AND t.credit_card_type_code = p.card_type_code;
+  LEFT JOIN far_receipt_type t ON t.org_id = r.org_id AND t.org_unit_id = r.org_unit_id AND t.receipt_type_code = r.receipt_type_code;
 CREATE VIEW cus_order_batch_detail_credit_card_vw AS
   SELECT r.org_id, r.org_unit_id, p.master_customer_id, p.sub_customer_id, r.batch, p.cus_credit_card_profile_id,
     p.profile_date, p.merchant_id, p.cc_reference, p.cc_expiration_date, p.partial_cc_acct_no, p.cc_name,
     p.cc_address_1, p.cc_city, p.cc_state, p.cc_postal_code, p.cc_country_code, p.cc_start_date,
     p.cc_issuer_no::integer AS cc_issuer_no, to_char(p.cc_expiration_date, 'MM/YY')::citext AS exp_date,
     p.payment_handler, r.receipt_type_code
-  FROM cus_credit_card_profile p JOIN customer c ON c.master_customer_id = p.master_customer_id AND c.sub_customer_id = p.sub_customer_id
-  JOIN far_receipt r ON r.master_customer_id = p.master_customer_id AND r.sub_customer_id = p.sub_customer_id AND r.cc_reference = p.cc_reference
-  LEFT JOIN far_receipt_type t ON t.org_id = r.org_id AND t.org_unit_id = r.org_unit_id AND t.credit_card_type_code = p.card_type_code;
+  FROM cus_credit_card_profile p
+  JOIN far_receipt r ON r.master_customer_id = p.master_customer_id AND r.sub_customer_id = p.sub_customer_id AND r.cc_reference = p.cc_reference;
 
 -- Orders: order lines with their order, product and customers; a balance is the sum of the line's far_txn.
 CREATE VIEW ord_order_detail_info_vw AS
@@ -18423,8 +18422,7 @@ CREATE VIEW order_adv_far_detail_vw AS
     CASE WHEN d.invoice_no IS NULL THEN 0 ELSE (SELECT COALESCE(SUM(ft.base_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no) END::citext AS invoiced_base_balance,
     d.line_status_code, d.fulfill_status_code
   FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
-  JOIN order_adv_detail v ON v.order_no = d.order_no AND v.order_line_no = d.order_line_no
-  JOIN product p ON p.product_id = d.product_id;
+  JOIN order_adv_detail v ON v.order_no = d.order_no AND v.order_line_no = d.order_line_no;
 CREATE VIEW ord_membership_info_vw AS
   SELECT d.org_unit_id AS association, p.short_name AS membership, d.initial_begin_date, d.cycle_begin_date,
     d.cycle_end_date, d.grace_date, d.ship_master_customer_id, d.ship_sub_customer_id, d.org_id, d.org_unit_id,
@@ -18496,7 +18494,7 @@ CREATE VIEW order_detail_credit_card_vw AS
     d.order_no, d.order_line_no, d.subsystem, d.order_date, d.description, d.line_status_code,
     (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'LINE_STATUS' AND ac.code = d.line_status_code)::citext AS line_status,
     'N'::citext AS payment_scheduled_flag, d.renew_to_cc_flag, d.cycle_end_date AS next_payment_date
-  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
+  FROM order_detail d
   JOIN order_detail_cc_info i ON i.order_no = d.order_no AND i.order_line_no = d.order_line_no
   JOIN cus_credit_card_profile p ON p.cus_credit_card_profile_id = i.cus_credit_card_profile_id;
 CREATE VIEW order_detail_eft_rejected_pymt_vw AS
@@ -18846,8 +18844,7 @@ CREATE VIEW mbr_membership_info_vw AS
     d.fulfill_status_code, d.line_status_code, d.line_status_reason_code, d.line_type_code, d.rate_structure,
     d.rate_code, d.market_code, d.list_code, d.key_code, d.product_type_code, p.pricing_method_code,
     p.product_class_code, p.product_status_code
-  FROM order_detail d JOIN mbr_product b ON b.product_id = d.product_id JOIN product p ON p.product_id = d.product_id
-  JOIN order_master o ON o.order_no = d.order_no;
+  FROM order_detail d JOIN mbr_product b ON b.product_id = d.product_id JOIN product p ON p.product_id = d.product_id;
 
 -- Subscriptions: subscription lines with their subscribers, ad pages per issue.
 CREATE VIEW sub_audit_vw AS
