@@ -13864,64 +13864,6 @@ CREATE TABLE order_adv_detail (
   adv_rate_card_year_code citext,
   PRIMARY KEY (order_no, order_line_no)
 );
-CREATE TABLE order_balance_vw (
-  order_no citext,
-  order_line_no integer,
-  product_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  parent_product citext,
-  product_code citext,
-  subsystem citext,
-  invoice_no citext,
-  invoice_date timestamp,
-  due_date timestamp,
-  no_of_days integer,
-  pay_priority numeric(18,4),
-  order_qty bigint,
-  description citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  bill_search_name citext,
-  bill_label_name citext,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  ship_search_name citext,
-  ship_label_name citext,
-  pricing_currency_code citext,
-  xrate numeric(18,4),
-  xrate_date timestamp,
-  allow_payment_flag citext,
-  address_1 citext,
-  address_2 citext,
-  first_name citext,
-  last_name citext,
-  city citext,
-  state citext,
-  postal_code citext,
-  primary_phone citext,
-  primary_fax citext,
-  primary_email_address citext,
-  base_balance_amount numeric(18,4),
-  base_deferred_amount numeric(18,4),
-  order_date timestamp,
-  actual_balance_amount numeric(18,4),
-  actual_deferred_amount numeric(18,4),
-  invoice_posted_flag citext,
-  base_total_amount numeric(18,4),
-  actual_writeoff_amount numeric(18,4),
-  credit_card_billing_descr citext,
-  credit_card_phone_billing_descr citext,
-  credit_card_url_billing_descr citext,
-  credit_card_city_billing_descr citext,
-  tax_ratio numeric(18,4),
-  renewable_flag citext,
-  line_status_code citext,
-  fulfill_status_code citext,
-  currency_code citext,
-  auto_pay_method_code citext,
-  line_type_code citext
-);
 CREATE TABLE ord_batch_order_detail_vw (
   batch citext,
   org_id citext,
@@ -19486,39 +19428,6 @@ CREATE TABLE web_meta_field (
   datatype_code citext,
   PRIMARY KEY (web_meta_table_id, web_meta_object_name)
 );
-CREATE TABLE web_order_balance_vw (
-  order_no citext,
-  order_line_no numeric(18,4),
-  product_id bigint,
-  org_id citext,
-  org_unit_id citext,
-  parent_product citext,
-  product_code citext,
-  subsystem citext,
-  invoice_no citext,
-  invoice_date timestamp,
-  due_date timestamp,
-  no_of_days integer,
-  pay_priority numeric(18,4),
-  order_qty bigint,
-  description citext,
-  bill_master_customer_id citext,
-  bill_sub_customer_id integer,
-  ship_master_customer_id citext,
-  ship_sub_customer_id integer,
-  pricing_currency_code citext,
-  xrate numeric(18,4),
-  xrate_date timestamp,
-  allow_payment_flag citext,
-  base_balance_amount citext,
-  base_deferred_amount citext,
-  actual_balance_amount citext,
-  order_currency citext,
-  line_status_code citext,
-  fulfill_status_code citext,
-  currency_code citext,
-  auto_pay_method_code citext
-);
 CREATE TABLE web_product_info (
   product_info_id integer NOT NULL,
   product_id bigint,
@@ -20157,7 +20066,7 @@ RETURNS void LANGUAGE sql AS $$
   INSERT INTO far_txn (far_txn_no, order_no, order_line_no, product_id, subsystem, batch, application, org_id, org_unit_id, invoice_no, invoice_date,
     bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, txn_date, actual_currency_code, actual_amount,
     base_amount, xrate, xrate_date, posted_flag, addoper, txn_type_code)
-  SELECT (SELECT NewId FROM GetNextID('FAR_TXN', 'FAR_TXN_NO', $7)), d.order_no, d.order_line_no, d.product_id, d.subsystem, $3, $6, d.org_id, d.org_unit_id,
+  SELECT GetNextID('FAR_TXN', 'FAR_TXN_NO', $7), d.order_no, d.order_line_no, d.product_id, d.subsystem, $3, $6, d.org_id, d.org_unit_id,
     d.invoice_no, d.invoice_date, m.bill_master_customer_id, m.bill_sub_customer_id, COALESCE(d.ship_master_customer_id, m.ship_master_customer_id),
     COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id), COALESCE($4, CURRENT_DATE), d.currency_code, d.actual_total_amount, d.base_total_amount,
     d.xrate, d.xrate_date, 'N', $7, '4'
@@ -20190,6 +20099,87 @@ CREATE VIEW systypes AS
   FROM pg_type WHERE typtype IN ('b', 'd') AND typcategory <> 'A' AND typnamespace IN ('pg_catalog'::regnamespace, 'public'::regnamespace);
 
 -- Accounting and order finance.
+
+-- The open items of orders: each order line with its bill-to and ship-to, its balance (its total
+-- with the payments, credits and write-offs on it, transaction types 1, 2, 3 and 5) once
+-- invoiced, and before that the payments received in advance as its deferred amount.
+CREATE VIEW order_balance_vw AS
+  SELECT d.order_no, d.order_line_no, d.product_id, d.org_id, d.org_unit_id, d.parent_product, d.product_code, d.subsystem,
+    d.invoice_no, d.invoice_date, d.due_date, (CURRENT_DATE - d.invoice_date::date)::integer AS no_of_days, d.pay_priority::numeric(18,4) AS pay_priority,
+    d.order_qty::bigint AS order_qty, d.description, m.bill_master_customer_id, m.bill_sub_customer_id, bc.search_name AS bill_search_name,
+    bc.label_name AS bill_label_name, COALESCE(d.ship_master_customer_id, m.ship_master_customer_id) AS ship_master_customer_id,
+    COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id) AS ship_sub_customer_id, sc.search_name AS ship_search_name, sc.label_name AS ship_label_name,
+    d.pricing_currency_code, d.xrate, d.xrate_date, d.allow_payment_flag, a.address_1, a.address_2, bc.first_name, bc.last_name, a.city, a.state,
+    a.postal_code, bc.primary_phone, bc.primary_fax, bc.primary_email_address,
+    CASE WHEN b.invoiced THEN d.base_total_amount + b.base_paid ELSE 0 END::numeric(18,4) AS base_balance_amount,
+    CASE WHEN b.invoiced THEN 0 ELSE b.base_paid END::numeric(18,4) AS base_deferred_amount, d.order_date,
+    CASE WHEN b.invoiced THEN d.actual_total_amount + b.actual_paid ELSE 0 END::numeric(18,4) AS actual_balance_amount,
+    CASE WHEN b.invoiced THEN 0 ELSE b.actual_paid END::numeric(18,4) AS actual_deferred_amount,
+    d.invoice_posted_flag, d.base_total_amount, b.actual_writeoff::numeric(18,4) AS actual_writeoff_amount, p.credit_card_billing_descr,
+    p.credit_card_phone_billing_descr, p.credit_card_url_billing_descr, p.credit_card_city_billing_descr,
+    (COALESCE(d.actual_tax_amount, 0) / NULLIF(d.actual_total_amount, 0))::numeric(18,4) AS tax_ratio, p.renewable_flag, d.line_status_code,
+    d.fulfill_status_code, d.currency_code, d.auto_pay_method_code, d.line_type_code
+  FROM order_detail d
+  JOIN order_master m ON m.order_no = d.order_no
+  CROSS JOIN LATERAL (
+    SELECT COALESCE(d.invoice_no, '') <> '' AS invoiced,
+      COALESCE(SUM(t.base_amount) FILTER (WHERE t.txn_type_code IN ('1', '2', '3', '5')), 0) AS base_paid,
+      COALESCE(SUM(t.actual_amount) FILTER (WHERE t.txn_type_code IN ('1', '2', '3', '5')), 0) AS actual_paid,
+      COALESCE(SUM(t.actual_amount) FILTER (WHERE t.txn_type_code = '5'), 0) AS actual_writeoff
+    FROM far_txn t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no) b
+  LEFT JOIN customer bc ON bc.master_customer_id = m.bill_master_customer_id AND bc.sub_customer_id = m.bill_sub_customer_id
+  LEFT JOIN customer sc ON sc.master_customer_id = COALESCE(d.ship_master_customer_id, m.ship_master_customer_id)
+    AND sc.sub_customer_id = COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id)
+  LEFT JOIN cus_address a ON a.cus_address_id = m.bill_address_id
+  LEFT JOIN product p ON p.product_id = d.product_id;
+
+-- The open items the web shows, with the order's currency, from the same lines.
+CREATE VIEW web_order_balance_vw AS
+  SELECT v.order_no, v.order_line_no::numeric(18,4) AS order_line_no, v.product_id, v.org_id, v.org_unit_id, v.parent_product, v.product_code,
+    v.subsystem, v.invoice_no, v.invoice_date, v.due_date, v.no_of_days, v.pay_priority, v.order_qty, v.description, v.bill_master_customer_id,
+    v.bill_sub_customer_id, v.ship_master_customer_id, v.ship_sub_customer_id, v.pricing_currency_code, v.xrate, v.xrate_date, v.allow_payment_flag,
+    v.base_balance_amount::citext AS base_balance_amount, v.base_deferred_amount::citext AS base_deferred_amount,
+    v.actual_balance_amount::citext AS actual_balance_amount, m.currency_code AS order_currency, v.line_status_code, v.fulfill_status_code,
+    v.currency_code, v.auto_pay_method_code
+  FROM order_balance_vw v JOIN order_master m ON m.order_no = v.order_no;
+
+-- A receipt entered in a batch counts in its batch line (the line of its receipt type and
+-- currency): one more receipt, its amounts and deferred amounts added. A reversal takes them off
+-- again (ARReceipt writes the line's new totals itself).
+CREATE FUNCTION far_receipt_count_in_batch() RETURNS trigger LANGUAGE plpgsql AS $$
+BEGIN
+  UPDATE far_batch_detail SET calculated_count = COALESCE(calculated_count, 0) + 1,
+    base_calculated_amount = COALESCE(base_calculated_amount, 0) + COALESCE(NEW.base_amount, 0),
+    actual_calculated_amount = COALESCE(actual_calculated_amount, 0) + COALESCE(NEW.actual_amount, 0),
+    base_deferred_amount = COALESCE(base_deferred_amount, 0) + COALESCE(NEW.base_deferred_amount, 0),
+    actual_deferred_amount = COALESCE(actual_deferred_amount, 0) + COALESCE(NEW.actual_deferred_amount, 0)
+  WHERE org_id = NEW.org_id AND org_unit_id = NEW.org_unit_id AND batch = NEW.batch
+    AND receipt_type_code = NEW.receipt_type_code AND currency_code = NEW.currency_code;
+  RETURN NEW;
+END $$;
+CREATE TRIGGER far_receipt_count_in_batch AFTER INSERT ON far_receipt FOR EACH ROW EXECUTE FUNCTION far_receipt_count_in_batch();
+
+-- A card's number as first sent, kept beside the one a gateway (Vantiv) replaces it with
+-- (ARReceipt looks up the answers whose number was replaced, CC_ACCT_NO <> ORIGINAL_CC_ACCT_NO).
+ALTER TABLE ccp_req_ans ADD COLUMN original_cc_acct_no citext;
+
+-- Posts a receipt (its reason POST_NEW_RECEIPT or REVERSE_RECEIPT): its transactions and the
+-- receipt are marked posted.
+CREATE FUNCTION usp_DistributeReceipt(ip_receipt_no bigint, ip_reason citext, ip_user citext, ip_debug integer) RETURNS void LANGUAGE sql AS $$
+  UPDATE far_txn SET posted_flag = 'Y', modoper = $3, moddate = LOCALTIMESTAMP WHERE receipt_no = $1 AND COALESCE(posted_flag, 'N') <> 'Y';
+  UPDATE far_receipt SET posted_flag = 'Y', modoper = $3, moddate = LOCALTIMESTAMP WHERE receipt_no = $1;
+$$;
+
+-- Posts a batch: each of its approved receipts not yet posted is distributed, and the batch's
+-- other transactions (sales, adjustments) are marked posted. The batch row's status is the
+-- caller's own update.
+CREATE FUNCTION usp_PostAccountingBatch(ip_batch citext, ip_user citext, ip_org_id citext, ip_org_unit_id citext, ip_debug integer)
+RETURNS void LANGUAGE sql AS $$
+  SELECT usp_DistributeReceipt(r.receipt_no, 'POST_NEW_RECEIPT', $2, $5) FROM far_receipt r
+  WHERE r.batch = $1 AND r.org_id = $3 AND r.org_unit_id = $4 AND r.receipt_status_code = 'A' AND COALESCE(r.posted_flag, 'N') <> 'Y';
+  UPDATE far_txn SET posted_flag = 'Y', modoper = $2, moddate = LOCALTIMESTAMP
+  WHERE batch = $1 AND org_id = $3 AND org_unit_id = $4 AND COALESCE(posted_flag, 'N') <> 'Y';
+$$;
 
 -- Customers, orders, products, inventory, web and membership.
 

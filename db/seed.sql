@@ -538,3 +538,30 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('MTG', 'MTG_BLOCK_TYPE', 'Block type', 'Y', 'Y', 'GROUP', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MTG', 'MTG_BLOCK_TYPE', 'GROUP', 'Group block', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+
+-- Accounting and order finance (i14): VISA receipt types authorized through the VANTIV and the
+-- CYBERSOURCE payment handlers for the merchant CALNENIX, their GL cash accounts and the
+-- handlers' and merchant's settings (APP014; the gateway is the stand-in of stubs/).
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CCP', 'PAYMENT_HANDLER', 'VANTIV', 'Vantiv', 2, 'Y', 'Y', 'ADMIN'),
+  ('CCP', 'PAYMENT_HANDLER', 'CYBERSOURCE', 'CyberSource', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO far_receipt_type (org_id, org_unit_id, receipt_type_code, descr, display_order, credit_card_receipt_flag, default_for_new_batch_flag, active_flag, availability_code, echeck_receipt_flag, payment_handler_code, credit_card_type_code, cc_start_digits, cc_length, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VISAVANTIV', 'Visa (Vantiv)', 3, 'Y', 'N', 'Y', 'BOTH', 'N', 'VANTIV', 'VISA', '4', '16', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VISACYBER', 'Visa (CyberSource)', 4, 'Y', 'N', 'Y', 'BOTH', 'N', 'CYBERSOURCE', 'VISA', '4', '16', 'ADMIN');
+INSERT INTO fgl_cash_account (org_id, org_unit_id, receipt_type_code, debit_account, company_number, currency_code, default_flag, default_for_web_flag, merchant_id, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VISAVANTIV', '10100000', '01', 'USD', 'Y', 'N', 'CALNENIX', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VISACYBER', '10100000', '01', 'USD', 'Y', 'N', 'CALNENIX', 'ADMIN');
+INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VANTIV', 'HOST URL', 'https://gateway.test', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VANTIV', 'TRANSACTION TIMEOUT', '60', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'CYBERSOURCE', 'HOST URL', 'https://gateway.test', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'CYBERSOURCE', 'TRANSACTION TIMEOUT', '60', 'ADMIN');
+INSERT INTO app_interface_parameter_master (org_id, org_unit_id, interface, interface_ext, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VANTIV', 'CALNENIX', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'CYBERSOURCE', 'CALNENIX', 'ADMIN');
+INSERT INTO app_interface_parameter_dtl (org_id, org_unit_id, interface, interface_ext, record_type, parameter_name, parameter_value, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'VANTIV', 'CALNENIX', 'MERCHANT', 'MERCHANT ID', 'calnenix', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VANTIV', 'CALNENIX', 'MERCHANT', 'XML USER NAME', 'calnenix', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'VANTIV', 'CALNENIX', 'MERCHANT', 'CURRENCY', 'USD', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'CYBERSOURCE', 'CALNENIX', 'MERCHANT', 'MERCHANT ID', 'calnenix', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'CYBERSOURCE', 'CALNENIX', 'MERCHANT', 'CURRENCY', 'USD', 'ADMIN');
