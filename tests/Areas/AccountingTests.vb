@@ -2,6 +2,7 @@ Imports Xunit
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.AccountingInfo
+Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.Base.AccountingInfo
 Imports CALNENIX.Enumerations
 
@@ -110,6 +111,121 @@ Namespace Areas
       Finally
         Assert.True(first.CloseBatchForEdit(), Issues(first))
       End Try
+    End Sub
+
+    ''' <summary>A saved (and so invoiced) order of the order customer, a line of one of each product given.</summary>
+    Private Shared Function InvoicedOrder(ParamArray products As Long()) As IOrderMaster
+      Dim orders As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
+      Dim order As IOrderMaster = orders.AddNew()
+      order.OrderMethodCodeString = "MAIL"
+      order.ShipMasterCustomerId = "ORDERCUST001"
+      order.ShipSubCustomerId = 0
+      For Each product As Long In products
+        Dim line As IOrderDetail = order.Details.AddNew()
+        line.PreventRecursion = True
+        line.ProductId = product
+        line.OrderQuantity = 1
+        line.PreventRecursion = False
+        order.AddProduct(line)
+      Next
+      Assert.True(orders.Save(), Issues(order))
+      Return order
+    End Function
+
+    ''' <summary>
+    ''' Each invoiced line of an order (handbook 25.00, workbook 10.00, handbook) is posted as its
+    ''' own sales transaction (type 4), numbered apart, for the line's total.
+    ''' </summary>
+    <Fact>
+    Public Sub EachInvoicedLineHasItsOwnSalesTransaction()
+      Dim order As IOrderMaster = InvoicedOrder(90001, 90002, 90001)
+      Dim found As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
+      found.Fill(order.OrderNumber)
+      Dim sales As IARTransaction() = Assert.Single(found.Cast(Of IOrderMaster)()).Transactions.Cast(Of IARTransaction)().OrderBy(Function(t) t.OrderLineNumber).ToArray()
+      Assert.Equal({1, 2, 3}, sales.Select(Function(t) t.OrderLineNumber))
+      Assert.Equal({25D, 10D, 25D}, sales.Select(Function(t) t.ActualAmount))
+      Assert.All(sales, Sub(t) Assert.Equal("4", t.TransactionTypeCodeString))
+      Assert.Equal(3, sales.Select(Function(t) t.ARTransactionNumber).Distinct().Count())
+    End Sub
+
+    ''' <summary>
+    ''' An invoiced line shows its open balance in the order balance view until a receipt applied
+    ''' to its invoice pays it.
+    ''' </summary>
+    <Fact>
+    Public Sub OpenBalanceDropsWhenAReceiptIsAppliedToTheInvoice()
+      Dim order As IOrderMaster = InvoicedOrder(90001, 90002)
+      Assert.Equal({25D, 10D}, OpenBalances(order.OrderNumber))
+      Dim batch As IARBatch = NewBatch()
+      Assert.True(batch.OpenBatchForEdit(), Issues(batch))
+      Try
+        Dim receipts As IARReceipts = CType(Collection("ARReceipts"), IARReceipts)
+        Dim receipt As IARReceipt = receipts.AddNew()
+        receipt.MasterCustomerId = "ORDERCUST001"
+        receipt.BillMasterCustomerId = "ORDERCUST001"
+        Assert.True(receipt.ShowOpenOrderByInvoice(order.Details(0).InvoiceNumber))
+        Assert.Equal(35D, receipt.ActualAmount)
+        receipt.ApplyCash(35D)
+        Assert.True(CType(receipts, IBusinessObjectCollection).Save(), Issues(receipt))
+      Finally
+        Assert.True(batch.CloseBatchForEdit(), Issues(batch))
+      End Try
+      Assert.Equal({0D, 0D}, OpenBalances(order.OrderNumber))
+    End Sub
+
+    ''' <summary>The open balances of an order's lines in the order balance view, by line.</summary>
+    Private Shared Function OpenBalances(orderNumber As String) As Decimal()
+      Dim view As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderBalanceViewList")
+      view.Filter.Add("OrderNumber", orderNumber)
+      view.Fill()
+      Return view.Cast(Of IOrderBalanceView)().OrderBy(Function(l) l.OrderLineNumber).Select(Function(l) l.ActualBalanceAmount).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' A batch line counts the receipts entered in it; once its control totals agree, the batch
+    ''' is posted with its receipts, and it can't be opened for receipts any more.
+    ''' </summary>
+    <Fact>
+    Public Sub BatchIsPostedWithItsReceipts()
+      Dim batch As IARBatch = NewBatch()
+      Assert.True(batch.OpenBatchForEdit(), Issues(batch))
+      Dim receipt As IARReceipt
+      Try
+        Dim receipts As IARReceipts = CType(Collection("ARReceipts"), IARReceipts)
+        receipt = receipts.AddNew()
+        receipt.MasterCustomerId = "AR0000000001"
+        receipt.BillMasterCustomerId = "AR0000000001"
+        receipt.ActualAmount = 40D
+        receipt.Validate()
+        Dim overpaid As IIssue = Assert.IsType(Of CreateUnappliedReceiptTransactionIssue)(Assert.Single(receipt.ValidationIssues))
+        overpaid.Responses.SelectedResponse = overpaid.Responses(StandardResponseEnum.Yes)
+        Assert.True(CType(receipts, IBusinessObjectCollection).Save(), Issues(receipt))
+      Finally
+        Assert.True(batch.CloseBatchForEdit(), Issues(batch))
+      End Try
+
+      Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
+      batches.Fill("CALNENIX", "CALNENIX", batch.Batch)
+      Dim found As IARBatch = Assert.Single(batches.Cast(Of IARBatch)())
+      Dim line As IARBatchDetail = Assert.Single(found.Details.Cast(Of IARBatchDetail)())
+      Assert.Equal({1D, 40D}, {CDec(line.CalculatedCount), line.ActualCalculatedAmount})
+      ' The control totals as the batch's balancing enters them (the detail's setters take
+      ' nonzero ones only on the batch types they list).
+      line.SourceRow("CONTROL_COUNT") = 1
+      line.SourceRow("ACTUAL_CONTROL_AMOUNT") = 40D
+      line.SourceRow("BASE_CONTROL_AMOUNT") = 40D
+      Assert.True(found.PostBatch(), Issues(found))
+
+      Dim posted As IARBatches = CType(Collection("ARBatches"), IARBatches)
+      posted.Fill("CALNENIX", "CALNENIX", batch.Batch)
+      Assert.Equal(Enumerations.AccountingInfo.BatchStatus.Posted, Assert.Single(posted.Cast(Of IARBatch)()).BatchStatus)
+      Dim saved As IBusinessObjectCollection = Collection("ARReceipts")
+      saved.Filter.Add("ReceiptNumber", receipt.ReceiptNumber.ToString())
+      saved.Fill()
+      Assert.True(CType(Assert.Single(saved), IARReceipt).PostedFlag)
+
+      Assert.False(found.OpenBatchForEdit())
+      Assert.Single(found.ValidationIssues.OfType(Of BatchCanBeEditedOnlyIfAvailableIssue)())
     End Sub
   End Class
 End Namespace
