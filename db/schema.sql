@@ -20181,6 +20181,277 @@ RETURNS void LANGUAGE sql AS $$
   WHERE batch = $1 AND org_id = $3 AND org_unit_id = $4 AND COALESCE(posted_flag, 'N') <> 'Y';
 $$;
 
+-- A payment moved between order lines as a pair of transactions of one receipt (type 1): the
+-- amount given back on the line it leaves and taken on the line it goes to; returns the two
+-- transaction numbers.
+CREATE FUNCTION move_receipt_amount(ip_receipt_no bigint, ip_from_order_no citext, ip_from_order_line_no integer, ip_to_order_no citext,
+  ip_to_order_line_no integer, ip_amount numeric, ip_batch citext, ip_application citext, ip_user citext)
+RETURNS TABLE (FAR_TXN_NO bigint) LANGUAGE sql AS $$
+  INSERT INTO far_txn (far_txn_no, order_no, order_line_no, product_id, subsystem, batch, application, org_id, org_unit_id, invoice_no, invoice_date,
+    bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, receipt_no, txn_date, actual_currency_code,
+    actual_amount, base_amount, xrate, xrate_date, posted_flag, addoper, txn_type_code)
+  SELECT GetNextID('FAR_TXN', 'FAR_TXN_NO', $9), l.order_no, l.order_line_no, d.product_id, d.subsystem, NULLIF($7, ''), $8, r.org_id, r.org_unit_id,
+    d.invoice_no, d.invoice_date, COALESCE(m.bill_master_customer_id, r.bill_master_customer_id), COALESCE(m.bill_sub_customer_id, r.bill_sub_customer_id),
+    COALESCE(d.ship_master_customer_id, m.ship_master_customer_id), COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id), r.receipt_no,
+    CURRENT_DATE, r.currency_code, l.amount, round(l.amount / COALESCE(NULLIF(r.xrate, 0), 1), 2), r.xrate, r.xrate_date, 'N', $9, '1'
+  FROM far_receipt r
+  CROSS JOIN (VALUES ($2, $3, $6), ($4, $5, -$6)) AS l (order_no, order_line_no, amount)
+  LEFT JOIN order_detail d ON d.order_no = l.order_no AND d.order_line_no = l.order_line_no
+  LEFT JOIN order_master m ON m.order_no = l.order_no
+  WHERE r.receipt_no = $1
+  RETURNING far_txn_no
+$$;
+
+-- Transfers part of a receipt (its order payment, ORDER, or its deferred card share, DEFERRED)
+-- from one order line to another, the payor changed when one is given.
+CREATE FUNCTION usp_TransferReceipt(ip_receipt_no bigint, ip_transfer_mode citext, ip_from_order_no citext, ip_from_order_line_no integer,
+  ip_from_currency citext, ip_to_order_no citext, ip_to_order_line_no integer, ip_to_currency citext, ip_amount numeric,
+  ip_payor_master_customer_id citext, ip_payor_sub_customer_id integer, ip_user citext, ip_application citext, ip_batch citext, ip_debug integer,
+  ip_use_adjustment_batch citext DEFAULT 'Y')
+RETURNS void LANGUAGE sql AS $$
+  SELECT move_receipt_amount($1, $3, $4, $6, $7, $9, $14, $13, $12);
+  UPDATE far_receipt SET master_customer_id = $10, sub_customer_id = $11, modoper = $12, moddate = LOCALTIMESTAMP
+  WHERE receipt_no = $1 AND $10 IS NOT NULL;
+$$;
+
+-- The orders a receipt paid (ORDER_NUMBERS), the lines of one of them it paid (FROM_ORDER_LINES)
+-- and the lines of an order it may be transferred to (TO_ORDER_LINES).
+CREATE FUNCTION usp_GetXferReceiptOrderInfo(ip_receipt_no bigint, ip_OrderNumber citext, ip_CalledFor citext)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer) LANGUAGE sql STABLE AS $$
+  SELECT DISTINCT t.order_no, NULL::integer FROM far_txn t WHERE $3 = 'ORDER_NUMBERS' AND t.receipt_no = $1
+  UNION ALL
+  SELECT DISTINCT t.order_no, t.order_line_no FROM far_txn t WHERE $3 = 'FROM_ORDER_LINES' AND t.receipt_no = $1 AND t.order_no = $2
+  UNION ALL
+  SELECT d.order_no, d.order_line_no FROM order_detail d WHERE $3 = 'TO_ORDER_LINES' AND d.order_no = $2
+  ORDER BY 1, 2
+$$;
+
+-- The card receipt's lines renew on its card: the lines listed first (ORDERLINEINFO ORDER_NO,
+-- ORDER_LINE_NUMBER) are flagged to renew to the card, and those and the orders of the second
+-- list (line 0: every line) keep the receipt's card profile.
+CREATE FUNCTION usp_UpdateAutoRenewCCInfo(ip_receipt_no bigint, ip_renew_lines citext DEFAULT NULL, ip_card_lines citext DEFAULT NULL)
+RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+  v_profile bigint;
+  v_type citext;
+BEGIN
+  SELECT a.cus_credit_card_profile_id INTO v_profile FROM ccp_req_ans a
+  WHERE a.receipt_no = ip_receipt_no AND a.cus_credit_card_profile_id IS NOT NULL ORDER BY a.ccp_req_ans_id DESC LIMIT 1;
+  SELECT r.receipt_type_code INTO v_type FROM far_receipt r WHERE r.receipt_no = ip_receipt_no;
+  CREATE TEMP TABLE IF NOT EXISTS auto_renew_line (order_no citext, order_line_no integer, renew boolean) ON COMMIT DROP;
+  DELETE FROM auto_renew_line;
+  INSERT INTO auto_renew_line
+  SELECT (xpath('/ORDERLINEINFO/@ORDER_NO', x))[1]::text, (xpath('/ORDERLINEINFO/@ORDER_LINE_NUMBER', x))[1]::text::integer, l.renew
+  FROM (VALUES (ip_renew_lines, true), (ip_card_lines, false)) AS l (info, renew),
+    unnest(xpath('/R/ORDERLINEINFO', ('<R>' || l.info || '</R>')::xml)) AS x
+  WHERE COALESCE(l.info, '') <> '';
+  UPDATE order_detail d SET renew_to_cc_flag = 'Y', modoper = 'usp_UpdateAutoRenewCCInfo', moddate = LOCALTIMESTAMP
+  FROM auto_renew_line a WHERE a.renew AND d.order_no = a.order_no AND d.order_line_no = a.order_line_no;
+  DELETE FROM order_detail_cc_info c USING order_detail d, auto_renew_line a
+  WHERE c.order_no = d.order_no AND c.order_line_no = d.order_line_no AND d.order_no = a.order_no AND a.order_line_no IN (0, d.order_line_no);
+  INSERT INTO order_detail_cc_info (order_no, order_line_no, cus_credit_card_profile_id, receipt_type_code, addoper)
+  SELECT DISTINCT d.order_no, d.order_line_no, v_profile, v_type, 'usp_UpdateAutoRenewCCInfo'
+  FROM order_detail d JOIN auto_renew_line a ON d.order_no = a.order_no AND a.order_line_no IN (0, d.order_line_no);
+END $$;
+
+-- The GL distribution of a receipt's transaction (one reversing a receipt, REVERSE_RECEIPT):
+-- its amount on the receipt type's cash account and, against it, on the order line's AR account.
+CREATE FUNCTION usp_CreateReceiptTransactionDetail(ip_far_txn_no bigint, ip_debug integer, ip_reason citext)
+RETURNS void LANGUAGE sql AS $$
+  INSERT INTO far_txn_detail (far_txn_no, org_id, account, txn_function_code, order_no, order_line_no, company_number, base_amount, addoper)
+  SELECT t.far_txn_no, t.org_id, a.account, a.txn_function_code, t.order_no, t.order_line_no, c.company_number, a.sign * t.base_amount, t.addoper
+  FROM far_txn t
+  JOIN far_receipt r ON r.receipt_no = t.receipt_no
+  LEFT JOIN fgl_cash_account c ON c.org_id = r.org_id AND c.org_unit_id = r.org_unit_id AND c.receipt_type_code = r.receipt_type_code AND c.currency_code = r.currency_code
+  LEFT JOIN order_detail d ON d.order_no = t.order_no AND d.order_line_no = t.order_line_no
+  CROSS JOIN LATERAL (VALUES (c.debit_account, 'CASH'::citext, -1), (d.ar_account, 'AR'::citext, 1)) AS a (account, txn_function_code, sign)
+  WHERE t.far_txn_no = $1 AND a.account IS NOT NULL
+$$;
+
+-- The card request a refund of a receipt goes back to: its last approved sale or authorization,
+-- with the gateway's reference and token.
+CREATE FUNCTION usp_GetOriginalCreditCardReferenceForRefund(ip_receipt_no bigint, OUT op_request_type_code citext, OUT op_request_reference citext,
+  OUT op_request_token citext)
+LANGUAGE sql STABLE AS $$
+  SELECT a.req_type_code, a.auth_reference, a.request_token FROM ccp_req_ans a
+  WHERE a.receipt_no = $1 AND a.approved_flag = 'Y' AND a.req_type_code IN ('SALE', 'PRE-SALE', 'AUTH', 'PRE-AUTH')
+  ORDER BY a.ccp_req_ans_id DESC LIMIT 1
+$$;
+
+-- The memo transaction of an order line's changed price or adjustment: a sales transaction (type
+-- 4) of the change (the line's total less its sales transactions so far) with the comments, on
+-- the batch and batch date given (today without them) and the invoice given or the line's own.
+CREATE FUNCTION usp_AddMemoTransaction(ip_order_no citext, ip_order_line_no integer, ip_comments citext, ip_batch citext, ip_batch_date timestamp,
+  ip_application citext, ip_user citext, ip_difference numeric, ip_invoice_no citext DEFAULT NULL, ip_invoice_date timestamp DEFAULT NULL)
+RETURNS void LANGUAGE sql AS $$
+  INSERT INTO far_txn (far_txn_no, order_no, order_line_no, product_id, subsystem, batch, application, org_id, org_unit_id, invoice_no, invoice_date,
+    bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, txn_date, actual_currency_code, actual_amount,
+    base_amount, xrate, xrate_date, comments, posted_flag, addoper, txn_type_code)
+  SELECT GetNextID('FAR_TXN', 'FAR_TXN_NO', $7), d.order_no, d.order_line_no, d.product_id, d.subsystem, $4, $6, d.org_id, d.org_unit_id,
+    COALESCE($9, d.invoice_no), COALESCE($10, d.invoice_date), m.bill_master_customer_id, m.bill_sub_customer_id,
+    COALESCE(d.ship_master_customer_id, m.ship_master_customer_id), COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id), COALESCE($5, CURRENT_DATE),
+    d.currency_code, d.actual_total_amount - s.actual_amount, d.base_total_amount - s.base_amount, d.xrate, d.xrate_date, $3, 'N', $7, '4'
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  CROSS JOIN LATERAL (SELECT COALESCE(SUM(t.actual_amount), 0) AS actual_amount, COALESCE(SUM(t.base_amount), 0) AS base_amount FROM far_txn t
+    WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no AND t.txn_type_code = '4') s
+  WHERE d.order_no = $1 AND d.order_line_no = $2
+$$;
+
+-- Pays a donor's existing pledge (the line an on-site async order's line names) from the async
+-- order's donation receipt; Success tells whether the pledge line and receipt were found.
+CREATE FUNCTION usp_ApplyPledgePaymentsFromDonationReceipts(ip_trs_job_id citext, ip_order_master_async_id citext, ip_onsite_order_line_no citext,
+  ip_cc_transaction_id citext, ip_bill_master_customer_id citext, ip_bill_sub_customer_id integer, ip_amount numeric, ip_org_id citext,
+  ip_org_unit_id citext, ip_user citext, ip_batch citext, ip_batch_date citext, ip_receipt_type_code citext, ip_currency_code citext,
+  ip_application citext, ip_debug integer)
+RETURNS TABLE (Success boolean) LANGUAGE plpgsql AS $$
+DECLARE
+  v_receipt bigint;
+  v_order citext;
+  v_line integer;
+BEGIN
+  SELECT m.receipt_no, d.order_no, d.order_line_no INTO v_receipt, v_order, v_line
+  FROM order_master_async m JOIN order_detail_async d ON d.order_master_async_id = m.order_master_async_id
+  WHERE m.order_master_async_id = ip_order_master_async_id::bigint AND d.onsite_order_line_no = ip_onsite_order_line_no::integer;
+  IF v_receipt IS NULL OR v_order IS NULL THEN
+    RETURN QUERY SELECT false;
+    RETURN;
+  END IF;
+  INSERT INTO far_txn (far_txn_no, order_no, order_line_no, product_id, subsystem, batch, application, org_id, org_unit_id, invoice_no, invoice_date,
+    bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, receipt_no, txn_date, actual_currency_code,
+    actual_amount, base_amount, xrate, xrate_date, posted_flag, addoper, txn_type_code)
+  SELECT GetNextID('FAR_TXN', 'FAR_TXN_NO', ip_user), d.order_no, d.order_line_no, d.product_id, d.subsystem, ip_batch, ip_application, ip_org_id,
+    ip_org_unit_id, d.invoice_no, d.invoice_date, ip_bill_master_customer_id, ip_bill_sub_customer_id,
+    COALESCE(d.ship_master_customer_id, m.ship_master_customer_id), COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id), v_receipt,
+    COALESCE(NULLIF(ip_batch_date, '')::timestamp, CURRENT_DATE), ip_currency_code, -ip_amount, -ip_amount, d.xrate, d.xrate_date, 'N', ip_user, '1'
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  WHERE d.order_no = v_order AND d.order_line_no = v_line;
+  RETURN QUERY SELECT true;
+END $$;
+
+-- Moves an order line's recognized revenue back to deferred: the line is marked not recognized
+-- again, with who did it and when (on the adjustment batch's date when one is open).
+CREATE FUNCTION usp_CreateReversalForRecognition(ip_order_no citext, ip_order_line_no integer, ip_user citext, ip_org_id citext, ip_batch citext,
+  ip_batch_date timestamp)
+RETURNS void LANGUAGE sql AS $$
+  UPDATE order_detail SET recognition_status_code = 'D', modoper = $3, moddate = COALESCE($6, LOCALTIMESTAMP)
+  WHERE order_no = $1 AND order_line_no = $2 AND org_id = $4
+$$;
+
+-- Rebuilds an order line's scheduled payments still due after the cancel date: each one's amount
+-- is its percentage of the line's total.
+CREATE FUNCTION usp_CreateUpdateScheduledPayments(ip_order_no citext, ip_order_line_no citext, ip_schedule citext, ip_cancel_date citext,
+  ip_application citext, ip_user citext, ip_debug integer)
+RETURNS void LANGUAGE sql AS $$
+  UPDATE order_payment_schedule s SET due_amount = round(d.base_total_amount * s.percentage_due / 100, 2),
+    actual_due_amount = round(d.actual_total_amount * s.percentage_due / 100, 2), modoper = $6, moddate = LOCALTIMESTAMP
+  FROM order_detail d
+  WHERE d.order_no = s.order_no AND d.order_line_no = s.order_line_no AND s.order_no = $1 AND s.order_line_no = $2::integer
+    AND s.due_date > $4::timestamp AND COALESCE(s.payment_status_code, '') NOT IN ('PAID', 'P')
+$$;
+
+-- When a cancelled line's shipping goes to the lines left (their ship amounts grew from the
+-- previous ones listed, ORDERLINESHIPAMOUNT ORDER_LINE_NUMBER, PREV_SHIP_AMOUNT), the payment of
+-- the cancelled line's shipping moves with it, line by line up to each one's increase.
+CREATE FUNCTION usp_ProcessShipAmountXfrToNonCancelledLines(ip_prev_ship_amounts citext, ip_order_no citext, ip_cancelled_line_no integer,
+  ip_ship_amount numeric, ip_currency_code citext, ip_bill_master_customer_id citext, ip_bill_sub_customer_id integer, ip_user citext,
+  ip_application citext, ip_batch citext)
+RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+  v_left numeric := ip_ship_amount;
+  v_receipt bigint;
+  v_line record;
+BEGIN
+  SELECT t.receipt_no INTO v_receipt FROM far_txn t
+  WHERE t.order_no = ip_order_no AND t.order_line_no = ip_cancelled_line_no AND t.receipt_no IS NOT NULL ORDER BY t.far_txn_no DESC LIMIT 1;
+  IF v_receipt IS NULL THEN RETURN; END IF;
+  FOR v_line IN
+    SELECT d.order_line_no, d.actual_ship_amount - (xpath('/ORDERLINESHIPAMOUNT/@PREV_SHIP_AMOUNT', x))[1]::text::numeric AS increase
+    FROM unnest(xpath('/R/ORDERLINESHIPAMOUNT', ('<R>' || ip_prev_ship_amounts || '</R>')::xml)) AS x
+    JOIN order_detail d ON d.order_no = ip_order_no AND d.order_line_no = (xpath('/ORDERLINESHIPAMOUNT/@ORDER_LINE_NUMBER', x))[1]::text::integer
+    WHERE d.order_line_no <> ip_cancelled_line_no ORDER BY d.order_line_no
+  LOOP
+    EXIT WHEN v_left <= 0;
+    CONTINUE WHEN v_line.increase <= 0;
+    PERFORM move_receipt_amount(v_receipt, ip_order_no, ip_cancelled_line_no, ip_order_no, v_line.order_line_no, LEAST(v_line.increase, v_left),
+      ip_batch, ip_application, ip_user);
+    v_left := v_left - LEAST(v_line.increase, v_left);
+  END LOOP;
+END $$;
+
+-- A line split from another takes the payment the line it came from no longer needs (what was
+-- paid there beyond its new total), up to its own total.
+CREATE FUNCTION usp_TransferAmountToSplitLine(ip_application citext, ip_order_date citext, ip_order_no citext, ip_from_order_line_no citext,
+  ip_to_order_line_no citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  v_amount numeric;
+  v_receipt bigint;
+BEGIN
+  SELECT LEAST(GREATEST(-COALESCE(SUM(t.actual_amount), 0) - f.actual_total_amount, 0), s.actual_total_amount), MAX(t.receipt_no)
+  INTO v_amount, v_receipt
+  FROM order_detail f JOIN order_detail s ON s.order_no = f.order_no AND s.order_line_no = ip_to_order_line_no::integer
+  LEFT JOIN far_txn t ON t.order_no = f.order_no AND t.order_line_no = f.order_line_no AND t.txn_type_code = '1'
+  WHERE f.order_no = ip_order_no AND f.order_line_no = ip_from_order_line_no::integer
+  GROUP BY f.actual_total_amount, s.actual_total_amount;
+  IF v_amount > 0 AND v_receipt IS NOT NULL THEN
+    PERFORM move_receipt_amount(v_receipt, ip_order_no, ip_from_order_line_no::integer, ip_order_no, ip_to_order_line_no::integer, v_amount,
+      NULL, ip_application, ip_application);
+  END IF;
+  op_ErrorNo := 0;
+  op_ErrorMessage := '';
+END $$;
+
+-- The donations of a lockbox file's holding details (those the caller's criteria select): the part
+-- of each payment not distributed to orders becomes a donation order of the product and rate
+-- given for the payer, invoiced, and is distributed to it.
+CREATE FUNCTION LCK100_CreateDonation_SP(ip_trs_job_id integer, ip_called_from citext, ip_run_mode citext, ip_org_id citext, ip_org_unit_id citext,
+  ip_add_donation_line citext, ip_donation_parent_product citext, ip_donation_product_code citext, ip_donation_rate_structure citext,
+  ip_donation_rate_code citext, ip_file_id bigint, ip_filter_criteria citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  v_detail record;
+  v_product bigint;
+  v_order citext;
+  v_invoice citext;
+BEGIN
+  op_ErrorNo := 0;
+  op_ErrorMessage := '';
+  SELECT p.product_id INTO v_product FROM product p
+  WHERE p.org_id = ip_org_id AND p.org_unit_id = ip_org_unit_id AND p.parent_product = ip_donation_parent_product AND p.product_code = ip_donation_product_code;
+  IF v_product IS NULL THEN
+    op_ErrorNo := 1;
+    op_ErrorMessage := 'The donation product ' || ip_donation_parent_product || '/' || ip_donation_product_code || ' is not known.';
+    RETURN;
+  END IF;
+  FOR v_detail IN EXECUTE
+    'SELECT lck_holding_detail.*, lck_holding_detail.actual_amount - COALESCE((SELECT SUM(r.actual_receipt_amount) FROM lck_receipt_dist r'
+    || ' WHERE r.org_id = lck_holding_detail.org_id AND r.org_unit_id = lck_holding_detail.org_unit_id AND r.batch = lck_holding_detail.batch'
+    || ' AND r.file_id = lck_holding_detail.file_id AND r.bank_seq = lck_holding_detail.bank_seq), 0) AS donation FROM lck_holding_detail WHERE '
+    || ip_filter_criteria
+  LOOP
+    CONTINUE WHEN v_detail.donation <= 0 OR ip_add_donation_line <> 'Y';
+    v_order := (SELECT NewId FROM GetNextID('ORDER_MASTER', 'ORDER_NO', ip_called_from))::citext;
+    v_invoice := lpad((SELECT NewId FROM GetNextID('ORDER_DETAIL', 'INVOICE_NO', ip_called_from))::text, 10, '0');
+    INSERT INTO order_master (order_no, order_date, batch, application, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id,
+      ship_master_customer_id, ship_sub_customer_id, order_status_code, order_status_date, rate_structure, currency_code, addoper)
+    VALUES (v_order, CURRENT_DATE, v_detail.batch, ip_called_from, ip_org_id, ip_org_unit_id, v_detail.master_customer_id, v_detail.sub_customer_id,
+      v_detail.master_customer_id, v_detail.sub_customer_id, 'A', CURRENT_DATE, ip_donation_rate_structure, v_detail.currency_code, ip_called_from);
+    INSERT INTO order_detail (order_no, order_line_no, order_date, product_id, org_id, org_unit_id, parent_product, product_code, subsystem,
+      invoice_no, invoice_date, due_date, line_status_code, line_status_date, ship_master_customer_id, ship_sub_customer_id, order_qty,
+      base_unit_price, actual_unit_price, base_extended_amount, actual_extended_amount, base_total_amount, actual_total_amount, xrate, xrate_date,
+      allow_payment_flag, rate_structure, rate_code, currency_code, line_type_code, addoper)
+    SELECT v_order, 1, CURRENT_DATE, p.product_id, ip_org_id, ip_org_unit_id, p.parent_product, p.product_code, p.subsystem, v_invoice, CURRENT_DATE,
+      CURRENT_DATE, 'A', CURRENT_DATE, v_detail.master_customer_id, v_detail.sub_customer_id, 1, v_detail.donation, v_detail.donation,
+      v_detail.donation, v_detail.donation, v_detail.donation, v_detail.donation, COALESCE(v_detail.xrate, 1), v_detail.xrate_date, 'Y',
+      ip_donation_rate_structure, ip_donation_rate_code, v_detail.currency_code, 'IP', ip_called_from
+    FROM product p WHERE p.product_id = v_product;
+    PERFORM usp_CallSalesTransaction(v_order, 1, v_detail.batch, NULL, NULL, ip_called_from, ip_called_from, 0, NULL, 'N', 'N');
+    INSERT INTO lck_receipt_dist (batch, file_id, bank_seq, order_no, order_line_no, org_id, org_unit_id, receipt_amount, actual_receipt_amount, addoper)
+    VALUES (v_detail.batch, v_detail.file_id, v_detail.bank_seq, v_order, 1, ip_org_id, ip_org_unit_id,
+      round(v_detail.donation / COALESCE(NULLIF(v_detail.xrate, 0), 1), 2), v_detail.donation, ip_called_from);
+  END LOOP;
+END $$;
+
 -- Customers, orders, products, inventory, web and membership.
 
 -- Setup, security and the program areas.
