@@ -20159,8 +20159,9 @@ BEGIN
 END $$;
 CREATE TRIGGER far_receipt_count_in_batch AFTER INSERT ON far_receipt FOR EACH ROW EXECUTE FUNCTION far_receipt_count_in_batch();
 
--- A card's number as first sent, kept beside the one a gateway (Vantiv) replaces it with
--- (ARReceipt looks up the answers whose number was replaced, CC_ACCT_NO <> ORIGINAL_CC_ACCT_NO).
+-- The card number a request answer was first made with, which a Vantiv card receipt compares
+-- (ARReceipt: CC_ACCT_NO <> ORIGINAL_CC_ACCT_NO) to find a number the gateway replaced; the
+-- collection's cached table takes its columns from this table (its view has the column too).
 ALTER TABLE ccp_req_ans ADD COLUMN original_cc_acct_no citext;
 
 -- Posts a receipt (its reason POST_NEW_RECEIPT or REVERSE_RECEIPT): its transactions and the
