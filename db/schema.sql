@@ -20195,4 +20195,813 @@ CREATE VIEW systypes AS
 
 -- Setup, security and the program areas.
 
+-- The members of an active group that grants an administrative access point or application lose
+-- their stored encrypted password (administrators' passwords are kept only by the password
+-- server); gives the number of members changed.
+CREATE FUNCTION usp_UpdateAdminGroupUsers(ip_group_id citext, ip_org_id citext, ip_org_unit_id citext) RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE changed integer;
+BEGIN
+  UPDATE psm_user_password p SET encrypted_password = NULL
+  FROM psm_group_member gm JOIN psm_group g ON g.group_id = gm.group_id AND g.org_id = gm.org_id AND g.org_unit_id = gm.org_unit_id AND g.active_flag = 'Y'
+  WHERE p.user_id = gm.user_id AND gm.group_id = ip_group_id AND gm.org_id = ip_org_id AND gm.org_unit_id = ip_org_unit_id
+    AND p.encrypted_password IS NOT NULL
+    AND (EXISTS (SELECT 1 FROM psm_accesspoint_permission ap JOIN psm_accesspoint a ON a.accesspoint_code = ap.accesspoint_code AND a.administrative_flag = 'Y'
+                 WHERE ap.group_id = g.group_id AND ap.org_id = g.org_id AND ap.org_unit_id = g.org_unit_id)
+      OR EXISTS (SELECT 1 FROM psm_application_permission pp JOIN psm_application a ON a.application = pp.application AND a.administrative_flag = 'Y'
+                 WHERE pp.group_id = g.group_id AND pp.org_id = g.org_id AND pp.org_unit_id = g.org_unit_id));
+  GET DIAGNOSTICS changed = ROW_COUNT;
+  RETURN changed;
+END $$;
+
+-- The rows of an XML list the security screens send (elements without a root, one per row), as
+-- the row's element node; its attributes are read with xpath.
+CREATE FUNCTION psm_xml_rows(ip_xml text, ip_element text) RETURNS SETOF xml LANGUAGE sql IMMUTABLE AS $$
+  SELECT unnest(xpath('/r/' || ip_element, xmlparse(document '<r>' || COALESCE(ip_xml, '') || '</r>')))
+$$;
+CREATE FUNCTION psm_xml_value(ip_row xml, ip_attribute text) RETURNS citext LANGUAGE sql IMMUTABLE AS $$
+  SELECT NULLIF((xpath('/*/@' || ip_attribute, ip_row))[1]::text, '')::citext
+$$;
+
+-- The application permissions of a group from the APPLPERMISSION rows: a row whose ROW_STATUS
+-- is D is taken away, any other is granted (once).
+CREATE FUNCTION usp_SaveAssignedApplications(ip_xml text, ip_groupid citext, ip_orgid citext, ip_orgunitid citext, ip_addoper citext) RETURNS integer LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM psm_application_permission p USING psm_xml_rows(ip_xml, 'APPLPERMISSION') x
+  WHERE psm_xml_value(x, 'ROW_STATUS') = 'D' AND p.application = psm_xml_value(x, 'APPLICATION') AND p.permission_code = psm_xml_value(x, 'PERMISSION_CODE')
+    AND p.group_id = ip_groupid AND p.org_id = ip_orgid AND p.org_unit_id = ip_orgunitid;
+  INSERT INTO psm_application_permission (application, permission_code, group_id, org_id, org_unit_id, addoper)
+  SELECT psm_xml_value(x, 'APPLICATION'), psm_xml_value(x, 'PERMISSION_CODE'), ip_groupid, ip_orgid, ip_orgunitid, ip_addoper
+  FROM psm_xml_rows(ip_xml, 'APPLPERMISSION') x WHERE psm_xml_value(x, 'ROW_STATUS') IS DISTINCT FROM 'D'
+  ON CONFLICT DO NOTHING;
+  RETURN 0;
+END $$;
+
+-- The same for rows naming their group, organization and unit (an application's permissions
+-- given to several groups).
+CREATE FUNCTION usp_SaveApplicationPermissions(ip_xml text) RETURNS integer LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM psm_application_permission p USING psm_xml_rows(ip_xml, 'APPLPERMISSION') x
+  WHERE psm_xml_value(x, 'ROW_STATUS') = 'D' AND p.application = psm_xml_value(x, 'APPLICATION') AND p.permission_code = psm_xml_value(x, 'PERMISSION_CODE')
+    AND p.group_id = psm_xml_value(x, 'GROUP_ID') AND p.org_id = psm_xml_value(x, 'ORG_ID') AND p.org_unit_id = psm_xml_value(x, 'ORG_UNIT_ID');
+  INSERT INTO psm_application_permission (application, permission_code, group_id, org_id, org_unit_id, addoper)
+  SELECT psm_xml_value(x, 'APPLICATION'), psm_xml_value(x, 'PERMISSION_CODE'), psm_xml_value(x, 'GROUP_ID'), psm_xml_value(x, 'ORG_ID'),
+    psm_xml_value(x, 'ORG_UNIT_ID'), psm_xml_value(x, 'ADDOPER')
+  FROM psm_xml_rows(ip_xml, 'APPLPERMISSION') x WHERE psm_xml_value(x, 'ROW_STATUS') IS DISTINCT FROM 'D'
+  ON CONFLICT DO NOTHING;
+  RETURN 0;
+END $$;
+
+-- The organization units a user belongs to from the ORGDATA rows (D taken away, others given);
+-- the default unit given is the user's only default.
+CREATE FUNCTION usp_SaveAssignedOrganizations(ip_xml text, ip_userid citext, ip_addopr citext, ip_default_org_id citext, ip_default_org_unit_id citext) RETURNS integer LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM psm_orgunit_member m USING psm_xml_rows(ip_xml, 'ORGDATA') x
+  WHERE psm_xml_value(x, 'ROW_STATUS') = 'D' AND m.user_id = ip_userid AND m.org_id = psm_xml_value(x, 'ORG_ID') AND m.org_unit_id = psm_xml_value(x, 'ORG_UNIT_ID');
+  INSERT INTO psm_orgunit_member (user_id, org_id, org_unit_id, default_flag, addoper)
+  SELECT ip_userid, psm_xml_value(x, 'ORG_ID'), psm_xml_value(x, 'ORG_UNIT_ID'), 'N', ip_addopr
+  FROM psm_xml_rows(ip_xml, 'ORGDATA') x WHERE psm_xml_value(x, 'ROW_STATUS') IS DISTINCT FROM 'D'
+  ON CONFLICT DO NOTHING;
+  IF COALESCE(ip_default_org_id, '') <> '' THEN
+    UPDATE psm_orgunit_member SET default_flag = CASE WHEN org_id = ip_default_org_id AND org_unit_id = ip_default_org_unit_id THEN 'Y' ELSE 'N' END,
+      modoper = ip_addopr, moddate = LOCALTIMESTAMP
+    WHERE user_id = ip_userid;
+  END IF;
+  RETURN 0;
+END $$;
+
+-- The security groups a user is a member of from the SECGROUP rows (D taken away, others given).
+CREATE FUNCTION usp_SaveAssignedSecurityGroups(ip_xml text, ip_userid citext, ip_addopr citext) RETURNS integer LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM psm_group_member m USING psm_xml_rows(ip_xml, 'SECGROUP') x
+  WHERE psm_xml_value(x, 'ROW_STATUS') = 'D' AND m.user_id = ip_userid AND m.group_id = psm_xml_value(x, 'GROUP_ID')
+    AND m.org_id = psm_xml_value(x, 'ORG_ID') AND m.org_unit_id = psm_xml_value(x, 'ORG_UNIT_ID');
+  INSERT INTO psm_group_member (group_id, user_id, org_id, org_unit_id, addoper)
+  SELECT psm_xml_value(x, 'GROUP_ID'), ip_userid, psm_xml_value(x, 'ORG_ID'), psm_xml_value(x, 'ORG_UNIT_ID'), ip_addopr
+  FROM psm_xml_rows(ip_xml, 'SECGROUP') x WHERE psm_xml_value(x, 'ROW_STATUS') IS DISTINCT FROM 'D'
+  ON CONFLICT DO NOTHING;
+  RETURN 0;
+END $$;
+
+-- The personas of a user from the PERSONA rows (D taken away, others given or their default
+-- flag set).
+CREATE FUNCTION usp_SaveAssignedPersonas(ip_xml text, ip_userid citext, ip_addopr citext) RETURNS integer LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM psm_persona_member m USING psm_xml_rows(ip_xml, 'PERSONA') x
+  WHERE psm_xml_value(x, 'ROW_STATUS') = 'D' AND m.user_id = ip_userid AND m.persona_code = psm_xml_value(x, 'PERSONA_CODE')
+    AND m.org_id = psm_xml_value(x, 'ORG_ID') AND m.org_unit_id = psm_xml_value(x, 'ORG_UNIT_ID');
+  INSERT INTO psm_persona_member (persona_code, user_id, org_id, org_unit_id, default_flag, addoper)
+  SELECT psm_xml_value(x, 'PERSONA_CODE'), ip_userid, psm_xml_value(x, 'ORG_ID'), psm_xml_value(x, 'ORG_UNIT_ID'), COALESCE(psm_xml_value(x, 'DEFAULT_FLAG'), 'N'), ip_addopr
+  FROM psm_xml_rows(ip_xml, 'PERSONA') x WHERE psm_xml_value(x, 'ROW_STATUS') IS DISTINCT FROM 'D'
+  ON CONFLICT (persona_code, user_id, org_id, org_unit_id) DO UPDATE SET default_flag = EXCLUDED.default_flag, modoper = ip_addopr, moddate = LOCALTIMESTAMP;
+  RETURN 0;
+END $$;
+
+-- Copies the security setup of one organization unit into another, part by part as the flags
+-- (Y) say: groups, their members, application and access point permissions, personas, their
+-- members and menus. Without merging, the target's groups (or personas) and what hangs on them
+-- are replaced; with it, the target keeps its rows and gains those it lacks.
+CREATE FUNCTION usp_ImportSecuritySetup(ip_source_org_id citext, ip_source_org_unit_id citext, ip_target_org_id citext, ip_target_org_unit_id citext,
+  ip_group_flag citext, ip_group_member_flag citext, ip_application_permission_flag citext, ip_accesspoint_permission_flag citext, ip_mergegroup_flag citext,
+  ip_persona_flag citext, ip_persona_member_flag citext, ip_persona_menu_flag citext, ip_mergepersona_flag citext) RETURNS integer LANGUAGE plpgsql AS $$
+BEGIN
+  IF ip_source_org_id = ip_target_org_id AND ip_source_org_unit_id = ip_target_org_unit_id THEN
+    RAISE EXCEPTION 'The source and the target organization unit are the same.';
+  END IF;
+  IF ip_group_flag = 'Y' THEN
+    IF ip_mergegroup_flag <> 'Y' THEN
+      DELETE FROM psm_accesspoint_permission WHERE org_id = ip_target_org_id AND org_unit_id = ip_target_org_unit_id;
+      DELETE FROM psm_application_permission WHERE org_id = ip_target_org_id AND org_unit_id = ip_target_org_unit_id;
+      DELETE FROM psm_group_member WHERE org_id = ip_target_org_id AND org_unit_id = ip_target_org_unit_id;
+      DELETE FROM psm_group WHERE org_id = ip_target_org_id AND org_unit_id = ip_target_org_unit_id;
+    END IF;
+    INSERT INTO psm_group (group_id, group_name, group_description, active_flag, use_app_designer_flag, use_db_designer_flag, publish_screens_flag,
+      use_debug_tools_flag, use_style_designer_flag, use_web_designer_flag, use_unified_search_flag, use_wsd_flag, publish_webservice_flag, org_id, org_unit_id, addoper)
+    SELECT group_id, group_name, group_description, active_flag, use_app_designer_flag, use_db_designer_flag, publish_screens_flag,
+      use_debug_tools_flag, use_style_designer_flag, use_web_designer_flag, use_unified_search_flag, use_wsd_flag, publish_webservice_flag, ip_target_org_id, ip_target_org_unit_id, addoper
+    FROM psm_group WHERE org_id = ip_source_org_id AND org_unit_id = ip_source_org_unit_id
+    ON CONFLICT DO NOTHING;
+  END IF;
+  IF ip_group_member_flag = 'Y' THEN
+    INSERT INTO psm_group_member (group_id, user_id, org_id, org_unit_id, addoper)
+    SELECT m.group_id, m.user_id, ip_target_org_id, ip_target_org_unit_id, m.addoper FROM psm_group_member m
+    JOIN psm_group g ON g.group_id = m.group_id AND g.org_id = ip_target_org_id AND g.org_unit_id = ip_target_org_unit_id
+    WHERE m.org_id = ip_source_org_id AND m.org_unit_id = ip_source_org_unit_id
+    ON CONFLICT DO NOTHING;
+  END IF;
+  IF ip_application_permission_flag = 'Y' THEN
+    INSERT INTO psm_application_permission (application, permission_code, group_id, org_id, org_unit_id, addoper)
+    SELECT p.application, p.permission_code, p.group_id, ip_target_org_id, ip_target_org_unit_id, p.addoper FROM psm_application_permission p
+    JOIN psm_group g ON g.group_id = p.group_id AND g.org_id = ip_target_org_id AND g.org_unit_id = ip_target_org_unit_id
+    WHERE p.org_id = ip_source_org_id AND p.org_unit_id = ip_source_org_unit_id
+    ON CONFLICT DO NOTHING;
+  END IF;
+  IF ip_accesspoint_permission_flag = 'Y' THEN
+    INSERT INTO psm_accesspoint_permission (group_id, accesspoint_code, org_id, org_unit_id, addoper)
+    SELECT p.group_id, p.accesspoint_code, ip_target_org_id, ip_target_org_unit_id, p.addoper FROM psm_accesspoint_permission p
+    JOIN psm_group g ON g.group_id = p.group_id AND g.org_id = ip_target_org_id AND g.org_unit_id = ip_target_org_unit_id
+    WHERE p.org_id = ip_source_org_id AND p.org_unit_id = ip_source_org_unit_id
+    ON CONFLICT DO NOTHING;
+  END IF;
+  IF ip_persona_flag = 'Y' THEN
+    IF ip_mergepersona_flag <> 'Y' THEN
+      DELETE FROM psm_persona_menu WHERE org_id = ip_target_org_id AND org_unit_id = ip_target_org_unit_id;
+      DELETE FROM psm_persona_member WHERE org_id = ip_target_org_id AND org_unit_id = ip_target_org_unit_id;
+      DELETE FROM psm_persona WHERE org_id = ip_target_org_id AND org_unit_id = ip_target_org_unit_id;
+    END IF;
+    INSERT INTO psm_persona (persona_code, persona_descr, active_flag, dashboard_url, suppress_task_flag, use_simple_cuscentral_flag, home_page_type, home_page, org_id, org_unit_id, addoper)
+    SELECT persona_code, persona_descr, active_flag, dashboard_url, suppress_task_flag, use_simple_cuscentral_flag, home_page_type, home_page, ip_target_org_id, ip_target_org_unit_id, addoper
+    FROM psm_persona WHERE org_id = ip_source_org_id AND org_unit_id = ip_source_org_unit_id
+    ON CONFLICT DO NOTHING;
+  END IF;
+  IF ip_persona_member_flag = 'Y' THEN
+    INSERT INTO psm_persona_member (persona_code, user_id, org_id, org_unit_id, default_flag, addoper)
+    SELECT m.persona_code, m.user_id, ip_target_org_id, ip_target_org_unit_id, m.default_flag, m.addoper FROM psm_persona_member m
+    JOIN psm_persona p ON p.persona_code = m.persona_code AND p.org_id = ip_target_org_id AND p.org_unit_id = ip_target_org_unit_id
+    WHERE m.org_id = ip_source_org_id AND m.org_unit_id = ip_source_org_unit_id
+    ON CONFLICT DO NOTHING;
+  END IF;
+  IF ip_persona_menu_flag = 'Y' THEN
+    INSERT INTO psm_persona_menu (persona_code, menu_id, parent_menu_id, active_flag, display_order, menu_caption, image_name, command, accesspoint_code, tooltip_text, org_id, org_unit_id, addoper)
+    SELECT m.persona_code, m.menu_id, m.parent_menu_id, m.active_flag, m.display_order, m.menu_caption, m.image_name, m.command, m.accesspoint_code, m.tooltip_text,
+      ip_target_org_id, ip_target_org_unit_id, m.addoper FROM psm_persona_menu m
+    JOIN psm_persona p ON p.persona_code = m.persona_code AND p.org_id = ip_target_org_id AND p.org_unit_id = ip_target_org_unit_id
+    WHERE m.org_id = ip_source_org_id AND m.org_unit_id = ip_source_org_unit_id
+    ON CONFLICT DO NOTHING;
+  END IF;
+  RETURN 0;
+END $$;
+
+-- Numbers the persona menus 1, 2, ... under each parent menu in their present order, and gives
+-- the number of menus whose display order changed.
+CREATE FUNCTION usp_UpdatePersonaMenuDisplayOrder(OUT RECORDSUPDATED integer) LANGUAGE plpgsql AS $$
+BEGIN
+  UPDATE psm_persona_menu m SET display_order = o.position
+  FROM (SELECT persona_code, org_id, org_unit_id, menu_id,
+          row_number() OVER (PARTITION BY persona_code, org_id, org_unit_id, parent_menu_id ORDER BY display_order NULLS LAST, menu_id)::integer AS position
+        FROM psm_persona_menu) o
+  WHERE m.persona_code = o.persona_code AND m.org_id = o.org_id AND m.org_unit_id = o.org_unit_id AND m.menu_id = o.menu_id
+    AND m.display_order IS DISTINCT FROM o.position;
+  GET DIAGNOSTICS RECORDSUPDATED = ROW_COUNT;
+END $$;
+
+-- Brings the columns kept for a metadata view in step with the view in the database: columns
+-- the view gained are added (after the others), those it lost are dropped.
+CREATE FUNCTION usp_Synchronize_App_Meta_View_Column(ip_application citext, ip_viewname citext, ip_user citext, OUT op_ErrorMessage citext, OUT op_ErrorNo integer)
+LANGUAGE plpgsql AS $$
+BEGIN
+  op_ErrorNo := 0;
+  IF NOT EXISTS (SELECT 1 FROM information_schema.columns WHERE table_schema = 'public' AND table_name::text = lower(ip_viewname::text)) THEN
+    op_ErrorNo := 1;
+    op_ErrorMessage := 'View ' || ip_viewname || ' does not exist.';
+    RETURN;
+  END IF;
+  DELETE FROM app_meta_view_column c WHERE c.application = ip_application AND c.view_name = ip_viewname
+    AND NOT EXISTS (SELECT 1 FROM information_schema.columns s WHERE s.table_schema = 'public' AND s.table_name::text = lower(ip_viewname::text) AND s.column_name::text = lower(c.column_key::text));
+  INSERT INTO app_meta_view_column (application, view_name, column_key, column_name, display_order, addoper)
+  SELECT ip_application, ip_viewname, upper(s.column_name::text), upper(s.column_name::text),
+    (SELECT COALESCE(MAX(display_order), 0) FROM app_meta_view_column WHERE application = ip_application AND view_name = ip_viewname) + row_number() OVER (ORDER BY s.ordinal_position), ip_user
+  FROM information_schema.columns s
+  WHERE s.table_schema = 'public' AND s.table_name::text = lower(ip_viewname::text)
+    AND NOT EXISTS (SELECT 1 FROM app_meta_view_column c WHERE c.application = ip_application AND c.view_name = ip_viewname AND c.column_key = upper(s.column_name::text)::citext);
+END $$;
+
+-- The giving of donors in an organization unit from their fundraising credits (cr), narrowed by
+-- the caller's filter on them and to one customer or household: in all, this year, the first,
+-- last and largest gift, and the open balance of pledges; per donor with the customer's name
+-- when asked to add customer information.
+CREATE FUNCTION usp_ComputeFundGivingAnalysis(pi_org_id citext, pi_org_unit_id citext, pi_add_customer_info citext, pi_filter text, pi_caller citext DEFAULT NULL,
+  pi_customer_id citext DEFAULT NULL, pi_sub_id integer DEFAULT NULL, pi_household_id citext DEFAULT NULL)
+RETURNS TABLE (master_customer_id citext, sub_customer_id integer, label_name citext, total_to_date_amount numeric, year_to_date_amount numeric,
+  first_order_date timestamp, first_base_total_amount numeric, last_order_date timestamp, last_base_total_amount numeric, last_donation_gift_name citext,
+  largest_order_date timestamp, largest_base_total_amount numeric, pledge_balance numeric) LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  RETURN QUERY EXECUTE format($q$
+    WITH cr AS (SELECT cr.* FROM fnd_credit cr
+      WHERE cr.org_id = $1 AND cr.org_unit_id = $2 AND (%s)
+        AND ($3 IS NULL OR (cr.master_customer_id = $3 AND cr.sub_customer_id = COALESCE($4, 0)))
+        AND ($5 IS NULL OR EXISTS (SELECT 1 FROM cus_household h WHERE h.cus_household_id = $5 AND h.master_customer_id = cr.master_customer_id AND h.sub_customer_id = cr.sub_customer_id))),
+    donor AS (SELECT CASE WHEN $6 = 'y' THEN cr.master_customer_id END AS m, CASE WHEN $6 = 'y' THEN cr.sub_customer_id END AS s, cr.* FROM cr)
+    SELECT d.m, d.s, MAX(c.label_name), SUM(d.credit_amount), SUM(CASE WHEN date_part('year', d.txn_date) = date_part('year', LOCALTIMESTAMP) THEN d.credit_amount ELSE 0 END),
+      MIN(d.txn_date), (array_agg(d.credit_amount ORDER BY d.txn_date))[1], MAX(d.txn_date), (array_agg(d.credit_amount ORDER BY d.txn_date DESC))[1],
+      (array_agg(d.description ORDER BY d.txn_date DESC))[1], (array_agg(d.txn_date ORDER BY d.credit_amount DESC, d.txn_date DESC))[1], MAX(d.credit_amount),
+      COALESCE((SELECT SUM(t.actual_amount) FROM far_txn t JOIN order_detail od ON od.order_no = t.order_no AND od.order_line_no = t.order_line_no AND od.product_type_code = 'PLEDGE'
+        WHERE (t.order_no, t.order_line_no) IN (SELECT p.order_no, p.order_line_no FROM donor p WHERE p.m IS NOT DISTINCT FROM d.m AND p.s IS NOT DISTINCT FROM d.s)), 0)
+    FROM donor d LEFT JOIN customer c ON c.master_customer_id = d.m AND c.sub_customer_id = d.s
+    GROUP BY d.m, d.s$q$, COALESCE(NULLIF(trim(pi_filter), ''), '1=1'))
+  USING pi_org_id, pi_org_unit_id, pi_customer_id, pi_sub_id, pi_household_id, lower(pi_add_customer_info);
+END $$;
+
+-- The giving of donors by year (Totals By Year) or by product (Amounts By Product).
+CREATE FUNCTION usp_ComputeFundGivingAnalysisWithType(pi_org_id citext, pi_org_unit_id citext, pi_analysis_type citext, pi_filter text,
+  pi_customer_id citext DEFAULT NULL, pi_sub_id integer DEFAULT NULL)
+RETURNS TABLE (analysis_key citext, total_amount numeric, gift_count bigint) LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  RETURN QUERY EXECUTE format($q$
+    SELECT (CASE WHEN $3 = 'totals by year' THEN date_part('year', cr.txn_date)::text ELSE cr.product_code::text END)::citext, SUM(cr.credit_amount), COUNT(*)
+    FROM fnd_credit cr
+    WHERE cr.org_id = $1 AND cr.org_unit_id = $2 AND (%s) AND ($4 IS NULL OR (cr.master_customer_id = $4 AND cr.sub_customer_id = COALESCE($5, 0)))
+    GROUP BY 1 ORDER BY 1$q$, COALESCE(NULLIF(trim(pi_filter), ''), '1=1'))
+  USING pi_org_id, pi_org_unit_id, lower(trim(pi_analysis_type)), pi_customer_id, pi_sub_id;
+END $$;
+
+-- Copies the meeting badge configurations of one organization unit, with their lines, to a new
+-- one that has none yet, under new numbers.
+CREATE FUNCTION usp_COPY_DEFAULT_MTG_BADGE_CONFIG_TO_NEW_ORG(ORIG_ORG_ID citext, ORIG_ORG_UNIT_ID citext, NEW_ORG_ID citext, NEW_ORG_UNIT_ID citext, ADDOPER citext)
+RETURNS integer LANGUAGE plpgsql AS $$
+#variable_conflict use_variable
+DECLARE m mtg_badge_config_master; new_id bigint; copied integer := 0;
+BEGIN
+  IF EXISTS (SELECT 1 FROM mtg_badge_config_master b WHERE b.org_id = NEW_ORG_ID AND b.org_unit_id = NEW_ORG_UNIT_ID) THEN
+    RETURN 0;
+  END IF;
+  FOR m IN SELECT * FROM mtg_badge_config_master b WHERE b.org_id = ORIG_ORG_ID AND b.org_unit_id = ORIG_ORG_UNIT_ID LOOP
+    new_id := (SELECT NewId FROM GetNextID('MTG_BADGE_CONFIG_MASTER', 'MTG_BADGE_CONFIG_MASTER_ID', ADDOPER));
+    m.mtg_badge_config_master_id := new_id; m.org_id := NEW_ORG_ID; m.org_unit_id := NEW_ORG_UNIT_ID;
+    m.addoper := ADDOPER; m.adddate := LOCALTIMESTAMP; m.modoper := NULL; m.moddate := NULL; m.concurrency_id := 0;
+    INSERT INTO mtg_badge_config_master SELECT m.*;
+    INSERT INTO mtg_badge_config_detail (mtg_badge_config_detail_id, mtg_badge_config_master_id, delimiter, required_flag, display_on_web_flag,
+      display_for_international_only_flag, bold_flag, italics_flag, field_caption_on_screen, badge_field_code, line_number_code, position_code, font_size_code, font_type_code, addoper)
+    SELECT (SELECT NewId FROM GetNextID('MTG_BADGE_CONFIG_DETAIL', 'MTG_BADGE_CONFIG_DETAIL_ID', ADDOPER) WHERE d.mtg_badge_config_detail_id IS NOT NULL), new_id, d.delimiter, d.required_flag,
+      d.display_on_web_flag, d.display_for_international_only_flag, d.bold_flag, d.italics_flag, d.field_caption_on_screen, d.badge_field_code, d.line_number_code,
+      d.position_code, d.font_size_code, d.font_type_code, ADDOPER
+    FROM mtg_badge_config_detail d
+    JOIN mtg_badge_config_master o ON o.mtg_badge_config_master_id = d.mtg_badge_config_master_id
+    WHERE o.org_id = ORIG_ORG_ID AND o.org_unit_id = ORIG_ORG_UNIT_ID AND o.badge_configuration_code = m.badge_configuration_code;
+    copied := copied + 1;
+  END LOOP;
+  RETURN copied;
+END $$;
+
+-- Copies the notification events of one organization unit to another, leaving those the target
+-- has already (the notification service is then configured for them there).
+CREATE FUNCTION usp_NTS_NOTIFICATION_COPY_NOTIFICATION_EVENTS_TO_NEW_ORG(ORIG_ORG_ID citext, ORIG_ORG_UNIT_ID citext, NEW_ORG_ID citext, NEW_ORG_UNIT_ID citext, ADDOPER citext)
+RETURNS integer LANGUAGE plpgsql AS $$
+#variable_conflict use_variable
+DECLARE n nts_notification; copied integer := 0;
+BEGIN
+  FOR n IN SELECT * FROM nts_notification s WHERE s.org_id = ORIG_ORG_ID AND s.org_unit_id = ORIG_ORG_UNIT_ID LOOP
+    n.org_id := NEW_ORG_ID; n.org_unit_id := NEW_ORG_UNIT_ID; n.addoper := ADDOPER; n.adddate := LOCALTIMESTAMP;
+    n.modoper := NULL; n.moddate := NULL; n.concurrency_id := 0; n.lastrun := NULL; n.process_running_flag := 'N';
+    INSERT INTO nts_notification SELECT n.* ON CONFLICT DO NOTHING;
+    IF FOUND THEN copied := copied + 1; END IF;
+  END LOOP;
+  RETURN copied;
+END $$;
+
+-- An organization unit's own copy of the default report setups (with their parameters and
+-- files) of an application; answers error number 0 and a message.
+CREATE FUNCTION CREATE_DEFAULT_TRS_SETUPS(pstrOrgId citext, pstrOrgUnitId citext, pstrApplication citext, pstrAddOper citext, OUT po_err_num citext, OUT po_err_txt citext)
+LANGUAGE plpgsql AS $$
+DECLARE copied integer;
+BEGIN
+  INSERT INTO trs_user_setup (application, org_id, org_unit_id, setup_code, description, help_text, job_priority, link_active_flag, public_flag, purge_job_flag,
+    default_flag, parent_setup_code, job_queue, printer_name, parent_application, addoper)
+  SELECT b.application, pstrOrgId, pstrOrgUnitId, b.setup_code, b.description, b.help_text, b.job_priority, b.link_active_flag, b.public_flag, b.purge_job_flag,
+    b.default_flag, b.parent_setup_code, b.job_queue, b.printer_name, b.parent_application, pstrAddOper
+  FROM trs_user_setup_base b WHERE b.application = pstrApplication
+  ON CONFLICT DO NOTHING;
+  GET DIAGNOSTICS copied = ROW_COUNT;
+  INSERT INTO trs_user_parameter (application, org_id, org_unit_id, setup_code, parameter_name, default_value, help_text, prompt_flag, addoper)
+  SELECT b.application, pstrOrgId, pstrOrgUnitId, b.setup_code, b.parameter_name, b.default_value, b.help_text, b.prompt_flag, pstrAddOper
+  FROM trs_user_parameter_base b WHERE b.application = pstrApplication
+  ON CONFLICT DO NOTHING;
+  INSERT INTO trs_user_file (application, org_id, org_unit_id, setup_code, file_seq, file_name, file_location, printer_name, print_flag, copies, delete_flag,
+    file_type_code, print_style_code, addoper)
+  SELECT b.application, pstrOrgId, pstrOrgUnitId, b.setup_code, b.file_seq, b.file_name, b.file_location, b.printer_name, b.print_flag, b.copies, b.delete_flag,
+    b.file_type_code, b.print_style_code, pstrAddOper
+  FROM trs_user_file_base b WHERE b.application = pstrApplication
+  ON CONFLICT DO NOTHING;
+  po_err_num := '0';
+  po_err_txt := copied || ' report setup(s) of ' || pstrApplication || ' copied.';
+END $$;
+
+-- Deletes a user's report setup of an application in an organization unit, with its parameters
+-- and files.
+CREATE FUNCTION usp_DeleteTRSUserSetup(ip_TRSApplication citext, ip_TRSOrgId citext, ip_TRSOrgUnitId citext, ip_TRSSetUpCode citext,
+  OUT op_RowCount integer, OUT op_Operation citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext) LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM trs_user_parameter WHERE application = ip_TRSApplication AND org_id = ip_TRSOrgId AND org_unit_id = ip_TRSOrgUnitId AND setup_code = ip_TRSSetUpCode;
+  DELETE FROM trs_user_file WHERE application = ip_TRSApplication AND org_id = ip_TRSOrgId AND org_unit_id = ip_TRSOrgUnitId AND setup_code = ip_TRSSetUpCode;
+  DELETE FROM trs_user_setup WHERE application = ip_TRSApplication AND org_id = ip_TRSOrgId AND org_unit_id = ip_TRSOrgUnitId AND setup_code = ip_TRSSetUpCode;
+  GET DIAGNOSTICS op_RowCount = ROW_COUNT;
+  op_Operation := 'DELETE';
+  op_ErrorNo := 0;
+END $$;
+
+-- The date a report parameter's date mask stands for, as yyyy-mm-dd (empty for a mask it does not
+-- know): TODAY, YESTERDAY, TOMORROW, FIRST_OF_MONTH, LAST_OF_MONTH, FIRST_OF_YEAR, LAST_OF_YEAR.
+CREATE FUNCTION GetSelectedDate_SP(ip_mask_of_selection citext, ip_org_id citext, OUT ip_date citext) LANGUAGE sql STABLE AS $$
+  SELECT COALESCE(to_char(CASE upper($1)
+    WHEN 'TODAY' THEN CURRENT_DATE
+    WHEN 'YESTERDAY' THEN CURRENT_DATE - 1
+    WHEN 'TOMORROW' THEN CURRENT_DATE + 1
+    WHEN 'FIRST_OF_MONTH' THEN date_trunc('month', CURRENT_DATE)::date
+    WHEN 'LAST_OF_MONTH' THEN (date_trunc('month', CURRENT_DATE) + interval '1 month - 1 day')::date
+    WHEN 'FIRST_OF_YEAR' THEN date_trunc('year', CURRENT_DATE)::date
+    WHEN 'LAST_OF_YEAR' THEN (date_trunc('year', CURRENT_DATE) + interval '1 year - 1 day')::date END, 'YYYY-MM-DD'), '')::citext
+$$;
+
+-- The date a certification's expiration option and date mask give, from a base date (the
+-- completion date, or the expiration date of the certification renewed): ROLLING adds the
+-- option's months; EVENYR and ODDYR add them and go on to a year of that kind; MASKED goes on to
+-- the next cut-off month and day (MM/DD) after them; SPECIFICDT is the option's date; CUSTOM and
+-- none give no date. The mask EOM then takes the end of that month, EOY the end of that year.
+CREATE FUNCTION crt_expiration_date(ip_org_id citext, ip_org_unit_id citext, ip_cert_code citext, ip_base timestamp) RETURNS date LANGUAGE plpgsql STABLE AS $$
+DECLARE c crt_certification; d date; cutoff text;
+BEGIN
+  SELECT * INTO c FROM crt_certification WHERE org_id = ip_org_id AND org_unit_id = ip_org_unit_id AND certification_code = ip_cert_code;
+  IF NOT FOUND OR ip_base IS NULL THEN RETURN NULL; END IF;
+  d := (ip_base + make_interval(months => COALESCE(c.expiration_option_months, 0)))::date;
+  CASE upper(COALESCE(c.expiration_option_code, ''))
+    WHEN 'ROLLING' THEN NULL;
+    WHEN 'EVENYR' THEN IF date_part('year', d)::integer % 2 = 1 THEN d := (d + interval '1 year')::date; END IF;
+    WHEN 'ODDYR' THEN IF date_part('year', d)::integer % 2 = 0 THEN d := (d + interval '1 year')::date; END IF;
+    WHEN 'MASKED' THEN
+      cutoff := lpad(regexp_replace(COALESCE(c.expiration_cutoff_month_day, ''), '\D', '', 'g'), 4, '0');
+      d := make_date(date_part('year', d)::integer, substr(cutoff, 1, 2)::integer, substr(cutoff, 3, 2)::integer)
+        + CASE WHEN make_date(date_part('year', d)::integer, substr(cutoff, 1, 2)::integer, substr(cutoff, 3, 2)::integer) < d THEN interval '1 year' ELSE interval '0' END;
+    WHEN 'SPECIFICDT' THEN RETURN c.expiration_option_date::date;
+    ELSE RETURN NULL;
+  END CASE;
+  RETURN CASE upper(COALESCE(c.expiration_date_mask, ''))
+    WHEN 'EOM' THEN (date_trunc('month', d) + interval '1 month - 1 day')::date
+    WHEN 'EOY' THEN (date_trunc('year', d) + interval '1 year - 1 day')::date
+    ELSE d END;
+END $$;
+
+-- A certification's expiration date (yyyy-mm-dd, empty when its option gives none).
+CREATE FUNCTION GetCrtExpDate_SP(ip_cert_code citext, ip_cert_date timestamp, ip_org_id citext, ip_org_unit_id citext,
+  OUT op_exp_date citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext) LANGUAGE sql STABLE AS $$
+  SELECT COALESCE(to_char(crt_expiration_date($3, $4, $1, NULLIF($2, '0001-01-01')), 'YYYY-MM-DD'), '')::citext, 0, NULL::citext
+$$;
+
+-- Gives a customer's certification the requirements (and their options as details) of the
+-- certification that are valid on a date and that it lacks, in the status given; the number
+-- added.
+CREATE FUNCTION crt_add_current_requirements(ip_org_id citext, ip_org_unit_id citext, ip_cert_code citext, ip_master_customer_id citext, ip_sub_customer_id integer,
+  ip_application_date timestamp, ip_registration_date timestamp, ip_status citext, ip_addoper citext, ip_as_of timestamp) RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE added integer;
+BEGIN
+  INSERT INTO crt_cus_requirement (org_id, org_unit_id, certification_code, requirement_id, master_customer_id, sub_customer_id, application_date,
+    registration_date, sort_order, nth_within_option, requirement_status_code, addoper)
+  SELECT r.org_id, r.org_unit_id, r.certification_code, r.requirement_id, ip_master_customer_id, ip_sub_customer_id, ip_application_date,
+    ip_registration_date, r.sort_order, r.nth_within_option, ip_status, ip_addoper
+  FROM crt_requirement r
+  WHERE r.org_id = ip_org_id AND r.org_unit_id = ip_org_unit_id AND r.certification_code = ip_cert_code
+    AND (r.valid_to_date IS NULL OR r.valid_to_date::date >= ip_as_of::date)
+  ON CONFLICT DO NOTHING;
+  GET DIAGNOSTICS added = ROW_COUNT;
+  INSERT INTO crt_cus_requirement_detail (org_id, org_unit_id, certification_code, requirement_id, option_number, master_customer_id, sub_customer_id,
+    application_date, registration_date, product_id, parent_product, product_code, subsystem, description, course_code, exam_code, program_id,
+    requirement_type_code, course_type_code, ce_credit_type_code, previous_certification, completed_flag, addoper)
+  SELECT d.org_id, d.org_unit_id, d.certification_code, d.requirement_id, d.option_number, ip_master_customer_id, ip_sub_customer_id,
+    ip_application_date, ip_registration_date, d.product_id, d.parent_product, d.product_code, d.subsystem, d.description, d.course_code, d.exam_code, d.program_id,
+    d.requirement_type_code, d.course_type_code, d.ce_credit_type_code, d.previous_certification, 'N', ip_addoper
+  FROM crt_requirement_detail d
+  JOIN crt_cus_requirement c ON c.org_id = d.org_id AND c.org_unit_id = d.org_unit_id AND c.certification_code = d.certification_code AND c.requirement_id = d.requirement_id
+    AND c.master_customer_id = ip_master_customer_id AND c.sub_customer_id = ip_sub_customer_id AND c.application_date = ip_application_date
+  WHERE d.org_id = ip_org_id AND d.org_unit_id = ip_org_unit_id AND d.certification_code = ip_cert_code
+  ON CONFLICT DO NOTHING;
+  RETURN added;
+END $$;
+
+-- The renewal of a customer's certification: a new PENDING certification of the same program
+-- for the customer, applied for now, registered from the expiration date of the one renewed
+-- (today without one), numbered anew and linked to it, with the program's current requirements.
+CREATE FUNCTION CRT_Renewal_SP(ip_run_mode citext, ip_OrgID citext, ip_OrgUnitID citext, ip_CertificationCode citext, ip_MastCusID citext, ip_SubCusID integer,
+  ip_RegisDate timestamp, ip_called_from citext, ip_AddOper citext, ip_OrigCertID integer, ip_batch citext, ip_batch_date timestamp, ip_AppDate timestamp,
+  OUT op_ErrorNo integer, OUT op_ErrorMessage citext) LANGUAGE plpgsql AS $$
+DECLARE c crt_cus_certification; renewal_date timestamp := date_trunc('second', LOCALTIMESTAMP);
+BEGIN
+  op_ErrorNo := 0;
+  SELECT * INTO c FROM crt_cus_certification WHERE org_id = ip_OrgID AND org_unit_id = ip_OrgUnitID AND certification_code = ip_CertificationCode
+    AND master_customer_id = ip_MastCusID AND sub_customer_id = ip_SubCusID AND application_date = ip_AppDate;
+  IF NOT FOUND THEN
+    op_ErrorNo := 1;
+    op_ErrorMessage := 'The certification ' || ip_CertificationCode || ' of customer ' || ip_MastCusID || '-' || ip_SubCusID || ' to renew was not found.';
+    RETURN;
+  END IF;
+  IF EXISTS (SELECT 1 FROM crt_cus_certification WHERE orig_certification_id = c.certification_id AND c.certification_id IS NOT NULL) THEN
+    op_ErrorNo := 2;
+    op_ErrorMessage := 'The certification ' || ip_CertificationCode || ' of customer ' || ip_MastCusID || '-' || ip_SubCusID || ' has been renewed already.';
+    RETURN;
+  END IF;
+  INSERT INTO crt_cus_certification (org_id, org_unit_id, certification_code, master_customer_id, sub_customer_id, application_date, registration_date,
+    certification_type_code, certification_status_code, certification_status_date, adhoc_committee_flag, committee_master_cust, committee_sub_cust,
+    employer_master_customer_id, employer_sub_customer_id, certification_id, orig_certification_id, addoper)
+  VALUES (c.org_id, c.org_unit_id, c.certification_code, c.master_customer_id, c.sub_customer_id, renewal_date,
+    COALESCE(NULLIF(ip_RegisDate, '0001-01-01'), CURRENT_DATE), c.certification_type_code, 'PENDING', renewal_date, c.adhoc_committee_flag,
+    c.committee_master_cust, c.committee_sub_cust, c.employer_master_customer_id, c.employer_sub_customer_id,
+    (SELECT NewId FROM GetNextID('CRT_CUS_CERTIFICATION', 'CERTIFICATION_ID', ip_AddOper)), c.certification_id, ip_AddOper);
+  PERFORM crt_add_current_requirements(c.org_id, c.org_unit_id, c.certification_code, c.master_customer_id, c.sub_customer_id, renewal_date,
+    COALESCE(NULLIF(ip_RegisDate, '0001-01-01'), CURRENT_DATE), 'PENDING', ip_AddOper, LOCALTIMESTAMP);
+END $$;
+
+-- Re-analyzes a customer's certification against its program: requirements it lacks are added
+-- (PENDING), and requirements with a completed option are marked COMPLETED.
+CREATE FUNCTION CrtReAnalyze_sp(ip_JobId bigint, ip_run_mode citext, ip_OrgID citext, ip_OrgUnitID citext, ip_MasterCustomerId citext, ip_SubCustomerId integer,
+  ip_CertificationCode citext, ip_RegistrationDate timestamp, ip_CertDate timestamp, ip_extrafilter text, ip_Renewal_Mode citext, op_error integer, op_errmsg citext,
+  approved_by citext, ipapplication_date timestamp, ip_called_from citext) RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE added integer;
+BEGIN
+  added := crt_add_current_requirements(ip_OrgID, ip_OrgUnitID, ip_CertificationCode, ip_MasterCustomerId, ip_SubCustomerId, ipapplication_date,
+    ip_RegistrationDate, 'PENDING', ip_called_from, LOCALTIMESTAMP);
+  UPDATE crt_cus_requirement r SET requirement_status_code = 'COMPLETED', requirement_satisfied_date = COALESCE(r.requirement_satisfied_date, LOCALTIMESTAMP),
+    modoper = ip_called_from, moddate = LOCALTIMESTAMP
+  WHERE r.org_id = ip_OrgID AND r.org_unit_id = ip_OrgUnitID AND r.certification_code = ip_CertificationCode AND r.master_customer_id = ip_MasterCustomerId
+    AND r.sub_customer_id = ip_SubCustomerId AND r.application_date = ipapplication_date AND r.requirement_status_code IS DISTINCT FROM 'COMPLETED'
+    AND EXISTS (SELECT 1 FROM crt_cus_requirement_detail d WHERE d.org_id = r.org_id AND d.org_unit_id = r.org_unit_id AND d.certification_code = r.certification_code
+      AND d.requirement_id = r.requirement_id AND d.master_customer_id = r.master_customer_id AND d.sub_customer_id = r.sub_customer_id
+      AND d.application_date = r.application_date AND d.completed_flag = 'Y');
+  RETURN added;
+END $$;
+
+-- Gives a customer's certification the requirements of its program that are current on the
+-- as-of date and that it lacks (PENDING).
+CREATE FUNCTION CrtUpdReqtoCurrReq_SP(ip_OrgID citext, ip_OrgUnitID citext, ip_CertificationCode citext, ip_MastCusID citext, ip_SubCusID integer, ip_RegisDate timestamp,
+  ip_AddOper citext, ip_AsOfDate timestamp, ip_JobId bigint, ip_Filter text, ip_Called_From citext, ip_Application_Date timestamp,
+  OUT op_ErrorNo integer, OUT op_ErrorMessage citext) LANGUAGE plpgsql AS $$
+BEGIN
+  PERFORM crt_add_current_requirements(ip_OrgID, ip_OrgUnitID, ip_CertificationCode, ip_MastCusID, ip_SubCusID, ip_Application_Date, ip_RegisDate,
+    'PENDING', ip_AddOper, COALESCE(ip_AsOfDate, LOCALTIMESTAMP));
+  op_ErrorNo := 0;
+END $$;
+
+-- A copy of a certification program under a new code, description, effective date and (when
+-- given) specific expiration date, with its requirements, their options and prerequisites.
+CREATE FUNCTION CRT_CopyCert_sp(ip_param_org_id citext, ip_param_org_unit_id citext, ip_param_orig_cert_code citext, ip_new_cert_code citext, ip_new_cert_descr citext,
+  ip_new_effective_date timestamp, ip_new_exp_date timestamp DEFAULT NULL, OUT op_param_error_code integer, OUT op_param_error_text citext) LANGUAGE plpgsql AS $$
+DECLARE c crt_certification;
+BEGIN
+  SELECT * INTO c FROM crt_certification WHERE org_id = ip_param_org_id AND org_unit_id = ip_param_org_unit_id AND certification_code = ip_param_orig_cert_code;
+  IF NOT FOUND THEN
+    RAISE EXCEPTION 'Certification % was not found.', ip_param_orig_cert_code;
+  END IF;
+  c.certification_code := ip_new_cert_code; c.description := ip_new_cert_descr; c.effective_date := ip_new_effective_date;
+  c.expiration_option_date := COALESCE(ip_new_exp_date, c.expiration_option_date); c.adddate := LOCALTIMESTAMP; c.moddate := NULL; c.concurrency_id := 0;
+  INSERT INTO crt_certification SELECT c.*;
+  INSERT INTO crt_requirement (org_id, org_unit_id, certification_code, requirement_id, nth_within_option, description, sort_order, long_description,
+    valid_from_date, valid_to_date, addoper)
+  SELECT org_id, org_unit_id, ip_new_cert_code, requirement_id, nth_within_option, description, sort_order, long_description, valid_from_date, valid_to_date, addoper
+  FROM crt_requirement WHERE org_id = ip_param_org_id AND org_unit_id = ip_param_org_unit_id AND certification_code = ip_param_orig_cert_code;
+  INSERT INTO crt_requirement_detail (org_id, org_unit_id, certification_code, requirement_id, option_number, product_id, parent_product, product_code, subsystem,
+    ce_credits, description, program_id, course_code, exam_code, comments, requirement_type_code, course_type_code, ce_credit_type_code, requirement_met_code,
+    previous_certification, pass_grade_code, addoper)
+  SELECT org_id, org_unit_id, ip_new_cert_code, requirement_id, option_number, product_id, parent_product, product_code, subsystem, ce_credits, description,
+    program_id, course_code, exam_code, comments, requirement_type_code, course_type_code, ce_credit_type_code, requirement_met_code, previous_certification, pass_grade_code, addoper
+  FROM crt_requirement_detail WHERE org_id = ip_param_org_id AND org_unit_id = ip_param_org_unit_id AND certification_code = ip_param_orig_cert_code;
+  INSERT INTO crt_prerequisite (org_id, org_unit_id, certification_code, requirement_id, prerequisite_requirement_id, mnths_betwn_last_prerequisite, mnths_from_last_prerequisite, addoper)
+  SELECT org_id, org_unit_id, ip_new_cert_code, requirement_id, prerequisite_requirement_id, mnths_betwn_last_prerequisite, mnths_from_last_prerequisite, addoper
+  FROM crt_prerequisite WHERE org_id = ip_param_org_id AND org_unit_id = ip_param_org_unit_id AND certification_code = ip_param_orig_cert_code;
+  op_param_error_code := 0;
+END $$;
+
+-- The advertising order lines (subsystem ADV) with their order's contract, agency and customers,
+-- their insertion order, ad date and whether they are a master product, and what was paid on
+-- them (receipts, type 1 or 3, taken off; deferred receipts, type 9), refunded, and is open in AR
+-- (today), narrowed as the advertising summaries narrow them (an argument left empty narrows
+-- nothing).
+CREATE FUNCTION adv_order_lines(ip_start_date timestamp, ip_end_date timestamp, ip_line_status_code citext, ip_contract_id bigint,
+  ip_advertiser_master_customer_id citext, ip_advertiser_sub_customer_id integer, ip_agency_master_customer_id citext, ip_agency_sub_customer_id integer,
+  ip_bill_master_customer_id citext, ip_bill_sub_customer_id integer, ip_insertion_order_no citext, ip_order_no citext)
+RETURNS TABLE (order_no citext, order_line_no integer, order_date timestamp, adv_contract_id bigint, insertion_order_no citext, master_product_flag citext,
+  ad_date timestamp, adv_media citext, product_code citext, currency_code citext, ad_type_code citext, earned_page_pct numeric, invoice_no citext,
+  order_qty bigint, actual_unit_price numeric, actual_unit_discount numeric, actual_agency_unit_discount numeric, actual_coupon_amount numeric,
+  actual_extended_amount numeric, actual_adjustment numeric, actual_tax_amount numeric, actual_ship_amount numeric, actual_cancellation_amount numeric,
+  actual_total_amount numeric, base_total_amount numeric, payments numeric, deferred_payments numeric, refunds numeric, invoiced_balance numeric, balance_as_of_today numeric)
+LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, COALESCE(d.order_date, m.order_date), m.adv_contract_id, a.insertion_order_no, a.master_product_flag,
+    COALESCE(a.ad_date, a.issue_date, d.cycle_begin_date), d.adv_media, d.product_code, COALESCE(d.currency_code, m.currency_code), a.ad_type_code, a.earned_page_pct, d.invoice_no,
+    COALESCE(d.order_qty, 0), COALESCE(d.actual_unit_price, 0), COALESCE(d.actual_unit_discount, 0), COALESCE(d.actual_agency_unit_discount, 0),
+    COALESCE(d.actual_coupon_amount, 0), COALESCE(d.actual_extended_amount, 0), COALESCE(d.actual_adjustment, 0), COALESCE(d.actual_tax_amount, 0),
+    COALESCE(d.actual_ship_amount, 0), COALESCE(d.actual_cancellation_amount, 0), COALESCE(d.actual_total_amount, 0), COALESCE(d.base_total_amount, 0),
+    COALESCE(t.payments, 0), COALESCE(t.deferred_payments, 0), COALESCE(t.refunds, 0), COALESCE(t.invoiced_balance, 0), COALESCE(t.balance_as_of_today, 0)
+  FROM order_detail d
+  JOIN order_master m ON m.order_no = d.order_no
+  LEFT JOIN order_adv_detail a ON a.order_no = d.order_no AND a.order_line_no = d.order_line_no
+  LEFT JOIN LATERAL (SELECT -SUM(f.actual_amount) FILTER (WHERE f.txn_type_code IN ('1', '3') AND f.actual_amount < 0) AS payments,
+      -SUM(f.actual_amount) FILTER (WHERE f.txn_type_code = '9') AS deferred_payments,
+      SUM(f.actual_amount) FILTER (WHERE f.txn_type_code IN ('1', '3') AND f.actual_amount > 0) AS refunds,
+      SUM(f.actual_amount) AS invoiced_balance, SUM(f.actual_amount) FILTER (WHERE f.txn_date <= LOCALTIMESTAMP) AS balance_as_of_today
+    FROM far_txn f WHERE f.order_no = d.order_no AND f.order_line_no = d.order_line_no) t ON TRUE
+  WHERE d.subsystem = 'ADV'
+    AND (COALESCE($3, '') = '' OR d.line_status_code = $3)
+    AND ($1 IS NULL OR $2 IS NULL OR COALESCE(a.ad_date, a.issue_date, d.cycle_begin_date, m.order_date) BETWEEN $1 AND $2)
+    AND ($4 IS NULL OR m.adv_contract_id = $4)
+    AND ($5 IS NULL OR (m.ship_master_customer_id = $5 AND m.ship_sub_customer_id = COALESCE($6, 0)))
+    AND ($7 IS NULL OR (m.adv_agency_mast_cust_id = $7 AND m.adv_agency_sub_cust_id = COALESCE($8, 0)))
+    AND ($9 IS NULL OR (m.bill_master_customer_id = $9 AND m.bill_sub_customer_id = COALESCE($10, 0)))
+    AND ($11 IS NULL OR a.insertion_order_no = $11)
+    AND ($12 IS NULL OR d.order_no = $12)
+$$;
+
+-- What a contract's insertion orders come to: earned pages (each line's earned page percentage),
+-- the value invoiced, still to invoice and in all, the actual frequency (lines that fulfil the
+-- frequency), the receipts, the scheduled (deferred) receipts, the receipts net of refunds and
+-- the balance left.
+CREATE FUNCTION usp_CalculateAdvContractProperties(ContractId bigint)
+RETURNS TABLE (EARNED_PAGES numeric, CONTRACT_VALUE_INVOICED numeric, CONTRACT_VALUE_UNINVOICED numeric, TOTAL_CONTRACT_VALUE numeric, ACTUAL_FREQUENCY numeric,
+  TOTAL_CONTRACT_RECEIPT numeric, TOTAL_CONTRACT_SCHEDULED_RECEIPT numeric, NET_CONTRACT_RECEIPT numeric, TOTAL_CONTRACT_BALANCE numeric) LANGUAGE sql STABLE AS $$
+  SELECT COALESCE(SUM(l.earned_page_pct) / 100, 0), COALESCE(SUM(l.actual_total_amount) FILTER (WHERE COALESCE(l.invoice_no, '') <> ''), 0),
+    COALESCE(SUM(l.actual_total_amount) FILTER (WHERE COALESCE(l.invoice_no, '') = ''), 0), COALESCE(SUM(l.actual_total_amount), 0),
+    COUNT(*) FILTER (WHERE l.master_product_flag = 'Y' AND COALESCE(a.credits_fulfill_freq_flag, 'Y') = 'Y'),
+    COALESCE(SUM(l.payments), 0), COALESCE(SUM(l.deferred_payments), 0), COALESCE(SUM(l.payments - l.refunds), 0),
+    COALESCE(SUM(l.actual_total_amount - l.payments - l.deferred_payments + l.refunds), 0)
+  FROM adv_order_lines(NULL, NULL, NULL, $1, NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL) l
+  LEFT JOIN order_adv_detail a ON a.order_no = l.order_no AND a.order_line_no = l.order_line_no
+$$;
+
+-- The pricing summary of advertising insertion orders (the order lines of the ADV subsystem),
+-- narrowed to a contract, an advertiser (the order's ship-to customer), an agency, a bill-to
+-- customer, an insertion order or an order, to a line status and to ad dates between two dates
+-- when given: counts, and per all lines, master product lines and surcharge lines the sums of
+-- prices, discounts, amounts, taxes, shipping and totals, the payments (receipts, type 1 or 3,
+-- taken off; deferred, type 9), refunds, the open AR balance (today's) and what is left to pay
+-- and to invoice.
+CREATE FUNCTION usp_CalculatePriceSummary(StartDate timestamp DEFAULT NULL, EndDate timestamp DEFAULT NULL, LineStatusCode citext DEFAULT NULL, ContractId bigint DEFAULT NULL,
+  AdvertiserMasterCustomerId citext DEFAULT NULL, AdvertiserSubCustomerId integer DEFAULT NULL, AgencyMasterCustomerId citext DEFAULT NULL, AgencySubCustomerId integer DEFAULT NULL,
+  BillCustomerMasterCustomerId citext DEFAULT NULL, BillCustomerSubCustomerId integer DEFAULT NULL, InsertionOrderNo citext DEFAULT NULL, OrderNo citext DEFAULT NULL)
+RETURNS TABLE (NumberofContracts integer, NumberofInsertionOrders integer, NumberofOrderLines integer, NumberofOrderLinesForMasterProducts integer,
+  NumberofOrderLinesForSurcharges integer, OrdersTotalUnitPrice numeric, OrdersTotalDiscount numeric, OrdersTotalAgencyDiscount numeric,
+  OrdersTotalUnitAmount numeric, OrdersTotalQuantity numeric, OrdersTotalCouponAmount numeric, OrdersTotalExtendedAmount numeric, OrdersTotalAdjustments
+  numeric, OrdersTotalTax numeric, OrdersTotalShipping numeric, OrdersTotalCancellationFees numeric, OrdersTotalLineTotals numeric,
+  OrdersSubTotalPayments numeric, OrdersSubTotalDeferredPayments numeric, OrdersTotalPayments numeric, OrdersTotalInvoicedBalance numeric,
+  OrdersTotalRefunds numeric, OrdersTotalBalanceAsOfToday numeric, OrdersTotalBalance numeric, OrdersTotalUninvoicedBalance numeric,
+  MasterProductsTotalUnitPrice numeric, MasterProductsTotalDiscount numeric, MasterProductsTotalAgencyDiscount numeric, MasterProductsTotalUnitAmount
+  numeric, MasterProductsTotalQuantity numeric, MasterProductsTotalCouponAmount numeric, MasterProductsTotalExtendedAmount numeric,
+  MasterProductsTotalAdjustments numeric, MasterProductsTotalTax numeric, MasterProductsTotalShipping numeric, MasterProductsTotalCancellationFees
+  numeric, MasterProductsTotalLineTotals numeric, MasterProductsSubTotalPayments numeric, MasterProductsSubTotalDeferredPayments numeric,
+  MasterProductsTotalPayments numeric, MasterProductsTotalInvoicedBalance numeric, MasterProductsTotalRefunds numeric,
+  MasterProductsTotalBalanceAsOfToday numeric, MasterProductsTotalBalance numeric, MasterProductsTotalUninvoicedBalance numeric,
+  SurchargesTotalUnitPrice numeric, SurchargesTotalDiscount numeric, SurchargesTotalAgencyDiscount numeric, SurchargesTotalUnitAmount numeric,
+  SurchargesTotalQuantity numeric, SurchargesTotalCouponAmount numeric, SurchargesTotalExtendedAmount numeric, SurchargesTotalAdjustments numeric,
+  SurchargesTotalTax numeric, SurchargesTotalShipping numeric, SurchargesTotalCancellationFees numeric, SurchargesTotalLineTotals numeric,
+  SurchargesSubTotalPayments numeric, SurchargesSubTotalDeferredPayments numeric, SurchargesTotalPayments numeric, SurchargesTotalInvoicedBalance
+  numeric, SurchargesTotalRefunds numeric, SurchargesTotalBalanceAsOfToday numeric, SurchargesTotalBalance numeric, SurchargesTotalUninvoicedBalance
+  numeric) LANGUAGE sql STABLE AS $$
+  SELECT COUNT(DISTINCT l.adv_contract_id)::integer, COUNT(DISTINCT l.insertion_order_no)::integer, COUNT(*)::integer, (COUNT(*) FILTER (WHERE
+    l.master_product_flag = 'Y'))::integer, (COUNT(*) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'))::integer,
+    COALESCE(SUM(l.actual_unit_price), 0), COALESCE(SUM(l.actual_unit_discount), 0), COALESCE(SUM(l.actual_agency_unit_discount), 0),
+    COALESCE(SUM(l.actual_unit_price - l.actual_unit_discount - l.actual_agency_unit_discount), 0), COALESCE(SUM(l.order_qty), 0),
+    COALESCE(SUM(l.actual_coupon_amount), 0), COALESCE(SUM(l.actual_extended_amount), 0), COALESCE(SUM(l.actual_adjustment), 0),
+    COALESCE(SUM(l.actual_tax_amount), 0), COALESCE(SUM(l.actual_ship_amount), 0), COALESCE(SUM(l.actual_cancellation_amount), 0),
+    COALESCE(SUM(l.actual_total_amount), 0), COALESCE(SUM(l.payments), 0), COALESCE(SUM(l.deferred_payments), 0), COALESCE(SUM(l.payments +
+    l.deferred_payments), 0), COALESCE(SUM(l.invoiced_balance), 0), COALESCE(SUM(l.refunds), 0), COALESCE(SUM(l.balance_as_of_today), 0),
+    COALESCE(SUM(l.actual_total_amount - l.payments - l.deferred_payments + l.refunds), 0), COALESCE(SUM(CASE WHEN COALESCE(l.invoice_no, '') = '' THEN
+    l.actual_total_amount ELSE 0 END), 0), COALESCE(SUM(l.actual_unit_price) FILTER (WHERE l.master_product_flag = 'Y'), 0),
+    COALESCE(SUM(l.actual_unit_discount) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_agency_unit_discount) FILTER (WHERE
+    l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_unit_price - l.actual_unit_discount - l.actual_agency_unit_discount) FILTER (WHERE
+    l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.order_qty) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_coupon_amount)
+    FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_extended_amount) FILTER (WHERE l.master_product_flag = 'Y'), 0),
+    COALESCE(SUM(l.actual_adjustment) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_tax_amount) FILTER (WHERE
+    l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_ship_amount) FILTER (WHERE l.master_product_flag = 'Y'), 0),
+    COALESCE(SUM(l.actual_cancellation_amount) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_total_amount) FILTER (WHERE
+    l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.payments) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.deferred_payments) FILTER
+    (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.payments + l.deferred_payments) FILTER (WHERE l.master_product_flag = 'Y'), 0),
+    COALESCE(SUM(l.invoiced_balance) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.refunds) FILTER (WHERE l.master_product_flag = 'Y'),
+    0), COALESCE(SUM(l.balance_as_of_today) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_total_amount - l.payments -
+    l.deferred_payments + l.refunds) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(CASE WHEN COALESCE(l.invoice_no, '') = '' THEN
+    l.actual_total_amount ELSE 0 END) FILTER (WHERE l.master_product_flag = 'Y'), 0), COALESCE(SUM(l.actual_unit_price) FILTER (WHERE
+    l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.actual_unit_discount) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0),
+    COALESCE(SUM(l.actual_agency_unit_discount) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.actual_unit_price -
+    l.actual_unit_discount - l.actual_agency_unit_discount) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.order_qty)
+    FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.actual_coupon_amount) FILTER (WHERE l.master_product_flag IS DISTINCT
+    FROM 'Y'), 0), COALESCE(SUM(l.actual_extended_amount) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.actual_adjustment)
+    FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.actual_tax_amount) FILTER (WHERE l.master_product_flag IS DISTINCT FROM
+    'Y'), 0), COALESCE(SUM(l.actual_ship_amount) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.actual_cancellation_amount)
+    FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.actual_total_amount) FILTER (WHERE l.master_product_flag IS DISTINCT
+    FROM 'Y'), 0), COALESCE(SUM(l.payments) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.deferred_payments) FILTER (WHERE
+    l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.payments + l.deferred_payments) FILTER (WHERE l.master_product_flag IS DISTINCT FROM
+    'Y'), 0), COALESCE(SUM(l.invoiced_balance) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.refunds) FILTER (WHERE
+    l.master_product_flag IS DISTINCT FROM 'Y'), 0), COALESCE(SUM(l.balance_as_of_today) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0),
+    COALESCE(SUM(l.actual_total_amount - l.payments - l.deferred_payments + l.refunds) FILTER (WHERE l.master_product_flag IS DISTINCT FROM 'Y'), 0),
+    COALESCE(SUM(CASE WHEN COALESCE(l.invoice_no, '') = '' THEN l.actual_total_amount ELSE 0 END) FILTER (WHERE l.master_product_flag IS DISTINCT FROM
+    'Y'), 0)
+  FROM adv_order_lines(StartDate, EndDate, LineStatusCode, ContractId, AdvertiserMasterCustomerId, AdvertiserSubCustomerId, AgencyMasterCustomerId, AgencySubCustomerId,
+    BillCustomerMasterCustomerId, BillCustomerSubCustomerId, InsertionOrderNo, OrderNo) l
+$$;
+
+-- The purchase analysis of advertising insertion orders, narrowed to a contract, an advertiser,
+-- an agency or a medium (on an issue date and supplement, or within a cycle): the first, last
+-- and largest insertion order line (master products), and this year's and all time's purchases
+-- of insertions and of surcharges, insertion orders and earned pages, and the purchases per ad
+-- type (DISPLAY, CLASSIFIED, WEB, SPONSORSHIP).
+CREATE FUNCTION usp_CalculatePurchaseAnalysis(ContractId bigint DEFAULT NULL, AdvertiserMasterCustomerId citext DEFAULT NULL, AdvertiserSubCustomerId integer DEFAULT NULL,
+  AgencyMasterCustomerId citext DEFAULT NULL, AgencySubCustomerId integer DEFAULT NULL, MediaCode citext DEFAULT NULL, IssueDate timestamp DEFAULT NULL,
+  SupplementSeq bigint DEFAULT NULL, CycleBeginDate timestamp DEFAULT NULL, CycleEndDate timestamp DEFAULT NULL)
+RETURNS TABLE (FirstInsertionOrderBaseTotal numeric, FirstInsertionOrderOrderDate timestamp, FirstInsertionOrderAdDate timestamp, FirstInsertionOrderAdvertisingMedia citext,
+  FirstInsertionOrderProductCode citext, FirstInsertionOrderCurrencyCode citext, LastInsertionOrderBaseTotal numeric, LastInsertionOrderOrderDate timestamp,
+  LastInsertionOrderAdDate timestamp, LastInsertionOrderAdvertisingMedia citext, LastInsertionOrderProductCode citext, LastInsertionOrderCurrencyCode citext,
+  LargestInsertionOrderBaseTotal numeric, LargestInsertionOrderOrderDate timestamp, LargestInsertionOrderAdDate timestamp, LargestInsertionOrderAdvertisingMedia citext,
+  LargestInsertionOrderProductCode citext, LargestInsertionOrderCurrencyCode citext, YearToDateSubtotalInsertionPurchases numeric, YearToDateSubtotalSurchargeFees numeric,
+  YearToDateTotalAdvertisingPurchases numeric, YearToDateTotalNumberOfInsertionOrders integer, YearToDateTotalEarnedPages numeric, LifetimeSubtotalInsertionPurchases numeric,
+  LifetimeSubtotalSurchargeFees numeric, LifetimeTotalAdvertisingPurchases numeric, LifetimeTotalNumberOfInsertionOrders integer, LifetimeTotalEarnedPages numeric,
+  TotalPrintDisplayAdPurchases numeric, TotalClassifiedAdPurchases numeric, TotalWebAdPurchases numeric, TotalSponsershipPurchases numeric) LANGUAGE sql STABLE AS $$
+  WITH l AS (SELECT l.*, l.order_date >= date_trunc('year', LOCALTIMESTAMP) AS this_year
+    FROM adv_order_lines(NULL, NULL, NULL, $1, $2, $3, $4, $5, NULL, NULL, NULL, NULL) l
+    JOIN order_adv_detail a ON a.order_no = l.order_no AND a.order_line_no = l.order_line_no
+    WHERE ($6 IS NULL OR l.adv_media = $6) AND ($7 IS NULL OR a.issue_date = $7) AND ($8 IS NULL OR a.supplement_seq = $8)
+      AND ($9 IS NULL OR l.ad_date >= $9) AND ($10 IS NULL OR l.ad_date <= $10)),
+  f AS (SELECT * FROM l WHERE master_product_flag = 'Y' ORDER BY order_date, order_no, order_line_no LIMIT 1),
+  z AS (SELECT * FROM l WHERE master_product_flag = 'Y' ORDER BY order_date DESC, order_no DESC, order_line_no DESC LIMIT 1),
+  g AS (SELECT * FROM l WHERE master_product_flag = 'Y' ORDER BY base_total_amount DESC, order_date DESC LIMIT 1)
+  SELECT f.base_total_amount, f.order_date, f.ad_date, f.adv_media, f.product_code, f.currency_code,
+    z.base_total_amount, z.order_date, z.ad_date, z.adv_media, z.product_code, z.currency_code,
+    g.base_total_amount, g.order_date, g.ad_date, g.adv_media, g.product_code, g.currency_code,
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE this_year AND master_product_flag = 'Y'),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE this_year AND master_product_flag IS DISTINCT FROM 'Y'),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE this_year),
+    (SELECT COUNT(DISTINCT insertion_order_no)::integer FROM l WHERE this_year),
+    (SELECT COALESCE(SUM(earned_page_pct) / 100, 0) FROM l WHERE this_year),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE master_product_flag = 'Y'),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE master_product_flag IS DISTINCT FROM 'Y'),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l),
+    (SELECT COUNT(DISTINCT insertion_order_no)::integer FROM l),
+    (SELECT COALESCE(SUM(earned_page_pct) / 100, 0) FROM l),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE ad_type_code = 'DISPLAY'),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE ad_type_code = 'CLASSIFIED'),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE ad_type_code = 'WEB'),
+    (SELECT COALESCE(SUM(base_total_amount), 0) FROM l WHERE ad_type_code = 'SPONSORSHIP')
+  FROM (SELECT 1) one LEFT JOIN f ON TRUE LEFT JOIN z ON TRUE LEFT JOIN g ON TRUE
+$$;
+
+-- The room schedules among those being saved (rows of id, facility, room, effective start and
+-- end, deleted flag, as the caller lists them) that overlap another reservation of the same
+-- facility room: a stored one not among them, or another of them not deleted; each with the
+-- room and the range it overlaps.
+CREATE FUNCTION udf_CheckScheduleConflicts(ip_rows text)
+RETURNS TABLE (MTG_ROOM_SCHEDULE_MASTER_ID bigint, FACILITY_MAST_CUST citext, FACILITY_ROOM_ID citext, CONFLICT_START_DATE timestamp, CONFLICT_END_DATE timestamp)
+LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  RETURN QUERY EXECUTE format($q$
+    WITH c AS (SELECT c.id::bigint AS id, c.cust::citext AS cust, c.room::citext AS room, c.s::timestamp AS s, c.e::timestamp AS e, c.deleted::citext AS deleted
+      FROM (VALUES %s) AS c(id, cust, room, s, e, deleted)),
+    o AS (SELECT m.mtg_room_schedule_master_id AS id, m.facility_mast_cust AS cust, m.facility_room_id AS room,
+        m.start_date - make_interval(mins => COALESCE(m.setup_time, 0)) AS s, m.end_date + make_interval(mins => COALESCE(m.breakdown_time, 0)) AS e
+      FROM mtg_room_schedule_master m WHERE NOT EXISTS (SELECT 1 FROM c WHERE c.id = m.mtg_room_schedule_master_id)
+      UNION ALL SELECT c.id, c.cust, c.room, c.s, c.e FROM c WHERE c.deleted = 'N')
+    SELECT c.id, c.cust, c.room, o.s, o.e FROM c JOIN o ON o.cust = c.cust AND o.room = c.room AND o.id <> c.id AND o.s < c.e AND c.s < o.e
+    WHERE c.deleted = 'N' ORDER BY c.id, o.s$q$, ip_rows);
+END $$;
+
+-- A copy of a fundraising event (with its sub-events, their dates moved as far as the event's
+-- start moves) under a new name, fiscal year and dates; the copy's sub-events start to be
+-- decided (TBD) when asked. Gives the new event's number.
+CREATE FUNCTION usp_CopyEvent(ip_COPY_EVENTID bigint, ip_COPY_AS_EVENT_NAME citext, ip_COPY_FOR_FISCAL_YEAR citext, ip_COPIED_EVENT_START_DATE timestamp,
+  ip_COPIED_EVENT_END_DATE timestamp, ip_COPIED_BY_USER citext, ip_TBDFLAG citext, ip_COPYQUESTIONIARE citext,
+  OUT op_COPIED_EVENTID bigint, OUT op_ERRORNO integer, OUT op_ERRORMESSAGE citext) LANGUAGE plpgsql AS $$
+DECLARE e fnd_event_master; shift interval; tbd boolean := upper(COALESCE(ip_TBDFLAG, '')) IN ('1', 'Y', 'TRUE');
+BEGIN
+  SELECT * INTO e FROM fnd_event_master WHERE fnd_event_master_id = ip_COPY_EVENTID;
+  IF NOT FOUND THEN
+    RAISE EXCEPTION 'Event % was not found.', ip_COPY_EVENTID;
+  END IF;
+  shift := COALESCE(NULLIF(ip_COPIED_EVENT_START_DATE, '0001-01-01') - e.start_date, interval '0');
+  op_COPIED_EVENTID := (SELECT NewId FROM GetNextID('FND_EVENT_MASTER', 'FND_EVENT_MASTER_ID', ip_COPIED_BY_USER));
+  e.previous_fnd_event_master_id := e.fnd_event_master_id; e.fnd_event_master_id := op_COPIED_EVENTID;
+  e.function_name := COALESCE(NULLIF(ip_COPY_AS_EVENT_NAME, ''), e.function_name); e.fiscal_year_code := COALESCE(NULLIF(ip_COPY_FOR_FISCAL_YEAR, ''), e.fiscal_year_code);
+  e.start_date := COALESCE(NULLIF(ip_COPIED_EVENT_START_DATE, '0001-01-01'), e.start_date); e.end_date := COALESCE(NULLIF(ip_COPIED_EVENT_END_DATE, '0001-01-01'), e.end_date);
+  e.addoper := ip_COPIED_BY_USER; e.adddate := LOCALTIMESTAMP; e.modoper := NULL; e.moddate := NULL; e.concurrency_id := 0;
+  INSERT INTO fnd_event_master SELECT e.*;
+  INSERT INTO fnd_event_detail (fnd_event_detail_id, fnd_event_master_id, event_name, event_status_date, sort_order, event_description, alternate_description,
+    location_mast_cust_id, location_sub_cust_id, start_date, end_date, project_number, registrant_capacity, requires_registration_flag, registration_cutoff_date,
+    city, venue, state, distance, comments, auction_types, tbd_start_date_flag, volunteers_event_flag, active_flag, location_name, required_event_flag,
+    chair_master_customer_id, chair_sub_customer_id, taxable_flag, special_taxable_flag, previous_fnd_event_master_id, previous_fnd_event_detail_id,
+    capacity_total, capacity_other, national_flag, event_type_code, event_status_code, event_season_code, appeal_code, country_code, fiscal_year_code,
+    event_type_subcode, addoper)
+  SELECT (SELECT NewId FROM GetNextID('FND_EVENT_DETAIL', 'FND_EVENT_DETAIL_ID', ip_COPIED_BY_USER) WHERE d.fnd_event_detail_id IS NOT NULL), op_COPIED_EVENTID,
+    d.event_name, LOCALTIMESTAMP, d.sort_order, d.event_description, d.alternate_description, d.location_mast_cust_id, d.location_sub_cust_id,
+    d.start_date + shift, d.end_date + shift, d.project_number, d.registrant_capacity, d.requires_registration_flag, d.registration_cutoff_date + shift,
+    d.city, d.venue, d.state, d.distance, d.comments, d.auction_types, CASE WHEN tbd THEN 'Y' ELSE d.tbd_start_date_flag END, d.volunteers_event_flag,
+    d.active_flag, d.location_name, d.required_event_flag, d.chair_master_customer_id, d.chair_sub_customer_id, d.taxable_flag, d.special_taxable_flag,
+    d.fnd_event_master_id, d.fnd_event_detail_id, d.capacity_total, d.capacity_other, d.national_flag, d.event_type_code, d.event_status_code,
+    d.event_season_code, d.appeal_code, d.country_code, COALESCE(NULLIF(ip_COPY_FOR_FISCAL_YEAR, ''), d.fiscal_year_code), d.event_type_subcode, ip_COPIED_BY_USER
+  FROM fnd_event_detail d WHERE d.fnd_event_master_id = ip_COPY_EVENTID ORDER BY d.fnd_event_detail_id;
+  op_ERRORNO := 0;
+END $$;
+
+-- Inactivates (INACTIVATE), declines (DECLINE), withdraws (WITHDRAW) or sets up again (RESETUP,
+-- as ACTIVE) the listed reviewers (comma-separated ids) of a call's submission type, with the
+-- reason and comments; the open review assignments of those taken off are cancelled when asked.
+CREATE FUNCTION usp_Abs_PerformActionOnSubmissionTypeReviewers(action_type citext, abs_call_code citext, submission_type_code citext,
+  CancelCurrentReviewAssignments citext, abs_call_submission_type_reviewer_ids text, Reason citext, Comments citext,
+  OUT op_ErrorNo integer, OUT op_ErrorMessage citext) LANGUAGE plpgsql AS $$
+#variable_conflict use_variable
+DECLARE status citext := CASE upper(action_type) WHEN 'INACTIVATE' THEN 'INACTIVE' WHEN 'DECLINE' THEN 'DECLINED' WHEN 'WITHDRAW' THEN 'WITHDRAWN' WHEN 'RESETUP' THEN 'ACTIVE' END;
+  ids bigint[] := string_to_array(regexp_replace(COALESCE(abs_call_submission_type_reviewer_ids, ''), '\s', '', 'g'), ',')::bigint[];
+BEGIN
+  IF status IS NULL THEN
+    RAISE EXCEPTION 'Unknown reviewer action %.', action_type;
+  END IF;
+  UPDATE abs_call_submission_type_reviewer r SET participation_status_code = status, participation_status_date = LOCALTIMESTAMP,
+    participation_reason_code = NULLIF(Reason, ''), comments = COALESCE(NULLIF(Comments, ''), r.comments), moddate = LOCALTIMESTAMP
+  WHERE r.abs_call_submission_type_reviewer_id = ANY (ids) AND r.abs_call_code = abs_call_code AND r.submission_type_code = submission_type_code;
+  IF CancelCurrentReviewAssignments = 'Y' AND status <> 'ACTIVE' THEN
+    UPDATE abs_submission_reviewer s SET assignment_status_code = 'CANCELLED', assignment_status_date = LOCALTIMESTAMP, moddate = LOCALTIMESTAMP
+    WHERE s.abs_call_submission_type_reviewer_id = ANY (ids) AND s.review_received_date IS NULL
+      AND s.assignment_status_code IS DISTINCT FROM 'CANCELLED' AND s.assignment_status_code IS DISTINCT FROM 'COMPLETED';
+  END IF;
+  op_ErrorNo := 0;
+END $$;
+
+-- Copies the base review process events (with their e-mails) of one organization unit to another
+-- that lacks them (by event code), under new numbers.
+CREATE FUNCTION usp_ImportAbstractBaseProcessEvents(ip_source_org_id citext, ip_source_org_unit_id citext, ip_target_org_id citext, ip_target_org_unit_id citext)
+RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE b abs_review_process_base; old_id bigint; copied integer := 0;
+BEGIN
+  FOR b IN SELECT * FROM abs_review_process_base s WHERE s.org_id = ip_source_org_id AND s.org_unit_id = ip_source_org_unit_id
+      AND NOT EXISTS (SELECT 1 FROM abs_review_process_base t WHERE t.org_id = ip_target_org_id AND t.org_unit_id = ip_target_org_unit_id
+        AND t.review_process_event_code = s.review_process_event_code) ORDER BY s.review_process_seq LOOP
+    old_id := b.abs_review_process_base_id;
+    b.abs_review_process_base_id := (SELECT NewId FROM GetNextID('ABS_REVIEW_PROCESS_BASE', 'ABS_REVIEW_PROCESS_BASE_ID', 'ADMIN'));
+    b.org_id := ip_target_org_id; b.org_unit_id := ip_target_org_unit_id; b.adddate := LOCALTIMESTAMP; b.moddate := NULL; b.concurrency_id := 0;
+    INSERT INTO abs_review_process_base SELECT b.*;
+    INSERT INTO abs_review_process_email_base (abs_review_process_email_base_id, abs_review_process_base_id, org_id, org_unit_id, nts_notification_id,
+      notification_email_body, comments, staff_or_reviewer_code, reviewer_role_code, staff_role_code, addoper)
+    SELECT (SELECT NewId FROM GetNextID('ABS_REVIEW_PROCESS_EMAIL_BASE', 'ABS_REVIEW_PROCESS_EMAIL_BASE_ID', 'ADMIN') WHERE e.abs_review_process_email_base_id IS NOT NULL),
+      b.abs_review_process_base_id, ip_target_org_id, ip_target_org_unit_id, e.nts_notification_id, e.notification_email_body, e.comments,
+      e.staff_or_reviewer_code, e.reviewer_role_code, e.staff_role_code, e.addoper
+    FROM abs_review_process_email_base e WHERE e.abs_review_process_base_id = old_id;
+    copied := copied + 1;
+  END LOOP;
+  RETURN copied;
+END $$;
+
+-- The reviewer terms being saved (rows of number, customer, sub customer, approved-for code,
+-- begin and end date, as the caller lists them) that overlap a stored term of the same reviewer
+-- and code (both ends inclusive; a term without end runs on).
+CREATE FUNCTION udf_AbsReviewerTermExist(ip_rows text)
+RETURNS TABLE (ROW_NUMBER integer, MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer, REVIEWER_APPROVED_FOR_CODE citext) LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  RETURN QUERY EXECUTE format($q$
+    SELECT DISTINCT c.n::integer, c.m::citext, c.s::integer, c.code::citext
+    FROM (VALUES %s) AS c(n, m, s, code, b, e)
+    JOIN abs_reviewer_term t ON t.master_customer_id = c.m::citext AND t.sub_customer_id = c.s::integer AND t.reviewer_approved_for_code = c.code::citext
+      AND t.begin_date::date <= COALESCE(c.e::timestamp::date, 'infinity') AND c.b::timestamp::date <= COALESCE(t.end_date::date, 'infinity')
+    ORDER BY 1$q$, ip_rows);
+END $$;
+
+-- The staff of a call's submission type, as "name (role)" joined by commas.
+CREATE FUNCTION Get_SubmissionType_Staff_Names(ip_abs_call_code citext, ip_submission_type_code citext) RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT string_agg(COALESCE(c.label_name, s.master_customer_id) || COALESCE(' (' || s.staff_role_code || ')', ''), ', ' ORDER BY c.label_name, s.master_customer_id)::citext
+  FROM abs_call_submission_type_staff s LEFT JOIN customer c ON c.master_customer_id = s.master_customer_id AND c.sub_customer_id = s.sub_customer_id
+  WHERE s.abs_call_code = $1 AND s.submission_type_code = $2 AND COALESCE(s.active_flag, 'Y') = 'Y'
+$$;
+
+-- Y when an award program of the organization unit has no nominees or reviewers (it may be
+-- deleted), else N.
+CREATE FUNCTION udf_CanDeleteAwardDetail(ip_org_id citext, ip_org_unit_id citext, ip_award_id bigint) RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT (CASE WHEN EXISTS (SELECT 1 FROM awd_nominee WHERE org_id = $1 AND org_unit_id = $2 AND award_id = $3)
+    OR EXISTS (SELECT 1 FROM awd_program_reviewer WHERE org_id = $1 AND org_unit_id = $2 AND award_id = $3) THEN 'N' ELSE 'Y' END)::citext
+$$;
+
+-- The reviewers of an award program that are current on a date (not inactive, declined or
+-- withdrawn by then), as their reviewer numbers joined by commas.
+CREATE FUNCTION udf_GetCurrentReviewersForAward(ip_award_id bigint, ip_date timestamp) RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT string_agg(r.award_reviewer_id::text, ',' ORDER BY r.award_reviewer_id)::citext
+  FROM awd_program_reviewer r
+  WHERE r.award_id = $1 AND NOT (COALESCE(r.reviewer_status_code, '') IN ('INACTIVE', 'DECLINED', 'WITHDRAWN') AND COALESCE(r.moddate, r.adddate) <= $2)
+$$;
+
 -- The views of the business objects' view schemas, over the tables their columns come from.

@@ -538,3 +538,36 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('MTG', 'MTG_BLOCK_TYPE', 'Block type', 'Y', 'Y', 'GROUP', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MTG', 'MTG_BLOCK_TYPE', 'GROUP', 'Group block', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Setup, security and the program areas (i16): an administrative access point (a group granting
+-- it keeps no encrypted passwords of its members); a persona; the certification statuses, the
+-- rolling expiration option and the end-of-month date mask a certification's expiry is computed
+-- from.
+INSERT INTO psm_accesspoint (accesspoint_code, accesspoint_descr, active_flag, administrative_flag, addoper) VALUES
+  ('SECURITYADMIN', 'Administer security', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO psm_persona (persona_code, persona_descr, active_flag, org_id, org_unit_id, addoper) VALUES
+  ('CLERK', 'Clerk', 'Y', 'CALNENIX', 'CALNENIX', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper) VALUES
+  ('CRT', 'CERTIFICATION_STATUS', 'Certification status', 'Y', 'Y', 'ADMIN'),
+  ('CRT', 'EXPR_OPTIONS', 'Expiration option', 'Y', 'Y', 'ADMIN'),
+  ('CRT', 'CRT_END_MASK', 'Expiration date mask', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CRT', 'CERTIFICATION_STATUS', 'PENDING', 'Pending', 1, 'Y', 'Y', 'ADMIN'),
+  ('CRT', 'CERTIFICATION_STATUS', 'COMPLETED', 'Completed', 2, 'Y', 'Y', 'ADMIN'),
+  ('CRT', 'EXPR_OPTIONS', 'ROLLING', 'Rolling', 1, 'Y', 'Y', 'ADMIN'),
+  ('CRT', 'CRT_END_MASK', 'EOM', 'End of month', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- i16: an advertising contract (990001) of the seed's advertiser with one insertion order (IO1)
+-- on order ADV0000001: a master product line of 500.00 (invoiced, 200.00 of it paid) and a
+-- surcharge line of 50.00 not yet invoiced.
+INSERT INTO adv_contract (contract_id, org_id, org_unit_id, advertiser_mast_cust_id, advertiser_sub_cust_id, bill_mast_cust_id, bill_sub_cust_id, effective_date, expiration_date, contract_status_code, addoper) VALUES
+  (990001, 'CALNENIX', 'CALNENIX', '000000900002', 0, '000000900002', 0, DATE '2030-01-01', DATE '2030-12-31', 'ACTIVE', 'ADMIN');
+INSERT INTO order_master (order_no, order_date, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, order_status_code, currency_code, adv_contract_id, addoper) VALUES
+  ('ADV0000001', DATE '2030-01-15', 'CALNENIX', 'CALNENIX', '000000900002', 0, '000000900002', 0, 'A', 'USD', 990001, 'ADMIN');
+INSERT INTO order_detail (order_no, order_line_no, order_date, org_id, org_unit_id, subsystem, line_status_code, order_qty, actual_unit_price, actual_unit_discount, actual_agency_unit_discount, actual_extended_amount, actual_total_amount, base_total_amount, invoice_no, currency_code, addoper) VALUES
+  ('ADV0000001', 1, DATE '2030-01-15', 'CALNENIX', 'CALNENIX', 'ADV', 'A', 1, 500, 0, 0, 500, 500, 500, 'ADVINV1', 'USD', 'ADMIN'),
+  ('ADV0000001', 2, DATE '2030-01-15', 'CALNENIX', 'CALNENIX', 'ADV', 'A', 1, 50, 0, 0, 50, 50, 50, NULL, 'USD', 'ADMIN');
+INSERT INTO order_adv_detail (order_no, order_line_no, org_id, org_unit_id, insertion_order_no, master_product_flag, ad_date, addoper) VALUES
+  ('ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'IO1', 'Y', DATE '2030-03-01', 'ADMIN'),
+  ('ADV0000001', 2, 'CALNENIX', 'CALNENIX', 'IO1', 'N', DATE '2030-03-01', 'ADMIN');
+INSERT INTO far_txn (far_txn_no, order_no, order_line_no, org_id, org_unit_id, subsystem, txn_type_code, txn_date, actual_amount, base_amount, bill_master_customer_id, bill_sub_customer_id, invoice_no, addoper) VALUES
+  (990001, 'ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'ADV', '4', DATE '2030-01-15', 500, 500, '000000900002', 0, 'ADVINV1', 'ADMIN'),
+  (990002, 'ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'ADV', '1', DATE '2030-01-20', -200, -200, '000000900002', 0, 'ADVINV1', 'ADMIN');

@@ -9,7 +9,9 @@ Namespace Server.DataAccess
   ''' or without EXEC) becomes SELECT * FROM the function of that name, IF EXISTS (…) BEGIN SELECT a
   ''' END ELSE BEGIN SELECT b END becomes SELECT CASE WHEN EXISTS (…) THEN a ELSE b END, and the
   ''' TOP n of the first SELECT becomes LIMIT n. + on strings is PostgreSQL's operator text + text
-  ''' that the processors create.
+  ''' that the processors create. An sp_executesql batch that fills the table variable @DataTable
+  ''' and selects from a function of it becomes a call of the function with the rows, as the text of
+  ''' a VALUES list, for argument.
   ''' </summary>
   Public NotInheritable Class SqlServerDialect
     Private Shared ReadOnly Literal As New Regex("'(?:[^']|'')*'")
@@ -27,7 +29,9 @@ Namespace Server.DataAccess
       (New Regex("^\s*INSERT\s+(?!INTO\b)", RegexOptions.IgnoreCase), "INSERT INTO "),
       (New Regex("^\s*DELETE\s+(?!FROM\b)", RegexOptions.IgnoreCase), "DELETE FROM "),
       (New Regex("^\s*IF\s+((?:NOT\s+)?EXISTS\b.*?)\bBEGIN\s+SELECT\s+(.*?)\s+END\s+ELSE\s+BEGIN\s+SELECT\s+(.*?)\s+END\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "SELECT CASE WHEN $1 THEN $2 ELSE $3 END"),
-      (New Regex("^\s*(?:EXEC(?:UTE)?\s+)?(?:dbo\.)?(usp_\w+)(?:\s+(.*?))?\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "SELECT * FROM $1($2)")}
+      (New Regex("^\s*(?:EXEC(?:UTE)?\s+)?(?:dbo\.)?(usp_\w+)(?:\s+(.*?))?\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "SELECT * FROM $1($2)"),
+      (New Regex("^\s*sp_executesql\s+N'declare\s+@DataTable\s+\w+;\s*insert\s+into\s+@DataTable\s+values\s*(.*);\s*select\s+\*\s+from\s+(?:dbo\.)?(\w+)\(@DataTable\)'\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "SELECT * FROM $2('$1')"),
+      (New Regex("\)\s*insert\s+into\s+@DataTable\s+values\s*\(", RegexOptions.IgnoreCase), "),(")}
     Private Shared ReadOnly Top As New Regex("^(\s*SELECT\s+(?:DISTINCT\s+)?)TOP\s*\(?\s*(\d+)\s*\)?\s*", RegexOptions.IgnoreCase)
 
     Private Sub New()
