@@ -47,5 +47,28 @@ Namespace Areas
       Assert.False(found.Save())
       Assert.Contains("InvalidExpirationDateIssue", AccountingTests.IssueKinds(saved))
     End Sub
+
+    ''' <summary>
+    ''' The pricing summary of the seed's contract 990001, computed over its insertion order IO1:
+    ''' a master product line of 500.00 (invoiced, 200.00 paid) and a surcharge of 50.00 (not
+    ''' invoiced) come to 550.00, of which 350.00 is left to pay and 50.00 to invoice.
+    ''' </summary>
+    <Fact>
+    Public Sub ContractPriceSummaryTotalsItsInsertionOrders()
+      Dim organizationUnit As API.ApplicationInfo.IApplicationOrganizationUnit = API.CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit("CALNENIX", "CALNENIX")
+      organizationUnit.AssignValuesForPriceSummary("", Date.MinValue, Date.MinValue, 990001L)
+      Dim summary As API.Core.IPriceSummary = organizationUnit.PriceSummary
+      Assert.Equal("Insertion Orders Pricing Summary - Contract ID: 990001", summary.CaptionString)
+      Assert.Equal(1, summary.NumberofContracts)
+      Assert.Equal(1, summary.NumberofInsertionOrders)
+      Assert.Equal(1, summary.NumberofOrderLinesForMasterProducts)
+      Assert.Equal(1, summary.NumberofOrderLinesForSurcharges)
+      Assert.Equal(500D, summary.MasterProductsTotalLineTotals)
+      Assert.Equal(50D, summary.SurchargesTotalLineTotals)
+      Assert.Equal(550D, summary.OrdersTotalLineTotals)
+      Assert.Equal(200D, summary.OrdersTotalPayments)
+      Assert.Equal(350D, summary.OrdersTotalBalance)
+      Assert.Equal(50D, summary.OrdersTotalUninvoicedBalance)
+    End Sub
   End Class
 End Namespace

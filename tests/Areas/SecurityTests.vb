@@ -48,5 +48,69 @@ Namespace Areas
       Assert.True(service.AuthorizeUser(id.ToLowerInvariant(), "Secret-42", "CALNENIX", "CALNENIX").Success)
       Assert.False(service.AuthorizeUser(id, id, "CALNENIX", "CALNENIX").Success)
     End Sub
+
+    ''' <summary>
+    ''' A new active group granting the web service and the administrative SECURITYADMIN access point
+    ''' to two new users: saved, its members get access from the web service while a user outside
+    ''' it is refused, and (administrators' passwords being kept by the password server alone) its
+    ''' members' stored encrypted passwords are cleared (read back as NULL). Access points and members are saved through
+    ''' their own collections: the group's lists are not saved with it yet (issue 12).
+    ''' </summary>
+    <Fact>
+    Public Sub GroupGivesItsMembersItsAccessPoints()
+      Dim first As String = NewUser(), second As String = NewUser(), outsider As String = NewUser()
+      Assert.NotEqual("NULL", User(first).EncryptedPassword)
+      Dim groups As IPersonaSecurityGroups = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityGroups"), IPersonaSecurityGroups)
+      Dim group As IPersonaSecurityGroup = groups.AddNew()
+      Dim id As String = "G" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
+      group.GroupId = id
+      group.GroupName = "Web clerks"
+      group.ActiveFlag = True
+      Assert.True(groups.Save(), AccountingTests.Issues(group))
+      Dim points As IPersonaSecurityAccesspointPermissions = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityAccesspointPermissions"), IPersonaSecurityAccesspointPermissions)
+      For Each code As String In {"WEBSERVICE", "SECURITYADMIN"}
+        Dim point As IPersonaSecurityAccesspointPermission = points.AddNew()
+        point.GroupId = id
+        point.AccesspointCode = code
+        point.OrganizationId = "CALNENIX"
+        point.OrganizationUnitId = "CALNENIX"
+      Next
+      Assert.True(points.Save())
+      Dim members As IPersonaSecurityGroupMembers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityGroupMembers"), IPersonaSecurityGroupMembers)
+      For Each userId As String In {first, second}
+        Dim member As IPersonaSecurityGroupMember = members.AddNew()
+        member.GroupId = id
+        member.UserId = userId
+        member.OrganizationId = "CALNENIX"
+        member.OrganizationUnitId = "CALNENIX"
+      Next
+      Assert.True(members.Save())
+      group.GroupDescription = "Clerks who post batches through the web service"
+      Assert.True(groups.Save(), AccountingTests.Issues(group))
+
+      Dim service As New WebserviceAuthentication()
+      Assert.True(service.GetAccessPoints(second, second, "CALNENIX", "CALNENIX").Success)
+      Assert.Equal("You do not have permissions to access this Webservice", service.GetAccessPoints(outsider, outsider, "CALNENIX", "CALNENIX").ErrorMessage)
+      Assert.Equal("NULL", User(first).EncryptedPassword)
+      Assert.NotEqual("NULL", User(outsider).EncryptedPassword)
+    End Sub
+
+    ''' <summary>A new user, saved with its user id as default password.</summary>
+    Private Shared Function NewUser() As String
+      Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
+      Dim user As IPersonaSecurityUser = users.AddNew()
+      Dim id As String = "U" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
+      user.UserId = id
+      user.UserName = "Clerk " & id
+      Assert.True(users.Save(), AccountingTests.Issues(user))
+      Return id
+    End Function
+
+    Private Shared Function User(id As String) As API.Base.PersonaSecurityInfo.PersonaSecurityUser
+      Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)
+      users.Filter.Add("UserId", id)
+      users.Fill()
+      Return CType(Assert.Single(users.Cast(Of IPersonaSecurityUser)()), API.Base.PersonaSecurityInfo.PersonaSecurityUser)
+    End Function
   End Class
 End Namespace
