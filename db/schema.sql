@@ -21004,4 +21004,130 @@ CREATE FUNCTION udf_GetCurrentReviewersForAward(ip_award_id bigint, ip_date time
   WHERE r.award_id = $1 AND NOT (COALESCE(r.reviewer_status_code, '') IN ('INACTIVE', 'DECLINED', 'WITHDRAWN') AND COALESCE(r.moddate, r.adddate) <= $2)
 $$;
 
+-- An organization unit's own copy of the default event control of a subsystem's event (or of all
+-- its events without one); answers error number 0 and a message.
+CREATE FUNCTION create_default_notify_setup(pstrOrgId citext, pstrOrgUnitId citext, pstrAddOper citext, pstrEventCode citext, pstrSubSystem citext,
+  OUT po_err_num citext, OUT po_err_txt citext) LANGUAGE plpgsql AS $$
+DECLARE copied integer;
+BEGIN
+  INSERT INTO app_event_control (org_id, org_unit_id, subsystem, event_code, description, send_email_flag, email_from_address, email_subject, email_body,
+    internal_only_flag, internal_email_subject, internal_email_body, create_activity_flag, activity_text, create_contact_tracking_flag, followup_days,
+    detail_display_flag, call_topic_code, staff_user_id, addoper)
+  SELECT pstrOrgId, pstrOrgUnitId, b.subsystem, b.event_code, b.description, b.send_email_flag, b.email_from_address, b.email_subject, b.email_body,
+    b.internal_only_flag, b.internal_email_subject, b.internal_email_body, b.create_activity_flag, b.activity_text, b.create_contact_tracking_flag, b.followup_days,
+    b.detail_display_flag, b.call_topic_code, b.staff_user_id, pstrAddOper
+  FROM app_event_control_base b WHERE b.subsystem = pstrSubSystem AND (COALESCE(pstrEventCode, '') = '' OR b.event_code = pstrEventCode)
+  ON CONFLICT DO NOTHING;
+  GET DIAGNOSTICS copied = ROW_COUNT;
+  po_err_num := '0';
+  po_err_txt := copied || ' event setup(s) created.';
+END $$;
+
+-- Uploads the transcript rows of a job (TRN_UPLOAD) of an organization unit, of one program or
+-- ad hoc: each row whose customer is unknown, or that repeats a transcript the customer has of the
+-- program when repeats are not included, gets its reason as upload status; in PROD mode the other
+-- rows become customer transcripts and are marked uploaded. Gives the first reason met, if any,
+-- as the message.
+CREATE FUNCTION UploadTranscripts(ip_called_from citext, ip_process_date timestamp, ip_org_id citext, ip_org_unit_id citext, ip_job_id bigint, ip_run_mode citext,
+  ip_transcript_control citext, ip_program_id citext, ip_include_repeat_transcript citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext) LANGUAGE plpgsql AS $$
+BEGIN
+  UPDATE trn_upload u SET upload_status_description = CASE
+      WHEN NOT EXISTS (SELECT 1 FROM customer c WHERE c.master_customer_id = u.master_customer_id AND c.sub_customer_id = u.sub_customer_id) THEN 'Customer not found.'
+      WHEN ip_include_repeat_transcript IS DISTINCT FROM 'Y' AND EXISTS (SELECT 1 FROM trn_cus_transcript t WHERE t.master_customer_id = u.master_customer_id
+        AND t.sub_customer_id = u.sub_customer_id AND t.org_id = u.org_id AND t.org_unit_id = u.org_unit_id
+        AND t.program_id IS NOT DISTINCT FROM u.program_id AND t.ad_hoc_activity_descr IS NOT DISTINCT FROM u.ad_hoc_activity_descr)
+        THEN 'Duplicate transcript record cannot be created.' END
+  WHERE u.org_id = ip_org_id AND u.org_unit_id = ip_org_unit_id AND COALESCE(u.uploaded_flag, 'N') <> 'Y'
+    AND (COALESCE(ip_job_id, 0) = 0 OR u.job_id = ip_job_id) AND (COALESCE(ip_program_id, '') = '' OR u.program_id = ip_program_id);
+  IF upper(ip_run_mode) = 'PROD' THEN
+    INSERT INTO trn_cus_transcript (trn_cus_transcript_id, org_id, org_unit_id, master_customer_id, sub_customer_id, program_id, program_title, sub_program,
+      ad_hoc_activity_descr, product_id, upload_batch_id, ce_credits, ce_credit_date, ce_credit_type_code, order_no, order_line_no, attendance_flag, test_version,
+      exam_form_id, exam_code, course_code, start_date, end_date, location_name, pass_fail_code, transcript_status_code, grade_code, comments, addoper)
+    SELECT (SELECT NewId FROM GetNextID('TRN_CUS_TRANSCRIPT', 'TRN_CUS_TRANSCRIPT_ID', ip_called_from) WHERE u.sequence_no IS NOT NULL), u.org_id, u.org_unit_id,
+      u.master_customer_id, u.sub_customer_id, u.program_id, u.program_title, u.sub_program, u.ad_hoc_activity_descr, u.product_id, u.upload_batch_id, u.ce_credits,
+      COALESCE(u.ce_credit_date, ip_process_date), u.ce_credit_type_code, u.order_no, u.order_line_no, u.attendance_flag, u.test_version, u.exam_form_id, u.exam_code,
+      u.course_code, u.start_date, u.end_date, u.location_name, u.pass_fail_code, u.transcript_status_code, u.grade_code, u.comments, ip_called_from
+    FROM trn_upload u
+    WHERE u.org_id = ip_org_id AND u.org_unit_id = ip_org_unit_id AND COALESCE(u.uploaded_flag, 'N') <> 'Y' AND u.upload_status_description IS NULL
+      AND (COALESCE(ip_job_id, 0) = 0 OR u.job_id = ip_job_id) AND (COALESCE(ip_program_id, '') = '' OR u.program_id = ip_program_id)
+    ORDER BY u.sequence_no;
+    UPDATE trn_upload u SET uploaded_flag = 'Y', upload_status_description = 'Uploaded.'
+    WHERE u.org_id = ip_org_id AND u.org_unit_id = ip_org_unit_id AND COALESCE(u.uploaded_flag, 'N') <> 'Y' AND u.upload_status_description IS NULL
+      AND (COALESCE(ip_job_id, 0) = 0 OR u.job_id = ip_job_id) AND (COALESCE(ip_program_id, '') = '' OR u.program_id = ip_program_id);
+  END IF;
+  op_ErrorNo := 0;
+  op_ErrorMessage := COALESCE((SELECT u.upload_status_description FROM trn_upload u
+    WHERE u.org_id = ip_org_id AND u.org_unit_id = ip_org_unit_id AND COALESCE(u.uploaded_flag, 'N') <> 'Y' AND u.upload_status_description IS NOT NULL
+      AND (COALESCE(ip_job_id, 0) = 0 OR u.job_id = ip_job_id) AND (COALESCE(ip_program_id, '') = '' OR u.program_id = ip_program_id)
+    ORDER BY u.sequence_no LIMIT 1), '');
+END $$;
+
+-- The transcript of a customer's completed certification requirement option: the option's
+-- program, course, exam and credits (today's credit date without one), linked to the option.
+CREATE FUNCTION CreateTranscript(ip_called_from citext, ip_process_date timestamp, ip_transcript_source citext, ip_org_id citext, ip_org_unit_id citext,
+  ip_master_customer_id citext, ip_sub_customer_id integer, ip_ce_credit_date text, ip_start_date text, ip_end_date text, ip_order_no citext, ip_order_line_no integer,
+  ip_product_id bigint, ip_grade_code citext, ip_sub_program citext, ip_certification_code citext, ip_application_date timestamp, ip_requirement_id citext,
+  ip_option_number integer, OUT op_ErrorNo integer, OUT op_ErrorMessage citext) LANGUAGE plpgsql AS $$
+DECLARE d crt_cus_requirement_detail; new_id bigint;
+BEGIN
+  SELECT * INTO d FROM crt_cus_requirement_detail WHERE org_id = ip_org_id AND org_unit_id = ip_org_unit_id AND certification_code = ip_certification_code
+    AND requirement_id = ip_requirement_id AND option_number = ip_option_number AND master_customer_id = ip_master_customer_id
+    AND sub_customer_id = ip_sub_customer_id AND application_date = ip_application_date;
+  IF NOT FOUND THEN
+    RAISE EXCEPTION 'Requirement option % of % was not found.', ip_option_number, ip_requirement_id;
+  END IF;
+  new_id := (SELECT NewId FROM GetNextID('TRN_CUS_TRANSCRIPT', 'TRN_CUS_TRANSCRIPT_ID', ip_called_from));
+  INSERT INTO trn_cus_transcript (trn_cus_transcript_id, org_id, org_unit_id, master_customer_id, sub_customer_id, program_id, course_code, exam_code, product_id,
+    order_no, order_line_no, ce_credits, ce_credit_date, ce_credit_type_code, course_type_code, certification_code, requirement_id, grade_code, sub_program,
+    program_title, start_date, end_date, addoper)
+  VALUES (new_id, ip_org_id, ip_org_unit_id, ip_master_customer_id, ip_sub_customer_id, d.program_id, d.course_code, d.exam_code,
+    COALESCE(NULLIF(ip_product_id, 0), d.product_id), COALESCE(NULLIF(ip_order_no, ''), d.order_no), COALESCE(NULLIF(ip_order_line_no, 0), d.order_line_no),
+    COALESCE(d.ce_earned, d.ce_credits), COALESCE(NULLIF(ip_ce_credit_date, '')::timestamp, d.ce_credit_date, d.completed_date, ip_process_date),
+    d.ce_credit_type_code, d.course_type_code, ip_certification_code, ip_requirement_id, COALESCE(NULLIF(ip_grade_code, ''), d.grade_code),
+    NULLIF(ip_sub_program, ''), d.description, NULLIF(ip_start_date, '')::timestamp, NULLIF(ip_end_date, '')::timestamp, ip_called_from);
+  UPDATE crt_cus_requirement_detail SET trn_cus_transcript_id = new_id, modoper = ip_called_from, moddate = LOCALTIMESTAMP
+  WHERE org_id = ip_org_id AND org_unit_id = ip_org_unit_id AND certification_code = ip_certification_code AND requirement_id = ip_requirement_id
+    AND option_number = ip_option_number AND master_customer_id = ip_master_customer_id AND sub_customer_id = ip_sub_customer_id AND application_date = ip_application_date;
+  op_ErrorNo := 0;
+END $$;
+
+-- Whether another member of the committee (not the member row given) holds the same position
+-- for the same customer over dates that overlap (an end of 0001-01-01 or none runs on).
+CREATE FUNCTION CommitteeMemberExist(pstrCommitteeMasterCustomer citext, pstrCommitteeSubMasterCustomer integer, pstrMemberMasterCustomer citext,
+  pstrMemberSubMasterCustomer integer, pstrPositionCode citext, pdtBeginDate timestamp, pdtEndDate timestamp, pstrMemberId bigint DEFAULT NULL, OUT IsExist boolean)
+LANGUAGE sql STABLE AS $$
+  SELECT EXISTS (SELECT 1 FROM com_committee_member m
+    WHERE m.committee_mast_cust = $1 AND m.committee_sub_cust = $2 AND m.member_mast_cust = $3 AND m.member_sub_cust = $4
+      AND m.position_code IS NOT DISTINCT FROM NULLIF($5, '') AND ($8 IS NULL OR m.com_committee_member_id <> $8)
+      AND COALESCE(m.begin_date, '-infinity') <= COALESCE(NULLIF($7, '0001-01-01'), 'infinity')
+      AND COALESCE(NULLIF($6, '0001-01-01'), '-infinity') <= COALESCE(NULLIF(m.end_date, '0001-01-01'), 'infinity'))
+$$;
+
+-- A donor's involvement in fundraising: per campaign, fund and appeal given to, the number of
+-- gifts, their total and the last gift's date.
+CREATE FUNCTION FND_GetInvolvementData(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS TABLE (CAMPAIGN citext, FUND citext, APPEAL citext, GIFT_COUNT bigint, TOTAL_AMOUNT numeric, LAST_GIFT_DATE timestamp) LANGUAGE sql STABLE AS $$
+  SELECT cr.campaign, cr.fund, cr.appeal, COUNT(*), SUM(cr.credit_amount), MAX(cr.txn_date)
+  FROM fnd_credit cr WHERE cr.org_id = $1 AND cr.org_unit_id = $2 AND cr.master_customer_id = $3 AND cr.sub_customer_id = $4
+  GROUP BY cr.campaign, cr.fund, cr.appeal ORDER BY MAX(cr.txn_date) DESC
+$$;
+
+-- A donor's donation order lines (subsystem FND), the latest first.
+CREATE FUNCTION FND_GetRecentDonationOrders(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, PRODUCT_CODE citext, CAMPAIGN citext, FUND citext, APPEAL citext,
+  LINE_STATUS_CODE citext, ACTUAL_TOTAL_AMOUNT numeric) LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, COALESCE(d.order_date, m.order_date), d.product_code, d.campaign, d.fund, d.appeal, d.line_status_code, d.actual_total_amount
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  WHERE d.org_id = $1 AND d.org_unit_id = $2 AND d.subsystem = 'FND' AND m.bill_master_customer_id = $3 AND m.bill_sub_customer_id = $4
+  ORDER BY COALESCE(d.order_date, m.order_date) DESC, d.order_no DESC, d.order_line_no
+$$;
+
+-- A donor's activities in the organization unit, the latest first.
+CREATE FUNCTION FND_GetRecentDonorActivities(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer, "user" citext)
+RETURNS TABLE (CUS_ACTIVITY_ID bigint, ACTIVITY_DATE timestamp, ACTIVITY_TEXT citext, FOLLOWUP_DATE timestamp, RESOLVED_FLAG citext, ADDOPER citext) LANGUAGE sql STABLE AS $$
+  SELECT a.cus_activity_id, a.activity_date, a.activity_text, a.followup_date, a.resolved_flag, a.addoper
+  FROM cus_activity a WHERE a.org_id = $1 AND a.org_unit_id = $2 AND a.master_customer_id = $3 AND a.sub_customer_id = $4
+  ORDER BY a.activity_date DESC NULLS LAST, a.cus_activity_id DESC
+$$;
+
 -- The views of the business objects' view schemas, over the tables their columns come from.

@@ -115,9 +115,10 @@ Namespace Server.DataAccess
 
     ''' <summary>
     ''' Calls the PostgreSQL function of the procedure's name with the input parameters as named
-    ''' arguments. With output parameters, the function's row gives them back in the table
-    ''' ParameterReturnValues (ParameterName "@name", ParameterValue); otherwise its rows form the
-    ''' result table.
+    ''' arguments (quoted in lower case, as the function's unquoted names are kept, so that a
+    ''' keyword such as user may name one). With output parameters, the function's row gives them
+    ''' back in the table ParameterReturnValues (ParameterName "@name", ParameterValue); otherwise
+    ''' its rows form the result table.
     ''' </summary>
     Private Shared Function ExecuteProcedure(procedure As SqlObjects.IStoredProcedureRequest, values As Dictionary(Of String, Object), tableName As String, connection As NpgsqlConnection) As SqlObjects.IQueryResult
       Dim inputs As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
@@ -127,7 +128,7 @@ Namespace Server.DataAccess
         If parameter.Direction <> ParameterDirection.Output AndAlso parameter.Direction <> ParameterDirection.ReturnValue Then inputs(name) = values(name)
         If parameter.Direction <> ParameterDirection.Input Then outputs.Add(name)
       Next
-      Dim sql As String = "SELECT * FROM " & procedure.StoredProcedureName & "(" & String.Join(", ", inputs.Keys.Select(Function(name) name & " => @" & name)) & ")"
+      Dim sql As String = "SELECT * FROM " & procedure.StoredProcedureName & "(" & String.Join(", ", inputs.Keys.Select(Function(name) """" & name.ToLowerInvariant() & """ => @" & name)) & ")"
       Dim dataSet As New DataSet()
       Dim rows As Integer = Fill(dataSet, tableName, sql, inputs, connection)
       If outputs.Count = 0 Then Return New SqlObjects.QueryResult(dataSet, rows)
