@@ -21130,4 +21130,16 @@ RETURNS TABLE (CUS_ACTIVITY_ID bigint, ACTIVITY_DATE timestamp, ACTIVITY_TEXT ci
   ORDER BY a.activity_date DESC NULLS LAST, a.cus_activity_id DESC
 $$;
 
+-- Stands in for SQL Server's sysobjects as far as the abstracts read it: the stored procedures
+-- (functions here) by name, of type P.
+CREATE VIEW sysobjects AS
+  SELECT p.proname::citext AS name, 'P'::citext AS type FROM pg_proc p WHERE p.pronamespace = 'public'::regnamespace;
+
+-- The author rule of abstract submissions (the rules are the procedures named usp_Abs_Author_Rule…):
+-- Y when the author is a customer whose status is active (its code's option 2), else N.
+CREATE FUNCTION usp_Abs_Author_Rule(MasterCustomerId citext, SubCustomerId integer, OUT Result citext) LANGUAGE sql STABLE AS $$
+  SELECT (CASE WHEN EXISTS (SELECT 1 FROM customer c JOIN app_code s ON s.subsystem = 'CUS' AND s.type = 'CUSTOMER_STATUS' AND s.code = c.customer_status_code
+    WHERE c.master_customer_id = $1 AND c.sub_customer_id = $2 AND s.option_2 = 'ACTIVE') THEN 'Y' ELSE 'N' END)::citext
+$$;
+
 -- The views of the business objects' view schemas, over the tables their columns come from.
