@@ -21135,7 +21135,7 @@ $$;
 CREATE VIEW sysobjects AS
   SELECT p.proname::citext AS name, 'P'::citext AS type FROM pg_proc p WHERE p.pronamespace = 'public'::regnamespace;
 
--- The author rule of abstract submissions (the rules are the procedures named usp_Abs_Author_Rule…):
+-- An author rule of abstract submissions (the procedures whose names begin usp_Abs_Author_Rule):
 -- Y when the author is a customer whose status is active (its code's option 2), else N.
 CREATE FUNCTION usp_Abs_Author_Rule(MasterCustomerId citext, SubCustomerId integer, OUT Result citext) LANGUAGE sql STABLE AS $$
   SELECT (CASE WHEN EXISTS (SELECT 1 FROM customer c JOIN app_code s ON s.subsystem = 'CUS' AND s.type = 'CUSTOMER_STATUS' AND s.code = c.customer_status_code
