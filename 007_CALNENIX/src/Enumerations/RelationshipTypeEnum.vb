@@ -3,6 +3,8 @@ Namespace Enumerations
   ''' Kind of relationship between a business object and a related list. OneToMany lists hold the
   ''' object's own children: validated, saved and deleted with it, given its key values. OneToOne
   ''' lists name what the object points at (its parent, a lookup), which none of that reaches.
+  ''' Whatever the name, Relationship reads a single object (MaxOccurs 1) joined without the whole
+  ''' key of the source as OneToOne.
   ''' </summary>
   Public Enum RelationshipTypeEnum
     Join = 0
@@ -33,7 +35,7 @@ Namespace Enumerations
     BaseObjects = OneToOne
     BaseToLookup = OneToOne
     Bidirectional = OneToOne
-    Child = OneToOne
+    Child = OneToMany
     ChildObject = OneToMany
     ChildOfParent = OneToOne
     ChildParent = OneToOne
@@ -171,9 +173,9 @@ Namespace Enumerations
     ParentOfChild = OneToMany
     ParentPeerChild = OneToOne
     ParentReference = OneToOne
-    ParentToChild = OneToOne
+    ParentToChild = OneToMany
     ParentToChildren = OneToMany
-    ParentToParent = OneToMany
+    ParentToParent = OneToOne
     [Partial] = OneToOne
     PartOf = OneToMany
     PeerPeer = OneToOne

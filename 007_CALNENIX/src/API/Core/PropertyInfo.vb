@@ -130,6 +130,10 @@ Namespace API.Core
 
         Public Property PropertyType() As CALNENIX.Enumerations.PropertyTypeEnum Implements IPropertyInfo.PropertyType
             Get
+                ' The kind is that of the class the schema built, whatever alias it wrote.
+                If TypeOf Me Is ListPropertyInfo Then Return PropertyTypeEnum.List
+                If TypeOf Me Is CodePropertyInfo Then Return PropertyTypeEnum.Code
+                If TypeOf Me Is ValuePropertyInfo Then Return PropertyTypeEnum.Value
                 Return _PropertyType
             End Get
             Set(ByVal Value As CALNENIX.Enumerations.PropertyTypeEnum)

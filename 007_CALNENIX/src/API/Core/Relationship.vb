@@ -277,6 +277,9 @@ Public Class Relationship
 
     Public Property RelationshipType() As RelationshipTypeEnum Implements IRelationship.RelationshipType
         Get
+            ' A single object joined without the whole key of the source is one it points at (its
+            ' parent, a lookup), not its own, whatever the alias.
+            If _MaxOccurs = 1 AndAlso Not CarriesSourceKey() Then Return RelationshipTypeEnum.OneToOne
             Return _RelationshipType
         End Get
         Set(ByVal Value As RelationshipTypeEnum)
@@ -287,6 +290,17 @@ Public Class Relationship
 #End Region
 
 #Region "Private(Friend) Methods"
+
+    ''' <summary>
+    ''' Whether the pairs carry every key property of the source schema, as its own rows do.
+    ''' </summary>
+    Private Function CarriesSourceKey() As Boolean
+        If _SourceSchema Is Nothing Then Return True
+        For Each Key As IPropertyInfo In _SourceSchema.PrimaryKey
+            If Not List.Cast(Of IRelationshipPair)().Any(Function(Pair) Pair.SourcePropertyName = Key.Name) Then Return False
+        Next
+        Return True
+    End Function
 
 
     ''' <summary>
