@@ -85,11 +85,11 @@ Namespace Areas
     End Sub
 
     ''' <summary>
-    ''' A new active group granting the web service and the administrative SECURITYADMIN access point
-    ''' to two new users: saved, its members get access from the web service while a user outside
-    ''' it is refused, and (administrators' passwords being kept by the password server alone) its
-    ''' members' stored encrypted passwords are cleared (read back as NULL). Access points and members are saved through
-    ''' their own collections: the group's lists are not saved with it yet (issue 12).
+    ''' A new active group given the web service and the administrative SECURITYADMIN access point
+    ''' and two new users through AssignAccesspoint and AssignMember, saved with them: its members
+    ''' get access from the web service while a user outside it is refused, and (administrators'
+    ''' passwords being kept by the password server alone) its members' stored encrypted passwords
+    ''' are cleared (read back as NULL).
     ''' </summary>
     <Fact>
     Public Sub GroupGivesItsMembersItsAccessPoints()
@@ -97,30 +97,13 @@ Namespace Areas
       Assert.NotEqual("NULL", User(first).EncryptedPassword)
       Dim groups As IPersonaSecurityGroups = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityGroups"), IPersonaSecurityGroups)
       Dim group As IPersonaSecurityGroup = groups.AddNew()
-      Dim id As String = "G" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
-      group.GroupId = id
+      group.GroupId = "G" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
       group.GroupName = "Web clerks"
       group.ActiveFlag = True
-      Assert.True(groups.Save(), AccountingTests.Issues(group))
-      Dim points As IPersonaSecurityAccesspointPermissions = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityAccesspointPermissions"), IPersonaSecurityAccesspointPermissions)
-      For Each code As String In {"WEBSERVICE", "SECURITYADMIN"}
-        Dim point As IPersonaSecurityAccesspointPermission = points.AddNew()
-        point.GroupId = id
-        point.AccesspointCode = code
-        point.OrganizationId = "CALNENIX"
-        point.OrganizationUnitId = "CALNENIX"
-      Next
-      Assert.True(points.Save())
-      Dim members As IPersonaSecurityGroupMembers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityGroupMembers"), IPersonaSecurityGroupMembers)
-      For Each userId As String In {first, second}
-        Dim member As IPersonaSecurityGroupMember = members.AddNew()
-        member.GroupId = id
-        member.UserId = userId
-        member.OrganizationId = "CALNENIX"
-        member.OrganizationUnitId = "CALNENIX"
-      Next
-      Assert.True(members.Save())
-      group.GroupDescription = "Clerks who post batches through the web service"
+      group.AssignAccesspoint("WEBSERVICE")
+      group.AssignAccesspoint("SECURITYADMIN")
+      group.AssignMember(first)
+      group.AssignMember(second)
       Assert.True(groups.Save(), AccountingTests.Issues(group))
 
       Dim service As New WebserviceAuthentication()

@@ -3,14 +3,13 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.API.CertificationInfo
 Imports CALNENIX.API.GeneralLedgerInfo
 Imports CALNENIX.API.OrderInfo
-Imports CALNENIX.API.PersonaSecurityInfo
 Imports CALNENIX.Enumerations
 
 Namespace Core
   ''' <summary>
   ''' Properties and relationships taken as what they are whatever alias their schema wrote: a code
-  ''' property marked Reference, a value property marked CodeValue, a list the object points at and
-  ''' a Child list it owns, each through the collections of Global and 006's rules.
+  ''' property marked Reference, a value property marked CodeValue and a Child list it owns, each
+  ''' through the collections of Global and 006's rules.
   ''' </summary>
   Public Class PropertyKindTests
     Public Sub New()
@@ -69,33 +68,6 @@ Namespace Core
       Dim read As IGLCompany = CType(Assert.Single(found), IGLCompany)
       Assert.Equal(number, read.CompanyNumber)
       Assert.Equal("Branch " & number, read.CompanyName)
-    End Sub
-
-    ''' <summary>
-    ''' A new (inactive) group given two access points and a member: each leaves the group's list
-    ''' of all access points or users, whose items point back at groups without being theirs, and
-    ''' the group is saved with its own access points and member.
-    ''' </summary>
-    <Fact>
-    Public Sub GroupTakesAccessPointsAndAMemberFromItsListsOfAll()
-      Dim groups As IPersonaSecurityGroups = CType(Areas.ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityGroups"), IPersonaSecurityGroups)
-      Dim group As IPersonaSecurityGroup = groups.AddNew()
-      Dim id As String = NewCode()
-      group.GroupId = id
-      group.GroupName = "Batch clerks " & id
-      group.ActiveFlag = False
-      group.AssignAccesspoint("EDITBATCH")
-      group.AssignAccesspoint("POSTBATCH")
-      group.AssignMember("ADMIN")
-      Assert.Null(group.NonMemberAccesspoints.FindObject("AccesspointCode", "EDITBATCH"))
-      Saves(CType(groups, IBusinessObjectCollection), group)
-
-      Dim found As IPersonaSecurityGroups = CType(Areas.ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityGroups"), IPersonaSecurityGroups)
-      found.Filter.Add("GroupId", id)
-      found.Fill()
-      Dim saved As IPersonaSecurityGroup = CType(Assert.Single(found), IPersonaSecurityGroup)
-      Assert.Equal({"EDITBATCH", "POSTBATCH"}, saved.MemberAccesspoints.Cast(Of IPersonaSecurityAccesspointPermission)().Select(Function(a) a.AccesspointCode).OrderBy(Function(c) c))
-      Assert.Equal("ADMIN", Assert.Single(saved.Members.Cast(Of IPersonaSecurityGroupMember)()).UserId, ignoreCase:=True)
     End Sub
 
     ''' <summary>

@@ -182,7 +182,7 @@ Namespace Enumerations
     PeerToPeer = OneToOne
     Primary = OneToOne
     ProtocolParentObject = OneToOne
-    Read = OneToMany
+    Read = OneToOne
     Reference = OneToOne
     ReferenceLookup = OneToOne
     ReferenceObject = OneToOne
@@ -199,7 +199,7 @@ Namespace Enumerations
     Simple = OneToMany
     SoftReference = OneToOne
     Standard = OneToMany
-    Supporting = OneToMany
+    Supporting = OneToOne
     SystemManaged = OneToOne
     tiRelationshipType_ParentChild = OneToMany
     Unidirectional = OneToMany
