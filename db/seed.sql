@@ -161,6 +161,50 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- g2: a member group the membership goal names.
 INSERT INTO mbr_group (org_id, org_unit_id, member_group, descr, active_flag, primary_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'REGULAR', 'Regular members', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The membership subsystem, a membership product's type, rate, line and start / end mask codes
+-- (a membership starts on the order date and ends a year later less a day), its default rate in
+-- the list-price rate structure, and the masks and level of the REGULAR group.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('MBR', 'Membership', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MBR', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'I', 'ADMIN'),
+  ('MBR', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('MBR', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('MBR', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('MBR', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('MBR', 'DEF_START_MASK', 'Start mask', 'Y', 'Y', 'TODAY', 'ADMIN'),
+  ('MBR', 'DEF_END_MASK', 'End mask', 'Y', 'Y', '1YRMINUS', 'ADMIN'),
+  ('ORD', 'PAY_FREQUENCY', 'Pay frequency', 'Y', 'Y', 'IMMEDIATE', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MBR', 'PRODUCT_TYPE', 'I', 'Individual', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'DEF_START_MASK', 'TODAY', 'Order date', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'DEF_END_MASK', '1YRMINUS', 'One year less a day', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'PAY_FREQUENCY', 'IMMEDIATE', 'Immediate', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'MBR', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+UPDATE mbr_group SET default_start_mask = 'TODAY', default_end_mask = '1YRMINUS' WHERE member_group = 'REGULAR';
+INSERT INTO mbr_group_detail (org_id, org_unit_id, member_group, level1, descr, active_flag, primary_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'REGULAR', 'REGULAR', 'Regular', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A year's regular membership at 100.00 (rate LIST/STD), set up and valid, for members' orders.
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, renewable_flag, create_transaction_flag, valid_flag, addoper) VALUES
+  (90010, 'CALNENIX', 'CALNENIX', 'REGULAR', 'MEMBER', 'Membership', 'Regular membership', 'MBR', 'I', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'Y', 'Y', 'ADMIN');
+INSERT INTO mbr_product (product_id, org_id, org_unit_id, member_group, level1, level2, level3, descr, default_start_mask, default_end_mask, include_in_count_flag, addoper) VALUES
+  (90010, 'CALNENIX', 'CALNENIX', 'REGULAR', 'REGULAR', 'ALL', 'ALL', 'Regular membership', 'TODAY', '1YRMINUS', 'Y', 'ADMIN');
+INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sort_order, no_of_units, active_flag, ecommerce_flag, default_rate_flag, prorate_amount_flag, renew_as_rate_structure, renew_as_rate_code, addoper) VALUES
+  (90010, 'LIST', 'STD', 'Standard', 1, 12, 'Y', 'N', 'Y', 'N', 'LIST', 'STD', 'ADMIN');
+INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
+  (90010, 'LIST', 'STD', 'USD', DATE '2000-01-01', 100, 'ADMIN');
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, addoper) VALUES
+  (90010, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN');
+INSERT INTO product_revenue_distribution_master (product_id, effective_begin_date, linked_product_id, distribution_method_code, addoper) VALUES
+  (90010, DATE '2000-01-01', 90010, 'PERCENT', 'ADMIN');
+INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
+  (90010, DATE '2000-01-01', '4000', 90010, 100, 1, 'ADMIN');
 -- g5 (abstracts, awards, certification, transcripts, committees, volunteers): the subsystems,
 -- types and codes their jobs look up; a committee and a member of it with a primary address.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES

@@ -1,6 +1,8 @@
 Imports Xunit
 Imports CALNENIX.API.Core
 Imports CALNENIX.API.MembershipInfo
+Imports CALNENIX.API.OrderInfo
+Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.API.Base.MembershipInfo
 Imports CALNENIX.Enumerations
 
@@ -45,6 +47,46 @@ Namespace Areas
       Dim details As IMembershipDuesScheduleDetail() = Assert.Single(found.Cast(Of IMembershipDuesSchedule)()).Details.Cast(Of IMembershipDuesScheduleDetail)().OrderBy(Function(d) d.BasisFrom).ToArray()
       Assert.Equal({0D, 101D}, details.Select(Function(d) d.BasisFrom))
       Assert.Equal(10D, details(0).MinAmount)
+    End Sub
+
+    ''' <summary>
+    ''' The membership job on the seed's codes: a new membership product of the REGULAR group takes
+    ''' the group's start and end masks and saves; a member's order of the seeded membership MEMBER
+    ''' (100.00 a year on LIST/STD) is priced, starts on the order date and reads back.
+    ''' </summary>
+    <Fact>
+    Public Sub MembershipProductIsSavedAndAMembershipOrdered()
+      Core.DataAccessTests.Connect()
+      Dim products As IProducts = ProductTests.NewProducts()
+      Dim product As IProduct = ProductTests.AddProduct(products, "MBR", "Regular membership", "REGULAR")
+      product.ProductTypeCode = product.ProductTypeCode.List("I").ToCodeObject()
+      Dim membership As IMembershipProduct = product.MembershipProduct
+      membership.MemberGroup = membership.MemberGroup.List("REGULAR").ToCodeObject()
+      membership.Level1 = "REGULAR" : membership.Level2 = "ALL" : membership.Level3 = "ALL"
+      membership.Description = "Regular membership"
+      Assert.True(products.Save(), AccountingTests.Issues(product))
+      Dim saved As IMembershipProduct = ProductTests.Find(product.ProductCode).MembershipProduct
+      Assert.Equal({"REGULAR", "TODAY", "1YRMINUS"}, {saved.MemberGroupString, saved.DefaultStartMaskString, saved.DefaultEndMaskString})
+
+      Dim orders As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
+      Dim order As IOrderMaster = orders.AddNew()
+      order.OrderMethodCodeString = "MAIL"
+      order.ShipMasterCustomerId = "ORDERCUST001"
+      order.ShipSubCustomerId = 0
+      Dim line As IOrderDetail = order.Details.AddNew()
+      line.PreventRecursion = True
+      line.ProductId = 90010
+      line.OrderQuantity = 1
+      line.PreventRecursion = False
+      order.AddProduct(line)
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
+      Dim found As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
+      found.Fill(order.OrderNumber)
+      Dim ordered As IOrderDetail = Assert.Single(found(0).Details.Cast(Of IOrderDetail)())
+      Assert.Equal({"MEMBER", "LIST/STD", "IMMEDIATE"}, {ordered.ProductCode, ordered.RateStructureString & "/" & ordered.RateCodeString, ordered.PayFrequencyCodeString})
+      Assert.Equal(100D, ordered.BaseTotalAmount)
+      Assert.Equal(order.OrderDate.Date, ordered.CycleBeginDate)
+      Assert.True(ordered.CycleEndDate > ordered.CycleBeginDate.AddMonths(11))
     End Sub
   End Class
 End Namespace
