@@ -491,6 +491,42 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000910001', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Grand Hall', 'Grand Hall', 'GRAND HALL', 'COMPANY', 'ACTIVE', 'ADMIN'),
   ('000000910002', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ivy', 'Host', 'Ivy Host', 'HOST', 'INDIV', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A subscription's rate, line and start-issue codes (an order starts with the next issue), its
+-- default rate in the list-price rate structure, and a journal at 60.00 for a term of two issues
+-- (rate LIST/STD), set up and valid, with its issues of 2031 (a term ends before the last issue).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('SUB', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('SUB', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('SUB', 'START_ISSUE', 'Start issue', 'Y', 'Y', 'NEXT', 'ADMIN'),
+  ('SUB', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('SUB', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('SUB', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'START_ISSUE', 'NEXT', 'Next issue', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'SUB', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_status_code, master_product_flag, available_to_orders_flag, available_date, renewable_flag, create_transaction_flag, valid_flag, addoper) VALUES
+  (90011, 'CALNENIX', 'CALNENIX', 'JOURNAL', 'JOURNAL', 'Journal', 'Journal', 'SUB', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'Y', 'Y', 'ADMIN');
+INSERT INTO sub_product (product_id, fulfillment_type_code, start_issue_code, shipping_country, renew_window_number, renew_window_code, default_grace_units, addoper) VALUES
+  (90011, 'ISSUE', 'NEXT', 'USA', 3, 'MONTH', 0, 'ADMIN');
+INSERT INTO sub_issue (product_id, issue_seq, supplement_seq, volume, issue, descr, issue_date, mail_date, addoper) VALUES
+  (90011, 1, 0, 0, 1, 'January', DATE '2031-01-01', DATE '2030-12-27', 'ADMIN'),
+  (90011, 2, 0, 0, 2, 'February', DATE '2031-02-01', DATE '2031-01-27', 'ADMIN'),
+  (90011, 3, 0, 0, 3, 'March', DATE '2031-03-01', DATE '2031-02-24', 'ADMIN');
+INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sort_order, no_of_units, active_flag, ecommerce_flag, default_rate_flag, prorate_amount_flag, back_issues_flag, renew_as_rate_structure, renew_as_rate_code, addoper) VALUES
+  (90011, 'LIST', 'STD', 'Standard', 1, 2, 'Y', 'N', 'Y', 'N', 'N', 'LIST', 'STD', 'ADMIN');
+INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
+  (90011, 'LIST', 'STD', 'USD', DATE '2000-01-01', 60, 'ADMIN');
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, addoper) VALUES
+  (90011, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN');
+INSERT INTO product_revenue_distribution_master (product_id, effective_begin_date, linked_product_id, distribution_method_code, addoper) VALUES
+  (90011, DATE '2000-01-01', 90011, 'PERCENT', 'ADMIN');
+INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
+  (90011, DATE '2000-01-01', '4000', 90011, 100, 1, 'ADMIN');
 -- Credit cards (h4): a VISA receipt type authorized through the VERISIGN payment handler for the
 -- merchant CALNENIX, its GL cash account, the handler's and the merchant's settings (APP014; the
 -- gateway is the stand-in of stubs/), and a customer who pays by card.
