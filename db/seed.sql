@@ -133,6 +133,20 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'SEGMENT_RULE', 'ORG_UNIT', 'Organization unit', 1, 'Y', 'Y', NULL, 'ADMIN') ON CONFLICT DO NOTHING;
+-- Customers' phones and relationships: the phone structure of the seeded country (area code in
+-- parentheses, a seven-digit number, no extension), the employment relationship of individuals
+-- and companies (an employer and its employee), and the text of the issue a relationship with oneself raises (CUS 39).
+INSERT INTO cus_phone_structure (country_code, field_name, prefix, suffix, min_length, max_length, format, available_flag, addoper) VALUES
+  ('USA', 'PHONE_AREA_CODE', '(', ') ', 3, 3, '###', 'Y', 'ADMIN'),
+  ('USA', 'PHONE_NUMBER', '', '', 7, 7, '###-####', 'Y', 'ADMIN'),
+  ('USA', 'PHONE_EXTENSION', '', '', 0, 0, '', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO cus_relationship_type (relationship_type, descr, display_order, hierarchical_flag, employment_flag, for_record_type, active_flag, system_flag, addoper) VALUES
+  ('EMPLOYMENT', 'Employment', 1, 'N', 'Y', 'IC', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO cus_relationship_code (relationship_type, relationship_code, reciprocal_code, relationship_code_descr, reciprocal_code_descr, display_order, active_flag, addoper) VALUES
+  ('EMPLOYMENT', 'EMPLOYER', 'EMPLOYEE', 'Employer', 'Employee', 1, 'Y', 'ADMIN'),
+  ('EMPLOYMENT', 'EMPLOYEE', 'EMPLOYER', 'Employee', 'Employer', 2, 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_message_text (subsystem, message_id, language, message_text, addoper) VALUES
+  ('CUS', 39, 'EN-US', 'A customer cannot have a relationship with itself.', 'ADMIN') ON CONFLICT DO NOTHING;
 -- g2: web users' passwords are at least 8 characters without spaces.
 INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
   ('WEB', 'PASSWORD_VALIDATION_MASK', '^\S{8,}$', 'Pattern a password must match', 'ADMIN') ON CONFLICT DO NOTHING;
