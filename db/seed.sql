@@ -246,6 +246,29 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('COM', 'VOTING_STATUS', 'VOTING', 'Voting', 1, 'Y', 'Y', 'ADMIN'),
   ('VOL', 'EVENT_STATUS', 'OPEN', 'Open', 1, 'Y', 'Y', 'ADMIN'),
   ('VOL', 'EVENT_CATEGORY', 'COMMUNITY', 'Community', 1, 'Y', 'Y', 'ADMIN');
+-- Transcripts, volunteers and abstracts: a CE credit's type and how it is earned; a volunteer
+-- job's category (its hourly rate in option 1), recurrence and schedule type; a submission's type,
+-- its contributor designation, topic and first external status.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('TRN', 'CE_CREDIT_TYPE', 'CE credit type', 'Y', 'Y', 'CE', 'ADMIN'),
+  ('TRN', 'CREDIT_METHOD', 'Credit method', 'Y', 'Y', 'HOURS', 'ADMIN'),
+  ('VOL', 'JOB_CATEGORY', 'Job category', 'Y', 'Y', 'GENERAL', 'ADMIN'),
+  ('VOL', 'JOB_RECURRENCE', 'Job recurrence', 'Y', 'Y', 'ONCE', 'ADMIN'),
+  ('VOL', 'SCHEDULE_TYPE', 'Schedule type', 'Y', 'Y', 'FIXED', 'ADMIN'),
+  ('ABS', 'SUBMISSION_TYPE', 'Submission type', 'Y', 'Y', 'ABSTRACT', 'ADMIN'),
+  ('ABS', 'CONTRIBUTOR_DESIGNATION', 'Contributor designation', 'Y', 'Y', 'AUTHOR', 'ADMIN'),
+  ('ABS', 'SUBMISSION_TOPIC', 'Submission topic', 'Y', 'Y', 'GENERAL', 'ADMIN'),
+  ('ABS', 'EXTERNAL_STATUS', 'External status', 'Y', 'Y', 'SUBMITTED', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
+  ('TRN', 'CE_CREDIT_TYPE', 'CE', 'Continuing education', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('TRN', 'CREDIT_METHOD', 'HOURS', 'Hours attended', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('VOL', 'JOB_CATEGORY', 'GENERAL', 'General help', 1, 'Y', 'Y', '15', 'ADMIN'),
+  ('VOL', 'JOB_RECURRENCE', 'ONCE', 'Once', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('VOL', 'SCHEDULE_TYPE', 'FIXED', 'Fixed hours', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('ABS', 'SUBMISSION_TYPE', 'ABSTRACT', 'Abstract', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('ABS', 'CONTRIBUTOR_DESIGNATION', 'AUTHOR', 'Author', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('ABS', 'SUBMISSION_TOPIC', 'GENERAL', 'General', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('ABS', 'EXTERNAL_STATUS', 'SUBMITTED', 'Submitted', 1, 'Y', 'Y', NULL, 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, last_name, label_name, customer_status_code, customer_class_code, addoper) VALUES
   ('000000000901', 0, 'CALNENIX', 'CALNENIX', 'T', 'Program Committee', 'Program Committee', 'ACTIVE', 'INDIV', 'ADMIN'),
   ('000000000902', 0, 'CALNENIX', 'CALNENIX', 'I', 'Hopper', 'Grace Hopper', 'ACTIVE', 'INDIV', 'ADMIN');
@@ -297,6 +320,13 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FND', 'CAMPAIGN_CLASS', 'ANNUAL', 'Annual fund', 1, 'Y', 'Y', 'ADMIN'),
   ('FND', 'APPEAL_CLASS', 'MAIL', 'Direct mail', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The fundraising subsystem and a fund's classification.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('FND', 'Fundraising', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('FND', 'FUND_CLASS', 'Fund class', 'Y', 'Y', 'GENERAL', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FND', 'FUND_CLASS', 'GENERAL', 'Unrestricted', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date, end_date, goal_amount, campaign_class_code, date_restricted_flag, in_tribute_to_sub_cust, tribute_primary_cont_sub_cust, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'ANNUAL2000', 'Annual fund 2000', DATE '2000-01-01', DATE '2000-12-31', 10000, 'ANNUAL', 'N', 0, 0, 'ADMIN');
 
@@ -309,6 +339,12 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('LCK', 'RECORD_TYPE', 'D', 'Detail', 1, 'Y', 'Y', 'ADMIN'),
   ('LCK', 'MAP_TYPE_CODE', 'COLUMN', 'Column', 1, 'Y', 'Y', 'ADMIN'),
   ('LCK', 'MAP_TYPE_CODE', 'CONSTANT', 'Constant', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The statuses of a lockbox holding line.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('LCK', 'LOCKBOX_STATUS', 'Lockbox status', 'Y', 'Y', 'NEW', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('LCK', 'LOCKBOX_STATUS', 'NEW', 'New', 1, 'Y', 'Y', 'ADMIN'),
+  ('LCK', 'LOCKBOX_STATUS', 'POSTED', 'Posted', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_meta_view (application, view_name, descr, addoper) VALUES
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Lockbox holding detail', 'ADMIN');
 INSERT INTO app_meta_view_column (application, view_name, column_key, column_name, display_order, addoper) VALUES
@@ -449,6 +485,18 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- An advertising rate of six insertions (its frequency commitment in option 1).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
   ('ADV', 'RATE', 'X6', 'Six insertions', 1, 'Y', 'Y', '6', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Digital content: its subsystem and a download's content source, content type and time unit.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('ECD', 'Digital content', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('ECD', 'CONTENT_SOURCE', 'Content source', 'Y', 'Y', 'FILE', 'ADMIN'),
+  ('ECD', 'CONTENT_TYPE', 'Content type', 'Y', 'Y', 'PDF', 'ADMIN'),
+  ('ECD', 'TIME_TO_DOWNLOAD_UNIT', 'Time to download unit', 'Y', 'Y', 'DAY', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ECD', 'CONTENT_SOURCE', 'FILE', 'File', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'CONTENT_SOURCE', 'URL', 'Link', 2, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'CONTENT_TYPE', 'PDF', 'PDF document', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'TIME_TO_DOWNLOAD_UNIT', 'DAY', 'Days', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- A customer kept as a speaker and an advertiser.
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
@@ -463,6 +511,13 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MRM', 'CALL_TOPIC', 'BILLING', 'Billing', 1, 'Y', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_subcode (subsystem, type, code, subcode, descr, display_order, active_flag, addoper) VALUES
   ('MRM', 'CALL_TOPIC', 'BILLING', 'REFUND', 'Refunds', 1, 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A logged call: the contact-tracking activity and the call type a new call defaults to.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('CUS', 'ACTIVITY', 'Activity', 'Y', 'Y', 'CONTACTTRACKING', 'ADMIN'),
+  ('MRM', 'CALL_TYPE', 'Call type', 'Y', 'Y', 'PHONE-INBOUND', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'ACTIVITY', 'CONTACTTRACKING', 'Contact tracking', 1, 'Y', 'Y', 'ADMIN'),
+  ('MRM', 'CALL_TYPE', 'PHONE-INBOUND', 'Inbound call', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO cus_activity (cus_activity_id, org_id, org_unit_id, activity_code, resolved_flag, staff_user_id, call_topic_code, call_topic_subcode, addoper) VALUES
   (9200001, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
   (9200002, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
@@ -599,6 +654,13 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('TRS', 'STATUS', 'NEW', 'New', 1, 'Y', 'Y', 'ADMIN'),
   ('TRS', 'STATUS', 'COMPLETED', 'Completed', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A reporting application's type and how it is submitted (BATCH: run by the job queue).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('TRS', 'APPLICATION_TYPE', 'Application type', 'Y', 'Y', 'REPORT', 'ADMIN'),
+  ('TRS', 'SUBMIT_TYPE', 'Submit type', 'Y', 'Y', 'BATCH', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('TRS', 'APPLICATION_TYPE', 'REPORT', 'Report', 1, 'Y', 'Y', 'ADMIN'),
+  ('TRS', 'SUBMIT_TYPE', 'BATCH', 'Batch', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_application (application, program_name, job_priority, allow_kill_flag, allow_concurrent_runs_flag, addoper) VALUES
   ('H3RPT', 'renewals.rpt', 5, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_appl_parameter (application, parameter_name, param_caption, display_order, datatype_code, addoper) VALUES
