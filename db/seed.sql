@@ -339,12 +339,13 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('LCK', 'RECORD_TYPE', 'D', 'Detail', 1, 'Y', 'Y', 'ADMIN'),
   ('LCK', 'MAP_TYPE_CODE', 'COLUMN', 'Column', 1, 'Y', 'Y', 'ADMIN'),
   ('LCK', 'MAP_TYPE_CODE', 'CONSTANT', 'Constant', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
--- The statuses of a lockbox holding line.
+-- The statuses of a lockbox holding line: not yet valid (a new line), validated, posted.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
-  ('LCK', 'LOCKBOX_STATUS', 'Lockbox status', 'Y', 'Y', 'NEW', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('LCK', 'LOCKBOX_STATUS', 'Lockbox status', 'Y', 'Y', 'E', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
-  ('LCK', 'LOCKBOX_STATUS', 'NEW', 'New', 1, 'Y', 'Y', 'ADMIN'),
-  ('LCK', 'LOCKBOX_STATUS', 'POSTED', 'Posted', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('LCK', 'LOCKBOX_STATUS', 'E', 'Error', 1, 'Y', 'Y', 'ADMIN'),
+  ('LCK', 'LOCKBOX_STATUS', 'V', 'Validated', 2, 'Y', 'Y', 'ADMIN'),
+  ('LCK', 'LOCKBOX_STATUS', 'P', 'Posted', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_meta_view (application, view_name, descr, addoper) VALUES
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Lockbox holding detail', 'ADMIN');
 INSERT INTO app_meta_view_column (application, view_name, column_key, column_name, display_order, addoper) VALUES
