@@ -135,7 +135,8 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('CUS', 'SEGMENT_RULE', 'ORG_UNIT', 'Organization unit', 1, 'Y', 'Y', NULL, 'ADMIN') ON CONFLICT DO NOTHING;
 -- Customers' phones and relationships: the phone structure of the seeded country (area code in
 -- parentheses, a seven-digit number, no extension), the employment relationship of individuals
--- and companies (an employer and its employee), and the text of the issue a relationship with oneself raises (CUS 39).
+-- and companies (an employer and its employee), and the text of the issue a relationship with
+-- oneself raises (CUS 39).
 INSERT INTO cus_phone_structure (country_code, field_name, prefix, suffix, min_length, max_length, format, available_flag, addoper) VALUES
   ('USA', 'PHONE_AREA_CODE', '(', ') ', 3, 3, '###', 'Y', 'ADMIN'),
   ('USA', 'PHONE_NUMBER', '', '', 7, 7, '###-####', 'Y', 'ADMIN'),
@@ -176,8 +177,9 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 INSERT INTO mbr_group (org_id, org_unit_id, member_group, descr, active_flag, primary_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'REGULAR', 'Regular members', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- The membership subsystem, a membership product's type, rate, line and start / end mask codes
--- (a membership starts on the order date and ends a year later less a day), its default rate in
--- the list-price rate structure, and the masks and level of the REGULAR group.
+-- (a membership starts on the order date and ends with the month before it a year on), the pay
+-- frequency of its order line, its default rate in the list-price rate structure, and the masks
+-- and level of the REGULAR group.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('MBR', 'Membership', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
@@ -197,7 +199,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MBR', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
   ('MBR', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
   ('MBR', 'DEF_START_MASK', 'TODAY', 'Order date', 1, 'Y', 'Y', 'ADMIN'),
-  ('MBR', 'DEF_END_MASK', '1YRMINUS', 'One year less a day', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'DEF_END_MASK', '1YRMINUS', 'End of the month before, a year on', 1, 'Y', 'Y', 'ADMIN'),
   ('ORD', 'PAY_FREQUENCY', 'IMMEDIATE', 'Immediate', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'MBR', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;

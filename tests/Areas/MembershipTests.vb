@@ -52,7 +52,8 @@ Namespace Areas
     ''' <summary>
     ''' The membership job on the seed's codes: a new membership product of the REGULAR group takes
     ''' the group's start and end masks and saves; a member's order of the seeded membership MEMBER
-    ''' (100.00 a year on LIST/STD) is priced, starts on the order date and reads back.
+    ''' (100.00 a year on LIST/STD) is priced, runs from the order date to the end of the month
+    ''' before it a year on, and reads back.
     ''' </summary>
     <Fact>
     Public Sub MembershipProductIsSavedAndAMembershipOrdered()
@@ -86,7 +87,7 @@ Namespace Areas
       Assert.Equal({"MEMBER", "LIST/STD", "IMMEDIATE"}, {ordered.ProductCode, ordered.RateStructureString & "/" & ordered.RateCodeString, ordered.PayFrequencyCodeString})
       Assert.Equal(100D, ordered.BaseTotalAmount)
       Assert.Equal(order.OrderDate.Date, ordered.CycleBeginDate)
-      Assert.True(ordered.CycleEndDate > ordered.CycleBeginDate.AddMonths(11))
+      Assert.Equal(New Date(ordered.CycleBeginDate.Year + 1, ordered.CycleBeginDate.Month, 1).AddDays(-1), ordered.CycleEndDate)
     End Sub
   End Class
 End Namespace
