@@ -133,6 +133,21 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'SEGMENT_RULE', 'ORG_UNIT', 'Organization unit', 1, 'Y', 'Y', NULL, 'ADMIN') ON CONFLICT DO NOTHING;
+-- Customers' phones and relationships: the phone structure of the seeded country (area code in
+-- parentheses, a seven-digit number, no extension), the employment relationship of individuals
+-- and companies (an employer and its employee), and the text of the issue a relationship with
+-- oneself raises (CUS 39).
+INSERT INTO cus_phone_structure (country_code, field_name, prefix, suffix, min_length, max_length, format, available_flag, addoper) VALUES
+  ('USA', 'PHONE_AREA_CODE', '(', ') ', 3, 3, '###', 'Y', 'ADMIN'),
+  ('USA', 'PHONE_NUMBER', '', '', 7, 7, '###-####', 'Y', 'ADMIN'),
+  ('USA', 'PHONE_EXTENSION', '', '', 0, 0, '', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO cus_relationship_type (relationship_type, descr, display_order, hierarchical_flag, employment_flag, for_record_type, active_flag, system_flag, addoper) VALUES
+  ('EMPLOYMENT', 'Employment', 1, 'N', 'Y', 'IC', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO cus_relationship_code (relationship_type, relationship_code, reciprocal_code, relationship_code_descr, reciprocal_code_descr, display_order, active_flag, addoper) VALUES
+  ('EMPLOYMENT', 'EMPLOYER', 'EMPLOYEE', 'Employer', 'Employee', 1, 'Y', 'ADMIN'),
+  ('EMPLOYMENT', 'EMPLOYEE', 'EMPLOYER', 'Employee', 'Employer', 2, 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_message_text (subsystem, message_id, language, message_text, addoper) VALUES
+  ('CUS', 39, 'EN-US', 'A customer cannot have a relationship with itself.', 'ADMIN') ON CONFLICT DO NOTHING;
 -- g2: web users' passwords are at least 8 characters without spaces.
 INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
   ('WEB', 'PASSWORD_VALIDATION_MASK', '^\S{8,}$', 'Pattern a password must match', 'ADMIN') ON CONFLICT DO NOTHING;
@@ -161,6 +176,51 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- g2: a member group the membership goal names.
 INSERT INTO mbr_group (org_id, org_unit_id, member_group, descr, active_flag, primary_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'REGULAR', 'Regular members', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The membership subsystem, a membership product's type, rate, line and start / end mask codes
+-- (a membership starts on the order date and ends with the month before it a year on), the pay
+-- frequency of its order line, its default rate in the list-price rate structure, and the masks
+-- and level of the REGULAR group.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('MBR', 'Membership', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MBR', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'I', 'ADMIN'),
+  ('MBR', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('MBR', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('MBR', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('MBR', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('MBR', 'DEF_START_MASK', 'Start mask', 'Y', 'Y', 'TODAY', 'ADMIN'),
+  ('MBR', 'DEF_END_MASK', 'End mask', 'Y', 'Y', '1YRMINUS', 'ADMIN'),
+  ('ORD', 'PAY_FREQUENCY', 'Pay frequency', 'Y', 'Y', 'IMMEDIATE', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MBR', 'PRODUCT_TYPE', 'I', 'Individual', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'DEF_START_MASK', 'TODAY', 'Order date', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'DEF_END_MASK', '1YRMINUS', 'End of the month before, a year on', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'PAY_FREQUENCY', 'IMMEDIATE', 'Immediate', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'MBR', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+UPDATE mbr_group SET default_start_mask = 'TODAY', default_end_mask = '1YRMINUS' WHERE member_group = 'REGULAR';
+INSERT INTO mbr_group_detail (org_id, org_unit_id, member_group, level1, descr, active_flag, primary_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'REGULAR', 'REGULAR', 'Regular', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A year's regular membership at 100.00 (rate LIST/STD), set up and valid, for members' orders.
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, renewable_flag, create_transaction_flag, valid_flag, addoper) VALUES
+  (90010, 'CALNENIX', 'CALNENIX', 'REGULAR', 'MEMBER', 'Membership', 'Regular membership', 'MBR', 'I', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'Y', 'Y', 'ADMIN');
+INSERT INTO mbr_product (product_id, org_id, org_unit_id, member_group, level1, level2, level3, descr, default_start_mask, default_end_mask, include_in_count_flag, addoper) VALUES
+  (90010, 'CALNENIX', 'CALNENIX', 'REGULAR', 'REGULAR', 'ALL', 'ALL', 'Regular membership', 'TODAY', '1YRMINUS', 'Y', 'ADMIN');
+INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sort_order, no_of_units, active_flag, ecommerce_flag, default_rate_flag, prorate_amount_flag, renew_as_rate_structure, renew_as_rate_code, addoper) VALUES
+  (90010, 'LIST', 'STD', 'Standard', 1, 12, 'Y', 'N', 'Y', 'N', 'LIST', 'STD', 'ADMIN');
+INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
+  (90010, 'LIST', 'STD', 'USD', DATE '2000-01-01', 100, 'ADMIN');
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, addoper) VALUES
+  (90010, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN');
+INSERT INTO product_revenue_distribution_master (product_id, effective_begin_date, linked_product_id, distribution_method_code, addoper) VALUES
+  (90010, DATE '2000-01-01', 90010, 'PERCENT', 'ADMIN');
+INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
+  (90010, DATE '2000-01-01', '4000', 90010, 100, 1, 'ADMIN');
 -- g5 (abstracts, awards, certification, transcripts, committees, volunteers): the subsystems,
 -- types and codes their jobs look up; a committee and a member of it with a primary address.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
@@ -188,6 +248,29 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('COM', 'VOTING_STATUS', 'VOTING', 'Voting', 1, 'Y', 'Y', 'ADMIN'),
   ('VOL', 'EVENT_STATUS', 'OPEN', 'Open', 1, 'Y', 'Y', 'ADMIN'),
   ('VOL', 'EVENT_CATEGORY', 'COMMUNITY', 'Community', 1, 'Y', 'Y', 'ADMIN');
+-- Transcripts, volunteers and abstracts: a CE credit's type and how it is earned; a volunteer
+-- job's category (its hourly rate in option 1), recurrence and schedule type; a submission's type,
+-- its contributor designation, topic and first external status.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('TRN', 'CE_CREDIT_TYPE', 'CE credit type', 'Y', 'Y', 'CE', 'ADMIN'),
+  ('TRN', 'CREDIT_METHOD', 'Credit method', 'Y', 'Y', 'HOURS', 'ADMIN'),
+  ('VOL', 'JOB_CATEGORY', 'Job category', 'Y', 'Y', 'GENERAL', 'ADMIN'),
+  ('VOL', 'JOB_RECURRENCE', 'Job recurrence', 'Y', 'Y', 'ONCE', 'ADMIN'),
+  ('VOL', 'SCHEDULE_TYPE', 'Schedule type', 'Y', 'Y', 'FIXED', 'ADMIN'),
+  ('ABS', 'SUBMISSION_TYPE', 'Submission type', 'Y', 'Y', 'ABSTRACT', 'ADMIN'),
+  ('ABS', 'CONTRIBUTOR_DESIGNATION', 'Contributor designation', 'Y', 'Y', 'AUTHOR', 'ADMIN'),
+  ('ABS', 'SUBMISSION_TOPIC', 'Submission topic', 'Y', 'Y', 'GENERAL', 'ADMIN'),
+  ('ABS', 'EXTERNAL_STATUS', 'External status', 'Y', 'Y', 'SUBMITTED', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
+  ('TRN', 'CE_CREDIT_TYPE', 'CE', 'Continuing education', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('TRN', 'CREDIT_METHOD', 'HOURS', 'Hours attended', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('VOL', 'JOB_CATEGORY', 'GENERAL', 'General help', 1, 'Y', 'Y', '15', 'ADMIN'),
+  ('VOL', 'JOB_RECURRENCE', 'ONCE', 'Once', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('VOL', 'SCHEDULE_TYPE', 'FIXED', 'Fixed hours', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('ABS', 'SUBMISSION_TYPE', 'ABSTRACT', 'Abstract', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('ABS', 'CONTRIBUTOR_DESIGNATION', 'AUTHOR', 'Author', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('ABS', 'SUBMISSION_TOPIC', 'GENERAL', 'General', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('ABS', 'EXTERNAL_STATUS', 'SUBMITTED', 'Submitted', 1, 'Y', 'Y', NULL, 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, last_name, label_name, customer_status_code, customer_class_code, addoper) VALUES
   ('000000000901', 0, 'CALNENIX', 'CALNENIX', 'T', 'Program Committee', 'Program Committee', 'ACTIVE', 'INDIV', 'ADMIN'),
   ('000000000902', 0, 'CALNENIX', 'CALNENIX', 'I', 'Hopper', 'Grace Hopper', 'ACTIVE', 'INDIV', 'ADMIN');
@@ -239,6 +322,13 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FND', 'CAMPAIGN_CLASS', 'ANNUAL', 'Annual fund', 1, 'Y', 'Y', 'ADMIN'),
   ('FND', 'APPEAL_CLASS', 'MAIL', 'Direct mail', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The fundraising subsystem and a fund's classification.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('FND', 'Fundraising', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('FND', 'FUND_CLASS', 'Fund class', 'Y', 'Y', 'GENERAL', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FND', 'FUND_CLASS', 'GENERAL', 'Unrestricted', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date, end_date, goal_amount, campaign_class_code, date_restricted_flag, in_tribute_to_sub_cust, tribute_primary_cont_sub_cust, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'ANNUAL2000', 'Annual fund 2000', DATE '2000-01-01', DATE '2000-12-31', 10000, 'ANNUAL', 'N', 0, 0, 'ADMIN');
 
@@ -251,6 +341,13 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('LCK', 'RECORD_TYPE', 'D', 'Detail', 1, 'Y', 'Y', 'ADMIN'),
   ('LCK', 'MAP_TYPE_CODE', 'COLUMN', 'Column', 1, 'Y', 'Y', 'ADMIN'),
   ('LCK', 'MAP_TYPE_CODE', 'CONSTANT', 'Constant', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The statuses of a lockbox holding line: not yet valid (a new line), validated, posted.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('LCK', 'LOCKBOX_STATUS', 'Lockbox status', 'Y', 'Y', 'E', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('LCK', 'LOCKBOX_STATUS', 'E', 'Error', 1, 'Y', 'Y', 'ADMIN'),
+  ('LCK', 'LOCKBOX_STATUS', 'V', 'Validated', 2, 'Y', 'Y', 'ADMIN'),
+  ('LCK', 'LOCKBOX_STATUS', 'P', 'Posted', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_meta_view (application, view_name, descr, addoper) VALUES
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Lockbox holding detail', 'ADMIN');
 INSERT INTO app_meta_view_column (application, view_name, column_key, column_name, display_order, addoper) VALUES
@@ -391,6 +488,18 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- An advertising rate of six insertions (its frequency commitment in option 1).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
   ('ADV', 'RATE', 'X6', 'Six insertions', 1, 'Y', 'Y', '6', 'ADMIN') ON CONFLICT DO NOTHING;
+-- Digital content: its subsystem and a download's content source, content type and time unit.
+INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
+  ('ECD', 'Digital content', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('ECD', 'CONTENT_SOURCE', 'Content source', 'Y', 'Y', 'FILE', 'ADMIN'),
+  ('ECD', 'CONTENT_TYPE', 'Content type', 'Y', 'Y', 'PDF', 'ADMIN'),
+  ('ECD', 'TIME_TO_DOWNLOAD_UNIT', 'Time to download unit', 'Y', 'Y', 'DAY', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ECD', 'CONTENT_SOURCE', 'FILE', 'File', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'CONTENT_SOURCE', 'URL', 'Link', 2, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'CONTENT_TYPE', 'PDF', 'PDF document', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'TIME_TO_DOWNLOAD_UNIT', 'DAY', 'Days', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- A customer kept as a speaker and an advertiser.
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
@@ -405,6 +514,13 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MRM', 'CALL_TOPIC', 'BILLING', 'Billing', 1, 'Y', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_subcode (subsystem, type, code, subcode, descr, display_order, active_flag, addoper) VALUES
   ('MRM', 'CALL_TOPIC', 'BILLING', 'REFUND', 'Refunds', 1, 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A logged call: the contact-tracking activity and the call type a new call defaults to.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('CUS', 'ACTIVITY', 'Activity', 'Y', 'Y', 'CONTACTTRACKING', 'ADMIN'),
+  ('MRM', 'CALL_TYPE', 'Call type', 'Y', 'Y', 'PHONE-INBOUND', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'ACTIVITY', 'CONTACTTRACKING', 'Contact tracking', 1, 'Y', 'Y', 'ADMIN'),
+  ('MRM', 'CALL_TYPE', 'PHONE-INBOUND', 'Inbound call', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO cus_activity (cus_activity_id, org_id, org_unit_id, activity_code, resolved_flag, staff_user_id, call_topic_code, call_topic_subcode, addoper) VALUES
   (9200001, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
   (9200002, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
@@ -450,6 +566,42 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000910001', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Grand Hall', 'Grand Hall', 'GRAND HALL', 'COMPANY', 'ACTIVE', 'ADMIN'),
   ('000000910002', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ivy', 'Host', 'Ivy Host', 'HOST', 'INDIV', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A subscription's rate, line and start-issue codes (an order starts with the next issue), its
+-- default rate in the list-price rate structure, and a journal at 60.00 for a term of two issues
+-- (rate LIST/STD), set up and valid, with its issues of 2031 (a term ends before the last issue).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('SUB', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('SUB', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('SUB', 'START_ISSUE', 'Start issue', 'Y', 'Y', 'NEXT', 'ADMIN'),
+  ('SUB', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('SUB', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('SUB', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'START_ISSUE', 'NEXT', 'Next issue', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'LINE_STATUS', 'C', 'Cancelled', 2, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'SUB', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_status_code, master_product_flag, available_to_orders_flag, available_date, renewable_flag, create_transaction_flag, valid_flag, addoper) VALUES
+  (90011, 'CALNENIX', 'CALNENIX', 'JOURNAL', 'JOURNAL', 'Journal', 'Journal', 'SUB', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'Y', 'Y', 'ADMIN');
+INSERT INTO sub_product (product_id, fulfillment_type_code, start_issue_code, shipping_country, renew_window_number, renew_window_code, default_grace_units, addoper) VALUES
+  (90011, 'ISSUE', 'NEXT', 'USA', 3, 'MONTH', 0, 'ADMIN');
+INSERT INTO sub_issue (product_id, issue_seq, supplement_seq, volume, issue, descr, issue_date, mail_date, addoper) VALUES
+  (90011, 1, 0, 0, 1, 'January', DATE '2031-01-01', DATE '2030-12-27', 'ADMIN'),
+  (90011, 2, 0, 0, 2, 'February', DATE '2031-02-01', DATE '2031-01-27', 'ADMIN'),
+  (90011, 3, 0, 0, 3, 'March', DATE '2031-03-01', DATE '2031-02-24', 'ADMIN');
+INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sort_order, no_of_units, active_flag, ecommerce_flag, default_rate_flag, prorate_amount_flag, back_issues_flag, renew_as_rate_structure, renew_as_rate_code, addoper) VALUES
+  (90011, 'LIST', 'STD', 'Standard', 1, 2, 'Y', 'N', 'Y', 'N', 'N', 'LIST', 'STD', 'ADMIN');
+INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
+  (90011, 'LIST', 'STD', 'USD', DATE '2000-01-01', 60, 'ADMIN');
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, addoper) VALUES
+  (90011, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN');
+INSERT INTO product_revenue_distribution_master (product_id, effective_begin_date, linked_product_id, distribution_method_code, addoper) VALUES
+  (90011, DATE '2000-01-01', 90011, 'PERCENT', 'ADMIN');
+INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
+  (90011, DATE '2000-01-01', '4000', 90011, 100, 1, 'ADMIN');
 -- Credit cards (h4): a VISA receipt type authorized through the VERISIGN payment handler for the
 -- merchant CALNENIX, its GL cash account, the handler's and the merchant's settings (APP014; the
 -- gateway is the stand-in of stubs/), and a customer who pays by card.
@@ -508,6 +660,13 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('TRS', 'STATUS', 'NEW', 'New', 1, 'Y', 'Y', 'ADMIN'),
   ('TRS', 'STATUS', 'COMPLETED', 'Completed', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A reporting application's type and how it is submitted (BATCH: run by the job queue).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('TRS', 'APPLICATION_TYPE', 'Application type', 'Y', 'Y', 'REPORT', 'ADMIN'),
+  ('TRS', 'SUBMIT_TYPE', 'Submit type', 'Y', 'Y', 'BATCH', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('TRS', 'APPLICATION_TYPE', 'REPORT', 'Report', 1, 'Y', 'Y', 'ADMIN'),
+  ('TRS', 'SUBMIT_TYPE', 'BATCH', 'Batch', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_application (application, program_name, job_priority, allow_kill_flag, allow_concurrent_runs_flag, addoper) VALUES
   ('H3RPT', 'renewals.rpt', 5, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_appl_parameter (application, parameter_name, param_caption, display_order, datatype_code, addoper) VALUES
