@@ -14611,6 +14611,7 @@ CREATE TABLE order_detail (
   grade_code citext,
   exam_id bigint,
   revenue_distribution_begin_date timestamp,
+  revenue_dist_begin_date timestamp GENERATED ALWAYS AS (revenue_distribution_begin_date) STORED,
   agency_unit_discount numeric(18,4),
   block_sales_tax_flag citext,
   line_complete_flag citext,
@@ -20051,6 +20052,23 @@ CREATE TABLE next_number (
   last_number bigint NOT NULL,
   PRIMARY KEY (table_name, column_name)
 );
+CREATE TABLE cus595_sso_records (
+  trs_job_id bigint,
+  dup_master_customer_id citext,
+  dup_sub_customer_id integer,
+  ret_master_customer_id citext,
+  ret_sub_customer_id integer
+);
+CREATE TABLE cus595_files (
+  duplicate_master_customer_id citext,
+  duplicate_sub_customer_id integer,
+  retained_master_customer_id citext,
+  retained_sub_customer_id integer,
+  upload_root citext,
+  award_code citext,
+  dupcus_last_first_name citext,
+  retcus_last_first_name citext
+);
 
 -- The stored procedures the jobs call, as functions. Parameters are named as the callers name
 -- them (text as citext, compared without regard to case like the tables' columns); output
@@ -20192,6 +20210,264 @@ CREATE VIEW systypes AS
 -- Accounting and order finance.
 
 -- Customers, orders, products, inventory, web and membership.
+
+-- The related customer's row of a new relationship (Customer relationships, before save): the
+-- related customer is related back to this customer with the codes crossed, under a new id,
+-- and the new row's id becomes the reciprocal id of this customer's row (saved just before).
+CREATE FUNCTION usp_AddRelationshipForRelatedCustomer(ip_master_customer_id citext, ip_sub_customer_id integer, ip_related_master_customer_id citext,
+  ip_related_sub_customer_id integer, ip_cus_relationship_id bigint, ip_relationship_type citext, ip_relationship_code citext, ip_reciprocal_code citext,
+  ip_reciprocal_id bigint, ip_begin_date timestamp, ip_end_date timestamp, ip_primary_employer_flag citext, ip_full_time_flag citext,
+  ip_job_function_code citext, ip_supervisor_name citext, ip_primary_contact_flag citext, ip_comments citext, ip_related_name citext,
+  ip_user citext, ip_unused1 citext, ip_unused2 citext)
+RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+  new_id bigint := ip_cus_relationship_id;
+BEGIN
+  IF EXISTS (SELECT 1 FROM cus_relationship WHERE cus_relationship_id = ip_cus_relationship_id) THEN RETURN; END IF;
+  IF COALESCE(new_id, -1) <= 0 THEN
+    SELECT NewId INTO new_id FROM GetNextID('CUS_RELATIONSHIP', 'CUS_RELATIONSHIP_ID', ip_user);
+  END IF;
+  INSERT INTO cus_relationship (cus_relationship_id, reciprocal_id, master_customer_id, sub_customer_id, related_master_customer_id,
+    related_sub_customer_id, related_name, relationship_type, relationship_code, reciprocal_code, begin_date, end_date, primary_employer_flag,
+    full_time_flag, job_function_code, supervisor_name, primary_contact_flag, comments, addoper)
+  VALUES (new_id, ip_reciprocal_id, ip_master_customer_id, ip_sub_customer_id, ip_related_master_customer_id, ip_related_sub_customer_id,
+    ip_related_name, ip_relationship_type, ip_relationship_code, ip_reciprocal_code, ip_begin_date, ip_end_date, ip_primary_employer_flag,
+    ip_full_time_flag, NULLIF(ip_job_function_code, ''), ip_supervisor_name, ip_primary_contact_flag, ip_comments, ip_user);
+  UPDATE cus_relationship SET reciprocal_id = new_id WHERE cus_relationship_id = ip_reciprocal_id;
+END $$;
+
+-- Duplicate merge (CUS595): the relationships between the retained and the duplicate customer go
+-- (the merge would relate the retained customer to itself), and rows naming the duplicate as
+-- related customer take the retained customer's name.
+CREATE FUNCTION usp_DeleteDuplicateRelationship(ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer,
+  ip_RetainedCusName citext, ip_Called_From citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM cus_relationship
+  WHERE (master_customer_id = ip_RetainedMastCus AND sub_customer_id = ip_RetainedSubCus AND related_master_customer_id = ip_DuplMastCus AND related_sub_customer_id = ip_DuplSubCus)
+     OR (master_customer_id = ip_DuplMastCus AND sub_customer_id = ip_DuplSubCus AND related_master_customer_id = ip_RetainedMastCus AND related_sub_customer_id = ip_RetainedSubCus);
+  UPDATE cus_relationship SET related_name = ip_RetainedCusName, modoper = ip_Called_From, moddate = LOCALTIMESTAMP
+  WHERE related_master_customer_id = ip_DuplMastCus AND related_sub_customer_id = ip_DuplSubCus;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge: a volunteer record of the duplicate goes when the retained customer has one
+-- in the same organization unit (the merge moves the others).
+CREATE FUNCTION usp_DeleteVolunteerRelationship(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext,
+  ip_DuplSubCus integer, OUT op_RowCount integer, OUT op_Operation citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM cus_volunteer v WHERE v.master_customer_id = ip_DuplMastCus AND v.sub_customer_id = ip_DuplSubCus
+    AND EXISTS (SELECT 1 FROM cus_volunteer r WHERE r.org_id = v.org_id AND r.org_unit_id = v.org_unit_id
+      AND r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus);
+  GET DIAGNOSTICS op_RowCount = ROW_COUNT;
+  op_Operation := 'DELETE'; op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge: the retained customer keeps its names; where it has none of a kind (first,
+-- middle, last name, suffix, nickname) the duplicate's is taken.
+CREATE FUNCTION usp_Merge_CustomerNameDetails(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer)
+RETURNS void LANGUAGE sql AS $$
+  UPDATE customer r SET first_name = COALESCE(NULLIF(r.first_name, ''), d.first_name), middle_name = COALESCE(NULLIF(r.middle_name, ''), d.middle_name),
+    last_name = COALESCE(NULLIF(r.last_name, ''), d.last_name), name_suffix = COALESCE(NULLIF(r.name_suffix, ''), d.name_suffix),
+    nickname = COALESCE(NULLIF(r.nickname, ''), d.nickname), modoper = $1, moddate = LOCALTIMESTAMP
+  FROM customer d WHERE r.master_customer_id = $2 AND r.sub_customer_id = $3 AND d.master_customer_id = $4 AND d.sub_customer_id = $5
+$$;
+
+-- Duplicate merge: the award nominations, reviews, recognitions and sponsorships of the
+-- duplicate pass to the retained customer.
+CREATE FUNCTION usp_MergeAwardTables(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext,
+  ip_DuplSubCus integer, OUT op_RowCount integer, OUT op_Operation citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  t text; n integer;
+BEGIN
+  op_RowCount := 0;
+  FOR t IN SELECT c.table_name FROM information_schema.columns c
+    WHERE c.table_schema = current_schema() AND c.table_name IN ('awd_nominee', 'awd_nominee_nomination', 'awd_nominee_reviewer', 'awd_program',
+      'awd_program_recognition', 'awd_program_reviewer', 'awd_program_sponsor') AND c.column_name = 'master_customer_id'
+  LOOP
+    EXECUTE format('UPDATE %I SET master_customer_id = $1, sub_customer_id = $2 WHERE master_customer_id = $3 AND sub_customer_id = $4', t)
+      USING ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus;
+    GET DIAGNOSTICS n = ROW_COUNT;
+    op_RowCount := op_RowCount + n;
+  END LOOP;
+  op_Operation := 'UPDATE'; op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge: the communications of the duplicate pass to the retained customer, except
+-- those of a type and location the retained customer has (they go); a moved one is primary only
+-- when the retained customer has no primary of its type. Their change history follows.
+CREATE FUNCTION usp_UpdateCommunicationHistory(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer)
+RETURNS void LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM cus_communication d WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus
+    AND EXISTS (SELECT 1 FROM cus_communication r WHERE r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus
+      AND r.comm_type_code = d.comm_type_code AND r.comm_location_code = d.comm_location_code);
+  UPDATE cus_communication d SET master_customer_id = ip_RetainedMastCus, sub_customer_id = ip_RetainedSubCus, modoper = ip_Called_From, moddate = LOCALTIMESTAMP,
+    primary_flag = CASE WHEN EXISTS (SELECT 1 FROM cus_communication r WHERE r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus
+      AND r.comm_type_code = d.comm_type_code AND r.primary_flag = 'Y') THEN 'N' ELSE d.primary_flag END
+  WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus;
+  UPDATE cus_comm_history SET master_customer_id = ip_RetainedMastCus, sub_customer_id = ip_RetainedSubCus
+  WHERE master_customer_id = ip_DuplMastCus AND sub_customer_id = ip_DuplSubCus;
+END $$;
+
+-- Duplicate merge: the folders of uploaded files to move from the duplicate to the retained
+-- customer, one per award the duplicate is nominated for (award nominee attachments); the merge
+-- reads them back through udf_GetCUS595_Files_Data and moves the files.
+CREATE FUNCTION usp_CUS595_Files_Transfer_sp(ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer,
+  OUT op_RowCount integer, OUT op_Operation citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM cus595_files WHERE duplicate_master_customer_id = ip_DuplMastCus AND duplicate_sub_customer_id = ip_DuplSubCus;
+  INSERT INTO cus595_files (duplicate_master_customer_id, duplicate_sub_customer_id, retained_master_customer_id, retained_sub_customer_id,
+    upload_root, award_code, dupcus_last_first_name, retcus_last_first_name)
+  SELECT DISTINCT ip_DuplMastCus, ip_DuplSubCus, ip_RetainedMastCus, ip_RetainedSubCus, 'AwardNomineeAttachments', a.award_code, d.last_first_name, r.last_first_name
+  FROM awd_nominee n JOIN awd_program a ON a.award_id = n.award_id
+  JOIN customer d ON d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus
+  JOIN customer r ON r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus
+  WHERE n.master_customer_id = ip_DuplMastCus AND n.sub_customer_id = ip_DuplSubCus;
+  GET DIAGNOSTICS op_RowCount = ROW_COUNT;
+  op_Operation := 'INSERT'; op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- The file folders recorded by the merges, for the caller to filter by duplicate and retained
+-- customer (the folder names are built by the caller).
+CREATE FUNCTION udf_GetCUS595_Files_Data()
+RETURNS TABLE (DUPLICATE_MASTER_CUSTOMER_ID citext, DUPLICATE_SUB_CUSTOMER_ID integer, RETAINED_MASTER_CUSTOMER_ID citext, RETAINED_SUB_CUSTOMER_ID integer,
+  UPLOAD_ROOT citext, AWARD_CODE citext, DUPCUS_LAST_FIRST_NAME citext, RETCUS_LAST_FIRST_NAME citext, DUPLICATE_CUSTOMER_FOLDER citext,
+  RETAIN_CUSTOMER_FOLDER citext) LANGUAGE sql STABLE AS $$
+  SELECT duplicate_master_customer_id, duplicate_sub_customer_id, retained_master_customer_id, retained_sub_customer_id, upload_root, award_code,
+    dupcus_last_first_name, retcus_last_first_name, duplicate_master_customer_id, retained_master_customer_id
+  FROM cus595_files
+$$;
+
+-- Merges a duplicate customer into the retained one, as the procedure the duplicate merge setup
+-- (CustomerDuplicateMergeTables) describes: with householding on, a household merges only with a
+-- household; for each active setup table in merge order, the duplicate's rows clashing on the
+-- table's key with the retained customer's go when the setup says DELETE, and the duplicate's
+-- rows move to the retained customer (its moved addresses after the retained ones, bill-to and
+-- ship-to only when the retained customer has none); communications, relationships, volunteer and
+-- award rows by their procedures. The two are then related as MERGED_FROM / MERGED_TO, companies
+-- the duplicate was the primary contact of take the retained customer, the duplicate is marked
+-- DUPL and merged to the retained customer, leaves its duplicate groups, and the sub-customers of
+-- a duplicate master are merged too. Any failure raises and undoes the whole merge.
+CREATE FUNCTION CUS595_UpdateDupCustomer_sp(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext,
+  ip_DuplSubCus integer, ip_RetainedCusName citext, ip_DuplCusName citext, ip_GroupId bigint, ip_TotalRecords numeric, ip_CurrentRecord numeric,
+  ip_TrsJobID bigint, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  m record; k text; id1 bigint; id2 bigint; done text[] := '{}'; tbl text; mast text; sub text;
+  ship_to boolean; bill_to boolean; next_seq integer;
+BEGIN
+  IF EXISTS (SELECT 1 FROM app_parameter WHERE parameter_name = 'USE_HOUSEHOLDING' AND parameter_value = 'Y')
+    AND COALESCE((SELECT (d.customer_class_code = 'HOUSEHOLD') = (r.customer_class_code = 'HOUSEHOLD') FROM customer d, customer r
+      WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus
+        AND r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus), false) = false THEN
+    RAISE EXCEPTION 'CUS595_UpdateDupCustomer_SP : Householding is enabled. You cannot merge a household with a regular customer.';
+  END IF;
+  PERFORM usp_CUS595_Files_Transfer_sp(ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+  FOR m IN SELECT lower(c.table_name) AS table_name, lower(trim(c.mast_cust_column)) AS mast, lower(trim(c.sub_cust_column)) AS sub,
+      upper(trim(c.merge_fail_action_code)) AS action
+    FROM cus_dup_merge_table t JOIN cus_dup_merge_column c ON c.table_name = t.table_name
+    WHERE t.active_flag = 'Y' AND c.table_name NOT IN ('CUS_DUP_CUST_GROUP', 'CUS_DUP_CUST_GROUP_DETAIL') AND to_regclass(lower(t.table_name)) IS NOT NULL
+    ORDER BY t.merge_order, c.table_name, c.merge_fail_action_code
+  LOOP
+    tbl := m.table_name; mast := m.mast; sub := m.sub;
+    IF tbl IN ('cus_communication', 'cus_comm_history') THEN
+      IF NOT 'comm' = ANY (done) THEN
+        PERFORM usp_UpdateCommunicationHistory(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+        done := array_append(done, 'comm');
+      END IF;
+      CONTINUE;
+    ELSIF tbl LIKE 'awd\_%' THEN
+      IF NOT 'award' = ANY (done) THEN
+        PERFORM usp_MergeAwardTables(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+        done := array_append(done, 'award');
+      END IF;
+      CONTINUE;
+    ELSIF tbl = 'cus_relationship' AND NOT 'rel' = ANY (done) THEN
+      PERFORM usp_DeleteDuplicateRelationship(ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus, ip_RetainedCusName, ip_Called_From);
+      done := array_append(done, 'rel');
+    ELSIF tbl = 'cus_volunteer' AND mast = 'master_customer_id' THEN
+      PERFORM usp_DeleteVolunteerRelationship(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+    END IF;
+    IF m.action = 'DELETE' THEN
+      SELECT string_agg(format('r.%I = t.%I', a.attname, a.attname), ' AND ') INTO k
+      FROM pg_index i JOIN pg_attribute a ON a.attrelid = i.indrelid AND a.attnum = ANY (i.indkey)
+      WHERE i.indrelid = tbl::regclass AND i.indisprimary AND a.attname NOT IN (mast, sub);
+      EXECUTE format('DELETE FROM %I t WHERE t.%I = $1 AND t.%I = $2 AND EXISTS (SELECT 1 FROM %I r WHERE %s r.%I = $3 AND r.%I = $4)',
+        tbl, mast, sub, tbl, COALESCE(k || ' AND', ''), mast, sub) USING ip_DuplMastCus, ip_DuplSubCus, ip_RetainedMastCus, ip_RetainedSubCus;
+    END IF;
+    IF tbl = 'cus_address_detail' AND mast = 'master_customer_id' THEN
+      SELECT bool_or(ship_to_flag = 'Y'), bool_or(bill_to_flag = 'Y'), COALESCE(max(priority_seq) + 1, 0) INTO ship_to, bill_to, next_seq
+      FROM cus_address_detail WHERE master_customer_id = ip_RetainedMastCus AND sub_customer_id = ip_RetainedSubCus;
+      UPDATE cus_address_detail d SET master_customer_id = ip_RetainedMastCus, sub_customer_id = ip_RetainedSubCus, priority_seq = d.priority_seq + next_seq,
+        ship_to_flag = CASE WHEN ship_to THEN 'N' ELSE d.ship_to_flag END, bill_to_flag = CASE WHEN bill_to THEN 'N' ELSE d.bill_to_flag END,
+        label_name = (SELECT label_name FROM customer WHERE master_customer_id = ip_RetainedMastCus AND sub_customer_id = ip_RetainedSubCus),
+        modoper = ip_Called_From, moddate = LOCALTIMESTAMP
+      WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus
+        AND NOT EXISTS (SELECT 1 FROM cus_address_detail r WHERE r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus
+          AND r.cus_address_id = d.cus_address_id AND r.address_type_code = d.address_type_code);
+    ELSIF tbl = 'customer' THEN
+      -- Links of other customers to the duplicate (a company's primary contact, a family contact).
+      EXECUTE format('UPDATE customer SET %I = $1, %I = $2 WHERE %I = $3 AND %I = $4 AND NOT (master_customer_id = $3 AND sub_customer_id = $4)',
+        mast, sub, mast, sub) USING ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus;
+    ELSE
+      EXECUTE format('UPDATE %I SET %I = $1, %I = $2%s WHERE %I = $3 AND %I = $4', tbl, mast, sub,
+        CASE WHEN EXISTS (SELECT 1 FROM information_schema.columns WHERE table_schema = current_schema() AND table_name = tbl AND column_name = 'modoper')
+          THEN ', modoper = $5, moddate = LOCALTIMESTAMP' ELSE '' END, mast, sub)
+        USING ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus, ip_Called_From;
+    END IF;
+  END LOOP;
+  SELECT NewId INTO id1 FROM GetNextID('CUS_RELATIONSHIP', 'CUS_RELATIONSHIP_ID', ip_Called_From);
+  SELECT NewId INTO id2 FROM GetNextID('CUS_RELATIONSHIP', 'CUS_RELATIONSHIP_ID', ip_Called_From);
+  INSERT INTO cus_relationship (cus_relationship_id, reciprocal_id, master_customer_id, sub_customer_id, related_master_customer_id, related_sub_customer_id,
+    related_name, relationship_type, relationship_code, reciprocal_code, primary_employer_flag, begin_date, addoper)
+  VALUES (id2, id1, ip_DuplMastCus, ip_DuplSubCus, ip_RetainedMastCus, ip_RetainedSubCus, ip_RetainedCusName, 'DUPLICATE', 'MERGED_FROM', 'MERGED_TO', 'N', CURRENT_DATE, ip_Called_From),
+    (id1, id2, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus, ip_DuplCusName, 'DUPLICATE', 'MERGED_TO', 'MERGED_FROM', 'N', CURRENT_DATE, ip_Called_From);
+  DELETE FROM cus_relationship WHERE master_customer_id = ip_RetainedMastCus AND sub_customer_id = ip_RetainedSubCus AND reciprocal_id > 0
+    AND reciprocal_id NOT IN (SELECT cus_relationship_id FROM cus_relationship);
+  UPDATE customer SET primary_contact_mast_cust_id = ip_RetainedMastCus, primary_contact_sub_cust_id = ip_RetainedSubCus
+  WHERE primary_contact_mast_cust_id = ip_DuplMastCus AND primary_contact_sub_cust_id = ip_DuplSubCus AND record_type = 'C';
+  UPDATE customer SET customer_status_code = 'DUPL', can_place_order_flag = 'N', merged_to_mast_cust = ip_RetainedMastCus, merged_to_sub_cust = ip_RetainedSubCus,
+    customer_status_date = LOCALTIMESTAMP, modoper = ip_Called_From, moddate = LOCALTIMESTAMP
+  WHERE master_customer_id = ip_DuplMastCus AND sub_customer_id = ip_DuplSubCus;
+  PERFORM usp_Merge_CustomerNameDetails(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+  IF ip_Called_From = 'CUS595' AND ip_GroupId > 0 THEN
+    IF ip_CurrentRecord = ip_TotalRecords THEN
+      DELETE FROM cus_dup_cust_group_detail WHERE dup_cust_group_id = ip_GroupId;
+      DELETE FROM cus_dup_cust_group WHERE dup_cust_group_id = ip_GroupId;
+    END IF;
+  ELSE
+    UPDATE cus_dup_cust_group g SET customer_count = g.customer_count - 1 FROM cus_dup_cust_group_detail d
+    WHERE d.dup_cust_group_id = g.dup_cust_group_id AND d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus;
+    DELETE FROM cus_dup_cust_group_detail WHERE master_customer_id = ip_DuplMastCus AND sub_customer_id = ip_DuplSubCus;
+  END IF;
+  IF ip_DuplSubCus = 0 AND ip_RetainedSubCus = 0 AND EXISTS (SELECT 1 FROM customer WHERE master_customer_id = ip_DuplMastCus AND sub_customer_id > 0) THEN
+    SELECT * INTO op_ErrorNo, op_ErrorMessage FROM usp_MergeSubCustomer(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus,
+      ip_GroupId, ip_TotalRecords, ip_CurrentRecord, ip_TrsJobID);
+  END IF;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge of two master customers: each sub-customer of the duplicate master is merged
+-- into the retained master's sub-customer of the same number, when it has one.
+CREATE FUNCTION usp_MergeSubCustomer(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer,
+  ip_GroupId bigint, ip_TotalRecords numeric, ip_CurrentRecord numeric, ip_TrsJobID bigint, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  s record;
+BEGIN
+  FOR s IN SELECT d.sub_customer_id, d.last_first_name AS dupl_name, r.last_first_name AS retained_name FROM customer d
+    JOIN customer r ON r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = d.sub_customer_id
+    WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id > 0 AND COALESCE(d.customer_status_code, '') <> 'DUPL'
+  LOOP
+    PERFORM CUS595_UpdateDupCustomer_sp(ip_Called_From, ip_RetainedMastCus, s.sub_customer_id, ip_DuplMastCus, s.sub_customer_id, s.retained_name, s.dupl_name,
+      0, 0, 0, ip_TrsJobID);
+  END LOOP;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
 
 -- Setup, security and the program areas.
 

@@ -538,3 +538,29 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('MTG', 'MTG_BLOCK_TYPE', 'Block type', 'Y', 'Y', 'GROUP', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MTG', 'MTG_BLOCK_TYPE', 'GROUP', 'Group block', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+
+-- i15 (customers, orders, products): employment and duplicate relationships (each code with
+-- its reciprocal), the status of a merged duplicate, and the duplicate merge setup: the tables and customer columns a merge moves
+-- to the retained customer (salutations of a kind the retained customer has are deleted).
+INSERT INTO cus_relationship_type (relationship_type, descr, display_order, employment_flag, for_record_type, active_flag, system_flag, addoper) VALUES
+  ('EMPLOYMENT', 'Employment', 1, 'Y', 'IC', 'Y', 'Y', 'SEED'),
+  ('DUPLICATE', 'Duplicate', 9, 'N', 'IC', 'Y', 'Y', 'SEED') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('CUS', 'CUSTOMER_STATUS', 'DUPL', 'Duplicate', 9, 'Y', 'Y', 'SEED') ON CONFLICT DO NOTHING;
+INSERT INTO cus_relationship_code (relationship_type, relationship_code, reciprocal_code, relationship_code_descr, reciprocal_code_descr, display_order, active_flag, addoper) VALUES
+  ('EMPLOYMENT', 'EMPLOYEE', 'EMPLOYER', 'Employee', 'Employer', 1, 'Y', 'SEED'),
+  ('EMPLOYMENT', 'EMPLOYER', 'EMPLOYEE', 'Employer', 'Employee', 2, 'Y', 'SEED'),
+  ('DUPLICATE', 'MERGED_TO', 'MERGED_FROM', 'Merged to', 'Merged from', 1, 'Y', 'SEED'),
+  ('DUPLICATE', 'MERGED_FROM', 'MERGED_TO', 'Merged from', 'Merged to', 2, 'Y', 'SEED') ON CONFLICT DO NOTHING;
+INSERT INTO cus_dup_merge_table (table_name, merge_order, active_flag, addoper) VALUES
+  ('CUS_ADDRESS_DETAIL', 1, 'Y', 'SEED'), ('CUS_COMMUNICATION', 2, 'Y', 'SEED'), ('CUS_SALUTATION', 3, 'Y', 'SEED'),
+  ('CUS_RELATIONSHIP', 4, 'Y', 'SEED'), ('ORDER_MASTER', 5, 'Y', 'SEED'), ('ORDER_DETAIL', 6, 'Y', 'SEED') ON CONFLICT DO NOTHING;
+INSERT INTO cus_dup_merge_column (table_name, mast_cust_column, sub_cust_column, merge_fail_action_code, addoper) VALUES
+  ('CUS_ADDRESS_DETAIL', 'MASTER_CUSTOMER_ID', 'SUB_CUSTOMER_ID', 'DELETE', 'SEED'),
+  ('CUS_COMMUNICATION', 'MASTER_CUSTOMER_ID', 'SUB_CUSTOMER_ID', 'DELETE', 'SEED'),
+  ('CUS_SALUTATION', 'MASTER_CUSTOMER_ID', 'SUB_CUSTOMER_ID', 'DELETE', 'SEED'),
+  ('CUS_RELATIONSHIP', 'MASTER_CUSTOMER_ID', 'SUB_CUSTOMER_ID', 'MERGE', 'SEED'),
+  ('CUS_RELATIONSHIP', 'RELATED_MASTER_CUSTOMER_ID', 'RELATED_SUB_CUSTOMER_ID', 'MERGE', 'SEED'),
+  ('ORDER_MASTER', 'BILL_MASTER_CUSTOMER_ID', 'BILL_SUB_CUSTOMER_ID', 'MERGE', 'SEED'),
+  ('ORDER_MASTER', 'SHIP_MASTER_CUSTOMER_ID', 'SHIP_SUB_CUSTOMER_ID', 'MERGE', 'SEED'),
+  ('ORDER_DETAIL', 'SHIP_MASTER_CUSTOMER_ID', 'SHIP_SUB_CUSTOMER_ID', 'MERGE', 'SEED') ON CONFLICT DO NOTHING;
