@@ -20469,6 +20469,111 @@ BEGIN
   op_ErrorNo := 0; op_ErrorMessage := '';
 END $$;
 
+-- The open orders an address of a customer is on (OrdersPerAddressID): the active lines whose
+-- order bills or ships to the customer, or whose line ships to the customer, with the addresses
+-- of the order and of the line (0 where none) and the line's ship-to name.
+CREATE FUNCTION udf_GetOpenOrders(ip_cus_address_id bigint, ip_master_customer_id citext, ip_sub_customer_id integer, ip_org_id citext, ip_org_unit_id citext)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, LINE_STATUS_CODE citext, DESCRIPTION citext,
+  BILL_ADDRESS_ID bigint, BILL_MASTER_CUSTOMER_ID citext, BILL_SUB_CUSTOMER_ID integer, SHIP_ADDRESS_ID bigint, SHIP_MASTER_CUSTOMER_ID citext,
+  SHIP_SUB_CUSTOMER_ID integer, LINE_LEVEL_SHIP_ADDRESS_ID bigint, LINE_SHIP_MASTER_CUSTOMER_ID citext, LINE_SHIP_SUB_CUSTOMER_ID integer,
+  LAST_FIRST_NAME citext) LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.line_status_code, COALESCE(d.description, ''),
+    COALESCE(m.bill_address_id, 0), COALESCE(m.bill_master_customer_id, ''), COALESCE(m.bill_sub_customer_id, 0), COALESCE(m.ship_address_id, 0),
+    COALESCE(m.ship_master_customer_id, ''), COALESCE(m.ship_sub_customer_id, 0), COALESCE(d.ship_address_id, 0),
+    COALESCE(d.ship_master_customer_id, m.ship_master_customer_id, ''), COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id, 0), c.last_first_name
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  LEFT JOIN customer c ON c.master_customer_id = COALESCE(d.ship_master_customer_id, m.ship_master_customer_id)
+    AND c.sub_customer_id = COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id)
+  WHERE d.line_status_code = 'A' AND m.org_id = $4 AND m.org_unit_id = $5
+    AND ((m.bill_master_customer_id = $2 AND m.bill_sub_customer_id = $3 AND m.bill_address_id = $1)
+      OR (m.ship_master_customer_id = $2 AND m.ship_sub_customer_id = $3 AND m.ship_address_id = $1)
+      OR (d.ship_master_customer_id = $2 AND d.ship_sub_customer_id = $3 AND d.ship_address_id = $1))
+  ORDER BY d.order_no, d.order_line_no
+$$;
+
+-- A customer's new primary address in the customer tables that name its old one: its committee
+-- memberships and its opt-ins.
+CREATE FUNCTION usp_PropagateAddressToCustomerTables(ip_Master_Customer_Id citext, ip_Sub_Customer_Id integer, ip_OldAddressID bigint, ip_NewAddressID bigint,
+  ip_OldAddressTypeCode citext, ip_NewAddressTypeCode citext, OUT op_ErrorMessage citext, OUT op_ErrorNo integer)
+LANGUAGE plpgsql AS $$
+BEGIN
+  UPDATE com_committee_member SET member_address_id = ip_NewAddressID, member_address_type_code = ip_NewAddressTypeCode, moddate = LOCALTIMESTAMP
+  WHERE member_mast_cust = ip_Master_Customer_Id AND member_sub_cust = ip_Sub_Customer_Id AND member_address_id = ip_OldAddressID;
+  UPDATE cus_opt_in SET preferred_address_id = ip_NewAddressID, preferred_address_type_code = ip_NewAddressTypeCode, moddate = LOCALTIMESTAMP
+  WHERE master_customer_id = ip_Master_Customer_Id AND sub_customer_id = ip_Sub_Customer_Id AND preferred_address_id = ip_OldAddressID;
+  op_ErrorMessage := ''; op_ErrorNo := 0;
+END $$;
+
+-- The customer's new address on the open order lines given (<ORDERDATA ORDER_NO="…"
+-- ORDER_LINE_NO="…" />): the order's bill-to and ship-to address where they were the customer's
+-- old address, and the line's ship-to address where it was.
+CREATE FUNCTION usp_UpdateAddressOnOpenOrders(ip_xml citext, ip_OldAddressID bigint, ip_NewAddressID bigint, ip_OldAddressTypeCode citext, ip_NewAddressTypeCode citext,
+  ip_master_customer_id citext, ip_sub_customer_id integer, ip_user_id citext, ip_org_id citext, ip_org_unit_id citext,
+  OUT op_ErrorMessage citext, OUT op_ErrorNo integer)
+LANGUAGE plpgsql AS $$
+BEGIN
+  CREATE TEMP TABLE IF NOT EXISTS address_order_lines (order_no citext, order_line_no integer) ON COMMIT DROP;
+  DELETE FROM address_order_lines;
+  INSERT INTO address_order_lines SELECT x.order_no, x.order_line_no
+  FROM XMLTABLE('/r/ORDERDATA' PASSING xmlparse(content '<r>' || ip_xml || '</r>') COLUMNS order_no citext PATH '@ORDER_NO', order_line_no integer PATH '@ORDER_LINE_NO') x;
+  UPDATE order_master m SET bill_address_id = ip_NewAddressID, bill_address_type_code = ip_NewAddressTypeCode, modoper = ip_user_id, moddate = LOCALTIMESTAMP
+  WHERE m.order_no IN (SELECT order_no FROM address_order_lines) AND m.bill_master_customer_id = ip_master_customer_id
+    AND m.bill_sub_customer_id = ip_sub_customer_id AND m.bill_address_id = ip_OldAddressID;
+  UPDATE order_master m SET ship_address_id = ip_NewAddressID, ship_address_type_code = ip_NewAddressTypeCode, modoper = ip_user_id, moddate = LOCALTIMESTAMP
+  WHERE m.order_no IN (SELECT order_no FROM address_order_lines) AND m.ship_master_customer_id = ip_master_customer_id
+    AND m.ship_sub_customer_id = ip_sub_customer_id AND m.ship_address_id = ip_OldAddressID;
+  UPDATE order_detail d SET ship_address_id = ip_NewAddressID, ship_address_type_code = ip_NewAddressTypeCode, modoper = ip_user_id, moddate = LOCALTIMESTAMP
+  FROM address_order_lines l WHERE l.order_no = d.order_no AND l.order_line_no = d.order_line_no AND d.ship_master_customer_id = ip_master_customer_id
+    AND d.ship_sub_customer_id = ip_sub_customer_id AND d.ship_address_id = ip_OldAddressID;
+  op_ErrorMessage := ''; op_ErrorNo := 0;
+END $$;
+
+-- After the address moved to the lines shipped to it (the lines given, as for
+-- usp_UpdateAddressOnOpenOrders): the order's own ship-to address follows its lines' when all
+-- its active lines ship to one address of the order's ship-to customer.
+CREATE FUNCTION usp_UpdateAfterAddressPropagation(ip_XML citext, ip_user citext, OUT op_ErrorMessage citext, OUT op_ErrorNo integer)
+LANGUAGE plpgsql AS $$
+BEGIN
+  UPDATE order_master m SET ship_address_id = l.ship_address_id, ship_address_type_code = l.ship_address_type_code, modoper = ip_user, moddate = LOCALTIMESTAMP
+  FROM (SELECT d.order_no, min(d.ship_address_id) AS ship_address_id, min(d.ship_address_type_code) AS ship_address_type_code FROM order_detail d
+    WHERE d.line_status_code = 'A' AND d.order_no IN (SELECT x.order_no FROM XMLTABLE('/r/ORDERDATA' PASSING xmlparse(content '<r>' || ip_XML || '</r>')
+      COLUMNS order_no citext PATH '@ORDER_NO') x)
+    GROUP BY d.order_no, d.ship_master_customer_id, d.ship_sub_customer_id HAVING count(DISTINCT d.ship_address_id) = 1) l
+  WHERE l.order_no = m.order_no AND m.ship_address_id IS DISTINCT FROM l.ship_address_id
+    AND NOT EXISTS (SELECT 1 FROM order_detail o WHERE o.order_no = m.order_no AND o.line_status_code = 'A'
+      AND (o.ship_master_customer_id IS DISTINCT FROM m.ship_master_customer_id OR o.ship_sub_customer_id IS DISTINCT FROM m.ship_sub_customer_id));
+  op_ErrorMessage := ''; op_ErrorNo := 0;
+END $$;
+
+-- Back orders when an inventory decrease leaves a warehouse bin with less on the shelf than is
+-- committed (InventoryProduct): active lines of the product from the bin, last ordered first,
+-- are put on back order (status B, not fulfilled) until the committed quantity fits on the
+-- shelf; the bin's committed and backordered quantities follow.
+CREATE FUNCTION usp_CreateBackorders(ip_product_id bigint, ip_warehouse_id citext, ip_bin_location citext, ip_committed_wps_qty bigint,
+  ip_committed_nops_qty bigint, ip_user citext)
+RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+  excess bigint; l record; wps bigint := 0; nops bigint := 0;
+BEGIN
+  SELECT ip_committed_wps_qty + ip_committed_nops_qty - COALESCE(on_shelf_qty, 0) INTO excess FROM inv_product_detail
+  WHERE product_id = ip_product_id AND warehouse_id = ip_warehouse_id AND bin_location = ip_bin_location;
+  FOR l IN SELECT d.order_no, d.order_line_no, d.order_qty, d.fulfill_status_code FROM order_detail d
+    WHERE d.product_id = ip_product_id AND d.warehouse_id = ip_warehouse_id AND d.bin_location = ip_bin_location
+      AND d.line_status_code = 'A' AND d.fulfill_status_code IN ('L', 'N')
+    ORDER BY d.order_date DESC, d.order_no DESC, d.order_line_no DESC
+  LOOP
+    EXIT WHEN COALESCE(excess, 0) <= 0;
+    UPDATE order_detail SET line_status_code = 'B', line_status_date = LOCALTIMESTAMP, fulfill_status_code = 'N', modoper = ip_user, moddate = LOCALTIMESTAMP
+    WHERE order_no = l.order_no AND order_line_no = l.order_line_no;
+    IF l.fulfill_status_code = 'L' THEN wps := wps + l.order_qty; ELSE nops := nops + l.order_qty; END IF;
+    excess := excess - l.order_qty;
+  END LOOP;
+  UPDATE inv_product_detail SET committed_wps_qty = COALESCE(committed_wps_qty, 0) - wps, committed_nops_qty = COALESCE(committed_nops_qty, 0) - nops,
+    backordered_qty = COALESCE(backordered_qty, 0) + wps + nops, backorder_date = CASE WHEN wps + nops > 0 THEN LOCALTIMESTAMP ELSE backorder_date END,
+    modoper = ip_user, moddate = LOCALTIMESTAMP
+  WHERE product_id = ip_product_id AND warehouse_id = ip_warehouse_id AND bin_location = ip_bin_location;
+END $$;
+
 -- Setup, security and the program areas.
 
 -- The views of the business objects' view schemas, over the tables their columns come from.

@@ -64,5 +64,72 @@ Namespace Areas
       Assert.Equal("ada@example.org", Assert.Single(saved.Communications.Cast(Of ICustomerCommunication)()).FormattedPhoneAddress)
       Assert.Equal({"FAMILY", "FORMAL", "INFORMAL"}, saved.Salutations.Cast(Of ICustomerSalutation)().Select(Function(s) s.SalutationTypeCode.Code).OrderBy(Function(c) c))
     End Sub
+
+    ''' <summary>
+    ''' An individual employed by a company: the relationship saves with the company's reciprocal row
+    ''' (codes crossed, each row naming the other as reciprocal), found from both customers; a
+    ''' relationship without a code is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub EmploymentRelationshipSavesWithTheCompanysReciprocalRow()
+      Dim customers As ICustomers = GetCustomers()
+      Dim person As ICustomer = AddIndividual(customers, Nothing)
+      Dim company As ICustomer = customers.AddNew()
+      company.RecordType = "C"
+      company.LastName = "Acme" & company.MasterCustomerId
+      company.LabelName = company.LastName
+      AssertSaved(customers)
+      Assert.NotNull(person.CreateRelationship(company.MasterCustomerId, 0, "EMPLOYMENT", "EMPLOYEE", "EMPLOYER"))
+      AssertSaved(customers)
+
+      Dim own As ICustomerRelationship = Assert.Single(Relationships(person.MasterCustomerId))
+      Dim other As ICustomerRelationship = Assert.Single(Relationships(company.MasterCustomerId))
+      Assert.Equal({company.MasterCustomerId, "EMPLOYEE", "EMPLOYER"}, {own.RelatedMasterCustomerId, own.RelationshipCodeString, own.ReciprocalCodeString})
+      Assert.Equal({person.MasterCustomerId, "EMPLOYER", "EMPLOYEE", person.LastFirstName}, {other.RelatedMasterCustomerId, other.RelationshipCodeString, other.ReciprocalCodeString, other.RelatedName})
+      Assert.Equal({other.CustomerRelationshipId, own.CustomerRelationshipId}, {own.ReciprocalId, other.ReciprocalId})
+      Assert.Null(company.CreateRelationship(person.MasterCustomerId, 0, "EMPLOYMENT", "", "EMPLOYEE"))
+      Assert.NotEmpty(company.ValidationIssues)
+    End Sub
+
+    Private Shared Function Find(master As String) As ICustomer
+      Dim found As ICustomers = GetCustomers()
+      found.Filter.Add("MasterCustomerId", master)
+      found.Fill()
+      Return Assert.Single(found.Cast(Of ICustomer)())
+    End Function
+
+    Private Shared Function Relationships(master As String) As ICustomerRelationship()
+      Dim found As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerRelationships")
+      found.Filter.Add("MasterCustomerId", master)
+      found.Fill()
+      Return found.Cast(Of ICustomerRelationship)().ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Two duplicates merged: the duplicate's e-mail of another location and its address move to the
+    ''' retained customer (the address after the retained one's), one of a location the retained
+    ''' customer has goes, the two are related as merged, and the duplicate is marked DUPL.
+    ''' </summary>
+    <Fact>
+    Public Sub DuplicateCustomerMergesIntoTheRetainedOne()
+      Dim customers As ICustomers = GetCustomers()
+      Dim kept As ICustomer = AddIndividual(customers, "kept@example.org")
+      Dim dup As ICustomer = AddIndividual(customers, "dup@example.org")
+      Dim work As ICustomerCommunication = dup.Communications.AddNew()
+      work.CommTypeCodeString = "EMAIL"
+      work.CommLocationCode = work.CommLocationCode.List("WORK").ToCodeObject()
+      work.FormattedPhoneAddress = "dup@work.example.org"
+      AssertSaved(customers)
+      Assert.True(kept.MergeDuplicateCustomer(dup.MasterCustomerId, dup.SubCustomerId, dup.LastFirstName, "TEST"), String.Join(" ", kept.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
+
+      Dim retained As ICustomer = Find(kept.MasterCustomerId)
+      Dim merged As ICustomer = Find(dup.MasterCustomerId)
+      Assert.Equal({"DUPL", kept.MasterCustomerId}, {merged.CustomerStatusCode.Code, merged.MergedToMasterCustomer})
+      Assert.Equal({"dup@work.example.org", "kept@example.org"}, retained.Communications.Cast(Of ICustomerCommunication)().Select(Function(c) c.FormattedPhoneAddress).OrderBy(Function(a) a))
+      Assert.Equal({0, 1}, retained.AddressDetails.Cast(Of ICustomerAddressDetail)().Select(Function(a) a.PrioritySeq).OrderBy(Function(q) q))
+      Assert.Empty(merged.Communications)
+      Dim link As ICustomerRelationship = Assert.Single(Relationships(kept.MasterCustomerId))
+      Assert.Equal({"DUPLICATE", "MERGED_TO", dup.MasterCustomerId}, {link.RelationshipTypeString, link.RelationshipCodeString, link.RelatedMasterCustomerId})
+    End Sub
   End Class
 End Namespace
