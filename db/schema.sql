@@ -20574,6 +20574,202 @@ BEGIN
   WHERE product_id = ip_product_id AND warehouse_id = ip_warehouse_id AND bin_location = ip_bin_location;
 END $$;
 
+-- The customer most likely to be the one described (Customers.GetPotentialMatchCustomers): the
+-- same e-mail address (100), else the same last and first name in the same city and state (80),
+-- else the same last and first name (50); no match gives 0 and no customer.
+CREATE FUNCTION usp_Get_Potential_Match_Customers(Last_Name citext, First_Name citext, Email_Address citext, State citext, City citext, Formatted_Address citext,
+  OUT Potential_Match_Probability integer, OUT Match_Reason citext, OUT Potential_Match_Customer_ID citext)
+LANGUAGE sql STABLE AS $$
+  SELECT COALESCE(m.p, 0), COALESCE(m.r, ''), COALESCE(m.id, '') FROM (SELECT 1) o LEFT JOIN (
+    SELECT 100 AS p, 'EMAIL'::citext AS r, c.master_customer_id AS id FROM cus_communication c
+    WHERE COALESCE($3, '') <> '' AND c.comm_type_code = 'EMAIL' AND c.formatted_phone_address = $3
+    UNION ALL
+    SELECT CASE WHEN c.city = $5 AND c.state = $4 THEN 80 ELSE 50 END, CASE WHEN c.city = $5 AND c.state = $4 THEN 'NAME AND ADDRESS' ELSE 'NAME' END,
+      u.master_customer_id
+    FROM customer u LEFT JOIN cus_address_detail d ON d.master_customer_id = u.master_customer_id AND d.sub_customer_id = u.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address c ON c.cus_address_id = d.cus_address_id
+    WHERE u.last_name = $1 AND u.first_name = $2 AND COALESCE(u.customer_status_code, '') <> 'DUPL'
+    ORDER BY 1 DESC, 3 LIMIT 1) m ON true
+$$;
+
+-- A customer's latest interactions (Customer.GetLatestInteractions, usp_GetCusLatest + kind):
+-- activities (private ones only with the access point VIEWPVTCONT or to their author),
+-- unresolved activities, activities of its employees, order lines, order lines with an open
+-- balance, receipts; newest first.
+CREATE FUNCTION usp_GetCusLatestActivities(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer,
+  view_private_contact_access_point citext, staff_user_id citext)
+RETURNS SETOF cus_activity LANGUAGE sql STABLE AS $$
+  SELECT a.* FROM cus_activity a WHERE a.org_id = $1 AND a.org_unit_id = $2 AND a.master_customer_id = $3 AND a.sub_customer_id = $4
+    AND (COALESCE(a.private_contact_flag, 'N') <> 'Y' OR $5 = 'Y' OR a.staff_user_id = $6 OR a.addoper = $6)
+  ORDER BY a.activity_date DESC, a.cus_activity_id DESC LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestUnResolvedActivities(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS SETOF cus_activity LANGUAGE sql STABLE AS $$
+  SELECT a.* FROM cus_activity a WHERE a.org_id = $1 AND a.org_unit_id = $2 AND a.master_customer_id = $3 AND a.sub_customer_id = $4
+    AND COALESCE(a.resolved_flag, 'N') <> 'Y'
+  ORDER BY a.activity_date DESC, a.cus_activity_id DESC LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestEmpActivities(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer, Unresolved citext)
+RETURNS SETOF cus_activity LANGUAGE sql STABLE AS $$
+  SELECT a.* FROM cus_activity a WHERE a.org_id = $1 AND a.org_unit_id = $2 AND a.employer_mast_cust = $3 AND a.employer_sub_cust = $4
+    AND ($5 <> 'Y' OR COALESCE(a.resolved_flag, 'N') <> 'Y')
+  ORDER BY a.activity_date DESC, a.cus_activity_id DESC LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestOrders(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, PRODUCT_CODE citext, DESCRIPTION citext,
+  LINE_STATUS_CODE citext, BEGIN_DATE timestamp, END_DATE timestamp, TOTAL_AMOUNT numeric, BALANCE numeric) LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.product_code, d.description, d.line_status_code, d.cycle_begin_date, d.cycle_end_date,
+    d.actual_total_amount, COALESCE((SELECT sum(t.actual_amount) FROM far_txn t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no), 0)
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND ((m.bill_master_customer_id = $3 AND m.bill_sub_customer_id = $4)
+    OR (d.ship_master_customer_id = $3 AND d.ship_sub_customer_id = $4))
+  ORDER BY m.order_date DESC, d.order_no DESC, d.order_line_no LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestOrdersWithOpenBalance(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, PRODUCT_CODE citext, DESCRIPTION citext,
+  LINE_STATUS_CODE citext, BEGIN_DATE timestamp, END_DATE timestamp, TOTAL_AMOUNT numeric, BALANCE numeric) LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.product_code, d.description, d.line_status_code, d.cycle_begin_date, d.cycle_end_date,
+    d.actual_total_amount, b.balance
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  JOIN (SELECT t.order_no, t.order_line_no, sum(t.actual_amount) AS balance FROM far_txn t GROUP BY t.order_no, t.order_line_no) b
+    ON b.order_no = d.order_no AND b.order_line_no = d.order_line_no AND b.balance <> 0
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND m.bill_master_customer_id = $3 AND m.bill_sub_customer_id = $4
+  ORDER BY m.order_date DESC, d.order_no DESC, d.order_line_no LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestReceipts(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS SETOF far_receipt LANGUAGE sql STABLE AS $$
+  SELECT r.* FROM far_receipt r WHERE r.org_id = $1 AND r.org_unit_id = $2 AND r.master_customer_id = $3 AND r.sub_customer_id = $4
+  ORDER BY r.receipt_date DESC, r.receipt_no DESC LIMIT 10
+$$;
+
+-- A household's latest interactions (CustomerHousehold.GetLatestInteractions): those of its
+-- active members, as usp_GetCusLatest gives them for one customer; gifts are the members'
+-- fundraising order lines.
+CREATE FUNCTION usp_GetCusHouseholdLatestActivities(org_id citext, org_unit_id citext, cus_household_id citext, view_private_contact_access_point citext, staff_user_id citext)
+RETURNS SETOF cus_activity LANGUAGE sql STABLE AS $$
+  SELECT a.* FROM cus_activity a JOIN cus_hh_member h ON h.master_customer_id = a.master_customer_id AND h.sub_customer_id = a.sub_customer_id
+  WHERE a.org_id = $1 AND a.org_unit_id = $2 AND h.cus_household_id = $3 AND COALESCE(h.active_flag, 'Y') = 'Y'
+    AND (COALESCE(a.private_contact_flag, 'N') <> 'Y' OR $4 = 'Y' OR a.staff_user_id = $5 OR a.addoper = $5)
+  ORDER BY a.activity_date DESC, a.cus_activity_id DESC LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusHouseholdLatestOrders(org_id citext, org_unit_id citext, cus_household_id citext)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, PRODUCT_CODE citext, DESCRIPTION citext,
+  LINE_STATUS_CODE citext, BEGIN_DATE timestamp, END_DATE timestamp, TOTAL_AMOUNT numeric, MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer)
+LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.product_code, d.description, d.line_status_code, d.cycle_begin_date, d.cycle_end_date,
+    d.actual_total_amount, h.master_customer_id, h.sub_customer_id
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  JOIN cus_hh_member h ON h.master_customer_id = m.bill_master_customer_id AND h.sub_customer_id = m.bill_sub_customer_id
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND h.cus_household_id = $3 AND COALESCE(h.active_flag, 'Y') = 'Y' AND d.subsystem <> 'FND'
+  ORDER BY m.order_date DESC, d.order_no DESC, d.order_line_no LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusHouseholdLatestGifts(org_id citext, org_unit_id citext, cus_household_id citext)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, PRODUCT_CODE citext, DESCRIPTION citext,
+  LINE_STATUS_CODE citext, BEGIN_DATE timestamp, END_DATE timestamp, TOTAL_AMOUNT numeric, MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer)
+LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.product_code, d.description, d.line_status_code, d.cycle_begin_date, d.cycle_end_date,
+    d.actual_total_amount, h.master_customer_id, h.sub_customer_id
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  JOIN cus_hh_member h ON h.master_customer_id = m.bill_master_customer_id AND h.sub_customer_id = m.bill_sub_customer_id
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND h.cus_household_id = $3 AND COALESCE(h.active_flag, 'Y') = 'Y' AND d.subsystem = 'FND'
+  ORDER BY m.order_date DESC, d.order_no DESC, d.order_line_no LIMIT 10
+$$;
+
+-- What a customer is involved in (Customer.GetInvolvementInfo): its active order lines by
+-- subsystem (memberships, subscriptions, meetings, …) and its committee memberships, with
+-- their dates.
+CREATE FUNCTION usp_GetCusInvolvementInfo(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS TABLE (INVOLVEMENT_TYPE citext, DESCRIPTION citext, BEGIN_DATE timestamp, END_DATE timestamp) LANGUAGE sql STABLE AS $$
+  SELECT d.subsystem, COALESCE(d.description, d.product_code), d.cycle_begin_date, d.cycle_end_date
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND d.ship_master_customer_id = $3 AND d.ship_sub_customer_id = $4 AND d.line_status_code = 'A'
+  UNION ALL
+  SELECT 'COMMITTEE', c.label_name, m.begin_date, m.end_date FROM com_committee_member m
+  JOIN customer c ON c.master_customer_id = m.committee_mast_cust AND c.sub_customer_id = m.committee_sub_cust
+  WHERE m.member_mast_cust = $3 AND m.member_sub_cust = $4
+  ORDER BY 1, 3 DESC
+$$;
+
+-- The online group of a customer (Customer.AffiliateManagementValue), by kind: CONTROLLER, the
+-- names of the customers whose segment it controls; MEMBER, the names of the companies it is an
+-- employee segment member of; SEGMENT, the names of those controlling the company's segment.
+CREATE FUNCTION udf_GetCusSegmentData(ip_master_customer_id citext, ip_sub_customer_id integer, ip_data_type citext)
+RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT string_agg(c.label_name, ', ' ORDER BY c.label_name)::citext FROM customer c
+  WHERE ($3 = 'CONTROLLER' AND EXISTS (SELECT 1 FROM cus_segment_control s WHERE s.master_customer_id = $1 AND s.sub_customer_id = $2
+      AND s.segment_qualifier1 = c.master_customer_id AND s.segment_qualifier2 = c.sub_customer_id::text))
+    OR ($3 = 'MEMBER' AND EXISTS (SELECT 1 FROM cus_segment_member s WHERE s.master_customer_id = $1 AND s.sub_customer_id = $2
+      AND s.segment_qualifier1 = c.master_customer_id AND s.segment_qualifier2 = c.sub_customer_id::text))
+    OR ($3 = 'SEGMENT' AND EXISTS (SELECT 1 FROM cus_segment_control s WHERE s.segment_qualifier1 = $1 AND s.segment_qualifier2 = $2::text
+      AND s.master_customer_id = c.master_customer_id AND s.sub_customer_id = c.sub_customer_id))
+$$;
+
+-- When the business intelligence data a customer's figures come from was last refreshed (the
+-- run control's last refresh), NULL when never.
+CREATE FUNCTION udf_GetLastRefreshDate(ip_master_customer_id citext, ip_sub_customer_id integer)
+RETURNS timestamp LANGUAGE sql STABLE AS $$
+  SELECT max(last_refresh) FROM bis_run_control
+$$;
+
+-- Fundraising event registrations for a registrant's family members (Customer
+-- CreateRegistrationForFamilyMember): each customer of the comma-separated list (master id,
+-- or master-sub) is registered for the parent registrant's event, in its team, under it.
+CREATE FUNCTION usp_CreateFamilyMemberRegistration(pv_WalkerRegistrants citext, pv_ParentWalkerRegistrant_ID bigint, pv_Addoper citext, pv_Adddate timestamp,
+  OUT po_err_num integer, OUT po_err_txt citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  w text; id text[]; new_id bigint;
+BEGIN
+  FOREACH w IN ARRAY string_to_array(pv_WalkerRegistrants, ',') LOOP
+    CONTINUE WHEN trim(w) = '';
+    id := regexp_match(trim(w), '^(.*?)(?:-(\d+))?$');
+    SELECT NewId INTO new_id FROM GetNextID('FND_EVENT_REGISTRANT', 'FND_EVENT_REGISTRANT_ID', pv_Addoper);
+    INSERT INTO fnd_event_registrant (fnd_event_registrant_id, fnd_event_detail_id, master_customer_id, sub_customer_id, fnd_event_team_id,
+      team_captain_registrant_id, registration_date, org_id, org_unit_id, registrant_status_code, addoper, adddate)
+    SELECT new_id, p.fnd_event_detail_id, id[1], COALESCE(id[2]::integer, 0), p.fnd_event_team_id, p.fnd_event_registrant_id, pv_Adddate,
+      p.org_id, p.org_unit_id, p.registrant_status_code, pv_Addoper, pv_Adddate
+    FROM fnd_event_registrant p WHERE p.fnd_event_registrant_id = pv_ParentWalkerRegistrant_ID;
+  END LOOP;
+  po_err_num := 0; po_err_txt := '';
+END $$;
+
+-- The opt-in options a customer is not opted in to (UnSubscribedOptionsList), of one option
+-- type when given.
+CREATE FUNCTION usp_GetCustomerUnsubscribedOptions(ip_MasterCustomerId citext, ip_SubCustomerId integer, ip_OptionType citext DEFAULT NULL)
+RETURNS TABLE (MasterCustomerId citext, SubCustomerId integer, AllowEmailFlag citext, AllowFaxFlag citext, AllowMailFlag citext,
+  DefaultCommunicationMethodCode citext, OptionDescription citext, OptionShortName citext, OptionShortSubname citext, OptionTypeCode citext,
+  ProductId bigint, PromotionFlag citext) LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  RETURN QUERY SELECT ip_MasterCustomerId, ip_SubCustomerId, o.allow_email_flag, o.allow_fax_flag, o.allow_mail_flag, o.default_communication_method_code,
+    o.option_descr, o.option_short_name, o.option_short_subname, o.option_type_code, o.product_id::bigint, o.promotional_flag
+  FROM mkt_opt_in_options_vw o
+  WHERE (ip_OptionType IS NULL OR o.option_type_code = ip_OptionType)
+    AND NOT EXISTS (SELECT 1 FROM cus_opt_in i WHERE i.master_customer_id = ip_MasterCustomerId AND i.sub_customer_id = ip_SubCustomerId
+      AND i.option_type_code = o.option_type_code AND i.option_short_name = o.option_short_name
+      AND COALESCE(i.option_short_subname, '') = COALESCE(o.option_short_subname, '') AND i.opted_in_flag = 'Y')
+  ORDER BY o.option_type_code, o.option_short_name, o.option_short_subname;
+END $$;
+
+-- The ways each opt-in option can reach a customer (CustomerOptIn's delivery methods): by
+-- e-mail or fax to each of its e-mail addresses and fax numbers, by mail to each of its
+-- addresses, as the option allows; the code is the communication type and location (address
+-- type), the text the address itself.
+CREATE FUNCTION udf_GetDeliveryMethodForCustomerOptIn(ip_master_customer_id citext, ip_sub_customer_id integer)
+RETURNS TABLE (CATEGORY_CODE citext, OPTION_CODE citext, DEFAULT_COMMUNICATION_METHOD_CODE citext, DELIVERY_METHOD_COMMUNICATION_TYPE_CODE citext,
+  DELIVERY_METHOD_ADDRESS_TYPE_CODE citext, DELIVERY_METHOD_FULL_FORMATTED_ADDRESS citext, DELIVERY_METHOD_ADDRESS_ID bigint) LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  RETURN QUERY SELECT o.option_short_name, o.option_short_subname, o.default_communication_method_code, c.comm_type_code, c.comm_location_code,
+    c.formatted_phone_address, NULL::bigint
+  FROM mkt_opt_in_options_vw o JOIN cus_communication c ON c.master_customer_id = ip_master_customer_id AND c.sub_customer_id = ip_sub_customer_id
+    AND ((c.comm_type_code = 'EMAIL' AND o.allow_email_flag = 'Y') OR (c.comm_type_code = 'FAX' AND o.allow_fax_flag = 'Y'))
+  UNION ALL
+  SELECT o.option_short_name, o.option_short_subname, o.default_communication_method_code, 'MAIL'::citext, d.address_type_code,
+    concat_ws(', ', a.address_1, a.city, a.state, a.postal_code)::citext, d.cus_address_id
+  FROM mkt_opt_in_options_vw o JOIN cus_address_detail d ON d.master_customer_id = ip_master_customer_id AND d.sub_customer_id = ip_sub_customer_id
+    AND o.allow_mail_flag = 'Y'
+  JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+END $$;
+
 -- Setup, security and the program areas.
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
