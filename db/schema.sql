@@ -20770,6 +20770,127 @@ BEGIN
   JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
 END $$;
 
+-- A sales representative of an order line copied to the order's other lines that have no such
+-- representative (OrderMaster.CopySalesRepsToOtherCommissionableOrderLines), each copy under a
+-- new id.
+CREATE FUNCTION usp_CopySalesRepsToOtherOrderLines(ip_OrderDetailSalesRepId bigint, ip_UserId citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  r order_detail_sales_rep; l record;
+BEGIN
+  SELECT * INTO r FROM order_detail_sales_rep WHERE order_detail_sales_rep_id = ip_OrderDetailSalesRepId;
+  FOR l IN SELECT d.order_line_no FROM order_detail d WHERE d.order_no = r.order_no AND d.order_line_no <> r.order_line_no
+    AND NOT EXISTS (SELECT 1 FROM order_detail_sales_rep s WHERE s.order_no = d.order_no AND s.order_line_no = d.order_line_no
+      AND s.sales_rep_mast_cust_id = r.sales_rep_mast_cust_id AND s.sales_rep_sub_cust_id = r.sales_rep_sub_cust_id)
+  LOOP
+    r.order_detail_sales_rep_id := (SELECT NewId FROM GetNextID('ORDER_DETAIL_SALES_REP', 'ORDER_DETAIL_SALES_REP_ID', ip_UserId));
+    r.order_line_no := l.order_line_no;
+    r.addoper := ip_UserId; r.adddate := LOCALTIMESTAMP; r.modoper := NULL; r.moddate := NULL; r.concurrency_id := 0;
+    INSERT INTO order_detail_sales_rep SELECT r.*;
+  END LOOP;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- The components of a product and, level by level, of its package components (OrderMaster,
+-- ProductComponent), with the package's selection type.
+CREATE FUNCTION usp_GetComponentsForProduct(Product_Id bigint)
+RETURNS TABLE (PRODUCT_ID bigint, COMPONENT_PRODUCT_ID bigint, RATE_STRUCTURE citext, RATE_CODE citext, RATE_METHOD_CODE citext, COMPONENT_QTY numeric,
+  ACTIVE_FLAG citext, ORDER_LINES_TO_BE_CREATED integer, LEVEL integer, STANDING_ORDER_STATUS_CODE citext, PACKAGE_SELECTION_TYPE_CODE citext,
+  STANDING_ORDER_SHIP_DATE timestamp) LANGUAGE sql STABLE AS $$
+  WITH RECURSIVE c AS (
+    SELECT p.*, 1 AS level FROM product_component p WHERE p.product_id = $1
+    UNION ALL
+    SELECT p.*, c.level + 1 FROM product_component p JOIN c ON p.product_id = c.component_product_id WHERE c.level < 10)
+  SELECT c.product_id, c.component_product_id, c.rate_structure, c.rate_code, c.rate_method_code, c.component_qty::numeric, c.active_flag,
+    c.order_lines_to_be_created::integer, c.level, c.standing_order_status_code, pr.package_selection_type_code, c.standing_order_ship_date
+  FROM c LEFT JOIN product pr ON pr.product_id = c.product_id ORDER BY c.level, c.product_id, c.priority_seq
+$$;
+
+-- Empties the customer list of a purchasing group (OrderPurchasingGroup.ClearMyList).
+CREATE FUNCTION usp_Clear_Purchasing_Group_List(IP_ORG_ID citext, IP_ORG_UNIT_ID citext, IP_MODOPER citext, IP_PURCHASING_GROUP citext,
+  OUT OP_ERROR_NO integer, OUT OP_ERROR_MESSAGE citext)
+LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM ord_purchasing_group_dtl WHERE org_id = IP_ORG_ID AND org_unit_id = IP_ORG_UNIT_ID AND purchasing_group = IP_PURCHASING_GROUP;
+  OP_ERROR_NO := 0; OP_ERROR_MESSAGE := '';
+END $$;
+
+-- Whether an advertising line is fulfilled (OrderDetail, by its product's invoice rule): Y once
+-- its media is available to invoice (on or before today), else N.
+CREATE FUNCTION udf_GetAdvFulfillStatus(ip_invoice_rule_code citext, ip_available_to_invoice_date timestamp, ip_order_date timestamp,
+  ip_linked_product_id bigint, ip_unused1 citext, ip_unused2 citext)
+RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT (CASE WHEN $2 IS NOT NULL AND $2 <= CURRENT_DATE THEN 'Y' ELSE 'N' END)::citext
+$$;
+
+-- The rate of a subscription product flagged for audit (an audit type code) that applies on a
+-- date (OrderDetail's RI audit rate): in the given rate structure, else in the default one.
+CREATE FUNCTION udf_GetRateWithRIAuditTypeFlag(ip_product_id bigint, ip_rate_structure citext, ip_default_rate_structure citext, ip_order_date timestamp)
+RETURNS TABLE (RATE_STRUCTURE citext, RATE_CODE citext) LANGUAGE sql STABLE AS $$
+  SELECT r.rate_structure, r.rate_code FROM product_rate_code r
+  WHERE r.product_id = $1 AND r.rate_structure IN ($2, $3) AND COALESCE(r.audit_type_code, '') <> '' AND COALESCE(r.active_flag, 'Y') = 'Y'
+    AND EXISTS (SELECT 1 FROM product_pricing p WHERE p.product_id = r.product_id AND p.rate_structure = r.rate_structure AND p.rate_code = r.rate_code
+      AND p.price_begin_date <= $4)
+  ORDER BY (r.rate_structure = $2) DESC, r.sort_order LIMIT 1
+$$;
+
+-- The attendance flag and grade of the meeting lines given (<ORDERDETAIL ORDER_NO="…"
+-- ORDER_LINE_NO="…" ATTENDANCE_FLAG="…" GRADE_CODE="…" />, Product.SaveMTGOrderDetail).
+CREATE FUNCTION usp_UpdateOrderDetail(ip_xml citext, ip_userId citext)
+RETURNS void LANGUAGE sql AS $$
+  UPDATE order_detail d SET attendance_flag = NULLIF(x.attendance_flag, ''), grade_code = NULLIF(x.grade_code, ''), modoper = $2, moddate = LOCALTIMESTAMP
+  FROM XMLTABLE('/r/ORDERDETAIL' PASSING xmlparse(content '<r>' || $1 || '</r>') COLUMNS order_no citext PATH '@ORDER_NO',
+    order_line_no integer PATH '@ORDER_LINE_NO', attendance_flag citext PATH '@ATTENDANCE_FLAG', grade_code citext PATH '@GRADE_CODE') x
+  WHERE d.order_no = x.order_no AND d.order_line_no = x.order_line_no
+$$;
+
+-- How often a rate structure is used by product rates and order lines (RateStructure; more
+-- than 0 means in use).
+CREATE FUNCTION CheckForRateStructure_sp(input_rate citext, INOUT "check" integer)
+LANGUAGE sql STABLE AS $$
+  SELECT ((SELECT count(*) FROM product_rate_code WHERE rate_structure = $1) + (SELECT count(*) FROM order_detail WHERE rate_structure = $1))::integer
+$$;
+
+-- Puts an order line on hold (status H) while shipping is maintained.
+CREATE FUNCTION SetLineStatusToHold_sp(OrderNo citext, Order_Line integer, ModOper citext)
+RETURNS void LANGUAGE sql AS $$
+  UPDATE order_detail SET line_status_code = 'H', line_status_date = LOCALTIMESTAMP, modoper = $3, moddate = LOCALTIMESTAMP
+  WHERE order_no = $1 AND order_line_no = $2
+$$;
+
+-- The ids of the products of an organization unit in a subsystem, class, category (and
+-- subcategory) and with a keyword, each where given, comma-separated (ProductDirectory).
+CREATE FUNCTION Product_Directory_sp(p_org_id citext, p_org_unit_id citext, pstrSubsystem citext, pstrProductClass citext, pstrCategory citext,
+  pstrSubCategory citext, pstrKeyword citext, OUT pstrProdIDs citext)
+LANGUAGE sql STABLE AS $$
+  SELECT COALESCE(string_agg(p.product_id::text, ',' ORDER BY p.product_id), '')::citext FROM product p
+  WHERE p.org_id = $1 AND p.org_unit_id = $2 AND (COALESCE($3, '') = '' OR p.subsystem = $3) AND (COALESCE($4, '') = '' OR p.product_class_code = $4)
+    AND (COALESCE($5, '') = '' OR EXISTS (SELECT 1 FROM product_category c WHERE c.product_id = p.product_id AND c.category = $5))
+    AND (COALESCE($6, '') = '' OR EXISTS (SELECT 1 FROM product_category c WHERE c.product_id = p.product_id AND c.category = $6))
+    AND (COALESCE($7, '') = '' OR EXISTS (SELECT 1 FROM product_keyword k WHERE k.product_id = p.product_id AND k.keyword = $7))
+$$;
+
+-- The first of the rate structures given (comma-separated, best first) in which the product
+-- offers the rate code with a price in the currency (the web membership renewal price lists).
+CREATE FUNCTION udf_GetAvailableRateStructureForProduct(ip_product_id bigint, ip_rate_code citext, ip_currency_code citext, ip_rate_structures citext)
+RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT s.rs::citext FROM unnest(string_to_array($4, ',')) WITH ORDINALITY s(rs, n)
+  WHERE EXISTS (SELECT 1 FROM product_pricing p WHERE p.product_id = $1 AND p.rate_structure = trim(s.rs) AND p.rate_code = $2
+    AND COALESCE(p.currency_code, $3) = $3)
+  ORDER BY s.n LIMIT 1
+$$;
+
+-- The chapter membership products linked to the postal code of a customer's primary address
+-- (WebShoppingCartItem adds them with a membership product), the product itself excepted.
+CREATE FUNCTION udf_GetZipLinkedChapters(ip_product_id bigint, ip_master_customer_id citext, ip_sub_customer_id integer, ip_language citext)
+RETURNS TABLE (CHAPTER_PRODUCT_ID bigint) LANGUAGE sql STABLE AS $$
+  SELECT DISTINCT l.product_id FROM mbr_product_postal_link l
+  JOIN cus_address_detail d ON d.master_customer_id = $2 AND d.sub_customer_id = $3 AND d.priority_seq = 0
+  JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE l.product_id <> $1 AND a.postal_code BETWEEN l.postal_code_from AND COALESCE(l.postal_code_to, l.postal_code_from)
+    AND (l.country_code IS NULL OR l.country_code = a.country_code)
+$$;
+
 -- Setup, security and the program areas.
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
