@@ -72,7 +72,7 @@ Namespace CustomerInfo
         ''' <remarks>
         ''' This generated code is a pass thru to the base object.
         ''' </remarks>
-        Public Overridable Overloads Sub Fill(MasterCustomerId As System.String, SubCustomerId As System.Int32)
+        Public Overridable Overloads Sub Fill(MasterCustomerId As System.String, SubCustomerId As System.Int32) Implements API.CustomerInfo.ICustomers.Fill
             ' Clearing the filter first stops criteria from an earlier Fill from being combined
             ' with the new keys.
             Me.Filter.Reset()

@@ -7,6 +7,7 @@ Namespace API.CustomerInfo
     Default Shadows ReadOnly Property Item(ByVal nIndex As Integer) As CALNENIX.API.CustomerInfo.ICustomer
     Overloads Function Add(ByVal Item As CALNENIX.API.CustomerInfo.ICustomer) As Integer
     Overloads Function AddNew() As CALNENIX.API.CustomerInfo.ICustomer
+    Overloads Sub Fill(ByVal MasterCustomerId As String, ByVal SubCustomerId As Integer)
     Function CreateNew() As CALNENIX.API.CustomerInfo.ICustomer
     Overloads Sub Remove(ByVal Item As CALNENIX.API.CustomerInfo.ICustomer)
     ReadOnly Property FieldsInvolvedInCustomerDuplicateCheck() As CALNENIX.API.CustomerInfo.ICustomerDuplicateMatchFunctionDetails
