@@ -12533,6 +12533,7 @@ CREATE TABLE mbr_product (
   include_in_count_flag citext,
   online_content_url citext,
   member_group citext,
+  mbr_group citext GENERATED ALWAYS AS (member_group) STORED,
   default_end_mask citext,
   default_start_mask citext,
   associate_class_code citext,
@@ -20069,6 +20070,53 @@ CREATE TABLE cus595_files (
   dupcus_last_first_name citext,
   retcus_last_first_name citext
 );
+CREATE TABLE cus_involvement_info (
+  master_customer_id citext,
+  sub_customer_id integer,
+  record_type_code citext,
+  group_primary_flag citext,
+  group_detail_primary_flag citext,
+  cycle_end_date timestamp,
+  fulfill_status_code citext
+);
+CREATE TABLE inv620_processed (
+  trs_job_id bigint,
+  order_no citext,
+  order_line_no integer,
+  address_status_code citext,
+  error_record citext
+);
+CREATE TABLE inv620_deferred_auth (
+  trs_job_id bigint,
+  order_no citext,
+  order_line_no integer,
+  receipt_type_code citext,
+  currency_code citext,
+  xrate numeric(18,4),
+  cc_reference citext,
+  cc_exp_date timestamp,
+  payment_amount numeric(18,4),
+  base_amount numeric(18,4),
+  auth_code citext,
+  auth_reference citext,
+  master_customer_id citext,
+  sub_customer_id integer,
+  cc_name citext,
+  comments citext,
+  request_id bigint,
+  receipt_no bigint,
+  addoper citext,
+  adddate timestamp DEFAULT LOCALTIMESTAMP
+);
+CREATE TABLE cus500_label (
+  job_id bigint,
+  master_customer_id citext,
+  sub_customer_id integer,
+  address_label citext,
+  formatted_address citext,
+  formatted_detail citext,
+  printed_date timestamp
+);
 
 -- The stored procedures the jobs call, as functions. Parameters are named as the callers name
 -- them (text as citext, compared without regard to case like the tables' columns); output
@@ -20890,6 +20938,76 @@ RETURNS TABLE (CHAPTER_PRODUCT_ID bigint) LANGUAGE sql STABLE AS $$
   WHERE l.product_id <> $1 AND a.postal_code BETWEEN l.postal_code_from AND COALESCE(l.postal_code_to, l.postal_code_from)
     AND (l.country_code IS NULL OR l.country_code = a.country_code)
 $$;
+
+-- A customer's last, first name (the purchasing group list, family contacts).
+CREATE FUNCTION GetCustomerLastFirstName(ip_master_customer_id citext, ip_sub_customer_id integer)
+RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT last_first_name FROM customer WHERE master_customer_id = $1 AND sub_customer_id = $2
+$$;
+
+-- The household's customer takes the communications of its address owner (the active member
+-- whose primary address is the household's), where it has none of a type and location; with
+-- UPDATE_CONSTITUENT Y it also takes the owner's label name.
+CREATE FUNCTION CUS_HH_Create_Communication(CUS_Household_ID citext, HH_MASTER_CUSTOMER_ID citext, HH_SUB_CUSTOMER_ID integer, UPDATE_CONSTITUENT citext, USERID citext)
+RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+  o record;
+BEGIN
+  SELECT m.master_customer_id, m.sub_customer_id INTO o FROM cus_hh_member m JOIN cus_household h ON h.cus_household_id = m.cus_household_id
+  JOIN cus_address_detail d ON d.master_customer_id = m.master_customer_id AND d.sub_customer_id = m.sub_customer_id AND d.cus_address_id = h.address_id
+  WHERE m.cus_household_id = $1 AND COALESCE(m.active_flag, 'Y') = 'Y' ORDER BY d.priority_seq LIMIT 1;
+  IF o IS NULL THEN RETURN; END IF;
+  INSERT INTO cus_communication (master_customer_id, sub_customer_id, comm_type_code, comm_location_code, primary_flag, active_flag, formatted_phone_address,
+    phone_country_code, phone_area_code, phone_number, phone_extension, country_code, search_phone_address, addoper)
+  SELECT $2, $3, c.comm_type_code, c.comm_location_code, c.primary_flag, c.active_flag, c.formatted_phone_address, c.phone_country_code, c.phone_area_code,
+    c.phone_number, c.phone_extension, c.country_code, c.search_phone_address, $5
+  FROM cus_communication c WHERE c.master_customer_id = o.master_customer_id AND c.sub_customer_id = o.sub_customer_id
+  ON CONFLICT DO NOTHING;
+  IF $4 = 'Y' THEN
+    UPDATE customer h SET label_name = c.label_name, modoper = $5, moddate = LOCALTIMESTAMP FROM customer c
+    WHERE h.master_customer_id = $2 AND h.sub_customer_id = $3 AND c.master_customer_id = o.master_customer_id AND c.sub_customer_id = o.sub_customer_id;
+  END IF;
+END $$;
+
+-- A household's new address passed to its active members (CustomerHousehold): the member
+-- address details of the old address move to the new one, the household takes it, and with
+-- Process_Orders Y the members' open orders on the old address follow.
+CREATE FUNCTION CUS_HH_Address_Refresh(CUS_Household_ID citext, Old_Address_ID bigint, New_Address_ID bigint, MODOPER citext, Process_Orders citext)
+RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+  m record;
+BEGIN
+  UPDATE cus_household SET address_id = NULLIF(New_Address_ID, 0), modoper = $4, moddate = LOCALTIMESTAMP WHERE cus_household_id = $1;
+  IF COALESCE(Old_Address_ID, 0) = 0 OR COALESCE(New_Address_ID, 0) = 0 THEN RETURN; END IF;
+  FOR m IN SELECT h.master_customer_id, h.sub_customer_id FROM cus_hh_member h WHERE h.cus_household_id = $1 AND COALESCE(h.active_flag, 'Y') = 'Y' LOOP
+    UPDATE cus_address_detail d SET cus_address_id = New_Address_ID, modoper = $4, moddate = LOCALTIMESTAMP
+    WHERE d.master_customer_id = m.master_customer_id AND d.sub_customer_id = m.sub_customer_id AND d.cus_address_id = Old_Address_ID
+      AND NOT EXISTS (SELECT 1 FROM cus_address_detail n WHERE n.master_customer_id = d.master_customer_id AND n.sub_customer_id = d.sub_customer_id
+        AND n.cus_address_id = New_Address_ID AND n.address_type_code = d.address_type_code);
+    IF Process_Orders = 'Y' THEN
+      UPDATE order_master SET bill_address_id = New_Address_ID, modoper = $4, moddate = LOCALTIMESTAMP
+      WHERE bill_master_customer_id = m.master_customer_id AND bill_sub_customer_id = m.sub_customer_id AND bill_address_id = Old_Address_ID
+        AND order_no IN (SELECT order_no FROM order_detail WHERE line_status_code = 'A');
+      UPDATE order_master SET ship_address_id = New_Address_ID, modoper = $4, moddate = LOCALTIMESTAMP
+      WHERE ship_master_customer_id = m.master_customer_id AND ship_sub_customer_id = m.sub_customer_id AND ship_address_id = Old_Address_ID
+        AND order_no IN (SELECT order_no FROM order_detail WHERE line_status_code = 'A');
+      UPDATE order_detail SET ship_address_id = New_Address_ID, modoper = $4, moddate = LOCALTIMESTAMP
+      WHERE ship_master_customer_id = m.master_customer_id AND ship_sub_customer_id = m.sub_customer_id AND ship_address_id = Old_Address_ID AND line_status_code = 'A';
+    END IF;
+  END LOOP;
+END $$;
+
+-- The address a household lives at (CustomerHousehold): the household's own address, else the
+-- primary address of the member given (master id, or master-sub).
+CREATE FUNCTION CUS_HH_Address_Search(CUS_Household_ID citext, Customer_ID citext, OUT Address_ID bigint)
+LANGUAGE sql STABLE AS $$
+  SELECT COALESCE((SELECT address_id FROM cus_household WHERE cus_household_id = $1),
+    (SELECT d.cus_address_id FROM cus_address_detail d WHERE d.master_customer_id = split_part($2, '-', 1)
+      AND d.sub_customer_id = COALESCE(NULLIF(split_part($2, '-', 2), '')::integer, 0) ORDER BY d.priority_seq LIMIT 1))
+$$;
+
+-- Nothing to prepare here (ORD660_SP's user-defined table types are SQL Server's).
+CREATE FUNCTION AddUserDefinedTypeToTempDB() RETURNS void LANGUAGE sql AS $$ SELECT $$;
 
 -- Setup, security and the program areas.
 
