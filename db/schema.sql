@@ -20950,6 +20950,7 @@ $$;
 -- UPDATE_CONSTITUENT Y it also takes the owner's label name.
 CREATE FUNCTION CUS_HH_Create_Communication(CUS_Household_ID citext, HH_MASTER_CUSTOMER_ID citext, HH_SUB_CUSTOMER_ID integer, UPDATE_CONSTITUENT citext, USERID citext)
 RETURNS void LANGUAGE plpgsql AS $$
+#variable_conflict use_column
 DECLARE
   o record;
 BEGIN
@@ -20974,6 +20975,7 @@ END $$;
 -- Process_Orders Y the members' open orders on the old address follow.
 CREATE FUNCTION CUS_HH_Address_Refresh(CUS_Household_ID citext, Old_Address_ID bigint, New_Address_ID bigint, MODOPER citext, Process_Orders citext)
 RETURNS void LANGUAGE plpgsql AS $$
+#variable_conflict use_column
 DECLARE
   m record;
 BEGIN
@@ -21008,6 +21010,103 @@ $$;
 
 -- Nothing to prepare here (ORD660_SP's user-defined table types are SQL Server's).
 CREATE FUNCTION AddUserDefinedTypeToTempDB() RETURNS void LANGUAGE sql AS $$ SELECT $$;
+
+-- The download files of digital products put on their order lines (ECD620, OrderDetail): each
+-- active line of the organization unit's product (by code and parent product, where given, and
+-- the caller's filter) gets each of the product's files valid on the process date that it does
+-- not have, downloadable for the file's allowed time (days, or hours). Lines are only counted
+-- unless the run inserts records in PROD mode; the log message tells how many.
+CREATE FUNCTION ECD620_SP(pn_Trs_JOB_ID bigint, pv_Run_Mode citext, pv_Org_ID citext, pv_Org_Unit_ID citext, pd_Process_Date timestamp, pv_Product_Code citext,
+  pv_Parent_Product citext, pv_Additional_Filter citext, pb_Insert_Records boolean, OUT pn_Error_Code integer, OUT pv_Error_Msg citext, OUT pv_Log_Msg citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  n integer;
+BEGIN
+  EXECUTE format('CREATE TEMP TABLE ecd620_files ON COMMIT DROP AS SELECT ORDER_DETAIL.order_no, ORDER_DETAIL.order_line_no, f.file_id, f.allowed_time_to_download,
+      f.time_to_download_unit_code
+    FROM order_detail ORDER_DETAIL JOIN dcd_setup f ON f.product_id = ORDER_DETAIL.product_id AND f.valid_from <= $1 AND (f.valid_to IS NULL OR f.valid_to >= $1)
+    WHERE ORDER_DETAIL.org_id = $2 AND ORDER_DETAIL.org_unit_id = $3 AND ORDER_DETAIL.line_status_code = ''A''
+      AND (COALESCE($4, '''') = '''' OR ORDER_DETAIL.product_code = $4) AND (COALESCE($5, '''') = '''' OR ORDER_DETAIL.parent_product = $5)
+      AND NOT EXISTS (SELECT 1 FROM order_detail_ecd_info e WHERE e.order_no = ORDER_DETAIL.order_no AND e.order_line_no = ORDER_DETAIL.order_line_no AND e.file_id = f.file_id)
+      AND (%s)', COALESCE(NULLIF(pv_Additional_Filter, ''), '1=1'))
+    USING pd_Process_Date, pv_Org_ID, pv_Org_Unit_ID, pv_Product_Code, pv_Parent_Product;
+  SELECT count(*) INTO n FROM ecd620_files;
+  IF pb_Insert_Records AND pv_Run_Mode = 'PROD' THEN
+    INSERT INTO order_detail_ecd_info (order_no, order_line_no, file_id, status_date, download_count, download_until_date, status, addoper)
+    SELECT order_no, order_line_no, file_id, pd_Process_Date, 0,
+      CASE WHEN allowed_time_to_download IS NULL THEN NULL WHEN time_to_download_unit_code ILIKE 'HOUR%'
+        THEN pd_Process_Date + allowed_time_to_download * interval '1 hour' ELSE pd_Process_Date + allowed_time_to_download * interval '1 day' END,
+      'ACTIVE', 'ECD620'
+    FROM ecd620_files;
+  END IF;
+  DROP TABLE ecd620_files;
+  pn_Error_Code := 0; pv_Error_Msg := ''; pv_Log_Msg := n || ' file(s) for order lines';
+END $$;
+
+-- Transcripts of a meeting product's registrants (Product.CreateTranscripts): each active line
+-- of the product (of every session of its parent product, with UpdateForAllSessions) whose
+-- registrant attended (attendance flag Y) or, where asked, did not, gets a transcript row
+-- unless it has one.
+CREATE FUNCTION usp_Attendees_Transcripts_Upload(ip_Parent_Product citext, ip_PRODUCT_ID bigint, ip_UpdateForAllSessions boolean, ip_Transcript_For_Attendees boolean,
+  ip_Transcript_For_No_SHOW boolean, ip_Transcript_Created_Flag citext, ip_org_id citext, ip_org_unit_id citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  l record;
+BEGIN
+  FOR l IN SELECT d.order_no, d.order_line_no, d.product_id, d.ship_master_customer_id, d.ship_sub_customer_id, d.attendance_flag, d.grade_code,
+      d.cycle_begin_date, d.cycle_end_date, p.long_name, p.short_name
+    FROM order_detail d JOIN product p ON p.product_id = d.product_id
+    WHERE d.org_id = ip_org_id AND d.org_unit_id = ip_org_unit_id AND d.line_status_code = 'A'
+      AND (d.product_id = ip_PRODUCT_ID OR (ip_UpdateForAllSessions AND p.parent_product = ip_Parent_Product))
+      AND ((ip_Transcript_For_Attendees AND d.attendance_flag = 'Y') OR (ip_Transcript_For_No_SHOW AND COALESCE(d.attendance_flag, 'N') <> 'Y'))
+      AND NOT EXISTS (SELECT 1 FROM trn_cus_transcript t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no)
+  LOOP
+    INSERT INTO trn_cus_transcript (trn_cus_transcript_id, org_id, org_unit_id, master_customer_id, sub_customer_id, product_id, program_title,
+      start_date, end_date, order_no, order_line_no, attendance_flag, grade_code, trn_verify_flag, addoper)
+    VALUES ((SELECT NewId FROM GetNextID('TRN_CUS_TRANSCRIPT', 'TRN_CUS_TRANSCRIPT_ID', 'TRN')), ip_org_id, ip_org_unit_id, l.ship_master_customer_id,
+      l.ship_sub_customer_id, l.product_id, COALESCE(l.long_name, l.short_name), l.cycle_begin_date, l.cycle_end_date, l.order_no, l.order_line_no,
+      COALESCE(l.attendance_flag, 'N'), l.grade_code, ip_Transcript_Created_Flag, 'TRN');
+  END LOOP;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge of every duplicate group that names its retained customer (CUS595): each other
+-- member of the group is merged into the retained customer by CUS595_UpdateDupCustomer_sp, the
+-- group going with its last member; the group is marked merged.
+CREATE FUNCTION CUS595_UpdateDupCustomers_sp(ip_Called_From citext, ip_TrsJobID bigint, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  g record; d record; total integer; n integer;
+BEGIN
+  FOR g IN SELECT * FROM cus_dup_cust_group WHERE COALESCE(merge_completed_flag, 'N') <> 'Y' AND retained_mast_cust IS NOT NULL LOOP
+    SELECT count(*) INTO total FROM cus_dup_cust_group_detail WHERE dup_cust_group_id = g.dup_cust_group_id
+      AND NOT (master_customer_id = g.retained_mast_cust AND sub_customer_id = g.retained_sub_cust);
+    n := 0;
+    UPDATE cus_dup_cust_group SET merge_completed_flag = 'Y', merge_date = LOCALTIMESTAMP WHERE dup_cust_group_id = g.dup_cust_group_id;
+    FOR d IN SELECT x.master_customer_id, x.sub_customer_id, c.last_first_name, r.last_first_name AS retained_name FROM cus_dup_cust_group_detail x
+      JOIN customer c ON c.master_customer_id = x.master_customer_id AND c.sub_customer_id = x.sub_customer_id
+      JOIN customer r ON r.master_customer_id = g.retained_mast_cust AND r.sub_customer_id = g.retained_sub_cust
+      WHERE x.dup_cust_group_id = g.dup_cust_group_id AND NOT (x.master_customer_id = g.retained_mast_cust AND x.sub_customer_id = g.retained_sub_cust)
+      ORDER BY x.master_customer_id, x.sub_customer_id
+    LOOP
+      n := n + 1;
+      PERFORM CUS595_UpdateDupCustomer_sp(ip_Called_From, g.retained_mast_cust, g.retained_sub_cust, d.master_customer_id, d.sub_customer_id, d.retained_name,
+        d.last_first_name, g.dup_cust_group_id, total, n, ip_TrsJobID);
+    END LOOP;
+  END LOOP;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Whether the merge setup can move a table's customer columns (CUS595): Y when each column named
+-- for the table exists in it, else N with the missing ones.
+CREATE FUNCTION CUS595_Constraint_sp(ip_Table_Name citext, OUT op_Valid_Flag citext, OUT op_ErrorMessage citext)
+LANGUAGE sql STABLE AS $$
+  SELECT CASE WHEN count(*) FILTER (WHERE k.column_name IS NULL) = 0 THEN 'Y' ELSE 'N' END::citext,
+    COALESCE(string_agg(m.col, ', ') FILTER (WHERE k.column_name IS NULL), '')::citext
+  FROM (SELECT lower(mast_cust_column) AS col FROM cus_dup_merge_column WHERE table_name = $1
+        UNION SELECT lower(sub_cust_column) FROM cus_dup_merge_column WHERE table_name = $1) m
+  LEFT JOIN information_schema.columns k ON k.table_schema = current_schema() AND k.table_name = lower($1) AND k.column_name = m.col
+$$;
 
 -- Setup, security and the program areas.
 
