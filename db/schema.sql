@@ -21108,6 +21108,53 @@ LANGUAGE sql STABLE AS $$
   LEFT JOIN information_schema.columns k ON k.table_schema = current_schema() AND k.table_name = lower($1) AND k.column_name = m.col
 $$;
 
+-- Renews an order (OrderMaster.Renew, ORD650): the active order lines the filter selects
+-- (ORDER_DETAIL.…, of the organization unit) whose cycle ends between the dates given are
+-- copied onto a new order for the same customers, each line's new cycle starting the day after
+-- the old one ended and lasting as long, not yet invoiced or fulfilled; the old lines' order is
+-- the new order's original order. op_ErrorMessage gives the new order's number (op_ErrorNo 0),
+-- or why nothing was renewed (op_ErrorNo 1).
+CREATE FUNCTION usp_ORD650_Process_sp(ip_trs_job_id bigint, ip_called_from citext, ip_user citext, ip_run_mode citext, ip_org_id citext, ip_org_unit_id citext,
+  ip_order_no_to_renew citext, ip_order_line_no_to_renew integer, ip_parent_product citext, ip_product_code citext, ip_end_date_from timestamp,
+  ip_end_date_to timestamp, ip_market_code citext, ip_order_method_code citext, ip_cc_on_file citext, ip_renew_proforma_orders citext,
+  ip_create_invoiced_order citext, ip_activate_complementary_orders citext, ip_use_rate_structure_default citext, ip_renew_by_billto citext,
+  ip_refresh_ziplink citext, ip_add_donation_line citext, ip_Copy_Ship_Via_From_Order_Line citext, ip_donation_parent_product citext,
+  ip_donation_parent_code citext, ip_donation_rate_structure citext, ip_donation_rate_code citext, ip_donation_override_amount numeric,
+  ip_renew_expired_cc_info citext, ip_filter_criteria citext, ip_invoice_on_start_date citext, ip_batch_id citext, ip_POS_BATCH citext,
+  ip_TransferRenewalOrderNumber citext, ip_Retain_Order_Payment_Schedule citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  new_no citext; n integer; cols text;
+BEGIN
+  EXECUTE format('CREATE TEMP TABLE ord650_lines ON COMMIT DROP AS SELECT ORDER_DETAIL.* FROM order_detail ORDER_DETAIL
+    WHERE ORDER_DETAIL.org_id = $1 AND ORDER_DETAIL.org_unit_id = $2 AND ORDER_DETAIL.line_status_code = ''A''
+      AND ORDER_DETAIL.cycle_end_date BETWEEN $3 AND $4 AND (%s)', COALESCE(NULLIF(ip_filter_criteria, ''), '1=1'))
+    USING ip_org_id, ip_org_unit_id, ip_end_date_from, ip_end_date_to;
+  SELECT count(*) INTO n FROM ord650_lines;
+  IF n = 0 THEN
+    DROP TABLE ord650_lines;
+    op_ErrorNo := 1; op_ErrorMessage := 'No order line to renew.';
+    RETURN;
+  END IF;
+  new_no := COALESCE(NULLIF(NULLIF(ip_TransferRenewalOrderNumber, ''), '0'), (SELECT NewId FROM GetNextID('ORDER_MASTER', 'ORDER_NO', ip_user))::text);
+  SELECT string_agg(quote_ident(column_name), ', ' ORDER BY ordinal_position) INTO cols FROM information_schema.columns
+  WHERE table_schema = current_schema() AND table_name = 'order_master' AND is_generated = 'NEVER';
+  EXECUTE format('CREATE TEMP TABLE ord650_master ON COMMIT DROP AS SELECT %s FROM order_master WHERE order_no = $1', cols) USING ip_order_no_to_renew;
+  UPDATE ord650_master SET order_no = new_no, order_date = CURRENT_DATE, order_status_code = 'A', order_status_date = LOCALTIMESTAMP,
+    original_order_no = ip_order_no_to_renew, order_method_code = COALESCE(ip_order_method_code, order_method_code),
+    market_code = COALESCE(ip_market_code, market_code), batch = NULLIF(ip_batch_id, ''), addoper = ip_user, adddate = LOCALTIMESTAMP,
+    modoper = NULL, moddate = NULL, concurrency_id = 0;
+  EXECUTE format('INSERT INTO order_master (%s) SELECT %s FROM ord650_master', cols, cols);
+  UPDATE ord650_lines SET order_no = new_no, order_date = CURRENT_DATE, line_status_date = LOCALTIMESTAMP, fulfill_status_code = 'N',
+    cycle_begin_date = cycle_end_date + interval '1 day', cycle_end_date = cycle_end_date + (cycle_end_date - cycle_begin_date) + interval '1 day',
+    invoice_no = NULL, invoice_date = NULL, addoper = ip_user, adddate = LOCALTIMESTAMP, modoper = NULL, moddate = NULL, concurrency_id = 0;
+  SELECT string_agg(quote_ident(column_name), ', ' ORDER BY ordinal_position) INTO cols FROM information_schema.columns
+  WHERE table_schema = current_schema() AND table_name = 'order_detail' AND is_generated = 'NEVER';
+  EXECUTE format('INSERT INTO order_detail (%s) SELECT %s FROM ord650_lines', cols, cols);
+  DROP TABLE ord650_lines; DROP TABLE ord650_master;
+  op_ErrorNo := 0; op_ErrorMessage := new_no;
+END $$;
+
 -- Setup, security and the program areas.
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
