@@ -21155,6 +21155,66 @@ BEGIN
   op_ErrorNo := 0; op_ErrorMessage := new_no;
 END $$;
 
+-- A shipping run (ShippingMaintenanceOrders, INV620): the active, unshipped lines (fulfil status
+-- N or L) of the organization unit that the caller's filter selects are recorded for the job with
+-- their ship-to address status (an address that is not GOOD is an error record) under a new
+-- shipping process; in PROD mode a packing slip puts the good ones on the slip (L), finalizing
+-- ships them (A, with ship and fulfil dates). The fourth output is the shipping process id.
+CREATE FUNCTION INV620_SP(pn_Trs_Job_ID bigint, pv_Run_Mode citext, pv_Org_ID citext, pv_Org_Unit_ID citext, pc_PickList_Flag citext, pc_PackSlip_Flag citext,
+  pc_FinalizeShipping_Flag citext, pd_Process_Date timestamp, pv_Additional_Filter citext, pv_FulFillStatus citext,
+  OUT pn_Error_Code integer, OUT pv_Error_Msg citext, OUT pv_Log_Msg citext, OUT pn_Shipping_Process_ID bigint)
+LANGUAGE plpgsql AS $$
+DECLARE
+  n integer;
+BEGIN
+  SELECT NewId INTO pn_Shipping_Process_ID FROM GetNextID('INV620', 'SHIPPING_PROCESS_ID', 'INV620');
+  EXECUTE format('INSERT INTO inv620_processed (trs_job_id, order_no, order_line_no, address_status_code, error_record)
+    SELECT $1, ORDER_DETAIL.order_no, ORDER_DETAIL.order_line_no, COALESCE(a.address_status_code, ''GOOD''),
+      CASE WHEN COALESCE(a.address_status_code, ''GOOD'') <> ''GOOD'' THEN ''Y'' ELSE ''N'' END
+    FROM order_detail ORDER_DETAIL JOIN order_master ORDER_MASTER ON ORDER_MASTER.order_no = ORDER_DETAIL.order_no
+    LEFT JOIN cus_address a ON a.cus_address_id = COALESCE(ORDER_DETAIL.ship_address_id, ORDER_MASTER.ship_address_id)
+    WHERE ORDER_DETAIL.org_id = $2 AND ORDER_DETAIL.org_unit_id = $3 AND ORDER_DETAIL.line_status_code = ''A''
+      AND ORDER_DETAIL.fulfill_status_code IN (''N'', ''L'') AND (%s)', COALESCE(NULLIF(pv_Additional_Filter, ''), '1=1'))
+    USING pn_Trs_Job_ID, pv_Org_ID, pv_Org_Unit_ID;
+  GET DIAGNOSTICS n = ROW_COUNT;
+  IF pv_Run_Mode = 'PROD' AND (pc_PackSlip_Flag = 'Y' OR pc_FinalizeShipping_Flag = 'Y') THEN
+    UPDATE order_detail d SET shipping_process_id = pn_Shipping_Process_ID, modoper = 'INV620', moddate = LOCALTIMESTAMP,
+      fulfill_status_code = CASE WHEN pc_FinalizeShipping_Flag = 'Y' THEN 'A' ELSE 'L' END,
+      ship_date = CASE WHEN pc_FinalizeShipping_Flag = 'Y' THEN pd_Process_Date ELSE d.ship_date END,
+      fulfill_date = CASE WHEN pc_FinalizeShipping_Flag = 'Y' THEN pd_Process_Date ELSE d.fulfill_date END
+    FROM inv620_processed p WHERE p.trs_job_id = pn_Trs_Job_ID AND p.error_record = 'N' AND p.order_no = d.order_no AND p.order_line_no = d.order_line_no;
+  END IF;
+  pn_Error_Code := 0; pv_Error_Msg := ''; pv_Log_Msg := n || ' order line(s) processed';
+END $$;
+
+-- An invoice printing run (OrderMasters, ORD660): the invoiced lines of the organization unit in
+-- the line statuses given (a quoted list, all when empty) that the filter selects and that were
+-- not printed yet (or, to reprint, whose order falls between the order numbers given); zero or
+-- non-zero balance orders as asked. In PROD mode their invoice print date is set.
+CREATE FUNCTION ORD660_SP(pn_Trs_Job_ID bigint, pv_Org_ID citext, pv_Org_Unit_ID citext, pv_FORMAT citext, pv_Run_Mode citext, pv_PRN_ZERO_BALANCE_ORDER citext,
+  pv_PRN_NONZERO_BALANCE_ORDER citext, pv_INCL_SCHED_PAYMENTS_IN_BAL_CAL citext, pv_REPRN_FROM_ORDERNO citext, pv_REPRN_TO_ORDERNO citext, pv_SORT citext,
+  pv_Group_By citext, pn_CR_Balance numeric, pn_DR_Balance numeric, pv_Additional_Filter citext, pv_Line_Status citext,
+  pv_Include_Fully_Paid_Items_Only_Flag citext, pv_Include_Bad_Address_Records_Flag citext, pv_Application citext,
+  OUT pn_Err_Code integer, OUT pv_Err_Msg citext, OUT pv_Log_Msg citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  n integer := 0;
+BEGIN
+  IF pv_Run_Mode = 'PROD' THEN
+    EXECUTE format('UPDATE order_detail ORDER_DETAIL SET invoice_print_date = LOCALTIMESTAMP
+      WHERE ORDER_DETAIL.org_id = $1 AND ORDER_DETAIL.org_unit_id = $2 AND COALESCE(ORDER_DETAIL.invoice_no, '''') <> '''' %s
+        AND (CASE WHEN COALESCE($3, '''') = '''' THEN ORDER_DETAIL.invoice_print_date IS NULL ELSE ORDER_DETAIL.order_no BETWEEN $3 AND COALESCE(NULLIF($4, ''''), $3) END)
+        AND (SELECT COALESCE(sum(t.actual_amount), 0) FROM far_txn t WHERE t.order_no = ORDER_DETAIL.order_no) %s AND (%s)',
+      CASE WHEN COALESCE(pv_Line_Status, '') = '' THEN '' ELSE 'AND ORDER_DETAIL.line_status_code IN (' || pv_Line_Status || ')' END,
+      CASE WHEN pv_PRN_ZERO_BALANCE_ORDER = 'Y' AND pv_PRN_NONZERO_BALANCE_ORDER = 'Y' THEN 'IS NOT NULL'
+        WHEN pv_PRN_ZERO_BALANCE_ORDER = 'Y' THEN '= 0' ELSE '<> 0' END,
+      COALESCE(NULLIF(pv_Additional_Filter, ''), '1=1'))
+      USING pv_Org_ID, pv_Org_Unit_ID, pv_REPRN_FROM_ORDERNO, pv_REPRN_TO_ORDERNO;
+    GET DIAGNOSTICS n = ROW_COUNT;
+  END IF;
+  pn_Err_Code := 0; pv_Err_Msg := ''; pv_Log_Msg := n || ' invoice line(s) printed';
+END $$;
+
 -- Setup, security and the program areas.
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
