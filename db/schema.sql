@@ -10052,6 +10052,7 @@ CREATE TABLE mbr_product (
   include_in_count_flag citext,
   online_content_url citext,
   member_group citext,
+  mbr_group citext GENERATED ALWAYS AS (member_group) STORED,
   default_end_mask citext,
   default_start_mask citext,
   associate_class_code citext,
@@ -11775,6 +11776,7 @@ CREATE TABLE order_detail (
   grade_code citext,
   exam_id bigint,
   revenue_distribution_begin_date timestamp,
+  revenue_dist_begin_date timestamp GENERATED ALWAYS AS (revenue_distribution_begin_date) STORED,
   agency_unit_discount numeric(18,4),
   block_sales_tax_flag citext,
   line_complete_flag citext,
@@ -15794,6 +15796,70 @@ CREATE TABLE next_number (
   last_number bigint NOT NULL,
   PRIMARY KEY (table_name, column_name)
 );
+CREATE TABLE cus595_sso_records (
+  trs_job_id bigint,
+  dup_master_customer_id citext,
+  dup_sub_customer_id integer,
+  ret_master_customer_id citext,
+  ret_sub_customer_id integer
+);
+CREATE TABLE cus595_files (
+  duplicate_master_customer_id citext,
+  duplicate_sub_customer_id integer,
+  retained_master_customer_id citext,
+  retained_sub_customer_id integer,
+  upload_root citext,
+  award_code citext,
+  dupcus_last_first_name citext,
+  retcus_last_first_name citext
+);
+CREATE TABLE cus_involvement_info (
+  master_customer_id citext,
+  sub_customer_id integer,
+  record_type_code citext,
+  group_primary_flag citext,
+  group_detail_primary_flag citext,
+  cycle_end_date timestamp,
+  fulfill_status_code citext
+);
+CREATE TABLE inv620_processed (
+  trs_job_id bigint,
+  order_no citext,
+  order_line_no integer,
+  address_status_code citext,
+  error_record citext
+);
+CREATE TABLE inv620_deferred_auth (
+  trs_job_id bigint,
+  order_no citext,
+  order_line_no integer,
+  receipt_type_code citext,
+  currency_code citext,
+  xrate numeric(18,4),
+  cc_reference citext,
+  cc_exp_date timestamp,
+  payment_amount numeric(18,4),
+  base_amount numeric(18,4),
+  auth_code citext,
+  auth_reference citext,
+  master_customer_id citext,
+  sub_customer_id integer,
+  cc_name citext,
+  comments citext,
+  request_id bigint,
+  receipt_no bigint,
+  addoper citext,
+  adddate timestamp DEFAULT LOCALTIMESTAMP
+);
+CREATE TABLE cus500_label (
+  job_id bigint,
+  master_customer_id citext,
+  sub_customer_id integer,
+  address_label citext,
+  formatted_address citext,
+  formatted_detail citext,
+  printed_date timestamp
+);
 
 -- The stored procedures the jobs call, as functions. Parameters are named as the callers name
 -- them (text as citext, compared without regard to case like the tables' columns); output
@@ -16288,6 +16354,962 @@ BEGIN
 END $$;
 
 -- Customers, orders, products, inventory, web and membership.
+
+-- The related customer's row of a new relationship (Customer relationships, before save): the
+-- related customer is related back to this customer with the codes crossed, under a new id,
+-- and the new row's id becomes the reciprocal id of this customer's row (saved just before).
+CREATE FUNCTION usp_AddRelationshipForRelatedCustomer(ip_master_customer_id citext, ip_sub_customer_id integer, ip_related_master_customer_id citext,
+  ip_related_sub_customer_id integer, ip_cus_relationship_id bigint, ip_relationship_type citext, ip_relationship_code citext, ip_reciprocal_code citext,
+  ip_reciprocal_id bigint, ip_begin_date timestamp, ip_end_date timestamp, ip_primary_employer_flag citext, ip_full_time_flag citext,
+  ip_job_function_code citext, ip_supervisor_name citext, ip_primary_contact_flag citext, ip_comments citext, ip_related_name citext,
+  ip_user citext, ip_unused1 citext, ip_unused2 citext)
+RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+  new_id bigint := ip_cus_relationship_id;
+BEGIN
+  IF EXISTS (SELECT 1 FROM cus_relationship WHERE cus_relationship_id = ip_cus_relationship_id) THEN RETURN; END IF;
+  IF COALESCE(new_id, -1) <= 0 THEN
+    SELECT NewId INTO new_id FROM GetNextID('CUS_RELATIONSHIP', 'CUS_RELATIONSHIP_ID', ip_user);
+  END IF;
+  INSERT INTO cus_relationship (cus_relationship_id, reciprocal_id, master_customer_id, sub_customer_id, related_master_customer_id,
+    related_sub_customer_id, related_name, relationship_type, relationship_code, reciprocal_code, begin_date, end_date, primary_employer_flag,
+    full_time_flag, job_function_code, supervisor_name, primary_contact_flag, comments, addoper)
+  VALUES (new_id, ip_reciprocal_id, ip_master_customer_id, ip_sub_customer_id, ip_related_master_customer_id, ip_related_sub_customer_id,
+    ip_related_name, ip_relationship_type, ip_relationship_code, ip_reciprocal_code, ip_begin_date, ip_end_date, ip_primary_employer_flag,
+    ip_full_time_flag, NULLIF(ip_job_function_code, ''), ip_supervisor_name, ip_primary_contact_flag, ip_comments, ip_user);
+  UPDATE cus_relationship SET reciprocal_id = new_id WHERE cus_relationship_id = ip_reciprocal_id;
+END $$;
+
+-- Duplicate merge (CUS595): the relationships between the retained and the duplicate customer go
+-- (the merge would relate the retained customer to itself), and rows naming the duplicate as
+-- related customer take the retained customer's name.
+CREATE FUNCTION usp_DeleteDuplicateRelationship(ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer,
+  ip_RetainedCusName citext, ip_Called_From citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM cus_relationship
+  WHERE (master_customer_id = ip_RetainedMastCus AND sub_customer_id = ip_RetainedSubCus AND related_master_customer_id = ip_DuplMastCus AND related_sub_customer_id = ip_DuplSubCus)
+     OR (master_customer_id = ip_DuplMastCus AND sub_customer_id = ip_DuplSubCus AND related_master_customer_id = ip_RetainedMastCus AND related_sub_customer_id = ip_RetainedSubCus);
+  UPDATE cus_relationship SET related_name = ip_RetainedCusName, modoper = ip_Called_From, moddate = LOCALTIMESTAMP
+  WHERE related_master_customer_id = ip_DuplMastCus AND related_sub_customer_id = ip_DuplSubCus;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge: a volunteer record of the duplicate goes when the retained customer has one
+-- in the same organization unit (the merge moves the others).
+CREATE FUNCTION usp_DeleteVolunteerRelationship(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext,
+  ip_DuplSubCus integer, OUT op_RowCount integer, OUT op_Operation citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM cus_volunteer v WHERE v.master_customer_id = ip_DuplMastCus AND v.sub_customer_id = ip_DuplSubCus
+    AND EXISTS (SELECT 1 FROM cus_volunteer r WHERE r.org_id = v.org_id AND r.org_unit_id = v.org_unit_id
+      AND r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus);
+  GET DIAGNOSTICS op_RowCount = ROW_COUNT;
+  op_Operation := 'DELETE'; op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge: the retained customer keeps its names; where it has none of a kind (first,
+-- middle, last name, suffix, nickname) the duplicate's is taken.
+CREATE FUNCTION usp_Merge_CustomerNameDetails(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer)
+RETURNS void LANGUAGE sql AS $$
+  UPDATE customer r SET first_name = COALESCE(NULLIF(r.first_name, ''), d.first_name), middle_name = COALESCE(NULLIF(r.middle_name, ''), d.middle_name),
+    last_name = COALESCE(NULLIF(r.last_name, ''), d.last_name), name_suffix = COALESCE(NULLIF(r.name_suffix, ''), d.name_suffix),
+    nickname = COALESCE(NULLIF(r.nickname, ''), d.nickname), modoper = $1, moddate = LOCALTIMESTAMP
+  FROM customer d WHERE r.master_customer_id = $2 AND r.sub_customer_id = $3 AND d.master_customer_id = $4 AND d.sub_customer_id = $5
+$$;
+
+-- Duplicate merge: the award nominations, reviews, recognitions and sponsorships of the
+-- duplicate pass to the retained customer.
+CREATE FUNCTION usp_MergeAwardTables(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext,
+  ip_DuplSubCus integer, OUT op_RowCount integer, OUT op_Operation citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  t text; n integer;
+BEGIN
+  op_RowCount := 0;
+  FOR t IN SELECT c.table_name FROM information_schema.columns c
+    WHERE c.table_schema = current_schema() AND c.table_name IN ('awd_nominee', 'awd_nominee_nomination', 'awd_nominee_reviewer', 'awd_program',
+      'awd_program_recognition', 'awd_program_reviewer', 'awd_program_sponsor') AND c.column_name = 'master_customer_id'
+  LOOP
+    EXECUTE format('UPDATE %I SET master_customer_id = $1, sub_customer_id = $2 WHERE master_customer_id = $3 AND sub_customer_id = $4', t)
+      USING ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus;
+    GET DIAGNOSTICS n = ROW_COUNT;
+    op_RowCount := op_RowCount + n;
+  END LOOP;
+  op_Operation := 'UPDATE'; op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge: the communications of the duplicate pass to the retained customer, except
+-- those of a type and location the retained customer has (they go); a moved one is primary only
+-- when the retained customer has no primary of its type. Their change history follows.
+CREATE FUNCTION usp_UpdateCommunicationHistory(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer)
+RETURNS void LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM cus_communication d WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus
+    AND EXISTS (SELECT 1 FROM cus_communication r WHERE r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus
+      AND r.comm_type_code = d.comm_type_code AND r.comm_location_code = d.comm_location_code);
+  UPDATE cus_communication d SET master_customer_id = ip_RetainedMastCus, sub_customer_id = ip_RetainedSubCus, modoper = ip_Called_From, moddate = LOCALTIMESTAMP,
+    primary_flag = CASE WHEN EXISTS (SELECT 1 FROM cus_communication r WHERE r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus
+      AND r.comm_type_code = d.comm_type_code AND r.primary_flag = 'Y') THEN 'N' ELSE d.primary_flag END
+  WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus;
+  UPDATE cus_comm_history SET master_customer_id = ip_RetainedMastCus, sub_customer_id = ip_RetainedSubCus
+  WHERE master_customer_id = ip_DuplMastCus AND sub_customer_id = ip_DuplSubCus;
+END $$;
+
+-- Duplicate merge: the folders of uploaded files to move from the duplicate to the retained
+-- customer, one per award the duplicate is nominated for (award nominee attachments); the merge
+-- reads them back through udf_GetCUS595_Files_Data and moves the files.
+CREATE FUNCTION usp_CUS595_Files_Transfer_sp(ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer,
+  OUT op_RowCount integer, OUT op_Operation citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM cus595_files WHERE duplicate_master_customer_id = ip_DuplMastCus AND duplicate_sub_customer_id = ip_DuplSubCus;
+  INSERT INTO cus595_files (duplicate_master_customer_id, duplicate_sub_customer_id, retained_master_customer_id, retained_sub_customer_id,
+    upload_root, award_code, dupcus_last_first_name, retcus_last_first_name)
+  SELECT DISTINCT ip_DuplMastCus, ip_DuplSubCus, ip_RetainedMastCus, ip_RetainedSubCus, 'AwardNomineeAttachments', a.award_code, d.last_first_name, r.last_first_name
+  FROM awd_nominee n JOIN awd_program a ON a.award_id = n.award_id
+  JOIN customer d ON d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus
+  JOIN customer r ON r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus
+  WHERE n.master_customer_id = ip_DuplMastCus AND n.sub_customer_id = ip_DuplSubCus;
+  GET DIAGNOSTICS op_RowCount = ROW_COUNT;
+  op_Operation := 'INSERT'; op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- The file folders recorded by the merges, for the caller to filter by duplicate and retained
+-- customer (the folder names are built by the caller).
+CREATE FUNCTION udf_GetCUS595_Files_Data()
+RETURNS TABLE (DUPLICATE_MASTER_CUSTOMER_ID citext, DUPLICATE_SUB_CUSTOMER_ID integer, RETAINED_MASTER_CUSTOMER_ID citext, RETAINED_SUB_CUSTOMER_ID integer,
+  UPLOAD_ROOT citext, AWARD_CODE citext, DUPCUS_LAST_FIRST_NAME citext, RETCUS_LAST_FIRST_NAME citext, DUPLICATE_CUSTOMER_FOLDER citext,
+  RETAIN_CUSTOMER_FOLDER citext) LANGUAGE sql STABLE AS $$
+  SELECT duplicate_master_customer_id, duplicate_sub_customer_id, retained_master_customer_id, retained_sub_customer_id, upload_root, award_code,
+    dupcus_last_first_name, retcus_last_first_name, duplicate_master_customer_id, retained_master_customer_id
+  FROM cus595_files
+$$;
+
+-- Merges a duplicate customer into the retained one, as the procedure the duplicate merge setup
+-- (CustomerDuplicateMergeTables) describes: with householding on, a household merges only with a
+-- household; for each active setup table in merge order, the duplicate's rows clashing on the
+-- table's key with the retained customer's go when the setup says DELETE, and the duplicate's
+-- rows move to the retained customer (its moved addresses after the retained ones, bill-to and
+-- ship-to only when the retained customer has none); communications, relationships, volunteer and
+-- award rows by their procedures. The two are then related as MERGED_FROM / MERGED_TO, companies
+-- the duplicate was the primary contact of take the retained customer, the duplicate is marked
+-- DUPL and merged to the retained customer, leaves its duplicate groups, and the sub-customers of
+-- a duplicate master are merged too. Any failure raises and undoes the whole merge.
+CREATE FUNCTION CUS595_UpdateDupCustomer_sp(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext,
+  ip_DuplSubCus integer, ip_RetainedCusName citext, ip_DuplCusName citext, ip_GroupId bigint, ip_TotalRecords numeric, ip_CurrentRecord numeric,
+  ip_TrsJobID bigint, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  m record; k text; id1 bigint; id2 bigint; done text[] := '{}'; tbl text; mast text; sub text;
+  ship_to boolean; bill_to boolean; next_seq integer;
+BEGIN
+  IF EXISTS (SELECT 1 FROM app_parameter WHERE parameter_name = 'USE_HOUSEHOLDING' AND parameter_value = 'Y')
+    AND COALESCE((SELECT (d.customer_class_code = 'HOUSEHOLD') = (r.customer_class_code = 'HOUSEHOLD') FROM customer d, customer r
+      WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus
+        AND r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus), false) = false THEN
+    RAISE EXCEPTION 'CUS595_UpdateDupCustomer_SP : Householding is enabled. You cannot merge a household with a regular customer.';
+  END IF;
+  PERFORM usp_CUS595_Files_Transfer_sp(ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+  FOR m IN SELECT lower(c.table_name) AS table_name, lower(trim(c.mast_cust_column)) AS mast, lower(trim(c.sub_cust_column)) AS sub,
+      upper(trim(c.merge_fail_action_code)) AS action
+    FROM cus_dup_merge_table t JOIN cus_dup_merge_column c ON c.table_name = t.table_name
+    WHERE t.active_flag = 'Y' AND c.table_name NOT IN ('CUS_DUP_CUST_GROUP', 'CUS_DUP_CUST_GROUP_DETAIL') AND to_regclass(lower(t.table_name)) IS NOT NULL
+    ORDER BY t.merge_order, c.table_name, c.merge_fail_action_code
+  LOOP
+    tbl := m.table_name; mast := m.mast; sub := m.sub;
+    IF tbl IN ('cus_communication', 'cus_comm_history') THEN
+      IF NOT 'comm' = ANY (done) THEN
+        PERFORM usp_UpdateCommunicationHistory(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+        done := array_append(done, 'comm');
+      END IF;
+      CONTINUE;
+    ELSIF tbl LIKE 'awd\_%' THEN
+      IF NOT 'award' = ANY (done) THEN
+        PERFORM usp_MergeAwardTables(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+        done := array_append(done, 'award');
+      END IF;
+      CONTINUE;
+    ELSIF tbl = 'cus_relationship' AND NOT 'rel' = ANY (done) THEN
+      PERFORM usp_DeleteDuplicateRelationship(ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus, ip_RetainedCusName, ip_Called_From);
+      done := array_append(done, 'rel');
+    ELSIF tbl = 'cus_volunteer' AND mast = 'master_customer_id' THEN
+      PERFORM usp_DeleteVolunteerRelationship(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+    END IF;
+    IF m.action = 'DELETE' THEN
+      SELECT string_agg(format('r.%I = t.%I', a.attname, a.attname), ' AND ') INTO k
+      FROM pg_index i JOIN pg_attribute a ON a.attrelid = i.indrelid AND a.attnum = ANY (i.indkey)
+      WHERE i.indrelid = tbl::regclass AND i.indisprimary AND a.attname NOT IN (mast, sub);
+      EXECUTE format('DELETE FROM %I t WHERE t.%I = $1 AND t.%I = $2 AND EXISTS (SELECT 1 FROM %I r WHERE %s r.%I = $3 AND r.%I = $4)',
+        tbl, mast, sub, tbl, COALESCE(k || ' AND', ''), mast, sub) USING ip_DuplMastCus, ip_DuplSubCus, ip_RetainedMastCus, ip_RetainedSubCus;
+    END IF;
+    IF tbl = 'cus_address_detail' AND mast = 'master_customer_id' THEN
+      SELECT bool_or(ship_to_flag = 'Y'), bool_or(bill_to_flag = 'Y'), COALESCE(max(priority_seq) + 1, 0) INTO ship_to, bill_to, next_seq
+      FROM cus_address_detail WHERE master_customer_id = ip_RetainedMastCus AND sub_customer_id = ip_RetainedSubCus;
+      UPDATE cus_address_detail d SET master_customer_id = ip_RetainedMastCus, sub_customer_id = ip_RetainedSubCus, priority_seq = d.priority_seq + next_seq,
+        ship_to_flag = CASE WHEN ship_to THEN 'N' ELSE d.ship_to_flag END, bill_to_flag = CASE WHEN bill_to THEN 'N' ELSE d.bill_to_flag END,
+        label_name = (SELECT label_name FROM customer WHERE master_customer_id = ip_RetainedMastCus AND sub_customer_id = ip_RetainedSubCus),
+        modoper = ip_Called_From, moddate = LOCALTIMESTAMP
+      WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus
+        AND NOT EXISTS (SELECT 1 FROM cus_address_detail r WHERE r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = ip_RetainedSubCus
+          AND r.cus_address_id = d.cus_address_id AND r.address_type_code = d.address_type_code);
+    ELSIF tbl = 'customer' THEN
+      -- Links of other customers to the duplicate (a company's primary contact, a family contact).
+      EXECUTE format('UPDATE customer SET %I = $1, %I = $2 WHERE %I = $3 AND %I = $4 AND NOT (master_customer_id = $3 AND sub_customer_id = $4)',
+        mast, sub, mast, sub) USING ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus;
+    ELSE
+      EXECUTE format('UPDATE %I SET %I = $1, %I = $2%s WHERE %I = $3 AND %I = $4', tbl, mast, sub,
+        CASE WHEN EXISTS (SELECT 1 FROM information_schema.columns WHERE table_schema = current_schema() AND table_name = tbl AND column_name = 'modoper')
+          THEN ', modoper = $5, moddate = LOCALTIMESTAMP' ELSE '' END, mast, sub)
+        USING ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus, ip_Called_From;
+    END IF;
+  END LOOP;
+  SELECT NewId INTO id1 FROM GetNextID('CUS_RELATIONSHIP', 'CUS_RELATIONSHIP_ID', ip_Called_From);
+  SELECT NewId INTO id2 FROM GetNextID('CUS_RELATIONSHIP', 'CUS_RELATIONSHIP_ID', ip_Called_From);
+  INSERT INTO cus_relationship (cus_relationship_id, reciprocal_id, master_customer_id, sub_customer_id, related_master_customer_id, related_sub_customer_id,
+    related_name, relationship_type, relationship_code, reciprocal_code, primary_employer_flag, begin_date, addoper)
+  VALUES (id2, id1, ip_DuplMastCus, ip_DuplSubCus, ip_RetainedMastCus, ip_RetainedSubCus, ip_RetainedCusName, 'DUPLICATE', 'MERGED_FROM', 'MERGED_TO', 'N', CURRENT_DATE, ip_Called_From),
+    (id1, id2, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus, ip_DuplCusName, 'DUPLICATE', 'MERGED_TO', 'MERGED_FROM', 'N', CURRENT_DATE, ip_Called_From);
+  DELETE FROM cus_relationship WHERE master_customer_id = ip_RetainedMastCus AND sub_customer_id = ip_RetainedSubCus AND reciprocal_id > 0
+    AND reciprocal_id NOT IN (SELECT cus_relationship_id FROM cus_relationship);
+  UPDATE customer SET primary_contact_mast_cust_id = ip_RetainedMastCus, primary_contact_sub_cust_id = ip_RetainedSubCus
+  WHERE primary_contact_mast_cust_id = ip_DuplMastCus AND primary_contact_sub_cust_id = ip_DuplSubCus AND record_type = 'C';
+  UPDATE customer SET customer_status_code = 'DUPL', can_place_order_flag = 'N', merged_to_mast_cust = ip_RetainedMastCus, merged_to_sub_cust = ip_RetainedSubCus,
+    customer_status_date = LOCALTIMESTAMP, modoper = ip_Called_From, moddate = LOCALTIMESTAMP
+  WHERE master_customer_id = ip_DuplMastCus AND sub_customer_id = ip_DuplSubCus;
+  PERFORM usp_Merge_CustomerNameDetails(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus);
+  IF ip_Called_From = 'CUS595' AND ip_GroupId > 0 THEN
+    IF ip_CurrentRecord = ip_TotalRecords THEN
+      DELETE FROM cus_dup_cust_group_detail WHERE dup_cust_group_id = ip_GroupId;
+      DELETE FROM cus_dup_cust_group WHERE dup_cust_group_id = ip_GroupId;
+    END IF;
+  ELSE
+    UPDATE cus_dup_cust_group g SET customer_count = g.customer_count - 1 FROM cus_dup_cust_group_detail d
+    WHERE d.dup_cust_group_id = g.dup_cust_group_id AND d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id = ip_DuplSubCus;
+    DELETE FROM cus_dup_cust_group_detail WHERE master_customer_id = ip_DuplMastCus AND sub_customer_id = ip_DuplSubCus;
+  END IF;
+  IF ip_DuplSubCus = 0 AND ip_RetainedSubCus = 0 AND EXISTS (SELECT 1 FROM customer WHERE master_customer_id = ip_DuplMastCus AND sub_customer_id > 0) THEN
+    SELECT * INTO op_ErrorNo, op_ErrorMessage FROM usp_MergeSubCustomer(ip_Called_From, ip_RetainedMastCus, ip_RetainedSubCus, ip_DuplMastCus, ip_DuplSubCus,
+      ip_GroupId, ip_TotalRecords, ip_CurrentRecord, ip_TrsJobID);
+  END IF;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge of two master customers: each sub-customer of the duplicate master is merged
+-- into the retained master's sub-customer of the same number, when it has one.
+CREATE FUNCTION usp_MergeSubCustomer(ip_Called_From citext, ip_RetainedMastCus citext, ip_RetainedSubCus integer, ip_DuplMastCus citext, ip_DuplSubCus integer,
+  ip_GroupId bigint, ip_TotalRecords numeric, ip_CurrentRecord numeric, ip_TrsJobID bigint, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  s record;
+BEGIN
+  FOR s IN SELECT d.sub_customer_id, d.last_first_name AS dupl_name, r.last_first_name AS retained_name FROM customer d
+    JOIN customer r ON r.master_customer_id = ip_RetainedMastCus AND r.sub_customer_id = d.sub_customer_id
+    WHERE d.master_customer_id = ip_DuplMastCus AND d.sub_customer_id > 0 AND COALESCE(d.customer_status_code, '') <> 'DUPL'
+  LOOP
+    PERFORM CUS595_UpdateDupCustomer_sp(ip_Called_From, ip_RetainedMastCus, s.sub_customer_id, ip_DuplMastCus, s.sub_customer_id, s.retained_name, s.dupl_name,
+      0, 0, 0, ip_TrsJobID);
+  END LOOP;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- The open orders an address of a customer is on (OrdersPerAddressID): the active lines whose
+-- order bills or ships to the customer, or whose line ships to the customer, with the addresses
+-- of the order and of the line (0 where none) and the line's ship-to name.
+CREATE FUNCTION udf_GetOpenOrders(ip_cus_address_id bigint, ip_master_customer_id citext, ip_sub_customer_id integer, ip_org_id citext, ip_org_unit_id citext)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, LINE_STATUS_CODE citext, DESCRIPTION citext,
+  BILL_ADDRESS_ID bigint, BILL_MASTER_CUSTOMER_ID citext, BILL_SUB_CUSTOMER_ID integer, SHIP_ADDRESS_ID bigint, SHIP_MASTER_CUSTOMER_ID citext,
+  SHIP_SUB_CUSTOMER_ID integer, LINE_LEVEL_SHIP_ADDRESS_ID bigint, LINE_SHIP_MASTER_CUSTOMER_ID citext, LINE_SHIP_SUB_CUSTOMER_ID integer,
+  LAST_FIRST_NAME citext) LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.line_status_code, COALESCE(d.description, ''),
+    COALESCE(m.bill_address_id, 0), COALESCE(m.bill_master_customer_id, ''), COALESCE(m.bill_sub_customer_id, 0), COALESCE(m.ship_address_id, 0),
+    COALESCE(m.ship_master_customer_id, ''), COALESCE(m.ship_sub_customer_id, 0), COALESCE(d.ship_address_id, 0),
+    COALESCE(d.ship_master_customer_id, m.ship_master_customer_id, ''), COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id, 0), c.last_first_name
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  LEFT JOIN customer c ON c.master_customer_id = COALESCE(d.ship_master_customer_id, m.ship_master_customer_id)
+    AND c.sub_customer_id = COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id)
+  WHERE d.line_status_code = 'A' AND m.org_id = $4 AND m.org_unit_id = $5
+    AND ((m.bill_master_customer_id = $2 AND m.bill_sub_customer_id = $3 AND m.bill_address_id = $1)
+      OR (m.ship_master_customer_id = $2 AND m.ship_sub_customer_id = $3 AND m.ship_address_id = $1)
+      OR (d.ship_master_customer_id = $2 AND d.ship_sub_customer_id = $3 AND d.ship_address_id = $1))
+  ORDER BY d.order_no, d.order_line_no
+$$;
+
+-- A customer's new primary address in the customer tables that name its old one: its committee
+-- memberships and its opt-ins.
+CREATE FUNCTION usp_PropagateAddressToCustomerTables(ip_Master_Customer_Id citext, ip_Sub_Customer_Id integer, ip_OldAddressID bigint, ip_NewAddressID bigint,
+  ip_OldAddressTypeCode citext, ip_NewAddressTypeCode citext, OUT op_ErrorMessage citext, OUT op_ErrorNo integer)
+LANGUAGE plpgsql AS $$
+BEGIN
+  UPDATE com_committee_member SET member_address_id = ip_NewAddressID, member_address_type_code = ip_NewAddressTypeCode, moddate = LOCALTIMESTAMP
+  WHERE member_mast_cust = ip_Master_Customer_Id AND member_sub_cust = ip_Sub_Customer_Id AND member_address_id = ip_OldAddressID;
+  UPDATE cus_opt_in SET preferred_address_id = ip_NewAddressID, preferred_address_type_code = ip_NewAddressTypeCode, moddate = LOCALTIMESTAMP
+  WHERE master_customer_id = ip_Master_Customer_Id AND sub_customer_id = ip_Sub_Customer_Id AND preferred_address_id = ip_OldAddressID;
+  op_ErrorMessage := ''; op_ErrorNo := 0;
+END $$;
+
+-- The customer's new address on the open order lines given (<ORDERDATA ORDER_NO="…"
+-- ORDER_LINE_NO="…" />): the order's bill-to and ship-to address where they were the customer's
+-- old address, and the line's ship-to address where it was.
+CREATE FUNCTION usp_UpdateAddressOnOpenOrders(ip_xml citext, ip_OldAddressID bigint, ip_NewAddressID bigint, ip_OldAddressTypeCode citext, ip_NewAddressTypeCode citext,
+  ip_master_customer_id citext, ip_sub_customer_id integer, ip_user_id citext, ip_org_id citext, ip_org_unit_id citext,
+  OUT op_ErrorMessage citext, OUT op_ErrorNo integer)
+LANGUAGE plpgsql AS $$
+BEGIN
+  CREATE TEMP TABLE IF NOT EXISTS address_order_lines (order_no citext, order_line_no integer) ON COMMIT DROP;
+  DELETE FROM address_order_lines;
+  INSERT INTO address_order_lines SELECT x.order_no, x.order_line_no
+  FROM XMLTABLE('/r/ORDERDATA' PASSING xmlparse(content '<r>' || ip_xml || '</r>') COLUMNS order_no citext PATH '@ORDER_NO', order_line_no integer PATH '@ORDER_LINE_NO') x;
+  UPDATE order_master m SET bill_address_id = ip_NewAddressID, bill_address_type_code = ip_NewAddressTypeCode, modoper = ip_user_id, moddate = LOCALTIMESTAMP
+  WHERE m.order_no IN (SELECT order_no FROM address_order_lines) AND m.bill_master_customer_id = ip_master_customer_id
+    AND m.bill_sub_customer_id = ip_sub_customer_id AND m.bill_address_id = ip_OldAddressID;
+  UPDATE order_master m SET ship_address_id = ip_NewAddressID, ship_address_type_code = ip_NewAddressTypeCode, modoper = ip_user_id, moddate = LOCALTIMESTAMP
+  WHERE m.order_no IN (SELECT order_no FROM address_order_lines) AND m.ship_master_customer_id = ip_master_customer_id
+    AND m.ship_sub_customer_id = ip_sub_customer_id AND m.ship_address_id = ip_OldAddressID;
+  UPDATE order_detail d SET ship_address_id = ip_NewAddressID, ship_address_type_code = ip_NewAddressTypeCode, modoper = ip_user_id, moddate = LOCALTIMESTAMP
+  FROM address_order_lines l WHERE l.order_no = d.order_no AND l.order_line_no = d.order_line_no AND d.ship_master_customer_id = ip_master_customer_id
+    AND d.ship_sub_customer_id = ip_sub_customer_id AND d.ship_address_id = ip_OldAddressID;
+  op_ErrorMessage := ''; op_ErrorNo := 0;
+END $$;
+
+-- After the address moved to the lines shipped to it (the lines given, as for
+-- usp_UpdateAddressOnOpenOrders): the order's own ship-to address follows its lines' when all
+-- its active lines ship to one address of the order's ship-to customer.
+CREATE FUNCTION usp_UpdateAfterAddressPropagation(ip_XML citext, ip_user citext, OUT op_ErrorMessage citext, OUT op_ErrorNo integer)
+LANGUAGE plpgsql AS $$
+BEGIN
+  UPDATE order_master m SET ship_address_id = l.ship_address_id, ship_address_type_code = l.ship_address_type_code, modoper = ip_user, moddate = LOCALTIMESTAMP
+  FROM (SELECT d.order_no, min(d.ship_address_id) AS ship_address_id, min(d.ship_address_type_code) AS ship_address_type_code FROM order_detail d
+    WHERE d.line_status_code = 'A' AND d.order_no IN (SELECT x.order_no FROM XMLTABLE('/r/ORDERDATA' PASSING xmlparse(content '<r>' || ip_XML || '</r>')
+      COLUMNS order_no citext PATH '@ORDER_NO') x)
+    GROUP BY d.order_no, d.ship_master_customer_id, d.ship_sub_customer_id HAVING count(DISTINCT d.ship_address_id) = 1) l
+  WHERE l.order_no = m.order_no AND m.ship_address_id IS DISTINCT FROM l.ship_address_id
+    AND NOT EXISTS (SELECT 1 FROM order_detail o WHERE o.order_no = m.order_no AND o.line_status_code = 'A'
+      AND (o.ship_master_customer_id IS DISTINCT FROM m.ship_master_customer_id OR o.ship_sub_customer_id IS DISTINCT FROM m.ship_sub_customer_id));
+  op_ErrorMessage := ''; op_ErrorNo := 0;
+END $$;
+
+-- Back orders when an inventory decrease leaves a warehouse bin with less on the shelf than is
+-- committed (InventoryProduct): active lines of the product from the bin, last ordered first,
+-- are put on back order (status B, not fulfilled) until the committed quantity fits on the
+-- shelf; the bin's committed and backordered quantities follow.
+CREATE FUNCTION usp_CreateBackorders(ip_product_id bigint, ip_warehouse_id citext, ip_bin_location citext, ip_committed_wps_qty bigint,
+  ip_committed_nops_qty bigint, ip_user citext)
+RETURNS void LANGUAGE plpgsql AS $$
+DECLARE
+  excess bigint; l record; wps bigint := 0; nops bigint := 0;
+BEGIN
+  SELECT ip_committed_wps_qty + ip_committed_nops_qty - COALESCE(on_shelf_qty, 0) INTO excess FROM inv_product_detail
+  WHERE product_id = ip_product_id AND warehouse_id = ip_warehouse_id AND bin_location = ip_bin_location;
+  FOR l IN SELECT d.order_no, d.order_line_no, d.order_qty, d.fulfill_status_code FROM order_detail d
+    WHERE d.product_id = ip_product_id AND d.warehouse_id = ip_warehouse_id AND d.bin_location = ip_bin_location
+      AND d.line_status_code = 'A' AND d.fulfill_status_code IN ('L', 'N')
+    ORDER BY d.order_date DESC, d.order_no DESC, d.order_line_no DESC
+  LOOP
+    EXIT WHEN COALESCE(excess, 0) <= 0;
+    UPDATE order_detail SET line_status_code = 'B', line_status_date = LOCALTIMESTAMP, fulfill_status_code = 'N', modoper = ip_user, moddate = LOCALTIMESTAMP
+    WHERE order_no = l.order_no AND order_line_no = l.order_line_no;
+    IF l.fulfill_status_code = 'L' THEN wps := wps + l.order_qty; ELSE nops := nops + l.order_qty; END IF;
+    excess := excess - l.order_qty;
+  END LOOP;
+  UPDATE inv_product_detail SET committed_wps_qty = COALESCE(committed_wps_qty, 0) - wps, committed_nops_qty = COALESCE(committed_nops_qty, 0) - nops,
+    backordered_qty = COALESCE(backordered_qty, 0) + wps + nops, backorder_date = CASE WHEN wps + nops > 0 THEN LOCALTIMESTAMP ELSE backorder_date END,
+    modoper = ip_user, moddate = LOCALTIMESTAMP
+  WHERE product_id = ip_product_id AND warehouse_id = ip_warehouse_id AND bin_location = ip_bin_location;
+END $$;
+
+-- The customer most likely to be the one described (Customers.GetPotentialMatchCustomers): the
+-- same e-mail address (100), else the same last and first name in the same city and state (80),
+-- else the same last and first name (50); no match gives 0 and no customer.
+CREATE FUNCTION usp_Get_Potential_Match_Customers(Last_Name citext, First_Name citext, Email_Address citext, State citext, City citext, Formatted_Address citext,
+  OUT Potential_Match_Probability integer, OUT Match_Reason citext, OUT Potential_Match_Customer_ID citext)
+LANGUAGE sql STABLE AS $$
+  SELECT COALESCE(m.p, 0), COALESCE(m.r, ''), COALESCE(m.id, '') FROM (SELECT 1) o LEFT JOIN (
+    SELECT 100 AS p, 'EMAIL'::citext AS r, c.master_customer_id AS id FROM cus_communication c
+    WHERE COALESCE($3, '') <> '' AND c.comm_type_code = 'EMAIL' AND c.formatted_phone_address = $3
+    UNION ALL
+    SELECT CASE WHEN c.city = $5 AND c.state = $4 THEN 80 ELSE 50 END, CASE WHEN c.city = $5 AND c.state = $4 THEN 'NAME AND ADDRESS' ELSE 'NAME' END,
+      u.master_customer_id
+    FROM customer u LEFT JOIN cus_address_detail d ON d.master_customer_id = u.master_customer_id AND d.sub_customer_id = u.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address c ON c.cus_address_id = d.cus_address_id
+    WHERE u.last_name = $1 AND u.first_name = $2 AND COALESCE(u.customer_status_code, '') <> 'DUPL'
+    ORDER BY 1 DESC, 3 LIMIT 1) m ON true
+$$;
+
+-- A customer's latest interactions (Customer.GetLatestInteractions, usp_GetCusLatest + kind):
+-- activities (private ones only with the access point VIEWPVTCONT or to their author),
+-- unresolved activities, activities of its employees, order lines, order lines with an open
+-- balance, receipts; newest first.
+CREATE FUNCTION usp_GetCusLatestActivities(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer,
+  view_private_contact_access_point citext, staff_user_id citext)
+RETURNS SETOF cus_activity LANGUAGE sql STABLE AS $$
+  SELECT a.* FROM cus_activity a WHERE a.org_id = $1 AND a.org_unit_id = $2 AND a.master_customer_id = $3 AND a.sub_customer_id = $4
+    AND (COALESCE(a.private_contact_flag, 'N') <> 'Y' OR $5 = 'Y' OR a.staff_user_id = $6 OR a.addoper = $6)
+  ORDER BY a.activity_date DESC, a.cus_activity_id DESC LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestUnResolvedActivities(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS SETOF cus_activity LANGUAGE sql STABLE AS $$
+  SELECT a.* FROM cus_activity a WHERE a.org_id = $1 AND a.org_unit_id = $2 AND a.master_customer_id = $3 AND a.sub_customer_id = $4
+    AND COALESCE(a.resolved_flag, 'N') <> 'Y'
+  ORDER BY a.activity_date DESC, a.cus_activity_id DESC LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestEmpActivities(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer, Unresolved citext)
+RETURNS SETOF cus_activity LANGUAGE sql STABLE AS $$
+  SELECT a.* FROM cus_activity a WHERE a.org_id = $1 AND a.org_unit_id = $2 AND a.employer_mast_cust = $3 AND a.employer_sub_cust = $4
+    AND ($5 <> 'Y' OR COALESCE(a.resolved_flag, 'N') <> 'Y')
+  ORDER BY a.activity_date DESC, a.cus_activity_id DESC LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestOrders(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, PRODUCT_CODE citext, DESCRIPTION citext,
+  LINE_STATUS_CODE citext, BEGIN_DATE timestamp, END_DATE timestamp, TOTAL_AMOUNT numeric, BALANCE numeric) LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.product_code, d.description, d.line_status_code, d.cycle_begin_date, d.cycle_end_date,
+    d.actual_total_amount, COALESCE((SELECT sum(t.actual_amount) FROM far_txn t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no), 0)
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND ((m.bill_master_customer_id = $3 AND m.bill_sub_customer_id = $4)
+    OR (d.ship_master_customer_id = $3 AND d.ship_sub_customer_id = $4))
+  ORDER BY m.order_date DESC, d.order_no DESC, d.order_line_no LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestOrdersWithOpenBalance(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, PRODUCT_CODE citext, DESCRIPTION citext,
+  LINE_STATUS_CODE citext, BEGIN_DATE timestamp, END_DATE timestamp, TOTAL_AMOUNT numeric, BALANCE numeric) LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.product_code, d.description, d.line_status_code, d.cycle_begin_date, d.cycle_end_date,
+    d.actual_total_amount, b.balance
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  JOIN (SELECT t.order_no, t.order_line_no, sum(t.actual_amount) AS balance FROM far_txn t GROUP BY t.order_no, t.order_line_no) b
+    ON b.order_no = d.order_no AND b.order_line_no = d.order_line_no AND b.balance <> 0
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND m.bill_master_customer_id = $3 AND m.bill_sub_customer_id = $4
+  ORDER BY m.order_date DESC, d.order_no DESC, d.order_line_no LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusLatestReceipts(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS SETOF far_receipt LANGUAGE sql STABLE AS $$
+  SELECT r.* FROM far_receipt r WHERE r.org_id = $1 AND r.org_unit_id = $2 AND r.master_customer_id = $3 AND r.sub_customer_id = $4
+  ORDER BY r.receipt_date DESC, r.receipt_no DESC LIMIT 10
+$$;
+
+-- A household's latest interactions (CustomerHousehold.GetLatestInteractions): those of its
+-- active members, as usp_GetCusLatest gives them for one customer; gifts are the members'
+-- fundraising order lines.
+CREATE FUNCTION usp_GetCusHouseholdLatestActivities(org_id citext, org_unit_id citext, cus_household_id citext, view_private_contact_access_point citext, staff_user_id citext)
+RETURNS SETOF cus_activity LANGUAGE sql STABLE AS $$
+  SELECT a.* FROM cus_activity a JOIN cus_hh_member h ON h.master_customer_id = a.master_customer_id AND h.sub_customer_id = a.sub_customer_id
+  WHERE a.org_id = $1 AND a.org_unit_id = $2 AND h.cus_household_id = $3 AND COALESCE(h.active_flag, 'Y') = 'Y'
+    AND (COALESCE(a.private_contact_flag, 'N') <> 'Y' OR $4 = 'Y' OR a.staff_user_id = $5 OR a.addoper = $5)
+  ORDER BY a.activity_date DESC, a.cus_activity_id DESC LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusHouseholdLatestOrders(org_id citext, org_unit_id citext, cus_household_id citext)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, PRODUCT_CODE citext, DESCRIPTION citext,
+  LINE_STATUS_CODE citext, BEGIN_DATE timestamp, END_DATE timestamp, TOTAL_AMOUNT numeric, MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer)
+LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.product_code, d.description, d.line_status_code, d.cycle_begin_date, d.cycle_end_date,
+    d.actual_total_amount, h.master_customer_id, h.sub_customer_id
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  JOIN cus_hh_member h ON h.master_customer_id = m.bill_master_customer_id AND h.sub_customer_id = m.bill_sub_customer_id
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND h.cus_household_id = $3 AND COALESCE(h.active_flag, 'Y') = 'Y' AND d.subsystem <> 'FND'
+  ORDER BY m.order_date DESC, d.order_no DESC, d.order_line_no LIMIT 10
+$$;
+CREATE FUNCTION usp_GetCusHouseholdLatestGifts(org_id citext, org_unit_id citext, cus_household_id citext)
+RETURNS TABLE (ORDER_NO citext, ORDER_LINE_NO integer, ORDER_DATE timestamp, SUBSYSTEM citext, PRODUCT_CODE citext, DESCRIPTION citext,
+  LINE_STATUS_CODE citext, BEGIN_DATE timestamp, END_DATE timestamp, TOTAL_AMOUNT numeric, MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer)
+LANGUAGE sql STABLE AS $$
+  SELECT d.order_no, d.order_line_no, m.order_date, d.subsystem, d.product_code, d.description, d.line_status_code, d.cycle_begin_date, d.cycle_end_date,
+    d.actual_total_amount, h.master_customer_id, h.sub_customer_id
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  JOIN cus_hh_member h ON h.master_customer_id = m.bill_master_customer_id AND h.sub_customer_id = m.bill_sub_customer_id
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND h.cus_household_id = $3 AND COALESCE(h.active_flag, 'Y') = 'Y' AND d.subsystem = 'FND'
+  ORDER BY m.order_date DESC, d.order_no DESC, d.order_line_no LIMIT 10
+$$;
+
+-- What a customer is involved in (Customer.GetInvolvementInfo): its active order lines by
+-- subsystem (memberships, subscriptions, meetings, …) and its committee memberships, with
+-- their dates.
+CREATE FUNCTION usp_GetCusInvolvementInfo(org_id citext, org_unit_id citext, master_customer_id citext, sub_customer_id integer)
+RETURNS TABLE (INVOLVEMENT_TYPE citext, DESCRIPTION citext, BEGIN_DATE timestamp, END_DATE timestamp) LANGUAGE sql STABLE AS $$
+  SELECT d.subsystem, COALESCE(d.description, d.product_code), d.cycle_begin_date, d.cycle_end_date
+  FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  WHERE m.org_id = $1 AND m.org_unit_id = $2 AND d.ship_master_customer_id = $3 AND d.ship_sub_customer_id = $4 AND d.line_status_code = 'A'
+  UNION ALL
+  SELECT 'COMMITTEE', c.label_name, m.begin_date, m.end_date FROM com_committee_member m
+  JOIN customer c ON c.master_customer_id = m.committee_mast_cust AND c.sub_customer_id = m.committee_sub_cust
+  WHERE m.member_mast_cust = $3 AND m.member_sub_cust = $4
+  ORDER BY 1, 3 DESC
+$$;
+
+-- The online group of a customer (Customer.AffiliateManagementValue), by kind: CONTROLLER, the
+-- names of the customers whose segment it controls; MEMBER, the names of the companies it is an
+-- employee segment member of; SEGMENT, the names of those controlling the company's segment.
+CREATE FUNCTION udf_GetCusSegmentData(ip_master_customer_id citext, ip_sub_customer_id integer, ip_data_type citext)
+RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT string_agg(c.label_name, ', ' ORDER BY c.label_name)::citext FROM customer c
+  WHERE ($3 = 'CONTROLLER' AND EXISTS (SELECT 1 FROM cus_segment_control s WHERE s.master_customer_id = $1 AND s.sub_customer_id = $2
+      AND s.segment_qualifier1 = c.master_customer_id AND s.segment_qualifier2 = c.sub_customer_id::text))
+    OR ($3 = 'MEMBER' AND EXISTS (SELECT 1 FROM cus_segment_member s WHERE s.master_customer_id = $1 AND s.sub_customer_id = $2
+      AND s.segment_qualifier1 = c.master_customer_id AND s.segment_qualifier2 = c.sub_customer_id::text))
+    OR ($3 = 'SEGMENT' AND EXISTS (SELECT 1 FROM cus_segment_control s WHERE s.segment_qualifier1 = $1 AND s.segment_qualifier2 = $2::text
+      AND s.master_customer_id = c.master_customer_id AND s.sub_customer_id = c.sub_customer_id))
+$$;
+
+-- When the business intelligence data a customer's figures come from was last refreshed (the
+-- run control's last refresh), NULL when never.
+CREATE FUNCTION udf_GetLastRefreshDate(ip_master_customer_id citext, ip_sub_customer_id integer)
+RETURNS timestamp LANGUAGE sql STABLE AS $$
+  SELECT max(last_refresh) FROM bis_run_control
+$$;
+
+-- Fundraising event registrations for a registrant's family members (Customer
+-- CreateRegistrationForFamilyMember): each customer of the comma-separated list (master id,
+-- or master-sub) is registered for the parent registrant's event, in its team, under it.
+CREATE FUNCTION usp_CreateFamilyMemberRegistration(pv_WalkerRegistrants citext, pv_ParentWalkerRegistrant_ID bigint, pv_Addoper citext, pv_Adddate timestamp,
+  OUT po_err_num integer, OUT po_err_txt citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  w text; id text[]; new_id bigint;
+BEGIN
+  FOREACH w IN ARRAY string_to_array(pv_WalkerRegistrants, ',') LOOP
+    CONTINUE WHEN trim(w) = '';
+    id := regexp_match(trim(w), '^(.*?)(?:-(\d+))?$');
+    SELECT NewId INTO new_id FROM GetNextID('FND_EVENT_REGISTRANT', 'FND_EVENT_REGISTRANT_ID', pv_Addoper);
+    INSERT INTO fnd_event_registrant (fnd_event_registrant_id, fnd_event_detail_id, master_customer_id, sub_customer_id, fnd_event_team_id,
+      team_captain_registrant_id, registration_date, org_id, org_unit_id, registrant_status_code, addoper, adddate)
+    SELECT new_id, p.fnd_event_detail_id, id[1], COALESCE(id[2]::integer, 0), p.fnd_event_team_id, p.fnd_event_registrant_id, pv_Adddate,
+      p.org_id, p.org_unit_id, p.registrant_status_code, pv_Addoper, pv_Adddate
+    FROM fnd_event_registrant p WHERE p.fnd_event_registrant_id = pv_ParentWalkerRegistrant_ID;
+  END LOOP;
+  po_err_num := 0; po_err_txt := '';
+END $$;
+
+-- The opt-in options a customer is not opted in to (UnSubscribedOptionsList), of one option
+-- type when given.
+CREATE FUNCTION usp_GetCustomerUnsubscribedOptions(ip_MasterCustomerId citext, ip_SubCustomerId integer, ip_OptionType citext DEFAULT NULL)
+RETURNS TABLE (MasterCustomerId citext, SubCustomerId integer, AllowEmailFlag citext, AllowFaxFlag citext, AllowMailFlag citext,
+  DefaultCommunicationMethodCode citext, OptionDescription citext, OptionShortName citext, OptionShortSubname citext, OptionTypeCode citext,
+  ProductId bigint, PromotionFlag citext) LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  RETURN QUERY SELECT ip_MasterCustomerId, ip_SubCustomerId, o.allow_email_flag, o.allow_fax_flag, o.allow_mail_flag, o.default_communication_method_code,
+    o.option_descr, o.option_short_name, o.option_short_subname, o.option_type_code, o.product_id::bigint, o.promotional_flag
+  FROM mkt_opt_in_options_vw o
+  WHERE (ip_OptionType IS NULL OR o.option_type_code = ip_OptionType)
+    AND NOT EXISTS (SELECT 1 FROM cus_opt_in i WHERE i.master_customer_id = ip_MasterCustomerId AND i.sub_customer_id = ip_SubCustomerId
+      AND i.option_type_code = o.option_type_code AND i.option_short_name = o.option_short_name
+      AND COALESCE(i.option_short_subname, '') = COALESCE(o.option_short_subname, '') AND i.opted_in_flag = 'Y')
+  ORDER BY o.option_type_code, o.option_short_name, o.option_short_subname;
+END $$;
+
+-- The ways each opt-in option can reach a customer (CustomerOptIn's delivery methods): by
+-- e-mail or fax to each of its e-mail addresses and fax numbers, by mail to each of its
+-- addresses, as the option allows; the code is the communication type and location (address
+-- type), the text the address itself.
+CREATE FUNCTION udf_GetDeliveryMethodForCustomerOptIn(ip_master_customer_id citext, ip_sub_customer_id integer)
+RETURNS TABLE (CATEGORY_CODE citext, OPTION_CODE citext, DEFAULT_COMMUNICATION_METHOD_CODE citext, DELIVERY_METHOD_COMMUNICATION_TYPE_CODE citext,
+  DELIVERY_METHOD_ADDRESS_TYPE_CODE citext, DELIVERY_METHOD_FULL_FORMATTED_ADDRESS citext, DELIVERY_METHOD_ADDRESS_ID bigint) LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  RETURN QUERY SELECT o.option_short_name, o.option_short_subname, o.default_communication_method_code, c.comm_type_code, c.comm_location_code,
+    c.formatted_phone_address, NULL::bigint
+  FROM mkt_opt_in_options_vw o JOIN cus_communication c ON c.master_customer_id = ip_master_customer_id AND c.sub_customer_id = ip_sub_customer_id
+    AND ((c.comm_type_code = 'EMAIL' AND o.allow_email_flag = 'Y') OR (c.comm_type_code = 'FAX' AND o.allow_fax_flag = 'Y'))
+  UNION ALL
+  SELECT o.option_short_name, o.option_short_subname, o.default_communication_method_code, 'MAIL'::citext, d.address_type_code,
+    concat_ws(', ', a.address_1, a.city, a.state, a.postal_code)::citext, d.cus_address_id
+  FROM mkt_opt_in_options_vw o JOIN cus_address_detail d ON d.master_customer_id = ip_master_customer_id AND d.sub_customer_id = ip_sub_customer_id
+    AND o.allow_mail_flag = 'Y'
+  JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+END $$;
+
+-- A sales representative of an order line copied to the order's other lines that have no such
+-- representative (OrderMaster.CopySalesRepsToOtherCommissionableOrderLines), each copy under a
+-- new id.
+CREATE FUNCTION usp_CopySalesRepsToOtherOrderLines(ip_OrderDetailSalesRepId bigint, ip_UserId citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  r order_detail_sales_rep; l record;
+BEGIN
+  SELECT * INTO r FROM order_detail_sales_rep WHERE order_detail_sales_rep_id = ip_OrderDetailSalesRepId;
+  FOR l IN SELECT d.order_line_no FROM order_detail d WHERE d.order_no = r.order_no AND d.order_line_no <> r.order_line_no
+    AND NOT EXISTS (SELECT 1 FROM order_detail_sales_rep s WHERE s.order_no = d.order_no AND s.order_line_no = d.order_line_no
+      AND s.sales_rep_mast_cust_id = r.sales_rep_mast_cust_id AND s.sales_rep_sub_cust_id = r.sales_rep_sub_cust_id)
+  LOOP
+    r.order_detail_sales_rep_id := (SELECT NewId FROM GetNextID('ORDER_DETAIL_SALES_REP', 'ORDER_DETAIL_SALES_REP_ID', ip_UserId));
+    r.order_line_no := l.order_line_no;
+    r.addoper := ip_UserId; r.adddate := LOCALTIMESTAMP; r.modoper := NULL; r.moddate := NULL; r.concurrency_id := 0;
+    INSERT INTO order_detail_sales_rep SELECT r.*;
+  END LOOP;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- The components of a product and, level by level, of its package components (OrderMaster,
+-- ProductComponent), with the package's selection type.
+CREATE FUNCTION usp_GetComponentsForProduct(Product_Id bigint)
+RETURNS TABLE (PRODUCT_ID bigint, COMPONENT_PRODUCT_ID bigint, RATE_STRUCTURE citext, RATE_CODE citext, RATE_METHOD_CODE citext, COMPONENT_QTY numeric,
+  ACTIVE_FLAG citext, ORDER_LINES_TO_BE_CREATED integer, LEVEL integer, STANDING_ORDER_STATUS_CODE citext, PACKAGE_SELECTION_TYPE_CODE citext,
+  STANDING_ORDER_SHIP_DATE timestamp) LANGUAGE sql STABLE AS $$
+  WITH RECURSIVE c AS (
+    SELECT p.*, 1 AS level FROM product_component p WHERE p.product_id = $1
+    UNION ALL
+    SELECT p.*, c.level + 1 FROM product_component p JOIN c ON p.product_id = c.component_product_id WHERE c.level < 10)
+  SELECT c.product_id, c.component_product_id, c.rate_structure, c.rate_code, c.rate_method_code, c.component_qty::numeric, c.active_flag,
+    c.order_lines_to_be_created::integer, c.level, c.standing_order_status_code, pr.package_selection_type_code, c.standing_order_ship_date
+  FROM c LEFT JOIN product pr ON pr.product_id = c.product_id ORDER BY c.level, c.product_id, c.priority_seq
+$$;
+
+-- Empties the customer list of a purchasing group (OrderPurchasingGroup.ClearMyList).
+CREATE FUNCTION usp_Clear_Purchasing_Group_List(IP_ORG_ID citext, IP_ORG_UNIT_ID citext, IP_MODOPER citext, IP_PURCHASING_GROUP citext,
+  OUT OP_ERROR_NO integer, OUT OP_ERROR_MESSAGE citext)
+LANGUAGE plpgsql AS $$
+BEGIN
+  DELETE FROM ord_purchasing_group_dtl WHERE org_id = IP_ORG_ID AND org_unit_id = IP_ORG_UNIT_ID AND purchasing_group = IP_PURCHASING_GROUP;
+  OP_ERROR_NO := 0; OP_ERROR_MESSAGE := '';
+END $$;
+
+-- Whether an advertising line is fulfilled (OrderDetail, by its product's invoice rule): Y once
+-- its media is available to invoice (on or before today), else N.
+CREATE FUNCTION udf_GetAdvFulfillStatus(ip_invoice_rule_code citext, ip_available_to_invoice_date timestamp, ip_order_date timestamp,
+  ip_linked_product_id bigint, ip_unused1 citext, ip_unused2 citext)
+RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT (CASE WHEN $2 IS NOT NULL AND $2 <= CURRENT_DATE THEN 'Y' ELSE 'N' END)::citext
+$$;
+
+-- The rate of a subscription product flagged for audit (an audit type code) that applies on a
+-- date (OrderDetail's RI audit rate): in the given rate structure, else in the default one.
+CREATE FUNCTION udf_GetRateWithRIAuditTypeFlag(ip_product_id bigint, ip_rate_structure citext, ip_default_rate_structure citext, ip_order_date timestamp)
+RETURNS TABLE (RATE_STRUCTURE citext, RATE_CODE citext) LANGUAGE sql STABLE AS $$
+  SELECT r.rate_structure, r.rate_code FROM product_rate_code r
+  WHERE r.product_id = $1 AND r.rate_structure IN ($2, $3) AND COALESCE(r.audit_type_code, '') <> '' AND COALESCE(r.active_flag, 'Y') = 'Y'
+    AND EXISTS (SELECT 1 FROM product_pricing p WHERE p.product_id = r.product_id AND p.rate_structure = r.rate_structure AND p.rate_code = r.rate_code
+      AND p.price_begin_date <= $4)
+  ORDER BY (r.rate_structure = $2) DESC, r.sort_order LIMIT 1
+$$;
+
+-- The attendance flag and grade of the meeting lines given (<ORDERDETAIL ORDER_NO="…"
+-- ORDER_LINE_NO="…" ATTENDANCE_FLAG="…" GRADE_CODE="…" />, Product.SaveMTGOrderDetail).
+CREATE FUNCTION usp_UpdateOrderDetail(ip_xml citext, ip_userId citext)
+RETURNS void LANGUAGE sql AS $$
+  UPDATE order_detail d SET attendance_flag = NULLIF(x.attendance_flag, ''), grade_code = NULLIF(x.grade_code, ''), modoper = $2, moddate = LOCALTIMESTAMP
+  FROM XMLTABLE('/r/ORDERDETAIL' PASSING xmlparse(content '<r>' || $1 || '</r>') COLUMNS order_no citext PATH '@ORDER_NO',
+    order_line_no integer PATH '@ORDER_LINE_NO', attendance_flag citext PATH '@ATTENDANCE_FLAG', grade_code citext PATH '@GRADE_CODE') x
+  WHERE d.order_no = x.order_no AND d.order_line_no = x.order_line_no
+$$;
+
+-- How often a rate structure is used by product rates and order lines (RateStructure; more
+-- than 0 means in use).
+CREATE FUNCTION CheckForRateStructure_sp(input_rate citext, INOUT "check" integer)
+LANGUAGE sql STABLE AS $$
+  SELECT ((SELECT count(*) FROM product_rate_code WHERE rate_structure = $1) + (SELECT count(*) FROM order_detail WHERE rate_structure = $1))::integer
+$$;
+
+-- Puts an order line on hold (status H) while shipping is maintained.
+CREATE FUNCTION SetLineStatusToHold_sp(OrderNo citext, Order_Line integer, ModOper citext)
+RETURNS void LANGUAGE sql AS $$
+  UPDATE order_detail SET line_status_code = 'H', line_status_date = LOCALTIMESTAMP, modoper = $3, moddate = LOCALTIMESTAMP
+  WHERE order_no = $1 AND order_line_no = $2
+$$;
+
+-- The ids of the products of an organization unit in a subsystem, class, category (and
+-- subcategory) and with a keyword, each where given, comma-separated (ProductDirectory).
+CREATE FUNCTION Product_Directory_sp(p_org_id citext, p_org_unit_id citext, pstrSubsystem citext, pstrProductClass citext, pstrCategory citext,
+  pstrSubCategory citext, pstrKeyword citext, OUT pstrProdIDs citext)
+LANGUAGE sql STABLE AS $$
+  SELECT COALESCE(string_agg(p.product_id::text, ',' ORDER BY p.product_id), '')::citext FROM product p
+  WHERE p.org_id = $1 AND p.org_unit_id = $2 AND (COALESCE($3, '') = '' OR p.subsystem = $3) AND (COALESCE($4, '') = '' OR p.product_class_code = $4)
+    AND (COALESCE($5, '') = '' OR EXISTS (SELECT 1 FROM product_category c WHERE c.product_id = p.product_id AND c.category = $5))
+    AND (COALESCE($6, '') = '' OR EXISTS (SELECT 1 FROM product_category c WHERE c.product_id = p.product_id AND c.category = $6))
+    AND (COALESCE($7, '') = '' OR EXISTS (SELECT 1 FROM product_keyword k WHERE k.product_id = p.product_id AND k.keyword = $7))
+$$;
+
+-- The first of the rate structures given (comma-separated, best first) in which the product
+-- offers the rate code with a price in the currency (the web membership renewal price lists).
+CREATE FUNCTION udf_GetAvailableRateStructureForProduct(ip_product_id bigint, ip_rate_code citext, ip_currency_code citext, ip_rate_structures citext)
+RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT s.rs::citext FROM unnest(string_to_array($4, ',')) WITH ORDINALITY s(rs, n)
+  WHERE EXISTS (SELECT 1 FROM product_pricing p WHERE p.product_id = $1 AND p.rate_structure = trim(s.rs) AND p.rate_code = $2
+    AND COALESCE(p.currency_code, $3) = $3)
+  ORDER BY s.n LIMIT 1
+$$;
+
+-- The chapter membership products linked to the postal code of a customer's primary address
+-- (WebShoppingCartItem adds them with a membership product), the product itself excepted.
+CREATE FUNCTION udf_GetZipLinkedChapters(ip_product_id bigint, ip_master_customer_id citext, ip_sub_customer_id integer, ip_language citext)
+RETURNS TABLE (CHAPTER_PRODUCT_ID bigint) LANGUAGE sql STABLE AS $$
+  SELECT DISTINCT l.product_id FROM mbr_product_postal_link l
+  JOIN cus_address_detail d ON d.master_customer_id = $2 AND d.sub_customer_id = $3 AND d.priority_seq = 0
+  JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE l.product_id <> $1 AND a.postal_code BETWEEN l.postal_code_from AND COALESCE(l.postal_code_to, l.postal_code_from)
+    AND (l.country_code IS NULL OR l.country_code = a.country_code)
+$$;
+
+-- A customer's last, first name (the purchasing group list, family contacts).
+CREATE FUNCTION GetCustomerLastFirstName(ip_master_customer_id citext, ip_sub_customer_id integer)
+RETURNS citext LANGUAGE sql STABLE AS $$
+  SELECT last_first_name FROM customer WHERE master_customer_id = $1 AND sub_customer_id = $2
+$$;
+
+-- The household's customer takes the communications of its address owner (the active member
+-- whose primary address is the household's), where it has none of a type and location; with
+-- UPDATE_CONSTITUENT Y it also takes the owner's label name.
+CREATE FUNCTION CUS_HH_Create_Communication(CUS_Household_ID citext, HH_MASTER_CUSTOMER_ID citext, HH_SUB_CUSTOMER_ID integer, UPDATE_CONSTITUENT citext, USERID citext)
+RETURNS void LANGUAGE plpgsql AS $$
+#variable_conflict use_column
+DECLARE
+  o record;
+BEGIN
+  SELECT m.master_customer_id, m.sub_customer_id INTO o FROM cus_hh_member m JOIN cus_household h ON h.cus_household_id = m.cus_household_id
+  JOIN cus_address_detail d ON d.master_customer_id = m.master_customer_id AND d.sub_customer_id = m.sub_customer_id AND d.cus_address_id = h.address_id
+  WHERE m.cus_household_id = $1 AND COALESCE(m.active_flag, 'Y') = 'Y' ORDER BY d.priority_seq LIMIT 1;
+  IF o IS NULL THEN RETURN; END IF;
+  INSERT INTO cus_communication (master_customer_id, sub_customer_id, comm_type_code, comm_location_code, primary_flag, active_flag, formatted_phone_address,
+    phone_country_code, phone_area_code, phone_number, phone_extension, country_code, search_phone_address, addoper)
+  SELECT $2, $3, c.comm_type_code, c.comm_location_code, c.primary_flag, c.active_flag, c.formatted_phone_address, c.phone_country_code, c.phone_area_code,
+    c.phone_number, c.phone_extension, c.country_code, c.search_phone_address, $5
+  FROM cus_communication c WHERE c.master_customer_id = o.master_customer_id AND c.sub_customer_id = o.sub_customer_id
+  ON CONFLICT DO NOTHING;
+  IF $4 = 'Y' THEN
+    UPDATE customer h SET label_name = c.label_name, modoper = $5, moddate = LOCALTIMESTAMP FROM customer c
+    WHERE h.master_customer_id = $2 AND h.sub_customer_id = $3 AND c.master_customer_id = o.master_customer_id AND c.sub_customer_id = o.sub_customer_id;
+  END IF;
+END $$;
+
+-- A household's new address passed to its active members (CustomerHousehold): the member
+-- address details of the old address move to the new one, the household takes it, and with
+-- Process_Orders Y the members' open orders on the old address follow.
+CREATE FUNCTION CUS_HH_Address_Refresh(CUS_Household_ID citext, Old_Address_ID bigint, New_Address_ID bigint, MODOPER citext, Process_Orders citext)
+RETURNS void LANGUAGE plpgsql AS $$
+#variable_conflict use_column
+DECLARE
+  m record;
+BEGIN
+  UPDATE cus_household SET address_id = NULLIF(New_Address_ID, 0), modoper = $4, moddate = LOCALTIMESTAMP WHERE cus_household_id = $1;
+  IF COALESCE(Old_Address_ID, 0) = 0 OR COALESCE(New_Address_ID, 0) = 0 THEN RETURN; END IF;
+  FOR m IN SELECT h.master_customer_id, h.sub_customer_id FROM cus_hh_member h WHERE h.cus_household_id = $1 AND COALESCE(h.active_flag, 'Y') = 'Y' LOOP
+    UPDATE cus_address_detail d SET cus_address_id = New_Address_ID, modoper = $4, moddate = LOCALTIMESTAMP
+    WHERE d.master_customer_id = m.master_customer_id AND d.sub_customer_id = m.sub_customer_id AND d.cus_address_id = Old_Address_ID
+      AND NOT EXISTS (SELECT 1 FROM cus_address_detail n WHERE n.master_customer_id = d.master_customer_id AND n.sub_customer_id = d.sub_customer_id
+        AND n.cus_address_id = New_Address_ID AND n.address_type_code = d.address_type_code);
+    IF Process_Orders = 'Y' THEN
+      UPDATE order_master SET bill_address_id = New_Address_ID, modoper = $4, moddate = LOCALTIMESTAMP
+      WHERE bill_master_customer_id = m.master_customer_id AND bill_sub_customer_id = m.sub_customer_id AND bill_address_id = Old_Address_ID
+        AND order_no IN (SELECT order_no FROM order_detail WHERE line_status_code = 'A');
+      UPDATE order_master SET ship_address_id = New_Address_ID, modoper = $4, moddate = LOCALTIMESTAMP
+      WHERE ship_master_customer_id = m.master_customer_id AND ship_sub_customer_id = m.sub_customer_id AND ship_address_id = Old_Address_ID
+        AND order_no IN (SELECT order_no FROM order_detail WHERE line_status_code = 'A');
+      UPDATE order_detail SET ship_address_id = New_Address_ID, modoper = $4, moddate = LOCALTIMESTAMP
+      WHERE ship_master_customer_id = m.master_customer_id AND ship_sub_customer_id = m.sub_customer_id AND ship_address_id = Old_Address_ID AND line_status_code = 'A';
+    END IF;
+  END LOOP;
+END $$;
+
+-- The address a household lives at (CustomerHousehold): the household's own address, else the
+-- primary address of the member given (master id, or master-sub).
+CREATE FUNCTION CUS_HH_Address_Search(CUS_Household_ID citext, Customer_ID citext, OUT Address_ID bigint)
+LANGUAGE sql STABLE AS $$
+  SELECT COALESCE((SELECT address_id FROM cus_household WHERE cus_household_id = $1),
+    (SELECT d.cus_address_id FROM cus_address_detail d WHERE d.master_customer_id = split_part($2, '-', 1)
+      AND d.sub_customer_id = COALESCE(NULLIF(split_part($2, '-', 2), '')::integer, 0) ORDER BY d.priority_seq LIMIT 1))
+$$;
+
+-- Nothing to prepare here (ORD660_SP's user-defined table types are SQL Server's).
+CREATE FUNCTION AddUserDefinedTypeToTempDB() RETURNS void LANGUAGE sql AS $$ SELECT $$;
+
+-- The download files of digital products put on their order lines (ECD620, OrderDetail): each
+-- active line of the organization unit's product (by code and parent product, where given, and
+-- the caller's filter) gets each of the product's files valid on the process date that it does
+-- not have, downloadable for the file's allowed time (days, or hours). Lines are only counted
+-- unless the run inserts records in PROD mode; the log message tells how many.
+CREATE FUNCTION ECD620_SP(pn_Trs_JOB_ID bigint, pv_Run_Mode citext, pv_Org_ID citext, pv_Org_Unit_ID citext, pd_Process_Date timestamp, pv_Product_Code citext,
+  pv_Parent_Product citext, pv_Additional_Filter citext, pb_Insert_Records boolean, OUT pn_Error_Code integer, OUT pv_Error_Msg citext, OUT pv_Log_Msg citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  n integer;
+BEGIN
+  EXECUTE format('CREATE TEMP TABLE ecd620_files ON COMMIT DROP AS SELECT ORDER_DETAIL.order_no, ORDER_DETAIL.order_line_no, f.file_id, f.allowed_time_to_download,
+      f.time_to_download_unit_code
+    FROM order_detail ORDER_DETAIL JOIN dcd_setup f ON f.product_id = ORDER_DETAIL.product_id AND f.valid_from <= $1 AND (f.valid_to IS NULL OR f.valid_to >= $1)
+    WHERE ORDER_DETAIL.org_id = $2 AND ORDER_DETAIL.org_unit_id = $3 AND ORDER_DETAIL.line_status_code = ''A''
+      AND (COALESCE($4, '''') = '''' OR ORDER_DETAIL.product_code = $4) AND (COALESCE($5, '''') = '''' OR ORDER_DETAIL.parent_product = $5)
+      AND NOT EXISTS (SELECT 1 FROM order_detail_ecd_info e WHERE e.order_no = ORDER_DETAIL.order_no AND e.order_line_no = ORDER_DETAIL.order_line_no AND e.file_id = f.file_id)
+      AND (%s)', COALESCE(NULLIF(pv_Additional_Filter, ''), '1=1'))
+    USING pd_Process_Date, pv_Org_ID, pv_Org_Unit_ID, pv_Product_Code, pv_Parent_Product;
+  SELECT count(*) INTO n FROM ecd620_files;
+  IF pb_Insert_Records AND pv_Run_Mode = 'PROD' THEN
+    INSERT INTO order_detail_ecd_info (order_no, order_line_no, file_id, status_date, download_count, download_until_date, status, addoper)
+    SELECT order_no, order_line_no, file_id, pd_Process_Date, 0,
+      CASE WHEN allowed_time_to_download IS NULL THEN NULL WHEN time_to_download_unit_code ILIKE 'HOUR%'
+        THEN pd_Process_Date + allowed_time_to_download * interval '1 hour' ELSE pd_Process_Date + allowed_time_to_download * interval '1 day' END,
+      'ACTIVE', 'ECD620'
+    FROM ecd620_files;
+  END IF;
+  DROP TABLE ecd620_files;
+  pn_Error_Code := 0; pv_Error_Msg := ''; pv_Log_Msg := n || ' file(s) for order lines';
+END $$;
+
+-- Transcripts of a meeting product's registrants (Product.CreateTranscripts): each active line
+-- of the product (of every session of its parent product, with UpdateForAllSessions) whose
+-- registrant attended (attendance flag Y) or, where asked, did not, gets a transcript row
+-- unless it has one.
+CREATE FUNCTION usp_Attendees_Transcripts_Upload(ip_Parent_Product citext, ip_PRODUCT_ID bigint, ip_UpdateForAllSessions boolean, ip_Transcript_For_Attendees boolean,
+  ip_Transcript_For_No_SHOW boolean, ip_Transcript_Created_Flag citext, ip_org_id citext, ip_org_unit_id citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  l record;
+BEGIN
+  FOR l IN SELECT d.order_no, d.order_line_no, d.product_id, d.ship_master_customer_id, d.ship_sub_customer_id, d.attendance_flag, d.grade_code,
+      d.cycle_begin_date, d.cycle_end_date, p.long_name, p.short_name
+    FROM order_detail d JOIN product p ON p.product_id = d.product_id
+    WHERE d.org_id = ip_org_id AND d.org_unit_id = ip_org_unit_id AND d.line_status_code = 'A'
+      AND (d.product_id = ip_PRODUCT_ID OR (ip_UpdateForAllSessions AND p.parent_product = ip_Parent_Product))
+      AND ((ip_Transcript_For_Attendees AND d.attendance_flag = 'Y') OR (ip_Transcript_For_No_SHOW AND COALESCE(d.attendance_flag, 'N') <> 'Y'))
+      AND NOT EXISTS (SELECT 1 FROM trn_cus_transcript t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no)
+  LOOP
+    INSERT INTO trn_cus_transcript (trn_cus_transcript_id, org_id, org_unit_id, master_customer_id, sub_customer_id, product_id, program_title,
+      start_date, end_date, order_no, order_line_no, attendance_flag, grade_code, trn_verify_flag, addoper)
+    VALUES ((SELECT NewId FROM GetNextID('TRN_CUS_TRANSCRIPT', 'TRN_CUS_TRANSCRIPT_ID', 'TRN')), ip_org_id, ip_org_unit_id, l.ship_master_customer_id,
+      l.ship_sub_customer_id, l.product_id, COALESCE(l.long_name, l.short_name), l.cycle_begin_date, l.cycle_end_date, l.order_no, l.order_line_no,
+      COALESCE(l.attendance_flag, 'N'), l.grade_code, ip_Transcript_Created_Flag, 'TRN');
+  END LOOP;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Duplicate merge of every duplicate group that names its retained customer (CUS595): each other
+-- member of the group is merged into the retained customer by CUS595_UpdateDupCustomer_sp, the
+-- group going with its last member; the group is marked merged.
+CREATE FUNCTION CUS595_UpdateDupCustomers_sp(ip_Called_From citext, ip_TrsJobID bigint, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  g record; d record; total integer; n integer;
+BEGIN
+  FOR g IN SELECT * FROM cus_dup_cust_group WHERE COALESCE(merge_completed_flag, 'N') <> 'Y' AND retained_mast_cust IS NOT NULL LOOP
+    SELECT count(*) INTO total FROM cus_dup_cust_group_detail WHERE dup_cust_group_id = g.dup_cust_group_id
+      AND NOT (master_customer_id = g.retained_mast_cust AND sub_customer_id = g.retained_sub_cust);
+    n := 0;
+    UPDATE cus_dup_cust_group SET merge_completed_flag = 'Y', merge_date = LOCALTIMESTAMP WHERE dup_cust_group_id = g.dup_cust_group_id;
+    FOR d IN SELECT x.master_customer_id, x.sub_customer_id, c.last_first_name, r.last_first_name AS retained_name FROM cus_dup_cust_group_detail x
+      JOIN customer c ON c.master_customer_id = x.master_customer_id AND c.sub_customer_id = x.sub_customer_id
+      JOIN customer r ON r.master_customer_id = g.retained_mast_cust AND r.sub_customer_id = g.retained_sub_cust
+      WHERE x.dup_cust_group_id = g.dup_cust_group_id AND NOT (x.master_customer_id = g.retained_mast_cust AND x.sub_customer_id = g.retained_sub_cust)
+      ORDER BY x.master_customer_id, x.sub_customer_id
+    LOOP
+      n := n + 1;
+      PERFORM CUS595_UpdateDupCustomer_sp(ip_Called_From, g.retained_mast_cust, g.retained_sub_cust, d.master_customer_id, d.sub_customer_id, d.retained_name,
+        d.last_first_name, g.dup_cust_group_id, total, n, ip_TrsJobID);
+    END LOOP;
+  END LOOP;
+  op_ErrorNo := 0; op_ErrorMessage := '';
+END $$;
+
+-- Whether the merge setup can move a table's customer columns (CUS595): Y when each column named
+-- for the table exists in it, else N with the missing ones.
+CREATE FUNCTION CUS595_Constraint_sp(ip_Table_Name citext, OUT op_Valid_Flag citext, OUT op_ErrorMessage citext)
+LANGUAGE sql STABLE AS $$
+  SELECT CASE WHEN count(*) FILTER (WHERE k.column_name IS NULL) = 0 THEN 'Y' ELSE 'N' END::citext,
+    COALESCE(string_agg(m.col, ', ') FILTER (WHERE k.column_name IS NULL), '')::citext
+  FROM (SELECT lower(mast_cust_column) AS col FROM cus_dup_merge_column WHERE table_name = $1
+        UNION SELECT lower(sub_cust_column) FROM cus_dup_merge_column WHERE table_name = $1) m
+  LEFT JOIN information_schema.columns k ON k.table_schema = current_schema() AND k.table_name = lower($1) AND k.column_name = m.col
+$$;
+
+-- Renews an order (OrderMaster.Renew, ORD650): the active order lines the filter selects
+-- (ORDER_DETAIL.…, of the organization unit) whose cycle ends between the dates given are
+-- copied onto a new order for the same customers, each line's new cycle starting the day after
+-- the old one ended and lasting as long, not yet invoiced or fulfilled; the old lines' order is
+-- the new order's original order. op_ErrorMessage gives the new order's number (op_ErrorNo 0),
+-- or why nothing was renewed (op_ErrorNo 1).
+CREATE FUNCTION usp_ORD650_Process_sp(ip_trs_job_id bigint, ip_called_from citext, ip_user citext, ip_run_mode citext, ip_org_id citext, ip_org_unit_id citext,
+  ip_order_no_to_renew citext, ip_order_line_no_to_renew integer, ip_parent_product citext, ip_product_code citext, ip_end_date_from timestamp,
+  ip_end_date_to timestamp, ip_market_code citext, ip_order_method_code citext, ip_cc_on_file citext, ip_renew_proforma_orders citext,
+  ip_create_invoiced_order citext, ip_activate_complementary_orders citext, ip_use_rate_structure_default citext, ip_renew_by_billto citext,
+  ip_refresh_ziplink citext, ip_add_donation_line citext, ip_Copy_Ship_Via_From_Order_Line citext, ip_donation_parent_product citext,
+  ip_donation_parent_code citext, ip_donation_rate_structure citext, ip_donation_rate_code citext, ip_donation_override_amount numeric,
+  ip_renew_expired_cc_info citext, ip_filter_criteria citext, ip_invoice_on_start_date citext, ip_batch_id citext, ip_POS_BATCH citext,
+  ip_TransferRenewalOrderNumber citext, ip_Retain_Order_Payment_Schedule citext, OUT op_ErrorNo integer, OUT op_ErrorMessage citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  new_no citext; n integer; cols text;
+BEGIN
+  EXECUTE format('CREATE TEMP TABLE ord650_lines ON COMMIT DROP AS SELECT ORDER_DETAIL.* FROM order_detail ORDER_DETAIL
+    WHERE ORDER_DETAIL.org_id = $1 AND ORDER_DETAIL.org_unit_id = $2 AND ORDER_DETAIL.line_status_code = ''A''
+      AND ORDER_DETAIL.cycle_end_date BETWEEN $3 AND $4 AND (%s)', COALESCE(NULLIF(ip_filter_criteria, ''), '1=1'))
+    USING ip_org_id, ip_org_unit_id, ip_end_date_from, ip_end_date_to;
+  SELECT count(*) INTO n FROM ord650_lines;
+  IF n = 0 THEN
+    DROP TABLE ord650_lines;
+    op_ErrorNo := 1; op_ErrorMessage := 'No order line to renew.';
+    RETURN;
+  END IF;
+  new_no := COALESCE(NULLIF(NULLIF(ip_TransferRenewalOrderNumber, ''), '0'), (SELECT NewId FROM GetNextID('ORDER_MASTER', 'ORDER_NO', ip_user))::text);
+  SELECT string_agg(quote_ident(column_name), ', ' ORDER BY ordinal_position) INTO cols FROM information_schema.columns
+  WHERE table_schema = current_schema() AND table_name = 'order_master' AND is_generated = 'NEVER';
+  EXECUTE format('CREATE TEMP TABLE ord650_master ON COMMIT DROP AS SELECT %s FROM order_master WHERE order_no = $1', cols) USING ip_order_no_to_renew;
+  UPDATE ord650_master SET order_no = new_no, order_date = CURRENT_DATE, order_status_code = 'A', order_status_date = LOCALTIMESTAMP,
+    original_order_no = ip_order_no_to_renew, order_method_code = COALESCE(ip_order_method_code, order_method_code),
+    market_code = COALESCE(ip_market_code, market_code), batch = NULLIF(ip_batch_id, ''), addoper = ip_user, adddate = LOCALTIMESTAMP,
+    modoper = NULL, moddate = NULL, concurrency_id = 0;
+  EXECUTE format('INSERT INTO order_master (%s) SELECT %s FROM ord650_master', cols, cols);
+  UPDATE ord650_lines SET order_no = new_no, order_date = CURRENT_DATE, line_status_date = LOCALTIMESTAMP, fulfill_status_code = 'N',
+    cycle_begin_date = cycle_end_date + interval '1 day', cycle_end_date = cycle_end_date + (cycle_end_date - cycle_begin_date) + interval '1 day',
+    invoice_no = NULL, invoice_date = NULL, addoper = ip_user, adddate = LOCALTIMESTAMP, modoper = NULL, moddate = NULL, concurrency_id = 0;
+  SELECT string_agg(quote_ident(column_name), ', ' ORDER BY ordinal_position) INTO cols FROM information_schema.columns
+  WHERE table_schema = current_schema() AND table_name = 'order_detail' AND is_generated = 'NEVER';
+  EXECUTE format('INSERT INTO order_detail (%s) SELECT %s FROM ord650_lines', cols, cols);
+  DROP TABLE ord650_lines; DROP TABLE ord650_master;
+  op_ErrorNo := 0; op_ErrorMessage := new_no;
+END $$;
+
+-- A shipping run (ShippingMaintenanceOrders, INV620): the active, unshipped lines (fulfil status
+-- N or L) of the organization unit that the caller's filter selects are recorded for the job with
+-- their ship-to address status (an address that is not GOOD is an error record) under a new
+-- shipping process; in PROD mode a packing slip puts the good ones on the slip (L), finalizing
+-- ships them (A, with ship and fulfil dates). The fourth output is the shipping process id.
+CREATE FUNCTION INV620_SP(pn_Trs_Job_ID bigint, pv_Run_Mode citext, pv_Org_ID citext, pv_Org_Unit_ID citext, pc_PickList_Flag citext, pc_PackSlip_Flag citext,
+  pc_FinalizeShipping_Flag citext, pd_Process_Date timestamp, pv_Additional_Filter citext, pv_FulFillStatus citext,
+  OUT pn_Error_Code integer, OUT pv_Error_Msg citext, OUT pv_Log_Msg citext, OUT pn_Shipping_Process_ID bigint)
+LANGUAGE plpgsql AS $$
+DECLARE
+  n integer;
+BEGIN
+  SELECT NewId INTO pn_Shipping_Process_ID FROM GetNextID('INV620', 'SHIPPING_PROCESS_ID', 'INV620');
+  EXECUTE format('INSERT INTO inv620_processed (trs_job_id, order_no, order_line_no, address_status_code, error_record)
+    SELECT $1, ORDER_DETAIL.order_no, ORDER_DETAIL.order_line_no, COALESCE(a.address_status_code, ''GOOD''),
+      CASE WHEN COALESCE(a.address_status_code, ''GOOD'') <> ''GOOD'' THEN ''Y'' ELSE ''N'' END
+    FROM order_detail ORDER_DETAIL JOIN order_master ORDER_MASTER ON ORDER_MASTER.order_no = ORDER_DETAIL.order_no
+    LEFT JOIN cus_address a ON a.cus_address_id = COALESCE(ORDER_DETAIL.ship_address_id, ORDER_MASTER.ship_address_id)
+    WHERE ORDER_DETAIL.org_id = $2 AND ORDER_DETAIL.org_unit_id = $3 AND ORDER_DETAIL.line_status_code = ''A''
+      AND ORDER_DETAIL.fulfill_status_code IN (''N'', ''L'') AND (%s)', COALESCE(NULLIF(pv_Additional_Filter, ''), '1=1'))
+    USING pn_Trs_Job_ID, pv_Org_ID, pv_Org_Unit_ID;
+  GET DIAGNOSTICS n = ROW_COUNT;
+  IF pv_Run_Mode = 'PROD' AND (pc_PackSlip_Flag = 'Y' OR pc_FinalizeShipping_Flag = 'Y') THEN
+    UPDATE order_detail d SET shipping_process_id = pn_Shipping_Process_ID, modoper = 'INV620', moddate = LOCALTIMESTAMP,
+      fulfill_status_code = CASE WHEN pc_FinalizeShipping_Flag = 'Y' THEN 'A' ELSE 'L' END,
+      ship_date = CASE WHEN pc_FinalizeShipping_Flag = 'Y' THEN pd_Process_Date ELSE d.ship_date END,
+      fulfill_date = CASE WHEN pc_FinalizeShipping_Flag = 'Y' THEN pd_Process_Date ELSE d.fulfill_date END
+    FROM inv620_processed p WHERE p.trs_job_id = pn_Trs_Job_ID AND p.error_record = 'N' AND p.order_no = d.order_no AND p.order_line_no = d.order_line_no;
+  END IF;
+  pn_Error_Code := 0; pv_Error_Msg := ''; pv_Log_Msg := n || ' order line(s) processed';
+END $$;
+
+-- An invoice printing run (OrderMasters, ORD660): the invoiced lines of the organization unit in
+-- the line statuses given (a quoted list, all when empty) that the filter selects and that were
+-- not printed yet (or, to reprint, whose order falls between the order numbers given); zero or
+-- non-zero balance orders as asked. In PROD mode their invoice print date is set.
+CREATE FUNCTION ORD660_SP(pn_Trs_Job_ID bigint, pv_Org_ID citext, pv_Org_Unit_ID citext, pv_FORMAT citext, pv_Run_Mode citext, pv_PRN_ZERO_BALANCE_ORDER citext,
+  pv_PRN_NONZERO_BALANCE_ORDER citext, pv_INCL_SCHED_PAYMENTS_IN_BAL_CAL citext, pv_REPRN_FROM_ORDERNO citext, pv_REPRN_TO_ORDERNO citext, pv_SORT citext,
+  pv_Group_By citext, pn_CR_Balance numeric, pn_DR_Balance numeric, pv_Additional_Filter citext, pv_Line_Status citext,
+  pv_Include_Fully_Paid_Items_Only_Flag citext, pv_Include_Bad_Address_Records_Flag citext, pv_Application citext,
+  OUT pn_Err_Code integer, OUT pv_Err_Msg citext, OUT pv_Log_Msg citext)
+LANGUAGE plpgsql AS $$
+DECLARE
+  n integer := 0;
+BEGIN
+  IF pv_Run_Mode = 'PROD' THEN
+    EXECUTE format('UPDATE order_detail ORDER_DETAIL SET invoice_print_date = LOCALTIMESTAMP
+      WHERE ORDER_DETAIL.org_id = $1 AND ORDER_DETAIL.org_unit_id = $2 AND COALESCE(ORDER_DETAIL.invoice_no, '''') <> '''' %s
+        AND (CASE WHEN COALESCE($3, '''') = '''' THEN ORDER_DETAIL.invoice_print_date IS NULL ELSE ORDER_DETAIL.order_no BETWEEN $3 AND COALESCE(NULLIF($4, ''''), $3) END)
+        AND (SELECT COALESCE(sum(t.actual_amount), 0) FROM far_txn t WHERE t.order_no = ORDER_DETAIL.order_no) %s AND (%s)',
+      CASE WHEN COALESCE(pv_Line_Status, '') = '' THEN '' ELSE 'AND ORDER_DETAIL.line_status_code IN (' || pv_Line_Status || ')' END,
+      CASE WHEN pv_PRN_ZERO_BALANCE_ORDER = 'Y' AND pv_PRN_NONZERO_BALANCE_ORDER = 'Y' THEN 'IS NOT NULL'
+        WHEN pv_PRN_ZERO_BALANCE_ORDER = 'Y' THEN '= 0' ELSE '<> 0' END,
+      COALESCE(NULLIF(pv_Additional_Filter, ''), '1=1'))
+      USING pv_Org_ID, pv_Org_Unit_ID, pv_REPRN_FROM_ORDERNO, pv_REPRN_TO_ORDERNO;
+    GET DIAGNOSTICS n = ROW_COUNT;
+  END IF;
+  pn_Err_Code := 0; pv_Err_Msg := ''; pv_Log_Msg := n || ' invoice line(s) printed';
+END $$;
 
 -- Setup, security and the program areas.
 
