@@ -1,9 +1,11 @@
 Namespace Enumerations
   ''' <summary>
-  ''' Comparison of a filter or search parameter.
+  ''' Comparison of a filter or search parameter. A filter item of raw SQL (New FilterItem(expression))
+  ''' leaves it at 0, Like, which Filter.IsCacheable counts as not cacheable: such a fill goes to the
+  ''' database, as a cached table can't evaluate SQL.
   ''' </summary>
   Public Enum QueryOperatorEnum
-    Equal = 0
+    Equal = 14
     NotEqual = 1
     LessThan = 2
     LessThanOrEqual = 3
@@ -17,7 +19,7 @@ Namespace Enumerations
     Between = 11
     [In] = 12
     NotIn = 13
-    [Like] = 14
+    [Like] = 0
     ListEquals = 15
     ListNotEquals = 16
     IsNullOrEmpty = 17
