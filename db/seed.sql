@@ -609,3 +609,8 @@ INSERT INTO order_adv_detail (order_no, order_line_no, org_id, org_unit_id, inse
 INSERT INTO far_txn (far_txn_no, order_no, order_line_no, org_id, org_unit_id, subsystem, txn_type_code, txn_date, actual_amount, base_amount, bill_master_customer_id, bill_sub_customer_id, invoice_no, addoper) VALUES
   (990001, 'ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'ADV', '4', DATE '2030-01-15', 500, 500, '000000900002', 0, 'ADVINV1', 'ADMIN'),
   (990002, 'ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'ADV', '1', DATE '2030-01-20', -200, -200, '000000900002', 0, 'ADVINV1', 'ADMIN');
+-- d2: the status a refund voucher of a receipt is made with (ARVouchers, ACTIVE).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper) VALUES
+  ('FAR', 'VOUCHER_STATUS', 'Voucher status', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FAR', 'VOUCHER_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;

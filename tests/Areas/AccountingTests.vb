@@ -227,5 +227,95 @@ Namespace Areas
       Assert.False(found.OpenBatchForEdit())
       Assert.Single(found.ValidationIssues.OfType(Of BatchCanBeEditedOnlyIfAvailableIssue)())
     End Sub
+
+    ''' <summary>An order's receipt applied to the invoice of its first line, in a batch then posted.</summary>
+    Private Shared Function PostedReceipt(order As IOrderMaster, amount As Decimal) As IARReceipt
+      Dim batch As IARBatch = NewBatch()
+      Assert.True(batch.OpenBatchForEdit(), Issues(batch))
+      Dim receipts As IARReceipts = CType(Collection("ARReceipts"), IARReceipts)
+      Dim receipt As IARReceipt = receipts.AddNew()
+      Try
+        receipt.MasterCustomerId = "ORDERCUST001"
+        receipt.BillMasterCustomerId = "ORDERCUST001"
+        Assert.True(receipt.ShowOpenOrderByInvoice(order.Details(0).InvoiceNumber))
+        receipt.ApplyCash(amount)
+        Assert.True(CType(receipts, IBusinessObjectCollection).Save(), Issues(receipt))
+      Finally
+        Assert.True(batch.CloseBatchForEdit(), Issues(batch))
+      End Try
+      Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
+      batches.Fill("CALNENIX", "CALNENIX", batch.Batch)
+      Dim found As IARBatch = Assert.Single(batches.Cast(Of IARBatch)())
+      Dim line As IARBatchDetail = Assert.Single(found.Details.Cast(Of IARBatchDetail)())
+      line.SourceRow("CONTROL_COUNT") = 1
+      line.SourceRow("ACTUAL_CONTROL_AMOUNT") = amount
+      line.SourceRow("BASE_CONTROL_AMOUNT") = amount
+      Assert.True(found.PostBatch(), Issues(found))
+      Return receipt
+    End Function
+
+    ''' <summary>
+    ''' A refund voucher of part of a posted receipt's payment on one order line is saved with its
+    ''' transaction distributed to GL: out of the receipt type's cash account, back on the line's AR.
+    ''' </summary>
+    <Fact>
+    Public Sub RefundVoucherIsDistributedToCashAndAR()
+      Dim order As IOrderMaster = InvoicedOrder(90001, 90002)
+      Dim receipt As IARReceipt = PostedReceipt(order, 35D)
+      Dim vouchers As IARVouchers = CType(Collection("ARVouchers"), IARVouchers).CreateRefundForSingleReceiptAndOrderLine(CInt(receipt.ReceiptNumber), order.OrderNumber, 1, 20D)
+      Dim voucher As IARVoucher = Assert.Single(vouchers.Cast(Of IARVoucher)())
+      Assert.True(CType(vouchers, IBusinessObjectCollection).Save(), Issues(voucher))
+
+      Dim details As IBusinessObjectCollection = Collection("ARTransactionDetails")
+      details.Filter.Add("ARTransactionNumber", Assert.Single(voucher.Transactions.Cast(Of IARTransaction)()).ARTransactionNumber.ToString())
+      details.Fill()
+      Assert.Equal({"AR 20.0000", "CASH -20.0000"}, details.Cast(Of IARTransactionDetail)().Select(Function(d) d.TransactionFunctionCode & " " & d.BaseAmount.ToString("0.0000", Globalization.CultureInfo.InvariantCulture)).OrderBy(Function(s) s))
+    End Sub
+
+    ''' <summary>
+    ''' A paid line of two handbooks with a scheduled payment, split into two lines of one: the new
+    ''' line takes the half of the payment the first no longer needs, and each line's schedule is
+    ''' rebuilt for its own total.
+    ''' </summary>
+    <Fact>
+    Public Sub SplitLineTakesItsShareOfThePaymentAndSchedule()
+      Dim orders As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
+      Dim order As IOrderMaster = orders.AddNew()
+      order.OrderMethodCodeString = "MAIL"
+      order.ShipMasterCustomerId = "ORDERCUST001"
+      order.ShipSubCustomerId = 0
+      Dim line As IOrderDetail = order.Details.AddNew()
+      line.PreventRecursion = True
+      line.ProductId = 90001
+      line.OrderQuantity = 2
+      line.PreventRecursion = False
+      order.AddProduct(line)
+      Assert.True(orders.Save(), Issues(order))
+      Dim schedule As IOrderPaymentSchedule = order.Details(0).PaymentSchedules.AddNew()
+      schedule.OrderPaymentScheduleNumber = [Global].App.NextNumber("ORDER_PAYMENT_SCHEDULE", "ORDER_PAYMENT_SCHEDULE_NO")
+      schedule.OrderNumber = order.OrderNumber
+      schedule.OrderLineNumber = 1
+      schedule.DueDate = Today.AddDays(60)
+      schedule.PercentageDue = 100
+      schedule.PaymentStatusCode.Code = "PENDING"
+      Assert.True(orders.Save(), Issues(order))
+      PostedReceipt(order, 50D)
+
+      orders = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
+      orders.Fill(order.OrderNumber)
+      order = Assert.Single(orders.Cast(Of IOrderMaster)())
+      Assert.Equal(1, order.Details(0).SplitCurrentOrderDetail(1, "A").SplitFromLineNumber)
+      Assert.True(orders.Save(), Issues(order))
+
+      Dim payments As IBusinessObjectCollection = Collection("ARTransactions")
+      payments.Filter.Add("OrderNumber", order.OrderNumber)
+      payments.Filter.Add("TransactionTypeCode", "1")
+      payments.Fill()
+      Assert.Equal({-50D, -25D, 25D}, payments.Cast(Of IARTransaction)().Select(Function(t) t.ActualAmount).OrderBy(Function(a) a))
+      Dim schedules As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderPaymentSchedules")
+      schedules.Filter.Add("OrderNumber", order.OrderNumber)
+      schedules.Fill()
+      Assert.Equal({25D, 25D}, schedules.Cast(Of IOrderPaymentSchedule)().Select(Function(s) s.DueAmount))
+    End Sub
   End Class
 End Namespace

@@ -57,5 +57,18 @@ Namespace Core
       Assert.Equal("CUSTOMER.LAST_NAME LIKE '%son'", search.GetWhereExpression(New SearchProperty("LastName", QueryOperatorEnum.EndsWith, "son") With {.PropertyInfo = lastName}))
       Assert.Equal("CUSTOMER.LAST_NAME in ('A','O''B')", search.GetWhereExpression(New SearchProperty("LastName", QueryOperatorEnum.ListEquals, "(A, O'B)") With {.PropertyInfo = lastName}))
     End Sub
+
+    ''' <summary>
+    ''' A filter item of raw SQL (a function call no cached table can evaluate) makes the filter
+    ''' not cacheable, so a collection's Fill takes its rows from the database alone.
+    ''' </summary>
+    <Fact>
+    Public Sub RawSqlItemIsFilledFromTheDatabase()
+      DataAccessTests.Connect()
+      Dim customers As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "Customers")
+      customers.Filter.Add(New FilterItem("LOWER(MASTER_CUSTOMER_ID) = 'ordercust001'"))
+      customers.Fill()
+      Assert.Equal("ORDERCUST001", CType(Assert.Single(customers), API.CustomerInfo.ICustomer).MasterCustomerId)
+    End Sub
   End Class
 End Namespace
