@@ -791,3 +791,8 @@ INSERT INTO cus_dup_merge_column (table_name, mast_cust_column, sub_cust_column,
   ('ORDER_MASTER', 'BILL_MASTER_CUSTOMER_ID', 'BILL_SUB_CUSTOMER_ID', 'MERGE', 'SEED'),
   ('ORDER_MASTER', 'SHIP_MASTER_CUSTOMER_ID', 'SHIP_SUB_CUSTOMER_ID', 'MERGE', 'SEED'),
   ('ORDER_DETAIL', 'SHIP_MASTER_CUSTOMER_ID', 'SHIP_SUB_CUSTOMER_ID', 'MERGE', 'SEED') ON CONFLICT DO NOTHING;
+-- d2: the status a refund voucher of a receipt is made with (ARVouchers, ACTIVE).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper) VALUES
+  ('FAR', 'VOUCHER_STATUS', 'Voucher status', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FAR', 'VOUCHER_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
