@@ -15342,6 +15342,7 @@ CREATE TABLE vol_event (
   org_unit_id citext,
   event_descr citext,
   event_start_date timestamp,
+  event_begin_date timestamp GENERATED ALWAYS AS (event_start_date) STORED,
   event_end_date timestamp,
   primary_contact_mast_cust citext,
   primary_contact_sub_cust integer,
@@ -17252,7 +17253,7 @@ BEGIN
 END $$;
 
 -- A shipping run (ShippingMaintenanceOrders, INV620): the active, unshipped lines (fulfil status
--- N or L) of the organization unit that the caller's filter selects are recorded for the job with
+-- N or L) of the organization unit that the caller's filter (on inv620_vw) selects are recorded for the job with
 -- their ship-to address status (an address that is not GOOD is an error record) under a new
 -- shipping process; in PROD mode a packing slip puts the good ones on the slip (L), finalizing
 -- ships them (A, with ship and fulfil dates). The fourth output is the shipping process id.
@@ -17268,6 +17269,7 @@ BEGIN
     SELECT $1, ORDER_DETAIL.order_no, ORDER_DETAIL.order_line_no, COALESCE(a.address_status_code, ''GOOD''),
       CASE WHEN COALESCE(a.address_status_code, ''GOOD'') <> ''GOOD'' THEN ''Y'' ELSE ''N'' END
     FROM order_detail ORDER_DETAIL JOIN order_master ORDER_MASTER ON ORDER_MASTER.order_no = ORDER_DETAIL.order_no
+    JOIN inv620_vw ON inv620_vw.order_no = ORDER_DETAIL.order_no AND inv620_vw.order_line_no = ORDER_DETAIL.order_line_no
     LEFT JOIN cus_address a ON a.cus_address_id = COALESCE(ORDER_DETAIL.ship_address_id, ORDER_MASTER.ship_address_id)
     WHERE ORDER_DETAIL.org_id = $2 AND ORDER_DETAIL.org_unit_id = $3 AND ORDER_DETAIL.line_status_code = ''A''
       AND ORDER_DETAIL.fulfill_status_code IN (''N'', ''L'') AND (%s)', COALESCE(NULLIF(pv_Additional_Filter, ''), '1=1'))
@@ -17310,6 +17312,15 @@ BEGIN
   END IF;
   pn_Err_Code := 0; pv_Err_Msg := ''; pv_Log_Msg := n || ' invoice line(s) printed';
 END $$;
+
+-- The rate structures a customer qualifies for on a date in the ways asked ('BILL, SHIP'; the
+-- customer as both bill-to and ship-to), from udf_GetQualifiedRateStructures.
+CREATE FUNCTION GetCusRateStructure(ip_org_id citext, ip_org_unit_id citext, ip_qualification_modes citext, ip_master_customer_id citext,
+  ip_sub_customer_id integer, ip_effective_date timestamp, ip_member_parent_product citext, ip_member_product_code citext)
+RETURNS TABLE (RATE_STRUCTURE citext) LANGUAGE sql STABLE AS $$
+  SELECT DISTINCT q.rate_structure FROM udf_GetQualifiedRateStructures($1, $2, $4, $5, $4, $5, $6, $7, $8) q
+  WHERE q.qualification_mode::text = ANY (string_to_array(upper(replace($3, ' ', '')), ','))
+$$;
 
 -- Setup, security and the program areas.
 
@@ -18261,6 +18272,34 @@ CREATE FUNCTION usp_Abs_Author_Rule(MasterCustomerId citext, SubCustomerId integ
 $$;
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
+-- The order lines' receipts (type 1), transfers (2), refunds (3) and write-offs (5), each as the
+-- amount it takes off the line, and the line's scheduled payments not yet processed.
+CREATE VIEW order_far_detail_vw AS
+  SELECT d.order_no, d.order_line_no,
+    COALESCE(-SUM(t.base_amount) FILTER (WHERE t.txn_type_code = '1'), 0)::numeric(18,4) AS base_paid_amount,
+    COALESCE(-SUM(t.base_amount) FILTER (WHERE t.txn_type_code = '2'), 0)::numeric(18,4) AS base_transfer_amount,
+    COALESCE(-SUM(t.base_amount) FILTER (WHERE t.txn_type_code = '3'), 0)::numeric(18,4) AS base_refund_amount,
+    COALESCE(-SUM(t.base_amount) FILTER (WHERE t.txn_type_code = '5'), 0)::numeric(18,4) AS base_writeoff_amount,
+    (SELECT COALESCE(SUM(s.due_amount), 0) FROM order_payment_schedule s WHERE s.order_no = d.order_no AND s.order_line_no = d.order_line_no
+      AND s.process_date IS NULL)::numeric(18,4) AS future_payment
+  FROM order_detail d LEFT JOIN far_txn t ON t.order_no = d.order_no AND t.order_line_no = d.order_line_no
+  GROUP BY d.order_no, d.order_line_no;
+-- The credit card profiles the order lines of each organization unit are paid with.
+CREATE VIEW cus_order_credit_card_profile_vw AS
+  SELECT DISTINCT d.org_id, d.org_unit_id, p.master_customer_id, p.sub_customer_id, p.cus_credit_card_profile_id, p.cc_reference
+  FROM order_detail_cc_info x JOIN order_detail d ON d.order_no = x.order_no AND d.order_line_no = x.order_line_no
+  JOIN cus_credit_card_profile p ON p.cus_credit_card_profile_id = x.cus_credit_card_profile_id;
+-- The order lines a shipping run (INV620) works on, with their order's bill-to customer.
+CREATE VIEW inv620_vw AS
+  SELECT d.*, o.bill_master_customer_id, o.bill_sub_customer_id
+  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no;
+-- An individual's primary employer: its relationships flagged primary employer, the employee
+-- as link_master_id/link_sub_id, the employer as master_customer_id/sub_customer_id.
+CREATE VIEW cus_primary_employment_vw AS
+  SELECT r.master_customer_id AS link_master_id, r.sub_customer_id AS link_sub_id, e.master_customer_id,
+    e.sub_customer_id, e.label_name, r.begin_date AS employment_begin_date, r.end_date AS employment_end_date
+  FROM cus_relationship r JOIN customer e ON e.master_customer_id = r.related_master_customer_id AND e.sub_customer_id = r.related_sub_customer_id
+  WHERE r.primary_employer_flag = 'Y' AND COALESCE(r.active_flag, 'Y') = 'Y';
 -- Customers: the customer, its addresses (cus_address_detail to cus_address), household, coupons and cards.
 CREATE VIEW cus_formatted_address_vw AS
   SELECT a.master_customer_id AS adr_owner_mast_cust, a.sub_customer_id::citext AS adr_owner_sub_cust,

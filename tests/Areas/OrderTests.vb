@@ -206,5 +206,24 @@ Namespace Areas
       End While
       Assert.True(earlier.Save())
     End Sub
+
+    ''' <summary>
+    ''' An order's invoice is printed: the details the invoice reads hold each of its two lines
+    ''' with its invoice, nothing paid before (the line's receipts, transfers and refunds), no
+    ''' write-off and no scheduled payment to come.
+    ''' </summary>
+    <Fact>
+    Public Sub InvoiceIsPrintedWithEachLineAndItsPayments()
+      Dim orders As IOrderMasters = NewOrders()
+      Dim order As IOrderMaster = NewOrder(orders, Handbook, 1)
+      AddLine(order, Workbook, 1)
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
+      Dim printing As CALNENIX.API.Base.OrderInfo.OrderMasters = CType(orders, CALNENIX.API.Base.OrderInfo.OrderMasters)
+      printing.PrintACKorINV("INVOICE", "INV", "", order.OrderNumber)
+
+      Dim details As DataTable = [Global].GetDataSet(printing.GetOrderDetails("INV", "CALNENIX", "CALNENIX", order.OrderNumber, "", "")).Tables(0)
+      Assert.Equal({"1 25 0 0 0", "2 10 0 0 0"}, details.Rows.Cast(Of DataRow)().Select(Function(row) String.Format("{0} {1:0.##} {2:0.##} {3:0.##} {4:0.##}", row("Order_Line_No"), row("Base_Total_Amount"), row("Prepayment"), row("Base_WriteOff_Amount"), row("Future_Payment"))).ToArray())
+      Assert.All(details.Rows.Cast(Of DataRow)(), Sub(row) Assert.Equal(order.Details(0).InvoiceNumber, CStr(row("Invoice_No"))))
+    End Sub
   End Class
 End Namespace

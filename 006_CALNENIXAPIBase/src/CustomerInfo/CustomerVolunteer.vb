@@ -258,7 +258,7 @@ Public Class [CustomerVolunteer]
                                                    AppUtil.App.ServerDateTime.Date, ParameterDirection.Input,
                                                    QueryOperatorType.GreaterThanOrEqual)
 
-            Dim objSelColTableJoin As New SelectedColumn("ve", "event_end_date")
+            Dim objSelColTableJoin As New SelectedColumn("VOL_EVENT", "event_end_date")
             Dim objNullCheck As New SqlUnaryLogicalExpression(SqlUnaryLogicalOperators.IS_NOT_NULL, objSelColTableJoin)
             Dim objParamItem As IParameterItem
             objParamItem = New ParameterItem("", "", "p_current_date", AppUtil.App.ServerDateTime.Date.ToShortDateString)

@@ -116,7 +116,8 @@ Namespace Server.DataAccess
     ''' <summary>
     ''' Calls the PostgreSQL function of the procedure's name with the input parameters as named
     ''' arguments (quoted in lower case, as the function's unquoted names are kept, so that a
-    ''' keyword such as user may name one). With output parameters, the function's row gives them
+    ''' keyword such as user may name one); a function returning void gives no row, as a procedure
+    ''' that selects nothing gives no result set. With output parameters, the function's row gives them
     ''' back in the table ParameterReturnValues (ParameterName "@name", ParameterValue); otherwise
     ''' its rows form the result table.
     ''' </summary>
@@ -128,7 +129,8 @@ Namespace Server.DataAccess
         If parameter.Direction <> ParameterDirection.Output AndAlso parameter.Direction <> ParameterDirection.ReturnValue Then inputs(name) = values(name)
         If parameter.Direction <> ParameterDirection.Input Then outputs.Add(name)
       Next
-      Dim sql As String = "SELECT * FROM " & procedure.StoredProcedureName & "(" & String.Join(", ", inputs.Keys.Select(Function(name) """" & name.ToLowerInvariant() & """ => @" & name)) & ")"
+      Dim sql As String = "SELECT * FROM " & procedure.StoredProcedureName & "(" & String.Join(", ", inputs.Keys.Select(Function(name) """" & name.ToLowerInvariant() & """ => @" & name)) & ")" &
+        " WHERE pg_typeof(" & procedure.StoredProcedureName.Trim() & ") <> 'void'::regtype"
       Dim dataSet As New DataSet()
       Dim rows As Integer = Fill(dataSet, tableName, sql, inputs, connection)
       If outputs.Count = 0 Then Return New SqlObjects.QueryResult(dataSet, rows)
