@@ -18293,12 +18293,13 @@ CREATE VIEW cus_order_credit_card_profile_vw AS
 CREATE VIEW inv620_vw AS
   SELECT d.*, o.bill_master_customer_id, o.bill_sub_customer_id
   FROM order_detail d JOIN order_master o ON o.order_no = d.order_no;
--- An individual's primary employer: its relationships flagged primary employer, the employee
--- as link_master_id/link_sub_id, the employer as master_customer_id/sub_customer_id.
+-- An individual's primary employer: the individual's relationships flagged primary employer, the
+-- employee as link_master_id/link_sub_id, the employer as master_customer_id/sub_customer_id.
 CREATE VIEW cus_primary_employment_vw AS
   SELECT r.master_customer_id AS link_master_id, r.sub_customer_id AS link_sub_id, e.master_customer_id,
     e.sub_customer_id, e.label_name, r.begin_date AS employment_begin_date, r.end_date AS employment_end_date
   FROM cus_relationship r JOIN customer e ON e.master_customer_id = r.related_master_customer_id AND e.sub_customer_id = r.related_sub_customer_id
+  JOIN customer i ON i.master_customer_id = r.master_customer_id AND i.sub_customer_id = r.sub_customer_id AND i.record_type = 'I'
   WHERE r.primary_employer_flag = 'Y' AND COALESCE(r.active_flag, 'Y') = 'Y';
 -- Customers: the customer, its addresses (cus_address_detail to cus_address), household, coupons and cards.
 CREATE VIEW cus_formatted_address_vw AS
