@@ -796,3 +796,6 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper)
   ('FAR', 'VOUCHER_STATUS', 'Voucher status', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FAR', 'VOUCHER_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- x1: the pay frequency of an order line paid by hand-set schedules (the split line test).
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ORD', 'PAY_FREQUENCY', 'MANUAL', 'Manual', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;

@@ -291,6 +291,8 @@ Namespace Areas
       line.PreventRecursion = False
       order.AddProduct(line)
       Assert.True(orders.Save(), Issues(order))
+      ' A line paid by hand-set schedules is a MANUAL line; its schedules are numbered on save.
+      order.Details(0).PayFrequencyCode.Code = "MANUAL"
       Dim schedule As IOrderPaymentSchedule = order.Details(0).PaymentSchedules.AddNew()
       schedule.OrderPaymentScheduleNumber = [Global].App.NextNumber("ORDER_PAYMENT_SCHEDULE", "ORDER_PAYMENT_SCHEDULE_NO")
       schedule.OrderNumber = order.OrderNumber
