@@ -15861,6 +15861,14 @@ CREATE TABLE cus500_label (
   formatted_detail citext,
   printed_date timestamp
 );
+CREATE TABLE app_message (
+  subsystem citext NOT NULL,
+  message_id bigint NOT NULL,
+  language citext NOT NULL,
+  long_message_text citext,
+  message_title citext,
+  PRIMARY KEY (subsystem, message_id, language)
+);
 
 -- The stored procedures the jobs call, as functions. Parameters are named as the callers name
 -- them (text as citext, compared without regard to case like the tables' columns); output
@@ -18271,7 +18279,29 @@ CREATE FUNCTION usp_Abs_Author_Rule(MasterCustomerId citext, SubCustomerId integ
     WHERE c.master_customer_id = $1 AND c.sub_customer_id = $2 AND s.option_2 = 'ACTIVE') THEN 'Y' ELSE 'N' END)::citext
 $$;
 
+-- The CE credits a customer earns for a program (or product): the credit type the customer's
+-- transcript country and state map to in the organization unit, with the credits the program
+-- allows for it, else the product's.
+CREATE FUNCTION GetCECredits(ip_master_customer_id citext, ip_sub_customer_id integer, ip_product_id bigint, ip_org_id citext, ip_org_unit_id citext, ip_program_id citext)
+RETURNS TABLE (CE_CREDIT_TYPE_CODE citext, CE_CREDITS numeric) LANGUAGE sql STABLE AS $$
+  SELECT m.ce_credit_type_code, COALESCE(p.ce_credits_allowed, e.ce_credits, 0)
+  FROM customer c JOIN trn_ce_type_mapping m ON m.org_id = $4 AND m.org_unit_id = $5 AND m.country_code = c.transcript_country_code AND m.state_code = c.transcript_state_code
+    LEFT JOIN trn_program_ce p ON p.org_id = $4 AND p.org_unit_id = $5 AND p.program_id = $6 AND p.ce_credit_type_code = m.ce_credit_type_code
+    LEFT JOIN product_education_ce e ON e.product_id = $3 AND e.ce_credit_type_code = m.ce_credit_type_code
+  WHERE c.master_customer_id = $1 AND c.sub_customer_id = $2
+$$;
+
 -- The views of the business objects' view schemas, over the tables their columns come from.
+-- Fundraising credits: each credit with its date as order_date and its amount as base_total_amount.
+CREATE VIEW fnd_credit_vw AS
+  SELECT cr.fnd_credit_id, cr.org_id, cr.org_unit_id, cr.master_customer_id, cr.sub_customer_id, cr.solicitor_mast_cust,
+    cr.solicitor_sub_cust, cr.campaign, cr.fund, cr.appeal, cr.product_type_code, cr.txn_date AS order_date,
+    cr.credit_amount AS base_total_amount
+  FROM fnd_credit cr;
+-- A prize's options, by the prize's id.
+CREATE VIEW fnd_prize_option AS
+  SELECT o.fnd_event_prize_id AS fnd_prize_id, o.prize_option_code AS option_code, o.prize_option_description AS option_description
+  FROM fnd_event_prize_option o;
 -- The order lines' receipts (type 1), transfers (2), refunds (3) and write-offs (5), each as the
 -- amount it takes off the line, and the line's scheduled payments not yet processed.
 CREATE VIEW order_far_detail_vw AS

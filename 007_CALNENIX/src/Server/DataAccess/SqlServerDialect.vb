@@ -5,7 +5,8 @@ Namespace Server.DataAccess
   ''' Turns the SQL Server dialect the requests are written in into PostgreSQL's, outside string
   ''' literals: [name] becomes name (or "name" when it is no plain identifier), AS 'alias' becomes
   ''' AS "alias", WITH (NOLOCK) and dbo. go, ISNULL, LEN and GETDATE() become COALESCE, LENGTH and
-  ''' LOCALTIMESTAMP, INSERT and DELETE get their INTO and FROM, a call of a usp_ procedure (with
+  ''' LOCALTIMESTAMP, YEAR(x) becomes EXTRACT(YEAR FROM x), CONVERT(DATETIME, x) a cast to the
+  ''' schema's domain datetime, INSERT and DELETE get their INTO and FROM, a call of a usp_ procedure (with
   ''' or without EXEC) becomes SELECT * FROM the function of that name (a bare word argument
   ''' quoted, as SQL Server takes it for text; @x OUTPUT arguments, which the function gives back
   ''' as its row, and a DECLARE of them before the EXEC dropped), IF EXISTS (…) BEGIN SELECT a
@@ -25,7 +26,9 @@ Namespace Server.DataAccess
       (New Regex("\bdbo\.", RegexOptions.IgnoreCase), ""),
       (New Regex("\bISNULL\s*\(", RegexOptions.IgnoreCase), "COALESCE("),
       (New Regex("\bLEN\s*\(", RegexOptions.IgnoreCase), "LENGTH("),
-      (New Regex("\bGETDATE\s*\(\s*\)", RegexOptions.IgnoreCase), "LOCALTIMESTAMP")}
+      (New Regex("\bGETDATE\s*\(\s*\)", RegexOptions.IgnoreCase), "LOCALTIMESTAMP"),
+      (New Regex("\bYEAR\s*\(", RegexOptions.IgnoreCase), "EXTRACT(YEAR FROM "),
+      (New Regex("\bCONVERT\s*\(\s*DATETIME\s*,", RegexOptions.IgnoreCase), "DATETIME(")}
     Private Shared ReadOnly StatementRules As (Pattern As Regex, Replacement As String)() = {
       (New Regex("\bAS\s+'([^']*)'", RegexOptions.IgnoreCase), "AS ""$1"""),
       (New Regex("^\s*INSERT\s+(?!INTO\b)", RegexOptions.IgnoreCase), "INSERT INTO "),
