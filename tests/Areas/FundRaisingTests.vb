@@ -62,5 +62,36 @@ Namespace Areas
       Assert.False(campaign.ActiveFlag)
       Assert.False(CType(all, IBusinessObjectCollection).Save())
     End Sub
+
+    ''' <summary>
+    ''' A solicitor's totals from the fundraising credits (FND_CREDIT_VW): the donations credited
+    ''' to the solicitor in all and this year, an in-kind gift left out, and what the solicitor gave.
+    ''' </summary>
+    <Fact>
+    Public Sub SolicitorTotalsTheDonationsCreditedToIt()
+      Dim customers As CALNENIX.API.CustomerInfo.ICustomers = CustomerTests.GetCustomers()
+      Dim donor As String = CustomerTests.AddIndividual(customers, Nothing).MasterCustomerId
+      Dim solicitor As String = CustomerTests.AddIndividual(customers, Nothing).MasterCustomerId
+      CustomerTests.AssertSaved(customers)
+      Dim credits As IFundRaisingCredits = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingCredits"), IFundRaisingCredits)
+      For Each credit As (Customer As String, Solicitor As String, Day As Date, Amount As Decimal, Type As String) In {
+          (donor, solicitor, New Date(Today.Year - 1, 6, 1), 100D, "DONATION"), (donor, solicitor, New Date(Today.Year, 1, 1), 40D, "DONATION"),
+          (donor, solicitor, New Date(Today.Year, 1, 1), 7D, "INKIND"), (solicitor, "", New Date(Today.Year, 1, 1), 5D, "DONATION")}
+        Dim added As IFundRaisingCredit = credits.AddNew()
+        added.MasterCustomerId = credit.Customer
+        added.SubCustomerId = 0
+        added.SolicitorMasterCustomer = credit.Solicitor
+        added.SolicitorSubCustomer = 0
+        added.TransactionDate = credit.Day
+        added.CreditAmount = credit.Amount
+        added.ProductTypeCode = credit.Type
+      Next
+      Assert.True(CType(credits, IBusinessObjectCollection).Save(), AccountingTests.Issues(credits(0)))
+
+      Dim solicitors As IFundRaisingSolicitors = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingSolicitors"), IFundRaisingSolicitors)
+      Dim found As IFundRaisingSolicitor = solicitors.AddNew()
+      found.SolicitorMasterCustomer = solicitor
+      Assert.Equal({140D, 40D, 5D, 5D}, {found.TotalDonationsLinkedToSolicitor, found.TotalDonationsYTDLinkedToSolicitor, found.SolicitorTotalDonations, found.SolicitorTotalDonationsYTD})
+    End Sub
   End Class
 End Namespace
