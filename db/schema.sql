@@ -18262,12 +18262,13 @@ $$;
 
 -- The views of the business objects' view schemas, over the tables their columns come from.
 -- Customers: the customer, its addresses (cus_address_detail to cus_address), household, coupons and cards.
+-- An address label is the formatted detail, which ends in a new line, then the formatted address.
 CREATE VIEW cus_formatted_address_vw AS
   SELECT a.master_customer_id AS adr_owner_mast_cust, a.sub_customer_id::citext AS adr_owner_sub_cust,
     d.cus_address_id, d.company_name, d.attention_line, d.personal_line, d.job_title, d.mail_stop, a.address_1,
     a.address_2, a.address_3, a.address_4, a.city, a.state, a.postal_code, a.country_code, a.country_descr,
     concat_ws(', ', a.city, a.state)::citext AS short_address,
-    concat_ws(E'\n', NULLIF(d.formatted_detail, ''), a.formatted_address)::citext AS address_label,
+    concat(d.formatted_detail, a.formatted_address)::citext AS address_label,
     d.formatted_detail AS formatted_detailinternal, d.formatted_detail AS formatted_detailexternal,
     d.formatted_detail AS formatted_detaildirexternal, a.formatted_address AS formatted_addressinternal,
     a.formatted_address AS formatted_addressexternal, a.formatted_address AS formatted_addressdirexternal,
@@ -18329,7 +18330,7 @@ CREATE VIEW cus_primary_info_vw AS
     d.attention_line, d.personal_line, d.ship_to_flag, d.bill_to_flag, d.confidential_flag, d.one_time_use_flag,
     a.address_1, a.address_2, a.address_3, a.address_4, a.city, a.state, a.postal_code, a.country_code,
     a.country_descr, a.county, a.formatted_address,
-    concat_ws(E'\n', NULLIF(d.formatted_detail, ''), a.formatted_address)::citext AS address_label,
+    concat(d.formatted_detail, a.formatted_address)::citext AS address_label,
     concat_ws(E'\n', a.formatted_address, NULLIF(d.formatted_detail, ''))::citext AS address_label_reversed,
     'Y'::citext AS display_address_detail_first_flag, u.org_id, u.org_unit_id, c.customer_class_code,
     c.customer_status_code, c.gender_code, c.ethnicity_code, c.annual_income_range_code, c.job_function_code,
@@ -18348,7 +18349,7 @@ CREATE VIEW cus_primary_search_group_vw AS
 CREATE VIEW cus_address_vw AS
   SELECT d.master_customer_id, d.sub_customer_id, d.cus_address_id, d.priority_seq, d.label_name, d.company_name,
     d.attention_line, d.personal_line, d.job_title, d.mail_stop,
-    concat_ws(E'\n', NULLIF(d.formatted_detail, ''), a.formatted_address)::citext AS address_label,
+    concat(d.formatted_detail, a.formatted_address)::citext AS address_label,
     COALESCE(d.formatted_detail, '')::citext AS formatted_detail, a.formatted_address, d.ap_flag, d.ship_to_flag,
     d.bill_to_flag, d.directory_flag, d.confidential_flag,
     COALESCE(d.directory_priority, 0)::numeric(18,4) AS directory_priority, d.address_status_change_date,

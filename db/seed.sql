@@ -796,3 +796,24 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper)
   ('FAR', 'VOUCHER_STATUS', 'Voucher status', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FAR', 'VOUCHER_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- x3: the role an abstract submission's author has in it (a required code); the address structure
+-- of the seeded country and the address detail structure of individuals and companies, the lines an
+-- address's formatted address and its detail's formatted detail (the address labels) are built from.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper) VALUES
+  ('ABS', 'AUTHOR_ROLE', 'Author role', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ABS', 'AUTHOR_ROLE', 'AUTHOR', 'Author', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO cus_address_structure (country_code, field_name, caption, line_no, position, delimiter, screen_flag, label_flag, required_flag, max_length, addoper) VALUES
+  ('USA', 'ADDRESS_1', 'Address 1', 1, 1, NULL, 'Y', 'Y', 'N', 80, 'ADMIN'),
+  ('USA', 'ADDRESS_2', 'Address 2', 2, 1, NULL, 'Y', 'Y', 'N', 80, 'ADMIN'),
+  ('USA', 'ADDRESS_3', 'Address 3', 3, 1, NULL, 'Y', 'Y', 'N', 80, 'ADMIN'),
+  ('USA', 'ADDRESS_4', 'Address 4', 4, 1, NULL, 'Y', 'Y', 'N', 80, 'ADMIN'),
+  ('USA', 'CITY', 'City', 5, 1, ', ', 'Y', 'Y', 'N', 40, 'ADMIN'),
+  ('USA', 'STATE', 'State', 5, 2, ' ', 'Y', 'Y', 'N', 40, 'ADMIN'),
+  ('USA', 'POSTAL_CODE', 'Postal code', 5, 3, NULL, 'Y', 'Y', 'N', 15, 'ADMIN');
+INSERT INTO cus_address_detail_structure (record_type, field_name, caption, line_no, position, screen_flag, label_flag, required_flag, addoper) VALUES
+  ('I', 'LABEL_NAME', 'Name', 1, 1, 'Y', 'Y', 'N', 'ADMIN'),
+  ('I', 'JOB_TITLE', 'Job title', 2, 1, 'Y', 'Y', 'N', 'ADMIN'),
+  ('I', 'COMPANY_NAME', 'Company', 3, 1, 'Y', 'Y', 'N', 'ADMIN'),
+  ('C', 'LABEL_NAME', 'Name', 1, 1, 'Y', 'Y', 'N', 'ADMIN'),
+  ('C', 'ATTENTION_LINE', 'Attention', 2, 1, 'Y', 'Y', 'N', 'ADMIN');

@@ -61,6 +61,13 @@ Namespace Areas
       Dim address As ICustomerAddressDetail = Assert.Single(saved.AddressDetails.Cast(Of ICustomerAddressDetail)())
       Assert.Equal(saved.LabelName, address.LabelName)
       Assert.Equal("Springfield", address.Address.City)
+      ' Its formatted address follows the seeded country's address structure; the formatted-address
+      ' view labels it under the formatted detail (the label name).
+      Dim views As ICustomerFormattedAddressViewList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerFormattedAddressViewList"), ICustomerFormattedAddressViewList)
+      views.Filter.Add("CustomerAddressId", address.CustomerAddressId.ToString())
+      views.Fill()
+      Dim lines As String = "1 Main Street" & Environment.NewLine & "Springfield, 12345"
+      Assert.Equal({lines, saved.LabelName & Environment.NewLine & lines}, {address.Address.FormattedAddress, Assert.Single(views.Cast(Of ICustomerFormattedAddressView)()).AddressLabel})
       Assert.Equal("ada@example.org", Assert.Single(saved.Communications.Cast(Of ICustomerCommunication)()).FormattedPhoneAddress)
       Assert.Equal({"FAMILY", "FORMAL", "INFORMAL"}, saved.Salutations.Cast(Of ICustomerSalutation)().Select(Function(s) s.SalutationTypeCode.Code).OrderBy(Function(c) c))
     End Sub
