@@ -174,5 +174,46 @@ Namespace Areas
       found.Fill()
       Assert.Equal("Park clean-up", Assert.Single(found.Cast(Of IVolunteerEvent)()).EventDescription)
     End Sub
+
+    ''' <summary>
+    ''' A submission to a saved call's submission type, added through the type's submissions (its
+    ''' call and type keys are read-only on the submission and come from the type), with two
+    ''' authors: the first, the corresponding author, a customer with an e-mail address.
+    ''' </summary>
+    <Fact>
+    Public Sub AbstractSubmissionWithTwoAuthorsIsSavedAndReadBack()
+      Dim calls As IAbstractCalls = CType(Area(NamespaceEnum.AbstractInfo, "AbstractCalls"), IAbstractCalls)
+      Dim c As IAbstractCall = calls.AddNew()
+      c.AbstractCallCode = NewCode()
+      c.Title = "Annual meeting"
+      c.Description = "Papers"
+      c.CallStartDate = New Date(2030, 1, 1)
+      c.CallEndDate = New Date(2030, 3, 1)
+      c.CallTypeCode = New Code("PAPER")
+      Dim type As IAbstractCallSubmissionType = c.AbstractCallSubmissionTypes.AddNew()
+      type.SubmissionTypeCode = New Code("ABSTRACT")
+      type.ContributorDesignationCode = New Code("AUTHOR")
+      type.Description = "Abstracts"
+      type.UseTopicsFlag = False
+      Assert.True(calls.Save(), AccountingTests.Issues(type))
+      Dim submission As IAbstractSubmission = type.AbstractSubmissions.AddNew()
+      submission.Title = "On compilers"
+      submission.ExternalStatusCode = New Code("SUBMITTED")
+      For Each name As String In {"Hopper", "Lovelace"}
+        Dim author As IAbstractSubmissionAuthor = submission.AbstractSubmissionAuthors.AddNew()
+        author.FirstName = "Ada"
+        author.LastName = name
+        author.AuthorRoleCode = New Code("AUTHOR")
+      Next
+      submission.AbstractSubmissionAuthors(0).MasterCustomerId = "000000000902"
+      submission.AbstractSubmissionAuthors(0).EmailAddress = "grace@example.org"
+      Saves(calls, submission)
+      Dim found As IAbstractSubmissions = CType(Area(NamespaceEnum.AbstractInfo, "AbstractSubmissions"), IAbstractSubmissions)
+      found.Filter.Add("AbstractSubmissionId", submission.AbstractSubmissionId.ToString())
+      found.Fill()
+      Dim saved As IAbstractSubmission = Assert.Single(found.Cast(Of IAbstractSubmission)())
+      Assert.Equal({c.AbstractCallCode, "ABSTRACT", "On compilers"}, {saved.AbstractCallCode, saved.SubmissionTypeCode, saved.Title})
+      Assert.Equal({"Hopper", "Lovelace"}, saved.AbstractSubmissionAuthors.Cast(Of IAbstractSubmissionAuthor)().OrderBy(Function(a) a.AuthorSequence).Select(Function(a) a.LastName))
+    End Sub
   End Class
 End Namespace
