@@ -19242,7 +19242,6 @@ CREATE VIEW sub_issue_adv_ad_pages_vw AS
   FROM order_adv_detail v JOIN order_detail d ON d.order_no = v.order_no AND d.order_line_no = v.order_line_no
   GROUP BY v.org_id, v.org_unit_id, v.linked_product_id, v.issue_seq, v.supplement_seq, d.adv_media;
 
--- (program areas)
 -- Fundraising: household members' fundraising records, donors, events, teams and registrants.
 CREATE VIEW fnd_appeal_activity_hh_member_vw AS
   SELECT h.cus_hh_member_id, h.cus_household_id, c.last_first_name, x.cus_activity_id, x.org_id,

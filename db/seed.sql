@@ -110,7 +110,7 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'SERVER', 'localhost', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'BUSINESSOBJECTS', 'PORT', '8772', 'ADMIN');
 
--- g2 (customers, membership, marketing, web, BI): the codes a new customer goes through (credit
+-- Customers, membership, marketing, web, BI: the codes a new customer goes through (credit
 -- terms, whose option 1 gives the days an invoice falls due after, salutations, communications,
 -- record types, its ORG_UNIT segment member).
 UPDATE app_organization SET default_credit_terms = 'NET30' WHERE org_id = 'CALNENIX';
@@ -148,10 +148,10 @@ INSERT INTO cus_relationship_code (relationship_type, relationship_code, recipro
   ('EMPLOYMENT', 'EMPLOYEE', 'EMPLOYER', 'Employee', 'Employer', 2, 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_message_text (subsystem, message_id, language, message_text, addoper) VALUES
   ('CUS', 39, 'EN-US', 'A customer cannot have a relationship with itself.', 'ADMIN') ON CONFLICT DO NOTHING;
--- g2: web users' passwords are at least 8 characters without spaces.
+-- Web users' passwords are at least 8 characters without spaces.
 INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
   ('WEB', 'PASSWORD_VALIDATION_MASK', '^\S{8,}$', 'Pattern a password must match', 'ADMIN') ON CONFLICT DO NOTHING;
--- g2: the codes of a membership dues schedule.
+-- The codes of a membership dues schedule.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('MBR', 'BASIS_CATEGORY', 'Dues basis category', 'Y', 'Y', 'INCOME', 'ADMIN'),
   ('MBR', 'BASIS_TYPE', 'Dues basis type', 'Y', 'Y', 'VALUE', 'ADMIN'),
@@ -161,7 +161,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MBR', 'BASIS_TYPE', 'VALUE', 'Value', 1, 'Y', 'Y', 'ADMIN'),
   ('MBR', 'SCHEDULE_APPROACH', 'SCHEDULE', 'Schedule', 1, 'Y', 'Y', 'ADMIN'),
   ('MBR', 'SCHEDULE_APPROACH', 'COMMISSION', 'Commission', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
--- g2: the codes of a marketing list.
+-- The codes of a marketing list.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('MKT', 'CREATION_METHOD', 'List creation method', 'Y', 'Y', 'LIST_SERV', 'ADMIN'),
   ('MKT', 'LIST_SOURCE', 'List source', 'Y', 'Y', 'MILEREL', 'ADMIN'),
@@ -173,7 +173,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('MKT', 'USAGE_LIMIT', 'LIMITED', 'Limited', 1, 'Y', 'Y', 'ADMIN'),
   ('MKT', 'USAGE_LIMIT', 'UNLIMITED', 'Unlimited', 2, 'Y', 'Y', 'ADMIN'),
   ('MKT', 'REGENERATION_FREQUENCY', 'NONE', 'None', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
--- g2: a member group the membership goal names.
+-- A member group the membership goal names.
 INSERT INTO mbr_group (org_id, org_unit_id, member_group, descr, active_flag, primary_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'REGULAR', 'Regular members', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- The membership subsystem, a membership product's type, rate, line and start / end mask codes
@@ -221,7 +221,7 @@ INSERT INTO product_revenue_distribution_master (product_id, effective_begin_dat
   (90010, DATE '2000-01-01', 90010, 'PERCENT', 'ADMIN');
 INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
   (90010, DATE '2000-01-01', '4000', 90010, 100, 1, 'ADMIN');
--- g5 (abstracts, awards, certification, transcripts, committees, volunteers): the subsystems,
+-- Abstracts, awards, certification, transcripts, committees, volunteers: the subsystems,
 -- types and codes their jobs look up; a committee and a member of it with a primary address.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('ABS', 'Abstracts', 'Y', 'N', 'N', 'ADMIN'),
@@ -278,7 +278,7 @@ INSERT INTO cus_address (cus_address_id, master_customer_id, sub_customer_id, ad
   (900001, '000000000902', 0, '1 Main St', 'Boston', 'MA', '02110', 'USA', 'ADMIN');
 INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address_id, priority_seq, address_type_code, address_status_code, label_name, addoper) VALUES
   ('000000000902', 0, 900001, 0, 'HOME', 'GOOD', 'Grace Hopper', 'ADMIN');
--- Accounting and general ledger (g3): the organization's GL close date, which a batch's date
+-- Accounting and general ledger: the organization's GL close date, which a batch's date
 -- must follow, and its fixed GL account length; account classes and functions; batch types and
 -- statuses; a cash receipt type that new batches list by default, debited to the cash account of
 -- the GL company 01; a customer who pays. Codes other areas may hold too are added once.
@@ -314,7 +314,7 @@ INSERT INTO fgl_cash_account (org_id, org_unit_id, receipt_type_code, debit_acco
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, can_place_order_flag, addoper) VALUES
   ('AR0000000001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ada', 'Payer', 'Ada Payer', 'PAYER ADA', 'INDIV', 'ACTIVE', 'Y', 'ADMIN');
 
--- Fundraising (g3): campaign and appeal classes, and a campaign that ended, as a parent no new
+-- Fundraising: campaign and appeal classes, and a campaign that ended, as a parent no new
 -- campaign may take.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('FND', 'CAMPAIGN_CLASS', 'Campaign class', 'Y', 'Y', 'ANNUAL', 'ADMIN'),
@@ -332,7 +332,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date, end_date, goal_amount, campaign_class_code, date_restricted_flag, in_tribute_to_sub_cust, tribute_primary_cont_sub_cust, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'ANNUAL2000', 'Annual fund 2000', DATE '2000-01-01', DATE '2000-12-31', 10000, 'ANNUAL', 'N', 0, 0, 'ADMIN');
 
--- Lockbox (g3): the record and map types of a bank's lockbox file layout, and the holding table
+-- Lockbox: the record and map types of a bank's lockbox file layout, and the holding table
 -- columns (screen LCK001A) a layout's fields are mapped onto.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('LCK', 'RECORD_TYPE', 'Record type', 'Y', 'Y', 'D', 'ADMIN'),
@@ -504,7 +504,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
   ('000000900002', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Acme Ads', 'Acme Ads', 'ACME ADS', 'COMPANY', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
--- Sales force and call center (h2): the call topics staff are assigned to, and two open calls and
+-- Sales force and call center: the call topics staff are assigned to, and two open calls and
 -- a resolved one tracked for ADMIN under billing / refunds.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('MRM', 'Call center', 'Y', 'N', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
@@ -525,7 +525,7 @@ INSERT INTO cus_activity (cus_activity_id, org_id, org_unit_id, activity_code, r
   (9200001, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
   (9200002, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
   (9200003, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'Y', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN') ON CONFLICT DO NOTHING;
--- h2: the sales-force codes a territory and its goals take (a region is level 1, a district level
+-- The sales-force codes a territory and its goals take (a region is level 1, a district level
 -- 2 in option 1), the sales-force subsystem earning commission at its rate code, and an inactive
 -- region.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, sales_comm_enabled_flag, addoper) VALUES
@@ -550,7 +550,7 @@ INSERT INTO app_org_unit_sales_commission (org_id, org_unit_id, subsystem, defau
 INSERT INTO sfa_sales_territory (org_id, org_unit_id, sales_territory, sales_territory_descr, sales_territory_group_level_no, sales_territory_status_date, sales_territory_type_code, sales_territory_group_code, commission_pct_rule_code, sales_territory_status_code, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'H2CLOSED', 'Closed region', 1, DATE '2020-01-01', 'SALES', 'REGION', 'SALES_REP_PCT', 'INACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
 
--- Subscriptions and facilities (h1): the subscription subsystem, its product type and its issue
+-- Subscriptions and facilities: the subscription subsystem, its product type and its issue
 -- fulfillment type; a meeting room type; a company kept as a meeting facility and an individual
 -- who may not be one.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
@@ -602,7 +602,7 @@ INSERT INTO product_revenue_distribution_master (product_id, effective_begin_dat
   (90011, DATE '2000-01-01', 90011, 'PERCENT', 'ADMIN');
 INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
   (90011, DATE '2000-01-01', '4000', 90011, 100, 1, 'ADMIN');
--- Credit cards (h4): a VISA receipt type authorized through the VERISIGN payment handler for the
+-- Credit cards: a VISA receipt type authorized through the VERISIGN payment handler for the
 -- merchant CALNENIX, its GL cash account, the handler's and the merchant's settings (APP014; the
 -- gateway is the stand-in of stubs/), and a customer who pays by card.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
@@ -634,7 +634,7 @@ INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address
 -- The text of the expired-card issue (CCP 10), which pre-validation reports.
 INSERT INTO app_message_text (subsystem, message_id, language, message_text, addoper) VALUES
   ('CCP', 10, 'EN-US', 'The credit card has expired or its expiration date is not valid.', 'ADMIN') ON CONFLICT DO NOTHING;
--- Application setup and notifications (h3): the notification service's subsystem, its e-mail and
+-- Application setup and notifications: the notification service's subsystem, its e-mail and
 -- mobile service types and a queue of the organization unit.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('NTS', 'Notification service', 'Y', 'N', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
@@ -650,7 +650,7 @@ INSERT INTO nts_notification_queue (service_queue_name, service_queue_descriptio
 CREATE OR REPLACE FUNCTION usp_NTS_NOTIFY_RENEWALS() RETURNS TABLE (MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer) LANGUAGE sql STABLE AS $$
   SELECT master_customer_id, sub_customer_id FROM customer WHERE customer_status_code = 'ACTIVE'
 $$;
--- Jobs (h3): a reporting application whose jobs may be cancelled and run side by side, with one
+-- Jobs: a reporting application whose jobs may be cancelled and run side by side, with one
 -- text parameter, a queue, and a user's setup of it (priority 3 on that queue) giving that
 -- parameter a value; the job statuses.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
@@ -677,14 +677,14 @@ INSERT INTO trs_user_setup (application, org_id, org_unit_id, setup_code, descri
   ('H3RPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'Monthly renewals', 3, 'Y', 'Y', 'H3Q', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_user_parameter (application, org_id, org_unit_id, setup_code, parameter_name, default_value, prompt_flag, addoper) VALUES
   ('H3RPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'REGION', 'WEST', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
--- Metadata (h3): the control types of a user table's columns.
+-- Metadata: the control types of a user table's columns.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('META', 'Metadata', 'Y', 'N', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('META', 'CONTROLTYPE', 'Control type', 'Y', 'Y', 'TEXTBOX', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('META', 'CONTROLTYPE', 'TEXTBOX', 'Text box', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
--- Miscellaneous (h4): hotel blocking; a meeting held from 2030-06-10, a hotel (facility) whose
+-- Miscellaneous: hotel blocking; a meeting held from 2030-06-10, a hotel (facility) whose
 -- contact is its own customer record, its KING room type, and the block types of meetings.
 INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
   (94100, 'CALNENIX', 'CALNENIX', 'HBMTG', 'HBMTG', 'Summit', 'Annual summit', 'MTG', 'M', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
@@ -701,7 +701,7 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MTG', 'MTG_BLOCK_TYPE', 'GROUP', 'Group block', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 
--- Accounting and order finance (i14): VISA receipt types authorized through the VANTIV and the
+-- Accounting and order finance: VISA receipt types authorized through the VANTIV and the
 -- CYBERSOURCE payment handlers for the merchant CALNENIX, their GL cash accounts and the
 -- handlers' and merchant's settings (APP014; the gateway is the stand-in of stubs/).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
@@ -735,7 +735,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- Order numbers run from 1000000001: ten digits led by 1, as AR transactions pad the order
 -- numbers they carry (prefix 1, zeros to ten characters).
 INSERT INTO next_number (table_name, column_name, last_number) VALUES ('ORDER_MASTER', 'ORDER_NO', 1000000000) ON CONFLICT DO NOTHING;
--- Setup, security and the program areas (i16): an administrative access point (a group granting
+-- Setup, security and the program areas: an administrative access point (a group granting
 -- it keeps no encrypted passwords of its members); a persona; the certification statuses, the
 -- rolling expiration option and the end-of-month date mask a certification's expiry is computed
 -- from.
@@ -752,7 +752,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('CRT', 'CERTIFICATION_STATUS', 'COMPLETED', 'Completed', 2, 'Y', 'Y', 'ADMIN'),
   ('CRT', 'EXPR_OPTIONS', 'ROLLING', 'Rolling', 1, 'Y', 'Y', 'ADMIN'),
   ('CRT', 'CRT_END_MASK', 'EOM', 'End of month', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
--- i16: an advertising contract (990001) of the seed's advertiser with one insertion order (IO1)
+-- An advertising contract (990001) of the seed's advertiser with one insertion order (IO1)
 -- on order ADV0000001: a master product line of 500.00 (invoiced, 200.00 of it paid) and a
 -- surcharge line of 50.00 not yet invoiced.
 INSERT INTO adv_contract (contract_id, org_id, org_unit_id, advertiser_mast_cust_id, advertiser_sub_cust_id, bill_mast_cust_id, bill_sub_cust_id, effective_date, expiration_date, contract_status_code, addoper) VALUES
@@ -769,7 +769,7 @@ INSERT INTO far_txn (far_txn_no, order_no, order_line_no, org_id, org_unit_id, s
   (990001, 'ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'ADV', '4', DATE '2030-01-15', 500, 500, '000000900002', 0, 'ADVINV1', 'ADMIN'),
   (990002, 'ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'ADV', '1', DATE '2030-01-20', -200, -200, '000000900002', 0, 'ADVINV1', 'ADMIN');
 
--- i15 (customers, orders, products): the duplicate relationship (each code with its reciprocal),
+-- Customers, orders, products: the duplicate relationship (each code with its reciprocal),
 -- the status of a merged duplicate, and the duplicate merge setup: the tables and customer columns
 -- a merge moves to the retained customer (salutations of a kind the retained customer has are deleted).
 INSERT INTO cus_relationship_type (relationship_type, descr, display_order, employment_flag, for_record_type, active_flag, system_flag, addoper) VALUES
@@ -791,15 +791,15 @@ INSERT INTO cus_dup_merge_column (table_name, mast_cust_column, sub_cust_column,
   ('ORDER_MASTER', 'BILL_MASTER_CUSTOMER_ID', 'BILL_SUB_CUSTOMER_ID', 'MERGE', 'SEED'),
   ('ORDER_MASTER', 'SHIP_MASTER_CUSTOMER_ID', 'SHIP_SUB_CUSTOMER_ID', 'MERGE', 'SEED'),
   ('ORDER_DETAIL', 'SHIP_MASTER_CUSTOMER_ID', 'SHIP_SUB_CUSTOMER_ID', 'MERGE', 'SEED') ON CONFLICT DO NOTHING;
--- d2: the status a refund voucher of a receipt is made with (ARVouchers, ACTIVE).
+-- The status a refund voucher of a receipt is made with (ARVouchers, ACTIVE).
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper) VALUES
   ('FAR', 'VOUCHER_STATUS', 'Voucher status', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FAR', 'VOUCHER_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
--- x1: the pay frequency of an order line paid by hand-set schedules (the split line test).
+-- The pay frequency of an order line paid by hand-set schedules (the split line test).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('ORD', 'PAY_FREQUENCY', 'MANUAL', 'Manual', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
--- x3: the role an abstract submission's author has in it (a required code); the address structure
+-- The role an abstract submission's author has in it (a required code); the address structure
 -- of the seeded country and the address detail structure of individuals and companies, the lines an
 -- address's formatted address and its detail's formatted detail (the address labels) are built from.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper) VALUES
