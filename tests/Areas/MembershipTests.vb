@@ -69,19 +69,10 @@ Namespace Areas
       Dim saved As IMembershipProduct = ProductTests.Find(product.ProductCode).MembershipProduct
       Assert.Equal({"REGULAR", "TODAY", "1YRMINUS"}, {saved.MemberGroupString, saved.DefaultStartMaskString, saved.DefaultEndMaskString})
 
-      Dim orders As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
-      Dim order As IOrderMaster = orders.AddNew()
-      order.OrderMethodCodeString = "MAIL"
-      order.ShipMasterCustomerId = "ORDERCUST001"
-      order.ShipSubCustomerId = 0
-      Dim line As IOrderDetail = order.Details.AddNew()
-      line.PreventRecursion = True
-      line.ProductId = 90010
-      line.OrderQuantity = 1
-      line.PreventRecursion = False
-      order.AddProduct(line)
+      Dim orders As IOrderMasters = OrderTests.NewOrders()
+      Dim order As IOrderMaster = OrderTests.NewOrder(orders, 90010, 1)
       Assert.True(orders.Save(), AccountingTests.Issues(order))
-      Dim found As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
+      Dim found As IOrderMasters = OrderTests.NewOrders()
       found.Fill(order.OrderNumber)
       Dim ordered As IOrderDetail = Assert.Single(found(0).Details.Cast(Of IOrderDetail)())
       Assert.Equal({"MEMBER", "LIST/STD", "IMMEDIATE"}, {ordered.ProductCode, ordered.RateStructureString & "/" & ordered.RateCodeString, ordered.PayFrequencyCodeString})

@@ -22,12 +22,12 @@ Namespace Areas
       Core.DataAccessTests.Connect()
     End Sub
 
-    Private Shared Function NewOrders() As IOrderMasters
+    Friend Shared Function NewOrders() As IOrderMasters
       Return CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
     End Function
 
     ''' <summary>A new order for the customer, with a line of the product as CreateNewOrder adds it.</summary>
-    Private Shared Function NewOrder(orders As IOrderMasters, product As Long, quantity As Long, Optional method As String = "MAIL") As IOrderMaster
+    Friend Shared Function NewOrder(orders As IOrderMasters, product As Long, quantity As Long, Optional method As String = "MAIL") As IOrderMaster
       Dim order As IOrderMaster = orders.AddNew()
       order.OrderMethodCodeString = method
       SetCustomer(order, Customer)
