@@ -16007,6 +16007,17 @@ CREATE VIEW systypes AS
     NULL::integer AS prec, NULL::integer AS scale
   FROM pg_type WHERE typtype IN ('b', 'd') AND typcategory <> 'A' AND typnamespace IN ('pg_catalog'::regnamespace, 'public'::regnamespace);
 
+-- Stand in for SQL Server's sys.procedures and sys.parameters as far as the membership directory
+-- setup reads them: the functions by name (their oid the object id) and their parameters, named
+-- as SQL Server names them (@ and upper case), the output ones (result columns too) IS_OUTPUT 1.
+CREATE SCHEMA sys;
+CREATE VIEW sys.procedures AS
+  SELECT p.oid::bigint AS object_id, p.proname::citext AS name FROM pg_proc p WHERE p.pronamespace = 'public'::regnamespace;
+CREATE VIEW sys.parameters AS
+  SELECT p.oid::bigint AS object_id, ('@' || upper(a.name))::citext AS name, (CASE WHEN a.mode IN ('o', 't') THEN 1 ELSE 0 END) AS is_output
+  FROM pg_proc p, unnest(p.proargnames, COALESCE(p.proargmodes, array_fill('i'::"char", ARRAY[cardinality(p.proargnames)]))) AS a(name, mode)
+  WHERE p.pronamespace = 'public'::regnamespace;
+
 -- Accounting and order finance.
 
 -- The open items of orders: each order line with its bill-to and ship-to, its balance (its total
@@ -17329,6 +17340,82 @@ RETURNS TABLE (RATE_STRUCTURE citext) LANGUAGE sql STABLE AS $$
   SELECT DISTINCT q.rate_structure FROM udf_GetQualifiedRateStructures($1, $2, $4, $5, $4, $5, $6, $7, $8) q
   WHERE q.qualification_mode::text = ANY (string_to_array(upper(replace($3, ' ', '')), ','))
 $$;
+
+-- The member directory's search (MembershipDirSetup's SearchSpName): the customers listed in the
+-- directory (INCLUDE_IN_DIRECTORY_FLAG Y; of the organization unit when they name one), with
+-- their primary address, whose names, company, city, state, postal code and country begin as
+-- given and whose name, company or city holds the search text, within the search distance
+-- (miles) of the point when one is given; by name, the first max count of them, the page from
+-- the start index (0 the first). With schema_only 1 a row for each output column instead: the
+-- table name in the first column, the column's name in the second (the caller reads them by
+-- position).
+CREATE FUNCTION usp_MemberDirectory_Search(ip_org_id citext DEFAULT NULL, ip_org_unit_id citext DEFAULT NULL, ip_identity_mcid citext DEFAULT NULL,
+  ip_identity_scid integer DEFAULT NULL, ip_identity_ip_addr citext DEFAULT NULL, ip_start_index integer DEFAULT NULL, ip_page_size integer DEFAULT NULL,
+  ip_latitude numeric DEFAULT NULL, ip_longitude numeric DEFAULT NULL, ip_search_distance numeric DEFAULT NULL, ip_search_text citext DEFAULT NULL,
+  ip_max_count_to_fetch integer DEFAULT NULL, ip_first_name citext DEFAULT NULL, ip_last_name citext DEFAULT NULL, ip_company_name citext DEFAULT NULL,
+  ip_city citext DEFAULT NULL, ip_state citext DEFAULT NULL, ip_postal_code citext DEFAULT NULL, ip_country_code citext DEFAULT NULL, schema_only integer DEFAULT 0)
+RETURNS TABLE (MASTER_CUSTOMER_ID citext, LABEL_NAME citext, SUB_CUSTOMER_ID integer, FIRST_NAME citext, LAST_NAME citext, COMPANY_NAME citext,
+  CITY citext, STATE citext, POSTAL_CODE citext, COUNTRY_CODE citext, PRIMARY_EMAIL_ADDRESS citext) LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  IF schema_only = 1 THEN
+    FOREACH LABEL_NAME IN ARRAY ARRAY['MASTER_CUSTOMER_ID', 'LABEL_NAME', 'SUB_CUSTOMER_ID', 'FIRST_NAME', 'LAST_NAME', 'COMPANY_NAME', 'CITY', 'STATE',
+      'POSTAL_CODE', 'COUNTRY_CODE', 'PRIMARY_EMAIL_ADDRESS'] LOOP
+      MASTER_CUSTOMER_ID := 'SEARCH_RESULT';
+      RETURN NEXT;
+    END LOOP;
+    RETURN;
+  END IF;
+  RETURN QUERY SELECT r.* FROM (
+    SELECT c.master_customer_id, c.label_name, c.sub_customer_id, c.first_name, c.last_name, d.company_name, a.city, a.state, a.postal_code,
+      a.country_code, c.primary_email_address
+    FROM customer c
+      LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+      LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+    WHERE c.include_in_directory_flag = 'Y' AND (c.org_id IS NULL OR c.org_id = COALESCE(ip_org_id, c.org_id))
+      AND (c.org_unit_id IS NULL OR c.org_unit_id = COALESCE(ip_org_unit_id, c.org_unit_id))
+      AND (COALESCE(ip_search_text, '') = '' OR c.label_name LIKE '%' || ip_search_text || '%' OR d.company_name LIKE '%' || ip_search_text || '%'
+        OR a.city LIKE '%' || ip_search_text || '%')
+      AND (COALESCE(ip_first_name, '') = '' OR c.first_name LIKE ip_first_name || '%')
+      AND (COALESCE(ip_last_name, '') = '' OR c.last_name LIKE ip_last_name || '%')
+      AND (COALESCE(ip_company_name, '') = '' OR d.company_name LIKE ip_company_name || '%')
+      AND (COALESCE(ip_city, '') = '' OR a.city LIKE ip_city || '%')
+      AND (COALESCE(ip_state, '') = '' OR a.state = ip_state)
+      AND (COALESCE(ip_postal_code, '') = '' OR a.postal_code LIKE ip_postal_code || '%')
+      AND (COALESCE(ip_country_code, '') = '' OR a.country_code = ip_country_code)
+      AND (ip_search_distance IS NULL OR ip_latitude IS NULL OR ip_longitude IS NULL
+        OR 3959 * acos(least(1, cos(radians(ip_latitude)) * cos(radians(a.latitude)) * cos(radians(a.longitude - ip_longitude))
+          + sin(radians(ip_latitude)) * sin(radians(a.latitude)))) <= ip_search_distance)
+    ORDER BY c.last_name, c.first_name, c.label_name, c.master_customer_id, c.sub_customer_id
+    LIMIT ip_max_count_to_fetch) r
+  ORDER BY r.last_name, r.first_name, r.label_name, r.master_customer_id, r.sub_customer_id
+  OFFSET COALESCE(ip_start_index, 0) LIMIT ip_page_size;
+END $$;
+
+-- The member directory's detail (MembershipDirSetup's DetailSpName): a directory customer's
+-- name, job title, company, primary address, phone, email and web address, one section
+-- (MEMBER); with schema_only 1 a row for each column instead, as the search gives them.
+CREATE FUNCTION usp_MemberDirectory_Detail_Search(ip_org_id citext DEFAULT NULL, ip_org_unit_id citext DEFAULT NULL, ip_master_customer_id citext DEFAULT NULL,
+  ip_sub_customer_id integer DEFAULT NULL, schema_only integer DEFAULT 0)
+RETURNS TABLE (LABEL_NAME citext, FIRST_NAME citext, LAST_NAME citext, JOB_TITLE citext, COMPANY_NAME citext, ADDRESS_1 citext, ADDRESS_2 citext,
+  CITY citext, STATE citext, POSTAL_CODE citext, COUNTRY_CODE citext, PRIMARY_PHONE citext, PRIMARY_EMAIL_ADDRESS citext, PRIMARY_URL citext)
+LANGUAGE plpgsql STABLE AS $$
+BEGIN
+  IF schema_only = 1 THEN
+    FOREACH FIRST_NAME IN ARRAY ARRAY['LABEL_NAME', 'FIRST_NAME', 'LAST_NAME', 'JOB_TITLE', 'COMPANY_NAME', 'ADDRESS_1', 'ADDRESS_2', 'CITY', 'STATE',
+      'POSTAL_CODE', 'COUNTRY_CODE', 'PRIMARY_PHONE', 'PRIMARY_EMAIL_ADDRESS', 'PRIMARY_URL'] LOOP
+      LABEL_NAME := 'MEMBER';
+      RETURN NEXT;
+    END LOOP;
+    RETURN;
+  END IF;
+  RETURN QUERY SELECT c.label_name, c.first_name, c.last_name, c.primary_job_title, d.company_name, a.address_1, a.address_2, a.city, a.state,
+    a.postal_code, a.country_code, c.primary_phone, c.primary_email_address, c.primary_url
+  FROM customer c
+    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
+    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  WHERE c.master_customer_id = ip_master_customer_id AND c.sub_customer_id = COALESCE(ip_sub_customer_id, 0) AND c.include_in_directory_flag = 'Y'
+    AND (c.org_id IS NULL OR c.org_id = COALESCE(ip_org_id, c.org_id)) AND (c.org_unit_id IS NULL OR c.org_unit_id = COALESCE(ip_org_unit_id, c.org_unit_id));
+END $$;
 
 -- Setup, security and the program areas.
 

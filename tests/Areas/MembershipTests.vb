@@ -89,5 +89,38 @@ Namespace Areas
       Assert.Equal(order.OrderDate.Date, ordered.CycleBeginDate)
       Assert.Equal(New Date(ordered.CycleBeginDate.Year + 1, ordered.CycleBeginDate.Month, 1).AddDays(-1), ordered.CycleEndDate)
     End Sub
+
+    <Fact>
+    Public Sub DirectorySetupSyncsItsSearchResultAndDetailFromTheProcedures()
+      Core.DataAccessTests.Connect()
+      Dim setups As IMembershipDirSetupList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.MembershipInfo, "MembershipDirSetupList"), IMembershipDirSetupList)
+      Dim setup As IMembershipDirSetup = setups.AddNew()
+      setup.DirectoryCode = "DIR" & Guid.NewGuid().ToString("N").Substring(0, 8)
+      setup.DirectoryTitle = "Members " & setup.DirectoryCode
+      setup.SearchSpName = "usp_MemberDirectory_Search"
+      setup.DetailSpName = "usp_MemberDirectory_Detail_Search"
+      setup.GobuttonText = "Go"
+      setup.MaxResultsPerSearch = 50
+      Assert.True(setups.Save(), AccountingTests.Issues(setup))
+      setup.SyncDirectorySetup()
+      Assert.True(setups.Save(), AccountingTests.Issues(setup))
+
+      Dim found As IMembershipDirSetupList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.MembershipInfo, "MembershipDirSetupList"), IMembershipDirSetupList)
+      found.Filter.Add("DirectoryCode", setup.DirectoryCode)
+      found.Fill()
+      Dim saved As IMembershipDirSetup = Assert.Single(found.Cast(Of IMembershipDirSetup)())
+      Dim inputs As String() = saved.SearchParameterList.Cast(Of IMembershipDirSetupSearch)().Select(Function(p) p.ParameterName).ToArray()
+      Assert.Equal(19, inputs.Length)
+      Assert.Contains("@IP_SEARCH_TEXT", inputs)
+      Assert.Contains("@IP_CITY", inputs)
+      Assert.DoesNotContain("@SCHEMA_ONLY", inputs)
+      Dim columns As String() = saved.ResultParameterList.Cast(Of IMembershipDirSetupResult)().Select(Function(r) r.ColumnName).ToArray()
+      Assert.Equal(11, columns.Length)
+      Assert.Contains("MASTER_CUSTOMER_ID", columns)
+      Assert.Contains("LABEL_NAME", columns)
+      Dim section As IMembershipDirSetupDetailSection = Assert.Single(saved.DetailSectionParameterList.Cast(Of IMembershipDirSetupDetailSection)())
+      Assert.Equal("MEMBER", section.TableName)
+      Assert.Equal(14, section.SectionDetailParameterList.Count)
+    End Sub
   End Class
 End Namespace

@@ -7,8 +7,8 @@ Namespace Server.DataAccess
   ''' AS "alias", WITH (NOLOCK) and dbo. go, ISNULL, LEN and GETDATE() become COALESCE, LENGTH and
   ''' LOCALTIMESTAMP, YEAR(x) becomes EXTRACT(YEAR FROM x), CONVERT(DATETIME, x) a cast to the
   ''' schema's domain datetime, INSERT and DELETE get their INTO and FROM, a call of a usp_ procedure (with
-  ''' or without EXEC) becomes SELECT * FROM the function of that name (a bare word argument
-  ''' quoted, as SQL Server takes it for text; @x OUTPUT arguments, which the function gives back
+  ''' or without EXEC, its name bracketed or not) becomes SELECT * FROM the function of that name (a bare word argument
+  ''' quoted, as SQL Server takes it for text; a named argument @x = v passed as x => v; @x OUTPUT arguments, which the function gives back
   ''' as its row, and a DECLARE of them before the EXEC dropped), IF EXISTS (…) BEGIN SELECT a
   ''' END ELSE BEGIN SELECT b END becomes SELECT CASE WHEN EXISTS (…) THEN a ELSE b END, and the
   ''' TOP n of the first SELECT becomes LIMIT n. + on strings is PostgreSQL's operator text + text
@@ -34,6 +34,8 @@ Namespace Server.DataAccess
       (New Regex("^\s*INSERT\s+(?!INTO\b)", RegexOptions.IgnoreCase), "INSERT INTO "),
       (New Regex("^\s*DELETE\s+(?!FROM\b)", RegexOptions.IgnoreCase), "DELETE FROM "),
       (New Regex("^\s*IF\s+((?:NOT\s+)?EXISTS\b.*?)\bBEGIN\s+SELECT\s+(.*?)\s+END\s+ELSE\s+BEGIN\s+SELECT\s+(.*?)\s+END\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "SELECT CASE WHEN $1 THEN $2 ELSE $3 END"),
+      (New Regex("^(\s*EXEC(?:UTE)?\s+)\[(usp_\w+)\]", RegexOptions.IgnoreCase), "$1$2"),
+      (New Regex("(?<=^\s*(?:EXEC(?:UTE)?\s+)?(?:dbo\.)?usp_\w+\s(?:[^']|'(?:[^']|'')*')*?)@(\w+)\s*=\s*", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "$1 => "),
       (New Regex("^\s*DECLARE\s+[^']*?\s+(?=EXEC(?:UTE)?\s+(?:dbo\.)?usp_)", RegexOptions.IgnoreCase), ""),
       (New Regex("(?<=^\s*(?:EXEC(?:UTE)?\s+)?(?:dbo\.)?usp_\w+\s.*?)\s*,\s*@\w+\s+OUTPUT\b", RegexOptions.IgnoreCase Or RegexOptions.Singleline), ""),
       (New Regex("(?<=^\s*(?:EXEC(?:UTE)?\s+)?(?:dbo\.)?usp_\w+\s(?:[^']|'(?:[^']|'')*')*?[\s,])(?!NULL\b|DEFAULT\b)([A-Za-z_]\w*)(?=\s*(?:,|;?\s*$))", RegexOptions.IgnoreCase Or RegexOptions.Singleline), "'$1'"),
