@@ -7,8 +7,9 @@ Namespace Server.DataAccess
   ''' AS "alias", WITH (NOLOCK) and dbo. go, ISNULL, LEN and GETDATE() become COALESCE, LENGTH and
   ''' LOCALTIMESTAMP, YEAR(x) becomes EXTRACT(YEAR FROM x), CONVERT(DATETIME, x) a cast to the
   ''' schema's domain datetime, INSERT and DELETE get their INTO and FROM, a call of a usp_ procedure (with
-  ''' or without EXEC, its name bracketed or not) becomes SELECT * FROM the function of that name (a bare word argument
-  ''' quoted, as SQL Server takes it for text; a named argument @x = v passed as x => v; @x OUTPUT arguments, which the function gives back
+  ''' or without EXEC, its name bracketed or not) becomes SELECT * FROM the function of that name (a
+  ''' bare word argument quoted, as SQL Server takes it for text; a named argument @x = v passed as
+  ''' x => v; @x OUTPUT arguments, which the function gives back
   ''' as its row, and a DECLARE of them before the EXEC dropped), IF EXISTS (…) BEGIN SELECT a
   ''' END ELSE BEGIN SELECT b END becomes SELECT CASE WHEN EXISTS (…) THEN a ELSE b END, and the
   ''' TOP n of the first SELECT becomes LIMIT n. + on strings is PostgreSQL's operator text + text
