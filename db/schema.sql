@@ -15967,7 +15967,8 @@ RETURNS TABLE (RATE_STRUCTURE citext, SORT_ORDER integer, QUALIFICATION_MODE cit
   WHERE s.org_id = $1 AND s.org_unit_id = $2 AND s.default_structure_flag = 'Y'
 $$;
 -- The sales transactions of an order (or of one line): each invoiced line without a sales
--- transaction (type 4) for its invoice gets one for its total, on the batch and batch date given
+-- transaction (type 4) for its invoice gets one for its total, and one whose total changed since
+-- (a split, a new quantity or price) one for the change, on the batch and batch date given
 -- (today without a batch).
 CREATE FUNCTION usp_CallSalesTransaction(ip_order_no citext, ip_order_line_no integer, ip_batch citext, ip_batch_date timestamp, ip_deposit citext,
   ip_application citext, ip_user citext, ip_difference numeric, ip_original_invoice_no citext, ip_is_on_transfer citext, ip_return_to_inventory citext)
@@ -15977,11 +15978,13 @@ RETURNS void LANGUAGE sql AS $$
     base_amount, xrate, xrate_date, posted_flag, addoper, txn_type_code)
   SELECT GetNextID('FAR_TXN', 'FAR_TXN_NO', $7), d.order_no, d.order_line_no, d.product_id, d.subsystem, $3, $6, d.org_id, d.org_unit_id,
     d.invoice_no, d.invoice_date, m.bill_master_customer_id, m.bill_sub_customer_id, COALESCE(d.ship_master_customer_id, m.ship_master_customer_id),
-    COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id), COALESCE($4, CURRENT_DATE), d.currency_code, d.actual_total_amount, d.base_total_amount,
-    d.xrate, d.xrate_date, 'N', $7, '4'
+    COALESCE(d.ship_sub_customer_id, m.ship_sub_customer_id), COALESCE($4, CURRENT_DATE), d.currency_code, d.actual_total_amount - s.actual_amount,
+    d.base_total_amount - s.base_amount, d.xrate, d.xrate_date, 'N', $7, '4'
   FROM order_detail d JOIN order_master m ON m.order_no = d.order_no
+  CROSS JOIN LATERAL (SELECT COUNT(*) AS n, COALESCE(SUM(t.actual_amount), 0) AS actual_amount, COALESCE(SUM(t.base_amount), 0) AS base_amount FROM far_txn t
+    WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no AND t.invoice_no = d.invoice_no AND t.txn_type_code = '4') s
   WHERE d.order_no = $1 AND ($2 IS NULL OR d.order_line_no = $2) AND COALESCE(d.invoice_no, '') <> ''
-    AND NOT EXISTS (SELECT 1 FROM far_txn t WHERE t.order_no = d.order_no AND t.order_line_no = d.order_line_no AND t.invoice_no = d.invoice_no AND t.txn_type_code = '4')
+    AND (s.n = 0 OR d.actual_total_amount <> s.actual_amount OR d.base_total_amount <> s.base_amount)
 $$;
 
 -- The procedures a notification can name, by kind: the functions named usp_NTS_NOTIFY_ (finding

@@ -270,6 +270,9 @@ Namespace Areas
       details.Filter.Add("ARTransactionNumber", Assert.Single(voucher.Transactions.Cast(Of IARTransaction)()).ARTransactionNumber.ToString())
       details.Fill()
       Assert.Equal({"AR 20.0000", "CASH -20.0000"}, details.Cast(Of IARTransactionDetail)().Select(Function(d) d.TransactionFunctionCode & " " & d.BaseAmount.ToString("0.0000", Globalization.CultureInfo.InvariantCulture)).OrderBy(Function(s) s))
+      Dim saved As IARVouchers = CType(Collection("ARVouchers"), IARVouchers)
+      saved.Fill(voucher.VoucherNumber)
+      Assert.Equal("2", Assert.Single(Assert.Single(saved.Cast(Of IARVoucher)()).Transactions.Cast(Of IARTransaction)()).TransactionTypeCodeString)
     End Sub
 
     ''' <summary>
@@ -314,6 +317,11 @@ Namespace Areas
       payments.Filter.Add("TransactionTypeCode", "1")
       payments.Fill()
       Assert.Equal({-50D, -25D, 25D}, payments.Cast(Of IARTransaction)().Select(Function(t) t.ActualAmount).OrderBy(Function(a) a))
+      Dim sales As IBusinessObjectCollection = Collection("ARTransactions")
+      sales.Filter.Add("OrderNumber", order.OrderNumber)
+      sales.Filter.Add("TransactionTypeCode", "4")
+      sales.Fill()
+      Assert.Equal({"1 25", "2 25"}, sales.Cast(Of IARTransaction)().GroupBy(Function(t) t.OrderLineNumber).OrderBy(Function(g) g.Key).Select(Function(g) g.Key & " " & g.Sum(Function(t) t.ActualAmount).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))
       Dim schedules As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderPaymentSchedules")
       schedules.Filter.Add("OrderNumber", order.OrderNumber)
       schedules.Fill()
