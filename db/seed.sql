@@ -820,6 +820,6 @@ INSERT INTO cus_address_detail_structure (record_type, field_name, caption, line
   ('I', 'COMPANY_NAME', 'Company', 3, 1, 'Y', 'Y', 'N', 'ADMIN'),
   ('C', 'LABEL_NAME', 'Name', 1, 1, 'Y', 'Y', 'N', 'ADMIN'),
   ('C', 'ATTENTION_LINE', 'Attention', 2, 1, 'Y', 'Y', 'N', 'ADMIN');
--- y2: the transaction type of a refund voucher's line (ARVouchers sets type 2 from the code list).
+-- The transaction type of a refund voucher's line (ARVouchers sets type 2 from the code list).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FAR', 'TXN_TYPE', '2', 'Refund', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
