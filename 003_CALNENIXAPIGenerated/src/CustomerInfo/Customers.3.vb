@@ -4278,6 +4278,84 @@ Partial Public Class Customers
 		objSchema.Add(lstGDPRConsentOptInOptOut)
 #End Region
 
+#Region " OrdersWithBalances List Property Definition "
+		Dim lstOrdersWithBalances As New ListPropertyInfo
+		With lstOrdersWithBalances
+			.Name = "OrdersWithBalances"
+			.Type = GetType(Global.CALNENIX.API.OrderInfo.IOrderMasters)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Orders With Balances"
+			.Description = "This list property displays the orders with balances."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.OrderInfo.IOrderMasters)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 0
+			.Relationship.Add(New RelationshipPair("MasterCustomerId", "BillMasterCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("SubCustomerId", "BillSubCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstOrdersWithBalances)
+#End Region
+
+#Region " CommitteeMembers List Property Definition "
+		Dim lstCommitteeMembers As New ListPropertyInfo
+		With lstCommitteeMembers
+			.Name = "CommitteeMembers"
+			.Type = GetType(Global.CALNENIX.API.CommitteeInfo.ICommitteeMembers)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Committee Members"
+			.Description = "This list property displays the committee members."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CommitteeInfo.ICommitteeMembers)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 0
+			.Relationship.Add(New RelationshipPair("MasterCustomerId", "CommitteeMasterCustomer", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("SubCustomerId", "CommitteeSubCustomer", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstCommitteeMembers)
+#End Region
+
+#Region " CommitteeStructureMasters List Property Definition "
+		Dim lstCommitteeStructureMasters As New ListPropertyInfo
+		With lstCommitteeStructureMasters
+			.Name = "CommitteeStructureMasters"
+			.Type = GetType(Global.CALNENIX.API.CommitteeInfo.ICommitteeStructureMasters)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Committee Structure Masters"
+			.Description = "This list property displays the committee structure masters."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CommitteeInfo.ICommitteeStructureMasters)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 0
+			.Relationship.Add(New RelationshipPair("MasterCustomerId", "CommitteeMasterCustomer", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("SubCustomerId", "CommitteeSubCustomer", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstCommitteeStructureMasters)
+#End Region
+
+#Region " OrderDetailCCInfoList List Property Definition "
+		Dim lstOrderDetailCCInfoList As New ListPropertyInfo
+		With lstOrderDetailCCInfoList
+			.Name = "OrderDetailCCInfoList"
+			.Type = GetType(Global.CALNENIX.API.OrderInfo.IOrderDetailCCInfoList)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Order Detail CC Info List"
+			.Description = "This list property displays the order detail cc info list."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.OrderInfo.IOrderDetailCCInfoList)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 0
+			.Relationship.RelationshipType = RelationshipTypeEnum.Lookup
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstOrderDetailCCInfoList)
+#End Region
+
 		Me.Schemas.Add(objSchema)
 	End Sub
 
