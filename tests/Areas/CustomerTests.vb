@@ -201,5 +201,57 @@ Namespace Areas
       Dim link As ICustomerRelationship = Assert.Single(Relationships(kept.MasterCustomerId))
       Assert.Equal({"DUPLICATE", "MERGED_TO", dup.MasterCustomerId}, {link.RelationshipTypeString, link.RelationshipCodeString, link.RelatedMasterCustomerId})
     End Sub
+
+    ''' <summary>
+    ''' A customer's saved cards with no card of record (two Visa profiles, each paying a line of an
+    ''' order): the list fills with both cards, and its fill rule gives each row the order line's card
+    ''' info of its profile.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedCardsShowTheOrderLinesCardInfo()
+      Dim customers As ICustomers = GetCustomers()
+      Dim customer As ICustomer = AddIndividual(customers, Nothing)
+      For Each number As String In {"4111111111111111", "4012888888881881"}
+        Dim profile As ICustomerCreditCardProfile = customer.CustomerCreditCardProfiles.AddNew()
+        profile.ProfileReference = "P" & number
+        profile.ProfileDate = Date.Today
+        profile.MerchantId = "M1"
+        profile.CCReference = number
+        profile.PartialCCAccountNumber = number.Substring(12)
+        profile.CCExpirationDate = Date.Today.AddYears(3)
+        profile.CCName = "Ada"
+        profile.CardType = "VISA"
+      Next
+      AssertSaved(customers)
+      Dim orders As API.OrderInfo.IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), API.OrderInfo.IOrderMasters)
+      Dim order As API.OrderInfo.IOrderMaster = orders.AddNew()
+      order.OrderMethodCodeString = "MAIL"
+      order.ShipMasterCustomerId = "ORDERCUST001"
+      order.ShipSubCustomerId = 0
+      Dim infos As API.OrderInfo.IOrderDetailCCInfoList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderDetailCCInfoList"), API.OrderInfo.IOrderDetailCCInfoList)
+      For Each profile As ICustomerCreditCardProfile In customer.CustomerCreditCardProfiles
+        Dim line As API.OrderInfo.IOrderDetail = order.Details.AddNew()
+        line.PreventRecursion = True
+        line.ProductId = 90001
+        line.OrderQuantity = 1
+        line.PreventRecursion = False
+        order.AddProduct(line)
+      Next
+      AssertSaved(orders)
+      For i As Integer = 0 To 1
+        Dim info As API.OrderInfo.IOrderDetailCCInfo = infos.AddNew()
+        info.OrderNumber = order.OrderNumber
+        info.OrderLineNumber = order.Details(i).OrderLineNumber
+        info.CustomerCreditCardProfileId = customer.CustomerCreditCardProfiles(i).CustomerCreditCardProfileId
+        info.ReceiptTypeCodeString = "VISA"
+      Next
+      AssertSaved(infos)
+
+      Dim cards As ICustomerOrderCreditCardDetailViewList = Find(customer.MasterCustomerId).SavedCreditCards
+      Assert.Equal(customer.CustomerCreditCardProfiles.Cast(Of ICustomerCreditCardProfile)().Select(Function(p) p.CustomerCreditCardProfileId), cards.Cast(Of ICustomerOrderCreditCardDetailView)().Select(Function(r) r.CustomerCreditCardProfileId).Distinct().OrderBy(Function(id) id))
+      For Each row As ICustomerOrderCreditCardDetailView In cards
+        Assert.Equal({order.OrderNumber, CStr(row.CustomerCreditCardProfileId)}, {row.OrderDetailCCInfo.OrderNumber, CStr(row.OrderDetailCCInfo.CustomerCreditCardProfileId)})
+      Next
+    End Sub
   End Class
 End Namespace
