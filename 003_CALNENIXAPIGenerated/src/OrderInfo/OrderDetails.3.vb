@@ -3093,7 +3093,7 @@ Partial Public Class OrderDetails
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("OrderNumber", "OrderNumber", True, ValuePropogationFlags.None))
 			.Relationship.Add(New RelationshipPair("OrderLineNumber", "OrderLineNumber", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstOrderFundRaisingDetail)
@@ -3233,7 +3233,7 @@ Partial Public Class OrderDetails
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("OrderNumber", "OrderNumber", True, ValuePropogationFlags.None))
 			.Relationship.Add(New RelationshipPair("OrderLineNumber", "OrderLineNumber", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstCCInfo)
@@ -3453,7 +3453,7 @@ Partial Public Class OrderDetails
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("OrderNumber", "OrderNumber", True, ValuePropogationFlags.None))
 			.Relationship.Add(New RelationshipPair("OrderLineNumber", "OrderLineNumber", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstEftInfo)
@@ -3819,7 +3819,7 @@ Partial Public Class OrderDetails
 			.Relationship.MaxOccurs = 1
 			.Relationship.Add(New RelationshipPair("OrderNumber", "OrderNumber", True, ValuePropogationFlags.None))
 			.Relationship.Add(New RelationshipPair("OrderLineNumber", "OrderLineNumber", True, ValuePropogationFlags.None))
-			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany
 			.AccessModifier = AccessModifiers.ReadWrite
 		End With
 		objSchema.Add(lstOrderAdvertisingDetail)
