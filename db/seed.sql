@@ -727,11 +727,17 @@ INSERT INTO app_interface_parameter_dtl (org_id, org_unit_id, interface, interfa
   ('CALNENIX', 'CALNENIX', 'VANTIV', 'CALNENIX', 'MERCHANT', 'CURRENCY', 'USD', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'CYBERSOURCE', 'CALNENIX', 'MERCHANT', 'MERCHANT ID', 'calnenix', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'CYBERSOURCE', 'CALNENIX', 'MERCHANT', 'CURRENCY', 'USD', 'ADMIN');
--- The transaction type of a receipt applied to an order line, which its open balance counts.
+-- The transaction types of a receipt applied to an order line and of a write-off of its open
+-- balance (OrderBalanceWriteoff sets type 5), which the open balance counts; the order products'
+-- AR account and a bad-debt account to write off to, both of company 01 as a write-off checks.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('FAR', 'TXN_TYPE', 'Transaction type', 'Y', 'Y', '1', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
-  ('FAR', 'TXN_TYPE', '1', 'Receipt', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('FAR', 'TXN_TYPE', '1', 'Receipt', 1, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'TXN_TYPE', '5', 'Write-off', 5, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, company_number, addoper) VALUES
+  ('CALNENIX', '1200', 'Accounts receivable', 'Y', 'A', 'AR', '01', 'ADMIN'),
+  ('CALNENIX', '6100', 'Bad debt', 'Y', 'X', 'WRITEOFF', '01', 'ADMIN') ON CONFLICT DO NOTHING;
 -- Order numbers run from 1000000001: ten digits led by 1, as AR transactions pad the order
 -- numbers they carry (prefix 1, zeros to ten characters).
 INSERT INTO next_number (table_name, column_name, last_number) VALUES ('ORDER_MASTER', 'ORDER_NO', 1000000000) ON CONFLICT DO NOTHING;

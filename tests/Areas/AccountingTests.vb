@@ -276,6 +276,33 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' An invoiced line's open balance written off (to the bad-debt account) is a write-off
+    ''' transaction (type 5) that the order balance view counts; a write-off beyond the line's
+    ''' total is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub OpenBalanceIsWrittenOff()
+      Dim order As IOrderMaster = InvoicedOrder(90001, 90002)
+      Dim writeOff As New OrderBalanceWriteoff("CALNENIX", "CALNENIX", order.OrderNumber, 1)
+      Assert.Equal(25D, writeOff.ActualBalanceAmount)
+      writeOff.ActualWriteoffAmount = -25D
+      writeOff.Account = "6100"
+      Assert.True(writeOff.Process(), String.Join(" ", writeOff.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
+      Assert.Equal({0D, 10D}, OpenBalances(order.OrderNumber))
+      Dim written As IBusinessObjectCollection = Collection("ARTransactions")
+      written.Filter.Add("OrderNumber", order.OrderNumber)
+      written.Filter.Add("TransactionTypeCode", "5")
+      written.Fill()
+      Assert.Equal(-25D, CType(Assert.Single(written), IARTransaction).ActualAmount)
+
+      Dim beyond As New OrderBalanceWriteoff("CALNENIX", "CALNENIX", order.OrderNumber, 2)
+      beyond.ActualWriteoffAmount = -11D
+      beyond.Account = "6100"
+      Assert.False(beyond.Process())
+      Assert.Equal({0D, 10D}, OpenBalances(order.OrderNumber))
+    End Sub
+
+    ''' <summary>
     ''' A paid line of two handbooks with a scheduled payment, split into two lines of one: the new
     ''' line takes the half of the payment the first no longer needs, and each line's schedule is
     ''' rebuilt for its own total.

@@ -5,7 +5,8 @@ Namespace Server.DataAccess
   ''' Turns the SQL Server dialect the requests are written in into PostgreSQL's, outside string
   ''' literals: [name] becomes name (or "name" when it is no plain identifier), AS 'alias' becomes
   ''' AS "alias", WITH (NOLOCK) and dbo. go, ISNULL, LEN and GETDATE() become COALESCE, LENGTH and
-  ''' LOCALTIMESTAMP, YEAR(x) becomes EXTRACT(YEAR FROM x), CONVERT(DATETIME, x) a cast to the
+  ''' LOCALTIMESTAMP, DATEADD(DAY, 0, DATEDIFF(DAY, 0, x)) (x's midnight) becomes DATE_TRUNC('day', x),
+  ''' YEAR(x) becomes EXTRACT(YEAR FROM x), CONVERT(DATETIME, x) a cast to the
   ''' schema's domain datetime, INSERT and DELETE get their INTO and FROM, a call of a usp_ procedure (with
   ''' or without EXEC, its name bracketed or not) becomes SELECT * FROM the function of that name (a
   ''' bare word argument quoted, as SQL Server takes it for text; a named argument @x = v passed as
@@ -28,6 +29,7 @@ Namespace Server.DataAccess
       (New Regex("\bISNULL\s*\(", RegexOptions.IgnoreCase), "COALESCE("),
       (New Regex("\bLEN\s*\(", RegexOptions.IgnoreCase), "LENGTH("),
       (New Regex("\bGETDATE\s*\(\s*\)", RegexOptions.IgnoreCase), "LOCALTIMESTAMP"),
+      (New Regex("\bDATEADD\s*\(\s*DAY\s*,\s*\(?\s*0\s*\)?\s*,\s*DATEDIFF\s*\(\s*DAY\s*,\s*\(?\s*0\s*\)?\s*,", RegexOptions.IgnoreCase), "DATE_TRUNC('day', ("),
       (New Regex("\bYEAR\s*\(", RegexOptions.IgnoreCase), "EXTRACT(YEAR FROM "),
       (New Regex("\bCONVERT\s*\(\s*DATETIME\s*,", RegexOptions.IgnoreCase), "DATETIME(")}
     Private Shared ReadOnly StatementRules As (Pattern As Regex, Replacement As String)() = {
