@@ -69,8 +69,11 @@ Namespace Areas
       Dim saved As IMembershipProduct = ProductTests.Find(product.ProductCode).MembershipProduct
       Assert.Equal({"REGULAR", "TODAY", "1YRMINUS"}, {saved.MemberGroupString, saved.DefaultStartMaskString, saved.DefaultEndMaskString})
 
+      Dim customers As API.CustomerInfo.ICustomers = CustomerTests.GetCustomers()
+      Dim member As API.CustomerInfo.ICustomer = CustomerTests.AddIndividual(customers, Nothing)
+      CustomerTests.AssertSaved(customers)
       Dim orders As IOrderMasters = OrderTests.NewOrders()
-      Dim order As IOrderMaster = OrderTests.NewOrder(orders, 90010, 1)
+      Dim order As IOrderMaster = OrderTests.NewOrder(orders, 90010, 1, customerId:=member.MasterCustomerId)
       Assert.True(orders.Save(), AccountingTests.Issues(order))
       Dim found As IOrderMasters = OrderTests.NewOrders()
       found.Fill(order.OrderNumber)

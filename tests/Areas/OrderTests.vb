@@ -27,10 +27,10 @@ Namespace Areas
     End Function
 
     ''' <summary>A new order for the customer, with a line of the product as CreateNewOrder adds it.</summary>
-    Friend Shared Function NewOrder(orders As IOrderMasters, product As Long, quantity As Long, Optional method As String = "MAIL") As IOrderMaster
+    Friend Shared Function NewOrder(orders As IOrderMasters, product As Long, quantity As Long, Optional method As String = "MAIL", Optional customerId As String = Customer) As IOrderMaster
       Dim order As IOrderMaster = orders.AddNew()
       order.OrderMethodCodeString = method
-      SetCustomer(order, Customer)
+      SetCustomer(order, customerId)
       AddLine(order, product, quantity)
       Return order
     End Function

@@ -138,6 +138,13 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub CommitteeMemberIsSavedAndReadBack()
+      Dim earlier As ICommitteeMembers = CType(Area(NamespaceEnum.CommitteeInfo, "CommitteeMembers"), ICommitteeMembers)
+      earlier.Filter.Add("MemberMasterCustomer", "000000000902")
+      earlier.Fill()
+      While earlier.Count > 0
+        earlier.Remove(earlier(0))
+      End While
+      Assert.True(earlier.Save())
       Dim members As ICommitteeMembers = CType(Area(NamespaceEnum.CommitteeInfo, "CommitteeMembers"), ICommitteeMembers)
       Dim member As ICommitteeMember = members.AddNew()
       member.CommitteeMasterCustomer = "000000000901"
