@@ -15869,6 +15869,29 @@ CREATE TABLE app_message (
   message_title citext,
   PRIMARY KEY (subsystem, message_id, language)
 );
+-- The address details a meeting's ACS run (a job) stages, and the key line each address detail
+-- is given (the view cus_address_vw shows its lowest and latest).
+CREATE TABLE trs_processedrecord_for_acs (
+  trs_job_id bigint,
+  master_customer_id citext,
+  sub_customer_id integer,
+  cus_address_id bigint,
+  address_type_code citext,
+  key_line_id bigint,
+  current_key_line_id bigint
+);
+CREATE TABLE cus_address_detail_key_line (
+  key_line_id bigint NOT NULL,
+  master_customer_id citext NOT NULL,
+  sub_customer_id integer NOT NULL,
+  cus_address_id bigint NOT NULL,
+  address_type_code citext,
+  addoper citext,
+  adddate timestamp DEFAULT LOCALTIMESTAMP,
+  modoper citext,
+  moddate timestamp,
+  PRIMARY KEY (key_line_id)
+);
 
 -- The stored procedures the jobs call, as functions. Parameters are named as the callers name
 -- them (text as citext, compared without regard to case like the tables' columns); output
@@ -18381,6 +18404,31 @@ RETURNS TABLE (CE_CREDIT_TYPE_CODE citext, CE_CREDITS numeric) LANGUAGE sql STAB
   WHERE c.master_customer_id = $1 AND c.sub_customer_id = $2
 $$;
 
+-- The key lines of an ACS job (usp_MinAvailableAddressDetailKeyLineID): each address detail
+-- staged for the job in TRS_PROCESSEDRECORD_FOR_ACS that has no key line yet gets the lowest key
+-- line id not in use, the details taken in the order they were last updated (the mode, PROD,
+-- changes nothing).
+CREATE FUNCTION usp_MinAvailableAddressDetailKeyLineID(ip_trsJobId bigint, ip_mode citext, OUT pn_Err_Code integer, OUT pv_Err_Msg citext)
+LANGUAGE plpgsql AS $$
+DECLARE r record;
+BEGIN
+  FOR r IN SELECT DISTINCT p.master_customer_id, p.sub_customer_id, p.cus_address_id, p.address_type_code, COALESCE(d.moddate, d.adddate) AS updated
+    FROM trs_processedrecord_for_acs p
+    JOIN cus_address_detail d ON d.master_customer_id = p.master_customer_id AND d.sub_customer_id = p.sub_customer_id
+      AND d.cus_address_id = p.cus_address_id AND d.address_type_code = p.address_type_code
+    WHERE p.trs_job_id = ip_trsJobId AND NOT EXISTS (SELECT 1 FROM cus_address_detail_key_line k WHERE k.master_customer_id = p.master_customer_id
+      AND k.sub_customer_id = p.sub_customer_id AND k.cus_address_id = p.cus_address_id AND k.address_type_code = p.address_type_code)
+    ORDER BY updated
+  LOOP
+    INSERT INTO cus_address_detail_key_line (key_line_id, master_customer_id, sub_customer_id, cus_address_id, address_type_code, addoper)
+    SELECT min(n), r.master_customer_id, r.sub_customer_id, r.cus_address_id, r.address_type_code, 'ACS'
+    FROM generate_series(1::bigint, (SELECT count(*) + 1 FROM cus_address_detail_key_line)) n
+    WHERE NOT EXISTS (SELECT 1 FROM cus_address_detail_key_line k WHERE k.key_line_id = n);
+  END LOOP;
+  pn_Err_Code := 0;
+  pv_Err_Msg := '';
+END $$;
+
 -- The views of the business objects' view schemas, over the tables their columns come from.
 -- Fundraising credits: each credit with its date as order_date and its amount as base_total_amount.
 CREATE VIEW fnd_credit_vw AS
@@ -18519,8 +18567,11 @@ CREATE VIEW cus_address_vw AS
     a.school_district, a.commission_district, a.ward_district, a.assembly_district,
     a.master_customer_id AS owner_mast_cust, a.sub_customer_id::citext AS owner_sub_cust,
     d.web_mobile_directory_flag, a.formatted_city_state_postal, d.address_type_code, d.address_status_code,
-    a.postal_override_code, a.postal_error_code
-  FROM cus_address_detail d JOIN cus_address a ON a.cus_address_id = d.cus_address_id;
+    a.postal_override_code, a.postal_error_code, k.key_line_id, k.current_key_line_id
+  FROM cus_address_detail d JOIN cus_address a ON a.cus_address_id = d.cus_address_id
+  LEFT JOIN LATERAL (SELECT min(x.key_line_id) AS key_line_id, max(x.key_line_id) AS current_key_line_id FROM cus_address_detail_key_line x
+    WHERE x.master_customer_id = d.master_customer_id AND x.sub_customer_id = d.sub_customer_id AND x.cus_address_id = d.cus_address_id
+      AND x.address_type_code = d.address_type_code) k ON true;
 CREATE VIEW customer_dup_vw AS
   SELECT c.master_customer_id, c.sub_customer_id, u.org_id, u.org_unit_id, c.last_first_name, c.record_type
   FROM customer c JOIN app_org_unit u ON u.org_id = COALESCE(c.org_id, u.org_id) AND u.org_unit_id = COALESCE(c.org_unit_id, u.org_unit_id);

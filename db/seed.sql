@@ -823,3 +823,27 @@ INSERT INTO cus_address_detail_structure (record_type, field_name, caption, line
 -- The transaction type of a refund voucher's line (ARVouchers sets type 2 from the code list).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FAR', 'TXN_TYPE', '2', 'Refund', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The mailer id of the address change service (ACS), which a meeting's ACS run requires.
+INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_name, parameter_value, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'ACS', 'MAILER_ID', '900000001', 'ADMIN');
+-- A meeting (ACS) at 50.00 (rate LIST/STD), set up and valid, for registrants' orders.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MTG', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('MTG', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MTG', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('MTG', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
+  (94200, 'CALNENIX', 'CALNENIX', 'ACSMTG', 'ACSMTG', 'Forum', 'Annual forum', 'MTG', 'M', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
+INSERT INTO mtg_product (product_id, start_date, end_date, last_registration_date, capacity, max_tickets, addoper) VALUES
+  (94200, TIMESTAMP '2030-09-14 09:00', TIMESTAMP '2030-09-15 17:00', TIMESTAMP '2030-09-13 00:00', 100000, 1, 'ADMIN');
+INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sort_order, active_flag, ecommerce_flag, default_rate_flag, addoper) VALUES
+  (94200, 'LIST', 'STD', 'Standard', 1, 'Y', 'N', 'Y', 'ADMIN');
+INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
+  (94200, 'LIST', 'STD', 'USD', DATE '2000-01-01', 50, 'ADMIN');
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, addoper) VALUES
+  (94200, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN');
+INSERT INTO product_revenue_distribution_master (product_id, effective_begin_date, linked_product_id, distribution_method_code, addoper) VALUES
+  (94200, DATE '2000-01-01', 94200, 'PERCENT', 'ADMIN');
+INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
+  (94200, DATE '2000-01-01', '4000', 94200, 100, 1, 'ADMIN');

@@ -1,6 +1,10 @@
 Imports Xunit
+Imports CALNENIX.API.CustomerInfo
 Imports CALNENIX.API.MeetingInfo
+Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.ProductInfo
+Imports CALNENIX.Enumerations
+Imports CALNENIX.SqlObjects
 
 Namespace Areas
   ''' <summary>
@@ -43,6 +47,51 @@ Namespace Areas
       orphan.ProductTypeCode = orphan.ProductTypeCode.List("S").ToCodeObject()
       orphan.Validate()
       Assert.Equal({"XBTParentProductIssues"}, AccountingTests.IssueKinds(orphan))
+    End Sub
+
+    ''' <summary>
+    ''' The ACS run of a meeting (db/seed.sql: 94200, the ACS mailer id) over its registrants gives
+    ''' each registrant's address detail a key line of its own and leaves no staged rows.
+    ''' </summary>
+    <Fact>
+    Public Sub AcsRunGivesEachRegistrantsAddressItsKeyLine()
+      Dim customers As ICustomers = CustomerTests.GetCustomers()
+      Dim registrants As ICustomer() = {CustomerTests.AddIndividual(customers, Nothing), CustomerTests.AddIndividual(customers, Nothing)}
+      For Each registrant As ICustomer In registrants
+        registrant.CanPlaceOrderFlag = True
+      Next
+      CustomerTests.AssertSaved(customers)
+      Dim orders As IOrderMasters = OrderTests.NewOrders()
+      For Each registrant As ICustomer In registrants
+        Dim order As IOrderMaster = orders.AddNew()
+        order.ShipMasterCustomerId = registrant.MasterCustomerId
+        order.ShipSubCustomerId = 0
+        Dim line As IOrderDetail = order.Details.AddNew()
+        line.PreventRecursion = True
+        line.ProductId = 94200
+        line.OrderQuantity = 1
+        line.PreventRecursion = False
+        order.AddProduct(line)
+      Next
+      CustomerTests.AssertSaved(orders)
+
+      Dim meetings As IMeetingProducts = CType(ProgramTests.Area(NamespaceEnum.MeetingInfo, "MeetingProducts"), IMeetingProducts)
+      meetings.Filter.Add("ProductId", "94200")
+      meetings.Fill()
+      meetings.GetRegistrants(94200, "A", False)
+      Assert.True(meetings(0).ProcessRecordsForACS())
+
+      Dim keyLines As New List(Of Long)
+      For Each registrant As ICustomer In registrants
+        Dim request As New SelectRequest("CUS_ADDRESS_VW")
+        request.Tables.Add("CUS_ADDRESS_VW").ResultColumns.Add("CURRENT_KEY_LINE_ID")
+        request.Parameters.Add("CUS_ADDRESS_VW", "MASTER_CUSTOMER_ID", "MASTER_CUSTOMER_ID", registrant.MasterCustomerId)
+        keyLines.Add(CLng([Global].App.Execute(New QueryRequest(request)).DataSet.Tables(0).Rows.Cast(Of DataRow)().Single()(0)))
+      Next
+      Assert.Equal(2, keyLines.Distinct().Count())
+      Dim staged As New SelectRequest("TRS_PROCESSEDRECORD_FOR_ACS")
+      staged.Tables.Add("TRS_PROCESSEDRECORD_FOR_ACS")
+      Assert.Empty([Global].App.Execute(New QueryRequest(staged)).DataSet.Tables(0).Rows)
     End Sub
   End Class
 End Namespace
