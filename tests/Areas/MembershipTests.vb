@@ -78,6 +78,7 @@ Namespace Areas
       Dim found As IOrderMasters = OrderTests.NewOrders()
       found.Fill(order.OrderNumber)
       Dim ordered As IOrderDetail = Assert.Single(found(0).Details.Cast(Of IOrderDetail)())
+      Assert.Equal({member.MasterCustomerId, member.MasterCustomerId}, {found(0).ShipMasterCustomerId, ordered.ShipMasterCustomerId})
       Assert.Equal({"MEMBER", "LIST/STD", "IMMEDIATE"}, {ordered.ProductCode, ordered.RateStructureString & "/" & ordered.RateCodeString, ordered.PayFrequencyCodeString})
       Assert.Equal(100D, ordered.BaseTotalAmount)
       Assert.Equal(order.OrderDate.Date, ordered.CycleBeginDate)

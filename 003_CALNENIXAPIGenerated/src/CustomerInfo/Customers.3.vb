@@ -158,7 +158,7 @@ Partial Public Class Customers
 			.Caption = "Can Place Order Flag"
 			.Description = "Can Place Order Flag"
 			.IsValueType = True
-			.DefaultValue = False
+			.DefaultValue = True
 			.AccessModifier = AccessModifiers.ReadWrite
 			.TypeRef = "YES_NO"
 		End With
