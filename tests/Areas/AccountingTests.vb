@@ -115,18 +115,10 @@ Namespace Areas
 
     ''' <summary>A saved (and so invoiced) order of the order customer, a line of one of each product given.</summary>
     Private Shared Function InvoicedOrder(ParamArray products As Long()) As IOrderMaster
-      Dim orders As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
-      Dim order As IOrderMaster = orders.AddNew()
-      order.OrderMethodCodeString = "MAIL"
-      order.ShipMasterCustomerId = "ORDERCUST001"
-      order.ShipSubCustomerId = 0
-      For Each product As Long In products
-        Dim line As IOrderDetail = order.Details.AddNew()
-        line.PreventRecursion = True
-        line.ProductId = product
-        line.OrderQuantity = 1
-        line.PreventRecursion = False
-        order.AddProduct(line)
+      Dim orders As IOrderMasters = OrderTests.NewOrders()
+      Dim order As IOrderMaster = OrderTests.NewOrder(orders, products(0), 1)
+      For Each product As Long In products.Skip(1)
+        OrderTests.AddLine(order, product, 1)
       Next
       Assert.True(orders.Save(), Issues(order))
       Return order
@@ -309,17 +301,8 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub SplitLineTakesItsShareOfThePaymentAndSchedule()
-      Dim orders As IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), IOrderMasters)
-      Dim order As IOrderMaster = orders.AddNew()
-      order.OrderMethodCodeString = "MAIL"
-      order.ShipMasterCustomerId = "ORDERCUST001"
-      order.ShipSubCustomerId = 0
-      Dim line As IOrderDetail = order.Details.AddNew()
-      line.PreventRecursion = True
-      line.ProductId = 90001
-      line.OrderQuantity = 2
-      line.PreventRecursion = False
-      order.AddProduct(line)
+      Dim orders As IOrderMasters = OrderTests.NewOrders()
+      Dim order As IOrderMaster = OrderTests.NewOrder(orders, 90001, 2)
       Assert.True(orders.Save(), Issues(order))
       ' A line paid by hand-set schedules is a MANUAL line; its schedules are numbered on save.
       order.Details(0).PayFrequencyCode.Code = "MANUAL"

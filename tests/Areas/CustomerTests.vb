@@ -223,21 +223,11 @@ Namespace Areas
         profile.CardType = "VISA"
       Next
       AssertSaved(customers)
-      Dim orders As API.OrderInfo.IOrderMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMasters"), API.OrderInfo.IOrderMasters)
-      Dim order As API.OrderInfo.IOrderMaster = orders.AddNew()
-      order.OrderMethodCodeString = "MAIL"
-      order.ShipMasterCustomerId = "ORDERCUST001"
-      order.ShipSubCustomerId = 0
-      Dim infos As API.OrderInfo.IOrderDetailCCInfoList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderDetailCCInfoList"), API.OrderInfo.IOrderDetailCCInfoList)
-      For Each profile As ICustomerCreditCardProfile In customer.CustomerCreditCardProfiles
-        Dim line As API.OrderInfo.IOrderDetail = order.Details.AddNew()
-        line.PreventRecursion = True
-        line.ProductId = 90001
-        line.OrderQuantity = 1
-        line.PreventRecursion = False
-        order.AddProduct(line)
-      Next
+      Dim orders As API.OrderInfo.IOrderMasters = OrderTests.NewOrders()
+      Dim order As API.OrderInfo.IOrderMaster = OrderTests.NewOrder(orders, 90001, 1)
+      OrderTests.AddLine(order, 90001, 1)
       AssertSaved(orders)
+      Dim infos As API.OrderInfo.IOrderDetailCCInfoList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderDetailCCInfoList"), API.OrderInfo.IOrderDetailCCInfoList)
       For i As Integer = 0 To 1
         Dim info As API.OrderInfo.IOrderDetailCCInfo = infos.AddNew()
         info.OrderNumber = order.OrderNumber

@@ -57,21 +57,10 @@ Namespace Areas
     Public Sub AcsRunGivesEachRegistrantsAddressItsKeyLine()
       Dim customers As ICustomers = CustomerTests.GetCustomers()
       Dim registrants As ICustomer() = {CustomerTests.AddIndividual(customers, Nothing), CustomerTests.AddIndividual(customers, Nothing)}
-      For Each registrant As ICustomer In registrants
-        registrant.CanPlaceOrderFlag = True
-      Next
       CustomerTests.AssertSaved(customers)
       Dim orders As IOrderMasters = OrderTests.NewOrders()
       For Each registrant As ICustomer In registrants
-        Dim order As IOrderMaster = orders.AddNew()
-        order.ShipMasterCustomerId = registrant.MasterCustomerId
-        order.ShipSubCustomerId = 0
-        Dim line As IOrderDetail = order.Details.AddNew()
-        line.PreventRecursion = True
-        line.ProductId = 94200
-        line.OrderQuantity = 1
-        line.PreventRecursion = False
-        order.AddProduct(line)
+        OrderTests.NewOrder(orders, 94200, 1, customerId:=registrant.MasterCustomerId)
       Next
       CustomerTests.AssertSaved(orders)
 

@@ -40,7 +40,7 @@ Namespace Areas
       order.ShipSubCustomerId = 0
     End Sub
 
-    Private Shared Function AddLine(order As IOrderMaster, product As Long, quantity As Long) As IOrderDetail
+    Friend Shared Function AddLine(order As IOrderMaster, product As Long, quantity As Long) As IOrderDetail
       Dim line As IOrderDetail = order.Details.AddNew()
       line.PreventRecursion = True
       line.ProductId = product
