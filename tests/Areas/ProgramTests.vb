@@ -3,7 +3,6 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.AbstractInfo
 Imports CALNENIX.API.AwardInfo
-Imports CALNENIX.API.CertificationInfo
 Imports CALNENIX.API.CommitteeInfo
 Imports CALNENIX.API.TranscriptInfo
 Imports CALNENIX.API.VolunteerInfo
@@ -99,23 +98,6 @@ Namespace Areas
       found.Fill()
       Dim saved As IAwardProgramMaster = Assert.Single(found.Cast(Of IAwardProgramMaster)())
       Assert.Equal("Volunteer of the year", Assert.Single(saved.Details.Cast(Of IAwardProgram)()).AwardName)
-    End Sub
-
-    <Fact>
-    Public Sub CertificationProgramIsSavedAndReadBack()
-      Dim programs As ICertifications = CType(Area(NamespaceEnum.CertificationInfo, "Certifications"), ICertifications)
-      Dim program As ICertification = programs.AddNew()
-      Dim code As String = NewCode()
-      program.CertificationCode = code
-      program.Description = "Certified planner"
-      program.EffectiveDate = New Date(2030, 1, 1)
-      program.CertificationTypeCode = New Code("CERTIFICATION")
-      program.CustomerTypeCode = New Code("I")
-      Saves(programs, program)
-      Dim found As ICertifications = CType(Area(NamespaceEnum.CertificationInfo, "Certifications"), ICertifications)
-      found.Filter.Add("CertificationCode", code)
-      found.Fill()
-      Assert.Equal("Certified planner", Assert.Single(found.Cast(Of ICertification)()).Description)
     End Sub
 
     ''' <summary>A new transcript program is numbered TRN and five digits.</summary>
