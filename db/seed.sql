@@ -488,6 +488,26 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- An advertising rate of six insertions (its frequency commitment in option 1).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
   ('ADV', 'RATE', 'X6', 'Six insertions', 1, 'Y', 'Y', '6', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A product's account and revenue distribution: its revenue recognition method (invoiced) in the
+-- meeting and miscellaneous subsystems, the percent distribution method, and the accounts of
+-- company 01 a new meeting takes: its account's defaults (AR, prepaid, discounts, cancellation,
+-- write-off) and the default pair of a revenue and a deferred revenue account.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MTG', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('MISC', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('ORD', 'DISTRIBUTION_METHOD', 'Distribution method', 'Y', 'Y', 'PERCENT', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MTG', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('MISC', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'DISTRIBUTION_METHOD', 'PERCENT', 'Percent', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, company_number, addoper) VALUES
+  ('CALNENIX', '4000', 'Revenue', 'Y', 'R', 'REV', '01', 'ADMIN'),
+  ('CALNENIX', '2400', 'Deferred revenue', 'Y', 'L', NULL, '01', 'ADMIN'),
+  ('CALNENIX', '4900', 'Discounts', 'Y', 'X', NULL, '01', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO fgl_product_account_default (org_id, org_unit_id, subsystem, ar_account, ppl_account, agency_disc_account, agency_deferred_disc_account, discount_account, deferred_discount_account, cancellation_account, writeoff_account, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'MTG', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO fgl_revenue_account_pair (org_id, org_unit_id, subsystem, revenue_account, deferred_account, system_default_flag, active_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'MTG', '4000', '2400', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- Digital content: its subsystem and a download's content source, content type and time unit.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('ECD', 'Digital content', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
