@@ -67,7 +67,7 @@ Namespace Enumerations
     CrossReference = OneToOne
     Database = OneToOne
     DefaultRelationship = OneToMany
-    Dependent = OneToOne
+    Dependent = OneToMany
     DependentCollection = OneToOne
     DependentTypedList = OneToMany
     Detail = OneToMany
