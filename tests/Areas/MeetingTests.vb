@@ -9,15 +9,20 @@ Imports CALNENIX.SqlObjects
 Namespace Areas
   ''' <summary>
   ''' Meetings: a meeting product with its dates and capacity, saved through 006's rules with the
-  ''' product that holds it.
+  ''' product that holds it, and registered for.
   ''' </summary>
   Public Class MeetingTests
     Public Sub New()
       Core.DataAccessTests.Connect()
     End Sub
 
+    ''' <summary>
+    ''' A new meeting takes its account and revenue distribution from the meeting subsystem's
+    ''' defaults (db/seed.sql); priced on a rate that is not web-only and validated, it is
+    ''' registered for by two new customers.
+    ''' </summary>
     <Fact>
-    Public Sub MeetingIsSavedWithItsDatesAndCapacity()
+    Public Sub MeetingIsSavedWithItsDatesAndCapacityAndRegisteredFor()
       Dim products As IProducts = ProductTests.NewProducts()
       Dim product As IProduct = ProductTests.AddProduct(products, "MTG", "Annual meeting")
       Dim code As String = product.ProductCode
@@ -26,11 +31,41 @@ Namespace Areas
       meeting.StartDate = Date.Today.AddDays(60).AddHours(9)
       meeting.EndDate = Date.Today.AddDays(62).AddHours(17)
       meeting.Capacity = 200
+      Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
+      rate.EcommerceFlag = False
+      rate.PricingList.CreateNewPrice(Date.Today).Price = 40D
+      Assert.True(product.ValidateProduct(True), AccountingTests.Issues(product))
       Assert.True(products.Save(), AccountingTests.Issues(product) & " " & AccountingTests.Issues(meeting))
 
-      Dim saved As IMeetingProduct = ProductTests.Find(code).MeetingProduct
-      Assert.Equal(200, saved.Capacity)
-      Assert.Equal(Date.Today.AddDays(60).AddHours(9), saved.StartDate)
+      Dim saved As IProduct = ProductTests.Find(code)
+      Assert.Equal(200, saved.MeetingProduct.Capacity)
+      Assert.Equal(Date.Today.AddDays(60).AddHours(9), saved.MeetingProduct.StartDate)
+      Assert.Equal({"1200", "01", "INVOICE"}, {saved.Accounts(0).ARAccountString, saved.Accounts(0).ARAccountCompanyNumber, saved.Accounts(0).RevenueRecogMethodCodeString})
+      Dim distribution As IProductRevenueDistribution = Assert.Single(saved.RevenueDistributionMasters(0).RevenueAccounts.Cast(Of IProductRevenueDistribution)())
+      Assert.Equal({"PERCENT", "4000", "2400"}, {distribution.DistributionMethodCodeString, distribution.RevenueAccount, distribution.DeferredAccount})
+
+      Dim customers As ICustomers = CustomerTests.GetCustomers()
+      Dim registrants As ICustomer() = {CustomerTests.AddIndividual(customers, Nothing), CustomerTests.AddIndividual(customers, Nothing)}
+      CustomerTests.AssertSaved(customers)
+      Dim orders As IOrderMasters = OrderTests.NewOrders()
+      For Each registrant As ICustomer In registrants
+        Dim order As IOrderMaster = orders.AddNew()
+        order.ShipMasterCustomerId = registrant.MasterCustomerId
+        order.ShipSubCustomerId = 0
+        Dim line As IOrderDetail = order.Details.AddNew()
+        line.PreventRecursion = True
+        line.ProductId = product.ProductId
+        line.OrderQuantity = 1
+        line.PreventRecursion = False
+        order.AddProduct(line)
+      Next
+      CustomerTests.AssertSaved(orders)
+      For Each order As IOrderMaster In orders
+        Dim found As IOrderMasters = OrderTests.NewOrders()
+        found.Fill(order.OrderNumber)
+        Dim line As IOrderDetail = Assert.Single(Assert.Single(found.Cast(Of IOrderMaster)()).Details.Cast(Of IOrderDetail)())
+        Assert.Equal({CDec(product.ProductId), 40D}, {CDec(line.ProductId), line.ActualTotalAmount})
+      Next
     End Sub
 
     ''' <summary>
