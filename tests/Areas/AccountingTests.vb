@@ -198,15 +198,9 @@ Namespace Areas
 
       Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
       batches.Fill("CALNENIX", "CALNENIX", batch.Batch)
-      Dim found As IARBatch = Assert.Single(batches.Cast(Of IARBatch)())
-      Dim line As IARBatchDetail = Assert.Single(found.Details.Cast(Of IARBatchDetail)())
+      Dim line As IARBatchDetail = Assert.Single(Assert.Single(batches.Cast(Of IARBatch)()).Details.Cast(Of IARBatchDetail)())
       Assert.Equal({1D, 40D}, {CDec(line.CalculatedCount), line.ActualCalculatedAmount})
-      ' The control totals as the batch's balancing enters them (the detail's setters take
-      ' nonzero ones only on the batch types they list).
-      line.SourceRow("CONTROL_COUNT") = 1
-      line.SourceRow("ACTUAL_CONTROL_AMOUNT") = 40D
-      line.SourceRow("BASE_CONTROL_AMOUNT") = 40D
-      Assert.True(found.PostBatch(), Issues(found))
+      Dim found As IARBatch = PostedBatch(batch, 40D)
 
       Dim posted As IARBatches = CType(Collection("ARBatches"), IARBatches)
       posted.Fill("CALNENIX", "CALNENIX", batch.Batch)
@@ -235,6 +229,15 @@ Namespace Areas
       Finally
         Assert.True(batch.CloseBatchForEdit(), Issues(batch))
       End Try
+      PostedBatch(batch, amount)
+      Return receipt
+    End Function
+
+    ''' <summary>
+    ''' The batch, its one line's control totals entered as its balancing enters them (the detail's
+    ''' setters take nonzero ones only on the batch types they list), posted; as filled again.
+    ''' </summary>
+    Private Shared Function PostedBatch(batch As IARBatch, amount As Decimal) As IARBatch
       Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
       batches.Fill("CALNENIX", "CALNENIX", batch.Batch)
       Dim found As IARBatch = Assert.Single(batches.Cast(Of IARBatch)())
@@ -243,7 +246,7 @@ Namespace Areas
       line.SourceRow("ACTUAL_CONTROL_AMOUNT") = amount
       line.SourceRow("BASE_CONTROL_AMOUNT") = amount
       Assert.True(found.PostBatch(), Issues(found))
-      Return receipt
+      Return found
     End Function
 
     ''' <summary>
