@@ -18856,25 +18856,15 @@ CREATE VIEW ord_order_history_vw AS
   FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
   JOIN product p ON p.product_id = d.product_id;
 CREATE VIEW ord_employee_order_history_vw AS
-  SELECT d.order_date, d.parent_product, d.product_code, d.subsystem, p.short_name, d.order_no,
-    d.order_line_no::numeric(18,4) AS order_line_no, d.actual_total_amount::citext AS actual_total_amount,
-    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::citext AS open_balance,
-    (SELECT COALESCE(SUM(ft.actual_amount), 0) FROM far_txn ft WHERE ft.order_no = d.order_no AND ft.order_line_no = d.order_line_no)::citext AS bal_less_def_rcpt,
-    o.bill_master_customer_id, o.bill_sub_customer_id, d.ship_master_customer_id, d.ship_sub_customer_id,
-    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'LINE_STATUS' AND ac.code = d.line_status_code)::citext AS line_status_desc,
-    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'FULFILL_STATUS' AND ac.code = d.fulfill_status_code)::citext AS fulfill_status_desc,
-    d.invoice_no, d.org_id, d.org_unit_id, d.fulfill_status_code, d.line_status_code, o.order_status_code,
-    d.product_id, d.cycle_begin_date,
-    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS label_name,
-    o.adv_contract_id,
-    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.bill_master_customer_id AND lc.sub_customer_id = o.bill_sub_customer_id)::citext AS bill_label_name,
-    d.rate_structure, d.rate_code, p.donation_flag, d.issues_archived_flag, d.product_type_code,
-    (SELECT ac.descr FROM app_code ac WHERE ac.subsystem = d.subsystem AND ac.type = 'PRODUCT_TYPE' AND ac.code = d.product_type_code)::citext AS product_type_desc,
-    (SELECT lc.record_type FROM customer lc WHERE lc.master_customer_id = d.ship_master_customer_id AND lc.sub_customer_id = d.ship_sub_customer_id)::citext AS record_type,
-    (SELECT lc.label_name FROM customer lc WHERE lc.master_customer_id = o.employer_master_customer_id AND lc.sub_customer_id = o.employer_sub_customer_id)::citext AS employer_name,
-    d.order_qty, d.invoice_date, o.employer_master_customer_id, o.employer_sub_customer_id
-  FROM order_detail d JOIN order_master o ON o.order_no = d.order_no
-  JOIN product p ON p.product_id = d.product_id;
+  SELECT h.order_date, h.parent_product, h.product_code, h.subsystem, h.short_name, h.order_no, h.order_line_no,
+    h.actual_total_amount::citext AS actual_total_amount, h.open_balance::citext AS open_balance,
+    h.bal_less_def_rcpt::citext AS bal_less_def_rcpt, h.bill_master_customer_id, h.bill_sub_customer_id,
+    h.ship_master_customer_id, h.ship_sub_customer_id, h.line_status_desc, h.fulfill_status_desc, h.invoice_no,
+    h.org_id, h.org_unit_id, h.fulfill_status_code, h.line_status_code, h.order_status_code, h.product_id,
+    h.cycle_begin_date, h.label_name, h.adv_contract_id, h.bill_label_name, h.rate_structure, h.rate_code,
+    h.donation_flag, h.issues_archived_flag, h.product_type_code, h.product_type_desc, h.record_type,
+    h.employer_name, h.order_qty, h.invoice_date, o.employer_master_customer_id, o.employer_sub_customer_id
+  FROM ord_order_history_vw h JOIN order_master o ON o.order_no = h.order_no;
 CREATE VIEW ord_household_history_vw AS
   SELECT d.order_date, d.product_id::citext AS product_id, d.parent_product, d.product_code, d.subsystem,
     p.short_name, d.order_no, d.order_line_no::numeric(18,4) AS order_line_no, d.actual_total_amount,
@@ -19920,23 +19910,16 @@ CREATE VIEW web_seg_employment_employees_info_vw AS
     LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
   WHERE r.relationship_type = 'EMPLOYMENT';
 CREATE VIEW web_seg_product_membership_info_vw AS
-  SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
-    c.primary_phone, c.primary_fax, c.primary_email_address, c.publish_primary_email_flag,
-    c.allow_email_flag, d.company_name, a.address_1, a.address_2, a.address_3, a.address_4, a.city,
-    a.state, a.postal_code, a.formatted_address, od.order_date, od.order_no,
-    od.order_line_no::numeric(18,4) AS order_line_no, od.initial_begin_date, od.cycle_begin_date,
-    od.cycle_end_date, od.grace_date, p.short_name, od.product_id, mp.level1, p.segment_rule_code,
-    p.segment_qualifier1, p.segment_qualifier2, p.segment_descr,
-    (c.master_customer_id || '-' || c.sub_customer_id)::citext AS customerid,
-    (row_number() OVER (ORDER BY od.order_no, od.order_line_no))::citext AS rank,
-    od.fulfill_status_code, a.country_code
-  FROM order_detail od
-    JOIN customer c ON c.master_customer_id = od.ship_master_customer_id AND c.sub_customer_id = od.ship_sub_customer_id
-    JOIN product p ON p.product_id = od.product_id
-    LEFT JOIN cus_address_detail d ON d.master_customer_id = c.master_customer_id AND d.sub_customer_id = c.sub_customer_id AND d.priority_seq = 0
-    LEFT JOIN cus_address a ON a.cus_address_id = d.cus_address_id
-    LEFT JOIN mbr_product mp ON mp.product_id = od.product_id
-  WHERE od.subsystem = 'MBR';
+  SELECT m.master_customer_id, m.sub_customer_id, m.org_id, m.org_unit_id, m.label_name, m.search_name,
+    m.primary_phone, m.primary_fax, m.primary_email_address, m.publish_primary_email_flag,
+    m.allow_email_flag, m.company_name, m.address_1, m.address_2, m.address_3, m.address_4, m.city,
+    m.state, m.postal_code, m.formatted_address, m.order_date, m.order_no, m.order_line_no,
+    m.initial_begin_date, m.cycle_begin_date, m.cycle_end_date, m.grace_date, m.short_name, m.product_id,
+    m.level1, p.segment_rule_code, p.segment_qualifier1, p.segment_qualifier2, p.segment_descr,
+    (m.master_customer_id || '-' || m.sub_customer_id)::citext AS customerid,
+    (row_number() OVER (ORDER BY m.order_no, m.order_line_no))::citext AS rank,
+    m.fulfill_status_code, m.country_code
+  FROM web_cus_membership_info_vw m JOIN product p ON p.product_id = m.product_id;
 CREATE VIEW web_seg_product_others_info_vw AS
   SELECT c.master_customer_id, c.sub_customer_id, c.org_id, c.org_unit_id, c.label_name, c.search_name,
     c.primary_phone, c.primary_fax, c.primary_email_address, c.allow_email_flag,
