@@ -49,15 +49,7 @@ Namespace Areas
       CustomerTests.AssertSaved(customers)
       Dim orders As IOrderMasters = OrderTests.NewOrders()
       For Each registrant As ICustomer In registrants
-        Dim order As IOrderMaster = orders.AddNew()
-        order.ShipMasterCustomerId = registrant.MasterCustomerId
-        order.ShipSubCustomerId = 0
-        Dim line As IOrderDetail = order.Details.AddNew()
-        line.PreventRecursion = True
-        line.ProductId = product.ProductId
-        line.OrderQuantity = 1
-        line.PreventRecursion = False
-        order.AddProduct(line)
+        OrderTests.NewOrder(orders, product.ProductId, 1, customerId:=registrant.MasterCustomerId)
       Next
       CustomerTests.AssertSaved(orders)
       For Each order As IOrderMaster In orders

@@ -85,6 +85,10 @@ Namespace Areas
       Assert.Equal(New Date(ordered.CycleBeginDate.Year + 1, ordered.CycleBeginDate.Month, 1).AddDays(-1), ordered.CycleEndDate)
     End Sub
 
+    ''' <summary>
+    ''' A member directory setup synced from its search and detail procedures takes their inputs
+    ''' (not the schema-only switch), result columns and detail sections, and reads them back.
+    ''' </summary>
     <Fact>
     Public Sub DirectorySetupSyncsItsSearchResultAndDetailFromTheProcedures()
       Core.DataAccessTests.Connect()
