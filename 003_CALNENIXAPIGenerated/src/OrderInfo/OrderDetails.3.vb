@@ -3763,6 +3763,27 @@ Partial Public Class OrderDetails
 		objSchema.Add(lstFundInfo)
 #End Region
 
+#Region " AdvertisingMedia List Property Definition "
+		Dim lstAdvertisingMedia As New ListPropertyInfo
+		With lstAdvertisingMedia
+			.Name = "AdvertisingMedia"
+			.Type = GetType(Global.CALNENIX.API.AdvertisingInfo.IAdvertisingMedia)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Advertising Media"
+			.Description = "This list property displays the media of the line's product, whose code is its parent product."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.AdvertisingInfo.IAdvertisingMediaList)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ParentProduct", "MediaCode", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstAdvertisingMedia)
+#End Region
+
 #Region " CampaignInfo List Property Definition "
 		Dim lstCampaignInfo As New ListPropertyInfo
 		With lstCampaignInfo

@@ -1853,6 +1853,27 @@ Partial Public Class Products
 		objSchema.Add(lstFundInfo)
 #End Region
 
+#Region " AdvertisingMediaInfo List Property Definition "
+		Dim lstAdvertisingMediaInfo As New ListPropertyInfo
+		With lstAdvertisingMediaInfo
+			.Name = "AdvertisingMediaInfo"
+			.Type = GetType(Global.CALNENIX.API.AdvertisingInfo.IAdvertisingMedia)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Advertising Media Info"
+			.Description = "This list property displays the media the product is sold in, whose code is its parent product."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.AdvertisingInfo.IAdvertisingMediaList)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ParentProduct", "MediaCode", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstAdvertisingMediaInfo)
+#End Region
+
 #Region " AppealInfo List Property Definition "
 		Dim lstAppealInfo As New ListPropertyInfo
 		With lstAppealInfo
