@@ -329,6 +329,25 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('FND', 'FUND_CLASS', 'Fund class', 'Y', 'Y', 'GENERAL', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FND', 'FUND_CLASS', 'GENERAL', 'Unrestricted', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A fund product's type (a pledge, the one a new product takes), rate, line and fulfillment codes,
+-- its default rate in the list-price rate structure, and the pay frequency a pledge's rate and
+-- order line take (paid at once).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('FND', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'PLEDGE', 'ADMIN'),
+  ('FND', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('FND', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('FND', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('FND', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FND', 'PRODUCT_TYPE', 'PLEDGE', 'Pledge', 1, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'FND', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
+  ('FND', 'DEFAULT_PLEDGE_PYMT_FREQUENCY', 'IMMEDIATE', 'Pay frequency of a new pledge', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date, end_date, goal_amount, campaign_class_code, date_restricted_flag, in_tribute_to_sub_cust, tribute_primary_cont_sub_cust, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'ANNUAL2000', 'Annual fund 2000', DATE '2000-01-01', DATE '2000-12-31', 10000, 'ANNUAL', 'N', 0, 0, 'ADMIN');
 
@@ -431,8 +450,8 @@ INSERT INTO app_interface_parameter (org_id, org_unit_id, interface, parameter_n
   ('CALNENIX', 'CALNENIX', 'PASSKEY', 'VERSION', '1', 'ADMIN');
 
 -- Products and inventory, meetings, facilities, exhibitions, speakers, advertising: each
--- subsystem's default rate code in the list-price rate structure, the codes a new product, rate
--- and price take.
+-- subsystem's default rate code in the list-price rate structure, the codes a new product, rate,
+-- price and order line take.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('MTG', 'Meetings', 'Y', 'Y', 'Y', 'ADMIN'),
   ('XBT', 'Exhibitions', 'Y', 'Y', 'Y', 'ADMIN'),
@@ -441,7 +460,8 @@ INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, su
   ('CALNENIX', 'CALNENIX', 'LIST', 'MISC', 'STD', 'Y', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'LIST', 'INV', 'STD', 'Y', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'LIST', 'MTG', 'STD', 'Y', 'ADMIN'),
-  ('CALNENIX', 'CALNENIX', 'LIST', 'XBT', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('CALNENIX', 'CALNENIX', 'LIST', 'XBT', 'STD', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'LIST', 'ADV', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, addoper) VALUES
   ('CALNENIX', '1300', 'Inventory', 'Y', 'A', 'INV', 'ADMIN'),
   ('CALNENIX', '5100', 'Cost of goods sold', 'Y', 'X', 'COGS', 'ADMIN') ON CONFLICT DO NOTHING;
@@ -450,13 +470,18 @@ INSERT INTO product_warehouse (org_id, org_unit_id, warehouse_id, warehouse_name
 INSERT INTO product_warehouse_bin (org_id, org_unit_id, warehouse_id, bin_location, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'MAIN', 'A1', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('MISC', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
   ('MISC', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('MTG', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
   ('MTG', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'M', 'ADMIN'),
+  ('XBT', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
   ('XBT', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
   ('XBT', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'EXHIBITION', 'ADMIN'),
   ('XBT', 'BADGE_PER', 'Free badges per', 'Y', 'Y', 'BOOTH', 'ADMIN'),
   ('XBT', 'BOOTH_PRICING', 'Booth pricing', 'Y', 'Y', 'SQUNIT', 'ADMIN'),
+  ('XBT', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('XBT', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN'),
   ('INV', 'TXN_TYPE', 'Inventory transaction type', 'Y', 'Y', 'RCPT', 'ADMIN'),
   ('INV', 'COST_METHOD', 'Cost method', 'Y', 'Y', 'AVERAGE', 'ADMIN'),
   ('INV', 'ADJUSTMENT', 'Adjustment reason', 'Y', 'Y', 'DAMAGED', 'ADMIN'),
@@ -464,18 +489,27 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
   ('ORD', 'PRICING_METHOD', 'Pricing method', 'Y', 'Y', 'PROD', 'ADMIN'),
   ('ORD', 'SHORT_PAY_PROC', 'Short pay procedure', 'Y', 'Y', 'REJECT', 'ADMIN'),
   ('ADV', 'RATE', 'Rate code', 'Y', 'Y', 'X6', 'ADMIN'),
+  ('ADV', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('ADV', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'PROGRAM_FEE', 'ADMIN'),
+  ('ADV', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('ADV', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN'),
   ('ADV', 'CONTRACT_STATUS', 'Contract status', 'Y', 'Y', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('MISC', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
   ('MISC', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('MTG', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'M', 'Meeting', 1, 'Y', 'Y', 'ADMIN'),
   ('MTG', 'PRODUCT_TYPE', 'S', 'Session', 2, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
   ('XBT', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
   ('XBT', 'PRODUCT_TYPE', 'EXHIBITION', 'Exhibition', 1, 'Y', 'Y', 'ADMIN'),
   ('XBT', 'PRODUCT_TYPE', 'BOOTH', 'Booth', 2, 'Y', 'Y', 'ADMIN'),
   ('XBT', 'BADGE_PER', 'BOOTH', 'Booth', 1, 'Y', 'Y', 'ADMIN'),
   ('XBT', 'BOOTH_PRICING', 'SQUNIT', 'Per square unit', 1, 'Y', 'Y', 'ADMIN'),
   ('XBT', 'BOOTH_PRICING', 'PRODUCT', 'Per product', 2, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
   ('INV', 'PRODUCT_TYPE', 'I', 'Individual item', 2, 'Y', 'Y', 'ADMIN'),
   ('INV', 'TXN_TYPE', 'RCPT', 'Receipt', 1, 'Y', 'Y', 'ADMIN'),
   ('INV', 'TXN_TYPE', 'ADJ', 'Adjustment', 2, 'Y', 'Y', 'ADMIN'),
@@ -484,30 +518,79 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('ORD', 'UNIT_OF_MEASURE', 'EACH', 'Each', 1, 'Y', 'Y', 'ADMIN'),
   ('ORD', 'PRICING_METHOD', 'PROD', 'Product', 1, 'Y', 'Y', 'ADMIN'),
   ('ORD', 'SHORT_PAY_PROC', 'REJECT', 'Reject', 1, 'Y', 'Y', 'ADMIN'),
-  ('ADV', 'CONTRACT_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('ORD', 'SHORT_PAY_PROC', 'AR', 'Leave on AR', 2, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'CONTRACT_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'RATE', 'STD', 'Standard', 2, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'PRODUCT_TYPE', 'PROGRAM_FEE', 'Program fee', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'FULFILL_STATUS', 'N', 'Not fulfilled', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- An advertising rate of six insertions (its frequency commitment in option 1).
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_1, addoper) VALUES
   ('ADV', 'RATE', 'X6', 'Six insertions', 1, 'Y', 'Y', '6', 'ADMIN') ON CONFLICT DO NOTHING;
--- A product's account and revenue distribution: its revenue recognition method (invoiced) in the
--- meeting and miscellaneous subsystems, the percent distribution method, and the accounts of
--- company 01 a new meeting takes: its account's defaults (AR, prepaid, discounts, cancellation,
--- write-off) and the default pair of a revenue and a deferred revenue account.
+-- A media sold on its own, a program book (ADS), invoiced on the order date: a new advertising
+-- product is sold in it (its parent product).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('ADV', 'MEDIA_TYPE', 'Media type', 'Y', 'Y', 'STANDALONE_ADV', 'ADMIN'),
+  ('ADV', 'MEDIA_CLASS', 'Media class', 'Y', 'Y', 'PRINT', 'ADMIN'),
+  ('ADV', 'INVOICE_RULE', 'Invoice rule', 'Y', 'Y', 'ORDER_DATE', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ADV', 'MEDIA_TYPE', 'STANDALONE_ADV', 'Standalone', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'MEDIA_CLASS', 'PRINT', 'Print', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'INVOICE_RULE', 'ORDER_DATE', 'Order date', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO adv_media (org_id, org_unit_id, media_code, descr, active_flag, requires_contract_flag, media_type_code, media_class_code, invoice_rule_code, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'ADS', 'Program book', 'Y', 'N', 'STANDALONE_ADV', 'PRINT', 'ORDER_DATE', 'ADMIN');
+-- A product's account and revenue distribution: its revenue recognition method (invoiced) in each
+-- product subsystem, the percent distribution method, and the accounts of company 01 a new product
+-- of each takes: its account's defaults (AR, prepaid, discounts, cancellation, write-off) and the
+-- default pair of a revenue and a deferred revenue account.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('MTG', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
   ('MISC', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('INV', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('XBT', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('MBR', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('SUB', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('FND', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('ECD', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
+  ('ADV', 'REVENUE_RECOG_METHOD', 'Revenue recognition method', 'Y', 'Y', 'INVOICE', 'ADMIN'),
   ('ORD', 'DISTRIBUTION_METHOD', 'Distribution method', 'Y', 'Y', 'PERCENT', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MTG', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
   ('MISC', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('INV', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('XBT', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('MBR', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('SUB', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
+  ('ADV', 'REVENUE_RECOG_METHOD', 'INVOICE', 'On invoice', 1, 'Y', 'Y', 'ADMIN'),
   ('ORD', 'DISTRIBUTION_METHOD', 'PERCENT', 'Percent', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fgl_account_master (org_id, account, description, active_flag, account_class_code, account_function_code, company_number, addoper) VALUES
   ('CALNENIX', '4000', 'Revenue', 'Y', 'R', 'REV', '01', 'ADMIN'),
   ('CALNENIX', '2400', 'Deferred revenue', 'Y', 'L', NULL, '01', 'ADMIN'),
   ('CALNENIX', '4900', 'Discounts', 'Y', 'X', NULL, '01', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fgl_product_account_default (org_id, org_unit_id, subsystem, ar_account, ppl_account, agency_disc_account, agency_deferred_disc_account, discount_account, deferred_discount_account, cancellation_account, writeoff_account, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'MTG', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('CALNENIX', 'CALNENIX', 'MTG', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'MISC', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'INV', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'XBT', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'MBR', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'SUB', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'FND', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'ECD', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'ADV', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fgl_revenue_account_pair (org_id, org_unit_id, subsystem, revenue_account, deferred_account, system_default_flag, active_flag, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'MTG', '4000', '2400', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('CALNENIX', 'CALNENIX', 'MTG', '4000', '2400', 'Y', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'MISC', '4000', '2400', 'Y', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'INV', '4000', '2400', 'Y', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'XBT', '4000', '2400', 'Y', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'MBR', '4000', '2400', 'Y', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'SUB', '4000', '2400', 'Y', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'FND', '4000', '2400', 'Y', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'ECD', '4000', '2400', 'Y', 'Y', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'ADV', '4000', '2400', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- Digital content: its subsystem and a download's content source, content type and time unit.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('ECD', 'Digital content', 'Y', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
@@ -520,6 +603,25 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('ECD', 'CONTENT_SOURCE', 'URL', 'Link', 2, 'Y', 'Y', 'ADMIN'),
   ('ECD', 'CONTENT_TYPE', 'PDF', 'PDF document', 1, 'Y', 'Y', 'ADMIN'),
   ('ECD', 'TIME_TO_DOWNLOAD_UNIT', 'DAY', 'Days', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A digital content product's type (the one a new product takes), rate, line and fulfillment
+-- codes, an ordered file's availability, and its default rate in the list-price rate structure.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('ECD', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'I', 'ADMIN'),
+  ('ECD', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('ECD', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN'),
+  ('ECD', 'LINE_STATUS', 'Line status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('ECD', 'FULFILL_STATUS', 'Fulfillment status', 'Y', 'Y', 'A', 'ADMIN'),
+  ('ECD', 'FILE_AVAILABILITY_STATUS', 'File availability status', 'Y', 'Y', 'AVAILABLE', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ECD', 'PRODUCT_TYPE', 'I', 'Digital item', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'LINE_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'FILE_AVAILABILITY_STATUS', 'AVAILABLE', 'Available', 1, 'Y', 'Y', 'ADMIN'),
+  ('ECD', 'FILE_AVAILABILITY_STATUS', 'NOT_AVAILABLE', 'Not available', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'ECD', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- A customer kept as a speaker and an advertiser.
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000900001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Sam', 'Speaker', 'Sam Speaker', 'SPEAKER', 'INDIV', 'ACTIVE', 'ADMIN'),
