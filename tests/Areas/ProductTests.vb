@@ -1,4 +1,6 @@
 Imports Xunit
+Imports CALNENIX.API.DigitalContentDeliveryInfo
+Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.Enumerations
 
@@ -59,6 +61,44 @@ Namespace Areas
       Dim found As IProduct = Find(product.ProductCode)
       Assert.Equal("Test product", found.ShortName)
       Assert.Equal(25D, found.GetDefaultPrice())
+    End Sub
+
+    ''' <summary>
+    ''' A new product of a subsystem other than meetings, an e-book (digital content), takes its type,
+    ''' its default rate, its account and its revenue distribution from the subsystem's defaults
+    ''' (db/seed.sql); with a download and a price it is valid, and an order of it is priced on
+    ''' LIST/STD, invoiced and its download made available.
+    ''' </summary>
+    <Fact>
+    Public Sub ProductOfAnotherSubsystemTakesItsDefaultsAndIsOrdered()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products, "ECD", "E-book")
+      Assert.Equal("I", product.ProductTypeCodeString)
+      Dim file As IDigitalContentDeliverySetup = product.DCDFiles.AddNew()
+      file.ContentSourceCode = file.ContentSourceCode.List("URL").ToCodeObject()
+      file.FileName = "https://example.org/e-book.pdf"
+      file.DocumentTitle = "E-book"
+      Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
+      rate.EcommerceFlag = False
+      rate.PricingList.CreateNewPrice(Date.Today).Price = 15D
+      Assert.True(product.ValidateProduct(True), AccountingTests.Issues(product))
+      Assert.True(products.Save(), AccountingTests.Issues(product))
+
+      Dim saved As IProduct = Find(product.ProductCode)
+      Assert.Equal({"1200", "INVOICE"}, {saved.Accounts(0).ARAccountString, saved.Accounts(0).RevenueRecogMethodCodeString})
+      Dim distribution As IProductRevenueDistribution = Assert.Single(saved.RevenueDistributionMasters(0).RevenueAccounts.Cast(Of IProductRevenueDistribution)())
+      Assert.Equal({"4000", "2400"}, {distribution.RevenueAccount, distribution.DeferredAccount})
+
+      Dim orders As IOrderMasters = OrderTests.NewOrders()
+      Dim order As IOrderMaster = OrderTests.NewOrder(orders, product.ProductId, 1)
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
+      Dim found As IOrderMasters = OrderTests.NewOrders()
+      found.Fill(order.OrderNumber)
+      Dim line As IOrderDetail = Assert.Single(found(0).Details.Cast(Of IOrderDetail)())
+      Assert.Equal({"LIST/STD", "A"}, {line.RateStructureString & "/" & line.RateCodeString, line.LineStatusCodeString})
+      Assert.Equal(15D, line.ActualTotalAmount)
+      Assert.Matches("^[0-9]{10}$", line.InvoiceNumber)
+      Assert.Equal("AVAILABLE", Assert.Single(line.DCDInfoList.Cast(Of IOrderDetailECDInfo)()).StatusString)
     End Sub
 
     ''' <summary>
