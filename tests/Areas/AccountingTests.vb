@@ -175,7 +175,7 @@ Namespace Areas
 
     ''' <summary>
     ''' A batch line counts the receipts entered in it; once its control totals agree, the batch
-    ''' is posted with its receipts, and it can't be opened for receipts any more.
+    ''' is posted with its receipts, and it can't be opened for receipts nor its totals changed.
     ''' </summary>
     <Fact>
     Public Sub BatchIsPostedWithItsReceipts()
@@ -212,6 +212,26 @@ Namespace Areas
 
       Assert.False(found.OpenBatchForEdit())
       Assert.Single(found.ValidationIssues.OfType(Of BatchCanBeEditedOnlyIfAvailableIssue)())
+      Dim postedLine As IARBatchDetail = found.Details(0)
+      postedLine.ActualControlAmount = 50D
+      Assert.Equal(40D, postedLine.ActualControlAmount)
+      Assert.Single(postedLine.ValidationIssues.OfType(Of CannotChangeActualControlAmount)())
+    End Sub
+
+    ''' <summary>
+    ''' A direct posting batch needs no control totals: its saved line's are kept at zero, a count
+    ''' entered is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub DirectBatchRefusesControlTotals()
+      Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
+      Dim batch As IARBatch = batches.AddNew()
+      batch.BatchTypeCode = batch.BatchTypeCode.List("DIRECT_POSTING").ToCodeObject()
+      Assert.True(CType(batches, IBusinessObjectCollection).Save(), Issues(batch))
+      Dim line As IARBatchDetail = Assert.Single(batch.Details.Cast(Of IARBatchDetail)())
+      line.ControlCount = 1
+      Assert.Equal(0L, line.ControlCount)
+      Assert.Single(line.ValidationIssues.OfType(Of CannotChangeControlCount)())
     End Sub
 
     ''' <summary>An order's receipt applied to the invoice of its first line, in a batch then posted.</summary>
@@ -233,18 +253,14 @@ Namespace Areas
       Return receipt
     End Function
 
-    ''' <summary>
-    ''' The batch, its one line's control totals entered as its balancing enters them (the detail's
-    ''' setters take nonzero ones only on the batch types they list), posted; as filled again.
-    ''' </summary>
+    ''' <summary>The batch, its one line's control totals entered, posted; as filled again.</summary>
     Private Shared Function PostedBatch(batch As IARBatch, amount As Decimal) As IARBatch
       Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
       batches.Fill("CALNENIX", "CALNENIX", batch.Batch)
       Dim found As IARBatch = Assert.Single(batches.Cast(Of IARBatch)())
       Dim line As IARBatchDetail = Assert.Single(found.Details.Cast(Of IARBatchDetail)())
-      line.SourceRow("CONTROL_COUNT") = 1
-      line.SourceRow("ACTUAL_CONTROL_AMOUNT") = amount
-      line.SourceRow("BASE_CONTROL_AMOUNT") = amount
+      line.ControlCount = 1
+      line.ActualControlAmount = amount
       Assert.True(found.PostBatch(), Issues(found))
       Return found
     End Function
