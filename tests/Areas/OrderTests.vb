@@ -146,6 +146,28 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' An order whose only line has no product counts as an order without lines: it is refused
+    ''' with OrderLinesNotEnteredIssue and nothing is written.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderWhoseOnlyLineHasNoProductIsRefused()
+      Dim orders As IOrderMasters = NewOrders()
+      Dim order As IOrderMaster = orders.AddNew()
+      order.OrderMethodCodeString = "MAIL"
+      SetCustomer(order, Customer)
+      Dim blank As IOrderDetail = order.Details.AddNew()
+      blank.PreventRecursion = True
+      blank.OrderQuantity = 4
+      blank.PreventRecursion = False
+      order.AddProduct(blank)
+      Assert.False(orders.Save())
+      Assert.IsType(Of API.Base.OrderInfo.OrderLinesNotEnteredIssue)(Assert.Single(order.ValidationIssues.Cast(Of IIssue)()))
+      Dim found As IOrderMasters = NewOrders()
+      found.Fill(order.OrderNumber)
+      Assert.Empty(found)
+    End Sub
+
+    ''' <summary>
     ''' The hotel bridge (job 5): the registrant of order HOTEL1's conference line is sent to the
     ''' hotel reservation system at PASSKEY's test host, and the bridge id it answers is kept on
     ''' the line with a link to the booking page; a line once bridged is not bridged again. (A

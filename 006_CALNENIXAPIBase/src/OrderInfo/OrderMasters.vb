@@ -1133,7 +1133,7 @@ Namespace OrderInfo
                 Dim key As String = OrderLinesNotEnteredIssue.GetKey(Order)
 
                 With Order
-                    If .Details.Count = 0 Then
+                    If .Details.Count = 0 OrElse (.Details.Count = 1 AndAlso .Details(0).OrderLineNumber = 0) Then
                         If Not .ValidationIssues.Contains(key) Then
                             .ValidationIssues.Add(New OrderLinesNotEnteredIssue(Order))
                         End If
