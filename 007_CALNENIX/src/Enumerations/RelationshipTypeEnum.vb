@@ -4,7 +4,8 @@ Namespace Enumerations
   ''' object's own children: validated, saved and deleted with it, given its key values. OneToOne
   ''' lists name what the object points at (its parent, a lookup), which none of that reaches.
   ''' Whatever the name, Relationship reads a single object (MaxOccurs 1) joined without the whole
-  ''' key of the source as OneToOne.
+  ''' key of the source as OneToOne; under a OneToMany name, its edits are still saved with the
+  ''' object.
   ''' </summary>
   Public Enum RelationshipTypeEnum
     Join = 0

@@ -2234,11 +2234,12 @@ SetSel:
 			Dim iLoop As String
 
 			' The object's own insert or update is produced only at the root or in a one-to-many
-			' collection, and never for views. Commands from the child collections are always
-			' appended.
+			' collection, and never for views; an edited single object that the schema declares
+			' owned gets its update too. Commands from the child collections are always appended.
 			If Me.Container Is Nothing OrElse _
 			  Me.Container.Relationship Is Nothing OrElse _
-			  Me.Container.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany Then
+			  Me.Container.Relationship.RelationshipType = RelationshipTypeEnum.OneToMany OrElse _
+			  (Me.ObjectState = BusinessObjectState.Modified AndAlso DirectCast(Me.Container.Relationship, Relationship).DeclaredOwned) Then
 				'Me.Container multi level partial load scenario.
 				If Me.Schema.DatabaseObjectType <> DatabaseObjectTypeEnum.View Then
 					Select Case Me.ObjectState

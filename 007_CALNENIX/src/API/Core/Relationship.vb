@@ -287,6 +287,16 @@ Public Class Relationship
         End Set
     End Property
 
+    ''' <summary>
+    ''' Whether the schema declares the related objects its own (a OneToMany name), even a single
+    ''' object that RelationshipType reads as one the object points at.
+    ''' </summary>
+    Friend ReadOnly Property DeclaredOwned() As Boolean
+        Get
+            Return _RelationshipType = RelationshipTypeEnum.OneToMany
+        End Get
+    End Property
+
 #End Region
 
 #Region "Private(Friend) Methods"
