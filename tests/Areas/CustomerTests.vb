@@ -3,6 +3,7 @@ Imports CALNENIX.API.Core
 Imports CALNENIX.API.Core.Validation
 Imports CALNENIX.API.CustomerInfo
 Imports CALNENIX.Enumerations
+Imports CALNENIX.SqlObjects
 
 Namespace Areas
   ''' <summary>
@@ -70,6 +71,27 @@ Namespace Areas
       Assert.Equal({lines, saved.LabelName & Environment.NewLine & lines}, {address.Address.FormattedAddress, Assert.Single(views.Cast(Of ICustomerFormattedAddressView)()).AddressLabel})
       Assert.Equal("ada@example.org", Assert.Single(saved.Communications.Cast(Of ICustomerCommunication)()).FormattedPhoneAddress)
       Assert.Equal({"FAMILY", "FORMAL", "INFORMAL"}, saved.Salutations.Cast(Of ICustomerSalutation)().Select(Function(s) s.SalutationTypeCode.Code).OrderBy(Function(c) c))
+    End Sub
+
+    ''' <summary>
+    ''' A saved customer's address edited through its address detail is saved with the customer.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedCustomersAddressEditedThroughItsDetailIsSaved()
+      Dim customers As ICustomers = GetCustomers()
+      Dim customer As ICustomer = AddIndividual(customers, Nothing)
+      AssertSaved(customers)
+      Dim found As ICustomers = GetCustomers()
+      found.Filter.Add("MasterCustomerId", customer.MasterCustomerId)
+      found.Fill()
+      Dim address As ICustomerAddress = found(0).AddressDetails(0).Address
+      address.City = "Salem"
+      AssertSaved(found)
+
+      Dim request As New SelectRequest("CUS_ADDRESS")
+      request.Tables.Add("CUS_ADDRESS").ResultColumns.Add("CITY")
+      request.Parameters.Add("CUS_ADDRESS", "CUS_ADDRESS_ID", "CUS_ADDRESS_ID", address.CustomerAddressId)
+      Assert.Equal("Salem", CStr([Global].App.Execute(New QueryRequest(request)).DataSet.Tables(0).Rows(0)(0)))
     End Sub
 
     ''' <summary>
