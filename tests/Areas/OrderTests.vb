@@ -152,14 +152,7 @@ Namespace Areas
     <Fact>
     Public Sub OrderWhoseOnlyLineHasNoProductIsRefused()
       Dim orders As IOrderMasters = NewOrders()
-      Dim order As IOrderMaster = orders.AddNew()
-      order.OrderMethodCodeString = "MAIL"
-      SetCustomer(order, Customer)
-      Dim blank As IOrderDetail = order.Details.AddNew()
-      blank.PreventRecursion = True
-      blank.OrderQuantity = 4
-      blank.PreventRecursion = False
-      order.AddProduct(blank)
+      Dim order As IOrderMaster = NewOrder(orders, 0, 4)
       Assert.False(orders.Save())
       Assert.IsType(Of API.Base.OrderInfo.OrderLinesNotEnteredIssue)(Assert.Single(order.ValidationIssues.Cast(Of IIssue)()))
       Dim found As IOrderMasters = NewOrders()
