@@ -38,9 +38,9 @@ Public Class Vantiv
 
     ''' <summary>
     ''' These settings are handed to every LitleOnline instance. Dictionary.Add throws
-    ''' ArgumentException on a repeated key, so each key may be added only once across both
-    ''' Set...Properties methods. A repeat surfaces as an ApplicationException from the
-    ''' constructor.
+    ''' ArgumentException on a repeated key, so each key may be added only once within
+    ''' SetPaymentHandlerProperties; SetMerchantProperties keeps or replaces an existing key
+    ''' instead. A repeat surfaces as an ApplicationException from the constructor.
     ''' </summary>
     Private _dictionary As IDictionary = New Dictionary(Of String, String)
     'Customer Properties
@@ -832,12 +832,13 @@ Public Class Vantiv
                 TransactionStatus = "FAILED"
                 Autho = New authorization
                 If IsPaypalSelected Then
-                    ' The fill result replaces AuthorizationLog. An error text from it does
-                    ' not stop the request below.
+                    ' The fill result replaces AuthorizationLog. An error text from it stops
+                    ' the request below and leaves the status FAILED.
                     AuthorizationLog = FillPaypalValuesForAuthorization(Autho)
                 Else
                     AuthorizationLog = FillCreditCardValuesForAuthorization(Autho)
                 End If
+                If Not String.IsNullOrEmpty(AuthorizationLog) Then Exit Sub
                 TransactionTimeStarted = Now
                 AuthoResp = GetConnection().Authorize(Autho)
                 TransactionTimeFinished = Now
@@ -926,7 +927,7 @@ Public Class Vantiv
 
     ''' <summary>
     ''' Refund. AuthorizationLog is not reset, so this call appends to any log from an earlier
-    ''' call on this instance. The fill result is not used.
+    ''' call on this instance. A fill error is appended to the log and the refund is not sent.
     ''' </summary>
     Public Sub CreditTransaction() Implements IUniversalPaymentHandler.CreditTransaction
         Try
@@ -942,7 +943,11 @@ Public Class Vantiv
                 'Default TransactionStatus to Fail
                 TransactionStatus = "FAILED"
                 credit = New credit
-                FillCreditCardValuesForCredit(credit)
+                Dim FillResult As String = FillCreditCardValuesForCredit(credit)
+                If Not String.IsNullOrEmpty(FillResult) Then
+                    AuthorizationLog &= System.Environment.NewLine & FillResult
+                    Exit Sub
+                End If
 
                 TransactionTimeStarted = Now
                 CreditResp = GetConnection().Credit(credit)
@@ -1047,6 +1052,7 @@ Public Class Vantiv
         ' "A100O". When CalnenixReferenceCode is empty, the suffix is added to whatever
         ' CalnenixOrderNoReference already holds; a Nothing value gives just "O".
         CalnenixOrderNoReference &= "O"
+        ProcessorResponseCode = String.Empty
         ' A reference of "PROFILE98765" becomes ProfileID "98765"; Replace removes every
         ' occurrence of PROFILE, not only the prefix. The token is used only when there is no
         ' track data and no card number, since FillCreditCardValuesForAuthorization checks
@@ -1058,13 +1064,12 @@ Public Class Vantiv
         Else
             AuthorizeTransaction()
         End If
-        If TransactionStatus = "SUCCESS" Then
-            ' The one-unit authorization is reversed straight away. Only a SUCCESS status
-            ' triggers the reversal, so an approval that AuthorizeAVS or AuthorizeCVV turned
-            ' into FAILED is not reversed by this method.
+        If TransactionStatus = "SUCCESS" OrElse ProcessorResponseCode = "APPROVED" Then
+            ' The one-unit authorization is reversed straight away. Any approval triggers the
+            ' reversal, including one that AuthorizeAVS or AuthorizeCVV turned into FAILED.
             VoidAuthorizedTransaction()
         End If
-        ' ProfileID is read after the void. On a successful authorization it therefore holds
+        ' ProfileID is read after the void. On an approved authorization it therefore holds
         ' the transaction id returned by the reversal, and the authorization's own id has
         ' moved to OriginalTransactionReference. On a decline no void runs, and this is the
         ' declined authorization's id.
@@ -1097,6 +1102,7 @@ Public Class Vantiv
 
                 Autho = New authorization
                 AuthorizationLog = FillCreditCardValuesForAuthorization(Autho)
+                If Not String.IsNullOrEmpty(AuthorizationLog) Then Exit Sub
 
                 TransactionTimeStarted = Now
                 AuthoResp = GetConnection().Authorize(Autho)
@@ -1385,21 +1391,34 @@ Public Class Vantiv
 
             IndustryType = GetParameterValueFromHashTable(htMerchant, "ORDER SOURCE")
 
-            ' These Add calls run unconditionally, even when the value is empty.
-            _dictionary.Add("reportGroup", GetParameterValueFromHashTable(htMerchant, REPORT_GROUP))
-            _dictionary.Add("username", GetParameterValueFromHashTable(htMerchant, USER_NAME))
-            _dictionary.Add("password", MerchantPassword)
-            _dictionary.Add("merchantId", GetParameterValueFromHashTable(htMerchant, MERCHANT_LOGON))
-            _dictionary.Add("sftpUsername", GetParameterValueFromHashTable(htMerchant, SFTP_USERNAME))
+            ' These keys are always present, even when the value is empty; a non-empty
+            ' merchant value replaces one set from the handler table.
+            SetMerchantSetting("reportGroup", GetParameterValueFromHashTable(htMerchant, REPORT_GROUP))
+            SetMerchantSetting("username", GetParameterValueFromHashTable(htMerchant, USER_NAME))
+            SetMerchantSetting("password", MerchantPassword)
+            SetMerchantSetting("merchantId", GetParameterValueFromHashTable(htMerchant, MERCHANT_LOGON))
+            SetMerchantSetting("sftpUsername", GetParameterValueFromHashTable(htMerchant, SFTP_USERNAME))
             Dim sftppassword As Object = GetParameterValueFromHashTable(htMerchant, SFTP_PASSWORD)
             ' sftppassword is typed Object but holds a String; it is decrypted the same way as
             ' the XML password.
             If Not String.IsNullOrEmpty(sftppassword) Then sftppassword = Encryption.Decrypt(sftppassword)
-            _dictionary.Add("sftpPassword", sftppassword)
+            SetMerchantSetting("sftpPassword", sftppassword)
 
         Catch ex As Exception
             Throw New ApplicationException("Error in SetMerchantProperties :" & ex.Message)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds a merchant setting, or replaces a value already set from the handler table when
+    ''' the merchant value is not empty.
+    ''' </summary>
+    Private Sub SetMerchantSetting(ByVal key As String, ByVal value As Object)
+        If Not _dictionary.Contains(key) Then
+            _dictionary.Add(key, value)
+        ElseIf Not String.IsNullOrEmpty(CStr(value)) Then
+            _dictionary(key) = value
+        End If
     End Sub
 
     ''' <summary>
@@ -1417,9 +1436,9 @@ Public Class Vantiv
 
     ''' <summary>
     ''' Fills an authorization for a track, card or token payment. Returns an empty string, or
-    ''' an error text when validation or an exception stops it. The expiry year is checked
-    ''' before the payment method is chosen, so track and token authorizations also need a year
-    ''' of two or four characters.
+    ''' an error text when validation or an exception stops it. The expiry is checked before the
+    ''' payment method is chosen, so track and token authorizations also need a year of two or
+    ''' four characters and a month of one or two.
     ''' </summary>
     Private Function FillCreditCardValuesForAuthorization(ByRef auth As authorization) As String
         Try
@@ -1443,7 +1462,7 @@ Public Class Vantiv
             If CreditCardExpMonth.Length = 1 Then
                 ' A single-character month is zero-padded: "4" becomes "04".
                 CreditCardExpMonth = "0" & CreditCardExpMonth
-            ElseIf CreditCardExpYear.Length <> 2 Then
+            ElseIf CreditCardExpMonth.Length <> 2 Then
                 Return "Invalid expiration month :" & CreditCardExpMonth
             End If
 
@@ -1592,7 +1611,7 @@ Public Class Vantiv
                 'Two-digit expiration month. For example, enter 04 for April. 01 is January.
                 If CreditCardExpMonth.Length = 1 Then
                     CreditCardExpMonth = "0" & CreditCardExpMonth
-                ElseIf CreditCardExpYear.Length <> 2 Then
+                ElseIf CreditCardExpMonth.Length <> 2 Then
                     Return "Invalid expiration month :" & CreditCardExpMonth
                 End If
 

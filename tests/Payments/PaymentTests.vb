@@ -183,6 +183,30 @@ Namespace Payments
       Next
     End Sub
 
+    ''' <summary>Vantiv's handler is built when its handler settings also give a merchant setting, here the report group.</summary>
+    <Fact>
+    Public Sub VantivTakesAMerchantSettingFromTheHandlerTable()
+      Dim auth As AuthorizationRequest = Request(Of AuthorizationRequest)("VANTIV", GoodCard)
+      auth.htPaymentHandler("REPORT GROUP") = "Dues"
+      Dim approved As Response = Send(auth)
+      Assert.True(approved.TransactionStatus = "SUCCESS", approved.AuthorizationLog)
+    End Sub
+
+    ''' <summary>
+    ''' Vantiv's profile check reverses its one-unit authorization also when the CVV rule fails the
+    ''' approval: the reversal's reference replaces the authorization's (the log's PN Reference).
+    ''' </summary>
+    <Fact>
+    Public Sub VantivProfileCheckFailedByTheCvvRuleIsReversed()
+      Dim profile As CustomerProfileRequest = Request(Of CustomerProfileRequest)("VANTIV", GoodCard)
+      profile.htPaymentHandler("REJECTED_CVV_RESULT_CODES") = "NULL"
+      profile.htMerchant("IGNORE_CVV") = "N"
+      Dim made As Response = Send(profile)
+      Assert.Equal("FAILED", made.TransactionStatus)
+      Assert.False(String.IsNullOrEmpty(made.TransactionReference), made.AuthorizationLog)
+      Assert.DoesNotContain("PN Reference : " & made.TransactionReference & Environment.NewLine, made.AuthorizationLog)
+    End Sub
+
     ''' <summary>An inquiry names an earlier authorization and reports it; an unknown one is not found (VeriSign only).</summary>
     <Fact>
     Public Sub InquiryReportsAnEarlierAuthorization()
