@@ -189,9 +189,8 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
             Dim AuthorizationTimeTakenSpan As TimeSpan
             'Perform transaction 
             AuthorizationTimeTakenTemp = Now
-            ' Each pass sends the whole request again. ProcessReply returns True only for reason
-            ' codes 151 or 152 on the first two sends, so at most three sends are made. The
-            ' elapsed time measured below includes these retries and their 100 ms pauses.
+            ' ProcessReply returns False for every reply, including reason codes 151 and 152, so
+            ' the request is sent once.
             While TryAgain
                 reply = SoapClient.RunTransaction(Config, request)
                 RetryCounter = RetryCounter + 1
@@ -998,9 +997,8 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
 
     End Function
     ''' <summary>
-    ''' Returns True when the same request is to be sent again. Otherwise it logs the final reply
-    ''' and sets ResponseCode, and through GetTemplate and GetContent also TransactionStatus and the
-    ''' reply properties.
+    ''' Returns False, so each request is sent once. It logs the reply and sets ResponseCode, and
+    ''' through GetTemplate and GetContent also TransactionStatus and the reply properties.
     ''' </summary>
     Private Function ProcessReply(ByRef reply As ReplyMessage, ByRef retryCount As Integer)
 
@@ -1008,20 +1006,13 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
         Dim RetMsg As String
         Dim Template As String
 
-        ' Worked example: a 151 on send 1 gives retryCount 1, so it retries; send 2 gives 2, so it
-        ' retries again; send 3 gives 3, which is not below 3, so that reply is handled as final.
+        ' Worked example: a 151 on send 1 is handled as final, so each request is sent once.
         ' A reasonCode that is not numeric makes Integer.Parse throw, and the calling method's
         ' last Catch records the message.
         Dim reasonCode As Integer = Integer.Parse(reply.reasonCode)
 
-        ' CHECK IF TOO MANY TRANSACTIONS HAVE BEEN SENT THROUGH WEBSERVICE CONNECTION - if so retry up to 3 times
-        If ((reasonCode = 151) Or (reasonCode = 152)) And (retryCount < 3) Then
-
-            ' A retry returns before anything is logged, and TransactionStatus is not touched.
-            ' Only the final reply reaches GetTemplate.
-            Threading.Thread.Sleep(100) ' -- Thread sleep .1 seconds
-            Return True
-        End If
+        ' 151 and 152 mean the gateway received the request and may have processed it, so such a
+        ' reply is handled as final below and the request is not sent again.
 
         ' GetTemplate sets TransactionStatus as a side effect. It must run before the caller tests
         ' for SUCCESS and calls AuthorizeAVS or AuthorizeCVV.
@@ -1031,7 +1022,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
         AuthorizationLog = AuthorizationLog + Template + vbNewLine + RetMsg
         ' Only PRE-SALE requests, which cover both authorization and account verification, add
         ' ccAuthReply details here.
-        If TransactionType = "PRE-SALE" Then
+        If TransactionType = "PRE-SALE" AndAlso Not reply.ccAuthReply Is Nothing Then
             AuthorizationLog = AuthorizationLog + vbNewLine + "Bank Auth Reason Code:" + reply.ccAuthReply.reasonCode
 
 
@@ -1052,16 +1043,16 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
         AuthorizationLog = AuthorizationLog + vbNewLine + "ReasonCode:" + reply.reasonCode
 
 
-        ' ResponseCode holds the top-level reason code of the last reply, including a 151 or 152
-        ' left after the third send.
+        ' ResponseCode holds the top-level reason code of the reply, including a 151 or 152.
         ResponseCode = reply.reasonCode
 
         Return False
 
     End Function
     ''' <summary>
-    ''' Each exception handler calls GetTemplate("ERROR"), which sets TransactionStatus to ERROR,
-    ''' and returns the text that the caller appends to AuthorizationLog.
+    ''' Each exception handler calls GetTemplate("ERROR"), which sets TransactionStatus to ERROR
+    ''' (HandleWebException then sets UNKNOWN when the request may have been transmitted), and
+    ''' returns the text that the caller appends to AuthorizationLog.
     ''' </summary>
     Private Function HandleSignException(ByRef se As SignException)
         ' ===============================================================================
@@ -1142,6 +1133,7 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
         Dim template As String = GetTemplate("ERROR")
         Dim content As String = String.Format("Failed to get a response with status '{0}' and message '{1}'.", we.Status, we.Message)
         If IsCriticalError(we) Then
+            TransactionStatus = "UNKNOWN"
         End If
         Return template + vbNewLine + content
 
@@ -1196,8 +1188,9 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
 
             ' Reason 100 maps the reply into output properties by TransactionType, and each branch
             ' reads the reply part that matches the service requested, for example ccCaptureReply
-            ' for SALE. Account verification runs as PRE-SALE. The CUSTOMER-PROFILE types match no
-            ' branch, so only the request ID, decision and token below are set for them.
+            ' for SALE. Account verification runs as PRE-SALE. The CUSTOMER-PROFILE types set only
+            ' the AVS result, from ccAuthReply when present, besides the request ID, decision and
+            ' token below.
             Case 100
 
                 If TransactionType = "PRE-SALE" OrElse (TransactionType = "REFERENCE-TRANSACTION" AndAlso ReferenceTransactionType <> "CREDIT") Then
@@ -1239,6 +1232,11 @@ Public Class CyberSource : Implements IUniversalPaymentHandler
                     AuthorizationTime = CDate(reply.voidReply.requestDateTime)
                     ProcessorReconciliationID = ""
                     strContent = strContent + vbNewLine + "Authorized Amount: " + reply.voidReply.amount + vbNewLine + "Authorization Time: " + reply.voidReply.requestDateTime
+                ElseIf TransactionType.EndsWith("CUSTOMER-PROFILE") Then
+                    AVSResponseCode = ""
+                    If Not reply.ccAuthReply Is Nothing Then
+                        AVSResponseCode = reply.ccAuthReply.avsCode
+                    End If
                 End If
                 ' Only IgnoreCVV equal to N, in any case, copies the cvCode here. An empty setting
                 ' leaves CVVResponseCode as set in the branch above.
