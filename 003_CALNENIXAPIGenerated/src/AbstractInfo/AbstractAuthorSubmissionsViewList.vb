@@ -332,7 +332,7 @@ Public Class AbstractAuthorSubmissionsViewList
             .Description = "Email Address"
             .IsValueType = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = "^.+@[\w-]+(\.[\w-]+)+$"
             .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
             .TypeRef = "EMAIL_ADDRESS"
 
@@ -349,9 +349,9 @@ Public Class AbstractAuthorSubmissionsViewList
             .Description = "Phone"
             .IsValueType = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = ""
             .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
-            .TypeRef = "EMAIL_ADDRESS"
+            .TypeRef = "varchar"
 
         End With
         Schema.Add(Phone)
@@ -366,9 +366,9 @@ Public Class AbstractAuthorSubmissionsViewList
             .Description = "Fax"
             .IsValueType = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = ""
             .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
-            .TypeRef = "EMAIL_ADDRESS"
+            .TypeRef = "varchar"
 
         End With
         Schema.Add(FaxProperty)
