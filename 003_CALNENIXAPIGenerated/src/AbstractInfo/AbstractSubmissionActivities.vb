@@ -474,6 +474,7 @@ Namespace AbstractInfo
                 .PropertyType = PropertyTypeEnum.Code
                 .Type = GetType(AppCode)
                 .Caption = "Previous Internal Status Code"
+                .IsReadOnly.OnUpdate = True
                 .Description = "This code property identifies the value of the submissionï¿½s internal status code before the review process event occurred which caused this record to be created."
                 .AccessModifier = AccessModifiers.Internal
 
