@@ -688,7 +688,7 @@ Dim objCorrespondingAuthorFlagPropertyInfo As Core.BooleanValuePropertyInfo = Ne
       .Description = "This value property displays the author's email address."
       .IsValueType = True
       .MaxLength = 100
-      .ValidationExpression = "^.+@\w+.\w+"
+      .ValidationExpression = "^.+@[\w-]+(\.[\w-]+)+$"
       .AccessModifier = Enumerations.AccessModifiers.Hidden
       .TypeRef = "EMAIL_ADDRESS"
 
