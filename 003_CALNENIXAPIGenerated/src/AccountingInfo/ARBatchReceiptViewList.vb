@@ -268,7 +268,7 @@ Namespace AccountingInfo
                     .IsValueType = True
                     .IsRequired = True
 
-                    .KeyPosition = 1
+                    .KeyPosition = 4
                     .DatabaseFillPriority = DatabasePropertyLoadPriority.Medium
 
                     ' A receipt number is limited to 12 digits either side of zero, from
