@@ -943,7 +943,7 @@ Namespace AccountingInfo
         .IsValueType = True
         .DatabaseFillPriority = DatabasePropertyLoadPriority.Immediate
         .AccessModifier = AccessModifiers.ReadOnly
-        .TypeRef = "decimal"
+        .TypeRef = "datetime"
       End With
       _Schema.Add(exchangeRateDateInfo)
 
