@@ -348,10 +348,10 @@ Partial Public Class ARReceipts
             .IsValueType = True
             .IsRequired = True
             .DatabaseFillPriority = DatabasePropertyLoadPriority.Priority06_Key
-            ' The receipt amount has a floor of 0.00, while BaseAmount may go down to
-            ' -9,999,999,999,999.99. A negative ActualAmount falls outside its declared range even
-            ' where the same negative base amount would be inside its own.
-            .MinValue = 0.00D
+            ' The receipt amount shares the signed range of BaseAmount, down to
+            ' -9,999,999,999,999.99, so a negative ActualAmount is inside its declared range just
+            ' as the same negative base amount is inside its own.
+            .MinValue = -9999999999999.99D
             .MaxValue = 9999999999999.99D
             .AccessModifier = AccessModifiers.Protected
             .TypeRef = "AMOUNT"
