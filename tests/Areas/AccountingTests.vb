@@ -356,5 +356,12 @@ Namespace Areas
       schedules.Fill()
       Assert.Equal({25D, 25D}, schedules.Cast(Of IOrderPaymentSchedule)().Select(Function(s) s.DueAmount))
     End Sub
+
+    ''' <summary>An unapplied receipt's details show their eleven columns, in order, in a grid.</summary>
+    <Fact>
+    Public Sub UnappliedDetailsShowTheirColumnsInAGrid()
+      Dim columns As ComponentModel.PropertyDescriptorCollection = CALNENIX.API.Generated.AccountingInfo.ARUnappliedDetailViewList.PropertyDescriptors()
+      Assert.Equal({"ARTransactionNumber", "OrderNumber", "TransactionDate", "ReceiptNumber", "BaseAmount", "ActualAmount", "TransferOrder", "ActualCurrencyCode", "ExchangeRate", "Comments", "TransactionTypeCode"}, columns.Cast(Of ComponentModel.PropertyDescriptor)().Select(Function(d) d.Name).Take(11))
+    End Sub
   End Class
 End Namespace

@@ -454,7 +454,7 @@ End Property
 
 
 #Region "PROPERTIES"
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property ARTransactionNumber As Long Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.ARTransactionNumber
 		Get
 			' Getter returns the stored value, which is converted to Long on return.
@@ -462,63 +462,63 @@ End Property
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property OrderNumber As String Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.OrderNumber
 		Get
 			Return Getter("OrderNumber")
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property TransactionDate As Date Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.TransactionDate
 		Get
 			Return Getter("TransactionDate")
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property ReceiptNumber As Long Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.ReceiptNumber
 		Get
 			Return Getter("ReceiptNumber")
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property BaseAmount As Decimal Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.BaseAmount
 		Get
 			Return Getter("BaseAmount")
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property ActualAmount As Decimal Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.ActualAmount
 		Get
 			Return Getter("ActualAmount")
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property TransferOrder As String Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.TransferOrder
 		Get
 			Return Getter("TransferOrder")
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property ActualCurrencyCode As String Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.ActualCurrencyCode
 		Get
 			Return Getter("ActualCurrencyCode")
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property ExchangeRate As Decimal Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.ExchangeRate
 		Get
 			Return Getter("ExchangeRate")
 		End Get
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable Property Comments As String Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.Comments
 		Get
 			Return Getter("Comments")
@@ -529,7 +529,7 @@ End Property
 		End Set
 	End Property
 
-	<Bindable(False)> _
+	<Bindable(True)> _
 	Public Overridable ReadOnly Property TransactionTypeCode As String Implements CALNENIX.API.AccountingInfo.IARUnappliedDetailView.TransactionTypeCode
 		Get
 			Return Getter("TransactionTypeCode")
