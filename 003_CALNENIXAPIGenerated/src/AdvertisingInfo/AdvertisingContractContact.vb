@@ -376,7 +376,7 @@ Public Class AdvertisingContractContacts
          .Description = "This value property displays the contact's email address."
          .IsValueType = True
          .MaxLength = 100
-         .ValidationExpression = "^.+@\w+.\w+"
+         .ValidationExpression = "^.+@[\w-]+\.\w+"
          .AccessModifier = AccessModifiers.PublicRead
          .TypeRef = "EMAIL_ADDRESS"
       End With
