@@ -286,7 +286,7 @@ Namespace AdvertisingInfo
                 .Description = "This value property displays the contact's email address."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.ReadWrite
                 .TypeRef = "EMAIL_ADDRESS"
             End With
