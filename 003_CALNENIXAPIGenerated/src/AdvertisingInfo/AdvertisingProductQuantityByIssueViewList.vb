@@ -98,7 +98,7 @@ Public Class AdvertisingProductQuantityByIssueViewList
 		Me.Filter.Add("AdvertisingProductId", AdvertisingProductId)
 		Me.Filter.Add("IssueSeq", CStr(IssueSeq))
 		Me.Filter.Add("SupplementSeq", CStr(SupplementSeq))
-		Me.Fill()
+		MyBase.Fill()
 	End Sub
 
 	Public Function Add(ByVal Item As CALNENIX.API.AdvertisingInfo.IAdvertisingProductQuantityByIssueView) As Integer Implements CALNENIX.API.AdvertisingInfo.IAdvertisingProductQuantityByIssueViewList.Add
