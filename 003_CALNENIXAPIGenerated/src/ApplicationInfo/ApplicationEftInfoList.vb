@@ -733,7 +733,7 @@ Namespace ApplicationInfo
                 .Caption = "Max. Rej. Pymt. Collection Attempts:"
                 .Description = ""
                 .IsValueType = True
-                .KeyPosition = 1
+                .KeyPosition = 5
                 ' This value is limited to 0 through 9. Fill also filters on it, so a value
                 ' outside that range matches no stored row.
                 .MinValue = CInt(0)
