@@ -212,7 +212,7 @@ Namespace ApplicationInfo
 				.IsValueType = True
 				.IsRequired = True
 				.MaxLength = 100
-				.ValidationExpression = "^.+@\w+.\w+"
+				.ValidationExpression = "^.+@[\w-]+(\.[\w-]+)+$"
 				.AccessModifier = Enumerations.AccessModifiers.PublicAccess
 				.TypeRef = "EMAIL_ADDRESS"
 			End With
