@@ -120,7 +120,7 @@ Public Class ApplicationLanguages
     Public Overloads Function CreateNew() As IApplicationLanguage
         Dim obj As IBusinessObject = BaseCreateNew()
         ' Marks the object as new. It is still not placed in this collection.
-        obj.IsNewObjectFlag = True
+        If obj IsNot Nothing Then obj.IsNewObjectFlag = True
         Return CType(obj, IApplicationLanguage)
     End Function
 
