@@ -372,9 +372,6 @@ Namespace ApplicationInfo
                 .Caption = "Fax Cover Sheet Fields"
                 .Description = "This value property displays the fax cover sheet fields."
                 .IsValueType = True
-                ' Unlike the other fax text fields, this one is read-only on update, so its value
-                ' is fixed once the record has been inserted.
-                .IsReadOnly.OnUpdate = True
 
                 .MaxLength = 8000
 
