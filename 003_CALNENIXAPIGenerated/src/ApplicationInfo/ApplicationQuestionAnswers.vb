@@ -225,7 +225,7 @@ Namespace ApplicationInfo
           .Description = "Product Id"
           .IsValueType = True
           CType(P, LongValuePropertyInfo).MinValue = 0
-          CType(P, LongValuePropertyInfo).MaxValue = -9999999
+          CType(P, LongValuePropertyInfo).MaxValue = 999999999999
           .AccessModifier = AccessModifiers.PrivateSet
           .TypeRef = "NUMERIC_ID"
 
