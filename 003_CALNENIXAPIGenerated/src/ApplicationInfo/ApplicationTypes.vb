@@ -234,7 +234,7 @@ Public Class ApplicationTypes
             .Caption = "Active"
             .Description = "This value property allows for the setting of the Active flag."
             .IsValueType = True
-            .Unique = True
+            .Unique = False
             .DefaultValue = True
             ' Active defaults to True, so new entries start active unless this is set otherwise.
             .AccessModifier = AccessModifiers.Public
