@@ -129,7 +129,7 @@ Namespace BusinessIntelligenceSystemInfo
         .KeyPosition = 1
         DirectCast(Prop, CALNENIX.API.Core.StringValuePropertyInfo).MaxLength = 4
         Prop.AccessModifier = Enumerations.AccessModifiers.Public
-        Prop.TypeRef = "int"
+        Prop.TypeRef = "varchar"
       End With
       Schema.Add(Prop)
 
