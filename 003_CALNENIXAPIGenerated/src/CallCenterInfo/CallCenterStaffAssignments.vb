@@ -157,7 +157,7 @@ Namespace CallCenterInfo
         .ColumnName = "MRM_STAFF_ASSIGNMENT_ID"
         .Type = GetType(Int64)
         .PropertyType = Enumerations.PropertyTypeEnum.Normal
-        .Caption = "Staff Assigned"
+        .Caption = "Staff Assignment ID"
         .Description = "This value property displays the call center staff assignment ID."
         .IsValueType = True
         ' The key is auto-numbered yet also required, with key position 1 as the only key part.
