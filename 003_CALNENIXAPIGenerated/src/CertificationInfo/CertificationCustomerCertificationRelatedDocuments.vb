@@ -183,7 +183,7 @@ Namespace CertificationInfo
             .IsRequired = True
             ' Part of the record key, together with the organization, unit, certification,
             ' customer and application date.
-            .KeyPosition = 1
+            .KeyPosition = 7
             .AccessModifier = AccessModifiers.Private 
             .TypeRef = "datetime"           
 
