@@ -638,6 +638,7 @@ Namespace CertificationInfo
                 .Description = "This value property displays the date of the application."
                 .IsValueType = True
                 .IsRequired = True
+                .IsReadOnly.OnUpdate = True
                 .KeyPosition = 6
                 ' .Date drops the time of day, so a server time of 14:35 becomes 00:00 of the same
                 ' day. ApplicationDate is key position 6, so two applications on the same day with
