@@ -544,7 +544,7 @@ Public Class Certifications
       .Caption = "Update Credentials on Completion"
       .Description = "This value property allows for the setting of the Update Credentials on Completion flag."
       .IsValueType = True
-      .Unique = True
+      .Unique = False
       .DefaultValue = False 
       .AccessModifier = Enumerations.AccessModifiers.Protected
       .TypeRef = "YES_NO"
