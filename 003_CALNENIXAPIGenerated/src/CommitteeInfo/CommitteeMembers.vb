@@ -542,7 +542,7 @@ Public Class CommitteeMembers
             .Type = GetType(AppCode)
             .Caption = "Voting Status"
             .Description = "Voting Status Code"
-            .PropertySequenceNumber = 4
+            .PropertySequenceNumber = 15
             .IsRequired = True
             .AccessModifier = Enumerations.AccessModifiers.Public
             .Parameters.Add(new CodeParameter("Subsystem", "COM", False))
