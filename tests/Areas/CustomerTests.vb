@@ -265,5 +265,14 @@ Namespace Areas
         Assert.Equal({order.OrderNumber, CStr(row.CustomerCreditCardProfileId)}, {row.OrderDetailCCInfo.OrderNumber, CStr(row.OrderDetailCCInfo.CustomerCreditCardProfileId)})
       Next
     End Sub
+
+    ''' <summary>Filled by a customer's id and sub id, the demographics are read for that customer.</summary>
+    <Fact>
+    Public Sub DemographicsAreFilledByTheirCustomer()
+      Core.DataAccessTests.Connect()
+      Dim found As API.Generated.CustomerInfo.CustomerDemographics = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerDemographics"), API.Generated.CustomerInfo.CustomerDemographics)
+      found.Fill("000000000902", "0")
+      Assert.Equal("MASTER_CUSTOMER_ID='000000000902' and SUB_CUSTOMER_ID=0", found.DatabaseWhereClause)
+    End Sub
   End Class
 End Namespace

@@ -27,7 +27,7 @@ Partial Public Class CustomerDemographics
     ''' </summary>
     Public Overridable Overloads Sub Fill(ByVal CustomerId As String, ByVal SubCustomerId As String)
         Me.Filter.Reset()
-        Me.Filter.Add("CustomerId", CustomerId)
+        Me.Filter.Add("MasterCustomerId", CustomerId)
         Me.Filter.Add("SubCustomerId", SubCustomerId)
         MyBase.Fill()
     End Sub
