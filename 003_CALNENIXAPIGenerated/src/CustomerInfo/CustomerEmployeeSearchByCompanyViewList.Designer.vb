@@ -359,9 +359,9 @@ End Sub
                 .Description = "This value property displays the Employer Primary Phone."
                 .IsValueType = True
 			                    .MaxLength = 100
-			    .ValidationExpression = "^.+@\w+.\w+"
+			    .ValidationExpression = ""
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
             End With
             Schema.Add(EmployerPrimaryPhone)
 
@@ -376,9 +376,9 @@ End Sub
                 .Description = "This value property displays the Employer Primary URL."
                 .IsValueType = True
 			                    .MaxLength = 100
-			    .ValidationExpression = "^.+@\w+.\w+"
+			    .ValidationExpression = ""
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
             End With
             Schema.Add(EmployerPrimaryUrl)
 
