@@ -1606,9 +1606,9 @@ Namespace CustomerInfo
                 .Description = "This value property displays the primary phone number."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = ""
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
             End With
             newSchema.Add(primaryPhone)
 
@@ -1623,9 +1623,9 @@ Namespace CustomerInfo
                 .Description = "This value property displays the primary fax number."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = ""
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
             End With
             newSchema.Add(primaryFax)
 
@@ -1661,9 +1661,9 @@ Namespace CustomerInfo
                 .Description = "This value property displays the primary URL."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = ""
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
             End With
             newSchema.Add(primaryUrl)
 
@@ -1678,9 +1678,9 @@ Namespace CustomerInfo
                 .Description = "This value property displays the home phone number."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = ""
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
             End With
             newSchema.Add(homePhone)
 
@@ -1695,9 +1695,9 @@ Namespace CustomerInfo
                 .Description = "This value property displays the work phone."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = ""
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
             End With
             newSchema.Add(workPhone)
 
