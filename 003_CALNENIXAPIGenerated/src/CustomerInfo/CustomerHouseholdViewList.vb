@@ -272,7 +272,7 @@ Public Class CustomerHouseholdViewList
                 .IsRequired = True
                 .AccessModifier = AccessModifiers.Public
 
-                .Parameters.Add(New CodeParameter("Type", "HOUSEHOLD_ MEMBER_ROLE", False))
+                .Parameters.Add(New CodeParameter("Type", "HOUSEHOLD_MEMBER_ROLE", False))
                 .Parameters.Add(New CodeParameter("Subsystem", "CUS", False))
             End With
             .Add(HouseholdRoleCodeInfo)
