@@ -650,7 +650,7 @@ Namespace CustomerInfo
                     .Description = "This property displays the Preferred Communication Method of the customer."
                     .IsValueType = True
 
-                    .MaxLength = 24
+                    .MaxLength = 20
                     .AccessModifier = AccessModifiers.Public
                     .TypeRef = "varchar"
                 End With
