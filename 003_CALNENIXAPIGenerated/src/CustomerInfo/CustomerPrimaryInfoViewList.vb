@@ -744,9 +744,9 @@ Namespace CustomerInfo
         .Description = "This value property displays the home phone number."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Public
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       tmpSchema.Add(HomePhonePropInfo)
 
@@ -761,9 +761,9 @@ Namespace CustomerInfo
         .Description = "This value property displays the work phone number."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Public
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       tmpSchema.Add(WorkPhonePropInfo)
 
@@ -778,9 +778,9 @@ Namespace CustomerInfo
         .Description = "This value property displays the primary phone number."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Public
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       tmpSchema.Add(PrimaryPhonePropInfo)
 
@@ -795,9 +795,9 @@ Namespace CustomerInfo
         .Description = "This value property displays the primary fax number."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Public
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       tmpSchema.Add(PrimaryFaxPropInfo)
 
@@ -829,9 +829,9 @@ Namespace CustomerInfo
         .Description = "This value property displays the primary URL."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Public
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       tmpSchema.Add(PrimaryUrlPropInfo)
 
