@@ -245,9 +245,9 @@ Namespace CustomerInfo
           .Description = "This value property displays the Primary Phone."
           .IsValueType = True
           .MaxLength = 100
-          .ValidationExpression = "^.+@\w+.\w+"
+          .ValidationExpression = ""
           .AccessModifier = CALNENIX.Enumerations.AccessModifiers.fldReadOnly
-          .TypeRef = "EMAIL_ADDRESS"
+          .TypeRef = "varchar"
         End With
         .Add(oval)
 
@@ -261,9 +261,9 @@ Namespace CustomerInfo
           .Description = "This value property displays the Primary Fax."
           .IsValueType = True
           .MaxLength = 100
-          .ValidationExpression = "^.+@\w+.\w+"
+          .ValidationExpression = ""
           .AccessModifier = CALNENIX.Enumerations.AccessModifiers.fldReadOnly
-          .TypeRef = "EMAIL_ADDRESS"
+          .TypeRef = "varchar"
         End With
         .Add(oval)
 
@@ -293,9 +293,9 @@ Namespace CustomerInfo
           .Description = "This value property displays the Primary Url."
           .IsValueType = True
           .MaxLength = 100
-          .ValidationExpression = "^.+@\w+.\w+"
+          .ValidationExpression = ""
           .AccessModifier = CALNENIX.Enumerations.AccessModifiers.fldReadOnly
-          .TypeRef = "EMAIL_ADDRESS"
+          .TypeRef = "varchar"
         End With
         .Add(oval)
 
@@ -340,7 +340,7 @@ Namespace CustomerInfo
           .Description = "This value property displays the State."
           .IsValueType = True
           .MaxLength = 40
-          .Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.Numeric_Zero_Fill
+          .Capitalization = CALNENIX.Enumerations.CapitalizationRuleEnum.Upper
           .AccessModifier = CALNENIX.Enumerations.AccessModifiers.fldReadOnly
           .TypeRef = "STATE_CODE"
         End With
