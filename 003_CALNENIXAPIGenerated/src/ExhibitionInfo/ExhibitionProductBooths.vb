@@ -615,7 +615,7 @@ Namespace ExhibitionInfo
 			Dim prop69 As New ListPropertyInfo
 			With prop69
 				.Name = "BoothRequests"
-				.Type = GetType(CALNENIX.API.ExhibitionInfo.IExhibitionBoothRequests)
+				.Type = GetType(CALNENIX.API.ExhibitionInfo.IExhibitionBoothRequest)
 				.PropertyType = Enumerations.PropertyTypeEnum.ListType
 				.Caption = "Booth Requests"
 				.Description = "This list property displays the booth requests."
