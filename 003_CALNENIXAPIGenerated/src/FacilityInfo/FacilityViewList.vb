@@ -269,7 +269,7 @@ Namespace FacilityInfo
                 .IsValueType = True
                 .KeyPosition = 7
                 .MaxLength = 40
-                .Capitalization = CapitalizationRuleEnum.PadZeroOnLeft
+                .Capitalization = CapitalizationRuleEnum.UpperCase
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.[Public]
                 .TypeRef = "STATE_CODE"
             End With
