@@ -64,7 +64,7 @@ Public Class FundRaisingAuctionItemDefaults
             ' An index outside 0 to Count - 1 returns Nothing instead of throwing, so callers must
             ' check the result before use.
             If nIndex >= 0 And nIndex < Me.Items.Count Then
-                Return DirectCast(Me(nIndex), IFundRaisingAuctionItemDefault)
+                Return DirectCast(Me.Items(nIndex), IFundRaisingAuctionItemDefault)
             Else
                 Return Nothing
             End If
