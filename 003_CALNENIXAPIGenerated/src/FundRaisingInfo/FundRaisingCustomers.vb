@@ -634,7 +634,7 @@ Namespace FundRaisingInfo
                     .Description = "This code property displays the value of External Wealth Code"
                     .IsAvailableforAdvancedSearch = True
                     .AccessModifier = AccessModifiers.PublicScope
-                    .Parameters.Add(New Core.CodeParameter("Subsystem ", "FND", False))
+                    .Parameters.Add(New Core.CodeParameter("Subsystem", "FND", False))
                     .Parameters.Add(New Core.CodeParameter("Type", "EXTERNAL_WEALTH", False))
                 End With
                 .Add(externalWealthCodeInfo)
