@@ -1443,7 +1443,7 @@ Namespace FundRaisingInfo
                 .Name = "Address2"
                 .Type = GetType(String)
                 .PropertyType = Enumerations.PropertyTypeEnum.ValueProperty
-                .Caption = "Address1"
+                .Caption = "Address2"
                 .Description = "Address2"
                 .IsValueType = True
                 .AccessModifier = Enumerations.AccessModifiers.Full
