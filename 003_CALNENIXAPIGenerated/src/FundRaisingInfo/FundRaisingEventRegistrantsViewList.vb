@@ -228,7 +228,7 @@ Namespace FundRaisingInfo
                 .Description = "Event Name"
                 .IsValueType = True
                 .AccessModifier = Enumerations.AccessModifiers.Public
-                .TypeRef = "QUANTITY"
+                .TypeRef = "varchar"
             End With
 
             sourceSchema.Add(propEventName)
