@@ -479,7 +479,7 @@ Namespace FundRaisingInfo
                     .Caption = ""
                     .Description = ""
                     .IsValueType = True
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+(\.[\w-]+)+$"
                     .AccessModifier = Enumerations.AccessModifiers.AllAccess
                     .TypeRef = "EMAIL_ADDRESS"
                 End With
