@@ -257,6 +257,7 @@ Namespace FundRaisingInfo
                 .Description = "Customer Household Member Id"
                 .IsValueType = True
                 .IsRequired = True
+                .KeyPosition = 2
                 ' The upper bound is twelve nines, 999999999999, the largest value allowed for a
                 ' NUMERIC_ID.
                 .MaxValue = 999999999999L
@@ -313,8 +314,8 @@ Namespace FundRaisingInfo
                 .Description = "Fund Raising Customer Goal Id"
                 .IsValueType = True
                 .IsRequired = True
-                ' This is the only key column in the schema. It is also the column the Fill
-                ' overload filters on.
+                ' This is the first key column in the schema, with CustomerHouseholdMemberId
+                ' second. It is also the column the Fill overload filters on.
                 .KeyPosition = 1
                 ' This uses the same twelve-digit bound as the other NUMERIC_ID column.
                 .MaxValue = 999999999999L
