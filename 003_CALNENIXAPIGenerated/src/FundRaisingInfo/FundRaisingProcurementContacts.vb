@@ -383,7 +383,7 @@ Namespace FundRaisingInfo
                 ' the other id columns.
                 .MaxValue = 99999999999
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.ReadOnly
-                .TypeRef = "USER_ID"
+                .TypeRef = "BIGINT"
             End With
             Schema.Add(CreditIdProperty)
 
