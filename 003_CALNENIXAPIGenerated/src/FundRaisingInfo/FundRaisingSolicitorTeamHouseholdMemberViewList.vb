@@ -125,6 +125,7 @@ Public Class FundRaisingSolicitorTeamHouseholdMemberViewList
             .PropertyType = PropertyTypeEnum.DataProperty
             .Caption = "Customer Household Member Id"
             .Description = "Customer Household Member Id"
+            .KeyPosition = 2
             .IsValueType = True
             .IsRequired = True
             ' Twelve nines is beyond the Integer range, which is why this column is Long.
@@ -182,8 +183,8 @@ Public Class FundRaisingSolicitorTeamHouseholdMemberViewList
             .Description = "Fund Raising Customer Solicitor Team Id"
             .IsValueType = True
             .IsRequired = True
-            ' This is the only column given a key position, so rows are keyed by the team id
-            ' alone. It is the same property Fill filters on, so renaming it means changing the
+            ' This is the first key position and the household member id is the second, so rows
+            ' are keyed by team and member. It is the same property Fill filters on, so renaming it means changing the
             ' filter name in Fill as well.
             .KeyPosition = 1
             .MaxValue = 999999999999
