@@ -93,5 +93,16 @@ Namespace Areas
       found.SolicitorMasterCustomer = solicitor
       Assert.Equal({140D, 40D, 5D, 5D}, {found.TotalDonationsLinkedToSolicitor, found.TotalDonationsYTDLinkedToSolicitor, found.SolicitorTotalDonations, found.SolicitorTotalDonationsYTD})
     End Sub
+
+    ''' <summary>Ordinary phone numbers are taken for a temp customer's home and work phone.</summary>
+    <Fact>
+    Public Sub TempCustomerTakesOrdinaryPhoneNumbers()
+      Dim temps As IFundRaisingTempCustomers = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingTempCustomers"), IFundRaisingTempCustomers)
+      Dim temp As IFundRaisingTempCustomer = temps.AddNew()
+      temp.PrimaryHomePhone = "(555) 010-0100"
+      temp.PrimaryWorkPhone = "555-0199"
+      Assert.Equal({"(555) 010-0100", "555-0199"}, {temp.PrimaryHomePhone, temp.PrimaryWorkPhone})
+      Assert.Empty(AccountingTests.IssueKinds(temp))
+    End Sub
   End Class
 End Namespace

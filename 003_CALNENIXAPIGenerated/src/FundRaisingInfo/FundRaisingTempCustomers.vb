@@ -327,9 +327,8 @@ Namespace FundRaisingInfo
         .Description = "Primary Home Phone",
         .IsValueType = True,
         .MaxLength = 100,
-        .ValidationExpression = "^.+@\w+.\w+",
         .AccessModifier = AccessModifiers.ReadWrite,
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       }
       oSchema.Add(oPropertyInfo13)
     
@@ -343,9 +342,8 @@ Namespace FundRaisingInfo
         .Description = "Primary Work Phone",
         .IsValueType = True,
         .MaxLength = 100,
-        .ValidationExpression = "^.+@\w+.\w+",
         .AccessModifier = AccessModifiers.ReadWrite,
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       }
       oSchema.Add(oPropertyInfo14)
     
