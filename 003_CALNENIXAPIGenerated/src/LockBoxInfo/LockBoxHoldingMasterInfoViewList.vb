@@ -759,7 +759,7 @@ Namespace LockBoxInfo
             Dim objPropInfDetails As ListPropertyInfo = New ListPropertyInfo
             With objPropInfDetails
                 .Name = "Details"
-                .Type = GetType(CALNENIX.API.LockBoxInfo.ILockBoxHoldingDetails)
+                .Type = GetType(CALNENIX.API.LockBoxInfo.ILockBoxHoldingDetail)
                 .PropertyType = PropertyTypeEnum.List
                 .Caption = "LockBox Holding Details"
                 .Description = ""
