@@ -182,7 +182,7 @@ Namespace LockBoxInfo
 
                 Dim oKey As Core.ValuePropertyInfo = oFieldName
 
-                oKey.KeyPosition = 3
+                oKey.KeyPosition = 4
 
                 .MaxLength = 30
                 .AccessModifier = Enumerations.AccessModifiers.Read
@@ -405,7 +405,7 @@ Namespace LockBoxInfo
                 .Caption = "Target Table"
                 .Description = "Target Table List"
                 Dim oKey As Core.ValuePropertyInfo = oTargetTable
-                oKey.KeyPosition = 2
+                oKey.KeyPosition = 3
                 .IsRequired = True
                 .AccessModifier = Enumerations.AccessModifiers.Read
                 ' Table choices are drawn from the views listed for application LCK001A.
@@ -426,7 +426,7 @@ Namespace LockBoxInfo
                 .Caption = "Target Column"
                 .Description = "Target Column List"
                 Dim oKey As Core.ValuePropertyInfo = oTargetColumn
-                oKey.KeyPosition = 3
+                oKey.KeyPosition = 5
                 .IsRequired = True
                 .AccessModifier = Enumerations.AccessModifiers.Read
                 .Parameters.Add(New Core.CodeParameter("APPLICATION", "LCK001A", False))
