@@ -673,7 +673,7 @@ Namespace MarketingInfo
                 .IsValueType = True
                 .DefaultValue = False
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "SORT_ORDER"
+                .TypeRef = "YES_NO"
             End With
             schDef.Add(boolVal)
 
