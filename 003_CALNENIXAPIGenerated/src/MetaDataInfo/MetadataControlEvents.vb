@@ -146,7 +146,7 @@ Public Class MetadataControlEvents
             .ColumnName = "FORM_NAME"
             .Type = GetType(System.String)
             .PropertyType = CALNENIX.Enumerations.PropertyTypeEnum.Data
-            .Caption = "Added on"
+            .Caption = "Form Name"
             .Description = "This value property displays the name of the form."
             .IsValueType = True
             .IsRequired = True
