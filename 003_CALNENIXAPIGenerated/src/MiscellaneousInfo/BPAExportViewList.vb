@@ -512,7 +512,7 @@ Public Class BPAExportViewList
 				.Relationship.MaxOccurs = 0
 			.Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.FromParentToChild))
 			.Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.FromParentToChild))
-			.Relationship.Add(New RelationshipPair("Publication", "OrganizationUnitId", True, ValuePropogationFlags.FromParentToChild))
+			.Relationship.Add(New RelationshipPair("Publication", "Publication", True, ValuePropogationFlags.FromParentToChild))
 			.Relationship.RelationshipType = RelationshipTypeEnum.AggregationRelationship 
 			.AccessModifier = AccessModifiers.ReadOnly
 		End With				
