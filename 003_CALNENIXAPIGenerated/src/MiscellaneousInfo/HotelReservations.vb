@@ -167,10 +167,9 @@ Namespace MiscellaneousInfo
                     .IsRequired = True,
                     .AccessModifier = AccessModifiers.Public,
                     .TypeRef = "SUB_SEQUENCE",
-                    .MinValue = -999,
+                    .MinValue = 0,
                     .MaxValue = 999}
-            ' The facility sub ID accepts -999 to 999, while SubCustomerId below accepts only 0 to
-            ' 999.
+            ' The facility sub ID accepts 0 to 999, the same range as SubCustomerId below.
             ClassSchema.Add(FacilitySubCustomer)
 
             'ARRIVAL_DATE	datetime	DATETIME	No	No	No	Yes	
