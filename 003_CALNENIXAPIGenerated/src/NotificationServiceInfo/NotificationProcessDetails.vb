@@ -262,7 +262,7 @@ Namespace NotificationServiceInfo
                 .Description = "This value property displays the email address."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Public
                 .TypeRef = "EMAIL_ADDRESS"
                 .IsAvailableforAdvancedSearch = True
