@@ -220,7 +220,7 @@ Namespace NotificationServiceInfo
                 .Description = "This value property displays the email address."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Private
                 .TypeRef = "EMAIL_ADDRESS"
             End With
