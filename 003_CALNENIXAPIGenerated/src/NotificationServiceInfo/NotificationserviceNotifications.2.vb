@@ -789,7 +789,7 @@ Namespace NotificationServiceInfo
                     .Type = GetType(AuthorizedOrganizationUnits)
                     .Caption = "Organization Unit Id"
                     .Description = "This code property displays the Organization Unit ID."
-                    .KeyPosition = 2
+                    .KeyPosition = 3
                     .IsRequired = True
                     .AccessModifier = Enumerations.AccessModifiers.Public
                     ' Code parameters flagged True name a column of this same record, here ORG_ID,
