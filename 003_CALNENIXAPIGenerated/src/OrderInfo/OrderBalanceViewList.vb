@@ -717,9 +717,9 @@ Namespace OrderInfo
         .Description = "This value property displays the primary phone number."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.WithinApp
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       mySchema.Add(p37)
 
@@ -733,9 +733,9 @@ Namespace OrderInfo
         .Description = "This value property displays the primary fax number."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.WithinApp
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       mySchema.Add(p38)
 
