@@ -970,7 +970,7 @@ Namespace OrderInfo
                 .Description = "This value property identifies the date when the processing date is set for the recurring gift."
                 .IsValueType = True
                 .AccessModifier = Enumerations.AccessModifiers.Public
-                .TypeRef = "YES_NO"
+                .TypeRef = "datetime"
             End With
             _schema.Add(p47)
 
