@@ -330,7 +330,7 @@ Namespace OrderInfo
         ' read-only once the record is updated.
         .IsReadOnly.OnUpdate = True
         .AccessModifier = Enumerations.AccessModifiers.Private
-        .TypeRef = "COUNTRY_CODE"
+        .TypeRef = "numeric"
       End With
       Schema.Add(LongProperty)
 
