@@ -372,9 +372,9 @@ Namespace OrderInfo
                 .Caption = "New Booth Number"
                 .Description = "This value property displays the new booth number."
                 .IsValueType = True
-                ' NewBoothNumber allows up to 6 characters, while BoothNumber allows 9, even
-                ' though both use TypeRef BOOTH_NUMBER. It is also stored in upper case.
-                .MaxLength = 6
+                ' NewBoothNumber allows up to 9 characters, the same as BoothNumber, since
+                ' both use TypeRef BOOTH_NUMBER. It is also stored in upper case.
+                .MaxLength = 9
                 .Capitalization = CapitalizationRuleEnum.Uppercase
                 .AccessModifier = AccessModifiers.Public
                 .TypeRef = "BOOTH_NUMBER"
