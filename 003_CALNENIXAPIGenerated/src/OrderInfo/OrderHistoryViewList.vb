@@ -69,7 +69,7 @@ Namespace OrderInfo
 		End Property
 
 		' Fill method (using criteria)
-		Public Overridable Shadows Sub Fill(ByVal OrderNumber As String, ByVal RecordType As String, ByVal OrderLineNumber As Decimal, ByVal OpenBalance As Decimal) Implements CALNENIX.API.OrderInfo.IOrderHistoryViewList.Fill
+		Public Overridable Overloads Sub Fill(ByVal OrderNumber As String, ByVal RecordType As String, ByVal OrderLineNumber As Decimal, ByVal OpenBalance As Decimal) Implements CALNENIX.API.OrderInfo.IOrderHistoryViewList.Fill
 			' Reset clears criteria left from an earlier call, so criteria never pile up across
 			' repeated Fill calls.
 			Me.Filter.Reset()
