@@ -10,7 +10,7 @@ Partial Public Class OrderMasters
     Implements CALNENIX.API.OrderInfo.IOrderMasters
 
     Public Shared Function PropertyDescriptors() As Global.System.ComponentModel.PropertyDescriptorCollection
-        Dim itemType As Type = Global.App.GetAPITypeForInterface(GetType(CALNENIX.API.OrderInfo.IOrderMaster))
+        Dim itemType As Type = [Global].App.GetAPITypeForInterface(GetType(CALNENIX.API.OrderInfo.IOrderMaster))
         ' FlattenHierarchy also finds a public static PropertyDescriptors inherited from a base
         ' class; overloads of that name make GetMethod throw.
         Dim selector As System.Reflection.MethodInfo = itemType.GetMethod("PropertyDescriptors",
