@@ -449,7 +449,7 @@ Public Class ProductStarRatings
 		.Description = "Submitted By"
 		.IsValueType = true
 		.AccessModifier = Enumerations.AccessModifiers.Internal
-		.TypeRef = "YES_NO"
+		.TypeRef = "varchar"
 		end with
 		schema.Add(pSubmittedBy)
 		Dim pRatingTitle as New StringValuePropertyInfo()
