@@ -500,7 +500,7 @@ Public Class ProductWebControls
         .IsValueType = True
         .DefaultValue = False
         .AccessModifier = AccessModifiers.Public
-        .TypeRef = "datetime"
+        .TypeRef = "YES_NO"
       End With
       .Add(SpecialPromoFlag)
 
