@@ -226,9 +226,9 @@ Public Class ReportingJobQueues
         lpi_JobQueueInfo.Relationship.TargetCollectionInterface = GetType(CALNENIX.API.ReportingInfo.IReportingJobQueues)
         lpi_JobQueueInfo.Relationship.MinOccurs = 0
         lpi_JobQueueInfo.Relationship.MaxOccurs = 0
-        ' This relation links queues that share the same DefaultQueueFlag value. Propagation is
+        ' This relation links records that share the same JobQueue value. Propagation is
         ' None, so no value is copied between the linked records.
-        lpi_JobQueueInfo.Relationship.Add(New API.Core.RelationshipPair("DefaultQueueFlag", "DefaultQueueFlag", True, CALNENIX.Enumerations.ValuePropogationFlags.None))
+        lpi_JobQueueInfo.Relationship.Add(New API.Core.RelationshipPair("JobQueue", "JobQueue", True, CALNENIX.Enumerations.ValuePropogationFlags.None))
         lpi_JobQueueInfo.Relationship.RelationshipType = CALNENIX.Enumerations.RelationshipTypeEnum.OneToMany
         lpi_JobQueueInfo.AccessModifier = CALNENIX.Enumerations.AccessModifiers.ReadOnly
         oSchema.Add(lpi_JobQueueInfo)
