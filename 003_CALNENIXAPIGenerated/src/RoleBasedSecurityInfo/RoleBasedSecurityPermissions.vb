@@ -50,7 +50,7 @@ Public Class RoleBasedSecurityPermissions
 		Filter.Add("PermissionId", PermissionId)
 		' This calls the parameterless base Fill. Because this overload is Shadows, a call made
 		' through a base-typed reference does not reach it.
-		Fill()
+		MyBase.Fill()
 	End Sub
 	Public Function Add(ByVal [Item] As CALNENIX.API.RoleBasedSecurityInfo.IRoleBasedSecurityPermission) As Integer
 		MyBase.Add(CType([Item], CALNENIX.API.Core.IBusinessObject))
