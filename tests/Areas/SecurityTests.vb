@@ -113,6 +113,17 @@ Namespace Areas
       Assert.NotEqual("NULL", User(outsider).EncryptedPassword)
     End Sub
 
+    ''' <summary>A user's e-mail needs a dot in its domain, which may hold a hyphen.</summary>
+    <Fact>
+    Public Sub UserEmailNeedsADotInItsDomain()
+      Dim user As API.SecurityInfo.ISecurityUser = CType(ProgramTests.Area(NamespaceEnum.SecurityInfo, "SecurityUsers").AddNew(), API.SecurityInfo.ISecurityUser)
+      user.EmailAddress = "jane@my-company.com"
+      Assert.Empty(AccountingTests.IssueKinds(user))
+      user.EmailAddress = "jane@example"
+      Assert.Equal("jane@my-company.com", user.EmailAddress)
+      Assert.Equal({"InvalidPropertyValue"}, AccountingTests.IssueKinds(user))
+    End Sub
+
     ''' <summary>A new user, saved with its user id as default password.</summary>
     Private Shared Function NewUser() As String
       Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)

@@ -320,7 +320,7 @@ Namespace SecurityInfo
                     .IsValueType = True
                     .IsRequired = True
                     .MaxLength = 100
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+\.\w+"
                     .AccessModifier = AccessModifiers.AssemblyFriend
                     .TypeRef = "EMAIL_ADDRESS"
                 End With
