@@ -96,7 +96,7 @@ Namespace TranscriptInfo
       Filter.Add("SequenceNumber", CStr(SequenceNumber))
       ' Runs the fill with the single sequence-number condition just set. The filter must be in
       ' place before this call.
-      Fill()
+      MyBase.Fill()
 
     End Sub
 
