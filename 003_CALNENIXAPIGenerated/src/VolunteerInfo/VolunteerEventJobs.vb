@@ -86,7 +86,7 @@ Namespace VolunteerInfo
     Public Overridable Overloads Sub Fill(VolunteerEventJobId As Long)
       Filter.Reset()
       Filter.Add("VolunteerEventJobId", CStr(VolunteerEventJobId))
-      Fill()
+      MyBase.Fill()
     End Sub
 
     ''' <summary>
