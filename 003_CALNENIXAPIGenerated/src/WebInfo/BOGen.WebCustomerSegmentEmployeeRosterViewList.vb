@@ -321,9 +321,9 @@ Public Class WebCustomerSegmentEmployeeRosterViewList
 			.Description = "Primary Phone"
 			.IsValueType = True
 			.MaxLength = 100
-			.ValidationExpression = "^.+@\w+.\w+"
+			.ValidationExpression = ""
 			.AccessModifier = CALNENIX.Enumerations.AccessModifiers.Normal
-			.TypeRef = "EMAIL_ADDRESS"
+			.TypeRef = "varchar"
 		End With
 		oSchema.Add(oProperty)
 
