@@ -299,10 +299,10 @@ Namespace WebInfo
                 .IsValueType = True
 
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = ""
 
                 .AccessModifier = AccessModifiers.ReadWrite
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
 
             End With
             objSch.Add(objStringPropInfo)
@@ -319,10 +319,10 @@ Namespace WebInfo
                 .IsValueType = True
 
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = ""
 
                 .AccessModifier = AccessModifiers.ReadWrite
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
 
             End With
             objSch.Add(objStringPropInfo)
