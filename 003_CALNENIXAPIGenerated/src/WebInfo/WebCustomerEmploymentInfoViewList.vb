@@ -288,9 +288,9 @@ Namespace WebInfo
                     .Description = "Primary Phone",
                     .IsValueType = True,
                     .MaxLength = 100,
-                    .ValidationExpression = "^.+@\w+.\w+",
+                    .ValidationExpression = String.Empty,
                     .AccessModifier = Enumerations.AccessModifiers.Public,
-                    .TypeRef = "EMAIL_ADDRESS"})
+                    .TypeRef = "varchar"})
 
                 .Add(New StringValuePropertyInfo With {
                     .Name = "PrimaryFax",
@@ -301,9 +301,9 @@ Namespace WebInfo
                     .Description = "Primary Fax",
                     .IsValueType = True,
                     .MaxLength = 100,
-                    .ValidationExpression = "^.+@\w+.\w+",
+                    .ValidationExpression = String.Empty,
                     .AccessModifier = Enumerations.AccessModifiers.Public,
-                    .TypeRef = "EMAIL_ADDRESS"})
+                    .TypeRef = "varchar"})
 
                 ' The pattern needs at least one character, then "@", then word characters, any
                 ' single character, and more word characters. The dot is unescaped and there is no
