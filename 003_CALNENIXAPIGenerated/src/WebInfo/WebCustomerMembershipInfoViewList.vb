@@ -310,9 +310,9 @@ Namespace WebInfo
         .Description = "Primary Phone"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Public
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       mySchema.Add(primaryPhonePropertyInfo)
 
@@ -326,9 +326,9 @@ Namespace WebInfo
         .Description = "Primary Fax"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Public
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       mySchema.Add(primaryFaxPropertyInfo)
 
