@@ -237,9 +237,9 @@ Public Class WebCustomerProductInfoViewList
             .Description = "Primary Phone"
             .IsValueType = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = String.Empty
             .AccessModifier = AccessModifiers.Public
-            .TypeRef = "EMAIL_ADDRESS"
+            .TypeRef = "varchar"
         End With
         ListSchema.Add(PrimaryPhoneInfo)
         Dim PrimaryFaxInfo As New StringValuePropertyInfo
@@ -252,9 +252,9 @@ Public Class WebCustomerProductInfoViewList
             .Description = "Primary Fax"
             .IsValueType = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = String.Empty
             .AccessModifier = AccessModifiers.Public
-            .TypeRef = "EMAIL_ADDRESS"
+            .TypeRef = "varchar"
         End With
         ListSchema.Add(PrimaryFaxInfo)
         Dim PrimaryEmailAddressInfo As New StringValuePropertyInfo
