@@ -254,9 +254,9 @@ Namespace WebInfo
                 .Description = "Product Id"
                 .IsValueType = True
                 .KeyPosition = 2
-                ' Product ids in this view range from 1 through 12.
+                ' Product ids in this view start at 1.
                 .MinValue = 1
-                .MaxValue = 12
+                .MaxValue = Integer.MaxValue
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.ReadOnly
                 .TypeRef = "NUMERIC_ID"
             End With
