@@ -283,9 +283,9 @@ Namespace WebInfo
 				.Description = "Primary Phone"
 				.IsValueType = True
 			    .MaxLength = 100
-			    .ValidationExpression = "^.+@\w+.\w+"
+			    .ValidationExpression = String.Empty
 				.AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
-			    .TypeRef = "EMAIL_ADDRESS"
+			    .TypeRef = "varchar"
 			End With        
 			objSchemaInfo.PropertyInfoList.Add(objPrimaryPhonePropInfo)        
 				
@@ -300,9 +300,9 @@ Namespace WebInfo
 				.Description = "Primary Fax"
 				.IsValueType = True
 			    .MaxLength = 100
-			    .ValidationExpression = "^.+@\w+.\w+"
+			    .ValidationExpression = String.Empty
 				.AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
-			    .TypeRef = "EMAIL_ADDRESS"
+			    .TypeRef = "varchar"
 			End With        
 			objSchemaInfo.PropertyInfoList.Add(objPrimaryFaxPropInfo)        
 				
