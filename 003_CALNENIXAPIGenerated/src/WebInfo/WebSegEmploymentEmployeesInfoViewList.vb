@@ -284,9 +284,9 @@ Namespace WebInfo
         .Description = "Primary Phone"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Private
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       oSchema.Add(oPrimaryPhone)
 
@@ -301,9 +301,9 @@ Namespace WebInfo
         .Description = "Primary Fax"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.Private
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
       oSchema.Add(oPrimaryFax)
 
