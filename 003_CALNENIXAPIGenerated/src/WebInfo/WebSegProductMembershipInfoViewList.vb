@@ -353,9 +353,9 @@ Namespace WebInfo
         .Description = "Primary Phone"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.NotMasked
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
 
       ListInterface.Add(PropertyInfo)
@@ -374,9 +374,9 @@ Namespace WebInfo
         .Description = "Primary Fax"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = ""
         .AccessModifier = AccessModifiers.NotMasked
-        .TypeRef = "EMAIL_ADDRESS"
+        .TypeRef = "varchar"
       End With
 
       ListInterface.Add(PropertyInfo)
