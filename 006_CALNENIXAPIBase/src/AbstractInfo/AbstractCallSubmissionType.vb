@@ -192,7 +192,7 @@ Namespace AbstractInfo
                 ' default False, so only the closed issue is raised.
                 If Me.IsSubmissionTypeActive Then
                     ' MaxSubmissions = 0 means no limit. TotalSubmissions excludes drafts.
-                    Dim blnIsAllowed As Boolean = ((MaxSubmissions = 0 OrElse TotalSubmissions <= MaxSubmissions))
+                    Dim blnIsAllowed As Boolean = ((MaxSubmissions = 0 OrElse TotalSubmissions < MaxSubmissions))
                     SubmissionNotAllowed.Assert(Not blnIsAllowed, Me, "The maximum number of allowed submissions already reached.")
                     Return blnIsAllowed
                 End If
