@@ -93,7 +93,7 @@ Namespace AbstractInfo
 
     ''' <summary>
     ''' Writes go through MyBase, so overridden setters are not re-entered. The notification ID
-    ''' Required state is therefore not refreshed here.
+    ''' Required state is therefore refreshed explicitly at the end.
     ''' </summary>
     Private Sub AutoPopulateFields()
 
@@ -151,6 +151,7 @@ Namespace AbstractInfo
         MyBase.EventExplanationText = ""
         MyBase.Comments = ""
       End If
+      Required("AuthorNotificationServiceNotificationId") = NotifyAuthorFlag
 
     End Sub
 #End Region
