@@ -99,7 +99,7 @@ Namespace AbstractInfo
 
       ' Copies the template only when it belongs to the same base process as the parent step.
       ' Otherwise the fields are reset even though a base email ID was kept. The role Required
-      ' states are set again only in BuildRow or OnFillComplete, because MyBase bypasses the
+      ' states are set again after either branch, because MyBase bypasses the
       ' override.
       If (AbstractReviewProcessEmailBaseInfo IsNot Nothing) AndAlso
          (AbstractCallSubmissionTypeReviewProcessInfo IsNot Nothing AndAlso
@@ -119,6 +119,8 @@ Namespace AbstractInfo
         MyBase.SetNull("NotificationserviceNotificationId")
         MyBase.NotificationEmailBody = ""
       End If
+      MyBase.Required("ReviewerRoleCode") = StringsEqual(StaffOrReviewerCodeString, "REVIEWER")
+      MyBase.Required("StaffRoleCode") = StringsEqual(StaffOrReviewerCodeString, "STAFF")
 
     End Sub
 #End Region
