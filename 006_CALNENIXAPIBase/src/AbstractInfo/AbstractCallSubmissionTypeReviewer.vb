@@ -143,12 +143,12 @@ Namespace AbstractInfo
       ' the end date comes from the lookup.
       If (Not ParentObject Is Nothing) AndAlso (TypeOf ParentObject Is IAbstractCallSubmissionType) Then
         submissionTypeEndDate = CType(ParentObject, IAbstractCallSubmissionType).SubmissionTypeEndDate
-      Else
+      ElseIf AbstractCallSubmissionTypeInfo IsNot Nothing Then
         submissionTypeEndDate = AbstractCallSubmissionTypeInfo.SubmissionTypeEndDate
       End If
       ' Date-only comparison. With an end date of 10 March, the status is still editable on 10
       ' March and locked from 11 March.
-      [ReadOnly]("ParticipationStatusCode") = (submissionTypeEndDate < [Global].App.ServerDateTime.Date)
+      [ReadOnly]("ParticipationStatusCode") = (submissionTypeEndDate <> Nothing AndAlso submissionTypeEndDate < [Global].App.ServerDateTime.Date)
 
       Required("CommitteeMemberId") = (SourceCommitteeMasterCustomerId.Length > 0)
       DisableNotifyPropertyChange = False
