@@ -113,6 +113,7 @@ Public Class AbstractReviewProcess
         ' Get the appropriate review process row given the Submission.ExternalRequest.RequestCode
         Submission = oSubmission
         If oSubmission IsNot Nothing Then
+            SetSubmissionActivities()
             ' No matching row is treated as a revision or withdrawal event, handled by fixed codes
             ' rather than configuration.
             If NextReviewProcessRow IsNot Nothing Then
@@ -121,7 +122,6 @@ Public Class AbstractReviewProcess
                 ' This is a revision status.
                 SetRevisionProcessCodes()
             End If
-            SetSubmissionActivities()
         End If
     End Sub
 
@@ -181,12 +181,16 @@ Public Class AbstractReviewProcess
             With sqlStatement
                 .Remove(0, .Length)
                 .Append("Update ABS_SUBMISSION ")
-                ' Only the two needs-revision events set an external status here. The internal
-                ' status and flags are left as they are.
+                ' Revision and provisional approval events set only an external status here. A
+                ' withdrawal also sets the internal status and flags.
                 If EventStatusCode = "INITIATE_NEEDS_REVISION" Then
                     .Append("SET EXTERNAL_STATUS_CODE = 'NEEDS_REVISION'")
-                ElseIf EventStatusCode = "REMOVE_NEEDS_REVISION" Then
+                ElseIf EventStatusCode = "INITIATE_PROV_APPROVAL" Then
+                    .Append("SET EXTERNAL_STATUS_CODE = 'PROVISIONALLY_APPROVED'")
+                ElseIf EventStatusCode = "REMOVE_NEEDS_REVISION" OrElse EventStatusCode = "REMOVE_PROV_APPROVAL" Then
                     .Append("SET EXTERNAL_STATUS_CODE = 'UNDER_REVIEW'")
+                ElseIf EventStatusCode = "SUBMISSION_WITHDRAWN" Then
+                    .Append("SET EXTERNAL_STATUS_CODE = 'WITHDRAWN',INTERNAL_STATUS_CODE = 'CANCELLED',REQUIRES_STAFF_ACTION_FLAG = 'N',FINAL_REVIEW_COMPLETED_FLAG = 'Y',FINAL_DECISION_FLAG = 'Y'")
                 End If
                 .Append(" Where Abs_Submission_ID=")
                 .Append(Submission.AbstractSubmissionId)
@@ -348,6 +352,8 @@ Public Class AbstractReviewProcess
 
         Dim NewActivity As CALNENIX.API.AbstractInfo.IAbstractSubmissionActivity
         Dim blnIsNewActivity As Boolean
+
+        If Submission Is Nothing Then Exit Sub
 
         With Submission.AbstractSubmissionActivities
             ' At most one new activity is added per pending save. If an Added row already exists,
