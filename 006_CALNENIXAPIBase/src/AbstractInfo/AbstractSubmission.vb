@@ -501,7 +501,7 @@ Namespace AbstractInfo
                 .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "ABS_CALL_CODE", "ABS_CALL_CODE", Me.AbstractCallCode))
                 .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "SUBMISSION_TYPE_CODE", "SUBMISSION_TYPE_CODE", Me.SubmissionTypeCode))
                 .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "EXTERNAL_STATUS_CODE", "EXTERNAL_STATUS_CODE", "DRAFT", ParameterDirection.Input, QueryOperatorType.NotEqualTo, ConjunctionType.And, True))
-                .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "EXTERNAL_STATUS_CODE", "EXTERNAL_STATUS_CODE1", "WITHDRAWN", ParameterDirection.Input, QueryOperatorType.NotEqualTo, ConjunctionType.Or, False, True))
+                .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "EXTERNAL_STATUS_CODE", "EXTERNAL_STATUS_CODE1", "WITHDRAWN", ParameterDirection.Input, QueryOperatorType.NotEqualTo, ConjunctionType.And, False, True))
             End With
             oResult = App.Execute(oSelectRequest)
             ' A failed or empty query gives a count of 0, so the submission-limit check then
@@ -622,7 +622,7 @@ Namespace AbstractInfo
                 ' count against the per-author limit.
                 .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "ABS_SUBMISSION_ID", "ABS_SUBMISSION_ID", Me.AbstractSubmissionId, ParameterDirection.Input, QueryOperatorType.NotEqualTo))
                 .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "EXTERNAL_STATUS_CODE", "EXTERNAL_STATUS_CODE", "DRAFT", ParameterDirection.Input, QueryOperatorType.NotEqualTo, ConjunctionType.And, True))
-                .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "EXTERNAL_STATUS_CODE", "EXTERNAL_STATUS_CODE1", "WITHDRAWN", ParameterDirection.Input, QueryOperatorType.NotEqualTo, ConjunctionType.Or, False, True))
+                .Parameters.Add(New ParameterItem("ABS_SUBMISSION", "EXTERNAL_STATUS_CODE", "EXTERNAL_STATUS_CODE1", "WITHDRAWN", ParameterDirection.Input, QueryOperatorType.NotEqualTo, ConjunctionType.And, False, True))
                 .Parameters.Add(New ParameterItem("ABS_SUBMISSION_AUTHOR", "MASTER_CUSTOMER_ID", "MASTER_CUSTOMER_ID", MasterCustomerId))
                 .Parameters.Add(New ParameterItem("ABS_SUBMISSION_AUTHOR", "SUB_CUSTOMER_ID", "SUB_CUSTOMER_ID", SubCustomerId))
                 .Parameters.Add(New ParameterItem("ABS_SUBMISSION_AUTHOR", "PRIMARY_AUTHOR_FLAG", "PRIMARY_AUTHOR_FLAG", "Y"))
