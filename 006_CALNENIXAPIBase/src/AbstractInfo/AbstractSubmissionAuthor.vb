@@ -118,7 +118,7 @@ Namespace AbstractInfo
 			End Get
 			Set(ByVal value As Boolean)
 				MyBase.PresentingAuthorFlag = value
-				Me.Required("MasterCustomerId") = PresentingAuthorFlag
+				Me.Required("MasterCustomerId") = PresentingAuthorFlag OrElse CorrespondingAuthorFlag OrElse PrimaryAuthorFlag
 			End Set
 		End Property
 
@@ -128,7 +128,7 @@ Namespace AbstractInfo
 			End Get
 			Set(ByVal value As Boolean)
 				MyBase.PrimaryAuthorFlag = value
-				Me.Required("MasterCustomerId") = PrimaryAuthorFlag
+				Me.Required("MasterCustomerId") = PresentingAuthorFlag OrElse CorrespondingAuthorFlag OrElse PrimaryAuthorFlag
 				' An email address is required for a primary or corresponding author.
 				Me.Required("EmailAddress") = PrimaryAuthorFlag OrElse CorrespondingAuthorFlag
 			End Set
@@ -140,7 +140,7 @@ Namespace AbstractInfo
 			End Get
 			Set(ByVal value As Boolean)
 				MyBase.CorrespondingAuthorFlag = value
-				Me.Required("MasterCustomerId") = CorrespondingAuthorFlag
+				Me.Required("MasterCustomerId") = PresentingAuthorFlag OrElse CorrespondingAuthorFlag OrElse PrimaryAuthorFlag
 				Me.Required("Address1") = CorrespondingAuthorFlag
 				' City, state and postal code are tied to the flag only for a USA address. For
 				' other countries they are left as they were.
@@ -192,10 +192,10 @@ Namespace AbstractInfo
             End Get
             Set(ByVal Value As String)
                 MyBase.FirstName = Value
-                'the informal salutation is set (default) to the author's firstname for an individual
-                If InternalRecordType = InternalRecordTypeEnum.Individual Then
-                    ' This assignment happens before ComputeNameFields, so the original-value
-                    ' check there compares against the salutation already replaced here.
+                'the informal salutation is set (default) to the author's firstname for a new individual
+                If InternalRecordType = InternalRecordTypeEnum.Individual AndAlso IsNewObjectFlag Then
+                    ' This assignment happens before ComputeNameFields. For an existing author the
+                    ' salutation is left to the original-value check there.
                     Me.InformalSalutation = Value
                 End If
                 ComputeNameFields()
