@@ -66,6 +66,7 @@ Namespace AbstractInfo
     Public Overrides Property CustomerDisclosureId As Long
       Set(Value As Long)
         MyBase.CustomerDisclosureId = Value
+        SetCustomerDisclosureFields()
       End Set
       Get
         Return MyBase.CustomerDisclosureId
@@ -213,6 +214,8 @@ Namespace AbstractInfo
         _oSaveSubmissionCommands = SetSubmissionAuthorDisclosure("N")
       End If
 
+      If oAuthorDisclosureControl Is Nothing Then Exit Sub
+
       ' UseAuthorDisclosureQuestionFlag Issue variable
       blnIssue = oAuthorDisclosureControl.AbstractCallSubmissionTypeInfo.UseAuthorDisclosureQuestionFlag
       ' The flag comes from the submission type. When it is off, that is itself the issue and no
@@ -266,7 +269,7 @@ Namespace AbstractInfo
 
       If Not blnIssue AndAlso oAuthDisControl.AnswerTypeCodeString = "DATEPICKER" Then
         ' For a date answer, a value that converts to Date.MinValue counts as unanswered.
-        blnIssue = (CDate(AnswerConsolidatedValue) = Date.MinValue)
+        blnIssue = (IsDate(AnswerConsolidatedValue) AndAlso CDate(AnswerConsolidatedValue) = Date.MinValue)
       End If
 
       AnswerRequiredIssue.Assert(blnIssue, Me, oAuthDisControl.QuestionText)
@@ -285,8 +288,8 @@ Namespace AbstractInfo
         ' An empty numeric answer passes here. Emptiness is left to CheckAnswerRequired.
         blnIssue = (Not String.IsNullOrEmpty(AnswerConsolidatedValue) AndAlso Not IsNumeric(AnswerConsolidatedValue))
       ElseIf oAuthDisControl.AnswerTypeCodeString = "DATEPICKER" Then
-        ' A date equal to Date.MinValue is treated as unanswered and is not reported here.
-        blnIssue = (CDate(AnswerConsolidatedValue) <> Date.MinValue AndAlso Not IsDate(AnswerConsolidatedValue))
+        ' An empty date answer passes here. Emptiness is left to CheckAnswerRequired.
+        blnIssue = (Not String.IsNullOrEmpty(AnswerConsolidatedValue) AndAlso Not IsDate(AnswerConsolidatedValue))
       Else
         ' For YES_NO, the sub code must be exactly "YES" or "NO", compared case-sensitively. An
         ' empty answer is neither, so it is reported too.
