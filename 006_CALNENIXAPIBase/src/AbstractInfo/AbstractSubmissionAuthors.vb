@@ -34,7 +34,7 @@ Namespace AbstractInfo
         ''' Only the base validation runs here.
         ''' </summary>
         Protected Overrides Function Validate() As Boolean
-            MyBase.Validate()
+            Return MyBase.Validate()
 
         End Function
     End Class
