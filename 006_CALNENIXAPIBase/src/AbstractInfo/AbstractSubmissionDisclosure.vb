@@ -113,6 +113,7 @@ Namespace AbstractInfo
       Dim oSubmissionDisclosureControl As CALNENIX.API.AbstractInfo.IAbstractCallSubmissionTypeDisclosureQuestionControl = Nothing
       oSubmissionDisclosureControl = AbstractCallSubmissionTypeDisclosureQuestionControlInfo
       RequiredPropertyIssue.Assert(AbstractCallSubmissionTypeDisclosureQuestionControlInfo Is Nothing, Me, "AbstractCallSubmissionTypeDisclosureQuestionControlId")
+      If oSubmissionDisclosureControl Is Nothing Then Exit Sub
 
       ' UseAuthorDisclosureQuestionFlag Issue variable
       blnIssue = oSubmissionDisclosureControl.AbstractCallSubmissionTypeInfo.UseSubmissionDisclosureQuestionFlag
@@ -157,7 +158,7 @@ Namespace AbstractInfo
 
       If Not blnIssue AndAlso oSubDisControl.AnswerTypeCodeString = "DATEPICKER" Then
         ' A date answer equal to Date.MinValue counts as unanswered.
-        blnIssue = (CDate(AnswerConsolidatedValue) = Date.MinValue)
+        blnIssue = (IsDate(AnswerConsolidatedValue) AndAlso CDate(AnswerConsolidatedValue) = Date.MinValue)
       End If
 
       AnswerRequiredIssue.Assert(blnIssue, Me, oSubDisControl.QuestionText)
@@ -176,7 +177,7 @@ Namespace AbstractInfo
         ' An empty numeric answer passes here. Emptiness is left to CheckAnswerRequired.
         blnIssue = (Not String.IsNullOrEmpty(AnswerConsolidatedValue) AndAlso Not IsNumeric(AnswerConsolidatedValue))
       ElseIf oSubDisControl.AnswerTypeCodeString = "DATEPICKER" Then
-        blnIssue = (CDate(AnswerConsolidatedValue) <> Date.MinValue AndAlso Not IsDate(AnswerConsolidatedValue))
+        blnIssue = (Not String.IsNullOrEmpty(AnswerConsolidatedValue) AndAlso Not IsDate(AnswerConsolidatedValue))
       Else
         ' YES_NO is read from the sub code string and must be exactly "YES" or "NO",
         ' case-sensitively. An empty answer fails.
