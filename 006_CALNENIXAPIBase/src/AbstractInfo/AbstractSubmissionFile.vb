@@ -61,7 +61,9 @@ Namespace AbstractInfo
           If oFileInfo.Exists Then
             ' Extension includes the dot, which Substring(1) drops, so ".pdf" is looked up as
             ' "pdf".
-            FileTypeCode = FileTypeCode.List(oFileInfo.Extension.Substring(1)).ToCodeObject
+            If oFileInfo.Extension.Length > 0 Then
+              FileTypeCode = FileTypeCode.List(oFileInfo.Extension.Substring(1)).ToCodeObject
+            End If
             [ReadOnly]("FileSizeMB") = False
             ' Bytes are divided by 1,048,576 and rounded up. For example, 1,500,000 bytes gives 2,
             ' and an empty file gives 0.
