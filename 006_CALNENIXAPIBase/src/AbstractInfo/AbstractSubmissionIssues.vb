@@ -619,9 +619,9 @@ Public Class InvalidAnswerRequiredFlagIssue
         MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "If Answer Type is defined as Heading, Question should not marked required.")
     End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
-        ' This key has no trailing colon, unlike the other single-issue keys here, which end
-        ' "FullTypeName:". The form must stay exactly as written for Remove to find the issue.
-        Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(InvalidAnswerRequiredFlagIssue).FullName)
+        ' Like the other single-issue keys here, this key ends "FullTypeName:". The form must
+        ' stay exactly as written for Remove to find the issue.
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidAnswerRequiredFlagIssue).FullName)
     End Function
 
     Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.BusinessObject)
