@@ -82,6 +82,9 @@ Protected Overrides Sub BuildRow()
                 CType(Schema.Item("KeywordCode"), CodePropertyInfo).Parameters("SubmissionTypeCode").Value = AbstractSubmissionInfo.SubmissionTypeCode
                 If Not AbstractSubmissionInfo.AbstractCallSubmissionTypeInfo Is Nothing Then
                     _ValidateKeywordControlCode = AbstractSubmissionInfo.AbstractCallSubmissionTypeInfo.ValidateKeywordControlCodeString
+                    [ReadOnly]("Keyword") = Not Utilities.StringsEqual(_ValidateKeywordControlCode, "NONE")
+                    [ReadOnly]("KeywordCode") = Utilities.StringsEqual(_ValidateKeywordControlCode, "NONE")
+                    Required("KeywordCode") = Not Utilities.StringsEqual(_ValidateKeywordControlCode, "NONE")
                     CType(Schema.Item("KeywordCode"), CodePropertyInfo).Parameters("ValidateControlCode").Value = _ValidateKeywordControlCode
                     CType(Schema.Item("KeywordCode"), CodePropertyInfo).Parameters("ValidationCode").Value = AbstractSubmissionInfo.AbstractCallSubmissionTypeInfo.ValidationKeywordCodeString
                 End If
