@@ -30,10 +30,12 @@ Namespace AbstractInfo
 #End Region
 
         Protected Overrides Function Validate() As Boolean
-            MyBase.Validate()
+            Dim isValid As Boolean = MyBase.Validate()
             ' No lead reviewer or a single one is allowed. Two or more items with LeadReviewerFlag
             ' True raise the issue.
-            MultipleLeadReviewerIssue.Assert(GetLeadReviewerCount("LeadReviewerFlag") > 1, Me)
+            Dim hasMultipleLeads As Boolean = GetLeadReviewerCount("LeadReviewerFlag") > 1
+            MultipleLeadReviewerIssue.Assert(hasMultipleLeads, Me)
+            Return isValid AndAlso Not hasMultipleLeads
         End Function
 
         Private Function GetLeadReviewerCount(ByVal oProperty As String) As Integer
