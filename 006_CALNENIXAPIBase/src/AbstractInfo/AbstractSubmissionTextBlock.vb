@@ -211,7 +211,7 @@ Namespace AbstractInfo
 			Dim AnswerIsEmpty As Boolean = String.IsNullOrEmpty(AnswerConsolidatedValue)
 			If Not AnswerIsEmpty AndAlso oAuthDisControl.AnswerTypeCodeString = "DATEPICKER" Then
 				' A date answer equal to Date.MinValue counts as empty.
-				AnswerIsEmpty = CDate(AnswerConsolidatedValue) = Date.MinValue
+				AnswerIsEmpty = IsDate(AnswerConsolidatedValue) AndAlso CDate(AnswerConsolidatedValue) = Date.MinValue
 			End If
 
 			AnswerRequiredIssue.Assert(AnswerIsEmpty, Me, oAuthDisControl.InstructionText)
@@ -235,7 +235,7 @@ Namespace AbstractInfo
 				' checked separately.
 				InvalidAnswerFlag = (String.IsNullOrEmpty(AnswerConsolidatedValue) = False AndAlso IsNumeric(AnswerConsolidatedValue) = False)
 			ElseIf oAuthDisControl.AnswerTypeCodeString = "DATEPICKER" Then
-				InvalidAnswerFlag = (CDate(AnswerConsolidatedValue) <> Date.MinValue AndAlso IsDate(AnswerConsolidatedValue) = False)
+				InvalidAnswerFlag = (String.IsNullOrEmpty(AnswerConsolidatedValue) = False AndAlso IsDate(AnswerConsolidatedValue) = False)
 			Else
 				' YES_NO accepts only an exact "YES" or "NO", so an empty answer is invalid.
 				InvalidAnswerFlag = (String.Equals(AnswerConsolidatedValue, "YES") = False AndAlso String.Equals(AnswerConsolidatedValue, "NO") = False)
