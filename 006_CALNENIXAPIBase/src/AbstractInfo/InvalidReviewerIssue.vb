@@ -17,7 +17,7 @@ Namespace AbstractInfo
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(InvalidAnswerActiveFlagIssue).FullName)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidAnswerActiveFlagIssue).FullName)
         End Function
 
         ''' <summary>
@@ -182,7 +182,7 @@ Namespace AbstractInfo
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject, ByVal Type As String)
-            Dim key As String = InvalidReviewerIssue.GetKey(BusinessObject, Type)
+            Dim key As String = GetKey(BusinessObject, Type)
             If (Expression) Then
                 If Not BusinessObject.ValidationIssues.Contains(key) Then
                     BusinessObject.ValidationIssues.Add(New InvalidAbstractSubmissionReviewerIssue(BusinessObject, Type))
@@ -247,7 +247,7 @@ Namespace AbstractInfo
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject, ByVal strQuestion As String) As String
             ' strQuestion is not part of the key, so one object holds one such issue across all
             ' questions. A False call clears it whatever question is passed.
-            Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(InvalidAnswerTextIssue).FullName)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidAnswerTextIssue).FullName)
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject, ByVal strQuestion As String)
@@ -307,7 +307,7 @@ Namespace AbstractInfo
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(QuestionShouldNotAnsweredIssue).FullName)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(QuestionShouldNotAnsweredIssue).FullName)
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject)
@@ -335,7 +335,7 @@ Namespace AbstractInfo
         End Sub
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(UseAuthorDisclosureQuestionFlagIssue).FullName)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(UseAuthorDisclosureQuestionFlagIssue).FullName)
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject)
@@ -397,7 +397,7 @@ Namespace AbstractInfo
         ''' new message reuses the key.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject, ByVal PropertyName As String) As String
-            Return String.Format("{0}:{1}:{2}:", BusinessObject.Guid, GetType(DeleteAbstractObjectIssue).FullName, PropertyName)
+            Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(DeleteAbstractObjectIssue).FullName, PropertyName)
         End Function
 
 
