@@ -113,6 +113,20 @@ Namespace Areas
       End Try
     End Sub
 
+    ''' <summary>Posting a batch still open for editing is refused, and its editor stays.</summary>
+    <Fact>
+    Public Sub RefusedPostKeepsTheBatchEditor()
+      Dim batch As IARBatch = NewBatch()
+      Assert.True(batch.OpenBatchForEdit(), Issues(batch))
+      Try
+        batch.BatchStatusCode = batch.BatchStatusCode.List("POSTED").ToCodeObject()
+        Assert.Equal(Enumerations.AccountingInfo.BatchStatus.Editing, batch.BatchStatus)
+        Assert.Equal([Global].App.Context.UserId, batch.CurrentEditingOperatorString)
+      Finally
+        Assert.True(batch.CloseBatchForEdit(), Issues(batch))
+      End Try
+    End Sub
+
     ''' <summary>A saved (and so invoiced) order of the order customer, a line of one of each product given.</summary>
     Private Shared Function InvoicedOrder(ParamArray products As Long()) As IOrderMaster
       Dim orders As IOrderMasters = OrderTests.NewOrders()

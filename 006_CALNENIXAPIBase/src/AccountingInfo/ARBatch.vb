@@ -599,10 +599,6 @@ Namespace AccountingInfo
                     Exit Property
                 End If
 
-                ' The editing operator is blanked before the per-status checks. A transition that
-                ' the checks below then refuse still leaves CurrentEditingOperator empty.
-                Me.SetCurrentEditingOperator(True)
-
                 Select Case oBatchStatus
                     Case Enumerations.AccountingInfo.BatchStatus.Available
                         If Me.BatchStatus = Enumerations.AccountingInfo.BatchStatus.Available Then
@@ -717,6 +713,12 @@ Namespace AccountingInfo
 
                         End If
                 End Select
+
+                ' The editing operator is blanked only once the checks above have passed. Opening
+                ' a batch has already set it to the current user.
+                If oBatchStatus <> Enumerations.AccountingInfo.BatchStatus.Editing Then
+                    Me.SetCurrentEditingOperator(True)
+                End If
 
                 ' Both helpers set DisableNotifyPropertyChange themselves and leave it False, so
                 ' the True set here does not stay in force across them.
