@@ -69,7 +69,9 @@ Namespace AccountingInfo
                                   Common.Utilities.StringsEqual(oGLCashAccount.ReceiptTypeCodeString, Me.ReceiptTypeCodeString)
                               Select oGLCashAccount).ToArray()
 
-                ParentBatch.ReceiptTypeGLCashAccountTable.Add(sReceiptType, oGLCAArray)
+                If ParentBatch IsNot Nothing Then
+                    ParentBatch.ReceiptTypeGLCashAccountTable.Add(sReceiptType, oGLCAArray)
+                End If
             ElseIf (ParentBatch IsNot Nothing AndAlso ParentBatch.ReceiptTypeGLCashAccountTable.Contains(sReceiptType)) Then
                 oGLCAArray = CType(ParentBatch.ReceiptTypeGLCashAccountTable.Item(sReceiptType), Core.IBusinessObject())
             End If
@@ -739,7 +741,7 @@ Namespace AccountingInfo
                     ' The rate is gated by the BaseControlAmount rules, because changing it
                     ' rewrites the base amount. When allowed, base = round(actual / rate).
                     ' Example: actual 125 at rate 1.25 gives base 100.
-                    If IsPropertySettable("BaseControlAmount", Value.ToString) Then
+                    If Value <> 0 AndAlso IsPropertySettable("BaseControlAmount", Value.ToString) Then
                         MyBase.Xrate = Value
 
                         MyBase.BaseControlAmount = Common.Currency.Round(Me.ActualControlAmount / Me.Xrate, CachedApplicationData.ApplicationDataCache.ApplicationOrganization(BusinessContext.OrgId).CurrencyCodeString)
