@@ -42,20 +42,22 @@ Namespace AccountingInfo
 
                     Dim oOrders As CALNENIX.API.OrderInfo.IOrderMasters = Me.GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderMasters")
 
-                    With oOrders
-                        .Filter.Add("BATCH", Item.Batch)
-                        .Fill()
-                    End With
+                    Using (oOrders)
+                        With oOrders
+                            .Filter.Add("BATCH", Item.Batch)
+                            .Fill()
+                        End With
 
-                    If (oOrders IsNot Nothing) Then
-                        HasOrders = (oOrders.Count > 0)
-                        ' Asserting with False clears an earlier orders issue once the batch has
-                        ' no orders.
-                        OrdersAssociatedCannotDeleteIssue.Assert(HasOrders, Item)
-                        If (HasOrders) Then
-                            Return False
+                        If (oOrders IsNot Nothing) Then
+                            HasOrders = (oOrders.Count > 0)
+                            ' Asserting with False clears an earlier orders issue once the batch has
+                            ' no orders.
+                            OrdersAssociatedCannotDeleteIssue.Assert(HasOrders, Item)
+                            If (HasOrders) Then
+                                Return False
+                            End If
                         End If
-                    End If
+                    End Using
 
                     For Each oBatchDetail As CALNENIX.API.AccountingInfo.IARBatchDetail In .Details
                         If (oBatchDetail.CalculatedCount > 0) Then
