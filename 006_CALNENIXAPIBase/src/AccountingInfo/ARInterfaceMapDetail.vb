@@ -241,7 +241,7 @@ Namespace AccountingInfo
             ChangeSortNumber = CInt(FieldOrder + 1)
             With DirectCast(Container, CALNENIX.API.AccountingInfo.IARInterfaceMapDetails)
                 ' Check to see if the current object is at the last sort order already, if so then return
-                If .Count = Me.FieldOrder Then Return
+                If GetSortOrder() = Me.FieldOrder Then Return
 
                 ' Within one record type, the neighbour at the next order drops by one and this
                 ' field rises by one, so fields at 3 and 4 swap to 4 and 3.
