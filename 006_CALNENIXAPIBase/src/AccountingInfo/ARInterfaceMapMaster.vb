@@ -284,13 +284,13 @@ Namespace AccountingInfo
             End If
           Next
           For Each Detail As IARInterfaceMapDetail In Me.Details
-            If Me.ObjectState <> Enumerations.BusinessObjectState.Deleted Then
+            If Detail.ObjectState <> Enumerations.BusinessObjectState.Deleted Then
               Dim FieldStartPosition As Integer = CInt(Detail.FixedStartPosition)
               Dim FieldEndPostion As Integer = CInt(Detail.FixedEndPosition)
               Dim rectypecode As String = Detail.RecordTypeCodeString
               Dim datafieldname As String = Detail.DataFieldName
               For Each Detailx As IARInterfaceMapDetail In Me.Details
-                If Utilities.StringsEqual(datafieldname, Detailx.DataFieldName) = False AndAlso Utilities.StringsEqual(rectypecode, Detailx.RecordTypeCodeString) = True Then
+                If Detailx.ObjectState <> Enumerations.BusinessObjectState.Deleted AndAlso Utilities.StringsEqual(datafieldname, Detailx.DataFieldName) = False AndAlso Utilities.StringsEqual(rectypecode, Detailx.RecordTypeCodeString) = True Then
                   ' Two fields of the same record type overlap when either end of one lies inside
                   ' the other's range, inclusive. For example, 1-10 and 10-15 clash on position
                   ' 10, so adjacent fields must not share a boundary. Full containment, such as
@@ -314,8 +314,8 @@ Namespace AccountingInfo
 
       If issue.Length > 0 Then
         If AddValidationIssue Then
-          Me.ValidationIssues.Add(New ValidateARInterfaceIssue(Me, issue.ToString))
           Me.ValidationIssues.Remove(ValidateARInterfaceIssue.GetKey(Me))
+          Me.ValidationIssues.Add(New ValidateARInterfaceIssue(Me, issue.ToString))
         End If
         configOK = False
       End If
