@@ -63,7 +63,7 @@ Namespace AccountingInfo
                 If Me.ObjectState = BusinessObjectState.Added OrElse
                     Me.ObjectState = BusinessObjectState.Modified OrElse
                     (PostingIsReversing = False AndAlso
-                     IsDirty AndAlso (From txn As IARTransaction In Transactions Where Not txn.IsDirty Select txn).Any()) Then
+                     IsDirty AndAlso (From txn As IARTransaction In Transactions Where txn.IsDirty Select txn).Any()) Then
 
                     ' A receipt that is already posted is posted again only if at least one of its
                     ' transactions has changed.
