@@ -127,6 +127,35 @@ Namespace Areas
       End Try
     End Sub
 
+    ''' <summary>
+    ''' A receipt raised, then lowered, after its overpayment became an unapplied line: the line
+    ''' follows the receipt's excess however often the receipt is validated.
+    ''' </summary>
+    <Fact>
+    Public Sub UnappliedLineFollowsTheReceiptAmount()
+      Dim batch As IARBatch = NewBatch()
+      Assert.True(batch.OpenBatchForEdit(), Issues(batch))
+      Try
+        Dim receipt As IARReceipt = CType(Collection("ARReceipts"), IARReceipts).AddNew()
+        receipt.MasterCustomerId = "AR0000000001"
+        receipt.BillMasterCustomerId = "AR0000000001"
+        receipt.ActualAmount = 100D
+        receipt.Validate()
+        Dim overpaid As IIssue = Assert.Single(receipt.ValidationIssues)
+        overpaid.Responses.SelectedResponse = overpaid.Responses(StandardResponseEnum.Yes)
+        receipt.Validate()
+        Dim unapplied As IARTransaction = Assert.Single(receipt.Transactions.Cast(Of IARTransaction)())
+        For Each amount As Decimal In {150D, 120D}
+          receipt.ActualAmount = amount
+          receipt.Validate()
+          receipt.Validate()
+          Assert.Equal({-amount, -amount}, {unapplied.ActualAmount, unapplied.PaymentAmount})
+        Next
+      Finally
+        Assert.True(batch.CloseBatchForEdit(), Issues(batch))
+      End Try
+    End Sub
+
     ''' <summary>A saved (and so invoiced) order of the order customer, a line of one of each product given.</summary>
     Private Shared Function InvoicedOrder(ParamArray products As Long()) As IOrderMaster
       Dim orders As IOrderMasters = OrderTests.NewOrders()

@@ -198,7 +198,7 @@ Partial Public Class ARReceipt
             'ONE TIME USE CHECK
             'For each Receipt, Deffered Avaibale for Transfer Amount Can be used once Only.
 
-            If Me.XferFromAvailForTransferAmt > 0 Then
+            If value > 0 Then
                 If IsReceiptAlreadyTransferred Then
                     value = 0
                 End If
@@ -465,6 +465,8 @@ Partial Public Class ARReceipt
                 ' When an unapplied line already exists, its actual amount takes the excess and no
                 ' question is raised.
                 unappliedTransaction.ActualAmount -= Currency.Round(Me.ActualAmount - totalAmount, unappliedTransaction.PaymentCurrencyCode)
+                unappliedTransaction.PaymentAmount -= Currency.Round(Me.ActualAmount - totalAmount, unappliedTransaction.PaymentCurrencyCode)
+                unappliedTransaction.BaseAmount = Currency.Round(unappliedTransaction.ActualAmount / unappliedTransaction.Xrate, Me.BaseCurrency)
                 Me.ValidationIssues.Remove(validationKey)
             End If
         ElseIf Me.ActualAmount < totalAmount Then
@@ -472,6 +474,8 @@ Partial Public Class ARReceipt
             If Not unappliedTransaction Is Nothing Then
                 If Me.ActualAmount >= totalAmount + unappliedTransaction.ActualAmount Then
                     unappliedTransaction.ActualAmount += Currency.Round(totalAmount - Me.ActualAmount, unappliedTransaction.PaymentCurrencyCode)
+                    unappliedTransaction.PaymentAmount += Currency.Round(totalAmount - Me.ActualAmount, unappliedTransaction.PaymentCurrencyCode)
+                    unappliedTransaction.BaseAmount = Currency.Round(unappliedTransaction.ActualAmount / unappliedTransaction.Xrate, Me.BaseCurrency)
                     ' A line that reaches zero is dropped so no empty unapplied line is saved.
                     If unappliedTransaction.ActualAmount = 0 Then
                         Me.Transactions.Remove(unappliedTransaction)
@@ -556,7 +560,7 @@ Partial Public Class ARReceipt
                 InvalidOptionsInCreditCardReceipt.Assert(False, Me, "")
                 Return True
             Else
-                If ErrorMessage.Length > 30 Then
+                If ErrorMessage.Length >= 30 Then
                     ErrorMessage += "are "
                 Else
                     ErrorMessage += "is "
