@@ -191,7 +191,7 @@ Namespace AccountingInfo
                 XferFromThisReceiptAmt = CDec(Format(Currency.Round(XferFromThisReceiptAmt, CurrencyCode), "#,###0.00"))
 
                 XferFromOtherReceiptsAmt = oReceiptTransAmount
-                XferFromOtherReceiptsAmt = CDec(Format(Math.Round(XferFromOtherReceiptsAmt, 2), "#,###0.00"))
+                XferFromOtherReceiptsAmt = CDec(Format(Currency.Round(XferFromOtherReceiptsAmt, XferFromOrderCurrencyCode), "#,###0.00"))
 
                 XferFromDeferredCCAmount = cReceiptCopyTransAmount
                 XferFromDeferredCCAmount = CDec(Format(Currency.Round(XferFromDeferredCCAmount, XferFromOrderCurrencyCode), "#,###0.00"))
