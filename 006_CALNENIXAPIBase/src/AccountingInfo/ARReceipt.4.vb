@@ -396,7 +396,7 @@ Partial Public Class ARReceipt
                     Exit For
                 End If
             Next
-        Else
+        ElseIf Me.BatchInfo IsNot Nothing Then
             For Each objBatchDetail As CALNENIX.API.AccountingInfo.IARBatchDetail In Me.BatchInfo.Details
                 If objBatchDetail.ReceiptTypeCodeString = Me.ReceiptTypeCodeString AndAlso
                     objBatchDetail.CurrencyCodeString = Me.CurrencyCode Then
