@@ -302,6 +302,7 @@ Namespace AccountingInfo
             ' The cache is cleared first so that ReceiptDetails is rebuilt from the new
             ' transactions before the total is read.
             ActualAmount = Currency.Round(ReceiptDetails.TotalBilledAmount, CurrencyCode)
+            Return True
         End Function
 
 
@@ -408,7 +409,7 @@ Namespace AccountingInfo
 
                 For IterationCounter = 0 To OrderNumberAndLines.Length - 1
                     If OrderNumberAndLines(IterationCounter) IsNot Nothing Then
-                        If IterationCounter > 0 Then
+                        If includeInString Then
                             SqlStmt.Append(" OR ")
                         End If
                         SqlStmt.AppendLine(" (OD.ORDER_NO = ")
