@@ -80,6 +80,7 @@ Namespace AccountingInfo
                     ' Fallback when no payable balance rows exist: the lines come from the order's
                     ' own details.
                     _OrderMasterList.Fill(OrderNumber)
+                    If _OrderMasterList.Count = 0 Then Return False
                     If _OrderMasterList.Count > 0 Then
 
                         BillMasterCustomerId = _OrderMasterList.Item(0).BillMasterCustomerId
@@ -329,14 +330,14 @@ Namespace AccountingInfo
                     UnappliedAmount = Currency.Round(OrderMaster.OrderBalance - ActualDepositAmount, CurrencyCode)
                 Else
                     ' The display mode is in receipt currency only while ActualAmount is read,
-                    ' then set back to order currency, so the unapplied amount is read in order
-                    ' currency.
+                    ' then set back to order currency; the unapplied amount is taken from
+                    ' ActualAmount, in receipt currency.
                     OrderMaster.AmountDisplayMode = CurrencyToDisplay.ReceiptCurrency
 
                     ActualAmount = Currency.Round(OrderMaster.OrderBalance * Xrate, CurrencyCode)
 
                     OrderMaster.AmountDisplayMode = CurrencyToDisplay.OrderCurrency
-                    UnappliedAmount = Currency.Round(OrderMaster.OrderBalance - ActualDepositAmount, CurrencyCode)
+                    UnappliedAmount = Currency.Round(ActualAmount - ActualDepositAmount, CurrencyCode)
                 End If
             Else
                 ActualAmount = Currency.Round(ReceiptDetails.TotalBilledAmount(), CurrencyCode)
@@ -566,7 +567,7 @@ Namespace AccountingInfo
                         End If
                     End If
                 Else
-                    If pOrderLineNumber = 0 OrElse (StringsEqual(pOrderNumber, reciptDetailVar.OrderNumber) AndAlso pOrderLineNumber > 0 AndAlso reciptDetailVar.OrderLineNumber = pOrderLineNumber) Then
+                    If StringsEqual(pOrderNumber, reciptDetailVar.OrderNumber) AndAlso (pOrderLineNumber = 0 OrElse pOrderLineNumber > 0 AndAlso reciptDetailVar.OrderLineNumber = pOrderLineNumber) Then
                         ''Reset the Receipt Amount in the ReceiptDetail
                         If reciptDetailVar.ReceiptAmount > 0 Then
                             reciptDetailVar.ReceiptAmount = 0
@@ -586,8 +587,9 @@ Namespace AccountingInfo
                     If Amount = 0 Then Exit For
 
                     ' AndAlso binds tighter than OrElse, so this reads as (no order and no line
-                    ' given) OrElse (order and line both given and both matching this detail).
-                    If pOrderNumber Is Nothing AndAlso pOrderLineNumber = 0 OrElse (pOrderNumber IsNot Nothing AndAlso pOrderNumber = reciptDetailLoopVar.OrderNumber AndAlso pOrderLineNumber > 0 AndAlso pOrderLineNumber = reciptDetailLoopVar.OrderLineNumber) Then
+                    ' given) OrElse (order given and matching this detail, with no line given or
+                    ' a matching line).
+                    If pOrderNumber Is Nothing AndAlso pOrderLineNumber = 0 OrElse (pOrderNumber IsNot Nothing AndAlso pOrderNumber = reciptDetailLoopVar.OrderNumber AndAlso (pOrderLineNumber = 0 OrElse pOrderLineNumber > 0 AndAlso pOrderLineNumber = reciptDetailLoopVar.OrderLineNumber)) Then
                         ReceiptDetailLoop = reciptDetailLoopVar
 
                         ''Line WriteOff Order Balanace Amount = 0 ; Deferred Base Amount < 0
