@@ -81,8 +81,10 @@ Namespace AccountingInfo
         Dim oOrderList = Me.OrderBalanceListForOrderLine(receiptd.OrderNumber, receiptd.OrderLineNumber)
         If oOrderList.Count = 1 Then
           oOBV = oOrderList(0)
+        Else
+          oOBV = Nothing
         End If
-        If StringsEqual(oOBV.Subsystem, "FND") Then
+        If oOBV IsNot Nothing AndAlso StringsEqual(oOBV.Subsystem, "FND") Then
 
           oTransaction = Transactions.FindObject(FilterProperty)
 
