@@ -47,6 +47,7 @@ Namespace AccountingInfo
 		Private _OrderBalanceAmount As Decimal = -9999
 		Private _oOrderBalanceList As IOrderBalanceViewList 'Current Order information
 		Private _oOpenOrderBalanceList As IOrderBalanceViewList 'Open Order information
+		Private _boolOrderBalanceListForOrder As Boolean 'Current Order list was loaded for one order
 		Private _IsReceiptValidationRequired As Boolean = True
 		Private _PersonalIdentifierList As ICodeList
 		Private _SessionID As String = String.Empty
@@ -168,7 +169,7 @@ Namespace AccountingInfo
 				 AndAlso _oOrderBalanceList(0).BillSubCustomerId = Me.BillSubCustomerId Then
 					' With an order number given, only the first cached row is compared to the
 					' requested order and line.
-					If String.IsNullOrEmpty(pOrderNumber) OrElse (_oOrderBalanceList(0).OrderNumber = pOrderNumber AndAlso _oOrderBalanceList(0).OrderLineNumber = pOrderLineNumber) Then
+					If (String.IsNullOrEmpty(pOrderNumber) AndAlso Not _boolOrderBalanceListForOrder) OrElse (Not String.IsNullOrEmpty(pOrderNumber) AndAlso _oOrderBalanceList(0).OrderNumber = pOrderNumber AndAlso _oOrderBalanceList(0).OrderLineNumber = pOrderLineNumber) Then
 						Return _oOrderBalanceList
 					End If
 				End If
@@ -196,6 +197,7 @@ Namespace AccountingInfo
 					.SortProperties.Add("OrderLineNumber", SortDirection.Ascending)
 					.Fill()
 				End With
+				_boolOrderBalanceListForOrder = Not String.IsNullOrEmpty(pOrderNumber)
 				Return _oOrderBalanceList
 			End Get
 		End Property
@@ -299,7 +301,7 @@ Namespace AccountingInfo
 									' The row indexes follow the ResultColumns order: 0 is
 									' RECEIPT_TYPE_CODE, 1 is DESCR and 2 is WEB_DESCR. CC drag
 									' and drop batches show WEB_DESCR.
-									If BatchInfo.BatchType = Global.CALNENIX.Enumerations.AccountingInfo.BatchType.CCDragAndDrop Then
+									If BatchInfo IsNot Nothing AndAlso BatchInfo.BatchType = Global.CALNENIX.Enumerations.AccountingInfo.BatchType.CCDragAndDrop Then
 										'' Web Descr for Customer CC
 										Me.oReceiptTypeCodeList.Add(row(0).ToString, row(2).ToString)
 									Else
@@ -355,6 +357,7 @@ Namespace AccountingInfo
 				' The query runs on every read, using XferOrderNumberFrom.
 				Dim _dsTmp As DataSet = GetXferFromToOrderLineNumbers("ORDER_NUMBERS", Me.XferOrderNumberFrom)
 				If _dsTmp IsNot Nothing Then
+					Me.oXferOrderNumberList = New CodeList()
 					For Each row As DataRow In _dsTmp.Tables(0).Rows
 						Me.oXferOrderNumberList.Add(row("ORDER_NO"), CType(row("ORDER_NO"), String))
 					Next
@@ -373,6 +376,7 @@ Namespace AccountingInfo
 				End If
 				Dim _dsTmp As DataSet = GetXferFromToOrderLineNumbers("FROM_ORDER_LINES", Me.XferOrderNumberFrom)
 				If _dsTmp IsNot Nothing Then
+					Me.oXferOrderLineNumberFromList = New CodeList()
 					For Each row As DataRow In _dsTmp.Tables(0).Rows
 						Me.oXferOrderLineNumberFromList.Add(row("ORDER_LINE_NO"), row("ORDER_LINE_NO"))
 					Next
@@ -393,6 +397,7 @@ Namespace AccountingInfo
 				' XferOrderNumberFrom.
 				Dim _dsTmp As DataSet = GetXferFromToOrderLineNumbers("TO_ORDER_LINES", Me.XferOrderNumberTo)
 				If _dsTmp IsNot Nothing Then
+					Me.oXferOrderLineNumberToList = New CodeList()
 					For Each row As DataRow In _dsTmp.Tables(0).Rows
 						Me.oXferOrderLineNumberToList.Add(row("ORDER_LINE_NO"), row("ORDER_LINE_NO"))
 					Next
