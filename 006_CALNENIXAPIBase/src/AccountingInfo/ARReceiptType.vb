@@ -439,9 +439,9 @@ Namespace AccountingInfo
                 ' validation.
                 Dim cc As IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode(LookupNameStrings.CCP, LookupNameStrings.CreditCardType, CreditCardTypeCodeString)
 
-                If cc IsNot Nothing AndAlso Not StringsEqual(CCStartDigits, cc.Option2) AndAlso _
-                    Not StringsEqual(CCStartDigits, cc.Option2) AndAlso _
-                    ValidateCheckDigitFlag <> (cc.Option4 = "Y") Then
+                If cc IsNot Nothing AndAlso (Not StringsEqual(CCStartDigits, cc.Option2) OrElse _
+                    Not StringsEqual(CCLength, cc.Option3) OrElse _
+                    ValidateCheckDigitFlag <> (cc.Option4 = "Y")) Then
 
                     CCStartDigits = cc.Option2
                     CCLength = cc.Option3
@@ -480,9 +480,13 @@ Namespace AccountingInfo
                 Next
                 If defaultCount > 1 Then
                     DefaultFlagAlreadyExistIssue.Assert(True, Me, ReceiptTypeCode)
+                Else
+                    DefaultFlagAlreadyExistIssue.Assert(False, Me, ReceiptTypeCode)
                 End If
                 If defaultForWebCount > 1 Then
                     DefaultForWebFlagAlreadyExistIssue.Assert(True, Me, ReceiptTypeCode)
+                Else
+                    DefaultForWebFlagAlreadyExistIssue.Assert(False, Me, ReceiptTypeCode)
                 End If
             End If
         End Sub
