@@ -303,6 +303,7 @@ Namespace AccountingInfo
 					If IsValidCreditCardReceiptType(batchDetail.ReceiptTypeInfo, ccNo) Then
 						receipt.ReceiptTypeCodeString = batchDetail.ReceiptTypeCodeString
 						receipt.CurrencyCode = batchDetail.CurrencyCodeString
+						Exit Sub
 					End If
 				Next
 			End If
