@@ -156,7 +156,7 @@ Namespace AccountingInfo
         Dim collARBatches As IARBatches = CType(GetCollection(NamespaceEnum.AccountingInfo, "ARBatches"), IARBatches)
         Dim arbBatch As IARBatch = collARBatches.CurrentOpenBatch()
         If arbBatch.BatchType = BatchType.AR Then
-          .Batch = Batch
+          .Batch = arbBatch.Batch
         End If
       End If
 
