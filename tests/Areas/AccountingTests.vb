@@ -330,6 +330,26 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A receipt paying two lines (25.00, 10.00) is refunded whole, by its order or by the receipt,
+    ''' one refund line a paid line for its own payment; lines refunded together are each checked
+    ''' against their own payment, so 20.00 back on the 10.00 line is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub RefundsOfSeveralLinesTakeEachLinesOwnPayment()
+      Dim order As IOrderMaster = InvoicedOrder(90001, 90002)
+      Dim receipt As IARReceipt = PostedReceipt(order, 35D)
+      Dim vouchers As IARVouchers = CType(Collection("ARVouchers"), IARVouchers)
+      For Each whole As IARVouchers In {vouchers.CreateRefundForEntireOrder(order.OrderNumber), vouchers.CreateRefundForEntireReceipt(CInt(receipt.ReceiptNumber))}
+        Dim voucher As IARVoucher = Assert.Single(whole.Cast(Of IARVoucher)())
+        Assert.Equal(35D, voucher.ActualRefundAmount)
+        Assert.Equal({10D, 25D}, voucher.Transactions.Cast(Of IARTransaction)().Select(Function(t) t.ActualAmount).OrderBy(Function(a) a))
+      Next
+      Dim lines As IARVouchers = vouchers.CreateRefundForSingleReceiptAndMultipleOrderLines(CInt(receipt.ReceiptNumber), order.OrderNumber, {1, 2}, {5D, 20D}, True, False, Nothing, 25D, {25D, 10D})
+      Assert.Empty(lines)
+      Assert.Single(lines.ValidationIssues.OfType(Of AmountToBeRefundedIsNotAvailableForOrderLineIssue)())
+    End Sub
+
+    ''' <summary>
     ''' An invoiced line's open balance written off (to the bad-debt account) is a write-off
     ''' transaction (type 5) that the order balance view counts; a write-off beyond the line's
     ''' total is refused.

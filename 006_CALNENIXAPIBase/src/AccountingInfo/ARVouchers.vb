@@ -85,9 +85,11 @@ Namespace AccountingInfo
             Dim decLineActualRefund As Decimal
             Dim oOrderDetail As CALNENIX.API.OrderInfo.IOrderDetail
             Dim iCounter As Integer
+            Dim decLineBalance As Decimal
 
 
             decLineActualRefund = 0.0
+            _BalanceAvailableToRefundOnLine = 0
 
 
             oVouchers = Me.GetCollection(NamespaceEnum.AccountingInfo, "ARVouchers")
@@ -121,6 +123,7 @@ Namespace AccountingInfo
                         oVouchers.ValidationIssues.Add(New CALNENIX.API.Base.OrderInfo.InvalidParameterIssue(Nothing, "OrderLineNumber -" & OrderLineNumbers(iCounter), "CreateRefundForSingleReceiptAndMultipleOrderLines"))
                         Return oVouchers
                     Else
+                        decLineBalance = 0
 
                         'Flag check to reduce the nest level of code if no order number specified
                         For Each oReceiptTxn In oReceipts(0).Transactions
@@ -137,6 +140,7 @@ SkipOrderNumberCheck:
                                 ' call, and CreateVoucherForReceipt reads it for base-currency
                                 ' receipts.
                                 _BalanceAvailableToRefundOnLine = _BalanceAvailableToRefundOnLine - oReceiptTxn.ActualAmount
+                                decLineBalance = decLineBalance - oReceiptTxn.ActualAmount
                                 ' This is the negated payment sum of the matched lines, in receipt
                                 ' currency. It is passed on as the balance used to convert
                                 ' BalanceAvailableToRefund.
@@ -145,7 +149,7 @@ SkipOrderNumberCheck:
                         Next
 
                         'Calculate how much of this receipt can be refunded against the order line
-                        If _BalanceAvailableToRefundOnLine < OrderLineAmountToRefund(iCounter) Then
+                        If decLineBalance < OrderLineAmountToRefund(iCounter) Then
                             Call AmountToBeRefundedIsNotAvailableForOrderLineIssue.Assert(True, oVouchers)
                             Return oVouchers
                         Else
@@ -196,6 +200,7 @@ SkipOrderNumberCheck:
             Dim oFarTransaction As CALNENIX.API.AccountingInfo.IARTransaction
             Dim oTransactions As CALNENIX.API.AccountingInfo.IARTransactions = Me.GetCollection(NamespaceEnum.AccountingInfo, "ARTransactions")
             Dim lastReceiptNumber As Long
+            Dim oReceipts As CALNENIX.API.AccountingInfo.IARReceipts
             Dim oTxn As CALNENIX.API.AccountingInfo.IARTransaction
             Dim oIssue As CALNENIX.API.Core.Validation.IIssue
             Dim oVoucherTxn As CALNENIX.API.AccountingInfo.IARTransaction
@@ -249,6 +254,14 @@ SkipOrderNumberCheck:
                             ' Because of the sort, the last voucher always belongs to the current
                             ' receipt.
                             oVoucher = oVouchers(oVouchers.Count - 1)
+                            oReceipts = Me.GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts")
+                            oReceipts.Fill(CInt(oTxn.ReceiptNumber))
+                            For Each oVoucherTxn In oSingleVouchers(0).Transactions
+                                oFarTransaction = oVoucher.Transactions.AddNew()
+                                SetFarTransactionValuesForRefund(oTxn.ActualAmount * -1, oFarTransaction, oVoucherTxn.OrderLineInfo, oReceipts(0), oVoucher, 0)
+                            Next
+                            ' The totals grow after the line is added: a voucher of more than one
+                            ' line keeps each line's own amount.
                             With oVoucher
                                 .RefundAmount += oSingleVouchers(0).RefundAmount
                                 .ActualRefundAmount += oSingleVouchers(0).ActualRefundAmount
@@ -256,11 +269,6 @@ SkipOrderNumberCheck:
                                 ' the combined voucher, so it is cleared.
                                 .Comments = ""
                             End With
-
-                            For Each oVoucherTxn In oSingleVouchers(0).Transactions
-                                oFarTransaction = oVoucher.Transactions.AddNew()
-                                SetFarTransactionValuesForRefund(oTxn.ActualAmount, oFarTransaction, oVoucherTxn.OrderLineInfo, CType(oTxn, CALNENIX.API.AccountingInfo.IARReceipt), oVoucher, 0)
-                            Next
                         End If
                     Next
                 End If
@@ -311,16 +319,17 @@ SkipOrderNumberCheck:
                                 ' first voucher.
                                 oVouchers = oSingleVouchers
                             Else
+                                For Each oVoucherTxn In oSingleVouchers(0).Transactions
+                                    oFarTransaction = oVouchers(0).Transactions.AddNew()
+                                    SetFarTransactionValuesForRefund(oTxn.ActualAmount * -1, oFarTransaction, oVoucherTxn.OrderLineInfo, oReceipts(0), oVouchers(0), 0)
+                                Next
+                                ' The totals grow after the line is added, so each line keeps its
+                                ' own amount.
                                 With oVouchers(0)
                                     .RefundAmount += oSingleVouchers(0).RefundAmount
                                     .ActualRefundAmount += oSingleVouchers(0).ActualRefundAmount
                                     .Comments = ""
                                 End With
-
-                                For Each oVoucherTxn In oSingleVouchers(0).Transactions
-                                    oFarTransaction = oVouchers(0).Transactions.AddNew()
-                                    SetFarTransactionValuesForRefund(oReceipts(0).ActualAmount, oFarTransaction, oVoucherTxn.OrderLineInfo, oReceipts(0), oVouchers(0), 0)
-                                Next
                             End If
                         End If
                     End If
