@@ -147,14 +147,14 @@ Public Class AccountingCommon
 
         For i = 0 To numElements
             If rgSingles(i).Trim() = "" Then Continue For
-            intPos = rgSingles(i).IndexOf("-")
+            intPos = rgSingles(i).Trim().IndexOf("-")
             If intPos > 0 Then
                 strTemp = (rgSingles(i).Trim().Substring(0, intPos))
 
                 intLength = strTemp.Length
                 dblBegin = Integer.Parse(strTemp)
 
-                intPos = rgSingles(i).LastIndexOf("-")
+                intPos = rgSingles(i).Trim().LastIndexOf("-")
                 strTemp = rgSingles(i).Trim().Substring(intPos + 1)
 
                 ' The compared prefix width is the longer of the two bounds' digit counts.
@@ -212,11 +212,11 @@ Public Class AccountingCommon
 
         For intI = 0 To intNumElements
             If rgSingles(intI).Trim() = "" Then Continue For
-            intPos = rgSingles(intI).IndexOf("-")
+            intPos = rgSingles(intI).Trim().IndexOf("-")
 
             If intPos > 0 Then
                 intStart = CType(rgSingles(intI).Trim().Substring(0, intPos), Integer)
-                intPos = rgSingles(intI).LastIndexOf("-")
+                intPos = rgSingles(intI).Trim().LastIndexOf("-")
                 intEnd = CType(rgSingles(intI).Trim().Substring(intPos + 1), Integer)
 
             ElseIf CALNENIX.Common.Functions.IsNumeric(rgSingles(intI).Trim()) Then
