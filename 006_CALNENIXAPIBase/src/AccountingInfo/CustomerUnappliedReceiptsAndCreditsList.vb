@@ -235,7 +235,6 @@ Namespace AccountingInfo
                 If .AvailableAmount >= 0 Then
                     If Math.Abs(transferToLineBalance) > .AvailableAmount Then
                         runningTransferAmount = .AvailableAmount
-                        .AvailableAmount = 0
                     Else
                         runningTransferAmount = transferToLineBalance
                     End If
@@ -339,9 +338,9 @@ Namespace AccountingInfo
         ''' Each item is disposed before the list is emptied; null entries are skipped.
         ''' </summary>
         Public Sub Dispose() Implements ICustomerUnappliedReceiptsAndCreditsList.Dispose
-            For Each item As OrderAdvancedAdjustments In Items
-                If Not item Is Nothing Then
-                    item.Dispose()
+            For Each item As ICustomerUnappliedReceiptsAndCredits In Items
+                If Not item Is Nothing AndAlso TypeOf item Is IDisposable Then
+                    CType(item, IDisposable).Dispose()
                 End If
             Next
             Clear()
