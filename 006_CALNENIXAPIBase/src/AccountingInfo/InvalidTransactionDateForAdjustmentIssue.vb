@@ -10,7 +10,7 @@ Public Class InvalidTransactionDateForAdjustmentIssue
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidTransactionDateForWriteOffIssue).FullName)
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidTransactionDateForAdjustmentIssue).FullName)
     End Function
 
     ''' <summary>
