@@ -10,7 +10,7 @@ Public Class InvalidTransactionDateForCancellationIssue
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidTransactionDateForRefundIssue).FullName)
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidTransactionDateForCancellationIssue).FullName)
     End Function
 
     ''' <summary>
