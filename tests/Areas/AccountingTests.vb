@@ -349,6 +349,13 @@ Namespace Areas
       Assert.Single(lines.ValidationIssues.OfType(Of AmountToBeRefundedIsNotAvailableForOrderLineIssue)())
     End Sub
 
+    ''' <summary>A posted receipt may be reversed at any time of today.</summary>
+    <Fact>
+    Public Sub ReceiptMayBeReversedNow()
+      Dim receipt As IARReceipt = PostedReceipt(InvoicedOrder(90001), 25D)
+      Assert.True(receipt.IsReversalDateValid(Now), Issues(receipt))
+    End Sub
+
     ''' <summary>
     ''' An invoiced line's open balance written off (to the bad-debt account) is a write-off
     ''' transaction (type 5) that the order balance view counts; a write-off beyond the line's

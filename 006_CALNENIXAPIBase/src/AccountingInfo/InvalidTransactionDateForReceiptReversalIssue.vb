@@ -28,10 +28,10 @@ Public Class InvalidTransactionDateForReceiptReversalIssue
             sMessage = "The transaction date cannot be less than the receipt date."
         End If
 
-        ' Runs only when the first two checks pass. The server date has its time stripped, so a
-        ' transaction with any time of day today counts as later than today and fails.
+        ' Runs only when the first two checks pass. Both dates are compared without their time of
+        ' day, so a transaction at any time of day today passes.
         If sMessage.Length = 0 Then
-            If TransactionDate > [Global].App.ServerDateTime.Date Then
+            If TransactionDate.Date > [Global].App.ServerDateTime.Date Then
                 sMessage = "The transaction date cannot be greater than today's date."
             End If
         End If
