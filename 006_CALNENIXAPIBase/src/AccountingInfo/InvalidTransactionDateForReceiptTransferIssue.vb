@@ -10,7 +10,7 @@ Public Class InvalidTransactionDateForReceiptTransferIssue
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidTransactionDateForReceiptReversalIssue).FullName)
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidTransactionDateForReceiptTransferIssue).FullName)
     End Function
 
     ''' <summary>
