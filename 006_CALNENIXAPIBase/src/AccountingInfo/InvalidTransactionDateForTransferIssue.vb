@@ -38,7 +38,7 @@ Public Class InvalidTransactionDateForTransferIssue
         End If
 
         If sMessage.Length > 0 Then
-            BusinessObject.ValidationIssues.Add(New InvalidTransactionDateForAdjustmentIssue(BusinessObject, sMessage))
+            BusinessObject.ValidationIssues.Add(New InvalidTransactionDateForTransferIssue(BusinessObject, sMessage))
             Return True
         End If
 
