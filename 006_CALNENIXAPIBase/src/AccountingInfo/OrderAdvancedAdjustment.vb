@@ -67,11 +67,12 @@ Public Class OrderAdvancedAdjustment
         Set(ByVal Value As String)
             'Get Account Information
             Dim accountInfo As API.GeneralLedgerInfo.IGLAccountMasters = GetAccountInfo(Value)
-            ' The lookup runs before the field changes, so if it fails the previous account is
-            ' kept.
-            _Account = Value
+            ' The lookup and description read run before the field changes, so if either fails
+            ' the previous account is kept.
             ' Only the first matching account record supplies the description.
-            AccountDescription = accountInfo.Item(0).Description
+            Dim description As String = accountInfo.Item(0).Description
+            _Account = Value
+            AccountDescription = description
             'Set object state to DIRTY when account changes
             If Me.ObjectState <> BusinessObjectState.IsNew Then
                 Me.ObjectState = BusinessObjectState.IsDirty
