@@ -64,10 +64,11 @@ Namespace AccountingInfo
         ''' </summary>
         Public Sub Dispose() Implements IDisposable.Dispose
             ' First, dispose of the children (items).
-            Dim listItem As OrderAdvancedAdjustments
+            Dim listItem As IOrderAdvancedAdjustmentInfo
             For Each listItem In Me.Items
-                If Not listItem Is Nothing Then
-                    listItem.Dispose()
+                Dim disposableItem As IDisposable = TryCast(listItem, IDisposable)
+                If Not disposableItem Is Nothing Then
+                    disposableItem.Dispose()
                 End If
             Next
             Me.Clear()
@@ -79,7 +80,7 @@ Namespace AccountingInfo
         Public Function CreateNew() As IOrderAdvancedAdjustmentInfo Implements IOrderAdvancedAdjustmentInfoList.CreateNew
             Dim NewItem As New OrderAdvancedAdjustment With {.Container = Me}
 
-            Return New OrderAdvancedAdjustment
+            Return NewItem
         End Function
         ''' <summary>
         ''' Adds a new item to the collection.
@@ -134,14 +135,14 @@ Namespace AccountingInfo
                 _OrderMasters(0).AmountDisplayMode = CurrencyToDisplay.BaseCurrency
                 _OrderDetailToAdjust = _OrderMasters(0).Details.FindObject("OrderLineNumber",
                                                             OrderLineNumber)
-                ' A line with no invoice number cannot be adjusted. The issue is raised and the
-                ' list stays empty, because Clear has already run.
-                If _OrderDetailToAdjust.InvoiceNumber.Length = 0 Then
-                    Dim NonInvoiceIssue As AdvancedAdjustmentsIssue = GetAdvancedAdjustmentIssue("AdvancedAdjustmentForNonInvoicedOrder")
-                    NonInvoiceIssue.AdvancedAdjustmentForNonInvoicedOrder = True
-                    _OrderMasters(0).ValidationIssues.Add(NonInvoiceIssue)
-                    Return
-                End If
+            End If
+            ' A line with no invoice number cannot be adjusted. The issue is raised and the
+            ' list stays empty, because Clear has already run.
+            If _OrderDetailToAdjust.InvoiceNumber.Length = 0 Then
+                Dim NonInvoiceIssue As AdvancedAdjustmentsIssue = GetAdvancedAdjustmentIssue("AdvancedAdjustmentForNonInvoicedOrder")
+                NonInvoiceIssue.AdvancedAdjustmentForNonInvoicedOrder = True
+                _OrderMasters(0).ValidationIssues.Add(NonInvoiceIssue)
+                Return
             End If
             If (_receivableAdvancedAdjustments Is Nothing) Then
                 _receivableAdvancedAdjustments = New OrderAdvancedAdjustments(BusinessContext.OrgId, BusinessContext.OrgUnitId)
@@ -506,20 +507,20 @@ Namespace AccountingInfo
                     If PriorInterCompany <> workARTXNDetails(Index).CompanyNumber Then
                         If PriorInterCompany.Length = 0 Then
                             'if the first company is not the company generate trasaction for last transaction and prior transaction
-                            DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index),
-                                 workARTXNDetails(Index).BaseAmount, InterCompany)
+                            If Not DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index),
+                                 workARTXNDetails(Index).BaseAmount, InterCompany) Then Return False
                         Else
-                            DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index),
-                                 accumulatedDollars, InterCompany)
+                            If Not DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index - 1),
+                                 accumulatedDollars, InterCompany) Then Return False
                             'if the first company is  not the company generate trasaction for last transaction 
-                            DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index),
-                                 workARTXNDetails(Index).BaseAmount, InterCompany)
+                            If Not DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index),
+                                 workARTXNDetails(Index).BaseAmount, InterCompany) Then Return False
                         End If
                     Else
                         'add to current company and distribute
                         accumulatedDollars += workARTXNDetails(Index).BaseAmount
-                        DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index),
-                                                 accumulatedDollars, InterCompany)
+                        If Not DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index),
+                                                 accumulatedDollars, InterCompany) Then Return False
                     End If
                 Else
                     'if the companyest of revenue or charges is the same as order detail control
@@ -530,8 +531,8 @@ Namespace AccountingInfo
                         ' The first detail has no prior company, so nothing is posted before the
                         ' first run starts.
                         If PriorInterCompany.Length > 0 Then
-                            DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index),
-                                                       accumulatedDollars, InterCompany)
+                            If Not DistributeIntercompany(AdjustmentTXN, workARTXNDetails(Index - 1),
+                                                       accumulatedDollars, InterCompany) Then Return False
                             accumulatedDollars = 0
                         End If
                     End If
@@ -613,6 +614,13 @@ Namespace AccountingInfo
             glIntercompanies.Filter.Add("CompanyNumber", ExternalCompanyNumber)
             glIntercompanies.Filter.Add("ExternalCompanyNumber", CompanyNumber)
             glIntercompanies.Fill()
+            If glIntercompanies.Count = 0 Then
+                Dim ReverseIssue As AdvancedAdjustmentsIssue
+                ReverseIssue = GetAdvancedAdjustmentIssue("InterCompanyNonDefinedIssue")
+                ReverseIssue.InterCompanyNonDefinedIssue(ExternalCompanyNumber, CompanyNumber)
+                _OrderMasters(0).ValidationIssues.Add(ReverseIssue)
+                Return False
+            End If
             If TRN_FUN_CODE = "DUETO" Then
                 drName = glIntercompanies(0).CreditAccountString
             Else
@@ -647,8 +655,10 @@ Namespace AccountingInfo
                 .OrderNumber = CurrentTxn.OrderNumber
                 .OrderLineNumber = CurrentTxn.OrderLineNumber
                 ' The company is looked up from the account. A failed lookup adds an issue and
-                ' leaves the company as Nothing.
-                .CompanyNumber = GetCompanyForAccount(Account)
+                ' leaves the company as Nothing, and False is returned.
+                Dim accountCompany As String = GetCompanyForAccount(Account)
+                .CompanyNumber = accountCompany
+                If String.IsNullOrEmpty(accountCompany) Then Return False
                 ' Intercompany and consolidated GL fields start blank, with transaction number 0
                 ' and rate 1.
                 .IntercompanyGLCurrency.Code = ""
