@@ -67,10 +67,10 @@ Namespace AccountingInfo
 
         ' needed to dispose the subordinate beo's when the list itself is disposed.
         Public Sub Dispose()
-            Dim vloOrderTransactionAnalysis As OrderTransactionAnalysisList
+            Dim vloOrderTransactionAnalysis As IOrderTransactionAnalysis
             For Each vloOrderTransactionAnalysis In Items
-                If Not vloOrderTransactionAnalysis Is Nothing Then
-                    vloOrderTransactionAnalysis.Dispose()
+                If TypeOf vloOrderTransactionAnalysis Is IDisposable Then
+                    CType(vloOrderTransactionAnalysis, IDisposable).Dispose()
                 End If
             Next
             Me.Clear()
@@ -189,8 +189,8 @@ Namespace AccountingInfo
             Dim vlUnappliedAmt As Decimal = Nothing
 
             ' Entries from the query are kept here so FillBalance can refilter them without
-            ' another database read. The list is created only once and is never cleared in this
-            ' method.
+            ' another database read. The list is created only once and is cleared below before
+            ' new rows are added.
             If _OrigOrderTransactionList Is Nothing Then
                 _OrigOrderTransactionList = New OrderTransactionAnalysisList(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId)
             End If
@@ -296,7 +296,7 @@ Namespace AccountingInfo
             ' invoice. The loop below folds rows of one order into a single entry.
             vlsb.Append(" group by om.order_no, om.order_date,om.order_status_code, om.currency_code,  om.batch, om.po_number, ")
             vlsb.Append(" om.bill_master_customer_id, om.bill_sub_customer_id, od.subsystem, c.label_name, od.invoice_no ,om.adv_contract_id ")
-            vlsb.Append(" order by om.order_date desc ")
+            vlsb.Append(" order by om.order_date desc, om.order_no ")
 
             vlRequest = New CALNENIX.DataAccess.SimpleRequest("ordertransactions", vlsbTotal.ToString, Nothing)
 
@@ -318,10 +318,19 @@ Namespace AccountingInfo
             vlds = ReturnDataTableQuery(vlRequest)
             ' The visible list is cleared here, but rows go only into _OrigOrderTransactionList,
             ' so this list stays empty until the balance-filter Fill overload copies entries into
-            ' it. This block runs only when the first row's first column, order_no, compares
-            ' greater than zero; otherwise both lists keep their earlier contents.
+            ' it. Both lists and the totals are cleared first, so a query with no rows leaves them
+            ' empty; rows are read only when the first row's first column, order_no, compares
+            ' greater than zero.
+            Me.Reset()
+            _OrigOrderTransactionList.Reset()
+            TotalBilledAmount = 0
+            TotalPaidAmount = 0
+            TotalAdjustment = 0
+            TotalWriteoff = 0
+            TotalRefundAmount = 0
+            TotalScheduledAmount = 0
+            TotalBalanceAmount = 0
             If vlds IsNot Nothing AndAlso (vlds.Tables.Count > 0 AndAlso vlds.Tables(0).Rows.Count > 0 AndAlso vlds.Tables(0).Rows(0).Item(0) > 0) Then
-                Me.Reset()
 
                 Dim i As Integer
                 For i = 0 To vlds.Tables(0).Rows.Count - 1
@@ -329,8 +338,7 @@ Namespace AccountingInfo
 
                         ' Totals cover every returned row before the order number and subsystem
                         ' filters, so they can exceed the sum of the listed entries. They are
-                        ' added to and never reset in this method, so a second call adds on top of
-                        ' the first.
+                        ' reset before the rows are read.
                         TotalBilledAmount += .Item("base_billed_amount")
                         ' Paid includes transfers and scheduled amounts. For example, paid 100,
                         ' transfer 20 and scheduled 30 give 150.
@@ -349,7 +357,7 @@ Namespace AccountingInfo
 
                             ' Merging needs rows of the same order to arrive one after another,
                             ' because only the previous order number is remembered. The query
-                            ' sorts only by order_date, so orders sharing a date could interleave.
+                            ' sorts by order_date and then order_no, so rows of one order stay together.
                             If vlPrevOrderNo = .Item("order_no") AndAlso vlo IsNot Nothing AndAlso vlo.OrderNumber = .Item("order_no") Then
                                 ' If subsystem is mentioned then amount balances should correspond to the subsystem
 
