@@ -321,7 +321,7 @@ Namespace AccountingInfo
                     ByVal FillBy As String, ByVal FromDate As String,
                     ByVal ToDate As String, ByVal Subsystem As String, ByVal OrderNo As String) Implements IReceiptAnalysisList.Fill
 
-      ' Fill replaces the current contents only when the query returns rows.
+      ' Fill replaces the current contents with the rows the query returns.
       Me.FillInformation(MasterCustomerId, SubCustomerId, FillBy, FromDate, ToDate, Subsystem, OrderNo)
 
     End Sub
@@ -439,12 +439,11 @@ Namespace AccountingInfo
       myRequest = New SimpleRequest("OrderTransactions", lSQL.ToString, Nothing)
       oData = Me.ReturnDataTableQuery(myRequest)
 
+      ' The list is always cleared, so an empty result leaves it empty.
+      Reset()
       If Not oData Is Nothing Then
         If oData.Tables.Count > 0 AndAlso oData.Tables(0).Rows.Count > 0 Then
-          ' Reset runs only when rows come back. An empty result leaves the list holding whatever
-          ' it held before this call.
-          If oData.Tables(0).Rows(0).Item(0) > 0 Then
-            Reset()
+          If oData.Tables(0).Rows.Count > 0 Then
             For iRow = 0 To oData.Tables(0).Rows.Count - 1
               ' CreateNew already sets Container, and Add sets it again to the same list.
               oReceiptAnalysis = CType(CreateNew(), ReceiptAnalysis)
