@@ -168,7 +168,7 @@ Public Class ReceiptDetail
             ' takes 50 from unapplied.
             If CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).ObjectState = CALNENIX.Enumerations.BusinessObjectState.New Then
                 CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).ActualDepositAmount += Format(Common.Currency.Round(AmountDiff, CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).CurrencyCode), "#,###0.00")
-                CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).BaseDepositAmount += Format(Common.Currency.Round((AmountDiff / CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).Xrate), CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).CurrencyCode), "#,###0.00")
+                CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).BaseDepositAmount += Format(Common.Currency.Round((AmountDiff / CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).Xrate), BaseCurrency), "#,###0.00")
                 CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).UnappliedAmount -= Format(Common.Currency.Round(AmountDiff, CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).CurrencyCode), "#,###0.00")
             ElseIf [Global].GlobalPlaceholder.Fetch("PaymentApplication") = "FAR010" Then
                 CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).UnappliedAmount -= Format(Common.Currency.Round(AmountDiff, CType(FarReceipt, CALNENIX.API.AccountingInfo.IARReceipt).CurrencyCode), "#,###0.00")
