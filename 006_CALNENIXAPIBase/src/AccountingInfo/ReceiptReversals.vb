@@ -21,12 +21,7 @@ Namespace AccountingInfo
         End Sub
 
         Public Overloads Sub Dispose() Implements Core.IReceiptReversals.Dispose
-            Dim oItem As ReceiptDetails
-
-            For Each oItem In Items
-                If oItem IsNot Nothing Then oItem.Dispose()
-            Next
-
+            ' A reversal row holds no resources of its own, so the rows are only cleared.
             Me.Clear()
         End Sub
 
@@ -178,7 +173,6 @@ Namespace AccountingInfo
                     amountApplied = Nothing
                     amountAppliedOthers = Nothing
                     baseAmounts = Nothing
-                    TotalUnappliedAmount = Nothing
                 End If
             Next
         End Sub
