@@ -28,14 +28,7 @@ Namespace AccountingInfo
 		End Sub
 
 		Public Sub Dispose() Implements Core.IUnappliedReceiptList.Dispose
-			Dim Itm As API.Base.AccountingInfo.UnappliedReceiptList
-
-			For Each Itm In MyBase.Items
-				If Not Itm Is Nothing Then
-					Itm.Dispose()
-				End If
-			Next
-
+			' An unapplied receipt holds no resources of its own, so the list is only reset.
 			Reset()
 		End Sub
 
@@ -155,10 +148,10 @@ Namespace AccountingInfo
 			sr = New DataAccess.SimpleRequest("OrderTransactions", pSelect.ToString, Nothing)
 
 			ds = ReturnDataTableQuery(sr)
-			' The list is cleared only when at least one row comes back and its first column is
-			' above zero; otherwise the earlier contents stay as they were.
+			' The list is always cleared; rows are loaded only when at least one row comes back and
+			' its first column is above zero.
+			Reset()
 			If Not ds Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 AndAlso ds.Tables(0).Rows(0).Item(0) > 0 Then
-				Reset()
 
 				For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
 					CurUnappliedReceipt = CreateNew()
