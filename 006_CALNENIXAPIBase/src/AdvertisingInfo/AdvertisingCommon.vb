@@ -118,10 +118,10 @@ Public Class AdvertisingCommon
             ' date counts as no date supplied.
             If BeginDate <> Nothing Then
                 RelationshipTypeFromCustomer = oCustomer.CreateRelationship(RelatedMasterCustomerId, RelatedSubCustomerId, RelationshipType, RelationshipCode, ReciprocalCode, BeginDate)
-                RelationshipTypeFromCustomer.IsEntryAutoCreated = True
+                If RelationshipTypeFromCustomer IsNot Nothing Then RelationshipTypeFromCustomer.IsEntryAutoCreated = True
             Else
                 RelationshipTypeFromCustomer = oCustomer.CreateRelationship(RelatedMasterCustomerId, RelatedSubCustomerId, RelationshipType, RelationshipCode, ReciprocalCode)
-                RelationshipTypeFromCustomer.IsEntryAutoCreated = True
+                If RelationshipTypeFromCustomer IsNot Nothing Then RelationshipTypeFromCustomer.IsEntryAutoCreated = True
             End If
 
             If RelationshipTypeFromCustomer IsNot Nothing Then
