@@ -660,9 +660,9 @@ Namespace AdvertisingInfo
 
           Else
             oContract.LinkedToContractId = Me.ContractId
-            ' Success is judged by this contract's ValidationIssues, which includes any issue the
-            ' LinkedToContractId setter just raised.
-            bStatus = (Me.ValidationIssues.Count = 0)
+            ' Success is judged by whether the LinkedToContractId setter accepted the value on the
+            ' other contract.
+            bStatus = (oContract.LinkedToContractId = Me.ContractId)
           End If
         Else
           'De-linked the contract
@@ -1260,7 +1260,7 @@ Namespace AdvertisingInfo
                     EscapeSqlText(Me.AdvertiserMasterCustomerId), Me.AdvertiserSubCustomerId))
             .Append(String.Format(" AND AC.AGENCY_MAST_CUST_ID='{0}' AND AC.AGENCY_SUB_CUST_ID={1} ", _
                     EscapeSqlText(sAgencyMasterCustomerId), iAgencySubCustomerId))
-            .Append(" AND AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID ")
+            .Append(" AND (AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID OR AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID) ")
             .Append(String.Format(" AND AC.EXPIRATION_DATE>{0}", Functions.QuoteString(Functions.InvariantDateFormat(Global.App.ServerDateTime.Date))))
             .Append(" AND AC.CONTRACT_ID = OM.ADV_CONTRACT_ID ")
             .Append(String.Format("  AND OM.ADV_AGENCY_MAST_CUST_ID='{0}' AND OM.ADV_AGENCY_SUB_CUST_ID={1} ", _
@@ -1293,7 +1293,7 @@ Namespace AdvertisingInfo
             .Append(" FROM" & vbTab & "ADV_CONTRACT AC, ORDER_MASTER OM ")
             .Append(String.Format(" Where AC.ADVERTISER_MAST_CUST_ID='{0}' AND AC.ADVERTISER_SUB_CUST_ID={1} ", EscapeSqlText(Me.AdvertiserMasterCustomerId), Me.AdvertiserSubCustomerId))
             .Append(String.Format(" AND AC.AGENCY_MAST_CUST_ID='{0}' AND AC.AGENCY_SUB_CUST_ID={1} ", EscapeSqlText(sAgencyMasterCustomerId), iAgencySubCustomerId))
-            .Append(" AND AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID ")
+            .Append(" AND (AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID OR AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID) ")
             .Append(String.Format(" AND AC.EXPIRATION_DATE>{0}", Functions.QuoteString(Functions.InvariantDateFormat(Global.App.ServerDateTime.Date))))
             .Append(" AND AC.CONTRACT_ID = OM.ADV_CONTRACT_ID ")
             .Append(String.Format("  AND OM.ADV_AGENCY_MAST_CUST_ID='{0}' AND OM.ADV_AGENCY_SUB_CUST_ID={1} ", EscapeSqlText(sAgencyMasterCustomerId), iAgencySubCustomerId))
@@ -1316,7 +1316,7 @@ Namespace AdvertisingInfo
             .Append(" FROM" & vbTab & "ADV_CONTRACT AC")
             .Append(String.Format(" Where AC.ADVERTISER_MAST_CUST_ID='{0}' AND AC.ADVERTISER_SUB_CUST_ID={1} ", EscapeSqlText(AdvertiserMasterCustomerId), AdvertiserSubCustomerId))
             .Append(String.Format(" AND AC.AGENCY_MAST_CUST_ID='{0}' AND AC.AGENCY_SUB_CUST_ID={1} ", EscapeSqlText(sAgencyMasterCustomerId), iAgencySubCustomerId))
-            .Append(" AND AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID ")
+            .Append(" AND (AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID OR AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID) ")
             .Append(String.Format(" AND AC.EXPIRATION_DATE>{0}", Functions.QuoteString(Functions.InvariantDateFormat(Global.App.ServerDateTime.Date))))
           End With
           oSimpleRequest = New SimpleRequest("UpdateAdvContract", sCommand.ToString, Nothing)
