@@ -129,7 +129,7 @@ Namespace AdvertisingInfo
             For Each oMedia In oMediaList
                 ' Only media without AutoAddToNewContractFlag are copied, and only their code and
                 ' description.
-                If Not oMedia.Media.AutoAddToNewContractFlag Then
+                If oMedia.Media IsNot Nothing AndAlso Not oMedia.Media.AutoAddToNewContractFlag Then
                     oNewMedia = oContract.MediaList.AddNew
                     With oNewMedia
                         .MediaCode = oMedia.MediaCode
