@@ -841,7 +841,7 @@ Namespace AdvertisingInfo
                     ' The statement is limited to this advertiser's contracts under the old agency
                     ' that are billed to someone other than the agency and expire after today. The
                     ' same filter is repeated in the ORDER_MASTER and ADV_CONTRACT statements.
-                    .Append(" AND AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID ")
+                    .Append(" AND NOT (AC.BILL_MAST_CUST_ID=AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID=AC.AGENCY_SUB_CUST_ID) ")
                     .Append(String.Format(" AND AC.EXPIRATION_DATE>{0}", QuoteString(InvariantDateFormat(App.ServerDateTime.Date))))
                     .Append(" AND AC.CONTRACT_ID = OM.ADV_CONTRACT_ID ")
                     .Append(String.Format("  AND OM.ADV_AGENCY_MAST_CUST_ID='{0}' AND OM.ADV_AGENCY_SUB_CUST_ID={1} ", Replace(zOldAgencyMasterCustomerId, "'", "''"), zOldAgencySubCustomerId))
@@ -865,7 +865,7 @@ Namespace AdvertisingInfo
                     .Append(" FROM	ADV_CONTRACT AC, ORDER_MASTER OM ")
                     .Append(String.Format(" Where AC.ADVERTISER_MAST_CUST_ID='{0}' AND AC.ADVERTISER_SUB_CUST_ID={1} ", Replace(Me.MasterCustomerId, "'", "''"), Me.SubCustomerId))
                     .Append(String.Format(" AND AC.AGENCY_MAST_CUST_ID='{0}' AND AC.AGENCY_SUB_CUST_ID={1} ", Replace(zOldAgencyMasterCustomerId, "'", "''"), zOldAgencySubCustomerId))
-                    .Append(" AND AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID ")
+                    .Append(" AND NOT (AC.BILL_MAST_CUST_ID=AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID=AC.AGENCY_SUB_CUST_ID) ")
                     .Append(String.Format(" AND AC.EXPIRATION_DATE>{0}", QuoteString(InvariantDateFormat(App.ServerDateTime.Date))))
                     .Append(" AND AC.CONTRACT_ID = OM.ADV_CONTRACT_ID ")
                     .Append(String.Format("  AND OM.ADV_AGENCY_MAST_CUST_ID='{0}' AND OM.ADV_AGENCY_SUB_CUST_ID={1} ", Replace(zOldAgencyMasterCustomerId, "'", "''"), zOldAgencySubCustomerId))
@@ -888,7 +888,7 @@ Namespace AdvertisingInfo
                     .Append(" FROM	ADV_CONTRACT AC")
                     .Append(String.Format(" Where AC.ADVERTISER_MAST_CUST_ID='{0}' AND AC.ADVERTISER_SUB_CUST_ID={1} ", Replace(Me.MasterCustomerId, "'", "''"), Me.SubCustomerId))
                     .Append(String.Format(" AND AC.AGENCY_MAST_CUST_ID='{0}' AND AC.AGENCY_SUB_CUST_ID={1} ", Replace(zOldAgencyMasterCustomerId, "'", "''"), zOldAgencySubCustomerId))
-                    .Append(" AND AC.BILL_MAST_CUST_ID<>AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID<>AC.AGENCY_SUB_CUST_ID ")
+                    .Append(" AND NOT (AC.BILL_MAST_CUST_ID=AC.AGENCY_MAST_CUST_ID AND AC.BILL_SUB_CUST_ID=AC.AGENCY_SUB_CUST_ID) ")
                     .Append(String.Format(" AND AC.EXPIRATION_DATE>{0}", QuoteString(InvariantDateFormat(App.ServerDateTime.Date))))
                 End With
 
