@@ -761,9 +761,9 @@ Public Class AdvertisingMedia
     Dim loCache As Validation.IIssue = ValidationIssues(ContractFlagIssue.GetKey(Me))
 
     If loCache IsNot Nothing AndAlso loCache.Responses.SelectedResponse IsNot Nothing Then
-      ' Ad products have their contract flag cleared only when the chosen response is Cancel; any
+      ' Ad products have their contract flag cleared only when the chosen response is Yes; any
       ' selected response then removes the cached issue.
-      If loCache.Responses.SelectedResponse.Value = loCache.Responses(Validation.StandardResponseEnum.Cancel).Value Then
+      If loCache.Responses.SelectedResponse.Value = loCache.Responses(Validation.StandardResponseEnum.Yes).Value Then
         For Each loProd As IProduct In AdvertisingProductsInfo
           If Not loProd.AdvertisingProduct Is Nothing Then loProd.AdvertisingProduct.RequiresContractFlag = False
         Next
