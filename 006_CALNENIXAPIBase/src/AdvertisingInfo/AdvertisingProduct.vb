@@ -151,7 +151,7 @@ Namespace AdvertisingInfo
                 MyBase.RestrictedSaleQuantity = value
 
                 'TASK 49774
-                If IsNothing(Me.AssociatedProductInfo.AdvertisingMediaInfo) = False Then
+                If Not Me.AssociatedProductInfo Is Nothing AndAlso IsNothing(Me.AssociatedProductInfo.AdvertisingMediaInfo) = False Then
                     Select Case Utilities.StringInArr(Me.AssociatedProductInfo.AdvertisingMediaInfo.MediaTypeCodeString, {"ISSUE_BASED", "TERM_BASED"})
                         Case False
                             Me.ReadOnly("RestrictedRemainingForSaleQuantity") = False
@@ -171,7 +171,7 @@ Namespace AdvertisingInfo
                 MyBase.RestrictedSoldQuantity = value
 
                 'TASK 49774
-                If IsNothing(Me.AssociatedProductInfo.AdvertisingMediaInfo) = False Then
+                If Not Me.AssociatedProductInfo Is Nothing AndAlso IsNothing(Me.AssociatedProductInfo.AdvertisingMediaInfo) = False Then
                     Select Case Utilities.StringInArr(Me.AssociatedProductInfo.AdvertisingMediaInfo.MediaTypeCodeString, {"ISSUE_BASED", "TERM_BASED"})
                         Case False
                             Me.ReadOnly("RestrictedRemainingForSaleQuantity") = False
@@ -387,11 +387,11 @@ Namespace AdvertisingInfo
             InvalidRestrictedRemainingForSaleQuantityIssue.Assert(blnIsRemainingInvalid, Me, "RestrictedRemainingForSaleQuantity")
 
             ' Missing media info is itself an issue.
-            Dim blnRates As Boolean = (Me.AssociatedProductInfo.AdvertisingMediaInfo Is Nothing)
+            Dim blnRates As Boolean = (Me.AssociatedProductInfo Is Nothing OrElse Me.AssociatedProductInfo.AdvertisingMediaInfo Is Nothing)
             InvalidMediaIssue.Assert(blnRates, Me)
 
             ' A product may require a contract only when its media does.
-            Dim blnRC As Boolean = (Not Me.AssociatedProductInfo.AdvertisingMediaInfo Is Nothing AndAlso (Me.AssociatedProductInfo.AdvertisingMediaInfo.RequiresContractFlag = False AndAlso Me.RequiresContractFlag = True))
+            Dim blnRC As Boolean = (Not Me.AssociatedProductInfo Is Nothing AndAlso Not Me.AssociatedProductInfo.AdvertisingMediaInfo Is Nothing AndAlso (Me.AssociatedProductInfo.AdvertisingMediaInfo.RequiresContractFlag = False AndAlso Me.RequiresContractFlag = True))
             InvalidRequiresContractFlagIssue.Assert(blnRC, Me, "RequiresContractFlag")
 
         End Sub
@@ -532,7 +532,7 @@ Namespace AdvertisingInfo
         ''' True when any rate code of the associated product has PercentFeeFlag set.
         ''' </summary>
         Private Function IsPercentFeeFlagOnRateCodesChecked() As Boolean
-            Return Not CType(Me.AssociatedProductInfo.RateCodes, IBusinessObjectCollection).FindObject("PercentFeeFlag", True) Is Nothing
+            Return Not Me.AssociatedProductInfo Is Nothing AndAlso Not CType(Me.AssociatedProductInfo.RateCodes, IBusinessObjectCollection).FindObject("PercentFeeFlag", True) Is Nothing
         End Function
 
         ''' <summary>
