@@ -45,12 +45,15 @@ Namespace AdvertisingInfo
                 blnIsOrderExists = Me.IsOrderExists
                 blnIsProductPricingExists = Me.IsProductPricingExists
 
-                ' Both issues are asserted before the result is decided, so each dependency gets
-                ' its own message. This happens even when the base class already refuses deletion.
+                ' The issues are asserted before the result is decided, so each dependency gets
+                ' its own message, and the pricing check does not clear a raised order issue.
+                ' This happens even when the base class already refuses deletion.
                 CannotDeleteAdvertisingScheduleIssue.Assert(blnIsOrderExists, Me, "Can not delete advertising schedule, order details for advertising schedule exist.")
-                CannotDeleteAdvertisingScheduleIssue.Assert(blnIsProductPricingExists, Me, "Can not delete advertising schedule, product pricing for advertising schedule exist.")
+                If blnIsProductPricingExists OrElse Not blnIsOrderExists Then
+                    CannotDeleteAdvertisingScheduleIssue.Assert(blnIsProductPricingExists, Me, "Can not delete advertising schedule, product pricing for advertising schedule exist.")
+                End If
 
-                If MyBase.CanDelete = False OrElse (blnIsOrderExists = True AndAlso blnIsProductPricingExists <> False) Then
+                If MyBase.CanDelete = False OrElse (blnIsOrderExists = True OrElse blnIsProductPricingExists <> False) Then
                     Return False
                 End If
 
