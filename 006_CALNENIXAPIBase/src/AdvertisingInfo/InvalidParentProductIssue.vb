@@ -15,7 +15,7 @@ Namespace AdvertisingInfo
         End Sub
 
         Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject, ByVal PropertyName As String) As String
-            Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(IsPropertyValueRequiredIssue).FullName, PropertyName)
+            Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(InvalidParentProductIssue).FullName, PropertyName)
         End Function
 
         ''' <summary>
