@@ -72,6 +72,7 @@ Namespace ApplicationInfo
             '==========================================================================
             CheckForInsertsBasedOnFixedCodesFlag()
 
+            Return Me.IsValid
         End Function  'Validate
         ''' <summary>
         ''' For each code whose application type has FixedCodesFlag set, an issue is raised while
