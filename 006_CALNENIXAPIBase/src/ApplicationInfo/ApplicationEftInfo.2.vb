@@ -39,7 +39,7 @@ Public Class ApplicationEftInfo
 #Region "Helper Functions"
 
   Private Function IsStateValid(ByVal pstrStateCode As String, ByVal pstrCountryCode As String) As Boolean
-    If pstrCountryCode.Trim <> "" Then
+    If pstrCountryCode.Trim = "" Then
       Return True
     End If
     Dim colAppCountries As API.ApplicationInfo.IApplicationCountries
@@ -54,7 +54,8 @@ Public Class ApplicationEftInfo
 
     colAppStates = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationStates"), API.ApplicationInfo.IApplicationStates)
 
-    colAppStates.Filter.Add("State", pstrStateCode)
+    colAppStates.Filter.Add("StateCode", pstrStateCode)
+    colAppStates.Filter.Add("CountryCode", pstrCountryCode)
     colAppStates.Fill()
 
     If colAppStates.Count > 0 Then
