@@ -233,8 +233,9 @@ Public Class ApplicationEventControl
     Dim EventColumns As API.ApplicationInfo.IApplicationEventColumns
 
 
-    If Global.App.CodeCache.Contains(TestDataListHashKey) Then
-      Return Global.App.CodeCache.Fetch(TestDataListHashKey)
+    Dim EventListKey As String = String.Concat(TestDataListHashKey, ":", SubsystemString, ":", EventCodeString)
+    If Global.App.CodeCache.Contains(EventListKey) Then
+      Return Global.App.CodeCache.Fetch(EventListKey)
     End If
 
     MyList = New CodeList
@@ -252,9 +253,9 @@ Public Class ApplicationEventControl
       MyList.Add(EventColumn.ColumnKey, EventColumn.TestData)
     Next
 
-    Global.App.CodeCache.Store(TestDataListHashKey, MyList)
+    Global.App.CodeCache.Store(EventListKey, MyList)
 
-    Return Global.App.CodeCache.Fetch(TestDataListHashKey)
+    Return Global.App.CodeCache.Fetch(EventListKey)
 
   End Function
 
