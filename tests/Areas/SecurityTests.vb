@@ -124,6 +124,25 @@ Namespace Areas
       Assert.Equal({"InvalidPropertyValue"}, AccountingTests.IssueKinds(user))
     End Sub
 
+    ''' <summary>
+    ''' Of two rates, dated the 1st of January and of February, the first ends on the 31st of
+    ''' January and is still current at noon that day.
+    ''' </summary>
+    <Fact>
+    Public Sub ExchangeRateIsCurrentThroughItsLastDay()
+      Dim rates As API.ApplicationInfo.IApplicationExchangeRates = CType(ProgramTests.Area(NamespaceEnum.ApplicationInfo, "ApplicationExchangeRates"), API.ApplicationInfo.IApplicationExchangeRates)
+      For Each day As Date In {New Date(2030, 1, 1), New Date(2030, 2, 1)}
+        Dim rate As API.ApplicationInfo.IApplicationExchangeRate = rates.AddNew()
+        rate.BaseCurrencyCode = "USD"
+        rate.CurrencyCodeString = "USD"
+        rate.XrateDate = day
+        rate.Xrate = 1D
+      Next
+      CType(rates, API.Core.IBusinessObjectCollection).Validate()
+      Assert.Equal(New Date(2030, 1, 31), rates(0).EndDate)
+      Assert.True(rates(0).IsExchangeRateCurrent(New Date(2030, 1, 31, 12, 0, 0)))
+    End Sub
+
     ''' <summary>A new user, saved with its user id as default password.</summary>
     Private Shared Function NewUser() As String
       Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)

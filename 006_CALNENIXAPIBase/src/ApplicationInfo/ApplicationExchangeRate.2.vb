@@ -56,13 +56,13 @@ Public Class ApplicationExchangeRate
   End Function
 
   ''' <summary>
-  ''' Both bounds are inclusive and compare full date-time values. An EndDate of Date.MinValue means
+  ''' Both bounds are inclusive; the start compares full date-time values, the end compares calendar days. An EndDate of Date.MinValue means
   ''' the rate has no end. The CurrentDate local is not used in the check.
   ''' </summary>
   Public Overrides Function IsExchangeRateCurrent(ByVal ReferenceDate As Date) As Boolean
     Dim CurrentDate As Date = App.ServerDateTime.Date
     If ReferenceDate >= Me.XrateDate AndAlso _
-       (ReferenceDate <= Me.EndDate OrElse Me.EndDate = Date.MinValue) Then
+       (ReferenceDate.Date <= Me.EndDate.Date OrElse Me.EndDate = Date.MinValue) Then
       Return True
     End If
     Return False
