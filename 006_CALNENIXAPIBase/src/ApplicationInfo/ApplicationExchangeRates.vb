@@ -97,6 +97,7 @@ Public Class ApplicationExchangeRates
         MyBase.Validate()
         ' End dates are recalculated on every validation, after the base checks.
         CalculateEndDates()
+        Return Me.IsValid
     End Function 'Validate
 
     Private Sub CalculateEndDates()
