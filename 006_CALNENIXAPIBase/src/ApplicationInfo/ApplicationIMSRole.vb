@@ -79,7 +79,7 @@ Namespace ApplicationInfo
 
                 Dim ofp As New System.IO.FileStream(ImagePath, IO.FileMode.Open)
 
-                bytes = New Byte(CInt(ofp.Length)) {}
+                bytes = New Byte(CInt(ofp.Length) - 1) {}
 
                 ofp.Read(bytes, 0, CInt(ofp.Length))
 
@@ -94,6 +94,7 @@ Namespace ApplicationInfo
                 ' this name. Because the name is set after the bytes are cached, the setter keeps
                 ' them when the name is not empty.
                 ImageFileName = f.Name
+                Return True
 
             End If
         End Function
