@@ -143,6 +143,16 @@ Namespace Areas
       Assert.True(rates(0).IsExchangeRateCurrent(New Date(2030, 1, 31, 12, 0, 0)))
     End Sub
 
+    ''' <summary>A product question running from today for a month is valid.</summary>
+    <Fact>
+    Public Sub ProductQuestionEndingAfterItsStartIsValid()
+      Dim question As API.ApplicationInfo.IApplicationProductQuestion = CType(ProgramTests.Area(NamespaceEnum.ApplicationInfo, "ApplicationProductQuestions"), API.ApplicationInfo.IApplicationProductQuestions).AddNew()
+      question.StartDate = Date.Today
+      question.EndDate = Date.Today.AddMonths(1)
+      question.Validate()
+      Assert.DoesNotContain("StartDateLessThenEndDate", AccountingTests.Issues(question))
+    End Sub
+
     ''' <summary>A new user, saved with its user id as default password.</summary>
     Private Shared Function NewUser() As String
       Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)

@@ -63,6 +63,7 @@ Namespace ApplicationInfo
             Dim oAppSubCode As IApplicationSubcode
 
             For Each oAppSubCode In Me
+                sImageUpdateErrors.Length = 0
 
                 ' Option1 is passed both as the web-control name and as the generated name.
                 If String.Compare(oAppSubCode.Type, "PRODUCT_OPTIONS") = 0 Then
@@ -176,7 +177,7 @@ Namespace ApplicationInfo
         Public Overrides Sub Validate()
             MyBase.Validate()
             ' An empty EndDate means open-ended. An EndDate on the StartDate is allowed.
-            StartDateLessThenEndDate.Assert(EndDate = Nothing OrElse EndDate >= StartDate, Me)
+            StartDateLessThenEndDate.Assert(EndDate <> Nothing AndAlso EndDate < StartDate, Me)
         End Sub
 
         Public Overrides ReadOnly Property ActiveFlag As Boolean
