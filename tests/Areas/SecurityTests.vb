@@ -153,6 +153,16 @@ Namespace Areas
       Assert.DoesNotContain("StartDateLessThenEndDate", AccountingTests.Issues(question))
     End Sub
 
+    ''' <summary>An interface parameter "A|B" whose first part is cleared keeps B second.</summary>
+    <Fact>
+    Public Sub InterfaceParameterKeepsAnEmptyFirstPart()
+      Dim parameter As API.ApplicationInfo.IApplicationInterfaceParameter = CType(ProgramTests.Area(NamespaceEnum.ApplicationInfo, "ApplicationInterfaceParameters"), API.ApplicationInfo.IApplicationInterfaceParameters).AddNew()
+      parameter.ParameterValue = "A|B"
+      parameter.ParameterValueComponent1 = ""
+      Assert.Equal("|B", parameter.ParameterValue)
+      Assert.Equal("B", parameter.ParameterValueComponent2)
+    End Sub
+
     ''' <summary>A new user, saved with its user id as default password.</summary>
     Private Shared Function NewUser() As String
       Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)

@@ -144,10 +144,6 @@ Namespace ApplicationInfo
                     End If
                 Next
             End If
-            If newvalue.StartsWith("|") Then
-                newvalue = newvalue.Remove(0, 1)
-            End If
-
             ' Every trailing separator is trimmed. Clearing the last part of "a|b|c" stores "a|b",
             ' not "a|b|".
             Do While newvalue.EndsWith("|")
