@@ -53,9 +53,9 @@ Namespace ApplicationInfo
             End Get
             Set(ByVal value As ICode)
                 ' Choosing an interface replaces every detail row with that interface's template.
-                ' A Nothing value throws on .Code after the base property has already changed.
+                ' A Nothing value clears the selection and leaves the details as they are.
                 MyBase.InterfaceName = value
-                CreateParameterForInterfaceName(value.Code)
+                If value IsNot Nothing Then CreateParameterForInterfaceName(value.Code)
             End Set
         End Property
 
