@@ -184,7 +184,7 @@ Namespace ApplicationInfo
                 End If
                 ' The separator is set after the first segment, so it appears only between
                 ' segments.
-                CurSeparator = GLAccountSeparator
+                CurSeparator = Text.RegularExpressions.Regex.Escape(GLAccountSeparator)
             Next
             UseContextInQuery = True
 
@@ -203,7 +203,7 @@ Namespace ApplicationInfo
             sbReg.Append("(")
             For i = 0 To poAccountStructure.Details.Count - 1
                 sbReg.Append(seprator)
-                sbReg.Append(poAccountStructure.Details(i).SegmentValue)
+                sbReg.Append(Text.RegularExpressions.Regex.Escape(CStr(poAccountStructure.Details(i).SegmentValue)))
                 seprator = "|"
             Next
             sbReg.Append(")")
@@ -241,7 +241,7 @@ Namespace ApplicationInfo
                             ' The start position is 1-based and counts separators. For separator
                             ' "-", a segment starting at 5 is placed at index 3.
                             iCurrentSegemntStart = iCurrentSegemntStart - 1
-                            If iCurrentSegemntStart > 0 Then iCurrentSegemntStart -= sAccountSeprator.Length
+                            If iCurrentSegemntStart > 0 Then iCurrentSegemntStart -= sAccountSeprator.Length * i
                             ' A segment that would run past GLAccountLength is left out of both
                             ' masks.
                             If iCurrentSegemntStart + poAccountStructure.OrganizationInfo.GLAccountStructures(i).GLAccountMaskByLine.ToString.Length <= iMaskLength Then
@@ -255,7 +255,7 @@ Namespace ApplicationInfo
                         End If
                     Next
                 End If
-                If poAccountStructure.OrganizationInfo.GLAccountStructures.Count > 0 Then
+                If poAccountStructure.OrganizationInfo IsNot Nothing AndAlso poAccountStructure.OrganizationInfo.GLAccountStructures.Count > 0 Then
                     If sbExsistingMask.ToString = sbCurrentMask.ToString Then
                         Me.GLAccountMask = sbNewMask.ToString
                         poAccountStructure.OrganizationInfo.GLAccountMask = sbNewMask.ToString
@@ -287,6 +287,7 @@ Namespace ApplicationInfo
 
             currentSeparator = poAccountStructure.OrganizationInfo.GLAccountSeparator
             iCurrentSegemntLength = 0
+            Dim bPreviousUseContext As Boolean = UseContextInQuery
 
             Try
                 oaVIausStructures = poAccountStructure.OrganizationInfo.GLAccountStructures
@@ -304,7 +305,7 @@ Namespace ApplicationInfo
                 Next
             Finally
                 oaVIausStructures = Nothing
-                UseContextInQuery = True
+                UseContextInQuery = bPreviousUseContext
             End Try
 
         End Sub
