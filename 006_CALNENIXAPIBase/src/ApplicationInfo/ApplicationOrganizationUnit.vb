@@ -331,7 +331,7 @@ Namespace ApplicationInfo
                 ' The user is asked only when at least one line was skipped. Rows that kept an
                 ' error status on themselves do not trigger the question.
                 If errMsg <> "" Then
-                    If Not ContinueUploadingWithErrors(transcriptUploads, errMsg) Then
+                    If Not ContinueUploadingWithErrors(transcriptUpload, errMsg) Then
                         continueUploading = False
                     End If
                 End If
@@ -1023,7 +1023,7 @@ Namespace ApplicationInfo
             _CopySetupResult = String.Empty
             Dim queryRequest As IQueryRequest = GetTrsCopyStoredProcedureRequest(_Application)
             Dim queryResult As IQueryResult = App.Execute(queryRequest)
-            If queryResult.DataSet.Tables.Count > 0 AndAlso queryResult.DataSet.Tables(0).Rows.Count <> 2 Then
+            If queryResult.DataSet IsNot Nothing AndAlso queryResult.DataSet.Tables.Count > 0 AndAlso queryResult.DataSet.Tables(0).Rows.Count <> 2 Then
                 _CopySetupResult = "Error fetching output results !"
             End If
             If Not queryResult.Success Then
@@ -1034,10 +1034,10 @@ Namespace ApplicationInfo
                 Next
                 _CopySetupResult = _CopySetupResult & "Failed to copy the TRS user setup !" & vbCrLf & extractErrors.ToString()
             Else
-                _CopySetupResult = "TRS User setup has been copied successfully"
+                _CopySetupResult = _CopySetupResult & "TRS User setup has been copied successfully"
             End If
 
-            If queryResult.DataSet.Tables.Count > 0 Then
+            If queryResult.DataSet IsNot Nothing AndAlso queryResult.DataSet.Tables.Count > 0 AndAlso queryResult.DataSet.Tables(0).Rows.Count >= 2 Then
                 ' The first result table is read as two rows. Column 1 of row 0 holds the error
                 ' number, where "0" means success, and column 1 of row 1 holds the message.
                 If queryResult.DataSet.Tables(0).Rows(0)(1).ToString() = "0" Then
@@ -1089,6 +1089,7 @@ Namespace ApplicationInfo
                         advDefault.DefaultEligForCommissionFlag = .DefaultEligForCommissionFlag
                         advDefault.DefaultRenewableFlag = .DefaultRenewableFlag
                         advDefault.DefaultInclInPgPlanFlag = .DefaultInclInPgPlanFlag
+                        advDefault.DefaultUseAdvertisingRateCardPricingFlag = .DefaultUseAdvertisingRateCardPricingFlag
                     End With
                 Next
             End If
