@@ -113,7 +113,7 @@ Namespace ApplicationInfo
         ''' <summary>
         ''' A blank country accepts any state, and so does a known country whose ValidateStateFlag
         ''' is off. A country code with no record falls through to the state lookup. That lookup
-        ''' filters on the state code alone, so a code stored under any country passes.
+        ''' filters on the state code and the country code together.
         ''' </summary>
         Private Function IsStateValid(ByVal pstrStateCode As String, ByVal pstrCountryCode As String) As Boolean
             Dim colApplicationCountries As IApplicationCountries
@@ -132,7 +132,8 @@ Namespace ApplicationInfo
             End If
 
             colApplicationStates = Me.GetCollection(NamespaceEnum.ApplicationInfo, "ApplicationStates")
-            colApplicationStates.Filter.Add("State", pstrStateCode)
+            colApplicationStates.Filter.Add("StateCode", pstrStateCode)
+            colApplicationStates.Filter.Add("CountryCode", pstrCountryCode)
             colApplicationStates.Fill()
             Return colApplicationStates.Count > 0
 
