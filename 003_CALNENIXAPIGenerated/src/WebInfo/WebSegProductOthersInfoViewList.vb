@@ -284,9 +284,9 @@ Public Class WebSegProductOthersInfoViewList
 				.Description = "Primary Phone"
 				.IsValueType = True
 				.MaxLength = 100
-				.ValidationExpression = "^.+@\w+.\w+"
+				.ValidationExpression = ""
 				.AccessModifier = AccessModifiers.ReadOnly
-				.TypeRef = "EMAIL_ADDRESS"   'PROPERTY TYPE NAME OR PROPERTY COMBIN NAME
+				.TypeRef = "varchar"   'PROPERTY TYPE NAME OR PROPERTY COMBIN NAME
 			End With
 			oSchema.Add(PrimaryPhoneProperty)
 
@@ -300,9 +300,9 @@ Public Class WebSegProductOthersInfoViewList
 				.Description = "Primary Fax"
 				.IsValueType = True
 				.MaxLength = 100
-				.ValidationExpression = "^.+@\w+.\w+"
+				.ValidationExpression = ""
 				.AccessModifier = AccessModifiers.ReadOnly
-				.TypeRef = "EMAIL_ADDRESS"   'PROPERTY TYPE NAME OR PROPERTY COMBIN NAME
+				.TypeRef = "varchar"   'PROPERTY TYPE NAME OR PROPERTY COMBIN NAME
 			End With
 			oSchema.Add(PrimaryFaxProperty)
 
