@@ -251,9 +251,9 @@ Public Class CalmedorWebMemberDirectoryViewList
 			.Description = "Primary Phone"
 			.IsValueType = True
 			.MaxLength = 100
-			.ValidationExpression = "^.+@\w+.\w+"
+			.ValidationExpression = ""
 			.AccessModifier = AccessModifiers.Public
-			.TypeRef = "EMAIL_ADDRESS"
+			.TypeRef = "varchar"
 		End With
 		oSchema.Add(pPrimaryPhone)
 
@@ -268,9 +268,9 @@ Public Class CalmedorWebMemberDirectoryViewList
 			.Description = "Primary Fax"
 			.IsValueType = True
 			.MaxLength = 100
-			.ValidationExpression = "^.+@\w+.\w+"
+			.ValidationExpression = ""
 			.AccessModifier = AccessModifiers.Public
-			.TypeRef = "EMAIL_ADDRESS"
+			.TypeRef = "varchar"
 		End With
 		oSchema.Add(pPrimaryFax)
 
