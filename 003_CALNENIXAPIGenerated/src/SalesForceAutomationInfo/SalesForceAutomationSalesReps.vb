@@ -312,7 +312,7 @@ Dim pSalesRepRoleCode As New CALNENIX.API.Core.CodePropertyInfo
 			.Description = "Sales Rep Role Code"
          .AccessModifier = Enumerations.AccessModifiers.Internal
          .Parameters.add(new CALNENIX.API.Core.CodeParameter("Type","SALES_REP_ROLE", False))
-         .Parameters.add(new CALNENIX.API.Core.CodeParameter("Subsystem ","SFA", False))
+         .Parameters.add(new CALNENIX.API.Core.CodeParameter("Subsystem","SFA", False))
       End With
          Schema.add(pSalesRepRoleCode)
 '  <Map Property="SalesRepStatusCode" Column="SALES_REP_STATUS_CODE"><Validation><ValidCode type="SALES_REP_STATUS" subsystem="SFA" /></Validation></Map>
@@ -328,7 +328,7 @@ Dim pSalesRepStatusCode As New CALNENIX.API.Core.CodePropertyInfo
          .IsRequired  = True
          .AccessModifier = Enumerations.AccessModifiers.Internal
          .Parameters.add(new CALNENIX.API.Core.CodeParameter("Type","SALES_REP_STATUS", False))
-         .Parameters.add(new CALNENIX.API.Core.CodeParameter("Subsystem ","SFA", False))
+         .Parameters.add(new CALNENIX.API.Core.CodeParameter("Subsystem","SFA", False))
       End With
          Schema.add(pSalesRepStatusCode)
 '  <Map Property="SalesRepSubsystems" Type="CALNENIX.API.SalesForceAutomationInfo.ISalesForceAutomationSalesRepSubsystems" Caption="Subsystems" Description="List of Subsystems which this Sales Rep belongs to">
