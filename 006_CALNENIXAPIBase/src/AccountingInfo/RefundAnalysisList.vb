@@ -167,10 +167,9 @@ Namespace AccountingInfo
 
             oDS = ReturnDataTableQuery(oSelectRequest)
 
-            ' The list is cleared only when rows come back, so a query with no rows leaves the
-            ' previous entries in place.
+            ' The list is always cleared, so a query with no rows leaves it empty.
+            Reset()
             If Not oDS Is Nothing AndAlso oDS.Tables.Count > 0 AndAlso oDS.Tables(0).Rows.Count > 0 Then
-                Reset()
 
                 For iTxn As Integer = 0 To oDS.Tables(0).Rows.Count - 1
                     'show only one voucher(payment)
