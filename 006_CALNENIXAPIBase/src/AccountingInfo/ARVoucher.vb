@@ -192,10 +192,11 @@ Namespace AccountingInfo
             Set(value As Decimal)
                 MyBase.ActualRefundAmount = value
 
-                ' Only a new voucher pushes the amount down, and only to transactions that are
-                ' themselves new. Saved transactions keep their amounts.
+                ' Only a new voucher of one line pushes the amount down, and only to a transaction
+                ' that is itself new. Saved transactions, and the lines of a voucher of several
+                ' lines, keep their amounts.
                 If ObjectState = BusinessObjectState.Created Then
-                    If Transactions.Count > 0 Then
+                    If Transactions.Count = 1 Then
                         For Each transaction As API.AccountingInfo.IARTransaction In Transactions
                             If transaction.ObjectState = BusinessObjectState.Created Then
                                 transaction.ActualAmount = value
