@@ -281,6 +281,7 @@ Namespace ApplicationInfo
 
         Public Overrides Function SetImage(ImagePath As String) As Boolean
             ResizeImage(ImagePath)
+            Return _ImageBytes IsNot Nothing
         End Function
 
         Public Overrides Function GetImageBytes() As Byte()
@@ -415,7 +416,7 @@ Namespace ApplicationInfo
                _OriginalImageBytes Is Nothing AndAlso
                Not String.IsNullOrEmpty(FileName) Then
                 fstream = New System.IO.FileStream(ImagePath, System.IO.FileMode.Open)
-                Dim readdata(fstream.Length) As Byte
+                Dim readdata(fstream.Length - 1) As Byte
                 fstream.Read(readdata, 0, fstream.Length)
                 ' Read left the stream at its end; it is rewound so the image decoder starts at
                 ' byte 0.
