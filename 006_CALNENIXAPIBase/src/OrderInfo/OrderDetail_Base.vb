@@ -265,7 +265,7 @@ Namespace OrderInfo
                 If [Global].FinancialBatches.Exists(BusinessContext.OrgId, BusinessContext.OrgUnitId) Then
                     tmpARBatches = DirectCast(GetCollection(NamespaceEnum.AccountingInfo, "ARBatches"), IARBatches)
                     tmpARBatch = tmpARBatches.CurrentOpenBatch()
-                    If tmpARBatch.BatchType = BatchType.Daily Then .Batch = Batch
+                    If tmpARBatch.BatchType = BatchType.Daily Then .Batch = tmpARBatch.Batch
                 End If
                 .Application = "ORD001H"
                 .OrganizationId = BusinessContext.OrgId
