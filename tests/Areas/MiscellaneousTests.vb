@@ -81,5 +81,16 @@ Namespace Areas
       Assert.Contains("RoomDateIssue", issues)
       Assert.Contains("CompensatoryPerIssue", issues)
     End Sub
+
+    ''' <summary>A comp rate put right clears its issue on the next Validate.</summary>
+    <Fact>
+    Public Sub CorrectedCompRateClearsItsIssue()
+      Dim master As IHotelBlockingMaster = NewMaster(Masters(False))
+      master.CompRoomsPer = 10001
+      master.Validate()
+      master.CompRoomsPer = 10
+      master.Validate()
+      Assert.DoesNotContain("CompensatoryPerIssue", AccountingTests.IssueKinds(master))
+    End Sub
   End Class
 End Namespace
