@@ -21,9 +21,10 @@ Namespace MiscellaneousInfo
 #Region "Methods"
 
         Public Shadows Shared Function GetKey(ByVal BusinessObject As IBusinessObject, ByVal PropertyName As String) As String
-            ' Assert removes by this key, built from the object's UniqueKey, a type name and the
-            ' property name. Issues on different properties therefore stay separate.
-            Return BusinessObject.UniqueKey & GetType(RoomDateIssue).FullName & PropertyName
+            ' Assert removes by this key, built like the key the issue carries: the object's Guid,
+            ' this type's full name and the property name. Issues on different properties
+            ' therefore stay separate.
+            Return BusinessObject.Guid & ":" & GetType(RoomsBlockedIssue).FullName & ":" & PropertyName
         End Function
 
 #End Region
