@@ -21,9 +21,9 @@ Namespace MiscellaneousInfo
 #Region "Methods"
 
         Public Shadows Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            ' Assert removes by this key, built from the object's UniqueKey and this type's full
-            ' name.
-            Return BusinessObject.UniqueKey & GetType(InvalidSubsystemIssue).FullName
+            ' Assert removes by this key, built like the key the issue carries: the object's Guid
+            ' and this type's full name.
+            Return BusinessObject.Guid & ":" & GetType(InvalidSubsystemIssue).FullName & ":"
         End Function
 
 #End Region
