@@ -12,9 +12,9 @@ Namespace MarketingInfo
             Me.Message = "Unable to convert the prospect to customer. Error Details : " & Environment.NewLine & MessageTag
         End Sub
         Public Overloads Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
-            ' This key has no trailing colon, unlike the other issue keys. Assert adds and removes
-            ' with this same key.
-            Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(UnableToConvertProspectToCustomer).FullName)
+            ' Like the other issue keys, this key ends with a colon, as the issue's own key does.
+            ' Assert adds and removes with this same key.
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(UnableToConvertProspectToCustomer).FullName)
         End Function
 
         ''' <summary>
