@@ -382,7 +382,7 @@ Public Class PredefinedConferenceRoomInventoryExistsIssue
         MyBase.New(BusinessObject, "", API.Core.Validation.IssueSeverityEnum.Information, Nothing, False, "Meeting Room inventory exists, this flag cannot be unchecked.")
     End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
-        Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(PredefinedConferenceRoomInventoryExistsIssue).FullName)
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(PredefinedConferenceRoomInventoryExistsIssue).FullName)
     End Function
     Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
         If Expression Then
@@ -582,7 +582,7 @@ Public Class InvalidCustomerIssue
         MyBase.New(BusinessObject, "", API.Core.Validation.IssueSeverityEnum.Warning, Nothing, False, CustomerType & " does not exist in the database.", New String() {})
     End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
-        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidCustomerIssue).Name)
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidCustomerIssue).FullName)
     End Function
     ''' <summary>
     ''' CustomerType only changes the message. It plays no part in the key.
@@ -607,7 +607,7 @@ Public Class MaxTicketIsLessThanOrderQuantityIssue
         MyBase.New(BusinessObject, "", API.Core.Validation.IssueSeverityEnum.Warning, Nothing, False, "Max Tickets cannot be less than " & nMaxTickets.ToString() & ".")
     End Sub
     Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
-        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(API.Core.BusinessObject).FullName)
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(MaxTicketIsLessThanOrderQuantityIssue).FullName)
     End Function
     Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, Optional nMaxTickets As Integer = 1)
         If Expression Then
