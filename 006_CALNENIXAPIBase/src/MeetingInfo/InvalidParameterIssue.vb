@@ -20,11 +20,11 @@ Public Class InvalidParameterIssue
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-        ' With no business object, the key is only the type name.
+        ' With no business object, the key has an empty Guid part, as the issue's own key does.
         If BusinessObject Is Nothing Then
-            Return (GetType(InvalidParameterIssue).FullName)
+            Return (":" & GetType(InvalidParameterIssue).FullName & ":")
         Else
-            Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(InvalidParameterIssue).FullName)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidParameterIssue).FullName)
         End If
     End Function
 
