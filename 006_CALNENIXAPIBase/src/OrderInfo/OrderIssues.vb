@@ -281,9 +281,9 @@ Namespace OrderInfo
 
         Public Shared Function GetKey(BusinessObject As IBusinessObject) As String
             If BusinessObject Is Nothing Then
-                Return GetType(InvalidParameterIssue).FullName
+                Return ":" & GetType(InvalidParameterIssue).FullName & ":"
             End If
-            Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(InvalidParameterIssue).FullName)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidParameterIssue).FullName)
         End Function
 
     End Class
