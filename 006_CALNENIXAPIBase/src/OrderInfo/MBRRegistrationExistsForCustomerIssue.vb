@@ -421,7 +421,7 @@ Public Class GenericError
         If TypeOf (BusinessObject) Is IBusinessObject Then
             Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(GenericError).FullName, AdditionalKey)
         Else
-            Return String.Format("{0}:{1}", GetType(GenericError).FullName, AdditionalKey)
+            Return String.Format(":{0}:{1}", GetType(GenericError).FullName, AdditionalKey)
         End If
     End Function
 
