@@ -18,9 +18,9 @@ Namespace OrderInfo
         End If
     End Sub
     Public Overloads Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
-        ' This key has no trailing colon, unlike most issue keys in this namespace: "<guid>:<full
-        ' type name>".
-        Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(ShipViaOrAccountNotDefinedIssue).FullName)
+        ' Like the issue's own key, this key ends with the UniqueKey that callers pass: "<guid>:<full
+        ' type name>:<UniqueKey>".
+        Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(ShipViaOrAccountNotDefinedIssue).FullName, BusinessObject.UniqueKey)
     End Function
 
     Public Shared Sub Add(ByVal oBusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal UniqueKey As String, ByVal strMessage As String)
