@@ -24,9 +24,9 @@ Namespace ProductInfo
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             ' Format is
-            ' "<Guid>:CALNENIX.API.Base.ProductInfo.ParentDetailOfComponentsNotSelectedIssue", with
-            ' no trailing colon.
-            Return String.Format("{0}:{1}", BusinessObject.Guid, GetType(ParentDetailOfComponentsNotSelectedIssue).FullName)
+            ' "<Guid>:CALNENIX.API.Base.ProductInfo.ParentDetailOfComponentsNotSelectedIssue:<UniqueKey>",
+            ' as in the issue's own key, whose UniqueKey callers pass.
+            Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(ParentDetailOfComponentsNotSelectedIssue).FullName, BusinessObject.UniqueKey)
         End Function
 
         ''' <summary>
