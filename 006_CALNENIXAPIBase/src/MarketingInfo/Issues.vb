@@ -435,13 +435,13 @@ Namespace MarketingInfo
       MyBase.New(BusinessObject, PropertyName, IssueSeverityEnum.Error, Nothing, False, PropertyName & " is non editable when list delete flag is true.", New String() {})
     End Sub
     ''' <summary>
-    ''' Both GetKey overloads build the key from the NonEditableUsageValueInfo type name.
+    ''' Both GetKey overloads build the key from this type's name, as the issue's own key does.
     ''' </summary>
     Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-      Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(NonEditableUsageValueInfo).FullName)
+      Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(NonEditableWhenDeleteFlagTrueValueInfo).FullName)
     End Function
     Public Overloads Shared Function GetKey(ByVal BusinessObject As IBusinessObject, ByVal PropertyName As String) As String
-      Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(NonEditableUsageValueInfo).FullName, PropertyName)
+      Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(NonEditableWhenDeleteFlagTrueValueInfo).FullName, PropertyName)
     End Function
     Public Overloads Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject, ByVal PropertyName As String)
       If Expression Then
