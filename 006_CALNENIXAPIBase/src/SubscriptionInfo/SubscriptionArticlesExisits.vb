@@ -10,7 +10,7 @@ Public Class SubscriptionArticlesExisits
     ''' selected Issue or subsequent Issues...".
     ''' </summary>
     Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal DeletingType As String)
-        MyBase.New(BusinessObject, "", Validation.IssueSeverityEnum.Question, Nothing, False, String.Format("Cannot delete selected {0} or subsequent {1}s. Corresponding SubscriptionArticles exists for one of the {2}s.", DeletingType, DeletingType, DeletingType))
+        MyBase.New(BusinessObject, DeletingType, Validation.IssueSeverityEnum.Question, Nothing, False, String.Format("Cannot delete selected {0} or subsequent {1}s. Corresponding SubscriptionArticles exists for one of the {2}s.", DeletingType, DeletingType, DeletingType))
     End Sub
 
     ''' <summary>
