@@ -30,7 +30,7 @@ Namespace TranscriptInfo
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject, ByVal PropertyName As String) As String
-      Return String.Format("{0}:{1}:{2}", BusinessObject.Guid, GetType(AssociateProductIssue).FullName, PropertyName)
+      Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(AssociateProductIssue).FullName)
     End Function
 
     ''' <summary>
