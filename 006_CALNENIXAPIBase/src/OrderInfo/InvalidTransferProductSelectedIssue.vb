@@ -8,7 +8,7 @@ Namespace OrderInfo
     ''' </summary>
     <Serializable()> Public Class InvalidTransferProductSelectedIssue : Inherits CALNENIX.API.Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal strMessage As String)
-            MyBase.New(Nothing)
+            MyBase.New(BusinessObject)
 
             Severity = Validation.IssueSeverityEnum.Error
             ResponseRequired = False
