@@ -9,7 +9,7 @@ Namespace OrderInfo
     ''' </summary>
     <Serializable()> Public Class SubscriptionAlreadyTransferedToAlternateEditionIssue : Inherits CALNENIX.API.Core.Validation.IssueBase
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(Nothing)
+            MyBase.New(BusinessObject)
 
             Severity = Validation.IssueSeverityEnum.Error
             ResponseRequired = False
