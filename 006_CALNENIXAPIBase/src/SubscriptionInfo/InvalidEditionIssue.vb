@@ -12,7 +12,7 @@ Namespace SubscriptionInfo
         ''' needs no response.
         ''' </summary>
         Public Sub New(ByVal BusinessObject As IBusinessObject)
-            MyBase.New(Nothing)
+            MyBase.New(BusinessObject)
 
             Me.Severity = IssueSeverityEnum.Error
             Me.ResponseRequired = False
