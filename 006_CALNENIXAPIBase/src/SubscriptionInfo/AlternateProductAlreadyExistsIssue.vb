@@ -8,7 +8,7 @@ Namespace SubscriptionInfo
         Inherits CALNENIX.API.Core.Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As IBusinessObject, ByVal Message As String)
-            MyBase.New(Nothing)
+            MyBase.New(BusinessObject)
 
             Me.Severity = IssueSeverityEnum.Error
             ' No response is required; the user is told, not asked.
