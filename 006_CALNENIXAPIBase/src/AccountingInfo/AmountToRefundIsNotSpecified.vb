@@ -16,11 +16,11 @@ Namespace AccountingInfo
         End Sub
 
         ''' <summary>
-        ''' The key holds no Guid, only ":&lt;full type name&gt;:". It is the same for every
-        ''' collection.
+        ''' The key holds no Guid, only ":&lt;full type name&gt;:" and the message, which IssueBase
+        ''' adds for an issue with no object. It is the same for every collection.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObjectCollection As IBusinessObjectCollection) As String
-            Return String.Format(":{0}:", GetType(AmountToRefundIsNotSpecified).FullName)
+            Return New AmountToRefundIsNotSpecified(BusinessObjectCollection).Key
         End Function
 
         ''' <summary>
