@@ -16,11 +16,11 @@ Namespace AccountingInfo
         End Sub
 
         ''' <summary>
-        ''' The key has the form ":&lt;full type name&gt;:" with no Guid, so one key covers the
-        ''' whole collection.
+        ''' The key has the form ":&lt;full type name&gt;:&lt;message&gt;" with no Guid, as IssueBase
+        ''' keys an issue with no object, so one key covers the whole collection.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObjectCollection As IBusinessObjectCollection) As String
-            Return String.Format(":{0}:", GetType(OrderLineNotFoundForRefundIssue).FullName)
+            Return New OrderLineNotFoundForRefundIssue(BusinessObjectCollection).Key
         End Function
 
         ''' <summary>
