@@ -16,10 +16,11 @@ Namespace AccountingInfo
         End Sub
 
         ''' <summary>
-        ''' The key has no Guid, so it reads ":&lt;full type name&gt;:" for every collection.
+        ''' The key has no Guid, so it reads ":&lt;full type name&gt;:&lt;message&gt;" for every
+        ''' collection, as IssueBase keys an issue with no object.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObjectCollection As IBusinessObjectCollection) As String
-            Return String.Format(":{0}:", GetType(NoPostedReceiptForThisOrder).FullName)
+            Return New NoPostedReceiptForThisOrder(BusinessObjectCollection).Key
         End Function
 
         ''' <summary>
