@@ -16,11 +16,11 @@ Namespace AccountingInfo
         End Sub
 
         ''' <summary>
-        ''' The key has no Guid, so it reads ":&lt;full type name&gt;:" whichever collection is
-        ''' passed.
+        ''' The key has no Guid, so it reads ":&lt;full type name&gt;:&lt;message&gt;" whichever
+        ''' collection is passed, as IssueBase keys an issue with no object.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObjectCollection As IBusinessObjectCollection) As String
-            Return String.Format(":{0}:", GetType(ReceiptNumberSpecifiedForRefundIsInvalid).FullName)
+            Return New ReceiptNumberSpecifiedForRefundIsInvalid(BusinessObjectCollection).Key
         End Function
 
         ''' <summary>
