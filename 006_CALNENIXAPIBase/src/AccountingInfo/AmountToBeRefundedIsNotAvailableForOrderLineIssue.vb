@@ -35,10 +35,11 @@ Namespace AccountingInfo
         End Function
 
         ''' <summary>
-        ''' Has the form ":&lt;full type name&gt;:", the same for every collection.
+        ''' Has the form ":&lt;full type name&gt;:&lt;message&gt;", as IssueBase keys an issue with
+        ''' no object, the same for every collection.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObjectCollection As IBusinessObjectCollection) As String
-            Return String.Format(":{0}:", GetType(AmountToBeRefundedIsNotAvailableForOrderLineIssue).FullName)
+            Return New AmountToBeRefundedIsNotAvailableForOrderLineIssue(BusinessObjectCollection).Key
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As Core.IBusinessObject)
