@@ -18,11 +18,11 @@ Public Class GLCloseDateNotDefinedIssue
     End Sub
 
     ''' <summary>
-    ''' There is no Guid here, so the key is ":&lt;type full name&gt;:" and one issue covers the
-    ''' whole collection.
+    ''' There is no Guid here, so the key is ":&lt;type full name&gt;:&lt;message&gt;", as
+    ''' IssueBase keys an issue with no object, and one issue covers the whole collection.
     ''' </summary>
     Public Shared Function GetKey(ByVal BusinessObjectCollection As IBusinessObjectCollection) As String
-        Return String.Format(":{0}:", GetType(GLCloseDateNotDefinedIssue).FullName)
+        Return New GLCloseDateNotDefinedIssue(BusinessObjectCollection).Key
     End Function
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
