@@ -68,7 +68,8 @@ Namespace MarketingInfo
 
     ''' <summary>
     ''' Not tied to a business object. Nothing is passed, and GetKey has no Guid part, so ":&lt;full
-    ''' type name&gt;:" is the same key for every instance.
+    ''' type name&gt;:&lt;message&gt;", as IssueBase keys an issue with no object, is the same key
+    ''' for every instance.
     ''' </summary>
     <Serializable()>
     Public Class ValueRangeOverlapsIssue
@@ -79,7 +80,7 @@ Namespace MarketingInfo
         End Sub
 
         Public Overloads Shared Function GetKey() As String
-            Return String.Format(":{0}:", GetType(ValueRangeOverlapsIssue).FullName)
+            Return New ValueRangeOverlapsIssue().Key
         End Function
     End Class
 
@@ -96,7 +97,7 @@ Namespace MarketingInfo
             MyBase.New(Nothing, "", Core.Validation.IssueSeverityEnum.Error, Nothing, False, "Value for Source Data Value not defined.")
         End Sub
         Public Overloads Shared Function GetKey() As String
-            Return String.Format(":{0}:", GetType(ValueNotDefined).FullName)
+            Return New ValueNotDefined().Key
         End Function
     End Class
 
