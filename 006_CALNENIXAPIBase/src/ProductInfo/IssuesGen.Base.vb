@@ -273,7 +273,7 @@ Namespace ProductInfo
 
 		Public Sub New(ByVal Subsystem As String)
 			' This constructor has no business object and passes the bare type name to the base.
-			' The parameterless GetKey returns that same string.
+			' The parameterless GetKey returns the key that gives, ":<type name>:<type name>".
 			MyBase.New(Nothing, GetType(DefaultRateFlagNotSetIssue).FullName)
 			Severity = Core.Validation.IssueSeverityEnum.Error
 			ResponseRequired = False
@@ -289,10 +289,10 @@ Namespace ProductInfo
 		End Sub
 		''' <summary>
 		''' Matches the issue built with only a subsystem. It differs from the per-object key, which
-		''' adds a Guid prefix and a trailing colon.
+		''' has a Guid prefix and no type name after the last colon.
 		''' </summary>
 		Public Shared Function GetKey() As String
-			Return GetType(DefaultRateFlagNotSetIssue).FullName
+			Return String.Format(":{0}:{0}", GetType(DefaultRateFlagNotSetIssue).FullName)
 		End Function
 		Public Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String
 			Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(DefaultRateFlagNotSetIssue).FullName)
