@@ -10,7 +10,7 @@ Public Class CreateRelationshipIssue
     Private _CustomerName As String
 
     Public Sub New(BusinessObject As CALNENIX.API.Core.IBusinessObject, UniqueKey As String, ProductName As String)
-        MyBase.New(BusinessObject, UniqueKey)
+        MyBase.New(BusinessObject)
         MyBase.Severity = Core.Validation.IssueSeverityEnum.Information
         MyBase.ResponseRequired = False
         MyBase.Caption = "Relationship could not be created"
