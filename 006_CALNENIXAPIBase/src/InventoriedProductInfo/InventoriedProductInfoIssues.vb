@@ -18,12 +18,12 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         ''' <summary>
-        ''' The key is the object's Guid, then the class name, each followed by a colon, as in
-        ''' "&lt;guid&gt;:WarehouseFromIsRequired:". Assert looks up and removes issues by this
-        ''' exact string.
+        ''' The key is the object's Guid, then the full type name, each followed by a colon, as in
+        ''' "&lt;guid&gt;:CALNENIX.API.Base.InventoriedProductInfo.WarehouseFromIsRequired:". Assert
+        ''' looks up and removes issues by this exact string.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(WarehouseFromIsRequired).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(WarehouseFromIsRequired).FullName)
         End Function
 
         ''' <summary>
@@ -61,7 +61,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(WarehouseToIsRequired).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(WarehouseToIsRequired).FullName)
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
@@ -93,7 +93,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidWarehouseInfo).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidWarehouseInfo).FullName)
         End Function
 
         ''' <summary>
@@ -128,7 +128,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidWarehouseFrom).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidWarehouseFrom).FullName)
         End Function
 
         ''' <summary>
@@ -164,7 +164,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidWarehouseTo).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidWarehouseTo).FullName)
         End Function
 
         ''' <summary>
@@ -199,7 +199,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(BinLocationInfoIsRequired).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(BinLocationInfoIsRequired).FullName)
         End Function
 
         ''' <summary>
@@ -234,7 +234,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(BinLocationFromIsRequired).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(BinLocationFromIsRequired).FullName)
         End Function
 
         ''' <summary>
@@ -269,7 +269,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(BinLocationToIsRequired).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(BinLocationToIsRequired).FullName)
         End Function
 
         ''' <summary>
@@ -304,7 +304,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidBinLocationInfo).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidBinLocationInfo).FullName)
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
@@ -334,7 +334,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidBinLocationFrom).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidBinLocationFrom).FullName)
         End Function
 
         ''' <summary>
@@ -369,7 +369,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidBinLocationTo).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidBinLocationTo).FullName)
         End Function
 
         ''' <summary>
@@ -404,7 +404,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidAdjustmentTypeInfo).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(InvalidAdjustmentTypeInfo).FullName)
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
@@ -435,7 +435,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(OnShelfQuantityMustNotBeNegativeInfo).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(OnShelfQuantityMustNotBeNegativeInfo).FullName)
         End Function
 
 #End Region
@@ -457,7 +457,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(TransferQuantityMustNotBeGreaterThanOnShelfQuantity).Name)
+            Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(TransferQuantityMustNotBeGreaterThanOnShelfQuantity).FullName)
         End Function
 
         ''' <summary>
@@ -492,8 +492,7 @@ Namespace InventoriedProductInfo
 #Region " Methods "
 
         ''' <summary>
-        ''' This key is built from FullName, so it includes the namespace. The classes above use
-        ''' Name.
+        ''' This key is built from FullName, so it includes the namespace.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(BackOrderWillBeCreated).FullName)
