@@ -22,7 +22,7 @@ Namespace InventoriedProductInfo
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", _
                 BusinessObject.Guid, _
-                GetType(FromAndToWarehouseBinSameInfo).Name)
+                GetType(FromAndToWarehouseBinSameInfo).FullName)
         End Function
 
         ''' <summary>
