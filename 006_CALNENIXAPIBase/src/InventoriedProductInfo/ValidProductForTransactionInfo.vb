@@ -21,7 +21,7 @@ Namespace InventoriedProductInfo
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", _
                 BusinessObject.Guid, _
-                GetType(ValidProductForTransactionInfo).Name)
+                GetType(ValidProductForTransactionInfo).FullName)
         End Function
 
         ''' <summary>
