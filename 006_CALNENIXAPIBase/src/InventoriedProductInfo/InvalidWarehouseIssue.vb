@@ -23,13 +23,13 @@ Namespace InventoriedProductInfo
 #Region "Shared Key"
 
         ''' <summary>
-        ''' Key is the object's Guid plus the short type name, which identifies this issue kind on
+        ''' Key is the object's Guid plus the full type name, which identifies this issue kind on
         ''' one object.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", _
                 BusinessObject.Guid, _
-                GetType(InvalidWarehouseIssue).Name)
+                GetType(InvalidWarehouseIssue).FullName)
         End Function
 
 #End Region
