@@ -25,12 +25,12 @@ Namespace InventoriedProductInfo
 #Region "Shared Key"
 
         ''' <summary>
-        ''' Key is the object's Guid plus the short type name.
+        ''' Key is the object's Guid plus the full type name.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", _
                 BusinessObject.Guid, _
-                GetType(ReadOnlyForDirectInventoryUpdateInfo).Name)
+                GetType(ReadOnlyForDirectInventoryUpdateInfo).FullName)
         End Function
 
 #End Region
