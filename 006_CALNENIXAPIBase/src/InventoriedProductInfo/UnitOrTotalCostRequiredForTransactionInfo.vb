@@ -20,13 +20,13 @@ Namespace InventoriedProductInfo
 #Region "Shared Key"
 
         ''' <summary>
-        ''' Key is the object's Guid plus the short type name, which identifies this notice on one
+        ''' Key is the object's Guid plus the full type name, which identifies this notice on one
         ''' object.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", _
                 BusinessObject.Guid, _
-                GetType(UnitOrTotalCostRequiredForTransactionInfo).Name)
+                GetType(UnitOrTotalCostRequiredForTransactionInfo).FullName)
         End Function
 
 #End Region
