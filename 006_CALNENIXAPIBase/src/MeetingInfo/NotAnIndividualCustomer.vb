@@ -14,7 +14,7 @@ Public Class NotAnIndividualCustomer
     End Sub
 
     Public Shared Function GetKey(ByVal BusinessObject As IBusinessObject) As String
-        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(NotAnIndividualCustomer).Name)
+        Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(NotAnIndividualCustomer).FullName)
     End Function
 
     ''' <summary>
