@@ -21,7 +21,7 @@ Namespace InventoriedProductInfo
 #Region "Shared Key"
 
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
-            ' This key uses the full type name, while several sibling issues use the short name.
+            ' This key uses the full type name, as its sibling issues do.
             Return String.Format("{0}:{1}:", _
                 BusinessObject.Guid, _
                 GetType(InvalidBinLocationIssue).FullName)
