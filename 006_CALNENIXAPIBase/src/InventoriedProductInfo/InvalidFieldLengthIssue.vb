@@ -17,7 +17,7 @@ Namespace InventoriedProductInfo
 #Region "Shared Key"
 
         ''' <summary>
-        ''' Key uses the full type name, unlike the sibling issues keyed by short name.
+        ''' Key uses the full type name, like the sibling issues.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", _
