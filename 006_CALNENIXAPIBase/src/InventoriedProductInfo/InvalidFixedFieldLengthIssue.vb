@@ -23,7 +23,7 @@ Namespace InventoriedProductInfo
 #Region "Shared Key"
 
         ''' <summary>
-        ''' Key uses the full type name, while several sibling issues use the short name.
+        ''' Key uses the full type name, as its sibling issues do.
         ''' </summary>
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
             Return String.Format("{0}:{1}:", _
