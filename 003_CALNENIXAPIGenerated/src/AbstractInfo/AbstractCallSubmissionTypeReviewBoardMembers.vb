@@ -373,7 +373,7 @@ Namespace AbstractInfo
         .IsValueType = True
         ' Addresses are capped at 100 characters and must match the validation expression.
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = CALNENIX.Enumerations.AccessModifiers.ReadOnly
         .TypeRef = "EMAIL_ADDRESS"
       End With

@@ -319,7 +319,7 @@ Namespace AbstractInfo
                     ' The email address is optional. When it is given, it is limited to 100
                     ' characters and must match the expression below.
                     .MaxLength = 100
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+\.\w+"
                     .AccessModifier = AccessModifiers.Protected
                     .TypeRef = "EMAIL_ADDRESS"
                 End With

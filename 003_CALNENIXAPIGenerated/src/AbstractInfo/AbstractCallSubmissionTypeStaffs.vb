@@ -314,7 +314,7 @@ DirectCast(pi, BooleanValuePropertyInfo).DefaultValue = False
 		}
 ' Up to 100 characters and checked against the validation expression. The field is optional.
 DirectCast(pi, StringValuePropertyInfo).MaxLength = 100
-DirectCast(pi, StringValuePropertyInfo).ValidationExpression = "^.+@\w+.\w+"
+DirectCast(pi, StringValuePropertyInfo).ValidationExpression = "^.+@[\w-]+\.\w+"
 			pi.AccessModifier = AccessModifiers.Friend
 			pi.TypeRef = "EMAIL_ADDRESS"
 			_Schema.Add(pi)

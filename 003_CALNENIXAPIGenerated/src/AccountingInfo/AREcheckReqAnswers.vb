@@ -596,7 +596,7 @@ Namespace AccountingInfo
         .MaxLength = 100
         ' Values must match this pattern to pass validation; an empty address is allowed because
         ' the column is not required.
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = AccessModifiers.Read
         .TypeRef = "EMAIL_ADDRESS"
       End With

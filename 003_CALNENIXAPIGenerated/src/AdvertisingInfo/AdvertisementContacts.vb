@@ -245,7 +245,7 @@ Public Class AdvertisementContacts
         .Description = "This value property displays the contact's email address."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = AccessModifiers.None
         .TypeRef = "EMAIL_ADDRESS"
       End With

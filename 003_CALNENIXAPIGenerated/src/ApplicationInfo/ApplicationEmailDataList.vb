@@ -272,7 +272,7 @@ Namespace ApplicationInfo
         .Description = "This value property displays the address the email came from."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = AccessModifiers.None
         .TypeRef = "EMAIL_ADDRESS"
       End With

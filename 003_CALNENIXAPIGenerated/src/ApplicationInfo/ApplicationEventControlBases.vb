@@ -196,7 +196,7 @@ Namespace ApplicationInfo
         .Description = "This value property displays the email sender's address."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = AccessModifiers.Public
         .TypeRef = "EMAIL_ADDRESS"
       End With

@@ -156,7 +156,7 @@ Namespace ApplicationInfo
 
             oSchema.Add(piSendEmailFlag)
 
-            Dim piEmailFromAddress As New StringValuePropertyInfo With {.Name = "EmailFromAddress", .ColumnName = "EMAIL_FROM_ADDRESS", .Type = GetType(String), .PropertyType = PropertyTypeEnum.DataProperty, .Caption = "From", .Description = "This value property displays the address the email came from.", .IsValueType = True, .IsRequired = True, .MaxLength = 100, .ValidationExpression = "^.+@\w+.\w+", .AccessModifier = AccessModifiers.Public, .TypeRef = "EMAIL_ADDRESS"}
+            Dim piEmailFromAddress As New StringValuePropertyInfo With {.Name = "EmailFromAddress", .ColumnName = "EMAIL_FROM_ADDRESS", .Type = GetType(String), .PropertyType = PropertyTypeEnum.DataProperty, .Caption = "From", .Description = "This value property displays the address the email came from.", .IsValueType = True, .IsRequired = True, .MaxLength = 100, .ValidationExpression = "^.+@[\w-]+\.\w+", .AccessModifier = AccessModifiers.Public, .TypeRef = "EMAIL_ADDRESS"}
 
             oSchema.Add(piEmailFromAddress)
 

@@ -223,7 +223,7 @@ Namespace ApplicationInfo
          .Description = "Email Address"
          .IsValueType = True
          .MaxLength = 100
-         .ValidationExpression = "^.+@\w+.\w+"
+         .ValidationExpression = "^.+@[\w-]+\.\w+"
          .AccessModifier = AccessModifiers.Private
          .TypeRef = "EMAIL_ADDRESS"
       End With

@@ -428,7 +428,7 @@ Namespace AwardInfo
         .Caption = "Email Address"
         .Description = ""
         .IsValueType = True
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = Enumerations.AccessModifiers.Public
         .TypeRef = "EMAIL_ADDRESS"
       End With

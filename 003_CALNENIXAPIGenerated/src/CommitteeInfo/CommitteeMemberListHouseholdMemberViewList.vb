@@ -361,7 +361,7 @@ Namespace CommitteeInfo
                 .Description = "Primary Email Address"
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.PublicReadOnly
                 .TypeRef = "EMAIL_ADDRESS"
             End With

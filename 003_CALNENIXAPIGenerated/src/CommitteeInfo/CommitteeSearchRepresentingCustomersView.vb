@@ -339,7 +339,7 @@ Namespace CommitteeInfo
 				.Description = "Primary Email Address"
 				.IsValueType = True
 				.MaxLength = 100
-				.ValidationExpression = "^.+@\w+.\w+"
+				.ValidationExpression = "^.+@[\w-]+\.\w+"
 				.AccessModifier = Enumerations.AccessModifiers.Public
 				.TypeRef = "EMAIL_ADDRESS"
 

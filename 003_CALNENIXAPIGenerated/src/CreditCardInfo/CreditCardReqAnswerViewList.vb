@@ -966,7 +966,7 @@ Namespace CreditCardInfo
           .Caption = "Email Address"
           .Description = "This value property displays the credit card owner's email address."
           .IsValueType = True
-          .ValidationExpression = "^.+@\w+.\w+"
+          .ValidationExpression = "^.+@[\w-]+\.\w+"
           .AccessModifier = Enumerations.AccessModifiers.ReadOnly_Property
           .TypeRef = "EMAIL_ADDRESS"
         End With

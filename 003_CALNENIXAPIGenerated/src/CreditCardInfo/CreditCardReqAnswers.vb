@@ -1049,7 +1049,7 @@ Namespace CreditCardInfo
                 .Caption = "Email Address"
                 .Description = "This value property displays the credit card owner's email address."
                 .IsValueType = True
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Public
                 .TypeRef = "EMAIL_ADDRESS"
             End With

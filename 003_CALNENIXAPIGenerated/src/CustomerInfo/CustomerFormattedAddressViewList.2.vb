@@ -1641,10 +1641,10 @@ Namespace CustomerInfo
                 .IsValueType = True
                 ' All the primary contact columns here are limited to 100 characters.
                 .MaxLength = 100
-                ' The pattern needs at least one character, an '@', one or more word characters,
-                ' one further character of any kind, and more word characters. It is anchored only
-                ' at the start, so anything may follow the matched part.
-                .ValidationExpression = "^.+@\w+.\w+"
+                ' The pattern needs at least one character, an '@', one or more word characters or
+                ' hyphens, a dot, and more word characters. It is anchored only at the start, so
+                ' anything may follow the matched part.
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Public
                 .TypeRef = "EMAIL_ADDRESS"
             End With

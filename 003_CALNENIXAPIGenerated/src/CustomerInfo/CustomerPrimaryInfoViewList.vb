@@ -812,7 +812,7 @@ Namespace CustomerInfo
         .Description = "This value property displays the primary e-mail address."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = AccessModifiers.Public
         .TypeRef = "EMAIL_ADDRESS"
       End With

@@ -277,7 +277,7 @@ Namespace CustomerInfo
           .Description = "This value property displays the Primary Email Address."
           .IsValueType = True
           .MaxLength = 100
-          .ValidationExpression = "^.+@\w+.\w+"
+          .ValidationExpression = "^.+@[\w-]+\.\w+"
           .AccessModifier = CALNENIX.Enumerations.AccessModifiers.fldReadOnly
           .TypeRef = "EMAIL_ADDRESS"
         End With

@@ -379,7 +379,7 @@ Namespace CustomerInfo
 				.Description = "Email Address for delivering digital subscriptions" ' Hint text 
 				.IsValueType = True
 				.MaxLength = 8000
-				.ValidationExpression = "^.+@\w+.\w+"
+				.ValidationExpression = "^.+@[\w-]+\.\w+"
 				.AccessModifier = AccessModifiers.PublicAccess
 				.TypeRef = "EMAIL_ADDRESS"
 			End With

@@ -222,7 +222,7 @@ Namespace FundRaisingInfo
 
 
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
 
                 .AccessModifier = Enumerations.AccessModifiers.Private
                 .TypeRef = "EMAIL_ADDRESS"

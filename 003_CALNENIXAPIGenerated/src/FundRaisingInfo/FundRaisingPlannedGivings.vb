@@ -710,7 +710,7 @@ Public Class FundRaisingPlannedGivings
             .Description = "This value property displays executor email"
             .IsValueType = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = "^.+@[\w-]+\.\w+"
             .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
             .TypeRef = "EMAIL_ADDRESS"
         End With

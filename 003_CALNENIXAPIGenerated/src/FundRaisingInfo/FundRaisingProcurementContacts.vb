@@ -258,7 +258,7 @@ Namespace FundRaisingInfo
                 .MaxLength = 100
                 ' An address has to match this pattern to pass validation, which needs text, an @
                 ' and word characters after it.
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.ReadOnly
                 .TypeRef = "EMAIL_ADDRESS"
                 .IsAvailableforAdvancedSearch = True

@@ -222,7 +222,7 @@ Namespace FundRaisingInfo
         .Description = "Contact Email"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Restricted
         .TypeRef = "EMAIL_ADDRESS"
       End With

@@ -568,7 +568,7 @@ Namespace FundRaisingInfo
             .IsValueType = True
             '//Type specific property settings
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = "^.+@[\w-]+\.\w+"
             '//System property settings
             .AccessModifier = AccessModifiers.PublicField
             .TypeRef = "EMAIL_ADDRESS"

@@ -311,7 +311,7 @@ Namespace FundRaisingInfo
         .Description = "Primary Email",
         .IsValueType = True,
         .MaxLength = 100,
-        .ValidationExpression = "^.+@\w+.\w+",
+        .ValidationExpression = "^.+@[\w-]+\.\w+",
         .AccessModifier = AccessModifiers.ReadWrite,
         .TypeRef = "EMAIL_ADDRESS"
       }

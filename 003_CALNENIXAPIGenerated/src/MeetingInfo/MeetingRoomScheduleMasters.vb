@@ -617,7 +617,7 @@ Namespace MeetingInfo
                 .Description = "This value property displays the primary contact's email address."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Private
                 .TypeRef = "EMAIL_ADDRESS"
             End With

@@ -231,7 +231,7 @@ Namespace MiscellaneousInfo
                 .IsValueType = True
 
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = Enumerations.AccessModifiers.PublicAccess
                 .TypeRef = "EMAIL_ADDRESS"
             End With

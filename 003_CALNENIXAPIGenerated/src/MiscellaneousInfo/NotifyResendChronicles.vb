@@ -191,7 +191,7 @@ Public Class NotifyResendChronicles
             .IsValueType = True
             .IsRequired = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = "^.+@[\w-]+\.\w+"
             .AccessModifier = AccessModifiers.ReadOnly
             .TypeRef = "EMAIL_ADDRESS"
         End With

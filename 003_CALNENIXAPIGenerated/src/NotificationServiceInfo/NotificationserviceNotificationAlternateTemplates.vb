@@ -298,7 +298,7 @@ Namespace NotificationServiceInfo
                 .Description = "Email From Address"
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Shared
                 .TypeRef = "EMAIL_ADDRESS"
             End With
@@ -315,7 +315,7 @@ Namespace NotificationServiceInfo
                 .Description = "Email CC Address"
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Shared
                 .TypeRef = "EMAIL_ADDRESS"
             End With
@@ -332,7 +332,7 @@ Namespace NotificationServiceInfo
                 .Description = "Email Bcc Address"
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Shared
                 .TypeRef = "EMAIL_ADDRESS"
             End With
@@ -349,7 +349,7 @@ Namespace NotificationServiceInfo
                 .Description = "Email Reply To Address"
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Shared
                 .TypeRef = "EMAIL_ADDRESS"
             End With

@@ -135,7 +135,7 @@ Namespace NotificationServiceInfo
                 ' All five address columns share this pattern and the 100-character limit. The
                 ' pattern is anchored only at the start, so text after the matched part is not
                 ' checked.
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = Enumerations.AccessModifiers.ReadWrite
                 .TypeRef = "EMAIL_ADDRESS"
 
@@ -154,7 +154,7 @@ Namespace NotificationServiceInfo
                 .IsValueType = True
                 .IsRequired = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = Enumerations.AccessModifiers.ReadWrite
                 .TypeRef = "EMAIL_ADDRESS"
 
@@ -172,7 +172,7 @@ Namespace NotificationServiceInfo
                 .Description = "This value property displays the CC email address for the test message."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = Enumerations.AccessModifiers.ReadWrite
                 .TypeRef = "EMAIL_ADDRESS"
 
@@ -190,7 +190,7 @@ Namespace NotificationServiceInfo
                 .Description = "This value property displays the Bcc email address for the test message."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = Enumerations.AccessModifiers.ReadWrite
                 .TypeRef = "EMAIL_ADDRESS"
 
@@ -209,7 +209,7 @@ Namespace NotificationServiceInfo
                 .Description = "This value property displays the Reply To email address for the test message."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = Enumerations.AccessModifiers.ReadWrite
                 .TypeRef = "EMAIL_ADDRESS"
 

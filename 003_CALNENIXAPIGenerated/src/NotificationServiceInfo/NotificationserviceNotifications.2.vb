@@ -332,7 +332,7 @@ Namespace NotificationServiceInfo
                     ' them together.
                     .IsRequired = True
                     .MaxLength = 100
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+\.\w+"
                     .AccessModifier = Enumerations.AccessModifiers.Public
                     .TypeRef = "EMAIL_ADDRESS"
                 End With
@@ -348,7 +348,7 @@ Namespace NotificationServiceInfo
                     .Description = "This value property displays the CC email address."
                     .IsValueType = True
                     .MaxLength = 100
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+\.\w+"
                     .AccessModifier = Enumerations.AccessModifiers.Public
                     .TypeRef = "EMAIL_ADDRESS"
                 End With
@@ -364,7 +364,7 @@ Namespace NotificationServiceInfo
                     .Description = "This value property displays the Bcc email address."
                     .IsValueType = True
                     .MaxLength = 100
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+\.\w+"
                     .AccessModifier = Enumerations.AccessModifiers.Public
                     .TypeRef = "EMAIL_ADDRESS"
                 End With
@@ -380,7 +380,7 @@ Namespace NotificationServiceInfo
                     .Description = "This value property displays the Reply To email address."
                     .IsValueType = True
                     .MaxLength = 100
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+\.\w+"
                     .AccessModifier = Enumerations.AccessModifiers.Public
                     .TypeRef = "EMAIL_ADDRESS"
                 End With

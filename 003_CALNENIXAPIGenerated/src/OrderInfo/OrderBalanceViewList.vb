@@ -749,7 +749,7 @@ Namespace OrderInfo
         .Description = "This value property displays the primary email address."
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = AccessModifiers.WithinApp
         .TypeRef = "EMAIL_ADDRESS"
       End With

@@ -369,7 +369,7 @@ Public Class OrderDetailHotels
             .Description = "This value property displays the Email Address."
             .IsValueType = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = "^.+@[\w-]+\.\w+"
             .AccessModifier = AccessModifiers.PublicValue
             .TypeRef = "EMAIL_ADDRESS"
         End With

@@ -130,7 +130,7 @@ Partial Public Class OrderExhibitionBoothContacts
       .Description = "This value property displays the contact's email."
       .IsValueType = True
       .MaxLength = 100
-      .ValidationExpression = "^.+@\w+.\w+"
+      .ValidationExpression = "^.+@[\w-]+\.\w+"
       .AccessModifier = AccessModifiers.Internal
       .TypeRef = "EMAIL_ADDRESS"
     End With

@@ -1133,7 +1133,7 @@ Namespace OrderInfo
                 .Description = "This value property displays the tribute acknowledgement to email address."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.NoAccess
                 .TypeRef = "EMAIL_ADDRESS"
             End With

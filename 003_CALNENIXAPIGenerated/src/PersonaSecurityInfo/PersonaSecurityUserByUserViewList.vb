@@ -366,7 +366,7 @@ Namespace PersonaSecurityInfo
                 ' The same expression is set on EmailAddress, ReplyToEmailAddress and
                 ' FaxEmailAddress, which also share TypeRef EMAIL_ADDRESS and MaxLength 100.
                 ' Change all three together.
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Public
                 .TypeRef = "EMAIL_ADDRESS"
             End With
@@ -382,7 +382,7 @@ Namespace PersonaSecurityInfo
                 .Description = "This value property displays the email addressed to be replied to."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Public
                 .TypeRef = "EMAIL_ADDRESS"
             End With

@@ -287,7 +287,7 @@ Namespace PersonaSecurityInfo
                     .Description = "This value property displays the email address that will be used for the reply."
                     .IsValueType = True
                     .MaxLength = 100
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+\.\w+"
                     .AccessModifier = AccessModifiers.Public
                     .TypeRef = "EMAIL_ADDRESS"
                 End With
@@ -467,7 +467,7 @@ Namespace PersonaSecurityInfo
                     .Caption = "Email"
                     .Description = "This value property displays the user's email address."
                     .IsValueType = True
-                    .ValidationExpression = "^.+@\w+.\w+"
+                    .ValidationExpression = "^.+@[\w-]+\.\w+"
                     .AccessModifier = AccessModifiers.Public
                     .TypeRef = "EMAIL_ADDRESS"
                     .IsAvailableforAdvancedSearch = True

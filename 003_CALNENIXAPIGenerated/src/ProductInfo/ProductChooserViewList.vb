@@ -926,7 +926,7 @@ Public Class ProductChooserViewList
       .Description = "This value property displays product manager's email."
       .IsValueType = True
       .DatabaseFillPriority = DatabasePropertyLoadPriority.Low
-      .ValidationExpression = "^.+@\w+.\w+"
+      .ValidationExpression = "^.+@[\w-]+\.\w+"
       .AccessModifier = AccessModifiers.Private
       .TypeRef = "EMAIL_ADDRESS"
     End With

@@ -416,7 +416,7 @@ Namespace VolunteerInfo
           .Description = "This value property displays the primary contact's email address."
           .IsValueType = True
           .MaxLength = 100
-          .ValidationExpression = "^.+@\w+.\w+"
+          .ValidationExpression = "^.+@[\w-]+\.\w+"
           .AccessModifier = CALNENIX.Enumerations.AccessModifiers.ElevatedPlus
           .TypeRef = "EMAIL_ADDRESS"
         End With

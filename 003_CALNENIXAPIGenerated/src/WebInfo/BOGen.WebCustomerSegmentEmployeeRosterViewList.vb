@@ -303,7 +303,7 @@ Public Class WebCustomerSegmentEmployeeRosterViewList
 			.Description = "Primary Email Address"
 			.IsValueType = True
 			.MaxLength = 100
-			.ValidationExpression = "^.+@\w+.\w+"
+			.ValidationExpression = "^.+@[\w-]+\.\w+"
 			.AccessModifier = CALNENIX.Enumerations.AccessModifiers.Normal
 			.TypeRef = "EMAIL_ADDRESS"
 		End With

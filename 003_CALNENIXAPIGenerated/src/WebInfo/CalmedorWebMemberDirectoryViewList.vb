@@ -285,7 +285,7 @@ Public Class CalmedorWebMemberDirectoryViewList
 			.Description = "Primary Email Address"
 			.IsValueType = True
 			.MaxLength = 100
-			.ValidationExpression = "^.+@\w+.\w+"
+			.ValidationExpression = "^.+@[\w-]+\.\w+"
 			.AccessModifier = AccessModifiers.Public
 			.TypeRef = "EMAIL_ADDRESS"
 		End With

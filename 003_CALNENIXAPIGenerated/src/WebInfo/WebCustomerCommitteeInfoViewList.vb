@@ -339,7 +339,7 @@ Namespace WebInfo
                 .IsValueType = True
 
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = "^.+@[\w-]+\.\w+"
 
                 .AccessModifier = AccessModifiers.ReadWrite
                 .TypeRef = "EMAIL_ADDRESS"

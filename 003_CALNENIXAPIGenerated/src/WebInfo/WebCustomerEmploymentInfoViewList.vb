@@ -305,9 +305,9 @@ Namespace WebInfo
                     .AccessModifier = Enumerations.AccessModifiers.Public,
                     .TypeRef = "varchar"})
 
-                ' The pattern needs at least one character, then "@", then word characters, any
-                ' single character, and more word characters. The dot is unescaped and there is no
-                ' end anchor, so "a@bxc" passes and trailing text is allowed.
+                ' The pattern needs at least one character, then "@", then word characters or
+                ' hyphens, a dot, and more word characters. There is no end anchor, so trailing text
+                ' is allowed.
                 .Add(New StringValuePropertyInfo With {
                     .Name = "PrimaryEmailAddress",
                     .ColumnName = "PRIMARY_EMAIL_ADDRESS",
@@ -317,7 +317,7 @@ Namespace WebInfo
                     .Description = "Primary Email Address",
                     .IsValueType = True,
                     .MaxLength = 100,
-                    .ValidationExpression = "^.+@\w+.\w+",
+                    .ValidationExpression = "^.+@[\w-]+\.\w+",
                     .AccessModifier = Enumerations.AccessModifiers.Public,
                     .TypeRef = "EMAIL_ADDRESS"})
 

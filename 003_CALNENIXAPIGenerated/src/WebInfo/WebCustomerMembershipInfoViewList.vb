@@ -342,7 +342,7 @@ Namespace WebInfo
         .Description = "Primary Email Address"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = AccessModifiers.Public
         .TypeRef = "EMAIL_ADDRESS"
       End With

@@ -267,7 +267,7 @@ Public Class WebCustomerProductInfoViewList
             .Description = "Primary Email Address"
             .IsValueType = True
             .MaxLength = 100
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = "^.+@[\w-]+\.\w+"
             .AccessModifier = AccessModifiers.Public
             .TypeRef = "EMAIL_ADDRESS"
         End With

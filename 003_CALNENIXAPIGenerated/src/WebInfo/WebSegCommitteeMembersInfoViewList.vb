@@ -317,7 +317,7 @@ Namespace WebInfo
 				.Description = "Primary Email Address"
 				.IsValueType = True
 			    .MaxLength = 100
-			    .ValidationExpression = "^.+@\w+.\w+"
+			    .ValidationExpression = "^.+@[\w-]+\.\w+"
 				.AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
 			    .TypeRef = "EMAIL_ADDRESS"
 			End With        

@@ -395,7 +395,7 @@ Namespace WebInfo
         .Description = "Primary Email Address"
         .IsValueType = True
         .MaxLength = 100
-        .ValidationExpression = "^.+@\w+.\w+"
+        .ValidationExpression = "^.+@[\w-]+\.\w+"
         .AccessModifier = AccessModifiers.NotMasked
         .TypeRef = "EMAIL_ADDRESS"
       End With

@@ -316,7 +316,7 @@ Public Class WebSegProductOthersInfoViewList
 				.Description = "Primary Email Address"
 				.IsValueType = True
 				.MaxLength = 100
-				.ValidationExpression = "^.+@\w+.\w+"
+				.ValidationExpression = "^.+@[\w-]+\.\w+"
 				.AccessModifier = AccessModifiers.ReadOnly
 				.TypeRef = "EMAIL_ADDRESS"   'PROPERTY TYPE NAME OR PROPERTY COMBIN NAME
 			End With
