@@ -213,9 +213,9 @@ Namespace ApplicationInfo
 				.IsValueType = True,
 				.IsRequired = True,
 				.MaxLength = 100,
-				.ValidationExpression = "^.+@\w+.\w+",
+				.ValidationExpression = "",
 				.AccessModifier = AccessModifiers.ReadOnly,
-				.TypeRef = "EMAIL_ADDRESS"
+				.TypeRef = "varchar"
 			}
 			s.Add(vp_DestinationAddress)
 

@@ -295,11 +295,9 @@ Public Class CustomerCommunicationHistories
             .Description = "This value property displays the new formatted phone address."
             .IsValueType = True
             .MaxLength = 100
-            ' Only the start of the pattern is anchored. The value must begin with some text, an
-            ' "@" and word characters, and anything may follow.
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = ""
             .AccessModifier = Enumerations.AccessModifiers.Default
-            .TypeRef = "EMAIL_ADDRESS"
+            .TypeRef = "varchar"
         End With
         Schema.Add(vNewFormattedPhoneAddress)
 
@@ -455,11 +453,9 @@ Public Class CustomerCommunicationHistories
             .Description = "This value property displays the old formatted phone address."
             .IsValueType = True
             .MaxLength = 100
-            ' This is the same pattern as NewFormattedPhoneAddress, matching the 100-character New
-            ' field.
-            .ValidationExpression = "^.+@\w+.\w+"
+            .ValidationExpression = ""
             .AccessModifier = Enumerations.AccessModifiers.Default
-            .TypeRef = "EMAIL_ADDRESS"
+            .TypeRef = "varchar"
         End With
         Schema.Add(vOldFormattedPhoneAddress)
 

@@ -363,9 +363,8 @@ Namespace PersonaSecurityInfo
                 .Description = "This value property displays the user's email address."
                 .IsValueType = True
                 .MaxLength = 100
-                ' The same expression is set on EmailAddress, ReplyToEmailAddress and
-                ' FaxEmailAddress, which also share TypeRef EMAIL_ADDRESS and MaxLength 100.
-                ' Change all three together.
+                ' The same expression is set on ReplyToEmailAddress, which also shares TypeRef
+                ' EMAIL_ADDRESS and MaxLength 100. Change both together.
                 .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = AccessModifiers.Public
                 .TypeRef = "EMAIL_ADDRESS"
@@ -398,9 +397,9 @@ Namespace PersonaSecurityInfo
                 .Description = "This value property displays the fax number associated with the email address."
                 .IsValueType = True
                 .MaxLength = 100
-                .ValidationExpression = "^.+@\w+.\w+"
+                .ValidationExpression = ""
                 .AccessModifier = AccessModifiers.Public
-                .TypeRef = "EMAIL_ADDRESS"
+                .TypeRef = "varchar"
             End With
             aSchema.Add(aFaxEmailAddress)
 

@@ -302,9 +302,9 @@ Public Class CalmedorWebMemberDirectoryViewList
 			.Description = "Primary Url"
 			.IsValueType = True
 			.MaxLength = 100
-			.ValidationExpression = "^.+@\w+.\w+"
+			.ValidationExpression = ""
 			.AccessModifier = AccessModifiers.Public
-			.TypeRef = "EMAIL_ADDRESS"
+			.TypeRef = "varchar"
 		End With
 		oSchema.Add(pPrimaryUrl)
 
