@@ -184,8 +184,8 @@ Public Class FundRaisingSolicitorTeamHouseholdMemberViewList
             .IsValueType = True
             .IsRequired = True
             ' This is the first key position and the household member id is the second, so rows
-            ' are keyed by team and member. It is the same property Fill filters on, so renaming it means changing the
-            ' filter name in Fill as well.
+            ' are keyed by team and member. It is the same property Fill filters on, so renaming it
+            ' means changing the filter name in Fill as well.
             .KeyPosition = 1
             .MaxValue = 999999999999
             .AccessModifier = AccessModifiers.PUBLIC_ACCESS

@@ -442,7 +442,7 @@ Namespace AccountingInfo
       ' The list is always cleared, so an empty result leaves it empty.
       Reset()
       If Not oData Is Nothing Then
-        If oData.Tables.Count > 0 AndAlso oData.Tables(0).Rows.Count > 0 Then
+        If oData.Tables.Count > 0 Then
           If oData.Tables(0).Rows.Count > 0 Then
             For iRow = 0 To oData.Tables(0).Rows.Count - 1
               ' CreateNew already sets Container, and Add sets it again to the same list.

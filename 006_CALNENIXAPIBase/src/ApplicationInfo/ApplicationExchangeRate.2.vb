@@ -56,8 +56,9 @@ Public Class ApplicationExchangeRate
   End Function
 
   ''' <summary>
-  ''' Both bounds are inclusive; the start compares full date-time values, the end compares calendar days. An EndDate of Date.MinValue means
-  ''' the rate has no end. The CurrentDate local is not used in the check.
+  ''' Both bounds are inclusive; the start compares full date-time values, the end compares
+  ''' calendar days. An EndDate of Date.MinValue means the rate has no end. The CurrentDate local
+  ''' is not used in the check.
   ''' </summary>
   Public Overrides Function IsExchangeRateCurrent(ByVal ReferenceDate As Date) As Boolean
     Dim CurrentDate As Date = App.ServerDateTime.Date

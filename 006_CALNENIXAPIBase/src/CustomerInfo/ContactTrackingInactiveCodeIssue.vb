@@ -34,7 +34,7 @@ Namespace CustomerInfo
     ''' Collections that share a Name share this key.
     ''' </summary>
     Public Shared Function GetKey(ByRef BusinessObjectCollection As IBusinessObjectCollection) As String
-      Return String.Format("{0}:{1}:", "", GetType(ContactTrackingInactiveCodeIssue).FullName)
+      Return String.Format(":{0}:", GetType(ContactTrackingInactiveCodeIssue).FullName)
     End Function
 
     ''' <summary>
