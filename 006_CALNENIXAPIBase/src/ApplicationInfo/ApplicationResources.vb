@@ -49,7 +49,7 @@ Namespace ApplicationInfo
             ' A case-only rename is not treated as a change, so it does not delete the stored
             ' file.
             If Not String.Equals(resource.GetOriginalPropertyValue("FileName").ToString, resource.FileName, StringComparison.InvariantCultureIgnoreCase) Then
-              ThirdPartyInterfaces.FileOperation.DeleteFile(resource.UploadResourceTypeEnum, resource.GetOriginalPropertyValue("FileName").ToString, resource.Subfolder)
+              ThirdPartyInterfaces.FileOperation.DeleteFile(resource.UploadResourceTypeEnum, resource.GetOriginalPropertyValue("FileName").ToString, CStr(resource.GetOriginalPropertyValue("Subfolder")))
             End If
           End If
 
