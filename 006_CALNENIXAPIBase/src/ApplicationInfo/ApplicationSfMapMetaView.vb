@@ -52,7 +52,7 @@ Namespace ApplicationInfo
                         Select Case item.type
                             Case SFBulkAPIConnector.BulkAPIConnector.fieldType.datetime, SFBulkAPIConnector.BulkAPIConnector.fieldType.date
                                 .DatatypeCodeString = "D"
-                            Case SFBulkAPIConnector.BulkAPIConnector.fieldType.percent, SFBulkAPIConnector.BulkAPIConnector.fieldType.currency, SFBulkAPIConnector.BulkAPIConnector.fieldType.int
+                            Case SFBulkAPIConnector.BulkAPIConnector.fieldType.percent, SFBulkAPIConnector.BulkAPIConnector.fieldType.currency, SFBulkAPIConnector.BulkAPIConnector.fieldType.int, SFBulkAPIConnector.BulkAPIConnector.fieldType.double
                                 .DatatypeCodeString = "N"
                             Case Else
                                 .DatatypeCodeString = "S"
@@ -159,7 +159,7 @@ Namespace ApplicationInfo
                             Select Case item.DataType.Name.ToLower
                                 Case "date", "datetime"
                                     .DatatypeCodeString = "D"
-                                Case "int", "integer", "double", "numeric", "float", "decimal", "long"
+                                Case "int", "integer", "double", "numeric", "float", "decimal", "long", "int16", "int32", "int64", "single"
                                     .DatatypeCodeString = "N"
                                 Case Else
                                     .DatatypeCodeString = "S"
