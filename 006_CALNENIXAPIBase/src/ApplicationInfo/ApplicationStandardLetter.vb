@@ -210,12 +210,6 @@ Namespace ApplicationInfo
 
         Public Overrides Function UploadFileOnTheServer() As Boolean
             If Not String.IsNullOrEmpty(Me.FileName) AndAlso Not String.IsNullOrWhiteSpace(Me.FullLocalPath) Then
-                ' The letter was renamed, so its file under the original name is removed before
-                ' the new one is uploaded. The result of that delete is not checked.
-                If Me.ObjectState <> BusinessObjectState.NewObject AndAlso Not String.Equals(Me.GetOriginalPropertyValue("FileName").ToString(), Me.FileName, StringComparison.InvariantCultureIgnoreCase) Then
-                    ThirdPartyInterfaces.FileOperation.DeleteFile(UploadResourceType.StandardLetter, Me.GetOriginalPropertyValue("FileName").ToString(), Me.BusinessContext.OrgId & "-" & Me.BusinessContext.OrgUnitId)
-                End If
-
                 Dim iReturn As String = ThirdPartyInterfaces.FileOperation.UploadFile(UploadResourceType.StandardLetter, Me.FullLocalPath, Me.BusinessContext.OrgId & "-" & Me.BusinessContext.OrgUnitId, True, Me.FileName)
                 ' The pending path is cleared whatever the upload result, so a later save does not
                 ' upload the same file again.
@@ -223,9 +217,17 @@ Namespace ApplicationInfo
                 ' Success is detected only by this text in the returned message.
                 If Not iReturn.Contains("has successfully been uploaded") Then
                     ErrorUploadingDocumentIssue.Assert(Me, True, iReturn)
+                    Return False
+                End If
+
+                ' The letter was renamed, so its file under the original name is removed after
+                ' the new one is uploaded. The result of that delete is not checked.
+                If Me.ObjectState <> BusinessObjectState.NewObject AndAlso Not String.Equals(Me.GetOriginalPropertyValue("FileName").ToString(), Me.FileName, StringComparison.InvariantCultureIgnoreCase) Then
+                    ThirdPartyInterfaces.FileOperation.DeleteFile(UploadResourceType.StandardLetter, Me.GetOriginalPropertyValue("FileName").ToString(), Me.BusinessContext.OrgId & "-" & Me.BusinessContext.OrgUnitId)
                 End If
             End If
 
+            Return True
         End Function
 
         Public Overrides ReadOnly Property CanDelete() As Boolean
