@@ -194,7 +194,7 @@ Namespace ApplicationInfo
 
         Public Overrides Function ClearProductOptionImage() As Boolean
             'Clear the content of byte array
-            Array.Clear(Me.ProductOptionImageBytes, 0, Me.ProductOptionImageBytes.Length)
+            If Me.ProductOptionImageBytes IsNot Nothing Then Array.Clear(Me.ProductOptionImageBytes, 0, Me.ProductOptionImageBytes.Length)
             'Shrink the array to zero length
             Array.Resize(Me.ProductOptionImageBytes, 0)
             Option1 = ""
