@@ -79,7 +79,7 @@ Namespace ApplicationInfo
                 End If
 
 
-                If Not oPurgeSeqs.FindObject("TableSeqNumber", value) Is Nothing Then
+                If Not oPurgeSeqs Is Nothing AndAlso Not oPurgeSeqs.FindObject("TableSeqNumber", value) Is Nothing Then
                     bItemFound = True
                 End If
 
@@ -114,7 +114,7 @@ Namespace ApplicationInfo
                 End If
 
 
-                If Not oPurgeSeqs.FindObject("TableName", value) Is Nothing Then
+                If Not oPurgeSeqs Is Nothing AndAlso Not oPurgeSeqs.FindObject("TableName", value) Is Nothing Then
                     bItemFound = True
                 End If
                 ' A duplicate table raises an issue and keeps the old name.
