@@ -131,14 +131,14 @@ Namespace AwardInfo
             If Me.IsNewObjectFlag AndAlso AwardNominationQuestionId > 0 AndAlso QuestionInfo IsNot Nothing Then
                 If QuestionInfo.IsValidationCodesRequired AndAlso Not String.IsNullOrEmpty(QuestionInfo.DefaultAnswerSubcodeString) Then
                     ResponseSubcode = QuestionInfo.DefaultAnswerSubcodeString
-                    Me.ReadOnly("ResponseComment") = Not QuestionInfo.AllowCommentsFlag
-                    ' Response is required for TEXT_BOX and CHECKBOX questions, and ResponseDate
-                    ' for DATE. ResponseSubcode is required when validation codes are required,
-                    ' except for CHECKBOX.
-                    Me.Required("Response") = String.Equals(QuestionInfo.AnswerTypeCodeString, "TEXT_BOX", StringComparison.InvariantCultureIgnoreCase) OrElse String.Equals(QuestionInfo.AnswerTypeCodeString, "CHECKBOX", StringComparison.InvariantCultureIgnoreCase)
-                    Me.Required("ResponseDate") = String.Equals(QuestionInfo.AnswerTypeCodeString, "DATE", StringComparison.InvariantCultureIgnoreCase)
-                    Me.Required("ResponseSubcode") = QuestionInfo.IsValidationCodesRequired AndAlso Not String.Equals(QuestionInfo.AnswerTypeCodeString, "CHECKBOX", StringComparison.InvariantCultureIgnoreCase)
                 End If
+                Me.ReadOnly("ResponseComment") = Not QuestionInfo.AllowCommentsFlag
+                ' Response is required for TEXT_BOX and CHECKBOX questions, and ResponseDate
+                ' for DATE. ResponseSubcode is required when validation codes are required,
+                ' except for CHECKBOX.
+                Me.Required("Response") = String.Equals(QuestionInfo.AnswerTypeCodeString, "TEXT_BOX", StringComparison.InvariantCultureIgnoreCase) OrElse String.Equals(QuestionInfo.AnswerTypeCodeString, "CHECKBOX", StringComparison.InvariantCultureIgnoreCase)
+                Me.Required("ResponseDate") = String.Equals(QuestionInfo.AnswerTypeCodeString, "DATE", StringComparison.InvariantCultureIgnoreCase)
+                Me.Required("ResponseSubcode") = QuestionInfo.IsValidationCodesRequired AndAlso Not String.Equals(QuestionInfo.AnswerTypeCodeString, "CHECKBOX", StringComparison.InvariantCultureIgnoreCase)
                 ' The first answer starts at the question's sort order times 100, and later
                 ' answers follow on. For example, question sort order 3 gives 300, then 301, 302.
                 SortOrder = GetMaxSortOrder()
