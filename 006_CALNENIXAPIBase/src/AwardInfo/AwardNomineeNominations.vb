@@ -43,25 +43,39 @@ Namespace AwardInfo
 
             If SaveSuccessful Then
 
+                Dim DeletionAttempted As Boolean = False
+
                 For Each NomineeNominationItem As IAwardNomineeNomination In Me
 
                     ' Only nominations flagged by a document removal trigger deletion of the
                     ' queued files.
                     If NomineeNominationItem.IsRelatedDocumentDeleteRequired Then
 
-                        For Each arrNomineeDocumentItem As String In _DeletableFiles
+                        If Not DeletionAttempted Then
 
-                            FileDeletionError = ""
+                            DeletionAttempted = True
+                            Dim RemainingFiles As ArrayList = New ArrayList
 
-                            Dim arrNomineeDocumentItemList() As String = arrNomineeDocumentItem.Split("|"c)
-                            FileDeletionError = ThirdPartyInterfaces.FileOperation.DeleteFile(Server.BusinessMessages.FileUploadDownload.UploadResourceType.AwardNominationSupportingDoc, arrNomineeDocumentItemList(0), arrNomineeDocumentItemList(1))
+                            For Each arrNomineeDocumentItem As String In _DeletableFiles
 
-                            ' An empty string from DeleteFile means the deletion succeeded.
-                            If FileDeletionError = "" Then
-                                NomineeNominationItem.IsRelatedDocumentDeleteRequired = False
-                            End If
+                                Dim arrNomineeDocumentItemList() As String = arrNomineeDocumentItem.Split("|"c)
+                                Dim ItemDeletionError As String = ThirdPartyInterfaces.FileOperation.DeleteFile(Server.BusinessMessages.FileUploadDownload.UploadResourceType.AwardNominationSupportingDoc, arrNomineeDocumentItemList(0), arrNomineeDocumentItemList(1))
 
-                        Next
+                                ' An empty string from DeleteFile means the deletion succeeded.
+                                If ItemDeletionError <> "" Then
+                                    FileDeletionError &= ItemDeletionError & Environment.NewLine
+                                    RemainingFiles.Add(arrNomineeDocumentItem)
+                                End If
+
+                            Next
+
+                            _DeletableFiles = RemainingFiles
+
+                        End If
+
+                        If FileDeletionError = "" Then
+                            NomineeNominationItem.IsRelatedDocumentDeleteRequired = False
+                        End If
 
                     End If
 
