@@ -363,16 +363,15 @@ Namespace AwardInfo
                     checkDueDate = AssignedDate.AddDays(AwardReviewProcess.DefaultDaysToReview)
 
                     ' If checkDueDate is within nomination dates, then set Review Due Date
-                    If checkDueDate >= AwardReviewProcess.AwardInfo.NominationBeginDate AndAlso checkDueDate <= AwardReviewProcess.AwardInfo.DecisionDate Then
+                    If checkDueDate >= AwardReviewProcess.AwardInfo.NominationBeginDate AndAlso (AwardReviewProcess.AwardInfo.DecisionDate = Nothing OrElse checkDueDate <= AwardReviewProcess.AwardInfo.DecisionDate) Then
                         ReviewDueDate = checkDueDate
                         ' If checkDueDate is earlier than nomination begin date, then set it to nomination begin date
                     ElseIf checkDueDate < AwardReviewProcess.AwardInfo.NominationBeginDate Then
                         ReviewDueDate = AwardReviewProcess.AwardInfo.NominationBeginDate
                         ' If checkDueDate is later than decision date, then set it to decision date
                     Else
-                        ' If DecisionDate is unset, a date on or after NominationBeginDate reaches
-                        ' this branch, and the ReviewDueDate setter ignores DateTime.MinValue,
-                        ' leaving the due date unchanged.
+                        ' An unset DecisionDate means no upper bound and is handled above, so
+                        ' this branch is reached only when DecisionDate is set.
                         ReviewDueDate = AwardReviewProcess.AwardInfo.DecisionDate
                     End If
                 End If
@@ -442,8 +441,8 @@ Namespace AwardInfo
                                     retval = String.Format("{0}{1}<BR/>", retval, WebUtility.HtmlEncode(obj.Description))
                                 Else
                                     ' A subcode not found in the list is shown as the encoded
-                                    ' ScoringAnswerSubcode.
-                                    retval = String.Format("{0}{1}<BR/>", retval, WebUtility.HtmlEncode(oScoring.ScoringAnswerSubcode))
+                                    ' entry itself.
+                                    retval = String.Format("{0}{1}<BR/>", retval, WebUtility.HtmlEncode(subcode.Trim))
                                 End If
 
                             End If
@@ -507,9 +506,9 @@ Namespace AwardInfo
             ' Default Assigned Date to Today's Date if user selects Assigned.
             If StringsEqual(ReviewStatusCodeString, "ASSIGNED") AndAlso AssignedDate = Nothing Then
                 ' This runs on every status, stage and default change, so a COMPLETE review gets
-                ' ReviewDate set to the server's current date again each time.
+                ' ReviewDate set to the server's current date only while it is unset.
                 AssignedDate = ServerDateTime.Date
-            ElseIf StringsEqual(ReviewStatusCodeString, "COMPLETE") Then
+            ElseIf StringsEqual(ReviewStatusCodeString, "COMPLETE") AndAlso ReviewDate = Nothing Then
                 ' Default Review Date to Today's Date if user selects Complete.
                 ReviewDate = ServerDateTime.Date
             End If
@@ -546,6 +545,7 @@ Namespace AwardInfo
 			' The total is truncated to Integer by CInt. Setting Score here does not overwrite the
 			' average and median, because the Score setter mirrors only when scoring questions are
 			' not used.
+			_reviewScores = Nothing
 			Score = CInt(CalculateTotalScore())
 			AverageScore = CDec(CalculateAverageScore())
 			MedianScore = CDec(CalculateMedianScore())
@@ -617,7 +617,7 @@ Namespace AwardInfo
 #Region " Accessory Methods "
         Private Function GetReviewScores() As List(Of Integer)
 			If _reviewScores Is Nothing Then
-                ' Built on first call and reused afterwards. Scores from all scorings are
+                ' Built on first call and reused until CalculateScores clears it. Scores from all scorings are
                 ' flattened and sorted ascending, and CalculateMedianScore relies on that order.
                 _reviewScores = (From scoringAnswer As IAwardReviewerScoring In ReviewerScorings
                                  From reviewScore In scoringAnswer.GetScores()
