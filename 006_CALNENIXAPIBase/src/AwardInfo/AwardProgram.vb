@@ -782,6 +782,7 @@ Namespace AwardInfo
                 If String.IsNullOrEmpty(_Reviewer.ReviewerStatusCodeString) Then
                     _Reviewer.ReviewerStatusCode.Code = "INVITED"
                 End If
+                Return True
             End If
             Return False
         End Function
