@@ -168,9 +168,8 @@ Namespace AwardInfo
         Me.NotifyPropertyChanged("RequiredFlag")
       Else
         MyBase.RequiredFlag = value
+        DocumentRequiredFlagIssue.Assert(False, Me)
       End If
-
-      DocumentRequiredFlagIssue.Assert(False, Me)
     End Set
   End Property
 
