@@ -124,9 +124,9 @@ Namespace AwardInfo
   Public Overrides ReadOnly Property CanDelete As Boolean
     Get
       If Not Me.IsNewObjectFlag Then
-        ' New files are always deletable. A saved file needs both the base check and its resource
-        ' to allow deletion, and is expected to have ResourceInfo loaded.
-        If Not MyBase.CanDelete OrElse Not ResourceInfo.CanDelete Then
+        ' New files are always deletable. A saved file needs the base check, and its resource when
+        ' one is loaded, to allow deletion.
+        If Not MyBase.CanDelete OrElse (ResourceInfo IsNot Nothing AndAlso Not ResourceInfo.CanDelete) Then
           Return False
         End If
       End If
