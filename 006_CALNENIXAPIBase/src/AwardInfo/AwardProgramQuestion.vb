@@ -331,7 +331,7 @@ Public Class AwardProgramQuestion
     End If
 
     'Set the Allow multiple answer to no if not applicable
-    If Not IsMultipleAnswerAllowed Then
+    If Not IsMultipleAnswerAllowed AndAlso AllowMultipleAnswersFlag Then
       readonlyFlag = Me.[ReadOnly]("AllowMultipleAnswersFlag")
       Me.[ReadOnly]("AllowMultipleAnswersFlag") = False
       ' This write goes through the overridden setter. For a saved question with nominee answers,
