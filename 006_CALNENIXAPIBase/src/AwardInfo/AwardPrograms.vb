@@ -234,7 +234,7 @@ Namespace AwardInfo
                                 ' All reviewers of committee stages are copied. For other stages,
                                 ' only reviewers whose id is in the list returned by the database
                                 ' function are copied.
-                                If Not IsCommittee AndAlso (SelectedReviewers.Count <= 0 OrElse Not SelectedReviewers.Contains(iAwardProgramReviewer.AwardReviewerId.ToString)) Then Continue For
+                                If Not IsCommittee AndAlso (SelectedReviewers Is Nothing OrElse SelectedReviewers.Count <= 0 OrElse Not SelectedReviewers.Contains(iAwardProgramReviewer.AwardReviewerId.ToString)) Then Continue For
 
                                 Dim NewAwardReviewer As IAwardProgramReviewer = NewReviewProcess.Reviewers.AddNew
                                 If (String.IsNullOrEmpty(NewAwardReviewer.ReviewerStatusCodeString)) Then
