@@ -57,9 +57,8 @@ Namespace AwardInfo
         Public Overrides Sub Validate()
             MyBase.Validate()
 
-            ' Recomputed only for saved rows whose answer changed. New rows keep the Score they
-            ' were given.
-            If Not IsNewObjectFlag AndAlso (IsPropertyValueChanged("ScoringAnswerSubcode") OrElse IsPropertyValueChanged("ScoringAnswerText")) Then
+            ' Recomputed for new rows and for saved rows whose answer changed.
+            If IsNewObjectFlag OrElse IsPropertyValueChanged("ScoringAnswerSubcode") OrElse IsPropertyValueChanged("ScoringAnswerText") Then
                 Score = CalculateScore()
             End If
 
