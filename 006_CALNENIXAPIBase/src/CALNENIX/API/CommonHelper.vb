@@ -209,7 +209,7 @@ Public Class CommonHelper
             reportingJobs = GetCollectionReadOnly(orgId, OrgUnitId, Enumerations.NamespaceEnum.ReportingInfo, "ReportingJobs")
             With reportingJobs
                 .Filter.Add("APPLICATION", Application)
-                .Filter.Add("StatusCode", QueryOperatorEnum.NotIn, "'SUBMITTED','RUNNING','STARTED','NEW'")
+                .Filter.Add("StatusCode", QueryOperatorEnum.In, "'SUBMITTED','RUNNING','STARTED','NEW'")
                 .Fill()
                 .Sort("DesiredStartTime", System.ComponentModel.ListSortDirection.Ascending)
             End With
