@@ -175,6 +175,9 @@ Namespace Global.CALNENIX.API.DataCache
                     If Not mbrGroupDetails Is Nothing AndAlso mbrGroupDetails.Count > 0 Then
                         mbrGroupDetails.Clear()
                     End If
+                    If Not discountCategories Is Nothing AndAlso discountCategories.Count > 0 Then
+                        discountCategories.Clear()
+                    End If
                     ' Only ALL clears calculated prices; refreshing a single table leaves
                     ' ProductPriceCache entries in place.
                     If Not CacheLoader.ProductPriceCache Is Nothing AndAlso CacheLoader.ProductPriceCache.Count > 0 Then
@@ -276,7 +279,7 @@ Namespace Global.CALNENIX.API.DataCache
                             'For each property with property type type id, loading the code list which will load the code property
                             For n = 0 To valCol.Schema.ValueProperties.Count - 1
                                 valProp = valCol.Schema.ValueProperties(n)
-                                If valProp.PropertyType = PropertyTypeEnum.TypeId Then
+                                If valProp.PropertyType = PropertyTypeEnum.TypeId AndAlso valCol.Count > 0 Then
                                     strCode = CType(valCol(0).GetPropertyValue(valProp.Name), Code).Code
                                 End If
 
@@ -1906,7 +1909,7 @@ GoToNextExchangeRate:
                     ' currency, then multiply by the base-to-requested rate. With USD as base, USD
                     ' to CAD at 1.25 and USD to EUR at 0.90, CAD 12.50 becomes 12.50 / 1.25 =
                     ' 10.00 USD, then 10.00 * 0.90 = 9.00 EUR.
-                    Return Global.CALNENIX.Common.Currency.Round(((Amount / exchangeRatesCurrent.Item(0).Xrate) * exchangeRatesRequired.Item(0).Xrate), BaseCurrencyCode)
+                    Return Global.CALNENIX.Common.Currency.Round(((Amount / exchangeRatesCurrent.Item(0).Xrate) * exchangeRatesRequired.Item(0).Xrate), RequestedCurrencyCode)
                 Else
                     ' Amount is already in the base currency, so only the base-to-requested rate
                     ' applies. The result is rounded with the requested currency code.
