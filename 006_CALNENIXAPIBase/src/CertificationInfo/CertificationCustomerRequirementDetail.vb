@@ -95,7 +95,7 @@ Namespace CertificationInfo
                 ' requirement, as SetDefaults uses it. Certification code, MasterCustomerId and
                 ' SubCustomerId must match the grandparent. A grandparent of any other type skips
                 ' the check.
-                If ParentObject.ParentObject IsNot Nothing Then
+                If ParentObject IsNot Nothing AndAlso ParentObject.ParentObject IsNot Nothing Then
                     If TypeOf (ParentObject.ParentObject) Is ICertificationCustomerCertification Then
                         Dim bFlag As Boolean = Not Utilities.StringsEqual(CertificationCodeString, DirectCast(ParentObject.ParentObject, ICertificationCustomerCertification).CertificationCodeString)
                         InvalidCustomerRequirementIssue.Assert(bFlag, Me, "Certification code must be same with  customer certification's certification code.")
@@ -121,7 +121,7 @@ Namespace CertificationInfo
             End Get
             Set(ByVal Value As String)
                 MyBase.MasterCustomerId = Value
-                If ParentObject.ParentObject IsNot Nothing Then
+                If ParentObject IsNot Nothing AndAlso ParentObject.ParentObject IsNot Nothing Then
                     If TypeOf (ParentObject.ParentObject) Is ICertificationCustomerCertification Then
                         Dim bFlag As Boolean = Not Utilities.StringsEqual(MyBase.MasterCustomerId, DirectCast(ParentObject.ParentObject, ICertificationCustomerCertification).MasterCustomerId)
                         InvalidCustomerRequirementIssue.Assert(bFlag, Me, "Mastercustomerid must be same with  customer certification Mastercustomerid.")
@@ -136,7 +136,7 @@ Namespace CertificationInfo
             End Get
             Set(ByVal Value As Integer)
                 MyBase.SubCustomerId = Value
-                If ParentObject.ParentObject IsNot Nothing Then
+                If ParentObject IsNot Nothing AndAlso ParentObject.ParentObject IsNot Nothing Then
                     If TypeOf (ParentObject.ParentObject) Is ICertificationCustomerCertification Then
                         Dim bFlag As Boolean = Not Utilities.StringsEqual(MyBase.SubCustomerId, DirectCast(ParentObject.ParentObject, ICertificationCustomerCertification).SubCustomerId)
                         InvalidCustomerRequirementIssue.Assert(bFlag, Me, "Subcustomerid must be same with  customer certification Subcustomerid.")
