@@ -465,7 +465,7 @@ Namespace CertificationInfo
                     Me.Required("ExpirationCutOffMonthDay") = True
                     Me.Required("ExpirationDateMask") = True
                     Me.ReadOnly("ExpirationOptionDate") = True
-                    Me.Required("ExpirationOptionMonths") = True
+                    Me.ReadOnly("ExpirationOptionMonths") = True
                 Case "SPECIFICDT"
                     Me.Required("ExpirationOptionMonths") = False
                     Me.Required("ExpirationDateMask") = False
