@@ -364,7 +364,7 @@ Namespace CertificationInfo
                     ' This reads CertificationCodeString after the code has been assigned. Without
                     ' a customer certification parent, the code is stored unchecked.
                     Dim bFailed As Boolean = Not StringsEqual(Me.CertificationCodeString, DirectCast(Me.ParentObject, CALNENIX.API.CertificationInfo.ICertificationCustomerCertification).CertificationCodeString)
-                    InvalidCommitteeMemberIssue.Assert(bFailed, Me, "Certification code must be same with  customer certification's certification code.")
+                    InvalidCustomerRequirementIssue.Assert(bFailed, Me, "Certification code must be same with  customer certification's certification code.")
                 End If
 
             End Set
