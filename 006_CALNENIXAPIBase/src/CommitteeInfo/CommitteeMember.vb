@@ -21,6 +21,7 @@ Namespace CommitteeInfo
         Private _boolSelectMember As Boolean
         Private _PositionCodeWithOutActiveFlagList As ICodeList = Nothing
         Private _PositionCodeDescription As String = String.Empty
+        Private _positionCodeDescriptionCode As String = Nothing
         Private _positionCodeDisplayOrder As String = String.Empty
         ''' <summary>
         ''' _positionCodeDisplayOrder holds the position code whose order is cached, not an order.
@@ -156,8 +157,10 @@ Namespace CommitteeInfo
                 'Assert only when position code dose not exists and don't assert code is valid or inactive
                 InvalidCommitteePositionCode.Assert(Not IsPositonValid, Me)
 
-                If Not IsPositionActive AndAlso Not Me.ValidationIssues.Contains(InactiveCommitteePositionCode.GetKey(Me)) Then
-                    InactiveCommitteePositionCode.Assert(True, Me)
+                If Not IsPositionActive Then
+                    If Not Me.ValidationIssues.Contains(InactiveCommitteePositionCode.GetKey(Me)) Then
+                        InactiveCommitteePositionCode.Assert(True, Me)
+                    End If
                 Else
                     InactiveCommitteePositionCode.Assert(False, Me)
                 End If
@@ -204,10 +207,11 @@ Namespace CommitteeInfo
         ''' <value></value>
         Public Overrides ReadOnly Property PositionCodeDescriptionDisplay() As String
             Get
-                ' The description is cached after the first non-empty lookup and is not looked up
-                ' again when the position code changes afterwards.
-                If String.IsNullOrEmpty(_PositionCodeDescription) Then
+                ' The description is cached per position code and is looked up again when the
+                ' position code changes afterwards.
+                If String.IsNullOrEmpty(_PositionCodeDescription) OrElse Not String.Equals(_positionCodeDescriptionCode, PositionCodeString) Then
                     _PositionCodeDescription = PositionCodeWithOutActiveFlagList(PositionCodeString).Description
+                    _positionCodeDescriptionCode = PositionCodeString
                 End If
                 Return _PositionCodeDescription
             End Get
@@ -493,7 +497,7 @@ Namespace CommitteeInfo
 
             Dim blnSameOrg As Boolean = True
             If RepresentingMasterCustomer.Length > 0 AndAlso Not RepresentedCustomer Is Nothing AndAlso (RepresentedCustomer.IsCustomerACommittee Or RepresentedCustomer.IsCustomerASubgroup) Then
-                blnSameOrg = (RepresentedCustomer.OrganizationId = RepresentedCustomer.OrganizationId) And (RepresentedCustomer.OrganizationUnitId = RepresentedCustomer.OrganizationUnitId)
+                blnSameOrg = (RepresentedCustomer.OrganizationId = CommitteeCustomer.OrganizationId) And (RepresentedCustomer.OrganizationUnitId = CommitteeCustomer.OrganizationUnitId)
             End If
             ' The structure-date check applies only while the committee enforces its structure.
             MemberInValidForCommitteeStructureDatesIssue.Assert(CommitteeCustomer.EnforceCommitteeStructureFlag AndAlso Not IsMemberValidForCommitteeStructureDates(), Me)
@@ -516,7 +520,7 @@ Namespace CommitteeInfo
 
             #Region "Member is resigning from one committee and being added to another"
             If Me.ObjectState = Enumerations.BusinessObjectState.Added AndAlso Not MemberCustomer Is Nothing Then
-                If Not MemberCustomer.Activities.FindObject("CommitteeMemberId", CommitteeMemberId) Is Nothing Then
+                If MemberCustomer.Activities.FindObject("CommitteeMemberId", CommitteeMemberId) Is Nothing Then
 
                     Dim oCustomerActivity As ICustomerActivity
                     oCustomerActivity = MemberCustomer.Activities.AddNew
@@ -537,8 +541,10 @@ Namespace CommitteeInfo
 
                     oCustomerActivity.ReferenceMasterCustomer = CommitteeMasterCustomer
                     oCustomerActivity.ReferenceSubCustomer = CommitteeSubCustomer
-                    oCustomerActivity.EmployerMasterCustomer = MemberCustomer.PrimaryEmployer.MasterCustomerId
-                    oCustomerActivity.EmployerSubCustomer = MemberCustomer.PrimaryEmployer.SubCustomerId
+                    If Not MemberCustomer.PrimaryEmployer Is Nothing Then
+                        oCustomerActivity.EmployerMasterCustomer = MemberCustomer.PrimaryEmployer.MasterCustomerId
+                        oCustomerActivity.EmployerSubCustomer = MemberCustomer.PrimaryEmployer.SubCustomerId
+                    End If
                     ' Class, status and employer are copied as they stand when validation runs.
                     oCustomerActivity.CustomerClassCode = oCustomerActivity.CustomerClassCode.List(MemberCustomer.CustomerClassCodeString).ToCodeObject()
                     oCustomerActivity.CustomerStatusCode = oCustomerActivity.CustomerStatusCode.List(MemberCustomer.CustomerStatusCodeString).ToCodeObject()
