@@ -151,7 +151,7 @@ Namespace CommitteeInfo
                 ' find all current members for the position
                 objCurrentCommitteeMembers = objCommitteeMembers.FindAll("PositionCode", Me.PositionCodeString)
 
-                If objCurrentCommitteeMembers IsNot Nothing And objCurrentCommitteeMembers.Length > 0 Then
+                If objCurrentCommitteeMembers IsNot Nothing AndAlso objCurrentCommitteeMembers.Length > 0 Then
                     intCurrentNumberOfMembersByPosition = 0
                     ' A member is counted as current when it began on or before today and has no
                     ' end date or ends today or later.
@@ -229,7 +229,7 @@ Namespace CommitteeInfo
                     ' count if Nomination is currently effective
                     objCurrentMembers = objCommitteeMembers.FindAll("PositionCode", Me.PositionCodeString)
 
-                    If objCurrentMembers Is Nothing Or objCurrentMembers.Length = 0 Then Continue For
+                    If objCurrentMembers Is Nothing OrElse objCurrentMembers.Length = 0 Then Continue For
 
                     For Each objCoreMember As Core.IBusinessObject In objCurrentMembers
                         objCommitteeMember = CType(objCoreMember, CALNENIX.API.CommitteeInfo.ICommitteeMember)
@@ -238,7 +238,7 @@ Namespace CommitteeInfo
 
                         If .ObjectState = CALNENIX.Enumerations.BusinessObjectState.Added AndAlso objCommitteeMember IsNot Nothing AndAlso
                            .CommitteeMasterCustomer = pCommMastCust AndAlso .CommitteeSubCustomer = pCommSubCust AndAlso
-                           (.TermBeginDate >= objCommitteeMember.BeginDate AndAlso .TermBeginDate <= objCommitteeMember.EndDate) AndAlso
+                           (.TermBeginDate >= objCommitteeMember.BeginDate AndAlso (objCommitteeMember.EndDate = #12:00:00 AM# OrElse .TermBeginDate <= objCommitteeMember.EndDate)) AndAlso
                            (objCommitteeMember.EndDate = #12:00:00 AM# OrElse objCommitteeMember.EndDate >= [Global].App.ServerDateTime.Date) Then
                             intNoOfMembers += 1
                         End If
@@ -610,6 +610,7 @@ Namespace CommitteeInfo
 
         Public Overrides ReadOnly Property NomineeLabelName As String
             Get
+                If MemberCustomer Is Nothing Then Return String.Empty
                 Return MemberCustomer.LabelName
             End Get
         End Property
