@@ -133,7 +133,7 @@ Public Class CommitteeStructureMasters
         ' End dates must be recomputed before base validation runs, so that it sees the final
         ' values.
         UpdateEffectiveEndDate()
-        MyBase.Validate()
+        Return MyBase.Validate()
 
     End Function
 
