@@ -96,10 +96,10 @@ Public Class AddressValidationIssue
         Dim additionalKey As String
 
         additionalKey = AddressValidationIssue.GetAdditionalKey(oBusinessObject, cusAddressId)
-        ' An entry already stored under the literal key "AddressValidationIssue" stops a new issue
+        ' An entry already stored under this issue's key stops a new issue
         ' being added, and that entry is left unchanged.
-        If oBusinessObject.ValidationIssues.Contains("AddressValidationIssue") Then
-            oIssue = DirectCast(oBusinessObject.ValidationIssues.Item("AddressValidationIssue"), AddressValidationIssue)
+        If oBusinessObject.ValidationIssues.Contains(GetKey(oBusinessObject, cusAddressId)) Then
+            oIssue = DirectCast(oBusinessObject.ValidationIssues.Item(GetKey(oBusinessObject, cusAddressId)), AddressValidationIssue)
             bExists = True
         Else
             oIssue = New AddressValidationIssue(oBusinessObject, cusAddressId, errorDescr, preMessage, oResponse, additionalKey)
