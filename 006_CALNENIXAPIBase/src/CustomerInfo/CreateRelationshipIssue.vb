@@ -14,7 +14,7 @@ Public Class CreateRelationshipIssue
         MyBase.Severity = Core.Validation.IssueSeverityEnum.Information
         MyBase.ResponseRequired = False
         MyBase.Caption = "Relationship could not be created"
-        _CustomerName = CustomerName
+        _CustomerName = ProductName
         MyBase.Message = "Relationship could not be created for customer " & CustomerName
     End Sub
 
