@@ -258,6 +258,7 @@ Namespace CustomerInfo
             'Iterate through the dataset, it will return a collection of custom strings (in a para delimited by a defined character), that contain 
             'the customer id, the name and the address details 
             Dim _sMasterCustomerId = String.Empty
+            Dim oAddedMasterCustomerIds As New List(Of String)
             ' Exactly one table with at least one row is required. Otherwise the list stays empty
             ' and _SelectForCustomerDuplicateCheck keeps its earlier value.
             If Not oDataSet Is Nothing AndAlso oDataSet.Tables.Count = 1 AndAlso Not oDataSet.Tables(0).Rows.Count <= 0 Then
@@ -275,9 +276,10 @@ Namespace CustomerInfo
                     Next
 
                     ' remove for checking against the same master customer
-                    If Not String.IsNullOrEmpty(_sMasterCustomerId) And Not oCustomerArrayList.ToArray.Any(Function(x) CType(x, String).Contains(_sMasterCustomerId)) Then
+                    If Not String.IsNullOrEmpty(_sMasterCustomerId) And Not oAddedMasterCustomerIds.Contains(_sMasterCustomerId) Then
                         'add it to the collection
                         oCustomerArrayList.Add(strCustomerIdentity)
+                        oAddedMasterCustomerIds.Add(_sMasterCustomerId)
                     End If
 
 
