@@ -249,6 +249,7 @@ Namespace CustomerInfo
                         Exit For
                     End If
                 Next
+                LabelName = tempLabelName
             Else
                 LabelName = tempLabelName
             End If
@@ -637,7 +638,7 @@ CreateFormalSalutation_Exit:
                 Else
                     strBuilder = New System.Text.StringBuilder()
                     strBuilder.Append(strValueLastName)
-                    LastFirstName = strBuilder.ToString.Substring(0, maxLengthOfLastFirstName)
+                    LastFirstName = strBuilder.ToString.Substring(0, Math.Min(maxLengthOfLastFirstName, strBuilder.Length))
                     Exit Sub
                 End If
             Catch ex As Exception
@@ -732,7 +733,7 @@ CreateFormalSalutation_Exit:
                                                                         " WHERE RECORD_TYPE = 'S' AND CUSTOMER_CLASS_CODE = 'CHAPTER' AND PRIMARY_SEARCH_GROUP = " & CALNENIX.Common.Functions.QuoteString(Me.PrimarySearchGroup), Nothing))
             Dim ds As DataSet = resultSet.Unpack()
             If Not ds Is Nothing AndAlso
-                ds.Tables.Count = 1 And
+                ds.Tables.Count = 1 AndAlso
                 ds.Tables(0).Rows.Count > 0 Then
                 ' Only the first row is used, giving "code - label". When no row matches, the
                 ' previous name is kept.
