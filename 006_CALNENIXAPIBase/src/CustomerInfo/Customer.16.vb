@@ -95,12 +95,12 @@ Namespace CustomerInfo
                     _ActivitiesContactTracking = CType(Me.GetCollection(NamespaceEnum.CustomerInfo, "CustomerActivities"), API.CustomerInfo.ICustomerActivities)
 
                     With _ActivitiesContactTracking
-                        ' The customer can appear as owner or as reference, so each id is matched
-                        ' against both columns.
-                        .Filter.Add(New FilterItem("MASTER_CUSTOMER_ID =" & Common.QuoteString(Me.MasterCustomerId) _
-                                                   & " OR REFERENCE_MAST_CUST=" & Common.QuoteString(Me.MasterCustomerId)))
-                        .Filter.Add(New FilterItem("SUB_CUSTOMER_ID =" & Me.SubCustomerId.ToString() _
-                                                   & " OR REFERENCE_SUB_CUST=" & CInt(Me.SubCustomerId).ToString()))
+                        ' The customer can appear as owner or as reference, so the id pair is
+                        ' matched against the owner columns or against the reference columns.
+                        .Filter.Add(New FilterItem("((MASTER_CUSTOMER_ID =" & Common.QuoteString(Me.MasterCustomerId) _
+                                                   & " AND SUB_CUSTOMER_ID =" & Me.SubCustomerId.ToString() _
+                                                   & ") OR (REFERENCE_MAST_CUST=" & Common.QuoteString(Me.MasterCustomerId) _
+                                                   & " AND REFERENCE_SUB_CUST=" & CInt(Me.SubCustomerId).ToString() & "))"))
                         .Filter.Add("Subsystem", "MRM")
                         ' Keeps only top-level activities, whose parent id is their own id.
                         .Filter.Add(New FilterItem(" cus_activity_id = parent_activity_id"))
@@ -244,7 +244,7 @@ Namespace CustomerInfo
                 oCustomers.Filter.Add("SubCustomerId", WalkEmployerSubCustomerID)
                 oCustomers.Fill()
             End If
-            If oCustomers IsNot Nothing Then
+            If oCustomers IsNot Nothing AndAlso oCustomers.Count > 0 Then
                 found = oCustomers(0)
             End If
             Return found
@@ -402,6 +402,7 @@ Namespace CustomerInfo
                 ValidationIssues.Add(New StoredProcedureExecutionError(Me, "usp_CreateFamilyMemberRegistration", sb.ToString))
                 Return False
             End If
+            blnSuccess = True
             Return blnSuccess
         End Function
 
@@ -591,6 +592,7 @@ Namespace CustomerInfo
                             .AddTable("CUSTOMER CUS")
                             .AddTable("CUS_RELATIONSHIP CRA")
                             .AddTable("CUS_RELATIONSHIP CRB")
+                            .AddCondition("CR.MASTER_CUSTOMER_ID = CUS.MASTER_CUSTOMER_ID")
                             .AddCondition("CR.SUB_CUSTOMER_ID = CUS.SUB_CUSTOMER_ID")
                             .AddCondition("CR.RELATIONSHIP_TYPE = CRA.RELATIONSHIP_TYPE")
                             .AddCondition("CR.RELATIONSHIP_TYPE = CRB.RELATIONSHIP_TYPE")
