@@ -513,7 +513,7 @@ Namespace CustomerInfo
           UpdatePrimaryContactAddress()
         End If
 
-        If Not String.IsNullOrEmpty(PrimaryContactMasterCustomerId) Then
+        If Not String.IsNullOrEmpty(PrimaryContactMasterCustomerId) AndAlso PrimaryContactCustomer IsNot Nothing AndAlso PrimaryContactCustomer.PrimaryAddress IsNot Nothing Then
           ' An existing link to the contact's primary address is reused; otherwise a new address
           ' is linked with status GOOD.
           addressDetail = CType(AddressDetails.FindObject("CustomerAddressId", PrimaryContactCustomer.PrimaryAddress.CustomerAddressId), ICustomerAddressDetail)
