@@ -575,7 +575,7 @@ Namespace CustomerInfo
                 ' The loop copies source row columns by position, so the copy and the original
                 ' must share the same column layout; both come from the same collection type in
                 ' this class.
-                For i As Integer = 0 To orginal.Schema.ValueProperties.Count
+                For i As Integer = 0 To orginal.Schema.ValueProperties.Count - 1
                     copy.SourceRow.Item(i) = orginal.SourceRow.Item(i)
                 Next
             End If
