@@ -164,8 +164,7 @@ Namespace CustomerInfo
         ''' <remarks>only require the Prospect SourceCode if the CustomerList.ListCode is not empty.</remarks>
         Private Sub SetOriginalSourceCodeReadOnly()
             Me.ReadOnly("OriginalSourceCode") = _
-                String.IsNullOrEmpty(ListCode) OrElse _
-                (Not String.IsNullOrEmpty(ListCode) AndAlso String.IsNullOrEmpty(OriginalSourceCodeString))
+                Not String.IsNullOrEmpty(ListCode) AndAlso Not String.IsNullOrEmpty(CStr(GetOriginalPropertyValue("OriginalSourceCode")))
         End Sub
 
         ''' <summary>
@@ -397,7 +396,7 @@ Namespace CustomerInfo
             Dim finalstr As New System.Text.StringBuilder
             finalstr.Append(upperCaseChars(SecureRandomNext(0, upperCaseChars.Length)))
 
-            finalstr.Append(SecureRandomNext(0, 9).ToString)
+            finalstr.Append(SecureRandomNext(0, 10).ToString)
             finalstr.Append(upperCaseChars(SecureRandomNext(0, upperCaseChars.Length)).ToString.ToLower)
 
             Return finalstr.ToString
