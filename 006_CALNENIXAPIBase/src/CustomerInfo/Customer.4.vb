@@ -427,7 +427,7 @@ Partial Public Class Customer
                         If Utilities.StringsEqual(strCatCode, oDemo.DemographicCodeString) Then
                             If Utilities.StringsEqual(strSubCatCode, oDemo.DemographicSubcodeString) Then
                                 'If End date of the assignment is not past, the assignment follows the end date of the matching Demographic
-                                If oAssign.EndDate >= [Global].App.ServerDateTime.Date Then
+                                If oAssign.EndDate = Date.MinValue OrElse oAssign.EndDate >= [Global].App.ServerDateTime.Date Then
                                     boolFoundMatchingDemo = True
                                     'IF end date of demographic is min Value then it it active so no need to change end date of sale assignment
                                     If oDemo.UserD2 = Date.MinValue Then
