@@ -278,7 +278,7 @@ Namespace CustomerInfo
                             ' An empty primary contact master id clears both contact columns to
                             ' SQL NULL. Otherwise both are written, with the sub id left unquoted
                             ' as a number.
-                            If String.IsNullOrEmpty(row("Primary_Family_Contact_Mast_Cust_Id")) Then
+                            If String.IsNullOrEmpty(row("Primary_Family_Contact_Mast_Cust_Id").ToString()) Then
                                 .AddColumn("Primary_Family_Contact_Mast_Cust_Id", "Null")
                                 .AddColumn("Primary_Family_Contact_Sub_Cust_Id", "Null")
                             Else
