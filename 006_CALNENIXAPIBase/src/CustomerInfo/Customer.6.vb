@@ -187,8 +187,8 @@ Partial Public Class Customer
             rq.IsUdfRequest = True
             rs.Add(rq)
 
-            ' Any exception, no table or no rows all return Nothing, so callers cannot tell an
-            ' error from an empty result.
+            ' No table or no rows return Nothing. Any exception is passed on to the caller, so an
+            ' error is not mistaken for an empty result.
             ds = [Global].GetDataSet(rs)
 
 
@@ -201,6 +201,7 @@ Partial Public Class Customer
 
             End If
         Catch ex As Exception
+            Throw
         Finally
 
         End Try
