@@ -92,6 +92,7 @@ Namespace CustomerInfo
                 _IsUnResolvedEmpActivities = True
                 _latestEmpActivities = Nothing
             Else
+                If _IsUnResolvedEmpActivities Then _latestEmpActivities = Nothing
                 _IsUnResolvedEmpActivities = False
             End If
 
@@ -263,10 +264,10 @@ Namespace CustomerInfo
 
                     _ActivitiesWithFollowupContactTracking = CType(Me.GetCollection(CALNENIX.Enumerations.NamespaceEnum.CustomerInfo, "CustomerActivities"), CALNENIX.API.CustomerInfo.ICustomerActivities)
                     With _ActivitiesWithFollowupContactTracking
-                        .Filter.Add(New FilterItem("MASTER_CUSTOMER_ID =" & CALNENIX.Common.Functions.QuoteString(MasterCustomerId) &
-                                                   " OR REFERENCE_MAST_CUST=" & CALNENIX.Common.Functions.QuoteString(MasterCustomerId)))
-                        .Filter.Add(New FilterItem("SUB_CUSTOMER_ID =" & SubCustomerId.ToString &
-                                                   " OR REFERENCE_SUB_CUST=" & SubCustomerId.ToString))
+                        .Filter.Add(New FilterItem("(MASTER_CUSTOMER_ID =" & CALNENIX.Common.Functions.QuoteString(MasterCustomerId) &
+                                                   " AND SUB_CUSTOMER_ID =" & SubCustomerId.ToString &
+                                                   ") OR (REFERENCE_MAST_CUST=" & CALNENIX.Common.Functions.QuoteString(MasterCustomerId) &
+                                                   " AND REFERENCE_SUB_CUST=" & SubCustomerId.ToString & ")"))
                         .Filter.Add("Subsystem", "MRM")
                         .Fill()
                         ' Re-sort the collection.
@@ -410,6 +411,7 @@ Namespace CustomerInfo
                         ' The id is recorded before the query runs, so a failed query is not
                         ' retried for the same committee.
                         _OldComMasterCustomerId = ComMasterCustomerId
+                        _IsSegmentationExistsForCommittee = False
                         segmentationSelectRequest = GetSegmentationSelectRequest(ComMasterCustomerId, ComSubCustomerId)
                         selectResult = App.Execute(segmentationSelectRequest)
                         If selectResult.Success Then
@@ -584,16 +586,18 @@ Namespace CustomerInfo
                 End If
                 Dim itemFound As Boolean = False
                 For Each profileId As String In profileIds.Split(New String() {","}, StringSplitOptions.RemoveEmptyEntries)
+                    Dim profileFound As Boolean = False
                     ' A CreditCards row is preferred, and order-detail rows are searched only when
                     ' none was found. Only the first matching row is updated in each list.
                     For Each cc As ICustomerCreditCard In Me.CreditCards
                         If cc.CustomerCreditCardProfileId.ToString = profileId Then
                             setCreditCardInformation(cc, CreditCardInfo)
                             itemFound = True
+                            profileFound = True
                             Exit For
                         End If
                     Next
-                    If Not itemFound Then
+                    If Not profileFound Then
                         For Each odCCInfo As CALNENIX.API.OrderInfo.IOrderDetailCCInfo In OrderDetailCCInfoList
                             If odCCInfo.CustomerCreditCardProfileId.ToString = profileId Then
                                 setCreditCardInformation(odCCInfo, CreditCardInfo)
