@@ -27,14 +27,12 @@ Namespace CustomerInfo
 		Public Overrides Function ReplaceCreditCard(ByVal CustomerCreditCardProfileId As Long, ByVal CreditCardInfo As ICreditCard) As Boolean
 			Dim validReceiptType As Boolean
 			Dim Success As Boolean
-			Dim CardReference As String = String.Empty
 
 			If CreditCardInfo IsNot Nothing AndAlso Not String.IsNullOrEmpty(CreditCardInfo.CardNumber) Then
 				Dim receiptTypes As String() = getReceiptTypes(CreditCardInfo.CardNumber)
 				If receiptTypes IsNot Nothing AndAlso receiptTypes.Length > 0 Then
 					Dim OldCCProfile As ICustomerCreditCardProfile = DirectCast(CustomerCreditCardProfiles.FindObject("CustomerCreditCardProfileId", CustomerCreditCardProfileId), ICustomerCreditCardProfile)
 					If OldCCProfile IsNot Nothing Then
-						CardReference = OldCCProfile.CCReference
 						If AddCreditCardOfRecord(CreditCardInfo) Then
 							Success = True
 							CustomerCreditCardProfiles.Refresh(False)
@@ -112,9 +110,9 @@ Namespace CustomerInfo
 											ExecuteSQL(getReplaceOrderDetailCCInfoCommand(BusinessContext.OrgId, BusinessContext.OrgUnitId, cusCCprofile.CustomerCreditCardProfileId, newCustomerCreditCardProfileId, oldCardReceiptType))
 											If Not String.IsNullOrEmpty(CardTypeCode) Then
 												' Other units need their own receipt type for this
-												' card type. They are matched by the old masked
-												' reference, not by profile id.
-												ReplaceCreditCardInOtherOrganizations(CustomerCreditCardProfileId, newCustomerCreditCardProfileId, CardTypeCode, CardReference)
+												' card type. They are matched by this old
+												' profile's id.
+												ReplaceCreditCardInOtherOrganizations(cusCCprofile.CustomerCreditCardProfileId, newCustomerCreditCardProfileId, CardTypeCode, String.Empty)
 											End If
 										End If
 									End If
@@ -164,7 +162,9 @@ Namespace CustomerInfo
 								If oldRecType IsNot Nothing AndAlso newRecType IsNot Nothing AndAlso oldRecType.CreditCardTypeCodeString = newRecType.CreditCardTypeCodeString Then
 									sameCardType = True
 								End If
-								crdTypeCode = newRecType.CreditCardTypeCodeString
+								If newRecType IsNot Nothing Then
+									crdTypeCode = newRecType.CreditCardTypeCodeString
+								End If
 							End If
 							' With the same card type, the existing receipt codes stay valid and
 							' only the profile id changes, in every unit.
