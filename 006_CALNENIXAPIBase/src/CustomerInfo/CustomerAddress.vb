@@ -381,7 +381,7 @@ Namespace CustomerInfo
 
 				' Base validation is skipped when the parent collection is ICustomers. It runs
 				' when there is no parent object at all.
-				If (Not Me.ParentObject Is Nothing AndAlso Not String.Equals(Me.ParentObject.Schema.Name, "CALNENIX.API.CustomerInfo.ICustomers", StringComparison.OrdinalIgnoreCase)) Then
+				If (Me.ParentObject Is Nothing OrElse Not String.Equals(Me.ParentObject.Schema.Name, "CALNENIX.API.CustomerInfo.ICustomers", StringComparison.OrdinalIgnoreCase)) Then
 					MyBase.Validate()
 				End If
 
