@@ -898,18 +898,7 @@ Namespace CustomerInfo
 
             'we're going to assert the Bad Address issue every time CanMarkAddressBad is called 
             'only when  there are member's who has this address till the user resolves the issue
-            If _oCommitteeMembers Is Nothing Then
-                _oCommitteeMembers = Me.GetCollection(Enumerations.NamespaceEnum.CommitteeInfo, "CommitteeMembers")
-                With _oCommitteeMembers
-                    With .Filter
-                        .Add("MemberMasterCustomer", Me.MasterCustomerId)
-                        .Add("MemberSubCustomer", CStr(Me.SubCustomerId))
-                        .Add("MemberAddressId", CStr(Me.CustomerAddressId))
-                        .Add("MemberAddressTypeCode", Me.AddressTypeCodeString)
-                    End With
-                    .Fill()
-                End With
-            End If
+            FillCommitteeMembers()
 
             ' The issue is re-asserted on every call while members still reference this address.
             ' The result follows the user's answer.
@@ -922,6 +911,22 @@ Namespace CustomerInfo
             Return result
         End Function
 
+
+        'Loads the committee members who use this address, once
+        Private Sub FillCommitteeMembers()
+            If _oCommitteeMembers Is Nothing Then
+                _oCommitteeMembers = Me.GetCollection(Enumerations.NamespaceEnum.CommitteeInfo, "CommitteeMembers")
+                With _oCommitteeMembers
+                    With .Filter
+                        .Add("MemberMasterCustomer", Me.MasterCustomerId)
+                        .Add("MemberSubCustomer", CStr(Me.SubCustomerId))
+                        .Add("MemberAddressId", CStr(Me.CustomerAddressId))
+                        .Add("MemberAddressTypeCode", Me.AddressTypeCodeString)
+                    End With
+                    .Fill()
+                End With
+            End If
+        End Sub
 
         'Processes the response from the user about the bad address issue
         Private Function ProcessUserResponse() As Boolean
@@ -941,6 +946,7 @@ Namespace CustomerInfo
             If Me.ValidationIssues.Contains(BadAddressIssueKey) AndAlso Me.ValidationIssues.Item(BadAddressIssueKey).Responded _
             AndAlso Me.ValidationIssues.Item(BadAddressIssueKey).Response.StandardResponseValue = Core.Validation.StandardResponseEnum.Yes Then 'Yes was responded 
                 Dim oCommitteeMemberBO As API.CommitteeInfo.ICommitteeMember
+                FillCommitteeMembers()
                 For Each oCommitteeMemberBO In _oCommitteeMembers
                     oCommitteeMemberBO.SetNull("MemberAddressId")
                     oCommitteeMemberBO.MemberAddressTypeCode.Code = String.Empty
@@ -1356,7 +1362,7 @@ Namespace CustomerInfo
                                     End If
                                 Next
 
-                                If (Me.GetPropertyValue(additionalPropertyInSchema.Name) <> "") Then
+                                If bPropertyOnDetailAndSchema AndAlso (Me.GetPropertyValue(additionalPropertyInSchema.Name) <> "") Then
                                     strLineToBuild = strLineToBuild & .Item(i).Prefix & Me.GetPropertyValue(additionalPropertyInSchema.Name) & .Item(i).Delimiter
                                 End If
                                 strLineNumber = .Item(i).LineNumber
@@ -1545,11 +1551,9 @@ Namespace CustomerInfo
             Dim oAddrToUpdate As API.CustomerInfo.ICustomerAddressDetail
             Dim sortedCollection As List(Of Core.IBusinessObject)
             Dim bHasChildren As Boolean = False
-            Dim dict As ListDictionary
             sortedCollection = Me.Container.GetSortedList("PrioritySeq", System.ComponentModel.ListSortDirection.Ascending)
             For Each oAddressDetail As Core.IBusinessObject In sortedCollection
                 bHasChildren = True
-                dict = Nothing
                 oAddr = Nothing
                 oAddr = DirectCast(oAddressDetail, API.CustomerInfo.ICustomerAddressDetail)
 
@@ -1561,17 +1565,9 @@ Namespace CustomerInfo
                     Me.PrioritySeq = 0
                     Me.ReadOnly("PrioritySeq") = readOnlyvalue
                 Else
-                    dict = New ListDictionary
-                    With dict
-                        .Add("MasterCustomerId", Me.MasterCustomerId)
-                        .Add("SubCustomerId", Me.SubCustomerId)
-                        .Add("PrioritySeq", oAddr.PrioritySeq)
-                        .Add("AddressTypeCode", oAddr.AddressTypeCodeString)
-                    End With
                     oAddrToUpdate = Nothing
-                    ' The other detail is found by customer, its old PrioritySeq and its address
-                    ' type.
-                    oAddrToUpdate = Me.Container.FindObject(dict)
+                    ' The other detail is the one taken from the sorted list.
+                    oAddrToUpdate = oAddr
                     Dim readOnlyValue As Boolean = oAddrToUpdate.ReadOnly("PrioritySeq")
                     oAddrToUpdate.ReadOnly("PrioritySeq") = False
                     oAddrToUpdate.PrioritySeq = intSeqNo
