@@ -157,12 +157,13 @@ Namespace CustomerInfo
 
     ''' <summary>
     ''' Execute a query against the database, based on the passed-in request. Return true if
-    ''' and only if rows exist (or count OR rows already exist)
+    ''' rows exist (or count OR rows already exist) or if the query fails
     ''' </summary>
     Private Function RowsExist(ByVal pSelectRequest As DataAccess.SimpleRequest) As Boolean
       ' Reads the first column of the first row as a number, which fits both count(*) and Select
       ' Top 1 1. If there are no tables or no rows, the function ends without Return and yields
-      ' False. A failing query records an SQLValidationIssue and also yields False.
+      ' False. A failing query records an SQLValidationIssue and yields True, so the delete is
+      ' blocked.
       Dim requestSet As DataAccess.RequestSet = Nothing
       Dim myResultSet As CALNENIX.Interfaces.IResultSet = Nothing
       Dim myDataSet As DataSet = Nothing
@@ -196,6 +197,7 @@ Namespace CustomerInfo
         End Try
       Catch ex As Exception
         Me.ValidationIssues.Add(New CALNENIX.API.Core.ValidationIssues.SQLValidationIssue(ex.Message & " RowsExist " & Me.GetType.ToString))
+        Return True
       Finally
         If Not requestSet Is Nothing Then
           requestSet.Clear()
