@@ -42,9 +42,11 @@ Namespace CustomerInfo
     ''' </summary>
     Protected Overrides Function Validate() As Boolean
 
-      MyBase.Validate()
+      Dim isValid As Boolean = MyBase.Validate()
 
       DuplicatesExist()
+
+      Return isValid
 
     End Function
 
