@@ -66,6 +66,8 @@ Namespace CustomerInfo
                         SetRequiredProperties()
                         BasisValue = 0
                     End If
+                ElseIf Not Me.BasisTypeCode Is Nothing Then
+                    SetRequiredProperties()
                 End If
             End Set
         End Property
