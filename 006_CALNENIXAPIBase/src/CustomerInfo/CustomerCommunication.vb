@@ -1184,7 +1184,7 @@ SkipDuplicatePrimaryEmailCheck:
             ' get the value of the suffix and add it to the phone address
             If .Suffix.ToString <> "" Then
                 If pGetInputPhoneNumber Then
-                    strReturn = strReturn.PadRight(.Suffix.Length)
+                    strReturn = strReturn.PadRight(strReturn.Length + .Suffix.Length)
                 Else
                     strReturn &= .Suffix
                 End If
