@@ -140,8 +140,9 @@ Public Class CustomerCommunicationEmergencyContact : Inherits CALNENIX.API.Gener
         End Set
     End Property
     ''' <summary>
-    ''' Returns 1 or the highest existing priority plus 1. Example: stored priorities 1, 2 and 3
-    ''' give 4.
+    ''' Returns 1 or the highest stored priority plus 1. Example: stored priorities 1, 2 and 3
+    ''' give 4. With several contacts in the list, this contact moves to the last place and -1 is
+    ''' returned.
     ''' </summary>
     Private Function GetNextPrioritySeq() As Integer
         Dim emergencyCtcts As CALNENIX.API.CustomerInfo.ICustomerCommunicationEmergencyContacts
@@ -172,7 +173,10 @@ Public Class CustomerCommunicationEmergencyContact : Inherits CALNENIX.API.Gener
             ' Container and emergencyCtcts are the same collection, so this sort reorders the live
             ' list.
             Me.Container.Sort("Priority", System.ComponentModel.ListSortDirection.Ascending)
-            Return emergencyCtcts.Item(emergencyCtcts.Count - 1).Priority + 1
+            ' This contact moves to the last place and the contacts after it move up one place,
+            ' so the priority is already set here.
+            MovePriorityDown(emergencyCtcts.Count)
+            Return -1
         Else
             Return -1
         End If
