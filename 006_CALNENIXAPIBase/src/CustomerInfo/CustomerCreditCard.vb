@@ -1107,9 +1107,10 @@ Namespace CustomerInfo
 
         Public Overrides ReadOnly Property ReceiptTypeCodeList As Core.ICodeList
             Get
-                If Me._ReceiptTypeCodeList Is Nothing Then
-                    Me._ReceiptTypeCodeList = New Core.CodeList()
+                If Me._ReceiptTypeCodeList IsNot Nothing Then
+                    Return Me._ReceiptTypeCodeList
                 End If
+                Me._ReceiptTypeCodeList = New Core.CodeList()
 
                 Dim oSelectRequest As SqlObjects.ISelectRequest
                 Dim oQueryResult As SqlObjects.IQueryResult
