@@ -74,6 +74,7 @@ Namespace CustomerInfo
         ' Looks up the detail by its key pair in Details. A detail with no customer record counts
         ' as inactive.
         ocust = DirectCast(Me.Details().FindObject(filter), CALNENIX.API.CustomerInfo.ICustomerDuplicateCustomerGroupDetail)
+        If ocust Is Nothing Then Return False
         ocustomer = ocust.CustomerRecord
         If ocustomer Is Nothing OrElse ocustomer.IsCustomerActive() = False Then
             Return False
