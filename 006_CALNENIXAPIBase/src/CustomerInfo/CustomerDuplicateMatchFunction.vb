@@ -112,7 +112,8 @@ Namespace CustomerInfo
 
         Dim executeRequest As New ExistsRequest("CUS_DUP_MATCH_FUNCTION")
         executeRequest.Tables.Add("CUS_DUP_MATCH_FUNCTION")
-        executeRequest.QueryParameters.Add("CUS_DUP_MATCH_FUNCTION", "MATCH_FUNCTION", "MATCH_FUNCTION", Me.MatchFunction, System.Data.ParameterDirection.Input, CALNENIX.SqlObjects.QueryOperatorType.Equal)
+        executeRequest.QueryParameters.Add("CUS_DUP_MATCH_FUNCTION", "MATCH_FUNCTION", "MATCH_FUNCTION", Me.MatchFunction, System.Data.ParameterDirection.Input, CALNENIX.SqlObjects.QueryOperatorType.NotEqual)
+        executeRequest.QueryParameters.Add("CUS_DUP_MATCH_FUNCTION", "ACTIVE_FLAG", "ACTIVE_FLAG", "Y", System.Data.ParameterDirection.Input, CALNENIX.SqlObjects.QueryOperatorType.Equal)
         executeRequest.QueryParameters.Add("CUS_DUP_MATCH_FUNCTION", "APPLICATION", "APPLICATION", Me.ApplicationString, System.Data.ParameterDirection.Input, CALNENIX.SqlObjects.QueryOperatorType.None)
 
         Dim iQueryResult As CALNENIX.SqlObjects.IQueryResult
