@@ -6,6 +6,7 @@ Imports CALNENIX.DataAccess
 Imports System.Data.SqlClient
 Imports CALNENIX.Common
 Imports System.Data
+Imports System.Collections.Generic
 Imports System.Xml
 Imports CALNENIX.CommunicationLayer
 
@@ -15,6 +16,7 @@ Namespace CustomerInfo
         Inherits CALNENIX.API.Generated.CustomerInfo.CustomerDuplicateMergeTables
 
 #Region "Member variables"
+        Private checkFieldPath As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
 
 #End Region
 
@@ -496,7 +498,11 @@ Namespace CustomerInfo
             Dim pKTableName As String
             Dim row As DataRowView
             Dim findExpression As String = String.Empty
+            If checkFieldPath.Contains(tableName) Then
+                Exit Sub
+            End If
             Try
+                checkFieldPath.Add(tableName)
                 pkDV = PKFKDS.Tables(0).DefaultView
                 pkDV.RowFilter = ""
                 findExpression = "Fk_Table_Name = " & Functions.QuoteString(tableName)
@@ -524,6 +530,7 @@ Namespace CustomerInfo
                 Else
                     PKFKDS.Tables(0).DefaultView.RowFilter = "Fk_Table_Name = " & Functions.QuoteString(parentTableName)
                 End If
+                checkFieldPath.Remove(tableName)
                 row = Nothing
             End Try
         End Sub
