@@ -66,7 +66,7 @@ Namespace CustomerInfo
 
             Try
                 ' Get sequence number
-                sqlText = "SELECT Table_name , Merge_Order as seq_no  from Cus_dup_merge_table (NOLOCK)"
+                sqlText = "SELECT Table_name , Merge_Order as seq_no  from Cus_dup_merge_table (NOLOCK) ORDER BY Merge_Order"
                 simpleRequest = New SimpleRequest("DUPLICATE Merge table", sqlText, Nothing)
                 request.Add(simpleRequest)
 
