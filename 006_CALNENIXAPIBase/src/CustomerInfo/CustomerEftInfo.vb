@@ -84,8 +84,8 @@ Public Class CustomerEftInfo
                 If oItem.Success Then
                     _IsConsumedOnOrder = (oItem.DataSet.Tables(0).Rows.Count > 0)
                 End If
-                CanNotDeleteBankAccountIssue.Assert(_IsConsumedOnOrder, Me)
             End If
+            CanNotDeleteBankAccountIssue.Assert(_IsConsumedOnOrder, Me)
             Return _IsConsumedOnOrder
         End Get
     End Property
@@ -133,7 +133,7 @@ Public Class CustomerEftInfo
     Public Overrides Property BankAccountNumberEncrypted As String
         Get
             Dim strVal As String = String.Empty
-            If BankAccountNumber.Length > 4 Then
+            If BankAccountNumber.Trim().Length > 4 Then
                 strVal = BankAccountNumber.Substring(BankAccountNumber.Trim().Length - 4, 4).PadLeft(BankAccountNumber.Trim().Length, C_MASK_CHAR)
             Else
                 strVal = BankAccountNumber.Trim()
