@@ -65,7 +65,7 @@ Namespace CustomerInfo
                 ' objEft holds the entry that stopped the loop, or the last entry when none did.
                 ' It is Nothing only for an empty list, in which case no issue is asserted.
                 If Not objEft Is Nothing Then
-                    DuplicateBankAccountInformationIssue.Assert(objValid, objEft)
+                    DuplicateBankAccountInformationIssue.Assert(Not objValid, objEft)
                 End If
             End If
             'Duplicate check with records from Database
@@ -79,7 +79,7 @@ Namespace CustomerInfo
                     End If
                 Next
                 If Not objEft Is Nothing Then
-                    DuplicateBankAccountInformationIssue.Assert(objValid, objEft)
+                    DuplicateBankAccountInformationIssue.Assert(Not objValid, objEft)
                 End If
             End If
             Return objValid
@@ -100,8 +100,8 @@ Namespace CustomerInfo
             ' Excludes the entry's own row, so a saved account is not reported as a duplicate of
             ' itself.
             existsRequest.QueryParameters.Add(New ParameterItem("CUS_EFT_INFO", "CUS_EFT_INFO_ID", "CUS_EFT_INFO_ID", CustomerEftInfoId, System.Data.ParameterDirection.Input, QueryOperatorType.NOT_EQUAL))
-            existsRequest.QueryParameters.Add(New ParameterItem("CUS_EFT_INFO", "CUS_EFT_INFO_ID", "MASTER_CUSTOMER_ID", MasterCustomerId))
-            existsRequest.QueryParameters.Add(New ParameterItem("CUS_EFT_INFO", "CUS_EFT_INFO_ID", "SUB_CUSTOMER_ID", SubCustomerId))
+            existsRequest.QueryParameters.Add(New ParameterItem("CUS_EFT_INFO", "MASTER_CUSTOMER_ID", "MASTER_CUSTOMER_ID", MasterCustomerId))
+            existsRequest.QueryParameters.Add(New ParameterItem("CUS_EFT_INFO", "SUB_CUSTOMER_ID", "SUB_CUSTOMER_ID", SubCustomerId))
             Dim queryResult As IQueryResult = [Global].App.Execute(existsRequest)
             If queryResult.Success Then
                 If queryResult.DataSet.Tables(0).Rows.Count = 0 Then
