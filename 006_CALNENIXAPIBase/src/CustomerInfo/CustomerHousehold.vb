@@ -712,7 +712,7 @@ Public Class CustomerHousehold
     ''' </summary>
     Public Overrides ReadOnly Property IsValidHomeAddress() As Boolean
         Get
-            If Not Me.IsAddressValid OrElse Not String.Equals(Me.AddressDetail.AddressTypeCodeString, "HOME") Then
+            If Not Me.IsAddressValid OrElse Me.AddressDetail Is Nothing OrElse Not String.Equals(Me.AddressDetail.AddressTypeCodeString, "HOME") Then
                 Return False
             End If
             Return True
@@ -938,7 +938,7 @@ Public Class CustomerHousehold
 
                 .Parameters.Add(New ParameterItem("CUS_HH_MEMBER", "CUS_Household_ID", "CUS_Household_ID", CustomerHouseholdId, ParameterDirection.Input))
                 .Parameters.Add(New ParameterItem("CUS_HH_MEMBER", "ACTIVE_FLAG", "ACTIVE_FLAG", "Y", ParameterDirection.Input))
-                .Parameters.Add(New ParameterItem("CUS_RELATIONSHIP", "BEGIN_DATE", "BEGIN_DATE", Functions.InvariantDateFormat([Global].App.ServerDateTime.Date), ParameterDirection.Input, QueryOperatorType.GreaterThan))
+                .Parameters.Add(New ParameterItem("CUS_RELATIONSHIP", "BEGIN_DATE", "BEGIN_DATE", Functions.InvariantDateFormat([Global].App.ServerDateTime.Date), ParameterDirection.Input, QueryOperatorType.LessThanOrEqual))
                 .Parameters.Add(New ParameterItem("CUS_RELATIONSHIP", "END_DATE", "END_DATE1", "NULL", ParameterDirection.Input, QueryOperatorType.Is))
                 .Parameters.Add(New ParameterItem("CUS_RELATIONSHIP", "END_DATE", "END_DATE2", Functions.InvariantDateFormat([Global].App.ServerDateTime.Date), ParameterDirection.Input, QueryOperatorType.GreaterThanOrEqual))
                 ' END_DATE1 and END_DATE2 are bracketed and joined with OR, giving "END_DATE IS
@@ -1214,7 +1214,7 @@ Public Class CustomerHousehold
     Private Function GetDefaultRole(ByVal Member As CALNENIX.API.CustomerInfo.ICustomerHouseholdMember) As String
         If Not Member.CustomerInfo Is Nothing AndAlso String.Equals(Member.CustomerInfo.CustomerClassCodeString, "HOUSEHOLD") Then
             Return "HOUSEHOLD"
-        ElseIf String.Equals(Member.CustomerInfo.RecordType, "I") AndAlso Me.HeadOfHousehold Is Nothing Then
+        ElseIf Not Member.CustomerInfo Is Nothing AndAlso String.Equals(Member.CustomerInfo.RecordType, "I") AndAlso Me.HeadOfHousehold Is Nothing Then
             Return "HEAD_OF_HOUSEHOLD"
         Else
             Return "HOUSEHOLD_MEMBER"
