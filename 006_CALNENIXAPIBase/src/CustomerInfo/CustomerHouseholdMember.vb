@@ -201,6 +201,7 @@ Namespace CustomerInfo
         End If
         ' Once the role is HOUSEHOLD, it becomes read-only.
         Call SetReadOnly()
+        _MemberRoleDisplayOrder = -1
       End Set
     End Property
 
