@@ -126,8 +126,8 @@ Partial Public Class Customer
           ' Returns True, meaning the segment must stay enabled, when members exist and the issue
           ' is unanswered or answered No.
           If Not _
-              .ValidationIssues(0).Responded OrElse
-              .ValidationIssues(0).Response.StandardResponseValue = Validation.StandardResponseEnum.No Then
+              .ValidationIssues(key).Responded OrElse
+              .ValidationIssues(key).Response.StandardResponseValue = Validation.StandardResponseEnum.No Then
             'do not allow user to change the segment record.
             blnSegmentMemberCanBeDisabled = True
           End If
@@ -172,8 +172,8 @@ Partial Public Class Customer
         If blnSegmentMemberExist Then
           .ValidationIssues.Add(New SegmentChangeWithMembersIssue(Me, strNewValues(0), strNewValues(3), strNewValues(1), strNewValues(2)))
           If Not _
-            .ValidationIssues(0).Responded OrElse
-            .ValidationIssues(0).Response.StandardResponseValue = Validation.StandardResponseEnum.No Then
+            .ValidationIssues(key).Responded OrElse
+            .ValidationIssues(key).Response.StandardResponseValue = Validation.StandardResponseEnum.No Then
             'do not allow user to change the segment record.
             blnMatchSegmentChangeAllowed = False
           End If
@@ -819,9 +819,9 @@ Partial Public Class Customer
           Else
             ' This result replaces the earlier format check. A pre-formatted value such as
             ' "123-45-6789" has length 11, so it fails the nine-digit test above, but when the
-            ' first address is in the USA this unanchored pattern matches it and the SSN is
+            ' first address is in the USA this anchored pattern matches it and the SSN is
             ' accepted.
-            blnValidSsn = System.Text.RegularExpressions.Regex.IsMatch(Value, "\d{3}\-\d{2}\-\d{4}")
+            blnValidSsn = System.Text.RegularExpressions.Regex.IsMatch(Value, "^\d{3}\-\d{2}\-\d{4}$")
           End If
         End If
       End If
