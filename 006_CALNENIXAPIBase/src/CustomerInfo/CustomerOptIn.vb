@@ -99,7 +99,10 @@ Namespace CustomerInfo
 
           Me.PreferredAddressTypeCode = ""
           Me.PreferredCommunicationMethodCode = ""
+          Dim IsValidateDeliveryMethodCode As Boolean = _IsValidateDeliveryMethodCode
+          _IsValidateDeliveryMethodCode = False
           Me.DeliveryMethodCode = ""                                                          ' PRB0042899
+          _IsValidateDeliveryMethodCode = IsValidateDeliveryMethodCode
         End If
 
         ' Required and read-only flags follow the new value either way. OptedOutDate was unlocked
@@ -215,7 +218,8 @@ Namespace CustomerInfo
 #Region "Private Variable"
     ''' <summary>
     ''' False during load, so DeliveryMethodCode writes skip the reset logic. OnFillComplete sets it
-    ''' True, and IsPreferredCommunicationMethodValid clears it around its own write.
+    ''' True, and IsPreferredCommunicationMethodValid and the OptedInFlag setter clear it around
+    ''' their own writes.
     ''' </summary>
     Private _IsValidateDeliveryMethodCode As Boolean = False 'PRB0042899
 #End Region
@@ -452,7 +456,9 @@ Namespace CustomerInfo
                                                                       Return If(dr("CATEGORY_CODE") = OptionShortNameString AndAlso dr("OPTION_CODE").ToString = OptionShortSubNameString AndAlso dr("DELIVERY_METHOD_COMMUNICATION_TYPE_CODE").ToString = PreferredCommunicationMethodCode AndAlso dr("DELIVERY_METHOD_ADDRESS_TYPE_CODE").ToString() = PreferredAddressTypeCode, True, False)
                                                                     End Function).
             FirstOrDefault
-          AddressId = DeliveryMethodInfo("DELIVERY_METHOD_ADDRESS_ID")
+          If DeliveryMethodInfo IsNot Nothing Then
+            AddressId = DeliveryMethodInfo("DELIVERY_METHOD_ADDRESS_ID")
+          End If
         End With
       End If
       Return AddressId
