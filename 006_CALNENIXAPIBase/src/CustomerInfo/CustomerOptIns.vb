@@ -98,6 +98,7 @@ Namespace CustomerInfo
                     ' and get preferredcommcode from Customer object
                     _MasterCustomerID = MasterCustomerID
                     _SubCustomerID = SubCustomerID
+                    _CustomerPreferredDefault = String.Empty
                     customers = Me.GetCollection(NamespaceEnum.CustomerInfo, "Customers")
                     customers.Fill(_MasterCustomerID, _SubCustomerID)
                     ' A preferred code is used only when exactly one customer matches and that
