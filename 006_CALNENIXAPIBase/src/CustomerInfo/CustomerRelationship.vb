@@ -151,6 +151,7 @@ Namespace CustomerInfo
                     _oRelationshipTypeFilteredList =
                         New CALNENIX.API.Core.CustomerRelationshipTypeList(Nothing, "", Me.Customer.RecordType)
                 End If
+                If _oRelationshipTypeFilteredList Is Nothing Then Return Nothing
                 Return _oRelationshipTypeFilteredList.List
             End Get
         End Property
@@ -184,6 +185,7 @@ Namespace CustomerInfo
         Public Overrides ReadOnly Property RelationshipTypeDescription() As String
             Get
                 Dim strNewDescription As String = String.Empty
+                If RelationshipTypeFilteredList Is Nothing Then Return RelationshipTypeString
                 ' When the type has no description, the type code itself is shown.
                 If RelationshipTypeString.Length > 0 AndAlso
                     String.IsNullOrEmpty(RelationshipTypeFilteredList(RelationshipTypeString).Description) Then
@@ -830,7 +832,7 @@ Namespace CustomerInfo
                         ' later, or has no end date at all.
                         If oRelationship.EndDate >= App.ServerDateTime.Date OrElse oRelationship.EndDate = Nothing Then
                             blnDuplicatedFound(0) = True
-                            If objRelationships(0).EndDate <> Nothing Then
+                            If oRelationship.EndDate <> Nothing Then
                                 blnDuplicatedFound(1) = True
                             End If
                         End If
@@ -865,7 +867,7 @@ Namespace CustomerInfo
                     For Each oRelationship As API.CustomerInfo.ICustomerRelationship In lstSql
                         If oRelationship.EndDate >= App.ServerDateTime.Date OrElse oRelationship.EndDate = Nothing Then
                             blnDuplicatedFound(0) = True
-                            If lstSql(0).EndDate <> Nothing Then
+                            If oRelationship.EndDate <> Nothing Then
                                 blnDuplicatedFound(1) = True
                             End If
                         End If
@@ -1003,7 +1005,7 @@ Namespace CustomerInfo
                                 ' Auto-created reciprocal rows take their customer ids from the
                                 ' relationship they mirror. That relationship is found through
                                 ' ReciprocalId, and the master and related sides are swapped.
-                                If Not Utilities.StringsEqual(.RelatedMasterCustomerId & .RelatedSubCustomerId.ToString, oRelationshipInstance.MasterCustomerId & oRelationshipInstance.RelatedSubCustomerId.ToString) Then
+                                If Not Utilities.StringsEqual(.RelatedMasterCustomerId & .RelatedSubCustomerId.ToString, oRelationshipInstance.MasterCustomerId & oRelationshipInstance.SubCustomerId.ToString) Then
                                     .RelatedMasterCustomerId = oRelationshipInstance.MasterCustomerId
                                     .RelatedSubCustomerId = oRelationshipInstance.SubCustomerId
                                     .MasterCustomerId = oRelationshipInstance.RelatedMasterCustomerId
@@ -1089,7 +1091,7 @@ Namespace CustomerInfo
                 ' An unset end date adds no column, so the reciprocal row keeps whatever end date
                 ' it already has.
                 If EndDate <> Nothing Then
-                    .AddColumn("END_DATE", "'" & EndDate & "'")
+                    .AddColumn("END_DATE", "'" & Functions.InvariantDateFormat(EndDate) & "'")
                 End If
 
                 ' ReciprocalId must hold the saved key of the mirror row. The placeholder -1
@@ -1106,7 +1108,7 @@ Namespace CustomerInfo
             ' covers rows owned by this customer. Element 1 covers rows where this customer is the
             ' related side.
             Dim oRequestSet(2) As DataAccess.UpdateRequest
-            Dim dtRecordEndDateUpdate As String = Functions.QuoteString(DateAdd(DateInterval.Day, -1, BeginDate))
+            Dim dtRecordEndDateUpdate As String = Functions.QuoteString(Functions.InvariantDateFormat(DateAdd(DateInterval.Day, -1, BeginDate)))
 
             oRequestSet(0) = New DataAccess.UpdateRequest
 
@@ -1121,11 +1123,12 @@ Namespace CustomerInfo
                 End If
 
                 If Utilities.StringsEqual(FlagToSet, "primary_employer_flag") AndAlso _PrimaryEmployementEndDate <> Nothing Then
-                    .AddColumn("End_Date", "(case when BEGIN_DATE  > " & Functions.QuoteString(_PrimaryEmployementEndDate) & " then Begin_Date else " & Functions.QuoteString(_PrimaryEmployementEndDate) & " end)")
+                    .AddColumn("End_Date", "(case when BEGIN_DATE  > " & Functions.QuoteString(Functions.InvariantDateFormat(_PrimaryEmployementEndDate)) & " then Begin_Date else " & Functions.QuoteString(Functions.InvariantDateFormat(_PrimaryEmployementEndDate)) & " end)")
                 End If
 
                 .AddCondition("master_customer_id = " & Functions.QuoteString(MasterCustomerId))
                 .AddCondition("sub_customer_id = " & SubCustomerId.ToString)
+                .AddCondition("cus_relationship_id <> " & CustomerRelationshipId.ToString)
 
                 ' The clearing commands run before the insert in the Added case, so this condition
                 ' cannot reach the new row's own 'Y'.
@@ -1143,7 +1146,7 @@ Namespace CustomerInfo
                     .AddColumn("End_Date", "(case when BEGIN_DATE  > " & dtRecordEndDateUpdate & " then Begin_Date else " & dtRecordEndDateUpdate & " end)")
                 End If
                 If Utilities.StringsEqual(FlagToSet, "primary_employer_flag") AndAlso _PrimaryEmployementEndDate <> Nothing Then
-                    .AddColumn("End_Date", "(case when BEGIN_DATE  > " & Functions.QuoteString(_PrimaryEmployementEndDate) & " then Begin_Date else " & Functions.QuoteString(_PrimaryEmployementEndDate) & " end)")
+                    .AddColumn("End_Date", "(case when BEGIN_DATE  > " & Functions.QuoteString(Functions.InvariantDateFormat(_PrimaryEmployementEndDate)) & " then Begin_Date else " & Functions.QuoteString(Functions.InvariantDateFormat(_PrimaryEmployementEndDate)) & " end)")
                 End If
                 .AddCondition("related_master_customer_id = " & Functions.QuoteString(MasterCustomerId))
                 .AddCondition("related_sub_customer_id = " & SubCustomerId.ToString)
