@@ -64,10 +64,8 @@ Public Class CustomerSalesAssignment
     End Sub
 
     Private Sub VerifySalesAssignmentTypeCode()
-        Dim salesAssignment As CALNENIX.API.CustomerInfo.ICustomerSalesAssignment
         Dim key As String = String.Empty
 
-        salesAssignment = Nothing
         key = SalesAssignmentTypeCodeIssue.GetKey(Me)
         ' Any earlier conflict for this row is dropped first, so a conflict that has since been
         ' resolved does not linger.
@@ -77,14 +75,21 @@ Public Class CustomerSalesAssignment
         ' A lone assignment cannot conflict. A sales rep conflicts only with an active sales
         ' territory and the reverse; other type codes are never checked.
         If Me.Container.Count > 1 Then
+            Dim otherTypeCode As String = String.Empty
             Select Case SalesAssignmentTypeCodeString.ToUpper()
                 Case "SALES_REP"
-                    salesAssignment = CType(CType(Container, CALNENIX.API.CustomerInfo.ICustomerSalesAssignments).FindObject("SalesAssignmentTypeCode", "SALES_TERRITORY"), CALNENIX.API.CustomerInfo.ICustomerSalesAssignment)
+                    otherTypeCode = "SALES_TERRITORY"
                 Case "SALES_TERRITORY"
-                    salesAssignment = CType(CType(Container, CALNENIX.API.CustomerInfo.ICustomerSalesAssignments).FindObject("SalesAssignmentTypeCode", "SALES_REP"), CALNENIX.API.CustomerInfo.ICustomerSalesAssignment)
+                    otherTypeCode = "SALES_REP"
             End Select
-            If Not salesAssignment Is Nothing AndAlso salesAssignment.ActiveFlag Then
-                SalesAssignmentTypeCodeIssue.Assert(True, Me)
+            If otherTypeCode.Length > 0 Then
+                For Each item As Object In CType(Container, System.Collections.IEnumerable)
+                    Dim other As CustomerSalesAssignment = TryCast(item, CustomerSalesAssignment)
+                    If other IsNot Nothing AndAlso other.ActiveFlag AndAlso String.Equals(other.SalesAssignmentTypeCodeString, otherTypeCode, StringComparison.OrdinalIgnoreCase) Then
+                        SalesAssignmentTypeCodeIssue.Assert(True, Me)
+                        Exit For
+                    End If
+                Next
             End If
         End If
     End Sub
