@@ -45,10 +45,10 @@ Namespace CustomerInfo
                 Return MyBase.SegmentRuleCode
             End Get
             Set(ByVal value As ICode)
-                ' The qualifiers and cached description are cleared only when the current code
-                ' sorts before the new one, ignoring case. For example, going from "COMMITTEE" to
-                ' "EMPLOYEE" clears them, while reassigning the same code keeps them.
-                If (String.Compare(SegmentRuleCodeString, value.Code, True) = -1) Then
+                ' The qualifiers and cached description are cleared whenever the code changes,
+                ' ignoring case. For example, going from "COMMITTEE" to "EMPLOYEE" clears them,
+                ' while reassigning the same code keeps them.
+                If (String.Compare(SegmentRuleCodeString, value.Code, True) <> 0) Then
                     SegmentQualifier1 = String.Empty
                     SegmentQualifier2 = String.Empty
                     _QualifierDescription = String.Empty
