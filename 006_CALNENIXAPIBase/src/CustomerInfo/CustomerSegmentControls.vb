@@ -29,12 +29,14 @@ Namespace CustomerInfo
 #Region " Validation Logic "
 
 		Protected Overrides Function Validate() As Boolean
-			MyBase.Validate()
+			Dim isValid As Boolean = MyBase.Validate()
 
 			' Base validation runs first; the duplicate check covers the whole list, not a single
 			' row.
-			Me.ValidationIssues.Assert(DoesDuplicateExist(), New DuplicateSegmentControlExistsIssue(Me))
+			Dim hasDuplicate As Boolean = DoesDuplicateExist()
+			Me.ValidationIssues.Assert(hasDuplicate, New DuplicateSegmentControlExistsIssue(Me))
 
+			Return isValid AndAlso Not hasDuplicate
 		End Function
 
 #End Region
