@@ -39,7 +39,7 @@ Namespace CustomerInfo
             End Get
             Set(ByVal value As ICode)
                 MyBase.NeedCode = value
-                MyBase.Description = MyBase.NeedCode.Description
+                If MyBase.NeedCode IsNot Nothing Then MyBase.Description = MyBase.NeedCode.Description
 
             End Set
         End Property
