@@ -37,7 +37,7 @@ Public Class CustomerVolunteerReference
             MyBase.ReferenceMasterCustomerId = value
             ' A non-empty id copies contact details from the linked customer and locks the three
             ' fields so they stay in step with it. An empty id unlocks and blanks them.
-            If value.Length > 0 Then
+            If Not String.IsNullOrEmpty(value) Then
                 SetReferenceCustomerInfo()
                 Me.[ReadOnly]("ReferenceLabelName") = True
                 Me.[ReadOnly]("ReferencePrimaryPhone") = True
