@@ -89,15 +89,18 @@ Public Class CustomerVolunteerServiceHistory
                 bIssue = False
 
                 ' Two kinds of earlier record pass: one that ended before this start, and one
-                ' still open. Equal start dates pass too. Only a record starting later is flagged:
-                ' with this start on day 10, one from day 5 to day 8 passes and one from day 12 is
-                ' flagged.
+                ' still open. Equal start dates pass too. An earlier record ending on or after this
+                ' start is flagged, and a later record is flagged unless this period ended before
+                ' it starts: with this period from day 10 to day 11, one from day 5 to day 8 passes
+                ' and one from day 12 passes.
                 If oCustomerVolunteerServiceHistory.ServiceStartDate < ServiceStartDate AndAlso oCustomerVolunteerServiceHistory.ServiceEndDate <> Date.MinValue AndAlso oCustomerVolunteerServiceHistory.ServiceEndDate < ServiceStartDate Then
                 Else
                     If oCustomerVolunteerServiceHistory.ServiceStartDate < ServiceStartDate AndAlso oCustomerVolunteerServiceHistory.ServiceEndDate = Date.MinValue Then
                     Else
                         If oCustomerVolunteerServiceHistory.ServiceStartDate > ServiceStartDate Then
-                            bIssue = True
+                            bIssue = (ServiceEndDate = Date.MinValue OrElse ServiceEndDate >= oCustomerVolunteerServiceHistory.ServiceStartDate)
+                        Else
+                            bIssue = oCustomerVolunteerServiceHistory.ServiceStartDate < ServiceStartDate
                         End If
                     End If
                 End If
