@@ -330,7 +330,7 @@ Public Class ExhibitionProduct
             [ReadOnly]("EnforceInventoryFlag") = Not StringsEqual(ProductInfo.ProductTypeCodeString, "EXHIBITION")
         End If
 
-        If StringsEqual(ProductInfo.ProductTypeCodeString, "BOOTH") Then
+        If ProductInfo IsNot Nothing AndAlso StringsEqual(ProductInfo.ProductTypeCodeString, "BOOTH") Then
             ' For a booth product, pricing locks once orders exist. For other types it is editable
             ' only on an exhibition.
             [ReadOnly]("BoothPricingCode") = IsOrderExist()
