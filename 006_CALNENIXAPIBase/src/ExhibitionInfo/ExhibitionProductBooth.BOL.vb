@@ -93,10 +93,10 @@ Namespace ExhibitionInfo
                 Return MyBase.SquareUnits
             End Get
             Set(value As Decimal)
-                ' The error is flagged only when the value actually changes to zero or below.
-                ' Assigning the same value again passes False, which removes any existing
-                ' booth-size issue, even if the current size is still zero.
-                Dim bHasBoothSizeError As Boolean = Me.SquareUnits <> value AndAlso value <= 0
+                ' The error is flagged whenever the value is zero or below.
+                ' Assigning a positive value passes False, which removes any existing
+                ' booth-size issue.
+                Dim bHasBoothSizeError As Boolean = value <= 0
                 ' We set the property FIRST because object validation may have already happened
                 MyBase.SquareUnits = value
                 ' Then we assert the rule
@@ -392,6 +392,9 @@ Namespace ExhibitionInfo
 
         Public Overrides ReadOnly Property FacilityName As String
             Get
+                If MyBase.CustomerInfo Is Nothing Then
+                    Return ""
+                End If
                 Return MyBase.CustomerInfo.LabelName
             End Get
         End Property
@@ -430,6 +433,10 @@ Namespace ExhibitionInfo
             End If
 
             Dim oNewBooth As API.ExhibitionInfo.IExhibitionProductBooth
+
+            If Interval = 0 Then
+                Return False
+            End If
 
             ' The interval must be positive for any booth to be added. For example, From 101 To
             ' 105, Interval 2, Prefix "A" and an empty Suffix gives A101, A103 and A105. If From
