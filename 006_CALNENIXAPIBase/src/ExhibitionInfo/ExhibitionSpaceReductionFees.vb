@@ -30,7 +30,7 @@ Public Class ExhibitionSpaceReductionFees
     ''' </summary>
     Protected Overrides Function Validate() As Boolean
         UpdateEffectiveBeginDate()
-        MyBase.Validate()
+        Return MyBase.Validate()
     End Function
 
     Private Sub UpdateEffectiveBeginDate()
