@@ -14,7 +14,7 @@ Namespace FacilityInfo
 
         ''' <summary>
         ''' Set only when the parent is an order detail, in OnFillComplete or BuildRow. The date
-        ''' setters read it, so one of these must run first.
+        ''' setters skip the reservation check while it is not set.
         ''' </summary>
         Private _oDetail As IOrderDetail
 
@@ -88,7 +88,7 @@ Namespace FacilityInfo
                 InvalidDateIssue.Assert(Me, False, "")
 
 
-                If (_oDetail.MeetingRoomScheduleMasterId > 0) AndAlso Not _oDetail.RoomReservationInfo Is Nothing Then
+                If Not _oDetail Is Nothing AndAlso (_oDetail.MeetingRoomScheduleMasterId > 0) AndAlso Not _oDetail.RoomReservationInfo Is Nothing Then
                     ' Checked against the effective start, not StartDate. For example, with an
                     ' effective start of 9:00, setting 8:00 raises the issue and restores the
                     ' previous date. NotifyPropertyChanged makes bound views show the restored
@@ -113,7 +113,7 @@ Namespace FacilityInfo
                 MyBase.OptionEndDate = value
                 InvalidDateIssue.Assert(Me, False, "")
 
-                If (_oDetail.MeetingRoomScheduleMasterId > 0) AndAlso Not _oDetail.RoomReservationInfo Is Nothing Then
+                If Not _oDetail Is Nothing AndAlso (_oDetail.MeetingRoomScheduleMasterId > 0) AndAlso Not _oDetail.RoomReservationInfo Is Nothing Then
                     ' Mirror of the begin-date rule: a value past the effective end is rejected
                     ' and the old date is put back.
                     If _oDetail.RoomReservationInfo.EffectiveEndDate < value Then
