@@ -417,6 +417,10 @@ Namespace FacilityInfo
                 InvalidDateIssue.Assert(Me, False, "")
 
                 If Not Me.RoomReservation Is Nothing Then
+                    ' the start date keeps its own check while the shared issue is reset
+                    If (RoomReservation.StartDate > MyBase.StartDate) Then
+                        InvalidDateIssue.Assert(Me, True, "Food service start date cannot be less than the Room Reservation start date.")
+                    End If
                     ' date cannot be greater than room reservation end date
                     If (RoomReservation.EndDate < value) Then
                         InvalidDateIssue.Assert(Me, True, "Food service end date cannot be greater than the Room Reservation end date.")
