@@ -86,8 +86,8 @@ Namespace FacilityInfo
                 Dim OldValue As Date = MyBase.OptionStartDate
                 MyBase.OptionStartDate = value
                 ' Clears any earlier date issue first, so the issue reflects only the latest
-                ' assignment. Both date setters share one issue key. Setting the end date
-                ' therefore clears a start-date issue, and the reverse also holds.
+                ' assignment. Both date setters share one issue key. Setting the start date
+                ' therefore clears an end-date issue, while the end-date setter checks both dates.
                 InvalidDateIssue.Assert(Me, False, "")
                 ' A start equal to the reservation's effective start is allowed. Only an earlier
                 ' start raises the issue.
@@ -106,9 +106,11 @@ Namespace FacilityInfo
                 Dim OldValue As Date = MyBase.OptionEndDate
                 MyBase.OptionEndDate = value
                 InvalidDateIssue.Assert(Me, False, "")
+                If RoomReservation IsNot Nothing AndAlso RoomReservation.EffectiveStartDate > MyBase.OptionStartDate Then
+                    InvalidDateIssue.Assert(Me, True, "Option start date cannot be less than the Room Reservation start date.")
                 ' An end equal to the reservation's effective end is allowed. Only a later end
                 ' raises the issue.
-                If RoomReservation IsNot Nothing AndAlso RoomReservation.EffectiveEndDate < value Then
+                ElseIf RoomReservation IsNot Nothing AndAlso RoomReservation.EffectiveEndDate < value Then
                     InvalidDateIssue.Assert(Me, True, "Option end date cannot be greater than the Room Reservation end date.")
                     Me.NotifyPropertyChanged("OptionEndDate")
                 End If
