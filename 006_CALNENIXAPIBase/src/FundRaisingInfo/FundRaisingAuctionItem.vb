@@ -161,6 +161,7 @@ Namespace FundRaisingInfo
             End Get
             Set(ByVal value As ICode)
                 MyBase.AuctionTypeCode = value
+                _AuctionTypeCodeValue = ""
                 ' The lock is released before the reset, so the zero is not written into a field
                 ' still locked from the previous type.
                 [ReadOnly]("StartingBidAmount") = False
@@ -239,6 +240,7 @@ Namespace FundRaisingInfo
         Public Overrides Sub OnFillComplete()
             MyBase.OnFillComplete()
             _AuctionTypeCodeList = Nothing
+            _AuctionTypeCodeValue = ""
             ' The starting bid lock and the icon are recomputed from the loaded auction type,
             ' using the same rule as the AuctionTypeCode setter.
             [ReadOnly]("StartingBidAmount") = CALNENIX.Common.Utilities.StringsEqual(AuctionTypeCodeString, "LIVE") = False
@@ -261,6 +263,7 @@ Namespace FundRaisingInfo
             End Get
             Set(value As Long)
                 MyBase.FundRaisingEventDetailId = value
+                _AuctionTypeCodeList = Nothing
             End Set
         End Property
 
