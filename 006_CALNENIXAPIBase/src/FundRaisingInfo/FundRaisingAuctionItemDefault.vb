@@ -96,9 +96,9 @@ Namespace FundRaisingInfo
             Set(value As ICode)
                 MyBase.MapCategoryCode = value
                 ' Raising ListChanged on the container makes bound controls re-read
-                ' MapTypeCodeList for the new category. The object must sit in a
-                ' BusinessObjectCollection.
-                CType(Me.Container, BusinessObjectCollection).RaiseListChanged()
+                ' MapTypeCodeList for the new category. Only done when the object sits in a
+                ' collection.
+                If Me.Container IsNot Nothing Then CType(Me.Container, BusinessObjectCollection).RaiseListChanged()
             End Set
         End Property
 
