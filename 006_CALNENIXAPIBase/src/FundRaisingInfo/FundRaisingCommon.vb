@@ -86,12 +86,12 @@ Public Class FundRaisingCommon
         Dim blnRecordExist As Boolean = True
         If Not TableNames Is Nothing AndAlso Not ColumnName Is Nothing AndAlso Not Value Is Nothing Then
             For Each TableName As String In TableNames
-                If Not String.IsNullOrEmpty(TableName) Then
+                If Not String.IsNullOrEmpty(TableName) AndAlso TableName.Trim().Length > 0 Then
                     blnRecordExist = IsRecordExist(OrgId, OrgUnitId, TableName, ColumnName, Value, AddOrgColumns)
-                End If
-                ' In case it is set to true no need to check the subsequent tables
-                If blnRecordExist Then
-                    Exit For
+                    ' In case it is set to true no need to check the subsequent tables
+                    If blnRecordExist Then
+                        Exit For
+                    End If
                 End If
             Next
         End If
