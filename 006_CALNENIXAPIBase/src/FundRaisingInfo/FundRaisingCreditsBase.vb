@@ -54,9 +54,11 @@ Namespace FundRaisingInfo
         ''' </summary>
         Protected Overrides Function Validate() As Boolean
 
-            MyBase.Validate()
+            Dim IsValid As Boolean = MyBase.Validate()
 
             ReComputeCreditTotals()
+
+            Return IsValid
 
         End Function
 
