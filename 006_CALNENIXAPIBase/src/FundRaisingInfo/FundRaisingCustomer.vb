@@ -697,7 +697,7 @@ Namespace FundRaisingInfo
                     FundRaisingSolicitor = Nothing
                     FundRaisingSolicitor = soliciators(0)
                     'Updating the container
-                    CType(Container, BusinessObjectCollection).RaiseListChanged()
+                    If Container IsNot Nothing Then CType(Container, BusinessObjectCollection).RaiseListChanged()
                 End With
 
             End If
