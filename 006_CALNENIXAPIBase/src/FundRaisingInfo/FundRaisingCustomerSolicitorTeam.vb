@@ -880,6 +880,7 @@ Namespace FundRaisingInfo
 				.AppendLine(" AND SOLICITOR_SUB_CUST =  " & SolicitorSubCustomer)
 				.AppendLine(" AND ACTIVE_FLAG =  'Y' ")
 				.AppendLine(" AND TEAM =  " & QuoteString(Team))
+				.AppendLine(" AND FND_CUSTOMER_SOLICITOR_TEAM_ID <> " & FundRaisingCustomerSolicitorTeamId)
 				.AppendLine(" AND BEGIN_DATE <= " & QuoteString(BeginDate.ToShortDateString))
 				.AppendLine(" AND (END_DATE IS NULL OR END_DATE >= " & QuoteString(BeginDate.ToShortDateString) & ")")
 				If EndDate > DateTime.MinValue Then
