@@ -43,7 +43,7 @@ Public Class FundRaisingEventBudget
         MyBase.Validate()
         If Me.FundRaisingEventBudgetTemplateId <> 0 Then
             If Me.FundRaisingEventDetailId.ToString <> Nothing Then
-                Me.ReadOnly("EventBudgetTemplateID") = True
+                Me.ReadOnly("FundRaisingEventBudgetTemplateId") = True
             End If
         End If
         If Me.FundRaisingEventDetailId <> 0 Then
@@ -99,6 +99,7 @@ Public Class FundRaisingEventBudget
             If oResult IsNot Nothing Then
                 If DirectCast(oResult, IFundRaisingEventBudgetDetail).RequiredItemFlag = False Then
                     Me.EventBudgetDetails.Remove(DirectCast(oResult, IFundRaisingEventBudgetDetail))
+                    _Return = True
                 Else
                     _Result = True
                 End If
