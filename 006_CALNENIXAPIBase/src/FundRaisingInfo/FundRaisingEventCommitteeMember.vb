@@ -126,9 +126,9 @@ Public Class FundRaisingEventCommitteeMember
 
         CustomerInfo.CustomerValidator.Assert(Me, "MasterCustomerId", "SubCustomerId", "", "", True)
 
-        ' The duplicate check runs only for Modified objects. For any other state the duplicate
+        ' The duplicate check runs only for Added objects. For any other state the duplicate
         ' issue is cleared.
-        If (Me.ObjectState = Enumerations.BusinessObjectState.Modified AndAlso _
+        If (Me.ObjectState = Enumerations.BusinessObjectState.Added AndAlso _
             Me.IsCommitteeMemberAlreadyExist()) Then
 
             ' Avoids raising the same issue twice when Validate runs more than once.
