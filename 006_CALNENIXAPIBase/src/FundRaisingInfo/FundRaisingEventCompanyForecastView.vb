@@ -131,7 +131,7 @@ Namespace FundRaisingInfo
 
                 ' Outside a walker transaction the assigned value is ignored, but the change
                 ' notification is still raised.
-                If (Not Me.ParentObject.ParentObject Is Nothing) Then
+                If (Me.ParentObject IsNot Nothing AndAlso Me.ParentObject.ParentObject IsNot Nothing) Then
                     If (TypeOf (Me.ParentObject.ParentObject) Is IFundRaisingWalkerTransactionsView) Then
 
                         ' The transaction's RemainingAmount moves by the difference between the
