@@ -122,13 +122,14 @@ Namespace FundRaisingInfo
             Dim duplicateMaps As IBusinessObject() = CType(Me.Container, IFundRaisingEventDefaultMaps).FindAll(filters)
             isDuplicate = duplicateMaps IsNot Nothing AndAlso duplicateMaps.Length > 1
 
-            If isDuplicate Then
+            If Not isDuplicate Then
                 rowValues = New Hashtable
                 rowValues.Add("FUNCTION_TYPE_CODE", MyBase.FunctionTypeCodeString)
                 rowValues.Add("EVENT_TYPE_CODE", MyBase.EventTypeCodeString)
                 rowValues.Add("MAP_CATEGORY_CODE", MyBase.MapCategoryCodeString)
                 rowValues.Add("MAP_TYPE_CODE", MyBase.MapTypeCodeString)
                 rowValues.Add("PRODUCT_ID", MyBase.ProductId)
+                rowValues.Add("FND_EVENT_DEFAULT_MAP_ID", MyBase.FundRaisingEventDefaultMapId)
 
                 queryOperators = New Hashtable
                 queryOperators.Add("FUNCTION_TYPE_CODE", QueryOperatorType.Equals)
@@ -136,10 +137,11 @@ Namespace FundRaisingInfo
                 queryOperators.Add("MAP_CATEGORY_CODE", QueryOperatorType.Equals)
                 queryOperators.Add("MAP_TYPE_CODE", QueryOperatorType.Equals)
                 queryOperators.Add("PRODUCT_ID", QueryOperatorType.Equals)
+                queryOperators.Add("FND_EVENT_DEFAULT_MAP_ID", QueryOperatorType.NotEqual)
 
                 ' The same five columns are compared for equality against the stored
                 ' FND_EVENT_DEFAULT_MAP table.
-                FundRaisingCommon.IsRecordExist("FND_EVENT_DEFAULT_MAP", rowValues, queryOperators)
+                isDuplicate = FundRaisingCommon.IsRecordExist("FND_EVENT_DEFAULT_MAP", rowValues, queryOperators)
             End If
 
             Return isDuplicate
