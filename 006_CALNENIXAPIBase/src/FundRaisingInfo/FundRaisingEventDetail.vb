@@ -184,7 +184,7 @@ Namespace FundRaisingInfo
                     End If
                 End If
             Next
-
+            Return Not oEventTeamLink Is Nothing
         End Function
         Public Overrides Sub MakeDefaultForWalk(ByVal Type As String)
             If Type = CONST_STR_WALK Then
@@ -320,6 +320,7 @@ Namespace FundRaisingInfo
             If CachedApplicationData.ApplicationDataCache.Country(CountryCode.Code).ValidatePostalCodeFlag = False Then Return True
             Dim data As CALNENIX.API.ApplicationInfo.IApplicationPostalCodes
             If Postal.Contains("-") Then
+                If Postal.Length < 5 Then Return False
                 data = CType(GetCollection(Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationPostalCodes"), CALNENIX.API.ApplicationInfo.IApplicationPostalCodes)
                 With data
                     ' A ZIP+4 value is looked up by its first five characters. For example,
@@ -565,7 +566,7 @@ Namespace FundRaisingInfo
         Public Overrides Property LocationName() As String
             Get
                 Dim sName As String = MyBase.LocationName
-                If Not String.IsNullOrEmpty(sName) AndAlso LocationMasterCustomerId.Length > 0 AndAlso Not LocationCustomer Is Nothing Then
+                If LocationMasterCustomerId.Length > 0 AndAlso Not LocationCustomer Is Nothing Then
                     sName = LocationCustomer.LabelName
                 End If
                 Return sName
@@ -677,6 +678,7 @@ Namespace FundRaisingInfo
                     oCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("FND", "EVENT_TYPE", EventMaster.EventTypeCode.Code)
                     If Not oCode Is Nothing Then _oEventCode = New EventCodeLookUp(Me, oCode.Option1)
                 End If
+                If _oEventCode Is Nothing Then Return New CodeList
                 Return _oEventCode.List
             End Get
         End Property
