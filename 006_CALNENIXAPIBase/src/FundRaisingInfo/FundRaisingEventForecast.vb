@@ -742,7 +742,7 @@ Namespace FundRaisingInfo
             If Me.ForecastTypeCodeString.ToUpper() = "TEAM" Then
                 If Not Me.ParentObject Is Nothing AndAlso _
                     Not Me.ParentObject.ParentObject Is Nothing AndAlso _
-                    TypeOf Me.FundEventCompanyTeams.ParentObject.ParentObject Is IFundRaisingEventForecast Then
+                    TypeOf Me.ParentObject.ParentObject Is IFundRaisingEventForecast Then
 
                     Return CType(Me.ParentObject.ParentObject, IFundRaisingEventForecast).CompanyForecastTeamRollupFlag
                 Else
