@@ -17,8 +17,8 @@ Namespace FundRaisingInfo
         Private _oCategoryFieldList As CodeList = Nothing
         Private _oCategoryNameList As ICodeList = Nothing
         ''' <summary>
-        ''' These two datasets are filled together by GetCategoryNameList, and only when its cache
-        ''' lookup misses. The field list and the query SQL read whatever the last such lookup left
+        ''' These two datasets are filled together by GetCategoryNameList, whether or not its cache
+        ''' lookup hits. The field list and the query SQL read whatever the last such lookup left
         ''' here.
         ''' </summary>
         Private _dsWebiColumns As DataSet = Nothing
@@ -160,24 +160,33 @@ Namespace FundRaisingInfo
                     RefreshCategoryNameList = False
                 Else
                     _oCategoryNameList = CType([Global].App.CodeCache.Fetch(CacheKey), CALNENIX.API.Core.ICodeList)
+                    _dsWebiDocuments = Nothing
+                    _dsWebiColumns = Nothing
+                    If Not StringsEqual(QueryCategoryValue, "") Then
+                        Try
+                            BusinessObjectsInterface.GetListofWebiDocuments(BusinessContext.OrgId, BusinessContext.OrgUnitId, CInt(QueryCategoryValue), _dsWebiDocuments, _dsWebiColumns)
+                        Catch ex As Exception
+                        End Try
+                    End If
                     Exit Sub
                 End If
             End If
 
-            ' Reset before the lookup, so a skipped or throwing call leaves an empty list, and
-            ' that empty list is still cached under this key.
+            ' Reset before the lookup, so a skipped or throwing call leaves an empty list. Only a
+            ' skipped or completed lookup is cached under this key.
             _oCategoryNameList = New CALNENIX.API.Core.CodeList
             _dsWebiDocuments = Nothing
             _dsWebiColumns = Nothing
 
             Dim strQueryName As String
+            Dim blnLookupFailed As Boolean = False
             If Not StringsEqual(QueryCategoryValue, "") Then
                 Try
                     ' CInt needs the category value to be integer text. A non-numeric value ends
                     ' in the same empty list.
                     BusinessObjectsInterface.GetListofWebiDocuments(BusinessContext.OrgId, BusinessContext.OrgUnitId, CInt(QueryCategoryValue), _dsWebiDocuments, _dsWebiColumns)
                 Catch ex As Exception
-
+                    blnLookupFailed = True
                 End Try
             End If
 
@@ -200,7 +209,9 @@ Namespace FundRaisingInfo
                 End If
             End If
 
-            [Global].App.CodeCache.Store(CacheKey, _oCategoryNameList)
+            If Not blnLookupFailed Then
+                [Global].App.CodeCache.Store(CacheKey, _oCategoryNameList)
+            End If
         End Sub
 
         Private Sub GetQueryCategoryFieldList()
@@ -230,7 +241,9 @@ Namespace FundRaisingInfo
                 End If
             End If
 
-            [Global].App.CodeCache.Store(CacheKey, _oCategoryFieldList)
+            If Not _dsWebiColumns Is Nothing Then
+                [Global].App.CodeCache.Store(CacheKey, _oCategoryFieldList)
+            End If
         End Sub
 
         Private Function GetListQuerySql() As String
