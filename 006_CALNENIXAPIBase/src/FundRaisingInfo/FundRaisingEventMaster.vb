@@ -145,10 +145,9 @@ Namespace FundRaisingInfo
             Get
                 Dim strLocationName As String
                 strLocationName = MyBase.LocationName
-                If Not String.IsNullOrEmpty(strLocationName) Then
-                    ' The customer's label replaces the stored name only when both a stored name
-                    ' and a location id are present. An empty stored name returns empty even with
-                    ' a location id.
+                If Not String.IsNullOrEmpty(LocationMasterCustomerId) Then
+                    ' The customer's label replaces the stored name whenever a location id is
+                    ' present and its customer is found.
                     If LocationMasterCustomerId.Length > 0 Then
                         If LocationCustomer IsNot Nothing Then
                             strLocationName = LocationCustomer.LabelName
