@@ -281,10 +281,9 @@ Namespace FundRaisingInfo
 			End Get
 			Set(ByVal value As Decimal)
 				If ParentWalkerTransactionsView Is Nothing = False Then
-					' CheckForCreditAmountBalance compares the new amount with RemainingAmount as
-					' it stands, before the old credit is added back. When the amount is
-					' unchanged, only the team lock is refreshed and RemainingAmount is left
-					' alone.
+					' CheckForCreditAmountBalance compares the new amount with RemainingAmount
+					' plus the old credit. When the amount is unchanged, only the team lock is
+					' refreshed and RemainingAmount is left alone.
 					If CheckForCreditAmountBalance(value) AndAlso _CreditAmount <> value Then
 						Dim dblRemainingAmount As Decimal = ParentWalkerTransactionsView.RemainingAmount
 						' Example: RemainingAmount 100, credit changing from 20 to 50 leaves 100 +
@@ -377,7 +376,7 @@ Namespace FundRaisingInfo
 
 		Public Overrides Property TeamCaptainName As String
 			Get
-				If RegistrantTeamCaptain IsNot Nothing Then
+				If RegistrantTeamCaptain IsNot Nothing AndAlso RegistrantTeamCaptain.RegistrantCustomerInfo IsNot Nothing Then
 					Return RegistrantTeamCaptain.RegistrantCustomerInfo.LabelName
 				End If
 				Return String.Empty
@@ -526,7 +525,7 @@ Namespace FundRaisingInfo
 					' Loading the list the first time also assigns the primary address type. That
 					' runs the AddressTypeCode setter, with its address reset and
 					' MakeAddressPrimary.
-					If ParentCustomer IsNot Nothing Then
+					If ParentCustomer IsNot Nothing AndAlso ParentCustomer.PrimaryAddress IsNot Nothing Then
 						If ParentCustomer.PrimaryAddress.AddressTypeCodeString IsNot Nothing Then
 							AddressTypeCode = ParentCustomer.PrimaryAddress.AddressTypeCodeString
 						End If
@@ -1067,10 +1066,10 @@ Namespace FundRaisingInfo
 			End If
 
 			Dim strPostalCode As String
-			If Postal.Contains("-") Then
+			If Postal.Contains("-") AndAlso Postal.Length >= 5 Then
 				' Only the first five characters of a hyphenated code are looked up, e.g.
 				' "12345-6789" becomes "12345". A hyphenated value shorter than five characters
-				' makes Substring throw.
+				' is looked up as entered.
 				strPostalCode = Postal.Substring(0, 5)
 			Else
 				strPostalCode = Postal
@@ -1127,9 +1126,9 @@ Namespace FundRaisingInfo
 
 		Private Function CheckForCreditAmountBalance(ByVal NewAmount As Decimal) As Boolean
 			' When the team does not distribute the amount, a credit is allowed only if a parent
-			' transaction view exists and the credit fits in its remaining amount. Example:
-			' remaining 50 with a request of 60 returns False.
-			If Me.IsAmountDistributedByTeam = False AndAlso (ParentWalkerTransactionsView Is Nothing OrElse NewAmount > ParentWalkerTransactionsView.RemainingAmount) Then
+			' transaction view exists and the credit fits in its remaining amount plus the current
+			' credit. Example: remaining 50 and no current credit with a request of 60 returns False.
+			If Me.IsAmountDistributedByTeam = False AndAlso (ParentWalkerTransactionsView Is Nothing OrElse NewAmount > ParentWalkerTransactionsView.RemainingAmount + _CreditAmount) Then
 				Return False
 			End If
 			Return True
