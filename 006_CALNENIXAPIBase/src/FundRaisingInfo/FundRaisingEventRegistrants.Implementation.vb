@@ -158,7 +158,7 @@ Namespace FundRaisingInfo
       ' This second update clears the captain link on rows whose TEAM_CAPTAIN_REGISTRANT_ID is the
       ' old registrant.
       oUpdateRequestTeamCaptain = New CALNENIX.SqlObjects.UpdateRequest("FND_EVENT_REGISTRANT")
-      oUpdateRequestTeamCaptain.UpdateParameters.Add("FND_EVENT_REGISTRANT", "TEAM_CAPTAIN_REGISTRANT_ID", "pTEAM_CAPTAIN_REGISTRANT_ID", DBNull.Value)
+      oUpdateRequestTeamCaptain.UpdateParameters.Add("FND_EVENT_REGISTRANT", "TEAM_CAPTAIN_REGISTRANT_ID", "p_TEAM_CAPTAIN_REGISTRANT_ID", DBNull.Value)
       oUpdateRequestTeamCaptain.Parameters.Add("FND_EVENT_REGISTRANT", "TEAM_CAPTAIN_REGISTRANT_ID", "pTEAM_CAPTAIN_REGISTRANT_ID", ExistingRegistrantID)
 
       ' Both updates are sent together in a single Execute call.
@@ -213,13 +213,14 @@ Namespace FundRaisingInfo
         ' Each fundraising line of the old registrant gets its own new order.
         For intOldOrderFundRaisingDetailCount = 0 To oFundRaisingCollection.Count - 1
 
+          oOldOrderMasters = Me.GetCollection(NamespaceEnum.OrderInfo, "OrderMasters")
           oOldOrderMasters.Filter.Add("OrderNumber", oFundRaisingCollection.Item(intOldOrderFundRaisingDetailCount).OrderNumber)
           oOldOrderMasters.Fill()
 
           If oOldOrderMasters.Count > 0 Then
             oOldOrderMaster = oOldOrderMasters.Item(0)
             oOldOrderDetails = oOldOrderMaster.Details
-            oOldOrderDetail = oOldOrderDetails.Item(intOldOrderFundRaisingDetailCount)
+            oOldOrderDetail = DirectCast(oOldOrderDetails.FindObject("OrderLineNumber", oFundRaisingCollection.Item(intOldOrderFundRaisingDetailCount).OrderLineNumber), CALNENIX.API.OrderInfo.IOrderDetail)
             'Add productID to dictionary for find
             oListDict.Clear()
             ' The product map of the old event gives the category and type codes. GetProdct uses
