@@ -89,7 +89,7 @@ Public Class FundRaisingEventRegistrantsView
     End Function
     'bug#20131
     Private Function CheckForCreditAmountBalance(ByVal NewAmount As Decimal) As Boolean
-        If NewAmount <= CType(ParentObject, IFundRaisingWalkerTransactionsView).RemainingAmount Then
+        If NewAmount <= CType(ParentObject, IFundRaisingWalkerTransactionsView).RemainingAmount + _CreditAmount Then
             Return True
         End If
     End Function
