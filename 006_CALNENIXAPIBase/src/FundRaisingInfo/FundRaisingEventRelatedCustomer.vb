@@ -25,10 +25,15 @@ Public Class FundRaisingEventRelatedCustomer
         'bug 30781: Fundraising - Added Relationship for existing and newly added customer displaying error message. ProductstoPurposes error messages should display when adding an additional record to the database.
         DuplicateRelationIssue.Assert(False, Me)
         ' The duplicate issue was cleared just above. The stored-record lookup runs only when the
-        ' relationship type is new or differs from the value loaded with the row. Because of this,
-        ' re-validating an unchanged saved row does not flag the row as its own duplicate.
+        ' relationship type is new, or the type or customer pair differs from the values loaded
+        ' with the row. Because of this, re-validating an unchanged saved row does not flag the
+        ' row as its own duplicate.
         relationshipFound = Me.GetOriginalPropertyValue(NameOf(RelationshipTypeCode))
-        If (relationshipFound Is Nothing OrElse Not String.Equals(relationshipFound.ToString(), RelationshipTypeCodeString)) AndAlso IsRelationAlreadyExist() Then
+        Dim originalMasterId As Object = Me.GetOriginalPropertyValue(NameOf(MasterCustomerId))
+        Dim originalSubId As Object = Me.GetOriginalPropertyValue(NameOf(SubCustomerId))
+        If (relationshipFound Is Nothing OrElse Not String.Equals(relationshipFound.ToString(), RelationshipTypeCodeString) _
+            OrElse (originalMasterId IsNot Nothing AndAlso Not String.Equals(originalMasterId.ToString(), MasterCustomerId)) _
+            OrElse (originalSubId IsNot Nothing AndAlso Not String.Equals(originalSubId.ToString(), SubCustomerId.ToString()))) AndAlso IsRelationAlreadyExist() Then
             isDuplicateRelated = True
         End If
         DuplicateRelationIssue.Assert(isDuplicateRelated, Me)
