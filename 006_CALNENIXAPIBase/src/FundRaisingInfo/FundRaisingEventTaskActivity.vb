@@ -21,9 +21,9 @@ Public Class FundRaisingEventTaskActivity
             FillTasks()
         End If
         ' Raised when the activity date is before its task's assigned date. If either date is
-        ' unset, the check is skipped. The task id must match a stored task, because the first row
-        ' is read without a check.
-        ActivityCannotBeLessThenTaskAssignedDate.Assert(Me.ActivityDate <> #12:00:00 AM# AndAlso Me.OTasks(0).DateAssigned <> #12:00:00 AM# AndAlso Me.ActivityDate < OTasks(0).DateAssigned, Me)
+        ' unset, the check is skipped. If no stored task matches the task id, the check is also
+        ' skipped.
+        ActivityCannotBeLessThenTaskAssignedDate.Assert(Me.ActivityDate <> #12:00:00 AM# AndAlso Me.OTasks.Count > 0 AndAlso Me.OTasks(0).DateAssigned <> #12:00:00 AM# AndAlso Me.ActivityDate < OTasks(0).DateAssigned, Me)
     End Sub
 
     Protected Overrides Sub BuildRow()
