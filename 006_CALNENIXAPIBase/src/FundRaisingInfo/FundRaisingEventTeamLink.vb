@@ -240,6 +240,7 @@ Namespace FundRaisingInfo
                             .FundRaisingEventMasterId = Me.EventDetailInfo.FundRaisingEventMasterId
                         End If
                     End With
+                    Return True
                 End If
             End If
         End Function
