@@ -202,6 +202,10 @@ Namespace FundRaisingInfo
 				Return _ForecastMatchingGiftAmount
 			End Get
 			Set(ByVal value As Decimal)
+				If _IsForecastingValuesSet = False Then
+					_IsForecastingValuesSet = True
+					SetForecastingValues()
+				End If
 				_ForecastMatchingGiftAmount = value
 
 			End Set
