@@ -133,6 +133,7 @@ Namespace FundRaisingInfo
           End If
         Next strTeam
       End If
+      Return Not oNewTeamLink Is Nothing
     End Function
 
     ''' <summary>
