@@ -354,7 +354,9 @@ Namespace FundRaisingInfo
                                     GiftProduct.FundRaisingProduct.MatchingGiftProductId = MatchingGiftProductId
                                 End If
                             End If
-                            Products.Save()
+                            If Not Products.Save() Then
+                                retValue = GiftProduct.ProductTypeCode.Description & " Gift Product created successfuly." & " However, Matching Gift Product link could not be saved. Please verify."
+                            End If
                         Else
                             retValue = GiftProduct.ProductTypeCode.Description & " Gift Product created successfuly." & " However, it could not be validated. Please verify."
                         End If
@@ -446,6 +448,8 @@ Namespace FundRaisingInfo
                     If Not ProductRateCode.PricingList.Save() Then
                         retValue = GiftProduct.ProductTypeCode.Description & " Gift Product created successfuly." & " However, Product Pricing record could not be created. Please verify."
                     End If
+                Else
+                    retValue = GiftProduct.ProductTypeCode.Description & " Gift Product created successfuly." & " However, Product Pricing record could not be created since no default rate for FND subsytem is defined at Organization Level. Please verify."
                 End If
             Else
                 retValue = GiftProduct.ProductTypeCode.Description & " Gift Product created successfuly." & " However, Product Pricing record could not be created since no default rate for FND subsytem is defined at Organization Level. Please verify."
