@@ -67,7 +67,7 @@ Public Class FundRaisingGoalHouseholdMemberView
     ''' </summary>
     Private Function GetTotalCreditByDonor() As Decimal
         Dim sql As String = "SELECT ISNULL(SUM(BASE_TOTAL_AMOUNT),0) FROM FND_CREDIT_VW WHERE ORG_ID={0} AND ORG_UNIT_ID={1} AND MASTER_CUSTOMER_ID={2} AND SUB_CUSTOMER_ID={3}"
-        Dim result As String = String.Format(sql, QuoteString(OrganizationId), QuoteString(OrganizationId), QuoteString(MasterCustomerId), SubCustomerId)
+        Dim result As String = String.Format(sql, QuoteString(OrganizationId), QuoteString(OrganizationUnitId), QuoteString(MasterCustomerId), SubCustomerId)
         ' A date equal to the type's default value means there is no bound on that side.
         If GoalBeginDate > CDate(Nothing) Then
             result = $"{result} And ORDER_DATE>={QuoteString(InvariantDateFormat(GoalBeginDate.Date))}"
