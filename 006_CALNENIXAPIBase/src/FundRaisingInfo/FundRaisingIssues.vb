@@ -498,7 +498,7 @@ Namespace FundRaisingInfo
             ' pick one of the responses added below instead of only reporting an error.
             Me.Severity = Validation.IssueSeverityEnum.Question
             Me.ResponseRequired = True
-            Me.Caption = "Template Already Assigned Issue"
+            Me.Caption = "Change Solicitor Confirmation Issue"
             Me.Message = "An assigned solictior for this prospect is being changed. What do you want to do?"
             ' Yes assigns the new solicitor and ends the previous assignments and relationships.
             ' YesToAll assigns the new one and keeps the previous ones current. NoToAll leaves the
