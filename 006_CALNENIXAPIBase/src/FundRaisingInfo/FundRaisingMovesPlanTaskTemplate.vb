@@ -331,7 +331,7 @@ Public Class FundRaisingMovesPlanTaskTemplate
 
     Private Function GetSortOrder() As Integer
 
-        If CType(Container, IFundRaisingMovesPlanTaskTemplates).Count > 0 Then
+        If Container IsNot Nothing AndAlso CType(Container, IFundRaisingMovesPlanTaskTemplates).Count > 0 Then
             ' Sorts the collection as a side effect.
             Container.Sort("TaskSortOrder", ComponentModel.ListSortDirection.Ascending)
             Return CType(Container, IFundRaisingMovesPlanTaskTemplates).Count
