@@ -86,7 +86,7 @@ Public Class FundRaisingMovesPlanTemplate
         returnResultSet = App.GetData(New SimpleRequest("T1", sql.ToString, Nothing))
         returnDataSet = returnResultSet.Unpack
         If Not returnDataSet Is Nothing AndAlso returnDataSet.Tables.Count = 1 _
-            AndAlso returnDataSet.Tables(0).Rows.Count = 1 Then
+            AndAlso returnDataSet.Tables(0).Rows.Count >= 1 Then
             Return True
         Else
             Return False
