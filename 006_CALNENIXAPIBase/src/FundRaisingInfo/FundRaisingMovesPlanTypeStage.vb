@@ -207,7 +207,9 @@ Namespace FundRaisingInfo
                 End If
 
                 'Reset Sort Order after deletion
-                ResetSortOrder()
+                If BooleanCanDelete Then
+                    ResetSortOrder()
+                End If
 
                 Return BooleanCanDelete
 
@@ -296,7 +298,7 @@ Namespace FundRaisingInfo
             Dim IntSortOrder As Integer = 1
 
             'Is there any records
-            If CType((Me.Container), IFundRaisingMovesPlanTypeStages).Count > 0 Then
+            If Me.Container IsNot Nothing AndAlso CType((Me.Container), IFundRaisingMovesPlanTypeStages).Count > 0 Then
                 Container.Sort("SortOrder", ComponentModel.ListSortDirection.Ascending)
                 ' An empty collection gives 1; otherwise the collection count is returned. For
                 ' example, a collection holding three stages gives 3.
