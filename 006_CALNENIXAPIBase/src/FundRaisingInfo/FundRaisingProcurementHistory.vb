@@ -75,9 +75,9 @@ Namespace FundRaisingInfo
             ' For adjustments, reason and comment are required and editable. For any other code
             ' they are optional and locked.
             Me.Required("AdjustmentReasonCode") = blnIsAdjustment
-            Me.Required("Comment") = blnIsAdjustment
+            Me.Required("Comments") = blnIsAdjustment
             Me.ReadOnly("AdjustmentReasonCode") = Not blnIsAdjustment
-            Me.ReadOnly("Comment") = Not blnIsAdjustment
+            Me.ReadOnly("Comments") = Not blnIsAdjustment
         End Sub
 #End Region
 
