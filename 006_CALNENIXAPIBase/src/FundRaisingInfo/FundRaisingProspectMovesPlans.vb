@@ -62,6 +62,7 @@ Namespace FundRaisingInfo
 
     Public Overrides Function Save() As Boolean
       ' Only modified plans are examined here. New plans get no relationship work in this loop.
+      oRelationships = Nothing
       For Each plan As CALNENIX.API.FundRaisingInfo.IFundRaisingProspectMovesPlan In Me
         If plan.ObjectState = Enumerations.BusinessObjectState.Modified Then
           ' A null original contact counts as a change, so a plan that had no contact and now has
@@ -169,8 +170,8 @@ Namespace FundRaisingInfo
 
       Dim resultSet As CALNENIX.Interfaces.IResultSet = App.GetData(New CALNENIX.DataAccess.SimpleRequest("T1", rawSQL.ToString, Nothing))
       Dim data As DataSet = resultSet.Unpack()
-      ' True only when the query returns exactly one row.
-      Return data IsNot Nothing AndAlso data.Tables.Count = 1 And data.Tables(0).Rows.Count = 1
+      ' True when the query returns one or more rows.
+      Return data IsNot Nothing AndAlso data.Tables.Count = 1 And data.Tables(0).Rows.Count > 0
     End Function
 
     ''' <summary>
@@ -190,12 +191,14 @@ Namespace FundRaisingInfo
 
       Next
 
-      ' Loads fundraising relationships with no end date or one after today. The collection is
-      ' kept in oRelationships so Save can persist the end dates.
-      oRelationships = Me.GetCollection(Enumerations.NamespaceEnum.CustomerInfo, "CustomerRelationships")
-      oRelationships.Filter.Add("RelationshipType", "Fundraising")
-      oRelationships.Filter.Add(New CALNENIX.API.Core.FilterItem("End_Date is null or End_Date > '" & App.ServerDateTime.Date & "'"))
-      oRelationships.Fill()
+      ' Loads fundraising relationships with no end date or one after today, once per save. The
+      ' collection is kept in oRelationships so Save can persist the end dates.
+      If oRelationships Is Nothing Then
+        oRelationships = Me.GetCollection(Enumerations.NamespaceEnum.CustomerInfo, "CustomerRelationships")
+        oRelationships.Filter.Add("RelationshipType", "Fundraising")
+        oRelationships.Filter.Add(New CALNENIX.API.Core.FilterItem("End_Date is null or End_Date > '" & App.ServerDateTime.Date & "'"))
+        oRelationships.Fill()
+      End If
 
       For Each foundRelation As CALNENIX.API.CustomerInfo.ICustomerRelationship In oRelationships
         ' Each link is stored as two rows, prospect to contact and contact to prospect, and both
