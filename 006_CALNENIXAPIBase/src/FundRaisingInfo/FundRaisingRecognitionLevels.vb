@@ -39,10 +39,11 @@ Namespace FundRaisingInfo
     ''' Recomputes every level's MaximumAmount each time the collection is validated.
     ''' </summary>
     Protected Overrides Function Validate() As Boolean
-      MyBase.Validate()
+      Dim result As Boolean = MyBase.Validate()
 
       CalculateMaximumAmount()
 
+      Return result
     End Function
 
     ''' <summary>
