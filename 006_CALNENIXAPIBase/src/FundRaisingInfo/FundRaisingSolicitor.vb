@@ -103,9 +103,11 @@ Namespace FundRaisingInfo
                     oMovePlan.FundRaisingMovesPlanTemplateId = PlanTemplateId
                     oMovePlan.PriorityRatingCode.Code = PriorityRatingCode
                     ' GetProspectInfo returns Nothing for an empty master id, a negative sub id,
-                    ' or no matching customer. Reading PrimarySearchGroup then throws
-                    ' NullReferenceException.
-                    oMovePlan.PrimarySearchGroup = GetProspectInfo(ProspectMasterId, ProspectSubId).PrimarySearchGroup
+                    ' or no matching customer. PrimarySearchGroup is then left unset.
+                    Dim oProspect As CALNENIX.API.CustomerInfo.ICustomer = GetProspectInfo(ProspectMasterId, ProspectSubId)
+                    If oProspect IsNot Nothing Then
+                        oMovePlan.PrimarySearchGroup = oProspect.PrimarySearchGroup
+                    End If
                     Return True
                 Else
                     PlanAlreadyExistsIssue.Assert(True, Me)
@@ -131,7 +133,10 @@ Namespace FundRaisingInfo
                 oMovePlan.LeadVolunteerSubCustomerId = LeadVolunteerSubId
                 oMovePlan.MovesPlanType.Code = MovesPlanType
                 oMovePlan.PriorityRatingCode.Code = PriorityRatingCode
-                oMovePlan.PrimarySearchGroup = GetProspectInfo(ProspectMasterId, ProspectSubId).PrimarySearchGroup
+                Dim oProspect As CALNENIX.API.CustomerInfo.ICustomer = GetProspectInfo(ProspectMasterId, ProspectSubId)
+                If oProspect IsNot Nothing Then
+                    oMovePlan.PrimarySearchGroup = oProspect.PrimarySearchGroup
+                End If
                 Return True
             Else
                 PlanAlreadyExistsIssue.Assert(True, Me)
