@@ -648,8 +648,8 @@ Namespace FundRaisingInfo
         End If
       End With
 
-      Me.Container.Add(o)
       If Not Me.Container Is Nothing Then
+        Me.Container.Add(o)
         CType(Me.SpeedEntryMaster.Container, SpeedDonationEntryMasters).RaiseListChangedEvenet(New ListChangedEventArgs(ListChangedType.Reset, 0))
       End If
 
@@ -715,7 +715,7 @@ Namespace FundRaisingInfo
         _MissingRequiredValues = s.ToString
         ' lop off the trailing comma and add "is required"
         _MissingRequiredValues = _MissingRequiredValues.Substring(0, _MissingRequiredValues.Length - 1)
-        If s.Length = 1 Then
+        If _MissingRequiredValues.IndexOf(","c) < 0 Then
           _MissingRequiredValues += " is"
         Else
           _MissingRequiredValues += " are"
@@ -851,7 +851,7 @@ Namespace FundRaisingInfo
         ' Whether a billing address is needed comes from the payment handler's
         ' BILLING_ADDRESS_REQUIRED parameter, and only "Y" turns the check on.
         If [Global].InterfaceParameters.GetParamValue(oReceiptType.PaymentHandlerString, "BILLING_ADDRESS_REQUIRED") = "Y" Then
-          If Not String.IsNullOrEmpty(Me.CCName) AndAlso Not String.IsNullOrEmpty(Me.CCName) AndAlso Not String.IsNullOrEmpty(Me.CCAddress) AndAlso Not String.IsNullOrEmpty(Me.CCCity) AndAlso Not String.IsNullOrEmpty(Me.CCState) AndAlso Not String.IsNullOrEmpty(Me.CCPostalCode) AndAlso String.IsNullOrEmpty(Me.CCCountryCode) Then
+          If String.IsNullOrEmpty(Me.CCName) OrElse String.IsNullOrEmpty(Me.CCAddress) OrElse String.IsNullOrEmpty(Me.CCCity) OrElse String.IsNullOrEmpty(Me.CCCountryCode) OrElse (Utilities.StringInArr(Me.CCCountryCode, "USA", "CAN") AndAlso (String.IsNullOrEmpty(Me.CCState) OrElse String.IsNullOrEmpty(Me.CCPostalCode))) Then
             sMsg += "Valid Address,"
           End If
         End If
