@@ -78,6 +78,7 @@ Namespace GeneralLedgerInfo
                 ' Split keeps empty entries, so "100--200" yields an empty middle part that
                 ' matches only a segment defined with an empty value.
                 Dim lAccount As String() = Account.Split((OrganizationInfo.GLAccountSeparator))
+                Dim lSeparator As String = CStr(OrganizationInfo.GLAccountSeparator)
                 Dim lValidAccount As String = String.Empty
                 lFlag = False
                 ' Every read of IsValidSegmentAccount reloads all of this organization's segment
@@ -96,11 +97,11 @@ Namespace GeneralLedgerInfo
                             ' String.Equals is ordinal and case-sensitive, so "abc" does not match
                             ' a segment value stored as "ABC".
                             If String.Equals(lAccount(i), lGlAccountDetail.SegmentValue) Then
-                                ' Each matched segment is appended followed by a dash. If the same
+                                ' Each matched segment is appended followed by the separator. If the same
                                 ' value is defined twice for one segment number, it is appended
                                 ' twice and the rebuilt string no longer equals Account.
                                 lValidAccount += lGlAccountDetail.SegmentValue.ToString()
-                                lValidAccount += "-"
+                                lValidAccount += lSeparator
 
                             End If
                         End If
@@ -110,10 +111,10 @@ Namespace GeneralLedgerInfo
 
                 Next
 
-                ' Removes the dash left after the last matched segment. When no segment matched,
+                ' Removes the separator left after the last matched segment. When no segment matched,
                 ' the result stays empty and never equals a non-empty Account.
-                If lValidAccount.EndsWith("-") Then
-                    lValidAccount = lValidAccount.Substring(0, lValidAccount.Length - 1)
+                If lValidAccount.EndsWith(lSeparator) Then
+                    lValidAccount = lValidAccount.Substring(0, lValidAccount.Length - lSeparator.Length)
                 End If
                 ' if account changed to invalid account this function will return true To show error Message.
                 If String.Equals(Account, lValidAccount) Then
@@ -238,8 +239,8 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("FGL_AR_ACCOUNT_PAIR")
                 lRowCount.Tables.Add("FGL_AR_ACCOUNT_PAIR", "FGL_AR_ACCOUNT_PAIR")
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_AR_ACCOUNT_PAIR", "AR_Account", "AR_Account", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_AR_ACCOUNT_PAIR", "PPL_ACCOUNT", "PPL_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_AR_ACCOUNT_PAIR", "AR_Account", "AR_Account", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_AR_ACCOUNT_PAIR", "PPL_ACCOUNT", "PPL_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -269,8 +270,8 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("FGL_INTERCOMPANY_ACCOUNT")
                 lRowCount.Tables.Add("FGL_INTERCOMPANY_ACCOUNT", "FGL_INTERCOMPANY_ACCOUNT")
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_INTERCOMPANY_ACCOUNT", "DEBIT_ACCOUNT", "DEBIT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_INTERCOMPANY_ACCOUNT", "CREDIT_ACCOUNT", "CREDIT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_INTERCOMPANY_ACCOUNT", "DEBIT_ACCOUNT", "DEBIT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_INTERCOMPANY_ACCOUNT", "CREDIT_ACCOUNT", "CREDIT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -285,19 +286,19 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("FGL_PRODUCT_ACCOUNT_DEFAULT")
                 lRowCount.Tables.Add("FGL_PRODUCT_ACCOUNT_DEFAULT", "FGL_PRODUCT_ACCOUNT_DEFAULT")
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "AR_ACCOUNT", "AR_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "PPL_ACCOUNT", "PPL_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "WRITEOFF_ACCOUNT", "WRITEOFF_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "CANCELLATION_ACCOUNT", "CANCELLATION_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "DISCOUNT_ACCOUNT", "DISCOUNT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "DEFERRED_DISCOUNT_ACCOUNT", "DEFERRED_DISCOUNT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "AGENCY_DISC_ACCOUNT", "AGENCY_DISC_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "AGENCY_DEFERRED_DISC_ACCOUNT", "AGENCY_DEFERRED_DISC_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "DEFERRED_SHIPPING_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "TRADE_FOR_SERVICES_ACCOUNT", "TRADE_FOR_SERVICES_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "SPACE_CREDIT_ACCOUNT", "SPACE_CREDIT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "IN_KIND_EXPENSE_ACCOUNT", "IN_KIND_EXPENSE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "FND_ASSET_ACCOUNT", "FND_ASSET_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "AR_ACCOUNT", "AR_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "PPL_ACCOUNT", "PPL_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "WRITEOFF_ACCOUNT", "WRITEOFF_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "CANCELLATION_ACCOUNT", "CANCELLATION_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "DISCOUNT_ACCOUNT", "DISCOUNT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "DEFERRED_DISCOUNT_ACCOUNT", "DEFERRED_DISCOUNT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "AGENCY_DISC_ACCOUNT", "AGENCY_DISC_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "AGENCY_DEFERRED_DISC_ACCOUNT", "AGENCY_DEFERRED_DISC_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "DEFERRED_SHIPPING_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "TRADE_FOR_SERVICES_ACCOUNT", "TRADE_FOR_SERVICES_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "SPACE_CREDIT_ACCOUNT", "SPACE_CREDIT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "IN_KIND_EXPENSE_ACCOUNT", "IN_KIND_EXPENSE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_PRODUCT_ACCOUNT_DEFAULT", "FND_ASSET_ACCOUNT", "FND_ASSET_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -312,8 +313,8 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("FGL_REVENUE_ACCOUNT_PAIR")
                 lRowCount.Tables.Add("FGL_REVENUE_ACCOUNT_PAIR", "FGL_REVENUE_ACCOUNT_PAIR")
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_REVENUE_ACCOUNT_PAIR", "REVENUE_ACCOUNT", "REVENUE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_REVENUE_ACCOUNT_PAIR", "DEFERRED_ACCOUNT", "DEFERRED_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_REVENUE_ACCOUNT_PAIR", "REVENUE_ACCOUNT", "REVENUE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_REVENUE_ACCOUNT_PAIR", "DEFERRED_ACCOUNT", "DEFERRED_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -328,8 +329,8 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("FGL_SHIPPING_ACCOUNT")
                 lRowCount.Tables.Add("FGL_SHIPPING_ACCOUNT", "FGL_SHIPPING_ACCOUNT")
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SHIPPING_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SHIPPING_ACCOUNT", "SHIPPING_REVENUE_ACCOUNT", "SHIPPING_REVENUE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SHIPPING_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SHIPPING_ACCOUNT", "SHIPPING_REVENUE_ACCOUNT", "SHIPPING_REVENUE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -344,10 +345,10 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("FGL_SYSTEM_ACCOUNT")
                 lRowCount.Tables.Add("FGL_SYSTEM_ACCOUNT", "FGL_SYSTEM_ACCOUNT")
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SYSTEM_ACCOUNT", "PAYABLE_ACCOUNT", "PAYABLE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SYSTEM_ACCOUNT", "UNAPPLIED_RECEIPT_ACCOUNT", "UNAPPLIED_RECEIPT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SYSTEM_ACCOUNT", "RCPT_TRANSFER_ACCOUNT", "RCPT_TRANSFER_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SYSTEM_ACCOUNT", "CURRENCY_CORR_ACCOUNT", "CURRENCY_CORR_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SYSTEM_ACCOUNT", "PAYABLE_ACCOUNT", "PAYABLE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SYSTEM_ACCOUNT", "UNAPPLIED_RECEIPT_ACCOUNT", "UNAPPLIED_RECEIPT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SYSTEM_ACCOUNT", "RCPT_TRANSFER_ACCOUNT", "RCPT_TRANSFER_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("FGL_SYSTEM_ACCOUNT", "CURRENCY_CORR_ACCOUNT", "CURRENCY_CORR_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -362,8 +363,8 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("INV_PRODUCT")
                 lRowCount.Tables.Add("INV_PRODUCT", "INV_PRODUCT")
-                lRowCount.QueryParameters.Add(New ParameterItem("INV_PRODUCT", "INVENTORY_ACCOUNT", "INVENTORY_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("INV_PRODUCT", "COGS_ACCOUNT", "COGS_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("INV_PRODUCT", "INVENTORY_ACCOUNT", "INVENTORY_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("INV_PRODUCT", "COGS_ACCOUNT", "COGS_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -438,8 +439,8 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("ORDER_DETAIL")
                 lRowCount.Tables.Add("ORDER_DETAIL", "ORDER_DETAIL")
-                lRowCount.QueryParameters.Add(New ParameterItem("ORDER_DETAIL", "AR_Account", "AR_Account", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("ORDER_DETAIL", "PPL_ACCOUNT", "PPL_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("ORDER_DETAIL", "AR_Account", "AR_Account", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("ORDER_DETAIL", "PPL_ACCOUNT", "PPL_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -454,19 +455,19 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("PRODUCT_ACCOUNT")
                 lRowCount.Tables.Add("PRODUCT_ACCOUNT", "PRODUCT_ACCOUNT")
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "AR_ACCOUNT", "AR_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "PPL_ACCOUNT", "PPL_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "WRITEOFF_ACCOUNT", "WRITEOFF_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "CANCELLATION_ACCOUNT", "CANCELLATION_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "DISCOUNT_ACCOUNT", "DISCOUNT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "DEFERRED_DISCOUNT_ACCOUNT", "DEFERRED_DISCOUNT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "AGENCY_DISC_ACCOUNT", "AGENCY_DISC_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "AGENCY_DEFERRED_DISC_ACCOUNT", "AGENCY_DEFERRED_DISC_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "TRADE_FOR_SERVICES_ACCOUNT", "TRADE_FOR_SERVICES_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "SPACE_CREDIT_ACCOUNT", "SPACE_CREDIT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "IN_KIND_EXPENSE_ACCOUNT", "IN_KIND_EXPENSE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "FND_ASSET_ACCOUNT", "FND_ASSET_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "AR_ACCOUNT", "AR_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "PPL_ACCOUNT", "PPL_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "WRITEOFF_ACCOUNT", "WRITEOFF_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "CANCELLATION_ACCOUNT", "CANCELLATION_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "DISCOUNT_ACCOUNT", "DISCOUNT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "DEFERRED_DISCOUNT_ACCOUNT", "DEFERRED_DISCOUNT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "AGENCY_DISC_ACCOUNT", "AGENCY_DISC_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "AGENCY_DEFERRED_DISC_ACCOUNT", "AGENCY_DEFERRED_DISC_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", "DEFERRED_SHIPPING_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "TRADE_FOR_SERVICES_ACCOUNT", "TRADE_FOR_SERVICES_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "SPACE_CREDIT_ACCOUNT", "SPACE_CREDIT_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "IN_KIND_EXPENSE_ACCOUNT", "IN_KIND_EXPENSE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_ACCOUNT", "FND_ASSET_ACCOUNT", "FND_ASSET_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
@@ -481,8 +482,8 @@ Namespace GeneralLedgerInfo
 
                 lRowCount = New RowCountRequest("PRODUCT_REVENUE_DISTRIBUTION")
                 lRowCount.Tables.Add("PRODUCT_REVENUE_DISTRIBUTION", "PRODUCT_REVENUE_DISTRIBUTION")
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_REVENUE_DISTRIBUTION", "REVENUE_ACCOUNT", "REVENUE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
-                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_REVENUE_DISTRIBUTION", "DEFERRED_ACCOUNT", "DEFERRED_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.And))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_REVENUE_DISTRIBUTION", "REVENUE_ACCOUNT", "REVENUE_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
+                lRowCount.QueryParameters.Add(New ParameterItem("PRODUCT_REVENUE_DISTRIBUTION", "DEFERRED_ACCOUNT", "DEFERRED_ACCOUNT", Me.Account, ParameterDirection.Input, QueryOperatorType.EqualTo, ConjunctionType.Or))
 
                 lResult = Global.App.Execute(lRowCount)
 
