@@ -61,17 +61,20 @@ Namespace GeneralLedgerInfo
             ' block always sets it back to True, not to its earlier value.
             [Global].UseContextInQuery = False
             ' Set the organization
-            OrganizationId = CType(ParentObject.Container.Item(0), Generated.ApplicationInfo.ApplicationOrganization).OrganizationId
+            OrganizationId = CType(ParentObject, Generated.ApplicationInfo.ApplicationOrganization).OrganizationId
 
             'Set Segment Number
             poGLAccountStructureList = OrganizationInfo.GLAccountStructures.GetSortedList("SegmentNumber", ListSortDirection.Ascending)
             ' SegmentNumber is read-only on insert, so the lock is lifted only for this one
-            ' assignment. At least one segment must already exist: on an empty list the index is
-            ' -1 and this throws.
+            ' assignment. When no segment exists yet, the new one gets 1.
             Schema("SegmentNumber").IsReadOnly.OnInsert = False
             ' The list is sorted ascending, so the last item holds the highest number. With
             ' segments 1, 2 and 3, the new one gets 4.
-            SegmentNumber = CType(poGLAccountStructureList(poGLAccountStructureList.Count - 1), CALNENIX.API.GeneralLedgerInfo.IGLAccountStructure).SegmentNumber + 1
+            If poGLAccountStructureList.Count = 0 Then
+                SegmentNumber = 1
+            Else
+                SegmentNumber = CType(poGLAccountStructureList(poGLAccountStructureList.Count - 1), CALNENIX.API.GeneralLedgerInfo.IGLAccountStructure).SegmentNumber + 1
+            End If
             Schema("SegmentNumber").IsReadOnly.OnInsert = True
 
             ' Compute GL Account Mask Property
