@@ -43,7 +43,7 @@ Namespace GeneralLedgerInfo
     Protected Overrides Function Validate() As Boolean
 
       ValidateAccountStructure()
-      MyBase.Validate()
+      Return MyBase.Validate()
 
     End Function
 
@@ -140,11 +140,11 @@ Namespace GeneralLedgerInfo
               SetStartPositionForEachSegment(Me.Item(iIndex))
 
               iSegmentStartPosition = Me.Item(iIndex).SegmentStartPosition
-              ' Offset is start minus 1, less one separator length after the first segment.
+              ' Offset is start minus 1, less one separator length per earlier segment.
               ' Example: start 5 with "-" gives offset 3.
               iSegmentEndPosition = (iSegmentStartPosition - 1)
               If iSegmentEndPosition > 0 Then
-                iSegmentEndPosition = iSegmentEndPosition - sAccountSeparator.Length
+                iSegmentEndPosition = iSegmentEndPosition - (iIndex * sAccountSeparator.Length)
               End If
               AccountLengthIsGreaterThanDefined.Assert(((iSegmentEndPosition + Me.Item(iIndex).GLAccountMaskByLine.Length) > iMaxAcctLength), Me.Item(iIndex))
               'Do not add the account mask if the account length is greater than defined, it would fail
