@@ -74,7 +74,7 @@ Namespace GeneralLedgerInfo
       CompanyTo = Nothing
       AccountFrom = Nothing
       AccountStructures = Nothing
-      intCompanyNumberIndex = 0
+      intCompanyNumberIndex = -1
 
       Try
         ' Fill all required collections
@@ -123,6 +123,8 @@ Namespace GeneralLedgerInfo
                   Exit For
                 End If
               Next
+
+              If intCompanyNumberIndex < 0 Then Exit Sub
 
               'For all accounts of the selected company
               For intAcctCnt = 0 To CompanyFrom.AccountMasters.Count - 1
@@ -242,7 +244,7 @@ Namespace GeneralLedgerInfo
       Dim intAcctCnt As Integer, CompanyFrom As IGLCompany, CompanyTo As IGLCompany = Nothing
       Dim AccountMasterFrom As IGLAccountMasters
       Dim AccountStructure As IGLAccountStructures
-      Dim intCompanyNumberIndex As Integer = 0
+      Dim intCompanyNumberIndex As Integer = -1
       Dim NewAccountMaster As IGLAccountMaster
       Dim strNewAccount As String, strCoNumber As String
       Dim intCompanyLoopCounter As Integer = 0
@@ -273,6 +275,8 @@ Namespace GeneralLedgerInfo
               Exit For
             End If
           Next
+
+          If intCompanyNumberIndex < 0 Then Exit Sub
 
           'For all accounts of the selected company
           For intAcctCnt = 0 To Me(0).OrganizationInfo.GLAccountMasters.Count - 1
