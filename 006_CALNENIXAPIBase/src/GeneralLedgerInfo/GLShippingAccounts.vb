@@ -88,9 +88,10 @@ Namespace GeneralLedgerInfo
     ''' End dates are recomputed on every validation, after the base rules run.
     ''' </summary>
     Protected Overrides Function Validate() As Boolean
-      MyBase.Validate()
+      Dim isValid As Boolean = MyBase.Validate()
 
       CalculateEndDates()
+      Return isValid
     End Function
 
 
@@ -148,12 +149,12 @@ Namespace GeneralLedgerInfo
 
     Private Function SortCollection() As List(Of IBusinessObject)
       ' New ISortPropertyInfo(3) holds four entries. Begin date must sort last so each chain's
-      ' rows are adjacent and in date order.
+      ' rows are adjacent, newest first.
       Dim sort() As ISortPropertyInfo = New ISortPropertyInfo(3) {}
       sort(0) = New SortPropertyInfo("CompanyNumber", Enumerations.SortDirection.Ascending)
       sort(1) = New SortPropertyInfo("Subsystem", Enumerations.SortDirection.Ascending)
       sort(2) = New SortPropertyInfo("ShipViaCode", Enumerations.SortDirection.Ascending)
-      sort(3) = New SortPropertyInfo("EffectiveBeginDate", Enumerations.SortDirection.Ascending)
+      sort(3) = New SortPropertyInfo("EffectiveBeginDate", Enumerations.SortDirection.Descending)
       Return GetSortedList(sort)
     End Function
 
