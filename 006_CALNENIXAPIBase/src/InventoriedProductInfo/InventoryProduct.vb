@@ -430,7 +430,7 @@ Namespace InventoriedProductInfo
         End Property
 
         Public Overrides Function GetCurrentTotalInventoryValue() As Decimal
-            ' Uses on-books quantity over all details, including deleted or inactive ones, at the
+            ' Uses on-books quantity over all non-deleted details, including inactive ones, at the
             ' five-decimal cost; e.g. 12 on books at 3.33333 gives 40.00.
             Return Math.Round(Me.GetCurrentAverageUnitCostExtended * Me.GetCurrentTotalInventoryQuantity, 2)
         End Function
@@ -835,7 +835,9 @@ Namespace InventoriedProductInfo
             oResult = [Global].App.Execute(oRequest)
             ' Returns 0 when the query fails or returns no rows.
             If oResult.Success AndAlso oResult.DataSet IsNot Nothing AndAlso oResult.DataSet.Tables.Count > 0 AndAlso oResult.DataSet.Tables(0).Rows.Count > 0 Then
-                lngCount = CLng(oResult.DataSet.Tables(0).Rows(0)(0))
+                If Not IsDBNull(oResult.DataSet.Tables(0).Rows(0)(0)) Then
+                    lngCount = CLng(oResult.DataSet.Tables(0).Rows(0)(0))
+                End If
             End If
 
             Return lngCount
@@ -1137,9 +1139,11 @@ Namespace InventoriedProductInfo
 
             InvalidAdjustmentTypeInfo.Assert(Not IsAdjustmentTypeValid(AdjustmentType), Me)
 
-            ' Returning here leaves TriggerValidationIssueEvent off; it is switched back on only
-            ' once all checks pass.
-            If ValidationIssues.Count > 0 Then Return False
+            ' TriggerValidationIssueEvent is switched back on before returning here.
+            If ValidationIssues.Count > 0 Then
+                Me.ValidationIssues.TriggerValidationIssueEvent = True
+                Return False
+            End If
 
             ' Creates the detail if the pair is new, even though this method changes no
             ' quantities.
@@ -1157,10 +1161,10 @@ Namespace InventoriedProductInfo
                 Me.ValidationIssues.Add(New ValidProductForTransactionInfo(Me))
             End If
 
+            Me.ValidationIssues.TriggerValidationIssueEvent = True
+
             'Return on all validation issues
             If ValidationIssues.Count > 0 Then Return False
-
-            Me.ValidationIssues.TriggerValidationIssueEvent = True
 
             ' A decrease backorders when commitments exceed what stays on the shelf: 10 on shelf,
             ' 7 committed and -5 gives 7 > 5.
@@ -1263,7 +1267,10 @@ Namespace InventoriedProductInfo
             InvalidAdjustmentTypeInfo.Assert(Not IsAdjustmentTypeValid(AdjustmentType), Me)
 
             'Return on all validation issues
-            If ValidationIssues.Count > 0 Then Return False
+            If ValidationIssues.Count > 0 Then
+                Me.ValidationIssues.TriggerValidationIssueEvent = True
+                Return False
+            End If
 
             oInvDetail = GetInvDetailsToUpdate(Warehouse, BinLocation, TransactionType.Adjustment)
 
@@ -1280,10 +1287,10 @@ Namespace InventoriedProductInfo
                 Me.ValidationIssues.Add(New ValidProductForTransactionInfo(Me))
             End If
 
+            Me.ValidationIssues.TriggerValidationIssueEvent = True
+
             'Return on all validation issues
             If ValidationIssues.Count > 0 Then Return False
-
-            Me.ValidationIssues.TriggerValidationIssueEvent = True
 
             blnBackOrderWillBeCreated = (Quantity < 0 AndAlso (oInvDetail.CommittedQtyWithPackingSlip + oInvDetail.CommittedQtyWithNoPackingSlip > oInvDetail.OnShelfQuantity + Quantity))
 
@@ -1428,16 +1435,16 @@ Namespace InventoriedProductInfo
             '--------------------------------------------------
 
 
-            BinLocationFromIsRequired.Assert(WarehouseFrom.Length = 0, Me)
-            If WarehouseFrom.Length <> 0 Then
-                oWarehouseFrom = GetWarehouseInfo(WarehouseFrom)
-                InvalidBinLocationFrom.Assert(oWarehouseFrom Is Nothing, Me)
+            BinLocationFromIsRequired.Assert(BinLocationFrom.Length = 0, Me)
+            If BinLocationFrom.Length <> 0 AndAlso oWarehouseFrom IsNot Nothing Then
+                oBinFrom = oWarehouseFrom.Bins.FindObject("BinLocation", BinLocationFrom)
+                InvalidBinLocationFrom.Assert(oBinFrom Is Nothing, Me)
             End If
 
-            BinLocationToIsRequired.Assert(WarehouseTo.Length = 0, Me)
-            If WarehouseTo.Length <> 0 Then
-                oWarehouseTo = GetWarehouseInfo(WarehouseTo)
-                InvalidBinLocationTo.Assert(oWarehouseTo Is Nothing, Me)
+            BinLocationToIsRequired.Assert(BinLocationTo.Length = 0, Me)
+            If BinLocationTo.Length <> 0 AndAlso oWarehouseTo IsNot Nothing Then
+                oBinTo = oWarehouseTo.Bins.FindObject("BinLocation", BinLocationTo)
+                InvalidBinLocationTo.Assert(oBinTo Is Nothing, Me)
             End If
 
             '-------------------------------------------------------------------------------
@@ -1453,7 +1460,10 @@ Namespace InventoriedProductInfo
             QuantityMustBeGreaterThanZeroInfo.Assert(Quantity <= 0, Me)
 
             'Return on all validation issues
-            If ValidationIssues.Count > 0 Then Return False
+            If ValidationIssues.Count > 0 Then
+                Me.ValidationIssues.TriggerValidationIssueEvent = True
+                Return False
+            End If
 
             ' The source must already exist. The destination is created if missing and stays in
             ' Details even when a later check fails.
@@ -1499,12 +1509,9 @@ Namespace InventoriedProductInfo
 
             If ValidationIssues.Count > 0 Then Return False
 
-            ' Both bins are moved before either transaction is built, so the on-books total read
-            ' in UpdateTransaction equals the total before the transfer. The out record therefore
-            ' shows that total plus the quantity as current, and the in record that total minus
-            ' it.
+            ' Each bin is moved just before its own transaction is built, so the on-books total
+            ' read in UpdateTransaction includes only the halves of the transfer done so far.
             UpdateInventoryDetail(oInvDetailFrom, TransactionType.TransferOut, Quantity * -1)
-            UpdateInventoryDetail(oInvDetailTo, TransactionType.TransferIn, Quantity)
 
             oTxns = GetCollection(NamespaceEnum.InventoriedProductInfo, "InventoryTransactions")
             oTxnOut = oTxns.CreateNew
@@ -1518,6 +1525,7 @@ Namespace InventoriedProductInfo
 
             oTxns.Add(oTxnOut)
 
+            UpdateInventoryDetail(oInvDetailTo, TransactionType.TransferIn, Quantity)
             oTxnIn = oTxns.CreateNew
             UpdateTransaction(oTxnIn, TransactionType.TransferIn, WarehouseTo, BinLocationTo, TransferDate, Quantity, GetCurrentAverageCost())
 
@@ -1538,12 +1546,14 @@ Namespace InventoriedProductInfo
 #Region " Cost Functions"
 
         ''' <summary>
-        ''' Sums OnBooksQuantity over every detail, with no filter on row state or active flag.
+        ''' Sums OnBooksQuantity over every non-deleted detail, with no filter on active flag.
         ''' </summary>
         Public Overrides Function GetCurrentTotalInventoryQuantity() As Long
             Dim lngCurrentTotalQty As Long
             For Each oInvDetail As IInventoryProductDetail In Me.Details
-                lngCurrentTotalQty = lngCurrentTotalQty + oInvDetail.OnBooksQuantity
+                If oInvDetail.SourceRow.RowState <> DataRowState.Deleted Then
+                    lngCurrentTotalQty = lngCurrentTotalQty + oInvDetail.OnBooksQuantity
+                End If
             Next
 
             Return lngCurrentTotalQty
@@ -1693,6 +1703,8 @@ Namespace InventoriedProductInfo
 
                     End If
                 End If
+                Me.oAdjustedInvDetail = Nothing
+                Me.mlngQty = 0
             End If
 
 
