@@ -22,10 +22,11 @@ Namespace InventoriedProductInfo
 		''' <summary>
 		''' Runs whether or not the save succeeded. A standalone collection with several rows may
 		''' hold many products, so all warehouse lookup entries are cleared. One row, or a product
-		''' parent, clears only the first row's product entry.
+		''' parent, clears only the first row's product entry. A parent with no rows left clears all
+		''' warehouse lookup entries.
 		''' </summary>
 		Private Sub InventoryProductDetails_AfterSave(ByVal SaveSuccessful As Boolean) Handles MyBase.AfterSave
-			If ParentObject Is Nothing AndAlso Me.Count > 1 Then
+			If (ParentObject Is Nothing AndAlso Me.Count > 1) OrElse (ParentObject IsNot Nothing AndAlso Me.Count = 0) Then
 				' The pattern matches every cached key that starts with the lookup type name.
 				[Global].App.CodeCache.Clear(String.Format("^{0}*", GetType(Core.ProductWarehouseLookup).FullName))
 			ElseIf (ParentObject Is Nothing AndAlso Me.Count = 1) OrElse (ParentObject IsNot Nothing AndAlso (TypeOf ParentObject Is API.InventoriedProductInfo.IInventoryProduct OrElse TypeOf ParentObject Is API.ProductInfo.IProduct)) Then
