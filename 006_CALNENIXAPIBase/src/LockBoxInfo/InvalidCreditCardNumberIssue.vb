@@ -380,8 +380,8 @@ Namespace LockBoxInfo
         ''' the message text.
         ''' </summary>
         Public Overloads Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As Core.BusinessObject, ByVal SeqID As Integer)
-            Dim sKey As String = GetKey(BusinessObject)
             If BusinessObject IsNot Nothing Then
+                Dim sKey As String = GetKey(BusinessObject)
                 If Expression Then
                     BusinessObject.ValidationIssues.Add(New IncorrectReceiptDistExistsIssue(BusinessObject, SeqID))
                 Else
