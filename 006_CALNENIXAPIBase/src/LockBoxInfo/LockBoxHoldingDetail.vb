@@ -141,15 +141,17 @@ Public Class LockBoxHoldingDetail
                     ' A batch detail of this receipt type in the organization's currency is
                     ' preferred. Otherwise strCurrencycode keeps the currency of the last matching
                     ' detail, or stays empty when none match.
-                    For Each ioARBatchDetail As IARBatchDetail In ioARBatchDetails
-                        If ioARBatchDetail.ReceiptTypeCodeString = Me.ReceiptTypeCodeString Then
-                            strCurrencycode = ioARBatchDetail.CurrencyCodeString
-                            If strCurrencycode = CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).CurrencyCodeString Then
-                                Me.CurrencyCode.Code = strCurrencycode
-                                Exit For
+                    If Not ioARBatchDetails Is Nothing Then
+                        For Each ioARBatchDetail As IARBatchDetail In ioARBatchDetails
+                            If ioARBatchDetail.ReceiptTypeCodeString = Me.ReceiptTypeCodeString Then
+                                strCurrencycode = ioARBatchDetail.CurrencyCodeString
+                                If strCurrencycode = CachedApplicationData.ApplicationDataCache.ApplicationOrganization(Me.BusinessContext.OrgId).CurrencyCodeString Then
+                                    Me.CurrencyCode.Code = strCurrencycode
+                                    Exit For
+                                End If
                             End If
-                        End If
-                    Next
+                        Next
+                    End If
                     If Me.CurrencyCodeString.Length = 0 Then
                         Me.CurrencyCode.Code = strCurrencycode
                     End If
@@ -168,9 +170,10 @@ Public Class LockBoxHoldingDetail
 
     Public Overrides ReadOnly Property ReceiptTypeCodeList() As ICodeList
         Get
-            If _ReceiptTypeCodeList Is Nothing Then
-                _ReceiptTypeCodeList = New CodeList
+            If Not _ReceiptTypeCodeList Is Nothing Then
+                Return _ReceiptTypeCodeList
             End If
+            _ReceiptTypeCodeList = New CodeList
             Dim oResult As SqlObjects.IQueryResult
 
             Dim oRequest As New SqlObjects.SelectRequest("oSelectRequest")
@@ -587,6 +590,9 @@ Public Class LockBoxHoldingDetail
         Dim ccLength As ArrayList = GetCCLength()
         Dim Value As Integer
         Dim highestCC As Integer = 0
+        If Me.ReceiptTypeInfo Is Nothing Then
+            Return CCNumber
+        End If
         ' With an empty CCLength the list is empty, so the branches below end by returning the
         ' number unchanged.
         If String.IsNullOrEmpty(Me.ReceiptTypeInfo.CCLength) Then
