@@ -373,6 +373,7 @@ Namespace LockBoxInfo
         ''' </summary>
         Private Sub CurrentHolderDetail(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal FileId As Long, ByVal Batch As String, ByVal BankSeq As Long)
             Dim oDetail As ILockBoxHoldingDetail
+            _oLckHolderDetail = Nothing
             For Each oDetail In Details
                 If AreKeysEqual(oDetail, OrgId, OrgUnitId, FileId, Batch, BankSeq) Then
                     _oLckHolderDetail = oDetail
