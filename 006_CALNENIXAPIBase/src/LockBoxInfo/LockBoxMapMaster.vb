@@ -175,9 +175,9 @@ Public Class LockBoxMapMaster
         End If
 
         If sbError.Length > 0 Then
-            ValidationIssues.Add(New ValidateLckSetupIssue(Me, sbError.ToString))
             ' Reset the flag
             ValidationIssues.Remove(ValidateLckSetupIssue.GetKey(Me))
+            ValidationIssues.Add(New ValidateLckSetupIssue(Me, sbError.ToString))
         End If
         ' The result comes from the same flags as the messages, so True never comes with a message
         ' from this check.
@@ -226,13 +226,13 @@ Public Class LockBoxMapMaster
         Next
         ' As per the design, there must be no overlap in start and end positions per record type
         For Each objLockBoxMapDetail As ILockBoxMapDetail In Details
-            If objLockBoxMapDetail.MapTypeCodeString = "COLUMN" AndAlso ObjectState <> Enumerations.BusinessObjectState.Deleted Then
+            If objLockBoxMapDetail.MapTypeCodeString = "COLUMN" AndAlso objLockBoxMapDetail.ObjectState <> Enumerations.BusinessObjectState.Deleted Then
                 Dim intFieldStartPosition As Integer = objLockBoxMapDetail.StartPosition
                 Dim intFieldEndPosition As Integer = objLockBoxMapDetail.EndPosition
                 Dim strDetRecType As String = objLockBoxMapDetail.RecordTypeCodeString
                 Dim strDetFieldName As String = objLockBoxMapDetail.FieldName
                 For Each objLockBoxMapDetail1 As ILockBoxMapDetail In Details
-                    If objLockBoxMapDetail1.MapTypeCodeString = "COLUMN" Then
+                    If objLockBoxMapDetail1.MapTypeCodeString = "COLUMN" AndAlso objLockBoxMapDetail1.ObjectState <> Enumerations.BusinessObjectState.Deleted Then
                         ' Details with the same field name are not compared, so a detail is never
                         ' tested against itself.
                         If Not Common.Utilities.StringsEqual(strDetFieldName, objLockBoxMapDetail1.FieldName) AndAlso Common.Utilities.StringsEqual(strDetRecType, objLockBoxMapDetail1.RecordTypeCodeString) Then
@@ -251,9 +251,9 @@ Public Class LockBoxMapMaster
         Next
 
         If sbError.Length > 0 Then
-            ValidationIssues.Add(New ValidateLckSetupIssue(Me, sbError.ToString))
             ' Reset the flag
             ValidationIssues.Remove(ValidateLckSetupIssue.GetKey(Me))
+            ValidationIssues.Add(New ValidateLckSetupIssue(Me, sbError.ToString))
             bStartAndEndPosValid = False
         End If
 
