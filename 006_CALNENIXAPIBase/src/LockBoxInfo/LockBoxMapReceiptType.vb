@@ -68,9 +68,7 @@ Public Class LockBoxMapReceiptType
     ''' </summary>
     Public Overrides ReadOnly Property ReceiptTypeCodeList() As CALNENIX.API.Core.ICodeList
         Get
-            If _ReceiptTypeCodeList Is Nothing Then
-                _ReceiptTypeCodeList = New CALNENIX.API.Core.CodeList
-            End If
+            _ReceiptTypeCodeList = New CALNENIX.API.Core.CodeList
 
             Dim objSelectRequest As CALNENIX.SQLObjects.ISelectRequest = New CALNENIX.SQLObjects.SelectRequest("oSelectRequest")
             ' Add tables + columns to get
