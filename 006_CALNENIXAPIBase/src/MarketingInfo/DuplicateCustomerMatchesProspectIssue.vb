@@ -41,10 +41,12 @@ Namespace MarketingInfo
         Public Overloads Shared Sub Add(ByVal oBusinessObject As Core.IBusinessObject, ByVal pstrDupCustomerIds As String, ByVal strMessage As String)
             Dim pblnExists As Boolean
             Dim objIssue As DuplicateCustomerMatchesProspectIssue = Nothing
-            ' Existence is tested by the literal name "DuplicateCustomerMatchesProspectIssue", not
-            ' by GetKey. When that name is present nothing is created, so the stored customer ids
-            ' and message stay as they were.
-            If oBusinessObject.ValidationIssues.Contains("DuplicateCustomerMatchesProspectIssue") Then
+            ' For a prospect, existence is tested by GetKey; otherwise by the literal name
+            ' "DuplicateCustomerMatchesProspectIssue". When the key is present nothing is created,
+            ' so the stored customer ids and message stay as they were.
+            Dim oProspect As IMarketingProspect = TryCast(oBusinessObject, IMarketingProspect)
+            Dim strKey As String = If(oProspect IsNot Nothing, GetKey(oProspect), "DuplicateCustomerMatchesProspectIssue")
+            If oBusinessObject.ValidationIssues.Contains(strKey) Then
                 pblnExists = True
             Else
                 objIssue = New DuplicateCustomerMatchesProspectIssue(oBusinessObject, pstrDupCustomerIds, strMessage)
