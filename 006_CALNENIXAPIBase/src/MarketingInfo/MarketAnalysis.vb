@@ -100,8 +100,8 @@ Public Class MarketAnalysis
 
       'Figureing out Responses
       pProspId = GetProspectResults(ListCode, MarketCode, CustomerClass, CustomerStatus, RecordType, pFDate, pTDate, Subsystem)
-      ' Each count returns 0 when the query fails or returns no rows, because the function then
-      ' ends without a Return.
+      ' Each count returns 0 when the query returns no rows, because the function then ends
+      ' without a Return. A failed query raises an error instead.
       pCustId = GetCustomerResults(ListCode, MarketCode, CustomerClass, CustomerStatus, RecordType, pFDate, pTDate, Subsystem)
 
       'Get Order Count and Amount, list cost and listcode
@@ -136,9 +136,8 @@ Public Class MarketAnalysis
       If IsNothing(pDsList) = False Then
         If pDsList.Tables(0).Rows.Count > 0 Then 'If there are records
           If IsDBNull(pDsList.Tables(0).Rows(0).Item("List_Cost")) = False Then ' If Count Exists
-            ' The cost is converted to Long before it is stored, so any fraction is rounded to a
-            ' whole number.
-            _ListCost = CType(pDsList.Tables(0).Rows(0).Item("List_Cost"), Long)
+            ' The cost is converted to Decimal before it is stored, so any fraction is kept.
+            _ListCost = CType(pDsList.Tables(0).Rows(0).Item("List_Cost"), Decimal)
           Else
             _ListCost = Nothing
           End If
@@ -200,7 +199,7 @@ Public Class MarketAnalysis
     If Not String.IsNullOrEmpty(CusClassCode) Then rowCount.QueryParameters.Add("CUS_ACTIVITY", "customer_class_code", "customer_class_code", CusClassCode)
     If Not String.IsNullOrEmpty(CusStatusCode) Then rowCount.QueryParameters.Add("CUS_ACTIVITY", "customer_status_code", "customer_status_code", CusStatusCode)
     If Not String.IsNullOrEmpty(RecType) Then rowCount.QueryParameters.Add("MKT_PROSPECT", "Record_Type", "Record_Type", RecType)
-    ' Both date bounds are inclusive here, unlike the order query when only one bound is given.
+    ' Both date bounds are inclusive here, as in the order query.
     If Not String.IsNullOrEmpty(DateFrom) Then rowCount.QueryParameters.Add("CUS_ACTIVITY", "Activity_date", "Activity_begin_date", DateFrom, ParameterDirection.Input, QueryOperatorType.GreaterThanOrEqual)
     If Not String.IsNullOrEmpty(DateTo) Then rowCount.QueryParameters.Add("CUS_ACTIVITY", "activity_date", "activity_end_date", DateTo, ParameterDirection.Input, QueryOperatorType.LessThanOrEqual)
     If Not String.IsNullOrEmpty(Subsystem) Then rowCount.QueryParameters.Add("CUS_ACTIVITY", "Subsystem", "Subsystem", Subsystem)
@@ -209,6 +208,8 @@ Public Class MarketAnalysis
       If result.DataSet.Tables(0).Rows.Count > 0 Then
         Return CType(result.DataSet.Tables(0).Rows(0).Item(0), Long)
       End If
+    Else
+      Throw New System.InvalidOperationException("The prospect response count query did not succeed.")
     End If
   End Function
   ''' <summary>
@@ -238,6 +239,8 @@ Public Class MarketAnalysis
       If result.DataSet.Tables(0).Rows.Count > 0 Then
         Return CType(result.DataSet.Tables(0).Rows(0).Item(0), Long)
       End If
+    Else
+      Throw New System.InvalidOperationException("The customer response count query did not succeed.")
     End If
   End Function
 
@@ -288,18 +291,18 @@ Public Class MarketAnalysis
         .Append(" and order_detail.subsystem = ")
         .Append(QuoteString(Subsystem))
       End If
-      ' Two bounds give an inclusive BETWEEN. A single bound is strict, so an order dated exactly
-      ' on it is left out.
+      ' Two bounds give an inclusive BETWEEN. A single bound is inclusive too, so an order dated
+      ' exactly on it is kept.
       If (DateFrom.Length > 0 And DateTo.Length > 0) Then
         .Append(" and order_detail.Order_date between ")
         .Append(QuoteString(InvariantDateFormat(DateFrom)))
         .Append(" and ")
         .Append(QuoteString(InvariantDateFormat(DateTo)))
       ElseIf (DateFrom.Length > 0 And DateTo.Length <= 0) Then
-        .Append(" and order_detail.Order_date > ")
+        .Append(" and order_detail.Order_date >= ")
         .Append(QuoteString(InvariantDateFormat(DateFrom)))
       ElseIf (DateFrom.Length <= 0 And DateTo.Length > 0) Then
-        .Append(" and order_detail.Order_date < ")
+        .Append(" and order_detail.Order_date <= ")
         .Append(QuoteString(InvariantDateFormat(DateTo)))
       End If
       ' The organisation scope is always appended, whatever other filters are set.
@@ -354,9 +357,9 @@ Public Class MarketAnalysis
     Else
       With pSB
         .Append("select * from MKT_LIST_DETAIL where ")
-        ' LIKE treats the code as a pattern, so wildcard characters in ListCode can match several
-        ' lists. Each matching row adds to the effectiveness divisor.
-        .Append(" LIST_CODE like " & QuoteString(ListCode))
+        ' The code is matched exactly, so only rows of that list add to the effectiveness
+        ' divisor.
+        .Append(" LIST_CODE = " & QuoteString(ListCode))
       End With
     End If
     pSB.Append(" and org_id = ")
