@@ -17,6 +17,8 @@ Namespace MarketingInfo
   Public Class MarketingListDetail
     Inherits Generated.MarketingInfo.MarketingListDetail
 
+    Private _ListCountsAdded As Boolean
+
 #Region "Constructors"
 
     Public Sub New()
@@ -50,7 +52,7 @@ Namespace MarketingInfo
         ' List expires at midnight of Expiration Date; changes are allowed through the end of the current date
         ListExpired.Assert(False, Me)
 
-        If MarketingListInfo.ListExpirationDate <> DateTime.MinValue Then
+        If MarketingListInfo IsNot Nothing AndAlso MarketingListInfo.ListExpirationDate <> DateTime.MinValue Then
           ' An expiration date equal to today still passes; only earlier dates block.
           If MarketingListInfo.ListExpirationDate < [Global].ServerDateTime.Date Then
             Return False
@@ -170,9 +172,10 @@ Namespace MarketingInfo
 
       ListMasterDoesNotExistForDetailDefined.Assert(False, Me, "")
 
-      ' Only entries still flagged as new add themselves to the parent list counts.
-      If Me.IsNewObjectFlag Then
+      ' Only entries still flagged as new add themselves to the parent list counts, and only once.
+      If Me.IsNewObjectFlag AndAlso Not _ListCountsAdded Then
         UpdateListCounts(1)
+        _ListCountsAdded = True
       End If
 
       ' The type is filled only when it is empty, so a type that was set explicitly is kept.
@@ -262,6 +265,7 @@ Namespace MarketingInfo
     ''' leaves UnlimitedUseFlag as it was. ToUpper makes the code comparison ignore case.
     ''' </summary>
     Private Sub SetDefaultValuesFromParentList()
+      If MarketingListInfo Is Nothing Then Return
       If StringsEqual(MarketingListInfo.UsageLimitCodeString.ToUpper, "LIMITED") Then
         UnlimitedUseFlag = False
       ElseIf StringsEqual(MarketingListInfo.UsageLimitCodeString.ToUpper, "UNLIMITED") Then
