@@ -70,9 +70,9 @@ Namespace MarketingInfo
 
     Private Sub ValidateRequiredFields()
       ' For Fixed format files
-      ValidationIssues.Assert(FileFormatCode = consFIXED AndAlso ((FixedValue = "") Or (FixedStartPosition = 0 And FixedEndPosition = 0)), New ListMapDetailRequiredFieldsForFixedIssue(Me))
+      ValidationIssues.Assert(FileFormatCode = consFIXED AndAlso ((FixedValue = "") And (FixedStartPosition = 0 And FixedEndPosition = 0)), New ListMapDetailRequiredFieldsForFixedIssue(Me))
       ' For Delimited format files
-      ValidationIssues.Assert(FileFormatCode = consDELIMITED AndAlso ((FixedValue = "") Or (SourceFieldOrder = 0)), New ListMapDetailRequiredFieldsForDelimitedIssue(Me))
+      ValidationIssues.Assert(FileFormatCode = consDELIMITED AndAlso ((FixedValue = "") And (SourceFieldOrder = 0)), New ListMapDetailRequiredFieldsForDelimitedIssue(Me))
     End Sub
 
     Private Sub ClearValues()
