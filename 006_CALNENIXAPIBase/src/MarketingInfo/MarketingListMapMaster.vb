@@ -439,7 +439,7 @@ Public Class MarketingListMapMaster
     Public Function GetListMasterDetail() As DataSet
         Dim strSql As New Text.StringBuilder
         Dim dsTemp As DataSet = Nothing
-        ' Any query failure is swallowed and the result stays Nothing.
+        ' Any query failure is passed on to the caller.
         ' AddColumnsFromAppMetaViewColumn checks for Nothing before use.
         Try
             strSql = New Text.StringBuilder
@@ -454,7 +454,7 @@ Public Class MarketingListMapMaster
             Dim pSelectRequest As SimpleRequest = New SimpleRequest("APP_META_VIEW_COLUMN", strSql.ToString, Nothing)
             dsTemp = ReturnDataTableQuery(pSelectRequest)
         Catch ex As Exception
-
+            Throw
         End Try
         Try
             Return dsTemp
