@@ -590,7 +590,7 @@ Namespace MarketingInfo
             Dim strUploadResult As String = ""
 
             ' Check if job can be run concurrently or already running
-            If Not IsConcurrentRunningAllowed() Then JobAlreadyRunning(Application)
+            If Not IsConcurrentRunningAllowed() AndAlso JobAlreadyRunning(Application) Then Return strJobId
 
             ' Set mode in the object
             If IsProdMode Then
@@ -930,15 +930,13 @@ Namespace MarketingInfo
                 For i = 0 To (RelatedLists.Count - 1)
                     If Utilities.StringsEqual(ListCode, RelatedLists(i).RelatedListCode) Then
                         blnInvalidList = True
+                        Exit For
                     Else
                         blnInvalidList = False
                     End If
-
-                    InvalidListCodeIssue.Assert(blnInvalidList, Me)
-
-
-                    Exit For
                 Next
+
+                InvalidListCodeIssue.Assert(blnInvalidList, Me)
 
             End If
 
@@ -1149,6 +1147,8 @@ Namespace MarketingInfo
                 ListCategory = String.Empty
 
                 MyBase.ReadOnly("ListCategory") = True
+            Else
+                MyBase.ReadOnly("ListCategory") = False
             End If
             ' A category is required only for LIST_IMPORT.
             MyBase.Required("ListCategory") = Utilities.StringsEqual(CreationMethodCodeString, "LIST_IMPORT")
@@ -1622,9 +1622,6 @@ Namespace MarketingInfo
                         ' Saving goes through the owning container, so the list master must belong
                         ' to a marketing list masters collection.
                         DirectCast(Container, CALNENIX.API.MarketingInfo.IMarketingListMasters).Save()
-                        Me.Schema("ListDeletedFlag").IsReadOnly.OnUpdate = True
-                        Me.Schema("ListDeletedDate").IsReadOnly.OnUpdate = True
-                        Me.Schema("ListDeletedOperator").IsReadOnly.OnUpdate = True
 
                         Return True
                     End If
@@ -1636,6 +1633,9 @@ Namespace MarketingInfo
                     Throw New Exception(Ex.Message & "List could not be purged.")
 
                 Finally
+                    Me.Schema("ListDeletedFlag").IsReadOnly.OnUpdate = True
+                    Me.Schema("ListDeletedDate").IsReadOnly.OnUpdate = True
+                    Me.Schema("ListDeletedOperator").IsReadOnly.OnUpdate = True
                     Request = Nothing
                     oResults = Nothing
                 End Try
