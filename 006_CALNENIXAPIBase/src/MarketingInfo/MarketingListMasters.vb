@@ -98,9 +98,9 @@ Namespace MarketingInfo
 
             For i = 0 To Me.Item(iIndex).Details.Count - 1 Step 1
                 If Me.Item(iIndex).UsageLimitCodeString.ToUpper = "LIMITED" Then
-                    Me.Item(iIndex).Details(i).UnlimitedUseFlag = True
-                Else
                     Me.Item(iIndex).Details(i).UnlimitedUseFlag = False
+                Else
+                    Me.Item(iIndex).Details(i).UnlimitedUseFlag = True
                 End If
                 Me.Item(iIndex).Details(i).MailUseFlag = Me.Item(iIndex).MailUseFlag
                 Me.Item(iIndex).Details(i).PhoneUseFlag = Me.Item(iIndex).PhoneUseFlag
@@ -129,10 +129,10 @@ Namespace MarketingInfo
 
             If pDetailUsageLimit > pParentUsageLimit Then
                 iDifference = pDetailUsageLimit - pParentUsageLimit
-                pDetailUsageLimit = pParentUsageLimit + iDifference
+                pDetailUsageLimit = pDetailUsageLimit - iDifference
             ElseIf pDetailUsageLimit < pParentUsageLimit Then
                 iDifference = pParentUsageLimit - pDetailUsageLimit
-                pDetailUsageLimit = pParentUsageLimit - iDifference
+                pDetailUsageLimit = pDetailUsageLimit + iDifference
             Else
                 pDetailUsageLimit = pParentUsageLimit
             End If
