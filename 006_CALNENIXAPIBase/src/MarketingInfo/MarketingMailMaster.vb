@@ -129,7 +129,7 @@ Namespace MarketingInfo
                         Exit Property
                     Else
                         ' Fax takes the signed-in user's address only, with no persona fallback.
-                        SendersEmailAddress = Me.SecurityUserInfo.EmailAddress
+                        If Not Me.SecurityUserInfo Is Nothing Then SendersEmailAddress = Me.SecurityUserInfo.EmailAddress
                     End If
                 End If
                 MyBase.FaxControlOrder = value
@@ -428,6 +428,8 @@ Namespace MarketingInfo
                         If Not message.Contains("has successfully been uploaded") Then
                             'Throw business object exception
                             CALNENIX.API.Base.ApplicationInfo.ErrorUploadingDocumentIssue.Assert(Me, True, message)
+                        Else
+                            UploadBlastEmailStandardLetterTemplate = True
                         End If
                     End If
 
@@ -594,7 +596,7 @@ Namespace MarketingInfo
                         InvalidPropertyValueIssue.Assert(marketInvalid, Me, "market code")
                         ' Reset so that the final assert reports only the subsystem comparison.
                         marketInvalid = False
-                        If Not Me.Subsystem Is Nothing AndAlso Me.SubsystemString.Length > 0 AndAlso Me.Details.Count > 0 AndAlso Not marketInvalid Then
+                        If Not Me.Subsystem Is Nothing AndAlso Me.SubsystemString.Length > 0 AndAlso Me.Details.Count > 0 AndAlso market.Details.Count > 0 AndAlso Not marketInvalid Then
                             'Check for subsystem
                             If SubsystemString = market.Details(0).SubsystemString Then
                                 marketInvalid = False
@@ -675,7 +677,7 @@ Namespace MarketingInfo
             ''' Fix - for the issue at customer, when multiple jobs are run concurrently 
 
             If IsConcurrentRunningAllowed() = False Then
-                JobAlreadyRunning()
+                If JobAlreadyRunning() Then Return JobId
             End If
 
             ' Generate the setup for job from  TR's default setup
