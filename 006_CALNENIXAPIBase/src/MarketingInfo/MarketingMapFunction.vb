@@ -72,6 +72,10 @@ Namespace MarketingInfo
             If CALNENIX.Common.Utilities.StringsEqual(Me.MapFunctionTypeCodeString.ToUpper(), "VALUE") Then
                 Dim objMapFunDetail As CALNENIX.API.MarketingInfo.IMarketingMapFunctionDetail
                 For Each objMapFunDetail In Me.Details
+                    'Ignore the deleted records
+                    If CType(objMapFunDetail, CALNENIX.API.Generated.MarketingInfo.MarketingMapFunctionDetail).SourceRow.RowState = System.Data.DataRowState.Deleted Then
+                        Continue For
+                    End If
                     If objMapFunDetail.SourceData.Length = 0 Then
                         ValidateSourceDataValue = True
                     End If
