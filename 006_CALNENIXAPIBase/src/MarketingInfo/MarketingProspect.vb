@@ -169,11 +169,11 @@ Namespace MarketingInfo
             If Len(strLabelName) > 80 Then
 
                 'Try the remaining formalized Salutation cases in their relative order
-                For i = 1 To 7
+                For i = 1 To 8
 
                     ' Credentials are never part of the formal salutation. The first attempt at or
-                    ' under 80 characters wins. If none fits, the prefix-and-last-name attempt of
-                    ' case 7 is returned, even when it is longer than 80.
+                    ' under 80 characters wins. If none fits, the last-name-only attempt of
+                    ' case 8 is returned, even when it is longer than 80.
                     Select Case i
                         Case 1
                             'Full name without suffix
@@ -387,10 +387,10 @@ Namespace MarketingInfo
                 End With
 
                 Dim oProspectActivities As API.MarketingInfo.IMarketingProspectActivities = oMktProspect.MarketProspectActivitiesInfo
-                ' The filter uses this object's ProspectId. The check below reads
+                ' The filter uses the converted prospect's ProspectId. The check below reads
                 ' MarketProspectActivitiesInfo again rather than this local, which is only
                 ' released here.
-                oProspectActivities.Filter.Add("ProspectId", ProspectId)
+                oProspectActivities.Filter.Add("ProspectId", oMktProspect.ProspectId)
                 oProspectActivities.Fill()
                 oProspectActivities = Nothing
 
@@ -635,7 +635,7 @@ Namespace MarketingInfo
                 .PostalCarrierRoute = oMktProspect.PostalCarrierRoute
                 .PostalDeliveryPoint = oMktProspect.PostalDeliveryPoint
                 .PostalOverrideCode = oMktProspect.PostalOverrideCode
-                .PostalErrorCode = .PostalErrorCode
+                .PostalErrorCode = oMktProspect.PostalErrorCode
                 .IsAddressValidated = True
             End With
 
@@ -838,7 +838,7 @@ Namespace MarketingInfo
 
 
             ' If the primary communication location is not available, then use "HOME"
-            If CachedApplicationData.ApplicationDataCache.ApplicationType("CUS", "COMM_LOCATION") Is Nothing OrElse CachedApplicationData.ApplicationDataCache.ApplicationType("CUS", "COMM_LOCATION").PrimaryCode Is DBNull.Value Then
+            If CachedApplicationData.ApplicationDataCache.ApplicationType("CUS", "COMM_LOCATION") Is Nothing OrElse String.IsNullOrEmpty(CachedApplicationData.ApplicationDataCache.ApplicationType("CUS", "COMM_LOCATION").PrimaryCode) Then
                 strValue = "HOME"
             Else
                 strValue = CachedApplicationData.ApplicationDataCache.ApplicationType("CUS", "COMM_LOCATION").PrimaryCode
@@ -1656,20 +1656,11 @@ Namespace MarketingInfo
 
                             End If
 
-
+                            ' This is recorded for label rows only.
+                            strPrevLineNumber = .LineNumber
                         End If
-
-                        ' This is recorded for every row, whether or not it is a label row.
-                        strPrevLineNumber = .LineNumber
                     End With
                 Next
-                ' Trim # of characters in last delimiter if it matches the end of the string
-                If Right(strFormattedAddress, Len(strDelimiter)) = strDelimiter Then
-                    strFormattedAddress = Left(strFormattedAddress, Len(strFormattedAddress) - Len(strDelimiter))
-                End If
-                If Right(strFormattedAddress, Len(strDelimiter)) = strDelimiter Then
-                    strFormattedAddress = Left(strFormattedAddress, Len(strFormattedAddress) - Len(strDelimiter))
-                End If
                 If Not strLineBuffer.TrimEnd = "" Then
                     If strFormattedAddress = "" Then
                         strFormattedAddress = strFormattedAddress & strLineBuffer
@@ -1678,6 +1669,13 @@ Namespace MarketingInfo
                     End If
 
 
+                End If
+                ' Trim # of characters in last delimiter if it matches the end of the string
+                If Right(strFormattedAddress, Len(strDelimiter)) = strDelimiter Then
+                    strFormattedAddress = Left(strFormattedAddress, Len(strFormattedAddress) - Len(strDelimiter))
+                End If
+                If Right(strFormattedAddress, Len(strDelimiter)) = strDelimiter Then
+                    strFormattedAddress = Left(strFormattedAddress, Len(strFormattedAddress) - Len(strDelimiter))
                 End If
 
             End With
@@ -1747,10 +1745,10 @@ Namespace MarketingInfo
                             ' Each non-empty value is added as prefix + value + delimiter, e.g.
                             ' prefix "Attn: ", value "Ann Lee" and delimiter "" give "Attn: Ann
                             ' Lee".
-                            If GetPropertyValue(filedInfo.Name) <> "" Then
+                            If found AndAlso GetPropertyValue(filedInfo.Name) <> "" Then
                                 strLineBufferDetail = strLineBufferDetail & .Prefix & GetPropertyValue(filedInfo.Name) & .Delimiter
                             End If
-                            ' Unlike FormatAddress, only label rows update the previous line
+                            ' As in FormatAddress, only label rows update the previous line
                             ' number.
                             strPrevLineNumber = .LineNumber 'Consider this to be the previous line number
                         End If
@@ -2148,8 +2146,8 @@ Namespace MarketingInfo
                 ' upper case.
                 sbPropsectDeleteAndMktListDetailCommands.Append(",UNLIMITED_USE_FLAG= CASE WHEN '" & SqlText(oMarketingListdetail.MarketingListInfo.UsageLimitCodeString.ToUpper) & "' = 'LIMITED' THEN 'N' ELSE 'Y' END")
                 sbPropsectDeleteAndMktListDetailCommands.Append(" WHERE LIST_CODE = '" & SqlText(oMarketingListdetail.ListCode) & "'")
-                ' The WHERE clauses use this object's ProspectId, not that of oMktPRospect.
-                sbPropsectDeleteAndMktListDetailCommands.Append(" AND  PROSPECT_ID= '" & SqlText(ProspectId) & "'")
+                ' The WHERE clauses use the ProspectId of oMktPRospect.
+                sbPropsectDeleteAndMktListDetailCommands.Append(" AND  PROSPECT_ID= '" & SqlText(oMktPRospect.ProspectId) & "'")
                 sbPropsectDeleteAndMktListDetailCommands.Append(";")
             End If
 
@@ -2160,12 +2158,12 @@ Namespace MarketingInfo
                 sbPropsectDeleteAndMktListDetailCommands.Append("PROSPECT_ID=NULL")
                 sbPropsectDeleteAndMktListDetailCommands.Append(",MASTER_CUSTOMER_ID='" & SqlText(oCustomer.MasterCustomerId) & "'")
                 sbPropsectDeleteAndMktListDetailCommands.Append(",SUB_CUSTOMER_ID=" & oCustomer.SubCustomerId)
-                sbPropsectDeleteAndMktListDetailCommands.Append(" WHERE PROSPECT_ID= '" & SqlText(ProspectId) & "'")
+                sbPropsectDeleteAndMktListDetailCommands.Append(" WHERE PROSPECT_ID= '" & SqlText(oMktPRospect.ProspectId) & "'")
                 sbPropsectDeleteAndMktListDetailCommands.Append(";")
             End If
 
             ' The delete is always emitted, even when there are no list or mail details.
-            sbPropsectDeleteAndMktListDetailCommands.Append("DELETE FROM MKT_PROSPECT WHERE PROSPECT_ID = '" & SqlText(ProspectId) & "'")
+            sbPropsectDeleteAndMktListDetailCommands.Append("DELETE FROM MKT_PROSPECT WHERE PROSPECT_ID = '" & SqlText(oMktPRospect.ProspectId) & "'")
             Return sbPropsectDeleteAndMktListDetailCommands.ToString
 
 
