@@ -85,11 +85,12 @@ Namespace MeetingInfo
     ''' track-deletion warning cleared.
     ''' </summary>
     Protected Overrides Function Validate() As Boolean
-      MyBase.Validate()
+      Dim bValid As Boolean = MyBase.Validate()
 
       For rec As Integer = 0 To Count - 1
         RemoveCannotDeleteParentSessionTrackIssueExist(Me(rec))
       Next
+      Return bValid
     End Function
 
 #Region "Remove Issue from responded grid"
