@@ -73,7 +73,7 @@ Namespace MeetingInfo
                 ' position. The issue is raised in that case, and the new code value is then
                 ' reset.
                 BadgeFieldLineNoPositionAlreadyExistsIssue.Assert(isValidationSuccess, Me)
-                If isValidationSuccess Then
+                If isValidationSuccess AndAlso MyBase.BadgeFieldCode IsNot Nothing Then
                     'this will allow user to again enter new BadgeField Code
                     MyBase.BadgeFieldCode.ResetCodeValue()
                 End If
@@ -88,9 +88,9 @@ Namespace MeetingInfo
                 MyBase.LineNumberCode = Value
 
                 'show validation issue on screen if validation fails
-                Dim isValidationSuccess = IsKeyExists(Value.Code, Me.PositionCodeString)
+                Dim isValidationSuccess = IsKeyExists(If(Value Is Nothing, Nothing, Value.Code), Me.PositionCodeString)
                 BadgeFieldLineNoPositionAlreadyExistsIssue.Assert(isValidationSuccess, Me)
-                If isValidationSuccess Then
+                If isValidationSuccess AndAlso MyBase.LineNumberCode IsNot Nothing Then
                     'this will allow user to again enter new LineNumber Code
                     MyBase.LineNumberCode.ResetCodeValue()
                 End If
@@ -105,9 +105,9 @@ Namespace MeetingInfo
                 MyBase.PositionCode = Value
 
                 'show validation issue on screen if validation fails
-                Dim isValidationSuccess = IsKeyExists(Me.LineNumberCodeString, Value.Code)
+                Dim isValidationSuccess = IsKeyExists(Me.LineNumberCodeString, If(Value Is Nothing, Nothing, Value.Code))
                 BadgeFieldLineNoPositionAlreadyExistsIssue.Assert(isValidationSuccess, Me)
-                If isValidationSuccess Then
+                If isValidationSuccess AndAlso MyBase.PositionCode IsNot Nothing Then
                     'this will allow user to again enter new Position Code
                     MyBase.PositionCode.ResetCodeValue()
                 End If
