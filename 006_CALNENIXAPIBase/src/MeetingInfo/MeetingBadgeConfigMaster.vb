@@ -151,6 +151,7 @@ Public Class MeetingBadgeConfigMaster
             If MyBase.IsNewObjectFlag OrElse MyBase.GetOriginalPropertyValue("DefaultFlag") = "N" Then
                 Return False
             End If
+            Return True
         End Get
     End Property
 
@@ -371,7 +372,7 @@ Public Class MeetingBadgeConfigMaster
                                         .Append("<strong><i>")
                                         .Append(ContentData(i, j).ToString)
                                         .Append(ContentDelimiter(i, j).ToString)
-                                        .Append("</strong></i></span>")
+                                        .Append("</i></strong></span>")
                                     ElseIf CBool(ContentFontBold(i, j)) Then
                                         .Append("<strong>")
                                         .Append(ContentData(i, j).ToString)
