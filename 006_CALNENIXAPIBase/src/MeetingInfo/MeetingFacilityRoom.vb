@@ -48,7 +48,9 @@ Public Class MeetingFacilityRoom
             ' with no such parent accepts any ID.
             If Me.ParentObject Is Nothing = False And TypeOf Me.ParentObject Is CALNENIX.API.CustomerInfo.ICustomerFacility Then
 
-                If DirectCast(DirectCast(Me.ParentObject, CALNENIX.API.CustomerInfo.ICustomerFacility).MeetingFacilityRooms, CALNENIX.API.Core.IBusinessObjectCollection).FindObject("FacilityRoomId", value) Is Nothing Then
+                Dim ExistingRoom As Object = DirectCast(DirectCast(Me.ParentObject, CALNENIX.API.CustomerInfo.ICustomerFacility).MeetingFacilityRooms, CALNENIX.API.Core.IBusinessObjectCollection).FindObject("FacilityRoomId", value)
+                If ExistingRoom Is Nothing OrElse ExistingRoom Is Me Then
+                    DuplicateRoomIdIssue.Assert(False, Me)
                     MyBase.FacilityRoomId = value
                 Else
                     ' A duplicate ID is not kept. The ID is blanked and the change is raised so
