@@ -64,11 +64,11 @@ Namespace MeetingInfo
 				' RequiredStartDate with StartDate.
 				_OriginalStartDate = MyBase.StartDate
 				MyBase.StartDate = value
-				DefualtRequirementStatusCode()
 				' Re-assigning the same date runs no range check.
 				If Not _OriginalStartDate = value Then
 					ValidateSessionRequirementIsOutsideMeetingDatesIssue(value, _OriginalStartDate, "Start Date")
 				End If
+				DefualtRequirementStatusCode()
 			End Set
 		End Property
 
@@ -340,7 +340,7 @@ Namespace MeetingInfo
 			MyBase.Validate()
 			Me.ValidateVendorAndStaff()
 			' Only products that enforce inventory require a matching inventory row.
-			ActualMeetingRequirementIssue.Assert(Me.ProductInfo.MeetingProduct.EnforceInventoryFlag AndAlso Not Me.IsRequirementCodeValid, Me)
+			ActualMeetingRequirementIssue.Assert(Not Me.ProductInfo Is Nothing AndAlso Me.ProductInfo.MeetingProduct.EnforceInventoryFlag AndAlso Not Me.IsRequirementCodeValid, Me)
 			Me.ValidateStartAndEndDates()
 		End Sub
 #End Region
@@ -551,7 +551,9 @@ Namespace MeetingInfo
 
         Public Overrides ReadOnly Property FacilityLabelName() As String
             Get
-                Return MyBase.FacilityInfo.LabelName
+                Dim LblName As String = ""
+                If Not MyBase.FacilityInfo Is Nothing Then LblName = MyBase.FacilityInfo.LabelName
+                Return LblName
             End Get
         End Property
 
