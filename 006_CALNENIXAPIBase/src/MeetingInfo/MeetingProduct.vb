@@ -859,8 +859,9 @@ Public Class MeetingProduct
         End If
 
         If Me.ProductInfo.IsParentProduct AndAlso Me.SourceRow.RowState <> DataRowState.Added AndAlso
-         Me.SourceRow.RowState = DataRowState.Deleted AndAlso
+         Me.SourceRow.RowState <> DataRowState.Deleted AndAlso
          FacilityMasterCustomer.Length > 0 AndAlso
+         Not IsDBNull(Me.SourceRow("facility_mast_cust", DataRowVersion.Original)) AndAlso
          Me.SourceRow("facility_mast_cust", DataRowVersion.Original) <> FacilityMasterCustomer AndAlso
          SessionExists() Then
 
@@ -2552,7 +2553,7 @@ Public Class MeetingProduct
             MyBase.StartDate = Value
             If MyBase.EndDate < Value Then
                 If Value.Hour + Value.Minute / 60 <= Me.EndDate.Hour + Me.EndDate.Minute / 60 Then
-                    Me.EndDate = StartDate.AddHours(Me.EndDate.Hour).AddMinutes(Me.EndDate.Minute)
+                    Me.EndDate = StartDate.Date.AddHours(Me.EndDate.Hour).AddMinutes(Me.EndDate.Minute)
                 Else
                     Me.EndDate = Value
                 End If
@@ -2995,7 +2996,7 @@ Public Class MeetingProduct
                             Return False
                         End Function).Count > 0 Then
                         s = CALNENIX.Common.Functions.InvariantDateFormat(sOldDate)
-                        objRequests.Add(New CALNENIX.DataAccess.SimpleRequest("LastRefundDateUpdate", String.Format("UPDATE  M SET LAST_REFUND_DATE ='{0}',MODDATE=GETDATE(),MODOPER ='{1}' FROM MTG_PRODUCT M where M.PRODUCT_ID<>{2} and M.PARENT_PRODUCT_ID ={2} and M.LAST_REFUND_DATE = '{3}'", LastRefundDate, EscapeSqlLiteral([Global].App.Context.UserId), ProductId, s)))
+                        objRequests.Add(New CALNENIX.DataAccess.SimpleRequest("LastRefundDateUpdate", String.Format("UPDATE  M SET LAST_REFUND_DATE ='{0}',MODDATE=GETDATE(),MODOPER ='{1}' FROM MTG_PRODUCT M where M.PRODUCT_ID<>{2} and M.PARENT_PRODUCT_ID ={2} and M.LAST_REFUND_DATE = '{3}'", CALNENIX.Common.Functions.InvariantDateFormat(LastRefundDate), EscapeSqlLiteral([Global].App.Context.UserId), ProductId, s)))
                     End If
                 End If
             End If
