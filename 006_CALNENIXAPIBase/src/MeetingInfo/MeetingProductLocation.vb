@@ -295,6 +295,7 @@ Public Class MeetingProductLocation
                 Next
             End If
         Next
+        Return True
 
     End Function
 
@@ -332,7 +333,7 @@ Public Class MeetingProductLocation
         For Each oFacilityScheduleMaster As IMeetingRoomScheduleMaster In FacilityScheduleMasters
             If oFacilityScheduleMaster.ObjectState <> BusinessObjectState.MarkedForDelete AndAlso oFacilityScheduleMaster.ProductId = ParentProductId _
                     AndAlso oFacilityScheduleMaster.FacilityRoomIDString = FacilityRoomId AndAlso _
-                    oFacilityScheduleMaster.StartDate <= DateAdd(DateInterval.Minute, SetupTime / -1440, StartDate) AndAlso oFacilityScheduleMaster.EndDate >= DateAdd(DateInterval.Minute, BreakdownTime / 1440, EndDate) Then
+                    oFacilityScheduleMaster.StartDate <= DateAdd(DateInterval.Minute, -SetupTime, StartDate) AndAlso oFacilityScheduleMaster.EndDate >= DateAdd(DateInterval.Minute, BreakdownTime, EndDate) Then
                 valid = True
                 oScheduleMaster = oFacilityScheduleMaster
                 Exit For
