@@ -200,9 +200,9 @@ Namespace MeetingInfo
 
 			''It should first set flag on meeting product level FacilityCustomerId to empty so the CALNENIXEngine knows it is deleting a secondary location.
 			ClearFacilityFromMeetingProduct(location)
-			' Deletes are sent when the facility is now blank or the location is secondary. True
-			' is still returned when neither holds and nothing is deleted.
-			If (location.ProductInfo.MeetingProduct.FacilityMasterCustomer = "") OrElse (Not location.PrimaryLocationFlag AndAlso location.ProductInfo.MeetingProduct.FacilityMasterCustomer <> "") Then
+			' Deletes are sent when no meeting product is loaded, the facility is now blank or the
+			' location is secondary. True is still returned when none holds and nothing is deleted.
+			If (location.ProductInfo Is Nothing OrElse location.ProductInfo.MeetingProduct Is Nothing) OrElse (location.ProductInfo.MeetingProduct.FacilityMasterCustomer = "") OrElse (Not location.PrimaryLocationFlag AndAlso location.ProductInfo.MeetingProduct.FacilityMasterCustomer <> "") Then
 				schedule = New DeleteRequest("MTG_ROOM_SCHEDULE_DETAIL")
 				' this statement adds the corresponding tables related to the criteria
 				schedule.Tables.Add("MTG_ROOM_SCHEDULE_DETAIL", "MRSD")
