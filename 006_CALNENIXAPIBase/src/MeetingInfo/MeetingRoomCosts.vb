@@ -89,7 +89,7 @@ Public Class MeetingRoomCosts
 
         ''' <summary>
         ''' The first four keys must match the grouping key in UpdateEffectiveEndDate. Begin date
-        ''' must stay last so each group is walked in date order.
+        ''' must stay last so each group is walked from its latest date back.
         ''' </summary>
         Private Function SortCollection() As List(Of CALNENIX.API.Core.IBusinessObject)
             Dim sortInfo(4) As ISortPropertyInfo
@@ -97,14 +97,14 @@ Public Class MeetingRoomCosts
             sortInfo(1) = New SortPropertyInfo("FacilitySubCustomer", CALNENIX.Enumerations.SortDirection.Ascending)
             sortInfo(2) = New SortPropertyInfo("FacilityRoomId", CALNENIX.Enumerations.SortDirection.Ascending)
             sortInfo(3) = New SortPropertyInfo("ConfigurationCode", CALNENIX.Enumerations.SortDirection.Ascending)
-            sortInfo(4) = New SortPropertyInfo("EffectiveBeginDate", CALNENIX.Enumerations.SortDirection.Ascending)
+            sortInfo(4) = New SortPropertyInfo("EffectiveBeginDate", CALNENIX.Enumerations.SortDirection.Descending)
             Return Me.GetSortedList(sortInfo)
         End Function
 
         Protected Overrides Function Validate() As Boolean
             ' End dates are recalculated first so validation sees the derived values.
             UpdateEffectiveEndDate()
-            MyBase.Validate()
+            Return MyBase.Validate()
         End Function
 #End Region
 
