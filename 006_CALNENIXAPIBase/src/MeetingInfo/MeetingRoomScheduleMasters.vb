@@ -162,12 +162,13 @@ Namespace MeetingInfo
                 Dim oMeetingRoomScheduleMaster As IMeetingRoomScheduleMaster = MyBase.Item(i)
 
 
-                ' Only newly added records that span more than one calendar day and belong to a
-                ' meeting product are split.
+                ' Only newly added records that span more than one calendar day, end no earlier in
+                ' the day than they start, and belong to a meeting product are split.
                 If oMeetingRoomScheduleMaster.ObjectState = BusinessObjectState.Added Then
                     'means record has been added for a new date range from master block page. 
 
                     If oMeetingRoomScheduleMaster.StartDate.Date <> oMeetingRoomScheduleMaster.EndDate.Date _
+                        AndAlso oMeetingRoomScheduleMaster.EndDate.TimeOfDay >= oMeetingRoomScheduleMaster.StartDate.TimeOfDay _
                         AndAlso oMeetingRoomScheduleMaster.ProductInfo IsNot Nothing AndAlso oMeetingRoomScheduleMaster.ProductInfo.IsMTGProduct Then
 
                         'This code will run only if customer wants to copy entire meeting/trade show record at meeting product level. 
@@ -309,8 +310,8 @@ Namespace MeetingInfo
                     ' not added for it.
                     If ChangedInfoList.ContainsKey(key) = False Then
                         ChangedInfoList.Add(key, sb.ToString())
-                        sb.Replace(sb.ToString, "")
                     End If
+                    sb.Replace(sb.ToString, "")
                 Next
 
             End If
