@@ -43,7 +43,7 @@ Public Class StartAndEndDatesIssue
             End If
             BusinessObject.ValidationIssues.Add(New StartAndEndDatesIssue(BusinessObject, PropertyName, msg))
         Else
-            BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject, PropertyName))
+            BusinessObject.ValidationIssues.Remove(GetKey(BusinessObject, PropertyName.ToUpper.Replace(" ", "")))
         End If
     End Sub
 End Class
