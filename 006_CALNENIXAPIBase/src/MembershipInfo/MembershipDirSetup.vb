@@ -167,9 +167,9 @@ Namespace MembershipInfo
         ' Triming to be in Line with Directory
         For i = Me.DetailSectionParameterList.Count - 1 To 0 Step -1
           Dim oPList As List(Of TableParameter)
-          ' Sections are kept or dropped by comparing SectionTitle with the returned table names,
-          ' while new sections are matched on TableName further down.
-          oPList = (From param As TableParameter In DirSectionParamList Where param.TableName = Me.DetailSectionParameterList(i).SectionTitle).ToList
+          ' Sections are kept or dropped by comparing TableName with the returned table names,
+          ' as new sections are matched on TableName further down.
+          oPList = (From param As TableParameter In DirSectionParamList Where param.TableName = Me.DetailSectionParameterList(i).TableName).ToList
           If oPList.Count = 0 Then
             ' The section's column entries are cleared before the section itself is removed.
             Me.DetailSectionParameterList(i).SectionDetailParameterList.RemoveAll()
@@ -178,7 +178,7 @@ Namespace MembershipInfo
             ' Triming DetailSection Details to be in Line with Directory
             For j = Me.DetailSectionParameterList(i).SectionDetailParameterList.Count - 1 To 0 Step -1
               Dim oPhoneList As List(Of TableParameter)
-              oPhoneList = (From param As TableParameter In DirSectionParamList Where param.TableName = Me.DetailSectionParameterList(i).SectionTitle AndAlso param.ParameterName = Me.DetailSectionParameterList(i).SectionDetailParameterList(j).ColumnName).ToList
+              oPhoneList = (From param As TableParameter In DirSectionParamList Where param.TableName = Me.DetailSectionParameterList(i).TableName AndAlso param.ParameterName = Me.DetailSectionParameterList(i).SectionDetailParameterList(j).ColumnName).ToList
 
               If oPhoneList.Count = 0 Then
                 Me.DetailSectionParameterList(i).SectionDetailParameterList.RemoveAt(j)
@@ -502,7 +502,7 @@ Namespace MembershipInfo
       With strSQL
         ' Single quotes are doubled so code and title stay inside their SQL literals. Any matching
         ' row raises the issue, whether code or title matched.
-        .AppendFormat("select DIRECTORY_CODE, DIRECTORY_TITLE from MBR_DIR_SETUP where DIRECTORY_CODE = '{0}' OR DIRECTORY_TITLE = '{1}'", Replace(Me.DirectoryCode, "'", "''"), Replace(Me.DirectoryTitle, "'", "''"))
+        .AppendFormat("select DIRECTORY_CODE, DIRECTORY_TITLE from MBR_DIR_SETUP where (DIRECTORY_CODE = '{0}' OR DIRECTORY_TITLE = '{1}') AND MBR_DIR_SETUP_ID <> {2}", Replace(Me.DirectoryCode, "'", "''"), Replace(Me.DirectoryTitle, "'", "''"), Me.MembershipDirSetupId)
       End With
       Dim oReq As DataAccess.SimpleRequest
       oReq = New DataAccess.SimpleRequest("CheckDuplicateDir", strSQL.ToString)
