@@ -204,7 +204,7 @@ Namespace MembershipInfo
             MyBase.OnFillComplete()
 
             ' Set Percentage to required if the ScheduleApproach selected is "COMMISSION"
-            required(NameOf(Me.Percentage)) = Utilities.StringsEqual(Schedule.ScheduleApproachCodeString, "COMMISSION")
+            required(NameOf(Me.Percentage)) = Not Schedule Is Nothing AndAlso Utilities.StringsEqual(Schedule.ScheduleApproachCodeString, "COMMISSION")
         End Sub
 
 #End Region
