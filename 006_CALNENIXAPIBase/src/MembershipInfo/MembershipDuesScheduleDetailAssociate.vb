@@ -83,13 +83,14 @@ Namespace MembershipInfo
                 ' Queried on every read, with the CAC parent product and product code as extra
                 ' filters. Deletable only when the count is zero. A failed query leaves the
                 ' previous count in place.
+                Dim nCount As Integer = _OrderCount
                 Dim queryResults As IQueryResult = [Global].App.Execute(FormOrderDetailQuery(True))
                 If queryResults.Success Then
                     If queryResults.DataSet.Tables(0).Rows.Count > 0 Then
-                        _OrderCount = queryResults.DataSet.Tables(0).Rows(0).Item(0)
+                        nCount = queryResults.DataSet.Tables(0).Rows(0).Item(0)
                     End If
                 End If
-                Return _OrderCount <= 0
+                Return nCount <= 0
             End Get
         End Property
 #End Region
