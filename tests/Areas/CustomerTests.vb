@@ -266,6 +266,38 @@ Namespace Areas
       Next
     End Sub
 
+    ''' <summary>
+    ''' A customer's bank account saves; the same routing and account number entered again for that
+    ''' customer in another list is refused as a duplicate of the saved row.
+    ''' </summary>
+    <Fact>
+    Public Sub BankAccountSavesAndItsDuplicateIsRefused()
+      Dim customers As ICustomers = GetCustomers()
+      Dim customer As ICustomer = AddIndividual(customers, Nothing)
+      AssertSaved(customers)
+      Dim addAccount = Function(accounts As ICustomerEftInfoList) As ICustomerEftInfo
+                         Dim account As ICustomerEftInfo = CType(accounts.AddNew(), ICustomerEftInfo)
+                         account.RoutingNumber = "123456780"
+                         account.BankAccountNumber = "12345678"
+                         account.AccountDescription = "Checking"
+                         account.BankName = "First Bank"
+                         For Each code As ICode In {account.AccountTypeCode, account.BankAccountStatusCode, account.PrenoteStatusCode}
+                           code.ValidateCode = False
+                           code.Code = "Y"
+                         Next
+                         Return account
+                       End Function
+      addAccount(customer.CustomerEFTInfo)
+      AssertSaved(customer.CustomerEFTInfo)
+
+      Dim again As ICustomerEftInfoList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerEftInfoList"), ICustomerEftInfoList)
+      Dim copy As ICustomerEftInfo = addAccount(again)
+      copy.MasterCustomerId = customer.MasterCustomerId
+      copy.SubCustomerId = customer.SubCustomerId
+      Assert.False(again.Save())
+      Assert.Equal({"DuplicateBankAccountInformationIssue"}, AccountingTests.IssueKinds(copy))
+    End Sub
+
     ''' <summary>Filled by a customer's id and sub id, the demographics are read for that customer.</summary>
     <Fact>
     Public Sub DemographicsAreFilledByTheirCustomer()
