@@ -298,6 +298,27 @@ Namespace Areas
       Assert.Equal({"DuplicateBankAccountInformationIssue"}, AccountingTests.IssueKinds(copy))
     End Sub
 
+    ''' <summary>
+    ''' Volunteer service periods: one from day 1 to day 5 entered after one from day 10 to day 11
+    ''' does not overlap it, while one starting on day 3 overlaps the period from day 1 to day 5.
+    ''' </summary>
+    <Fact>
+    Public Sub VolunteerServicePeriodsOverlapOnlyWhenTheirDatesDo()
+      Core.DataAccessTests.Connect()
+      Dim histories As ICustomerVolunteerServiceHistories = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerVolunteerServiceHistories"), ICustomerVolunteerServiceHistories)
+      Dim day As Date = Date.Today
+      Dim later As ICustomerVolunteerServiceHistory = histories.AddNew()
+      later.ServiceStartDate = day.AddDays(10)
+      later.ServiceEndDate = day.AddDays(11)
+      Dim earlier As ICustomerVolunteerServiceHistory = histories.AddNew()
+      earlier.ServiceStartDate = day.AddDays(1)
+      earlier.ServiceEndDate = day.AddDays(5)
+      Assert.Empty(AccountingTests.IssueKinds(earlier))
+      Dim inside As ICustomerVolunteerServiceHistory = histories.AddNew()
+      inside.ServiceStartDate = day.AddDays(3)
+      Assert.Equal({"OverlappingVolunteerServiceDateIssue"}, AccountingTests.IssueKinds(inside))
+    End Sub
+
     ''' <summary>Filled by a customer's id and sub id, the demographics are read for that customer.</summary>
     <Fact>
     Public Sub DemographicsAreFilledByTheirCustomer()
