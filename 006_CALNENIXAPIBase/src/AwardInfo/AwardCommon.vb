@@ -112,19 +112,19 @@ Namespace AwardInfo
 
     ''' <summary>
     ''' Stops at the first table that reports a match. An empty array returns True. A blank name
-    ''' leaves the previous result in place, so a blank first entry also returns True.
+    ''' is skipped.
     ''' </summary>
     Public Shared Function IsRecordExist(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal TableNames() As String, ByVal ColumnName As String, ByVal Value As String, ByVal AddOrgColumns As Boolean) As Boolean
         Dim bRetVal As Boolean = True
 
         If Not TableNames Is Nothing AndAlso Not ColumnName Is Nothing AndAlso Not Value Is Nothing Then
             For Each sTableName As String In TableNames
-                If Not String.IsNullOrEmpty(sTableName) Then
+                If Not String.IsNullOrEmpty(sTableName) AndAlso sTableName.Trim().Length > 0 Then
                     bRetVal = IsRecordExist(OrgId, OrgUnitId, sTableName, ColumnName, Value, AddOrgColumns)
-                End If
 
-                If bRetVal Then
-                    Exit For
+                    If bRetVal Then
+                        Exit For
+                    End If
                 End If
             Next
         End If
