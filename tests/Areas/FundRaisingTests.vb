@@ -94,6 +94,22 @@ Namespace Areas
       Assert.Equal({140D, 40D, 5D, 5D}, {found.TotalDonationsLinkedToSolicitor, found.TotalDonationsYTDLinkedToSolicitor, found.SolicitorTotalDonations, found.SolicitorTotalDonationsYTD})
     End Sub
 
+    ''' <summary>A credits collection holding a valid credit validates as valid.</summary>
+    <Fact>
+    Public Sub CreditsWithAValidCreditValidate()
+      Dim customers As CALNENIX.API.CustomerInfo.ICustomers = CustomerTests.GetCustomers()
+      Dim donor As String = CustomerTests.AddIndividual(customers, Nothing).MasterCustomerId
+      CustomerTests.AssertSaved(customers)
+      Dim credits As IFundRaisingCredits = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingCredits"), IFundRaisingCredits)
+      Dim added As IFundRaisingCredit = credits.AddNew()
+      added.MasterCustomerId = donor
+      added.SubCustomerId = 0
+      added.TransactionDate = Today
+      added.CreditAmount = 25D
+      added.ProductTypeCode = "DONATION"
+      Assert.True(CType(credits, IBusinessObjectCollection).Validate(), AccountingTests.Issues(added))
+    End Sub
+
     ''' <summary>Ordinary phone numbers are taken for a temp customer's home and work phone.</summary>
     <Fact>
     Public Sub TempCustomerTakesOrdinaryPhoneNumbers()
