@@ -44,5 +44,14 @@ Namespace Areas
       Assert.True(saved.MailUseFlag)
       Assert.Equal(2, saved.MailUseNumber)
     End Sub
+
+    <Fact>
+    Public Sub ServiceListTurnedImportTakesItsCategory()
+      Dim list As IMarketingListMaster = GetLists().AddNew()
+      list.CreationMethodCodeString = "LIST_SERV"
+      list.CreationMethodCodeString = "LIST_IMPORT"
+      list.ListCategory = "Trade show"
+      Assert.Equal("Trade show", list.ListCategory)
+    End Sub
   End Class
 End Namespace
