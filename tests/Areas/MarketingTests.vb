@@ -53,5 +53,23 @@ Namespace Areas
       list.ListCategory = "Trade show"
       Assert.Equal("Trade show", list.ListCategory)
     End Sub
+
+    <Fact>
+    Public Sub SavedListPassesItsNewLimitToItsEntries()
+      Dim lists As IMarketingListMasters = GetLists()
+      Dim list As IMarketingListMaster = lists.AddNew()
+      list.Description = "Autumn mailing"
+      list.CreationMethodCodeString = "LIST_SERV"
+      list.MailUseFlag = True
+      list.MailUseNumber = 2
+      list.ListExpirationDate = Date.Today.AddYears(1)
+      Dim entry As IMarketingListDetail = list.Details.AddNew()
+      entry.MasterCustomerId = "000000000902"
+      CustomerTests.AssertSaved(lists)
+
+      list.MailUseNumber = 5
+      CustomerTests.AssertSaved(lists)
+      Assert.Equal(5, entry.MailUseNumber)
+    End Sub
   End Class
 End Namespace
