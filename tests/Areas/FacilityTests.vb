@@ -68,5 +68,21 @@ Namespace Areas
       Assert.Contains(issues, Function(i) i.GetType().Name = "InvalidFacilityIssue" AndAlso i.Message.Contains("Individual"))
       Assert.Contains(issues, Function(i) i.GetType().Name = "DuplicateRoomIdIssue")
     End Sub
+
+    ''' <summary>
+    ''' A room id given again to its own room stays, and a refused duplicate put right to a free
+    ''' id is taken without the duplicate error.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomIdsAreKeptOrPutRight()
+      Dim facility As ICustomerFacility = NewFacilities().AddNew()
+      Dim room As IMeetingFacilityRoom = AddRoom(facility, "A")
+      room.FacilityRoomId = "A"
+      Assert.Equal("A", room.FacilityRoomId)
+      Dim twin As IMeetingFacilityRoom = AddRoom(facility, "A")
+      twin.FacilityRoomId = "B"
+      Assert.Equal("B", twin.FacilityRoomId)
+      Assert.DoesNotContain(facility.ValidationIssues.Cast(Of IIssue)(), Function(i) i.GetType().Name = "DuplicateRoomIdIssue")
+    End Sub
   End Class
 End Namespace
