@@ -121,5 +121,35 @@ Namespace Areas
       Assert.Equal("MEMBER", section.TableName)
       Assert.Equal(14, section.SectionDetailParameterList.Count)
     End Sub
+
+    ''' <summary>
+    ''' A saved directory setup synced again keeps its detail section, titled apart from its
+    ''' table, with the section's columns; edited, it is no duplicate of its own row.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedDirectorySetupIsSyncedAgainAndEdited()
+      Core.DataAccessTests.Connect()
+      Dim setups As IMembershipDirSetupList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.MembershipInfo, "MembershipDirSetupList"), IMembershipDirSetupList)
+      Dim setup As IMembershipDirSetup = setups.AddNew()
+      setup.DirectoryCode = "DIR" & Guid.NewGuid().ToString("N").Substring(0, 8)
+      setup.DirectoryTitle = "Members " & setup.DirectoryCode
+      setup.SearchSpName = "usp_MemberDirectory_Search"
+      setup.DetailSpName = "usp_MemberDirectory_Detail_Search"
+      setup.GobuttonText = "Go"
+      Assert.True(setups.Save(), AccountingTests.Issues(setup))
+      setup.SyncDirectorySetup()
+      Dim section As IMembershipDirSetupDetailSection = Assert.Single(setup.DetailSectionParameterList.Cast(Of IMembershipDirSetupDetailSection)())
+      section.SectionTitle = "Member details"
+      Assert.True(setups.Save(), AccountingTests.Issues(setup))
+      setup.SyncDirectorySetup()
+      Assert.True(setups.Save(), AccountingTests.Issues(setup))
+      section = Assert.Single(setup.DetailSectionParameterList.Cast(Of IMembershipDirSetupDetailSection)())
+      Assert.Equal("Member details", section.SectionTitle)
+      Assert.Equal(14, section.SectionDetailParameterList.Count)
+
+      setup.GobuttonText = "Search"
+      setup.Validate()
+      Assert.DoesNotContain("DuplicateDirectoryCodeIssue", AccountingTests.IssueKinds(setup))
+    End Sub
   End Class
 End Namespace
