@@ -410,38 +410,38 @@ Namespace ApplicationInfo
             ' The file is read only while no original bytes are cached, so repeated calls reuse
             ' the first read.
             If IsImageResource AndAlso
-               Not String.IsNullOrEmpty(ImageResizeCodeString) AndAlso
-               Not String.Equals(ImageResizeCodeString, "NONE", StringComparison.InvariantCultureIgnoreCase) AndAlso
                Not String.IsNullOrEmpty(ImagePath) AndAlso
                _OriginalImageBytes Is Nothing AndAlso
                Not String.IsNullOrEmpty(FileName) Then
-                fstream = New System.IO.FileStream(ImagePath, System.IO.FileMode.Open)
-                Dim readdata(fstream.Length - 1) As Byte
-                fstream.Read(readdata, 0, fstream.Length)
-                ' Read left the stream at its end; it is rewound so the image decoder starts at
-                ' byte 0.
-                fstream.Seek(0, System.IO.SeekOrigin.Begin)
+                fstream = New System.IO.FileStream(ImagePath, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
                 Try
-                    ' The image is decoded only to learn its dimensions. A decode failure raises a
-                    ' warning, but the raw bytes are still kept.
-                    bi = Drawing.Image.FromStream(fstream)
-                Catch ex As Exception
-                    eMessage = ex.Message
+                    Dim readdata(fstream.Length - 1) As Byte
+                    fstream.Read(readdata, 0, fstream.Length)
+                    ' Read left the stream at its end; it is rewound so the image decoder starts at
+                    ' byte 0.
+                    fstream.Seek(0, System.IO.SeekOrigin.Begin)
+                    Try
+                        ' The image is decoded only to learn its dimensions. A decode failure raises a
+                        ' warning, but the raw bytes are still kept.
+                        bi = Drawing.Image.FromStream(fstream)
+                    Catch ex As Exception
+                        eMessage = ex.Message
+                    End Try
+                    GenericWarningIssue.Assert(Not String.IsNullOrEmpty(eMessage),
+                                               Me,
+                                               "FullLocalPath",
+                                               "Unable to load image. This file may be corrupt. " & eMessage)
+
+                    If bi IsNot Nothing Then
+                        _OriginalHeight = bi.Height
+                        _OriginalWidth = bi.Width
+                    End If
+
+                    _OriginalImageBytes = readdata
+                Finally
+                    If bi IsNot Nothing Then bi.Dispose()
+                    fstream.Close()
                 End Try
-                GenericWarningIssue.Assert(Not String.IsNullOrEmpty(eMessage),
-                                           Me,
-                                           "FullLocalPath",
-                                           "Unable to load image. This file may be corrupt. " & eMessage)
-
-                If bi IsNot Nothing Then
-                    _OriginalHeight = bi.Height
-                    _OriginalWidth = bi.Width
-                    bi = Nothing
-                End If
-
-                fstream.Close()
-
-                _OriginalImageBytes = readdata
             End If
 
             ' Resizes to the target size when one is known.
