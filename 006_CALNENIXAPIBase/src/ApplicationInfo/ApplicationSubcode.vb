@@ -205,7 +205,7 @@ Namespace ApplicationInfo
             If Not String.IsNullOrEmpty(ImagePath) Then
                 ' The whole image file is read into memory. Only the file name, not the path, is
                 ' kept in Option1.
-                Dim stream As System.IO.FileStream = New System.IO.FileStream(ImagePath, System.IO.FileMode.Open)
+                Dim stream As System.IO.FileStream = New System.IO.FileStream(ImagePath, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
                 Dim raw(CInt(stream.Length) - 1) As Byte
                 stream.Read(raw, 0, CInt(stream.Length))
                 stream.Close()
