@@ -77,7 +77,7 @@ Namespace ApplicationInfo
             If Not String.IsNullOrEmpty(ImagePath) Then
                 Dim bytes As Byte()
 
-                Dim ofp As New System.IO.FileStream(ImagePath, IO.FileMode.Open)
+                Dim ofp As New System.IO.FileStream(ImagePath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
 
                 bytes = New Byte(CInt(ofp.Length) - 1) {}
 
