@@ -983,8 +983,8 @@ Namespace ProductInfo
         If Not String.IsNullOrEmpty(ImagePath) Then
 
           ' Read the file and convert it to Byte Array
-          Dim fileStream As New IO.FileStream(ImagePath, IO.FileMode.Open)
-          ReDim fileBytes(CType(fileStream.Length, Long))
+          Dim fileStream As New IO.FileStream(ImagePath, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+          ReDim fileBytes(CType(fileStream.Length, Long) - 1)
           fileStream.Read(fileBytes, 0, CInt(fileStream.Length))
           fileStream.Close()
 
