@@ -252,9 +252,7 @@ Public Class OrderDetailCCInfo
     Get
       ' Queries the active credit card receipt types of the current organization and unit, ordered
       ' by description then code. Rows are only added when the first row has a non-empty code.
-      If _ReceiptTypeCodeList Is Nothing Then
-        _ReceiptTypeCodeList = New CodeList()
-      End If
+      _ReceiptTypeCodeList = New CodeList()
       Dim oResult As IQueryResult
       Dim oSelectRequest As ISelectRequest = New SelectRequest("oSelectRequest")
       oSelectRequest.Tables.Add("FAR_RECEIPT_TYPE", "FAR_RECEIPT_TYPE")
