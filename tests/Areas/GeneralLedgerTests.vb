@@ -40,5 +40,19 @@ Namespace Areas
       shorter.Validate()
       Assert.Contains(shorter.ValidationIssues.Cast(Of Validation.IIssue)(), Function(i) i.Message = "Invalid Account 4010 Entered")
     End Sub
+
+    ''' <summary>
+    ''' db/seed.sql's deferred revenue account 2400 is the product account defaults' PPL account and
+    ''' in none of their other columns, so it is referenced and cannot be deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountReferencedInOneColumnCannotBeDeleted()
+      Dim found As IGLAccountMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.GeneralLedgerInfo, "GLAccountMasters"), IGLAccountMasters)
+      found.Filter.Add("Account", "2400")
+      found.Fill()
+      Dim account As IGLAccountMaster = CType(Assert.Single(found), IGLAccountMaster)
+      Assert.False(account.CanDelete)
+      Assert.Contains(account.ValidationIssues.Cast(Of Validation.IIssue)(), Function(i) i.Message = "Account 2400 cannot be deleted: it is referenced in GL Product Account Defaults.")
+    End Sub
   End Class
 End Namespace
