@@ -199,7 +199,7 @@ Namespace AwardInfo
 					Me.MaxCharacterCount = 255
 				End If
 
-				If Me.IsMultipleAnswerAllowed = False Then
+				If Me.IsMultipleAnswerAllowed = False AndAlso Me.AllowMultipleResponsesFlag Then
 					isReadOnly = Me.[ReadOnly]("AllowMultipleResponsesFlag")
 					Me.[ReadOnly]("AllowMultipleResponsesFlag") = False
 					' This goes through the flag setter, which accepts it only while the question
