@@ -69,5 +69,15 @@ Namespace Areas
       Assert.False(inventory.ReceiveInventory("MAIN", "Z9", Date.Today, 0, 1D))
       Assert.Equal({"InvalidBinLocationIssue", "QuantityMustBeGreaterThanZeroInfo"}, AccountingTests.IssueKinds(inventory).OrderBy(Function(k) k))
     End Sub
+
+    ''' <summary>A transfer into a bin the destination warehouse does not hold is refused.</summary>
+    <Fact>
+    Public Sub TransferIntoABinTheWarehouseDoesNotHoldIsRefused()
+      Dim product As IProduct = NewInventoryProduct()
+      Dim inventory As IInventoryProduct = product.InventoryProduct
+      Assert.True(inventory.ReceiveInventory("MAIN", "A1", Date.Today, 12, 2.5D))
+      Assert.False(inventory.TransferInventory("MAIN", "A1", "MAIN", "Z9", Date.Today, 5))
+      Assert.Equal({"InvalidBinLocationTo"}, AccountingTests.IssueKinds(inventory))
+    End Sub
   End Class
 End Namespace
