@@ -95,6 +95,28 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' Three home addresses in order; the last one made primary comes first, and the others keep
+    ''' their order behind it.
+    ''' </summary>
+    <Fact>
+    Public Sub AddressMadePrimaryKeepsTheOthersInTheirOrder()
+      Dim customers As ICustomers = GetCustomers()
+      Dim customer As ICustomer = AddIndividual(customers, Nothing)
+      For Each city As String In {"Salem", "Shelbyville"}
+        Dim detail As ICustomerAddressDetail = customer.CreateDefaultAddress()
+        detail.LabelName = customer.LabelName
+        detail.PrioritySeq = customer.AddressDetails.Count - 1
+        detail.Address.Address1 = "2 Side Street"
+        detail.Address.City = city
+        detail.Address.PostalCode = "12345"
+      Next
+      AssertSaved(customers)
+      Dim details As ICustomerAddressDetail() = customer.AddressDetails.Cast(Of ICustomerAddressDetail)().ToArray()
+      Assert.True(details.Single(Function(d) d.Address.City = "Shelbyville").MakeAddressPrimary())
+      Assert.Equal({"Shelbyville", "Springfield", "Salem"}, details.OrderBy(Function(d) d.PrioritySeq).Select(Function(d) d.Address.City))
+    End Sub
+
+    ''' <summary>
     ''' A new individual without a last name and a company without a name are refused, each with
     ''' the message of its record type.
     ''' </summary>
