@@ -36,6 +36,7 @@ Namespace AbstractInfo
 
             ValidateDates()
 
+            Return Me.IsValid
         End Function
 
         Private Sub ValidateDates()

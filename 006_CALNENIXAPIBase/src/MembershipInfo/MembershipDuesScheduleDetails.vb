@@ -32,7 +32,7 @@ Public Class MembershipDuesScheduleDetails
     ''' </summary>
     Protected Overrides Function Validate() As Boolean
         ValidateValues()
-        MyBase.Validate()
+        Return MyBase.Validate()
     End Function
 
 #Region " Private Methods "

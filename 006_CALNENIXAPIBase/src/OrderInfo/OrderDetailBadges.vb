@@ -41,6 +41,7 @@ Public Class OrderDetailBadges
 
         ValidateBadgeCounts()
 
+        Return Me.IsValid
     End Function
 
     ''' <summary>

@@ -55,14 +55,12 @@ Namespace OrderInfo
                     Me.ValidationIssues.Remove(oIssue)
                 End If
             Next
-            ' ValidateSchedules is skipped when base validation fails. Valid schedules whose
-            ' parent is not an order detail reach the end of the function and return False, the
-            ' default Boolean value.
+            ' ValidateSchedules is skipped when base validation fails.
             If MyBase.Validate AndAlso ValidateSchedules() Then
                 If Not Me.ParentObject Is Nothing AndAlso TypeOf (Me.ParentObject) Is API.OrderInfo.IOrderDetail Then
                     UpdateDueDateOnOrder()
-                    Return True
                 End If
+                Return True
             Else
                 Return False
             End If

@@ -55,6 +55,7 @@ Namespace OrderInfo
       ' Besides validating, this rewrites EffectiveEndDate on entries, so validation changes data.
       Me.ValidateAndUpdateTaxes()
 
+      Return Me.IsValid
     End Function
 
     '''<summary>Ensures that driven by calcmethodcode, there are no overlapping postal codes as defined by (Countrycode, Postalhigh, Postallow)</summary>

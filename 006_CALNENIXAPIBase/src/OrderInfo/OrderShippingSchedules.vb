@@ -149,6 +149,7 @@ Namespace OrderInfo
       Me.UpdateEffectiveEndDate()
       SameBeginDateIssue.Assert(Me.HasSameBeginDates(), Me)
       RangeOverlapIssue.Assert(Me.DoesRangeOverlap(), Me)
+      Return Me.IsValid
     End Function
 
     Public Overrides Function CreateNewDetail(ByVal ShipViaCode As String, ByVal CountryCode As String, ByVal ScheduleByWeight As Boolean) As IOrderShippingSchedule

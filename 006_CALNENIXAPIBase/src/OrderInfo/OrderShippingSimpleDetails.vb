@@ -142,6 +142,7 @@ Namespace OrderInfo
 
 			'check the dates
 			ValidateBeginEndDates()
+			Return Me.IsValid
 		End Function
 
 		Public Overrides Function CreateNewDetail(ShipViaCode As String, CountryCode As String, CalculationCode As String) As IOrderShippingSimpleDetail

@@ -52,6 +52,7 @@ Namespace OrderInfo
 			If IsDatesValid() Then
 				UpdateEndDates()
 			End If
+			Return Me.IsValid
 		End Function
 
 

@@ -104,7 +104,7 @@ Namespace ProductInfo
 			' ranges.
 			Me.UpdateEndDates()
 
-			MyBase.Validate()
+			Return MyBase.Validate()
         End Function
 
 		Protected Overrides Sub RemoveItem(ByVal index As Integer)

@@ -122,6 +122,7 @@ Public Class ProductCancelFeeScheduleDetails
     Protected Overrides Function Validate() As Boolean
         MyBase.Validate()
         ValidateMinMaxValue()
+        Return Me.IsValid
     End Function
 
 

@@ -112,7 +112,7 @@ Namespace ProductInfo
 			' Dates are checked and open end dates closed before base validation runs.
 			Me.ValidateDates()
 
-			MyBase.Validate()
+			Return MyBase.Validate()
 		End Function
 
 		Protected Overrides Sub RemoveItem(Index As Integer)

@@ -51,6 +51,7 @@ Namespace ProductInfo
                 ValidationIssues.Assert(True, New ProductionOptionDuplicateProduct(Nothing, String.Format("{0}{1}{2}", sIF_Duplicate_PID, Environment.NewLine, sIF_Duplicate_OID)))
             End If
 
+            Return Me.IsValid
         End Function
 
         ''' <summary>

@@ -54,6 +54,7 @@ Namespace ProductInfo
                 IncorrectPaymentScheduleTotalIssue.Assert(Not (decCount = 100), Me.Item(0))
             Next
 
+            Return Me.IsValid
         End Function
 
         ''' <summary>

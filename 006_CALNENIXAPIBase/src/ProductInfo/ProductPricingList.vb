@@ -460,7 +460,7 @@ Namespace ProductInfo
 
             ValidateDates()
 
-            MyBase.Validate()
+            Return MyBase.Validate()
 
         End Function
 

@@ -45,6 +45,7 @@ Public Class ProductRelations
 
     ValidateRelationShipType()
 
+    Return Me.IsValid
   End Function
 
 #End Region

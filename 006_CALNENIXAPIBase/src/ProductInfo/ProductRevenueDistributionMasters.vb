@@ -95,6 +95,7 @@ Public Class ProductRevenueDistributionMasters
     UpdateEndDates()
 
 
+    Return Me.IsValid
   End Function
 
 #End Region

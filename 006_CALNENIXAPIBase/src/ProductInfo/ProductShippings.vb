@@ -53,7 +53,7 @@ Namespace ProductInfo
       ' ValidateDates sorts the collection by begin date, newest first, so base validation then
       ' sees the rows in that order.
       ValidateDates()
-      MyBase.Validate()
+      Return MyBase.Validate()
     End Function
     ''' <summary>
     ''' Updates End Date of all same categories.

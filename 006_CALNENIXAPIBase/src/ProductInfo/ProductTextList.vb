@@ -211,6 +211,7 @@ Namespace ProductInfo
       ' Runs after base validation so every web control link matches the current text ids.
       UpdateTextId()
 
+      Return Me.IsValid
     End Function
 
 #End Region

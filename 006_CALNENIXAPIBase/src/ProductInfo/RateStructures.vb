@@ -72,7 +72,7 @@ Namespace ProductInfo
     ''' <remarks></remarks>
     Protected Overrides Function Validate() As Boolean
       Dim FoundDefault As Boolean = False
-      MyBase.Validate()
+      Validate = MyBase.Validate()
 
       'Check that there is only one record with the DefaultStructureFlag being "True"
       Dim Child As CALNENIX.API.ProductInfo.IRateStructure
@@ -90,6 +90,7 @@ Namespace ProductInfo
 
       ' An issue is raised when no row has the default flag set.
       DefaultStructureFlagNotSetIssue.Assert(Not FoundDefault, Me)
+      Return Validate AndAlso FoundDefault
     End Function
 
     Protected Overrides Sub RemoveItem(ByVal index As Integer)

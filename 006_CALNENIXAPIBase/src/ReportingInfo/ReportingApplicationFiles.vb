@@ -55,6 +55,7 @@ Public Class ReportingApplicationFiles
 			End If
         Next
 
+        Return Me.IsValid
     End Function
 
 #End Region

@@ -72,6 +72,7 @@ Namespace SecurityInfo
 
             Next Item
 
+            Return Me.IsValid
         End Function
     End Class
 

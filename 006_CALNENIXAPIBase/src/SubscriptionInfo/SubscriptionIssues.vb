@@ -274,7 +274,7 @@ Namespace SubscriptionInfo
             ValidateIssueData()
             ' Renumbering runs first, so base validation sees the corrected IssueSeq and
             ' SupplementSeq values.
-            MyBase.Validate()
+            Return MyBase.Validate()
         End Function
 
         ''' <summary>

@@ -45,6 +45,7 @@ Namespace SubscriptionInfo
         Protected Overrides Function Validate() As Boolean
             MyBase.Validate()
             ValidatePostalCodes()
+            Return Me.IsValid
         End Function
 #End Region
 
