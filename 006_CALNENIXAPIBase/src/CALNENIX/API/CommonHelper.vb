@@ -83,7 +83,7 @@ Public Class CommonHelper
 
     ''' <summary>
     ''' Stops at the first table where the record exists. Null or empty names are skipped. An empty
-    ''' array, or an empty first entry, leaves IsExist at True, so the result is True.
+    ''' array leaves IsExist at True, so the result is True.
     ''' </summary>
     Public Shared Function IsRecordExist(ByVal OrgId As String, ByVal OrgUnitId As String, ByVal TableNames As String(), ByVal ColumnName As String, ByVal Value As String, ByVal AddOrgColumns As Boolean) As Boolean
         Dim IsExist As Boolean = True
@@ -91,8 +91,8 @@ Public Class CommonHelper
             For Each TableName As String In TableNames
                 If Not String.IsNullOrEmpty(TableName) Then
                     IsExist = IsRecordExist(OrgId, OrgUnitId, TableName, ColumnName, Value, AddOrgColumns)
+                    If IsExist Then Exit For
                 End If
-                If IsExist Then Exit For
             Next
         End If
         Return IsExist
