@@ -923,11 +923,10 @@ Public Class MeetingProduct
             For Each loopRoomSchedule As IMeetingRoomScheduleMaster In primaryMeetingProductLocations
 
                 If loopRoomSchedule.FacilityRoomIDString = FacilityRoom Then
-                    ' The existing booking's window is widened: its start moves earlier by an
-                    ' offset derived from SetupTime, and its end moves later by one derived from
-                    ' BreakdownTime.
-                    proposedSetupStartsAt = DateAdd(DateInterval.Minute, (-(loopRoomSchedule.SetupTime / 60 / 24)), loopRoomSchedule.StartDate)
-                    proposedBreakdownEndsAt = DateAdd(DateInterval.Minute, (loopRoomSchedule.BreakdownTime / 60 / 24), loopRoomSchedule.EndDate)
+                    ' The existing booking's window is widened: its start moves earlier by its
+                    ' SetupTime minutes, and its end moves later by its BreakdownTime minutes.
+                    proposedSetupStartsAt = DateAdd(DateInterval.Minute, -loopRoomSchedule.SetupTime, loopRoomSchedule.StartDate)
+                    proposedBreakdownEndsAt = DateAdd(DateInterval.Minute, loopRoomSchedule.BreakdownTime, loopRoomSchedule.EndDate)
 
                     ' Two half-open spans overlap when either one starts inside the other, so
                     ' back-to-back bookings pass. A window of 10:00 to 12:00 and a session of
