@@ -157,14 +157,14 @@ Namespace OrderInfo
                                    tmpMeetingRoomSchedule.FacilitySubCustomer = FacilityOrderDetails(0).FacilitySubCustomer AndAlso
                                    StringsEqual(tmpMeetingRoomSchedule.FacilityRoomID.Code, _
                                                 FacilityOrderDetails(0).FacilityRoomId.Code) AndAlso
-                                    (DateAdd(DateInterval.Minute, FacilityOrderDetails(0).BreakdownTime/1440, _
+                                    (DateAdd(DateInterval.Minute, FacilityOrderDetails(0).BreakdownTime, _
                                              FacilityOrderDetails(0).EndDate) >
-                                     DateAdd(DateInterval.Minute, -(tmpMeetingRoomSchedule.SetupTime/1440),
+                                     DateAdd(DateInterval.Minute, -tmpMeetingRoomSchedule.SetupTime,
                                              tmpMeetingRoomSchedule.StartDate)) _
                                     AndAlso
-                                   (DateAdd(DateInterval.Minute, -(FacilityOrderDetails(0).SetupTime/1440), _
+                                   (DateAdd(DateInterval.Minute, -FacilityOrderDetails(0).SetupTime, _
                                             FacilityOrderDetails(0).StartDate) <
-                                    DateAdd(DateInterval.Minute, tmpMeetingRoomSchedule.BreakdownTime/1440,
+                                    DateAdd(DateInterval.Minute, tmpMeetingRoomSchedule.BreakdownTime,
                                        tmpMeetingRoomSchedule.EndDate)) Then
                                     'create validation issue
                                     If Not ValidationIssues.Contains(roomAlreadyBlockedIssueKey) Then
@@ -174,11 +174,11 @@ Namespace OrderInfo
                                             tmpRoomAlreadyBlockedIssue = New CALNENIX.API.Base.MeetingInfo.RoomAlreadyBlockedIssue(Me)
                                             tmpRoomAlreadyBlockedIssue.StartTime =
                                                 InvariantDateFormat(DateAdd(DateInterval.Minute,
-                                                                            -(tmpMeetingRoomSchedule.SetupTime/1440),
+                                                                            -tmpMeetingRoomSchedule.SetupTime,
                                                                             tmpMeetingRoomSchedule.StartDate))
                                             tmpRoomAlreadyBlockedIssue.EndTime =
                                                 InvariantDateFormat(DateAdd(DateInterval.Minute,
-                                                                            tmpMeetingRoomSchedule.BreakdownTime/1440,
+                                                                            tmpMeetingRoomSchedule.BreakdownTime,
                                                                             tmpMeetingRoomSchedule.EndDate))
                                             tmpRoomAlreadyBlockedIssue.ProductName =
                                                 tmpMeetingRoomSchedule.ProductInfo.ShortName
