@@ -152,33 +152,10 @@ Namespace FundRaisingInfo
             ' The key holds only the category value, so every invite list with the same category
             ' reuses one cached list.
             Dim CacheKey As String = String.Format("MarketingList:CategoryNameList:{0}", MyBase.QueryCategoryValue)
-            If [Global].App.CodeCache.Contains(CacheKey) Then
-                ' A pending refresh drops the cached entry once and clears the flag, then falls
-                ' through to a fresh load.
-                If RefreshCategoryNameList Then
-                    [Global].App.CodeCache.Clear(CacheKey)
-                    RefreshCategoryNameList = False
-                Else
-                    _oCategoryNameList = CType([Global].App.CodeCache.Fetch(CacheKey), CALNENIX.API.Core.ICodeList)
-                    _dsWebiDocuments = Nothing
-                    _dsWebiColumns = Nothing
-                    If Not StringsEqual(QueryCategoryValue, "") Then
-                        Try
-                            BusinessObjectsInterface.GetListofWebiDocuments(BusinessContext.OrgId, BusinessContext.OrgUnitId, CInt(QueryCategoryValue), _dsWebiDocuments, _dsWebiColumns)
-                        Catch ex As Exception
-                        End Try
-                    End If
-                    Exit Sub
-                End If
-            End If
-
-            ' Reset before the lookup, so a skipped or throwing call leaves an empty list. Only a
-            ' skipped or completed lookup is cached under this key.
-            _oCategoryNameList = New CALNENIX.API.Core.CodeList
+            ' The document and column lists belong to this invite list, so they are looked up
+            ' whether or not the name list comes from the cache.
             _dsWebiDocuments = Nothing
             _dsWebiColumns = Nothing
-
-            Dim strQueryName As String
             Dim blnLookupFailed As Boolean = False
             If Not StringsEqual(QueryCategoryValue, "") Then
                 Try
@@ -189,6 +166,23 @@ Namespace FundRaisingInfo
                     blnLookupFailed = True
                 End Try
             End If
+            If [Global].App.CodeCache.Contains(CacheKey) Then
+                ' A pending refresh drops the cached entry once and clears the flag, then falls
+                ' through to a fresh load.
+                If RefreshCategoryNameList Then
+                    [Global].App.CodeCache.Clear(CacheKey)
+                    RefreshCategoryNameList = False
+                Else
+                    _oCategoryNameList = CType([Global].App.CodeCache.Fetch(CacheKey), CALNENIX.API.Core.ICodeList)
+                    Exit Sub
+                End If
+            End If
+
+            ' The list starts empty, so a skipped or throwing lookup leaves an empty list. Only a
+            ' skipped or completed lookup is cached under this key.
+            _oCategoryNameList = New CALNENIX.API.Core.CodeList
+
+            Dim strQueryName As String
 
             If Not _dsWebiDocuments Is Nothing Then
                 If _dsWebiDocuments.Tables.Count > 0 Then

@@ -195,7 +195,6 @@ Namespace FundRaisingInfo
       Dim oOldOrderMasters As CALNENIX.API.OrderInfo.IOrderMasters
       Dim oNewOrderMasters As CALNENIX.API.OrderInfo.IOrderMasters
       oOldOrderMaster = Nothing
-      oOldOrderMasters = Me.GetCollection(NamespaceEnum.OrderInfo, "OrderMasters")
       oOldOrderDetails = Nothing
       stampLineBalances = New SortedList
 
