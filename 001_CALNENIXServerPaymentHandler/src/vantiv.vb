@@ -1064,7 +1064,7 @@ Public Class Vantiv
         Else
             AuthorizeTransaction()
         End If
-        If TransactionStatus = "SUCCESS" OrElse ProcessorResponseCode = "APPROVED" Then
+        If ProcessorResponseCode = "APPROVED" Then
             ' The one-unit authorization is reversed straight away. Any approval triggers the
             ' reversal, including one that AuthorizeAVS or AuthorizeCVV turned into FAILED.
             VoidAuthorizedTransaction()

@@ -9,8 +9,9 @@ Namespace ApplicationInfo
 
     ''' <summary>
     ''' A bindable, serializable collection of IApplicationEftInfo rows from APP_EFT_INFO. Rows are
-    ''' keyed by organization, unit, company number and profile code. Items are handled through
-    ''' interfaces; their concrete types are resolved through Global.App.
+    ''' keyed by organization, unit, company number, profile code and max. rejected-payment
+    ''' attempts. Items are handled through interfaces; their concrete types are resolved through
+    ''' Global.App.
     ''' </summary>
     <Serializable()> _
     <System.ComponentModel.ListBindable(True)> _
@@ -681,8 +682,8 @@ Namespace ApplicationInfo
                 .IsValueType = True
                 .IsRequired = True
                 .IsReadOnly.OnUpdate = True
-                ' ProfileCode is the last part of the key and, unlike the organization keys, has
-                ' no capitalization rule, so its case is kept as entered.
+                ' ProfileCode, unlike the organization keys, has no capitalization rule, so its
+                ' case is kept as entered.
                 .KeyPosition = 4
                 .MaxLength = 24
                 .AccessModifier = AccessModifiers.PublicRead

@@ -478,16 +478,8 @@ Namespace AccountingInfo
                         defaultForWebCount += 1
                     End If
                 Next
-                If defaultCount > 1 Then
-                    DefaultFlagAlreadyExistIssue.Assert(True, Me, ReceiptTypeCode)
-                Else
-                    DefaultFlagAlreadyExistIssue.Assert(False, Me, ReceiptTypeCode)
-                End If
-                If defaultForWebCount > 1 Then
-                    DefaultForWebFlagAlreadyExistIssue.Assert(True, Me, ReceiptTypeCode)
-                Else
-                    DefaultForWebFlagAlreadyExistIssue.Assert(False, Me, ReceiptTypeCode)
-                End If
+                DefaultFlagAlreadyExistIssue.Assert(defaultCount > 1, Me, ReceiptTypeCode)
+                DefaultForWebFlagAlreadyExistIssue.Assert(defaultForWebCount > 1, Me, ReceiptTypeCode)
             End If
         End Sub
 

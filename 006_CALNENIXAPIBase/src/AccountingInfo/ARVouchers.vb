@@ -249,13 +249,13 @@ SkipOrderNumberCheck:
                                     .AddressTypeCode = oSingleVouchers(0).AddressTypeCode.List(oSingleVouchers(0).AddressTypeCodeString).ToCodeObject()
                                 End With
                                 lastReceiptNumber = oTxn.ReceiptNumber
+                                oReceipts = Me.GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts")
+                                oReceipts.Fill(CInt(oTxn.ReceiptNumber))
                             End If
 
                             ' Because of the sort, the last voucher always belongs to the current
                             ' receipt.
                             oVoucher = oVouchers(oVouchers.Count - 1)
-                            oReceipts = Me.GetCollection(NamespaceEnum.AccountingInfo, "ARReceipts")
-                            oReceipts.Fill(CInt(oTxn.ReceiptNumber))
                             For Each oVoucherTxn In oSingleVouchers(0).Transactions
                                 oFarTransaction = oVoucher.Transactions.AddNew()
                                 SetFarTransactionValuesForRefund(oTxn.ActualAmount * -1, oFarTransaction, oVoucherTxn.OrderLineInfo, oReceipts(0), oVoucher, 0)

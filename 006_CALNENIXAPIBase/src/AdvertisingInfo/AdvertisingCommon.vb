@@ -118,13 +118,12 @@ Public Class AdvertisingCommon
             ' date counts as no date supplied.
             If BeginDate <> Nothing Then
                 RelationshipTypeFromCustomer = oCustomer.CreateRelationship(RelatedMasterCustomerId, RelatedSubCustomerId, RelationshipType, RelationshipCode, ReciprocalCode, BeginDate)
-                If RelationshipTypeFromCustomer IsNot Nothing Then RelationshipTypeFromCustomer.IsEntryAutoCreated = True
             Else
                 RelationshipTypeFromCustomer = oCustomer.CreateRelationship(RelatedMasterCustomerId, RelatedSubCustomerId, RelationshipType, RelationshipCode, ReciprocalCode)
-                If RelationshipTypeFromCustomer IsNot Nothing Then RelationshipTypeFromCustomer.IsEntryAutoCreated = True
             End If
 
             If RelationshipTypeFromCustomer IsNot Nothing Then
+                RelationshipTypeFromCustomer.IsEntryAutoCreated = True
                 ' The reverse row is added to this customer's collection but describes the related
                 ' customer. Both rows then come out of the single GetCommands call below.
                 RelationshipTypeFromRelatedCustomer = oCustomer.Relationships.AddNew

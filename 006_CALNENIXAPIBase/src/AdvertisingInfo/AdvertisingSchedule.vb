@@ -45,9 +45,10 @@ Namespace AdvertisingInfo
                 blnIsOrderExists = Me.IsOrderExists
                 blnIsProductPricingExists = Me.IsProductPricingExists
 
-                ' The issues are asserted before the result is decided, so each dependency gets
-                ' its own message, and the pricing check does not clear a raised order issue.
-                ' This happens even when the base class already refuses deletion.
+                ' The issues are asserted before the result is decided. Both share one key, so when
+                ' both dependencies exist the pricing message replaces the order message, and the
+                ' pricing check does not clear a raised order issue. This happens even when the base
+                ' class already refuses deletion.
                 CannotDeleteAdvertisingScheduleIssue.Assert(blnIsOrderExists, Me, "Can not delete advertising schedule, order details for advertising schedule exist.")
                 If blnIsProductPricingExists OrElse Not blnIsOrderExists Then
                     CannotDeleteAdvertisingScheduleIssue.Assert(blnIsProductPricingExists, Me, "Can not delete advertising schedule, product pricing for advertising schedule exist.")

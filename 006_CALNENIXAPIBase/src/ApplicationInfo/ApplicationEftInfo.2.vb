@@ -54,9 +54,7 @@ Public Class ApplicationEftInfo
 
     colAppStates = CType(GetCollection(CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationStates"), API.ApplicationInfo.IApplicationStates)
 
-    colAppStates.Filter.Add("StateCode", pstrStateCode)
-    colAppStates.Filter.Add("CountryCode", pstrCountryCode)
-    colAppStates.Fill()
+    colAppStates.Fill(pstrCountryCode, pstrStateCode)
 
     If colAppStates.Count > 0 Then
       Return True

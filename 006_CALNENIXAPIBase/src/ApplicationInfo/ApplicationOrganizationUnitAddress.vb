@@ -132,9 +132,7 @@ Namespace ApplicationInfo
             End If
 
             colApplicationStates = Me.GetCollection(NamespaceEnum.ApplicationInfo, "ApplicationStates")
-            colApplicationStates.Filter.Add("StateCode", pstrStateCode)
-            colApplicationStates.Filter.Add("CountryCode", pstrCountryCode)
-            colApplicationStates.Fill()
+            colApplicationStates.Fill(pstrCountryCode, pstrStateCode)
             Return colApplicationStates.Count > 0
 
         End Function

@@ -8,7 +8,7 @@ Namespace CustomerInfo
 
   ''' <summary>
   ''' This issue belongs to a collection, not a single object. The base gets Nothing, and the key
-  ''' comes from the collection Name.
+  ''' is ":<full type name>:" for every collection.
   ''' </summary>
   <System.Serializable()>
   Public Class ContactTrackingInactiveCodeIssue
@@ -31,7 +31,7 @@ Namespace CustomerInfo
 #Region " Shared Functions "
 
     ''' <summary>
-    ''' Collections that share a Name share this key.
+    ''' Every collection gets the same key; the argument is not used.
     ''' </summary>
     Public Shared Function GetKey(ByRef BusinessObjectCollection As IBusinessObjectCollection) As String
       Return String.Format(":{0}:", GetType(ContactTrackingInactiveCodeIssue).FullName)

@@ -6,7 +6,6 @@ Imports CALNENIX.DataAccess
 Imports System.Data.SqlClient
 Imports CALNENIX.Common
 Imports System.Data
-Imports System.Collections.Generic
 Imports System.Xml
 Imports CALNENIX.CommunicationLayer
 

@@ -414,8 +414,8 @@ Public Class GenericError
 
     ''' <summary>
     ''' This takes Object. An IBusinessObject gets a three-part key with its Guid, read late-bound.
-    ''' Anything else gets two parts, e.g. AdditionalKey "X" gives
-    ''' "CALNENIX.API.Base.OrderInfo.GenericError:X".
+    ''' Anything else gets an empty Guid part, as an issue built with no object does, e.g.
+    ''' AdditionalKey "X" gives ":CALNENIX.API.Base.OrderInfo.GenericError:X".
     ''' </summary>
     Public Shared Function GetKey(ByVal BusinessObject As Object, ByVal AdditionalKey As String) As String
         If TypeOf (BusinessObject) Is IBusinessObject Then

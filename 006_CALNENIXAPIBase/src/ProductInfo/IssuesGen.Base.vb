@@ -273,7 +273,7 @@ Namespace ProductInfo
 
 		Public Sub New(ByVal Subsystem As String)
 			' This constructor has no business object and passes the bare type name to the base.
-			' The parameterless GetKey returns the key that gives, ":<type name>:<type name>".
+			' The resulting key is ":<type name>:<type name>", which the parameterless GetKey returns.
 			MyBase.New(Nothing, GetType(DefaultRateFlagNotSetIssue).FullName)
 			Severity = Core.Validation.IssueSeverityEnum.Error
 			ResponseRequired = False
