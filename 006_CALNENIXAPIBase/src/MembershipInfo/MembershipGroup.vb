@@ -57,9 +57,9 @@ Namespace MembershipInfo
 
                 Dim issue As MultiplePrimaryMemberGroupIssue
                 issue = DirectCast(ValidationIssues(key), MultiplePrimaryMemberGroupIssue)
-                ' Once answered, the detail named by the response is set primary and the issue is
-                ' dropped, while other details keep their flags. Until answered, the issue stays
-                ' and no other check runs.
+                ' Once answered, the detail named by the response is set primary (its PrimaryFlag
+                ' setter clears every other detail) and the issue is dropped. Until answered, the
+                ' issue stays and no other check runs.
                 If issue.Severity = IssueSeverityEnum.Warning AndAlso issue.Responded Then
                     Dim strKey As String = CStr(issue.Response.Reference)
                     For Each groupDetail As IMembershipGroupDetail In Me
@@ -486,28 +486,6 @@ Namespace MembershipInfo
         End Function
 
         ''' <summary>
-        ''' Counts rows sharing this row's rate code, rate structure and sub product, this row
-        ''' included. Product IDs are compared as strings.
-        ''' </summary>
-        Private Function GetCountForKey(ByVal MBRRateSubscription As IMembershipRateSubscription) As Integer
-
-            Dim index As Integer
-            Dim intSubscriptionCount As Integer
-            Dim lngProductId As Long
-            lngProductId = MBRRateSubscription.SubProductId
-
-            For index = 0 To Count - 1
-                If (Utilities.StringsEqual(MBRRateSubscription.RateCodeString, Item(
-                                                   index).RateCodeString)) AndAlso
-                                                    (Utilities.StringsEqual(MBRRateSubscription.RateStructureString, Item(
-                                                   index).RateStructureString)) AndAlso
-                                                    (Utilities.StringsEqual(CStr(lngProductId), CStr(Item(index).SubProductId))) Then
-                    intSubscriptionCount += 1
-                End If
-            Next
-            Return intSubscriptionCount
-        End Function
-        ''' <summary>
         ''' The match key is rate code, rate structure and sub product. The subscription ID and the
         ''' dates are not part of it.
         ''' </summary>
@@ -566,7 +544,6 @@ Namespace MembershipInfo
             Dim response As Boolean = False
 
             Dim MBRRateSubscriptionNext As IMembershipRateSubscription = Nothing
-            Dim MBRRateSubscriptionsCount As Integer = GetCountForKey(MBRRateSubscription)
 
             ' An unset Date equals Nothing, which is Date.MinValue, so a Nothing end date means
             ' the row is open-ended.
@@ -579,10 +556,9 @@ Namespace MembershipInfo
 
             End If
 
-            ' Later-row checks run unless CurrentIndex equals the key's row count minus one. With
-            ' three rows for a key, the row at collection index 2 is not compared with any
-            ' following row.
-            If Not (CurrentIndex = MBRRateSubscriptionsCount - 1) Then
+            ' Later-row checks run only when a later row shares this row's key, so the last row
+            ' for a key is not compared with any following row.
+            If GetNextSubscriptionWithKeyMatch(CurrentIndex) > -1 Then
 
                 If (MBRRateSubscription.ObjectState = BusinessObjectState.Deleted) Then
                     '' condition can be true only when object is first marked for delete and then un-deleted.
@@ -595,7 +571,7 @@ Namespace MembershipInfo
                 If index > -1 Then
 
                     MBRRateSubscriptionNext = Item(index)
-                    If (MBRRateSubscriptionNext.ObjectState = BusinessObjectState.Deleted AndAlso CurrentIndex = MBRRateSubscriptionsCount - 2) Then
+                    If (MBRRateSubscriptionNext.ObjectState = BusinessObjectState.Deleted AndAlso GetNextSubscriptionWithKeyMatch(index) = -1) Then
                         ''condition can be true only when object is first marked for delete and then un-deleted. 
                         ''if Other object is the last object that is marked for delete state, then its next record (going from  bottom to up) state is also
                         ''modified during the delete operation. Below code makes sure that previous record that was marked 
