@@ -95,7 +95,7 @@ Namespace MembershipInfo
                 Else
                     _product = Me.Product
                 End If
-                If _product.MemberGroup IsNot Nothing Then
+                If _product IsNot Nothing AndAlso _product.MemberGroup IsNot Nothing Then
                     If _product.MemberGroup.Details.Count > 0 Then
                     End If
                 End If
@@ -188,7 +188,7 @@ Namespace MembershipInfo
 
 
                 If Me.SubgroupMasterCustomer.Length > 0 AndAlso value > 0 Then
-                    RefreshChildObject("Customer")
+                    RefreshChildObject("SubGroupCustomer")
 
                     If Not IsCustomerValid() Then
                         ValidationIssues.Add(New InvalidCustomerIssue(Me, Me.SubgroupMasterCustomer, value, "Sub Group Customer"))
