@@ -153,7 +153,7 @@ Namespace MembershipInfo
 
         Private Function IsPostalCodeFormatValid(ByVal PostalCode As String) As Boolean
 
-            If Regex.IsMatch(PostalCode, "\d{5}(-\d{4})?") = False Then
+            If Regex.IsMatch(PostalCode, "\A\d{5}(-\d{4})?\z") = False Then
                 Return False
             End If
 
