@@ -547,7 +547,7 @@ Namespace MembershipInfo
                 ' the membership one ("SUB" versus "MBR").
                 If Me.SubRateStructureString.Length > 0 Then
                     If Not Me.IsRateStuctureRateCodeValid("SUB") Then
-                        Me.ValidationIssues.Add(New RateStructureRateCodeNotDefinedIssue(Me, Me.SubRateStructureString, Value.Code, "Subscription"))
+                        Me.ValidationIssues.Add(New RateStructureRateCodeNotDefinedIssue(Me, Me.SubRateStructureString, Me.SubRateCodeString, "Subscription"))
                     Else
                         Dim IssueKey As String = RateStructureRateCodeNotDefinedIssue.GetKey(Me, "SUB")
                         If Me.ValidationIssues.Contains(IssueKey) Then
@@ -569,7 +569,7 @@ Namespace MembershipInfo
                 ' Checked only once a sub rate code is set. This mirrors SubRateCode.
                 If Me.SubRateCodeString.Length > 0 Then
                     If Not Me.IsRateStuctureRateCodeValid("SUB") Then
-                        Me.ValidationIssues.Add(New RateStructureRateCodeNotDefinedIssue(Me, Value.Code, Me.SubRateCodeString, "Subscription"))
+                        Me.ValidationIssues.Add(New RateStructureRateCodeNotDefinedIssue(Me, Me.SubRateStructureString, Me.SubRateCodeString, "Subscription"))
                     Else
                         Dim IssueKey As String = RateStructureRateCodeNotDefinedIssue.GetKey(Me, "SUB")
                         If Me.ValidationIssues.Contains(IssueKey) Then
