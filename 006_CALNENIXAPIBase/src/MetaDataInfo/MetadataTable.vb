@@ -5,6 +5,7 @@ Imports CALNENIX.API.Interfaces
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces
 Imports System.Text
+Imports System.Collections.Generic
 Imports System.Runtime.Serialization
 Imports CALNENIX.API.MetaDataInfo
 
@@ -481,7 +482,8 @@ Namespace MetaDataInfo
                     .ColumnCaption = StrConv(.ColumnName.Replace("_", " "), VbStrConv.ProperCase)
                     .DisplayOrder = Columns.Count + 1
                     .DatatypeCode = .DatatypeCode.List(row("DATA_TYPE").ToString).ToCodeObject
-                    .ColumnSize = CInt(IIf(row("CHARACTER_MAXIMUM_LENGTH") Is DBNull.Value, row("NUMERIC_PRECISION"), _
+                    .ColumnSize = CInt(IIf(row("CHARACTER_MAXIMUM_LENGTH") Is DBNull.Value, _
+                                           IIf(row("NUMERIC_PRECISION") Is DBNull.Value, 0, row("NUMERIC_PRECISION")), _
                                            row("CHARACTER_MAXIMUM_LENGTH")))
                     .ColumnPrecision = CInt(IIf(row("NUMERIC_SCALE") Is DBNull.Value, 0, row("NUMERIC_SCALE")))
                     .RequiredFlag = True
@@ -508,6 +510,7 @@ Namespace MetaDataInfo
             Dim MetaColumn As IMetadataColumn
             Dim sbSQL As StringBuilder = New StringBuilder
             Dim SQLRequest As IRequest
+            Dim Removed As List(Of IMetadataColumn) = New List(Of IMetadataColumn)
 
             With sbSQL
                 .Append("select sc.name as NAME, ")
@@ -545,7 +548,7 @@ Namespace MetaDataInfo
                     dv.RowFilter = "NAME = '" & MetaColumn.ColumnName & "'"
 
                     If dv.Count = 0 Then
-                        Columns.Remove(MetaColumn)
+                        Removed.Add(MetaColumn)
                     Else
                         With MetaColumn
                             .DatatypeCode = .DatatypeCode.List(dv(0)("USERTYPE").ToString).ToCodeObject
@@ -560,6 +563,10 @@ Namespace MetaDataInfo
                         End With
                     End If
 
+                Next
+
+                For Each MetaColumn In Removed
+                    Columns.Remove(MetaColumn)
                 Next
 
                 'Add all the "out-of-sync" columns
@@ -703,7 +710,7 @@ Namespace MetaDataInfo
             SQLRecords = App.GetData(New SimpleRequest("META_COLUMN", sbSQL.ToString, Nothing))
             dsResult = SQLRecords.Unpack
 
-            If dsResult.Tables(0).Rows(0).Item(0) = 0 Then
+            If dsResult.Tables(0).Rows(0).Item(0) <> 0 Then
                 Return True
             End If
 
@@ -744,7 +751,7 @@ Namespace MetaDataInfo
             SQLRecords = App.GetData(New SimpleRequest("META_COLUMN", sbSQL.ToString, Nothing))
             dsResult = SQLRecords.Unpack
 
-            If dsResult.Tables(0).Rows(0).Item(0) = 0 Then
+            If dsResult.Tables(0).Rows(0).Item(0) <> 0 Then
                 Return True
             End If
 
@@ -785,7 +792,7 @@ Namespace MetaDataInfo
             SQLRecords = App.GetData(New SimpleRequest("META_COLUMN", sbSQL.ToString, Nothing))
             dsResult = SQLRecords.Unpack
 
-            If dsResult.Tables(0).Rows(0).Item(0) = 0 Then
+            If dsResult.Tables(0).Rows(0).Item(0) <> 0 Then
                 Return True
             End If
 
