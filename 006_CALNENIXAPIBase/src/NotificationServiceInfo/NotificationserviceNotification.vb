@@ -521,7 +521,8 @@ Public Class NotificationServiceNotificationAlternateTemplate
         ' For a mobile notification where mobile flag is true and the emai flag is false,
         ' we don't need a email template but the tds build process requires an email template file,
         ' so if the user does not supply one we will save our own email template file with empty contents.
-        If Me.NotificationEvent.IsMobileNotification = True AndAlso
+        If Me.NotificationEvent IsNot Nothing AndAlso
+           Me.NotificationEvent.IsMobileNotification = True AndAlso
            Me.NotificationEvent.IsEmailNotification = False AndAlso
            Me.EmailTemplateBody.Length = 0 Then
 
