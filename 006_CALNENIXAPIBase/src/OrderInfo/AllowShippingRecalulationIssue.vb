@@ -36,9 +36,9 @@ Namespace OrderInfo
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
             Dim oIss As AllowShippingRecalulationIssue = Nothing
-            Dim key As String = AllowShippingRecalulationIssue.GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim key As String = AllowShippingRecalulationIssue.GetKey(BusinessObject)
+
                 ' The prompt is raised only on an IOrderMaster. For any other object, True still
                 ' removes the issue instead of adding it.
                 If Expression AndAlso TypeOf BusinessObject Is CALNENIX.API.OrderInfo.IOrderMaster Then
