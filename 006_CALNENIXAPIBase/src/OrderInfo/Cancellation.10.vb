@@ -106,6 +106,7 @@ Namespace OrderInfo
                                     End If
                                 Else
                                     CALNENIX.API.Helper.LogMessage("Cancel - 5")
+                                    refundAmountPortion = Currency.Round(CurrentCancellationDetail.ActualRefund - ReceiptOrderDetail.ActualRefundAmount, InvoiceCurrency)
 
                                     ' Lines without a negative balance take as much as they have
                                     ' available, up to the whole remaining pool. Because lines are
@@ -121,7 +122,7 @@ Namespace OrderInfo
                                 End If
 
                                 CurrentCancellationDetail.IsRecomputeRefundAmount = False
-                                CurrentCancellationDetail.ActualRefund = CurrentCancellationDetail.ActualRefund - ActualRefundAmount
+                                CurrentCancellationDetail.ActualRefund = Currency.Round(refundAmountPortion + ReceiptOrderDetail.ActualRefundAmount, InvoiceCurrency)
                                 ' Whatever this line took leaves the pool. Whatever remains is
                                 ' offered to the next line and, after the loop, to the second
                                 ' pass.
@@ -349,7 +350,7 @@ Namespace OrderInfo
                 ' Built once, on first access, and only when there are detail lines and line
                 ' numbers. Later changes to Details do not rebuild it or recompute the receipt
                 ' descriptions and flags.
-                If (Me._ReceiptDetails Is Nothing AndAlso Me.Details.Count > 0 AndAlso Not _LineNos Is Nothing) Then
+                If (Me._ReceiptDetails Is Nothing AndAlso Me.Details.Count > 0 AndAlso Not _LineNos Is Nothing AndAlso _LineNos.Length > 0) Then
                     If _LineNos.Length > 0 Then
                         _ReceiptDetails = New ReceiptDetails(Me, Me._OrderMaster, Me._LineNos)
                     End If
