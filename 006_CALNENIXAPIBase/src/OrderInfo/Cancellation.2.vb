@@ -287,8 +287,8 @@ Namespace OrderInfo
 
                 'CREATES THE ACTUAL REFUND TRANSACTION FOR THE CANCEL/REFUND
                 If (RefundCancelMode = CALNENIX.Enumerations.OrderInfo.RefundCancelMode.CreditRefund _
-                    AndAlso ConsolidatedActualRefund > 0) _
-                    OrElse RefundCancelMode = CALNENIX.Enumerations.OrderInfo.RefundCancelMode.Cancel Then
+                    OrElse RefundCancelMode = CALNENIX.Enumerations.OrderInfo.RefundCancelMode.CashRefund) _
+                    AndAlso ConsolidatedActualRefund > 0 Then
                     If Not CreateRefundTxn() Then
                         Return False
                     End If
