@@ -28,6 +28,7 @@ Namespace OrderInfo
             Dim dEachTxnAmount() As Decimal
             Dim sValidationIssues As String = String.Empty
             Dim aNewVouchers As New ArrayList
+            Dim aVoucherRefundDetails As New ArrayList
             Dim dRefundTotalAmount As Decimal = 0.0
             Dim oRefundVoucherEach As IARVoucher
             Dim dEachOrderLineAvailAmount() As Decimal
@@ -175,6 +176,7 @@ Namespace OrderInfo
                             End If
                             ' Vouchers are held back until every receipt has passed validation.
                             aNewVouchers.Add(oRefundVoucherEach)
+                            aVoucherRefundDetails.Add(EachRefundDetail)
                         Next
                     Else
                         Return False
@@ -184,11 +186,12 @@ Namespace OrderInfo
             Next
 
             Dim oRecVoucher As IARVoucher
-            ' All collected vouchers go to the voucher collection of the payor found for the last
-            ' receipt that had a refund. When no receipt had a refund, the list is empty and that
-            ' payor is not read.
+            ' Each collected voucher goes to the voucher collection of the payor found for its own
+            ' receipt. When no receipt had a refund, the list is empty and no payor is read.
+            Dim nVoucherIdx As Integer = 0
             For Each oRecVoucher In aNewVouchers
-                EachRefundDetail.ReceiptInfo.PayorCustomer.ARVouchers.Add(oRecVoucher)
+                CType(aVoucherRefundDetails(nVoucherIdx), IARTransaction).ReceiptInfo.PayorCustomer.ARVouchers.Add(oRecVoucher)
+                nVoucherIdx += 1
             Next
             Return True
         End Function
