@@ -219,11 +219,11 @@ Namespace OrderInfo
 
                         ' The gap between the pro-rated total and the rounded parts, e.g. total
                         ' 10.00 at 0.5 gives 5.00. If the parts sum to 4.99, the correction is
-                        ' 0.01 and it is taken off dAmount, so revenue absorbs the rounding.
+                        ' 0.01 and it is added to dAmount, so revenue absorbs the rounding.
                         _dActualRoundingCorrection = (OrderDetail.ActualTotalAmount * FractionOfService) - dRevenue
                     End If
                     ' Applied even when the flag is True, using the stored value.
-                    dAmount -= _dActualRoundingCorrection
+                    dAmount += _dActualRoundingCorrection
                     dAmount = Common.Currency.Round(dAmount, OrderDetail.OrderMaster.BaseCurrency)
 
                     dTempBase1 = Common.Currency.Round(dCAmount + dBaseShipAmount - dCBaseRevenue - dCAgcyDiscAmount - dBaseCouponAmount, InvoiceCurrency)
@@ -437,6 +437,8 @@ Namespace OrderInfo
                     For Each TaxIterator In TaxLines
                         If (StringsEqual(TaxIterator.TaxCode, "VAT")) Then
                             sTxnType = TaxIterator.TaxCode
+                        Else
+                            sTxnType = "TAX"
                         End If
                         If (Not ComputeOnly) Then AccumulateAmount(CurrentTxn, TaxIterator.LiabilityAccount, sTxnType, TaxIterator.BaseTaxAmount * -1, OrderDetail.Xrate)
                         TaxAmount += TaxIterator.ActualTaxAmount
@@ -452,6 +454,8 @@ Namespace OrderInfo
                     For Each TaxIterator In TaxLines
                         If (StringsEqual(TaxIterator.TaxCode, "VAT")) Then
                             sTxnType = TaxIterator.TaxCode
+                        Else
+                            sTxnType = "TAX"
                         End If
                         If (Not ComputeOnly) Then AccumulateAmount(CurrentTxn, TaxIterator.LiabilityAccount, sTxnType, TaxIterator.BaseTaxAmount * -1, OrderDetail.Xrate)
                         TaxAmount += TaxIterator.ActualTaxAmount
