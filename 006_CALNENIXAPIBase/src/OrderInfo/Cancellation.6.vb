@@ -405,7 +405,7 @@ Namespace OrderInfo
                 Return decPPLAmount * -1
 
             Catch ex As Exception
-                Throw New CalnenixException(CType(ex.Message, CALNENIX.Exceptions.CALNENIXExceptionSeverityLevel))
+                Throw
             End Try
         End Function
 
@@ -489,7 +489,7 @@ Namespace OrderInfo
                 Return oFarTxn
 
             Catch ex As Exception
-                Throw New CalnenixException(CType(ex.Message, CALNENIX.Exceptions.CALNENIXExceptionSeverityLevel))
+                Throw
             Finally
                 ' Clearing the local variable in Finally does not affect the object already
                 ' returned to the caller.
@@ -528,7 +528,7 @@ Namespace OrderInfo
                 End With
 
             Catch ex As Exception
-                Throw New CalnenixException(CType(ex.Message, CALNENIX.Exceptions.CALNENIXExceptionSeverityLevel))
+                Throw
             Finally
                 oFarDetail = Nothing
             End Try
