@@ -298,7 +298,7 @@ Partial Public Class Cancellation
 				Return False
 			End If
 		Catch ex As Exception
-			Throw New CalnenixException(CType(ex.Message, CALNENIXExceptionSeverityLevel))
+			Throw
 		Finally
 		End Try
 	End Function
