@@ -117,7 +117,7 @@ Namespace OrderInfo
                                         oReceiptOrderDetailX.ActualRefundAmount += dActualAmountAvailableNew
                                     End If
                                 Else
-                                    If oReceiptOrderDetailX.CurrentCancellationObject.ActualSuggestedRefund > dAmount Then
+                                    If (oReceiptOrderDetailX.CurrentCancellationObject.ActualSuggestedRefund - dRefundAmountForOrderToMatch) > dAmount Then
                                         oReceiptOrderDetailX.ActualRefundAmount += dAmount
                                     Else
                                         oReceiptOrderDetailX.ActualRefundAmount += (oReceiptOrderDetailX.CurrentCancellationObject.ActualSuggestedRefund - dRefundAmountForOrderToMatch)
@@ -147,6 +147,8 @@ Namespace OrderInfo
             End If
             If dAmount > 0 Then
                 '4. Paid Less Refund
+                ' The cap is on the line's whole refund, so earlier passes' amounts count as matched.
+                dPaidLessRefundToMatch = dRefundAmountForOrderToMatch
                 For Each oReceiptDetailX As ReceiptDetail In Me.ReceiptDetails
                     dReceiptDetailTotalForActualAmount = 0.00
                     oReceiptDetailX.IsRecomputeRefundAmount = False
@@ -159,21 +161,22 @@ Namespace OrderInfo
                                 ' pass, so the remaining amount drops only by the increase.
                                 dOriginalExchangeRate = oReceiptOrderDetailX.ActualRefundAmount
                                 'select new actual refund amount
-                                If dPaidLessRefundToMatch < oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund Then
+                                If dActualAmountAvailableNew < (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dPaidLessRefundToMatch) Then
                                     If dActualAmountAvailableNew > dAmount Then
                                         oReceiptOrderDetailX.ActualRefundAmount += dAmount
                                     Else
                                         oReceiptOrderDetailX.ActualRefundAmount += dActualAmountAvailableNew
                                     End If
                                 Else
-                                    If oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund > dAmount Then
+                                    If (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dPaidLessRefundToMatch) > dAmount Then
                                         oReceiptOrderDetailX.ActualRefundAmount += dAmount
                                     Else
-                                        oReceiptOrderDetailX.ActualRefundAmount += oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund
+                                        oReceiptOrderDetailX.ActualRefundAmount += (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dPaidLessRefundToMatch)
                                     End If
                                 End If
                                 ' Calculate amount remaining
                                 dAmount = (dAmount - oReceiptOrderDetailX.ActualRefundAmount) + dOriginalExchangeRate
+                                dPaidLessRefundToMatch += (oReceiptOrderDetailX.ActualRefundAmount - dOriginalExchangeRate)
                             Else
                                 oReceiptOrderDetailX.ActualRefundAmount = 0.00
                             End If
@@ -578,7 +581,7 @@ Namespace OrderInfo
                     CType(_OrderMaster, IBusinessObject).ValidationIssues.Remove(strGLvalidationIssueKey)
                 End If
             Catch ex As Exception
-                Throw New CalnenixException(CType(CInt(ex.Message), CALNENIXExceptionSeverityLevel))
+                Throw
             End Try
 
         End Function
