@@ -51,10 +51,6 @@ Partial Public Class Cancellation
                     .PrepaidLiabilty = Currency.Round(Me.GetPrePaidAmount(oDetail.OrderLineNumber), InvoiceCurrency)
                 End If
                 .IsPPLTransaction = IIf(.PrepaidLiabilty = 0, False, True)
-                If Me._IsReturnMode AndAlso Not StringsEqual(oDetail.Subsystem, "FND") AndAlso Not StringsEqual(oDetail.LineTypeCodeString, "CASH") Then
-                    .ServiceReversed = Currency.Round(.RecognizedRevenue + .TaxRecognized, InvoiceCurrency)
-                    .AdjustmentAR = .ServiceReversed
-                End If
                 ' Fees and write-off amounts apply only to lines that are not prepaid-liability
                 ' lines and are not being returned or transferred.
                 If Not .IsPPLTransaction AndAlso Not Me._IsReturnMode AndAlso Not Me.IsTransferMode Then
@@ -100,6 +96,8 @@ Partial Public Class Cancellation
                 If Me._IsReturnMode Then
                     If Not StringsEqual(oDetail.Subsystem, "FND") _
                     AndAlso Not StringsEqual(oDetail.LineTypeCodeString, "CASH") Then
+                        .ServiceReversed = Currency.Round(.RecognizedRevenue + .TaxRecognized, InvoiceCurrency)
+                        .AdjustmentAR = .ServiceReversed
                         ' For these lines, Paid minus OrderRefunded matches PaidLessRefund apart
                         ' from rounding.
                         .SuggestedRefund = Currency.Round(.Paid - .OrderRefunded, InvoiceCurrency)
