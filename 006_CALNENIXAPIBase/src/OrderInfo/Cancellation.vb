@@ -201,12 +201,11 @@ Namespace OrderInfo
                 _IsOrderCancellation = CType(IIf(_LineToBeCancelled = 0, True, False), Boolean)
 
                 ' An omitted optional Date arrives as Nothing, which equals this midnight literal,
-                ' so the default applies. It is the last day of the current month: on day 15 of a
-                ' 31-day month, one month on is day 15 of the next month, and going back 15 days
-                ' lands on day 31.
+                ' so the default applies. It is the last day of the current month: the first of
+                ' the current month, one month on, less one day.
                 If EffectiveBeginDate = #12:00:00 AM# Then
                     With [Global].App.ServerDateTime.Date
-                        _EffectiveDate = .AddMonths(1).AddDays(.Day * -1)
+                        _EffectiveDate = .AddDays(1 - .Day).AddMonths(1).AddDays(-1)
                     End With
                 Else
                     _EffectiveDate = EffectiveBeginDate
@@ -542,6 +541,7 @@ Namespace OrderInfo
 
                 For i As Integer = 0 To lineIn.Length - 1
                     CountDetails += 1
+                    DeemedActive = False
 
                     oDetail = CType(_OrderDetails.FindObject("OrderLineNumber", CInt(lineIn(i))), CALNENIX.API.OrderInfo.IOrderDetail)
 
@@ -586,7 +586,7 @@ Namespace OrderInfo
                     End If
                 Next
 
-                If Not DeemedActive Then
+                If cNumberOfActiveDetails <= 0 AndAlso totalDeemedActive <= 0 Then
                     Return False
                 End If
 
