@@ -13,12 +13,6 @@ Public Class CancellationDetails
 
 	Public Sub Dispose() Implements ICancellationDetails.Dispose
 		If Me.Items IsNot Nothing Then
-            For Each oCancelDetail As Cancellations In Me.Items
-                If oCancelDetail IsNot Nothing Then
-                    oCancelDetail.Dispose()
-                End If
-            Next
-			' Clearing after disposing keeps the disposed records from being read back.
 			Me.Clear()
 		End If
 	End Sub
