@@ -481,8 +481,8 @@ Namespace OrderInfo
         End Function
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject, ByVal Currency As String)
-            Dim issueKey As String = GetKey(BusinessObject, Currency)
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject, Currency)
                 If Expression Then
                     ' After Add, the entry under issueKey is looked up. If it is already marked
                     ' Responded it is removed, so a notice the user has answered does not stay on
@@ -526,9 +526,8 @@ Namespace OrderInfo
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
 
-            Dim issueKey As String = GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject)
                 If Expression Then
                     ' Same add-then-drop-if-Responded sequence as
                     ' OrderCurrencyAlreadyLockedIssue.Assert, keyed without currency.
@@ -572,9 +571,8 @@ Namespace OrderInfo
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
 
-            Dim issueKey As String = GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject)
                 If Expression Then
                     BusinessObject.ValidationIssues.Add(New CurrencyChangeAfterReceiptIssue(BusinessObject))
                     If BusinessObject.ValidationIssues(issueKey).Responded Then
@@ -618,9 +616,8 @@ Namespace OrderInfo
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
 
-            Dim issueKey As String = GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject)
                 If Expression Then
                     ' Same add-then-drop-if-Responded sequence as the currency notices.
                     BusinessObject.ValidationIssues.Add(New ProcessSchedulePaymentExistsIssue(BusinessObject))
@@ -678,9 +675,8 @@ Namespace OrderInfo
         ''' </summary>
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
 
-            Dim issueKey As String = GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject)
                 If Expression Then
                     BusinessObject.ValidationIssues.Add(New ConfirmScheduleDeleteIssue(BusinessObject))
                 Else
@@ -723,9 +719,8 @@ Namespace OrderInfo
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject, Optional Message As String = "")
 
-            Dim issueKey As String = GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject)
                 If Expression Then
                     BusinessObject.ValidationIssues.Add(New CannotSchedulePaymentIssue(BusinessObject, Message))
                     If BusinessObject.ValidationIssues(issueKey).Responded Then
@@ -767,9 +762,8 @@ Namespace OrderInfo
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
 
-            Dim issueKey As String = GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject)
                 If Expression Then
                     BusinessObject.ValidationIssues.Add(New CannotHaveSCHEDULEForNonXBTProductsIssue(BusinessObject))
                     If BusinessObject.ValidationIssues(issueKey).Responded Then
@@ -810,9 +804,8 @@ Namespace OrderInfo
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
 
-            Dim issueKey As String = GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject)
                 If Expression Then
                     BusinessObject.ValidationIssues.Add(New ProductLevelPaymentScheduleDoesNotExistIssue(BusinessObject))
                     If BusinessObject.ValidationIssues(issueKey).Responded Then
@@ -854,9 +847,8 @@ Namespace OrderInfo
 
         Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As IBusinessObject)
 
-            Dim issueKey As String = GetKey(BusinessObject)
-
             If BusinessObject IsNot Nothing Then
+                Dim issueKey As String = GetKey(BusinessObject)
                 If Expression Then
                     ' Same add-then-drop-if-Responded sequence as the other pay frequency notices,
                     ' which all share one caption but keep separate keys.
