@@ -35,7 +35,10 @@ Namespace OrderInfo
         ''' </summary>
         Public Sub New(ByVal BusinessObject As IBusinessObject, _
                        ByVal UniqueKey As String, ByVal Message As String)
-            Me.New(BusinessObject, UniqueKey)
+            MyBase.New(BusinessObject, UniqueKey)
+            Severity = IssueSeverityEnum.Informational
+            ResponseRequired = False
+            Caption = "Invalid Coupon Issue"
             Me.Message = Message
         End Sub
         ''' <summary>
