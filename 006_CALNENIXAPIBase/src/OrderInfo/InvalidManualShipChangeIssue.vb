@@ -27,10 +27,10 @@ Namespace OrderInfo
         Dim objIssue As CALNENIX.API.Base.OrderInfo.InvalidManualShipChangeIssue
         Dim blnIssueExists As Boolean = False
 
-        ' The lookup uses the literal key "InvalidManualShipChangeIssue". When an entry under that
+        ' The lookup uses the key from GetKey for this object and property. When an entry under that
         ' key exists, nothing is added and that entry is left unchanged.
-        If oBusinessObject.ValidationIssues.Contains("InvalidManualShipChangeIssue") Then
-            objIssue = oBusinessObject.ValidationIssues.Item("InvalidManualShipChangeIssue")
+        If oBusinessObject.ValidationIssues.Contains(GetKey(oBusinessObject, PropertyName)) Then
+            objIssue = oBusinessObject.ValidationIssues.Item(GetKey(oBusinessObject, PropertyName))
             blnIssueExists = True
         Else
             objIssue = New CALNENIX.API.Base.OrderInfo.InvalidManualShipChangeIssue(oBusinessObject, PropertyName, strMessage)
