@@ -25,8 +25,8 @@ Namespace OrderInfo
     ''' True adds the issue. False removes the entry under GetKey.
     ''' </summary>
     Public Overloads Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-        Dim strIssueGUID As String = GetKey(BusinessObject)
         If BusinessObject IsNot Nothing Then
+            Dim strIssueGUID As String = GetKey(BusinessObject)
             If Expression Then
                 BusinessObject.ValidationIssues.Add(New InvalidRateCodeIssue(BusinessObject))
             Else
