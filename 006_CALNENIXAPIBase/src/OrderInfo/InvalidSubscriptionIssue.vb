@@ -48,6 +48,7 @@ Namespace OrderInfo
             Set(ByVal Value As Boolean)
                 ' Setting True overwrites Message, so with several flags the last one set True
                 ' wins. Setting False leaves Message as it is.
+                _IssuesNotDefined = Value
                 If Value Then
                     Message = "Issues not defined for " & ProductName
                 End If
@@ -61,6 +62,7 @@ Namespace OrderInfo
             Set(ByVal Value As Boolean)
                 ' Follows the same rule as the other flags: True replaces Message and False
                 ' changes nothing.
+                _RIAuditCodeNotDefined = Value
                 If Value Then
                     Message = "A rate code with Replacement Issue audit type wasn't defined for audited subscription " & ProductName & ". A replacement order line cannot be created."
                 End If
@@ -74,6 +76,7 @@ Namespace OrderInfo
                 Return _EndIssuesCannotBeDetermined
             End Get
             Set(ByVal Value As Boolean)
+                _EndIssuesCannotBeDetermined = Value
                 If Value Then
                     Message = "Issues defined for " & _ProductName & " does not cover the period of  subscription"
                 End If
@@ -85,6 +88,7 @@ Namespace OrderInfo
                 Return _IssueSeqIsRestricted
             End Get
             Set(ByVal Value As Boolean)
+                _IssueSeqIsRestricted = Value
                 If Value Then
                     Message = "Selected Issue Seq for " & ProductName & " cannot be ordered due to the restricted sale quantity."
                 End If
@@ -96,6 +100,7 @@ Namespace OrderInfo
                 Return _IssueNotFoundForSelectedDate
             End Get
             Set(ByVal Value As Boolean)
+                _IssueNotFoundForSelectedDate = Value
                 If Value Then
                     Message = "The selected date does not have an issue defined for " & ProductName
                 End If
@@ -107,6 +112,7 @@ Namespace OrderInfo
                 Return _IssueSeqNotDefined
             End Get
             Set(ByVal Value As Boolean)
+                _IssueSeqNotDefined = Value
                 If Value Then
                     Message = "Selected Issue Seq not defined for " & ProductName
                 End If
