@@ -65,6 +65,7 @@ Namespace OrderInfo
         Return _ShouldWaitlisted
       End Get
       Set(ByVal value As Boolean)
+        _ShouldWaitlisted = value
         ' Sets Yes as the default answer. Reads ProductName and OrderLineNo, so set those first.
         If value = True Then
           Severity = IssueSeverityEnum.Critical
@@ -84,6 +85,7 @@ Namespace OrderInfo
         Return _Waitlisted
       End Get
       Set(ByVal value As Boolean)
+        _Waitlisted = value
         If value = True Then
           Severity = IssueSeverityEnum.Critical
           ResponseRequired = True
@@ -158,7 +160,7 @@ Namespace OrderInfo
       ' else, tries to remove it.
       ' If the issue violates business rule it get added to valication issues
       ' in the order detail business object
-      Dim oIssue As New MeetingRegistrationIssue(BusinessObject, IssueType, boolOnlyWaitlistAvailable, strMessage)
+      Dim oIssue As MeetingRegistrationIssue = Nothing
       Dim orderDetailKey As String = GetKey(BusinessObject, IssueType)
       ' Without an object, nothing is added or removed.
       If BusinessObject IsNot Nothing Then
@@ -166,6 +168,7 @@ Namespace OrderInfo
         ' false one does.
         If Expression AndAlso TypeOf (BusinessObject) Is IOrderDetail Then
           oOrderDetail = CType(BusinessObject, IOrderDetail)
+          oIssue = New MeetingRegistrationIssue(oOrderDetail, IssueType, boolOnlyWaitlistAvailable, strMessage)
 
           ' Must come before the Select, because the setters read ProductName and OrderLineNo.
           oIssue.ProductName = oOrderDetail.Product.ShortName
