@@ -12,7 +12,7 @@ Namespace OrderInfo
         Severity = IssueSeverityEnum.Warning
         ResponseRequired = False
         Caption = "Member Group Not Active Issue"
-        Message = "Member group " & ProductName & "not active. Order cannot be created"
+        Message = "Member group " & ProductName & " not active. Order cannot be created"
     End Sub
 
     Public Overloads Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject) As String
@@ -28,7 +28,7 @@ Namespace OrderInfo
             _ProductName = value
             ' Rebuilds the constructor's text with the new name. The constructor does not fill
             ' _ProductName, so this getter returns Nothing until the property is set.
-            Message = "Member group " & ProductName & "not active. Order cannot be created"
+            Message = "Member group " & ProductName & " not active. Order cannot be created"
         End Set
     End Property
 
