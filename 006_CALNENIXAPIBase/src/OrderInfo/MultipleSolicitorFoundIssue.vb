@@ -12,7 +12,7 @@ Namespace OrderInfo
         Private _SolicitorIdToBeUsed As String = ""
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.OrderInfo.IOrderDetail, ByVal pstrTeamIds As String, Optional ByVal strMessage As String = "")
-            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, True, "Multiple Solicitors assigned issue.")
+            MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, True, If(String.IsNullOrEmpty(strMessage), "Multiple Solicitors assigned issue.", strMessage))
             _TeamIds = pstrTeamIds
         End Sub
         Public Shared Function GetKey(ByVal BusinessObject As CALNENIX.API.OrderInfo.IOrderDetail) As String
