@@ -467,8 +467,9 @@ Namespace OrderInfo
         ''' <summary>
         ''' Surcharge lines get every advertising field read-only. IssueSeq and SupplementSeq are
         ''' editable only on master lines with ISSUE_BASED media. The web delivery method is
-        ''' editable only for TERM_BASED internet media on any line. Requires the parent's
-        ''' AdvertisingMedia to be set. Returns True so SetDefaults records that the setup ran.
+        ''' editable only for TERM_BASED internet media on any line. Fields that depend on the
+        ''' parent's AdvertisingMedia stay read-only when it is not set. Returns True so SetDefaults
+        ''' records that the setup ran.
         ''' </summary>
         Private Function SetConditionalReadOnlyFields() As Boolean
 
@@ -476,16 +477,16 @@ Namespace OrderInfo
 
             MyBase.ReadOnly("PsaAdFlag") = Not Me.IsMasterProduct
 
-            MyBase.ReadOnly("IssueSeq") = Not (Me.IsMasterProduct AndAlso _
+            MyBase.ReadOnly("IssueSeq") = Not (Me.IsMasterProduct AndAlso Me.ParentDetailObject.AdvertisingMedia IsNot Nothing AndAlso _
                                     Utilities.StringsEqual(Me.ParentDetailObject.AdvertisingMedia.MediaTypeCodeString, "ISSUE_BASED"))
 
-            MyBase.ReadOnly("SupplementSeq") = Not (Me.IsMasterProduct AndAlso _
+            MyBase.ReadOnly("SupplementSeq") = Not (Me.IsMasterProduct AndAlso Me.ParentDetailObject.AdvertisingMedia IsNot Nothing AndAlso _
                                                Utilities.StringsEqual(Me.ParentDetailObject.AdvertisingMedia.MediaTypeCodeString, "ISSUE_BASED"))
 
 
             MyBase.ReadOnly("AdvertisementId") = Not Me.IsMasterProduct
 
-            MyBase.ReadOnly("WebDeliveryMethodCode") = Not (Utilities.StringsEqual(Me.ParentDetailObject.AdvertisingMedia.MediaTypeCodeString, "TERM_BASED") _
+            MyBase.ReadOnly("WebDeliveryMethodCode") = Not (Me.ParentDetailObject.AdvertisingMedia IsNot Nothing AndAlso Utilities.StringsEqual(Me.ParentDetailObject.AdvertisingMedia.MediaTypeCodeString, "TERM_BASED") _
                                                         AndAlso Me.ParentDetailObject.AdvertisingMedia.InternetMediaFlag)
 
             MyBase.ReadOnly("AdvertisementStatusCode") = Not Me.IsMasterProduct
@@ -799,7 +800,7 @@ Namespace OrderInfo
 
                 If Me.AdSizeCode.Length > 0 AndAlso Not ParentDetailObject.Product.AdvertisingProduct.AdSize Is Nothing Then
 
-                    If ParentDetailObject.RateCodeItem.CreditsAdvertisingEarnedPageFlag Then
+                    If Not ParentDetailObject.RateCodeItem Is Nothing AndAlso ParentDetailObject.RateCodeItem.CreditsAdvertisingEarnedPageFlag Then
                         Me.EarnedPagePercent = ParentDetailObject.Product.AdvertisingProduct.AdSize.AdSizePercent
                     End If
 
@@ -824,7 +825,7 @@ Namespace OrderInfo
 
                 ' The invoice rule is set before AvailableToInvoiceDate. The read-only setup and
                 ' the AvailableToInvoiceDate branch depend on CUSTOM.
-                Me.InvoiceRuleCode.Code = ParentDetailObject.Product.AdvertisingProduct.InvoiceRuleCodeString
+                If Not ParentDetailObject.Product.AdvertisingProduct Is Nothing Then Me.InvoiceRuleCode.Code = ParentDetailObject.Product.AdvertisingProduct.InvoiceRuleCodeString
 
                 ' LinkedProductId must be set before GetAdDate below. GetAdDate returns MinValue
                 ' for linked-product media while LinkedProductId is 0.
@@ -1105,16 +1106,16 @@ Namespace OrderInfo
                 MyBase.AdSizeCode = Value
 
                 ' Size percent, earned page and frequency credit follow the ad size only on master
-                ' lines. This requires the parent's RateCodeItem to be set.
+                ' lines. Earned page and frequency credit also need the parent's RateCodeItem.
                 If Me.IsMasterProduct AndAlso Not Me.AdvertisingAdSize Is Nothing Then
 
                     Me.AdSizePercent = AdvertisingAdSize.AdSizePercent
 
-                    If Me.ParentDetailObject.RateCodeItem.CreditsAdvertisingEarnedPageFlag Then
+                    If Me.ParentDetailObject.RateCodeItem IsNot Nothing AndAlso Me.ParentDetailObject.RateCodeItem.CreditsAdvertisingEarnedPageFlag Then
                         Me.EarnedPagePercent = AdvertisingAdSize.AdSizePercent
                     End If
 
-                    If Me.ParentDetailObject.RateCodeItem.AdvertisingFulfillsFrequencyFlag Then
+                    If Me.ParentDetailObject.RateCodeItem IsNot Nothing AndAlso Me.ParentDetailObject.RateCodeItem.AdvertisingFulfillsFrequencyFlag Then
                         Me.FrequencyCreditQuantity = AdvertisingAdSize.FrequencyCreditQuantity
                     End If
 
