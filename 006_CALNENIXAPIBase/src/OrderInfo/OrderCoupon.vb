@@ -353,6 +353,8 @@ Namespace OrderInfo
             lDate = Me.EffectiveEndDate
         ElseIf Me.StringsEqual(Me.ExpirationRuleCodeString, "SPECIFIC_DATE") = False Then
             lDate = Date.MinValue
+        Else
+            lDate = MyBase.CustomerExpirationDate
         End If
 
         ' The read-only flag is lifted only for this write and then restored. Writing MyBase skips
@@ -428,7 +430,7 @@ Namespace OrderInfo
 
             'if exrulecode changed to 'SPECIFIC_DATE' and value gets cleared, then remove the readonly for CustomerExpirationDate, ExpirationNumber
             'as default value is required
-            If lisAlloted = False OrElse lisOrderExists = False Then
+            If lisAlloted = False AndAlso lisOrderExists = False Then
                 If Me.StringsEqual(MyBase.ExpirationRuleCodeString, "SPECIFIC_DATE") Then
                     Me.ReadOnly("ExpirationNumber") = False
                     ' For SPECIFIC_DATE the number is unused, so it is unlocked and zeroed.
@@ -449,9 +451,11 @@ Namespace OrderInfo
         End Get
         Set(ByVal Value As CALNENIX.API.Core.ICode)
             Dim oldOrderScopeRuleCode As String
+            Dim oldValueRuleCode As String
 
             If Not (Me.StringsEqual(MyBase.OrderScopeRuleCodeString, Value.Code)) Then
                 oldOrderScopeRuleCode = MyBase.OrderScopeRuleCodeString
+                oldValueRuleCode = MyBase.ValueRuleCodeString
                 ' _OrderScopeRuleCode must hold the new scope before the list is rebuilt, because
                 ' ValueRuleCodeList drops AMOUNT only when this field is ORDER. The list is built
                 ' once and then reused, so it is set to Nothing first to force a rebuild.
@@ -476,6 +480,9 @@ Namespace OrderInfo
                     If Me.IsOrderExistsForCoupon() OrElse Me.IsCouponAllotedToCustomer() Then
                         'go back to previous value
                         MyBase.OrderScopeRuleCode = MyBase.OrderScopeRuleCode.List(oldOrderScopeRuleCode).ToCodeObject
+                        MyBase.ValueRuleCode = MyBase.ValueRuleCode.List(oldValueRuleCode).ToCodeObject
+                        _OrderScopeRuleCode = oldOrderScopeRuleCode
+                        _ValueRuleCodeList = Nothing
                     End If
 
                 End If
