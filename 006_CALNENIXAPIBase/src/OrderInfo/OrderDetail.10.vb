@@ -109,8 +109,8 @@ Partial Class OrderDetail
                     ' loaded with 5 and 3 available becomes 8; a new line becomes 3.
                     intPartQtyAvailable = CInt(OutOfStockIssue.Reference)
                     If Me.ObjectState = BusinessObjectState.Modified Then
-                        'If we have enough Available Quantity,then order quantity should be increased by Available Quantity
-                        OrderQuantity = CInt(Me.GetOriginalPropertyValue("OrderQuantity")) + intPartQtyAvailable
+                        'Reference already holds the original order quantity increased by Available Quantity
+                        OrderQuantity = intPartQtyAvailable
                     Else
                         'If we have enough Available Quantity,then order quantity will be same as out available qty
                         OrderQuantity = intPartQtyAvailable
@@ -421,7 +421,7 @@ Partial Class OrderDetail
             If IsSingleCopySaleIssue Then
                 'Start IssueSeq and EndIssueSeq will be same for Single copy sale.
                 'We will pick a maximum issue cycle having issues.
-                SingleCopySaleIssue = ProductIssues(0)
+                SingleCopySaleIssue = Nothing
 
                 For Each productIssue As ISubscriptionIssue In ProductIssues
                     ' The issue with the latest FulfillDate whose stock exceeds the order quantity
@@ -434,7 +434,7 @@ Partial Class OrderDetail
                 Next
 
                 ' When no issue qualifies, the start fields stay as set before and the end is
-                ' taken from the first issue in the collection.
+                ' taken from the start issue.
                 If IssueDate <> Nothing Then
                     Me.StartIssue = SingleCopySaleIssue.IssueSeq
                     Me.CycleBeginDate = SingleCopySaleIssue.IssueDate
