@@ -228,7 +228,7 @@ Namespace OrderInfo
             RequestedQuantity = OrderQuantity
 
             ' For an existing line only the change in quantity is checked against capacity.
-            ' Example: 5 raised to 8 gives 3. An unchanged quantity leaves the line as it is.
+            ' Example: 5 raised to 8 gives 3. An unchanged or lowered quantity leaves the line as it is.
             If ObjectState = BusinessObjectState.Changed Then
                 ' A line moving from status P to A is checked with its whole quantity.
                 If (SourceRow("LINE_STATUS_CODE", DataRowVersion.Original) = "P") AndAlso LineStatusCodeString = "A" Then
@@ -243,7 +243,7 @@ Namespace OrderInfo
                     ProrateLineQuantity = CInt(OrderQuantity - SourceRow("ORDER_QTY", DataRowVersion.Original)) 'ORDERS - 202274
                 End If
                 AvailableQuantity = ProrateLineQuantity
-                If ProrateLineQuantity = 0 Then
+                If ProrateLineQuantity <= 0 Then
                     Exit Sub
                 End If
             End If
@@ -421,6 +421,7 @@ Namespace OrderInfo
             End With
             oDetail.SetReadOnlyPropertiesOnUpdate()
             oDetail.PreventRecursion = False
+            PreventRecursion = False
 
             'Order status is Performa and backorder creates then make line status reason as "Performa Backorders"
             If CommitInventoryOnPerformaFlag AndAlso OrderMaster.PreservedOrderDetails.GetValue("LineStatusCode", OrderLineNumber) = "P" AndAlso oDetail.LineStatusCodeString = "B" Then
@@ -479,7 +480,7 @@ Namespace OrderInfo
             [ReadOnly]("BaseTotalAmount") = IsReadOnly
             [ReadOnly]("ActualTotalAmount") = IsReadOnly
             [ReadOnly]("ActualShipAmount") = IsReadOnly
-            [ReadOnly]("BaseUnitPrice") = IsReadOnly
+            [ReadOnly]("BaseAdjustment") = IsReadOnly
             [ReadOnly]("BaseShipTaxAmount") = IsReadOnly ' added for #164524: Tax and Shipping Calculator - START
             [ReadOnly]("ActualShipTaxAmount") = IsReadOnly
             [ReadOnly]("BaseSalesTaxAmount") = IsReadOnly
