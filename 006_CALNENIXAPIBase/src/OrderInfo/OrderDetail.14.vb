@@ -398,6 +398,9 @@ Namespace OrderInfo
             Else
                 intRegQtyAvailable = intAvailableQtyFromBin
             End If
+            If intRegQtyAvailable < 0 Then
+                intRegQtyAvailable = 0
+            End If
 
             ' This line keeps what the bin can supply; the rest becomes a "B" line in the same
             ' warehouse/bin.
