@@ -130,14 +130,10 @@ Namespace OrderInfo
                     ' gives DateIn 2025-03-14 and stores 2025-03-31.
                     Me.ActualMembershipEndDate = New Date(_Year, _Month, Date.DaysInMonth(_Year, _Month))
                 Case "1YRMINUS"
-                    ' Stores the last day of the month before dtNewEndDate, so 2025-02-28 gives
-                    ' 2025-01-31. January wraps to December of the prior year.
-                    _Month = dtNewEndDate.Month - 1
+                    ' Stores the last day of dtNewEndDate's month, so 2025-02-28 gives
+                    ' 2025-02-28.
+                    _Month = dtNewEndDate.Month
                     _Year = dtNewEndDate.Year
-                    If _Month = 0 Then
-                        _Month = 12
-                        _Year = _Year - 1
-                    End If
                     Me.ActualMembershipEndDate = New Date(_Year, _Month, Date.DaysInMonth(_Year, _Month))
                 Case Else
                     Me.ActualMembershipEndDate = DateIn
@@ -236,10 +232,10 @@ Namespace OrderInfo
                         Else
                             selectedRateCode = Me.RateCodeItem
                         End If
-                        ' Substring(4) needs both masks to be at least four characters. It is
+                        ' Mid(..., 5) gives an empty string for masks shorter than five characters. It is
                         ' reached only for one-unit rate codes. The 1YEAR rewrite above makes a
                         ' BEG mask paired with 1YRPLUS or 1YRMINUS never match here.
-                        If selectedRateCode IsNot Nothing AndAlso selectedRateCode.NumberOfUnits = 1 AndAlso StartDateValue.Substring(4) = EndDateValue.Substring(4) Then
+                        If selectedRateCode IsNot Nothing AndAlso selectedRateCode.NumberOfUnits = 1 AndAlso Mid(StartDateValue, 5) = Mid(EndDateValue, 5) Then
                             ' The rollover compares against the OrderDate month even when the base
                             ' year came from the batch date. For example, a start month of 3 with
                             ' an order in May starts next year.
@@ -436,12 +432,6 @@ Namespace OrderInfo
                     End With
 
                     Count += 1
-
-                    ' A frequency unknown to GetFrequencyInMonths yields 0, so only one line is
-                    ' created.
-                    If PayFrequencyInMonths = 0 Then
-                        Exit Do
-                    End If
                 Loop
 
                 ' The last line absorbs the rounding remainder: 333.33 + 0.01 = 333.34.
