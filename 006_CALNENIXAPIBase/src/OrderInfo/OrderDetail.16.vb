@@ -173,7 +173,13 @@ Namespace OrderInfo
                     ' its own plan.
                     If Object.Equals(Subsystem, "XBT") Then
                         If Product.PaymentSchedules.Count > 0 Then
-                            CreateExhibitionPaymentSchedule()
+                            If GetScheduleDeleteResponse() Then
+                                Call RemovePaymentSchedule()
+                                CreateExhibitionPaymentSchedule()
+                                Return True
+                            Else
+                                Return False
+                            End If
                         Else
                             ProductLevelPaymentScheduleDoesNotExistIssue.Assert(True, Me)
                             Return False
@@ -225,7 +231,7 @@ Namespace OrderInfo
                 .DueDate = App.ServerDateTime.Date
                 .PercentageDue = Currency.Round(CType((100 - GetSumofExistingPercentage()), Decimal), 3)
                 .ActualDueAmount = DeferredAmount
-                .DueAmount = Currency.Round(DeferredAmount / Xrate, CurrencyCode)
+                .DueAmount = Currency.Round(DeferredAmount / Xrate, OrderMaster.BaseCurrency)
                 .CurrencyCode = .CurrencyCode.List(CurrencyCode).ToCodeObject()
                 .PaymentStatusCode.Code = "PENDING"
                 .IsAutoChange = False
@@ -381,7 +387,7 @@ Namespace OrderInfo
             ElseIf PaymentSchedules.Count = 0 And StringsEqual(PayFrequencyCodeString, "MANUAL") Then
                 ' With no installments, a single PAID installment records what was paid, capped at
                 ' the line total. Example: total 200, paid 50 gives 50.00 at 25%.
-                If PaidAmount > 0 AndAlso PaidAmount < ActualTotalAmount Then
+                If PaidAmount > 0 AndAlso PaidAmount <= ActualTotalAmount Then
                     'This value is retreived from the Carried over Credit and to be available in the PaidAmount Property,
                     'This is usually set in the DatabaseObject of the Pyament Schedule when the Payment schedules are being 
                     'retreived from the DataBase. This Code is a safety catch in case this happens with No Payment Schedule.(PCR# 200402)
