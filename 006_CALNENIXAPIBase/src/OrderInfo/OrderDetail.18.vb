@@ -79,8 +79,8 @@ Partial Public Class OrderDetail
                         End If
                         ' Flat price plus a percentage of the included total. With price 50,
                         ' percent 10 and total 205 the result is 50 + 20.50 = 70.50.
-                        TotalAmount = PricingItem.Price + TotalAmount * PricingItem.PricePercent / 100
-                        If Not SetCurrencyUnitPrice(TotalAmount, TotalAmount) Then
+                        Dim LineAmount As Decimal = PricingItem.Price + TotalAmount * PricingItem.PricePercent / 100
+                        If Not SetCurrencyUnitPrice(LineAmount, LineAmount) Then
                             Success = False
                         End If
                     End If
@@ -320,6 +320,7 @@ Partial Public Class OrderDetail
             End If
         Next
         ScheduleNotFoundIssue.Assert(Me, Not Found, Product.ShortName)
+        If Not Found Then Return Nothing
         DuesScheduleBasisFrom = Notfound.BasisFrom
         DuesScheduleId = Notfound.ScheduleId
         If AssociateClassProducts.Count > 0 Then
@@ -370,6 +371,7 @@ Partial Public Class OrderDetail
             End If
         Next
         BasisHistoryNotFoundForCustomerIssue.Assert(Not Found, Me, ShipCustomer.LabelName)
+        If Not Found Then Return Nothing
         Return NotFound
     End Function
 
@@ -601,9 +603,9 @@ skipProRate:
                         End If
                     End If
 
-                    ' CycleEndDate still holds its value from before this change. The new end date
-                    ' is only assigned after the Select.
-                    GraceDate = CType(CType(CycleEndDate.AddMonths(RateCodeItem.GraceUnits).ToShortDateString, DateTime), Date)
+                    ' CycleEndDate still holds its value from before this change, so the grace date
+                    ' is taken from the new end date.
+                    GraceDate = CType(CType(EndDate.AddMonths(RateCodeItem.GraceUnits).ToShortDateString, DateTime), Date)
                 End If
 
             Case "ADV"
