@@ -196,7 +196,9 @@ Namespace OrderInfo
 
             oCustomerAddressDetail = CType(oBOC.FindObject("CustomerAddressId", ShipAddressId), ICustomerAddressDetail)
 
-            oReturnedAddress = oCustomerAddressDetail.Address
+            If oCustomerAddressDetail IsNot Nothing Then
+                oReturnedAddress = oCustomerAddressDetail.Address
+            End If
             ' The address may not be loaded yet, so the collection is refilled and the detail
             ' looked up again.
             If oReturnedAddress Is Nothing Then
