@@ -243,9 +243,9 @@ Namespace OrderInfo
                     Dim issue As ISubscriptionIssue = CType(Product.SubscriptionProduct.Issues.FindObject("IssueSeq", value), ISubscriptionIssue)
                     ' Flags an already fulfilled issue on an ISSUE-fulfilled subscription whose
                     ' rate code does not allow back issues.
-                    BackIssueNotAvailableForProductIssue.Assert(Utilities.StringsEqual(Product.SubscriptionProduct.FulfillmentTypeCodeString, "ISSUE") AndAlso Not RateCodeItem Is Nothing AndAlso Not RateCodeItem.BackIssuesFlag AndAlso issue.IsFulfilled, Me, ProductCode)
+                    BackIssueNotAvailableForProductIssue.Assert(Utilities.StringsEqual(Product.SubscriptionProduct.FulfillmentTypeCodeString, "ISSUE") AndAlso Not RateCodeItem Is Nothing AndAlso Not RateCodeItem.BackIssuesFlag AndAlso Not issue Is Nothing AndAlso issue.IsFulfilled, Me, ProductCode)
                     ' Single Copy sale Quantity should be equal to AvailableQuantity(As of today, AvailableQuantity - QtySold = 1)
-                    InvalidOrderQuantityIssue.Assert(IsSingleCopySaleIssue AndAlso issue.AvailableQuantity < OrderQuantity, Me)
+                    InvalidOrderQuantityIssue.Assert(IsSingleCopySaleIssue AndAlso Not issue Is Nothing AndAlso issue.AvailableQuantity < OrderQuantity, Me)
 
                 End If
 
