@@ -290,8 +290,8 @@ Partial Public Class OrderDetail
             End If
 
             ' When the rate is included in the audit, the replacement must carry the audit rate.
-            ' If none is found, a validation issue is raised and Nothing is returned, but only
-            ' when no issue with the same key is already recorded.
+            ' If none is found, Nothing is returned, and a validation issue is raised when no issue
+            ' with the same key is already recorded.
             If bHasRIAuditCode Then
                 If Utilities.StringsEqual(Subsystem, "SUB") Then
 
@@ -314,8 +314,8 @@ Partial Public Class OrderDetail
                     objInvalidIssue.RIAuditCodeNotDefined = True
                     If Not Me.ValidationIssues.Contains(strKey) Then
                         Me.ValidationIssues.Add(objInvalidIssue)
-                        Return Nothing
                     End If
+                    Return Nothing
                 End If
             ElseIf Me.ValidationIssues.Contains(strKey) Then
                 ' When no audit rate is needed, an earlier issue recorded for this line is
@@ -379,8 +379,8 @@ Partial Public Class OrderDetail
                         objOrderDetail.ARAccount = objProductAccount.ARAccountString
                         objOrderDetail.PplAccount = objProductAccount.PplAccountString
                         objOrderDetail.PayFrequencyCodeString = "IMMEDIATE"
-                        If (objOrderDetail.AutoPayMethodCodeString = "NONE") Then
-                            Me.AutoPayMethodCodeString = "NONE"
+                        If (Me.AutoPayMethodCodeString = "NONE") Then
+                            objOrderDetail.AutoPayMethodCodeString = "NONE"
                         End If
                         objOrderDetail.DueDate = Me.DueDate
                     End If
@@ -456,7 +456,8 @@ Partial Public Class OrderDetail
                 ' before the next issue starts. Issue 5 on 1 March and issue 6 on 1 April give 1
                 ' March to 31 March.
                 objOrderDetail.CycleBeginDate = GetStartDateForIssue(IssueNumberToReplace)
-                objOrderDetail.CycleEndDate = DateAdd("d", -1, GetStartDateForIssue(IssueNumberToReplace + 1))
+                Dim dtNextIssueDate As Date = GetStartDateForIssue(IssueNumberToReplace + 1)
+                If dtNextIssueDate <> New Date Then objOrderDetail.CycleEndDate = DateAdd("d", -1, dtNextIssueDate)
             End If
 
             strKey = InvalidSubscriptionIssue.GetKey(Me)
@@ -467,7 +468,7 @@ Partial Public Class OrderDetail
                 objValidationIssue = New InvalidSubscriptionIssue(Me)
                 objValidationIssue.IssuesNotDefined = True
 
-                If Me.ValidationIssues.Contains(strKey) Then
+                If Not Me.ValidationIssues.Contains(strKey) Then
                     Me.ValidationIssues.Add(objValidationIssue)
 
                     If Me.ValidationIssues.Item(strKey).Responded Then
