@@ -119,10 +119,10 @@ Namespace OrderInfo
             End If
 
             ' Nothing assigned to a Decimal gives zero. ActualAdjustment is put back to the
-            ' captured baseline on every failure.
+            ' captured baseline on every failed adjustment or gift amount.
             If IsInvalidAdjustmentCreated Then
                 _CurrentAdjustmentAmount = Nothing
-                Me.ActualAdjustment = _OrigAdj
+                If TypeOfAdjustment = AdjustmentType.Adjustment OrElse TypeOfAdjustment = AdjustmentType.ActualGiftAmount Then Me.ActualAdjustment = _OrigAdj
             End If
 
             ' True means the amount was applied.
@@ -751,10 +751,10 @@ Namespace OrderInfo
 
                 dsData = ReturnDataTableQuery(request)
 
-                ' A match returns here, so the issue call below runs only when there is no match
-                ' or the ship code is empty.
+                ' A match sets the result, and the issue call below raises or clears the issue
+                ' accordingly.
                 If Not dsData Is Nothing AndAlso dsData.Tables.Count > 0 AndAlso dsData.Tables(0).Rows.Count > 0 AndAlso dsData.Tables(0).Rows(0)(0) > 0 Then
-                    Return True
+                    result = True
                 End If
             Else
                 result = True
