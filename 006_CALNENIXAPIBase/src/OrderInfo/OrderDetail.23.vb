@@ -694,8 +694,8 @@ Namespace OrderInfo
                     bIsPricingLookupRequired = False
                 End If
                 'Do not delete the contract details if the ship customer and address are not changed
-                If (Me.OrderMaster.PreservedOrderDetails IsNot Nothing AndAlso Me.OrderMaster.PreservedOrderDetails.ContainsKey("ShipMasterCustomerId", OrderLineNumber) AndAlso Me.OrderMaster.PreservedOrderDetails.GetValue("ShipMasterCustomerId", OrderLineNumber) <> ShipMasterCustomerId) OrElse _
-                   Me.OrderMaster.PreservedOrderDetails.GetValue("ShipSubCustomerId", OrderLineNumber) <> ShipSubCustomerId Then
+                If (Me.OrderMaster.PreservedOrderDetails IsNot Nothing AndAlso Me.OrderMaster.PreservedOrderDetails.ContainsKey("ShipMasterCustomerId", OrderLineNumber) AndAlso (Me.OrderMaster.PreservedOrderDetails.GetValue("ShipMasterCustomerId", OrderLineNumber) <> ShipMasterCustomerId OrElse _
+                   Me.OrderMaster.PreservedOrderDetails.GetValue("ShipSubCustomerId", OrderLineNumber) <> ShipSubCustomerId)) Then
                     ' Address could be changed due to the change in customer number
                     ' or the subcustomer change
                     'Mark the contract detail for deletion
@@ -818,6 +818,7 @@ Namespace OrderInfo
                     sStatus = " shipped "
                 End If
                 InvalidShippingInfoChangeIssue.Assert(True, Me, String.Concat("Shipping info cannot be changed for a", sStatus, "order line."))
+                bCanChange = False
 
                 ' Preserved values are written back only when an entry exists for this line and
                 ' its master customer is not empty.
@@ -834,6 +835,7 @@ Namespace OrderInfo
                 If Me.InvoiceNumber.Length > 0 OrElse Me.ActualShipAmount > Decimal.Zero Then
 
                     InvalidShippingInfoChangeIssue.Assert(True, Me, "Shipping info cannot be changed for a cancelled order line.")
+                    bCanChange = False
                     If Me.OrderMaster.PreservedOrderDetails IsNot Nothing AndAlso Me.OrderMaster.PreservedOrderDetails.ContainsKey("ShipMasterCustomerId", OrderLineNumber) AndAlso Not String.IsNullOrEmpty(CStr(Me.OrderMaster.PreservedOrderDetails.GetValue("ShipMasterCustomerId", OrderLineNumber))) Then
                         ShipMasterCustomerId = CType(Me.OrderMaster.PreservedOrderDetails.GetValue("ShipMasterCustomerId", OrderLineNumber), String)
                         ShipSubCustomerId = CType(Me.OrderMaster.PreservedOrderDetails.GetValue("ShipSubCustomerId", OrderLineNumber), Integer)
