@@ -672,7 +672,7 @@ Namespace OrderInfo
                     End If
                     OrderMaster.RecomputeOrderLines("AdvertisingRateCardYearCode", OrderAdvertisingDetail.AdvertisingRateCardYearCodeString, OrderLineNumber)
 
-                    _IsBoothSizeChanged = False
+                    _IsADVRateCardChanged = False
 
                     Container.DisableNotifyPropertyChange(False)
                     If ParentObject IsNot Nothing Then
