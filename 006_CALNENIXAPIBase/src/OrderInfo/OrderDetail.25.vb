@@ -47,7 +47,7 @@ Namespace OrderInfo
             End If
 
             If CycleBeginDate <> Nothing Then
-                retVal = retVal & OrderAdvertisingDetail.IssueDescription & ", " & CycleBeginDate.ToString("MM-dd-yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo) & "-" & CycleEndDate.ToString("MM-dd-yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo) & ", "
+                retVal = retVal & CycleBeginDate.ToString("MM-dd-yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo) & "-" & CycleEndDate.ToString("MM-dd-yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo) & ", "
             End If
 
             retVal = retVal & ParentProduct & ", " & Product.ShortName
