@@ -161,7 +161,7 @@ Partial Public Class OrderDetail
                     InvalidProductForOrderIssue.Add(Me, InvalidProductIssueType.NotMasterProduct)
                     Return False
                 End If
-                Return True
+                Return isValid
             End If
 
             If isValid AndAlso Not CheckForProductValidity("DefaultRate") Then
@@ -219,7 +219,7 @@ Partial Public Class OrderDetail
                     If isValid AndAlso Utilities.StringsEqual(ProductTypeCodeString, "BADGES") Then
                         ' A "BADGES" line must hang under a parent line whose product type is
                         ' "BOOTH".
-                        If Not Utilities.StringsEqual(ParentDetail.ProductTypeCodeString, "BOOTH") Then
+                        If ParentDetail Is Nothing OrElse Not Utilities.StringsEqual(ParentDetail.ProductTypeCodeString, "BOOTH") Then
                             InvalidProductForOrderIssue.Add(Me, InvalidProductIssueType.InvalidProduct)
                             isValid = False
                         End If
@@ -566,7 +566,9 @@ Partial Public Class OrderDetail
                 ' Each pending schedule's share is recomputed from its actual due amount. For
                 ' example, 25 due on a total of 200 gives 12.5 percent. IsAutoChange is set around
                 ' the edit and cleared afterwards.
-                schedule.PercentageDue = Currency.Round(schedule.ActualDueAmount * 100 / ActualTotalAmount, CStr(3))
+                If ActualTotalAmount <> 0 Then
+                    schedule.PercentageDue = Currency.Round(schedule.ActualDueAmount * 100 / ActualTotalAmount, CStr(3))
+                End If
                 schedule.IsAutoChange = False
             End If
             dueTotal += schedule.DueAmount
