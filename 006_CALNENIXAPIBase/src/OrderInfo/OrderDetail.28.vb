@@ -84,6 +84,7 @@ Namespace OrderInfo
                                                             ' Update Description if the Member Ship End Date is updated
                                                             SetDescription()
                                                             LineCompleteFlag = True
+                                                            Exit Select
                                                         End If
                                                     End If
                                                 End If
@@ -93,10 +94,9 @@ Namespace OrderInfo
                                                 If Utilities.StringsEqual(CStr(OrderMaster.PreservedOrderDetails.GetValue("LineStatusCode", OrderLineNumber)), "A") = False Then
                                                     FulfillStatusCode.Code = CStr(OrderMaster.PreservedOrderDetails.GetValue("FulfillStatusCode", OrderLineNumber))
                                                 End If
-                                                ' Every path through the "X" case ends here with an
-                                                ' issue and False. This includes the Active-to-X
-                                                ' membership path above, which has already set the
-                                                ' end date, description and complete flag.
+                                                ' Every other path through the "X" case ends here with
+                                                ' an issue and False. The Active-to-X membership path
+                                                ' above leaves the case and is accepted.
                                                 InvalidStatusChangeIssue.Add(Me, CStr(OrderLineNumber), "FulfillStatusCode", OldCodeDesc, NewCodeDesc, "")
                                                 Return False
                                             Case "D", "T", "S"
