@@ -27,8 +27,8 @@ Partial Public Class OrderDetail
 
     Public Overrides ReadOnly Property IsSessionConflictExists As Boolean
         Get
-            If Subsystem <> "MTG" AndAlso
-            Not StringsEqual(ProductTypeCodeString, "S") AndAlso
+            If Subsystem <> "MTG" OrElse
+            Not StringsEqual(ProductTypeCodeString, "S") OrElse
             StringsEqual(LineStatusCodeString, "C") Then
                 Return False
             End If
@@ -118,7 +118,7 @@ Partial Public Class OrderDetail
                         ' The first other line sharing this RepeatedEventId wins, and the loop
                         ' stops there. Unlike the conflict check, product type and transfer status
                         ' are not filtered.
-                        If detail.Product.MeetingProduct.RepeatedEventId = meetingRepeatedEventID Then
+                        If Not String.IsNullOrEmpty(meetingRepeatedEventID) AndAlso detail.Product.MeetingProduct.RepeatedEventId = meetingRepeatedEventID Then
                             stRepeatedEevent = detail.Product.ShortName
                             Exit For
                         End If
