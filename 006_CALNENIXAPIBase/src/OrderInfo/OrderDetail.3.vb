@@ -62,6 +62,7 @@ Partial Class OrderDetail
 
             End If
         End If
+        Return True
     End Function
 
     'Returns True if OrderDate is between StartDate and EndDate
@@ -473,7 +474,7 @@ Partial Class OrderDetail
                 FilesDoesNotMatchOrderQuantityIssue.Assert(True, Me)
                 FileAdded = False
             End If
-        ElseIf TotalPreviouslyAddedFiles > 0 AndAlso TotalAddedFiles + TotalPreviouslyAddedFiles > Me.OrderQuantity + TotalAddedFiles Then
+        ElseIf TotalPreviouslyAddedFiles > 0 AndAlso TotalAddedFiles + TotalPreviouslyAddedFiles > Me.OrderQuantity Then
             FilesDoesNotMatchOrderQuantityIssue.Assert(True, Me)
             FileAdded = False
         ElseIf Me.IsDDCFileAlreadyAdded(FileIDs) Then
