@@ -440,8 +440,8 @@ Partial Public Class OrderDetail
             Dim maxFreeBadgesSqFtArea As Integer = 0
             If Not Product Is Nothing Then
                 If StringsEqual(Subsystem, "XBT") Then
-                    ' Other exhibit product types with both a booth and exhibition data return 0.
-                    If StringsEqual(Me.Product.ProductTypeCodeString, "BOOTH") OrElse StringsEqual(Me.Product.ProductTypeCodeString, "SHARE") OrElse Me.Productbooth Is Nothing OrElse Me.Product.ExhibitionProduct Is Nothing Then
+                    ' Other exhibit product types with a booth, and products without exhibition data, return 0.
+                    If (StringsEqual(Me.Product.ProductTypeCodeString, "BOOTH") OrElse StringsEqual(Me.Product.ProductTypeCodeString, "SHARE") OrElse Me.Productbooth Is Nothing) AndAlso Me.Product.ExhibitionProduct IsNot Nothing Then
                         'For Shared Booth Product Type and product without booth
                         If StringsEqual(Me.Product.ProductTypeCodeString, "SHARE") Then
                             MaxFreeBadges = Me.Product.ExhibitionProduct.MinFreeBadgesShare
@@ -458,15 +458,15 @@ Partial Public Class OrderDetail
                                     If Not Me.Product Is Nothing AndAlso Not Me.Product.ParentProductInfo Is Nothing AndAlso Not Me.Product.ParentProductInfo.ExhibitionProduct Is Nothing Then
                                         maxFreeBadgesSqFtArea = Me.Product.ParentProductInfo.ExhibitionProduct.FreeBadgePerSquareUnit
                                     End If
-                                    If maxFreeBadgesSqFtArea > 0 Then
+                                    If maxFreeBadgesSqFtArea > 0 AndAlso Me.Productbooth IsNot Nothing Then
                                         ' Badges scale with booth area. For example, 200 square
                                         ' units at 100 per unit with 2 badges each gives 4. The
                                         ' result converts to Integer by rounding to the nearest
                                         ' even number, so 2.5 becomes 2.
                                         MaxFreeBadges = CType((Me.Productbooth.SquareUnits / New Decimal(maxFreeBadgesSqFtArea)) * Me.Product.ExhibitionProduct.FreeBadgesPer, Decimal)
                                     Else
-                                        ' If there is no parent exhibition data or the per-unit
-                                        ' area is 0, the primary minimum is used.
+                                        ' If there is no parent exhibition data, no booth or the
+                                        ' per-unit area is 0, the primary minimum is used.
                                         MaxFreeBadges = Me.Product.ExhibitionProduct.MinFreeBadgesPrimary
                                     End If
                             End Select
@@ -648,7 +648,7 @@ Partial Public Class OrderDetail
                 SortBy(0).SortDirection = Enumerations.SortDirection.Ascending
                 sortedPaymentSchedules = PaymentSchedules.GetSortedList(SortBy)
                 If sortedPaymentSchedules.Count > 0 Then
-                    Me.ScheduleEndDate = CType(sortedPaymentSchedules(0), CALNENIX.API.OrderInfo.IOrderPaymentSchedule).DueDate
+                    Me.ScheduleEndDate = CType(sortedPaymentSchedules(sortedPaymentSchedules.Count - 1), CALNENIX.API.OrderInfo.IOrderPaymentSchedule).DueDate
                 End If
 
             End If
