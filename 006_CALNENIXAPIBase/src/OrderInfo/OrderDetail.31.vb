@@ -582,7 +582,7 @@ Partial Public Class OrderDetail
                 If StringsEqual(objOrderDetail.Product.ProductTypeCodeString, "CAC") Then
                     ' A cancelled CAC line for this class is restored here before the class is
                     ' reported missing, so a second line for the same class is not created.
-                    Me.RestoreCancelledLine(objOrderDetail)
+                    If StringsEqual(objOrderDetail.Product.MembershipProduct.AssociateClassCodeString, AssociateClass) Then Me.RestoreCancelledLine(objOrderDetail)
 
                     If Not objOrderDetail.IsMarkedForDelete AndAlso StringsEqual(objOrderDetail.Product.MembershipProduct.AssociateClassCodeString, AssociateClass) Then
                         blnMissingAssocProduct = False
@@ -628,7 +628,7 @@ Partial Public Class OrderDetail
 
             ' The quantity is capped at the class allowance. For example, 5 active members with 3
             ' allowed gives a quantity of 3.
-            If lnAssociateCount > oAssocProduct.AssociatesAllowed Then
+            If oAssocProduct IsNot Nothing AndAlso lnAssociateCount > oAssocProduct.AssociatesAllowed Then
                 lnAssociateCount = oAssocProduct.AssociatesAllowed
             End If
         End If
