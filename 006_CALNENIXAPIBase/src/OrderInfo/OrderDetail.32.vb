@@ -163,7 +163,7 @@ Partial Public Class OrderDetail
         End Get
         Set(value As Decimal)
             'Ship via code has to be specified before setting shipping manually.
-            If value <> MyBase.DisplayShipAmount AndAlso value <> 0 AndAlso String.IsNullOrEmpty(Me.ShipViaCodeString) Then
+            If _IsChangedManually AndAlso value <> MyBase.DisplayShipAmount AndAlso value <> 0 AndAlso String.IsNullOrEmpty(Me.ShipViaCodeString) Then
                 InvalidManualShipChangeIssue.Add(Me, Me.UniqueKey, "ManualShipFlag", "Ship Via has to be defined before setting shipping manually")
                 Return
             End If
