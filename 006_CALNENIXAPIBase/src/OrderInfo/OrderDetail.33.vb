@@ -237,6 +237,10 @@ Namespace OrderInfo
                 CycleEndDate = _NewCycleEndDateForTransferedFromLine
             End If
 
+            If _NewEndIssueForTransferedFromLine > 0 Then
+                EndIssue = _NewEndIssueForTransferedFromLine
+            End If
+
             If oCols.Count = 1 Then
 
                 ' Prorated transfers are booked without write-off.
@@ -255,12 +259,6 @@ Namespace OrderInfo
                     Me.[ReadOnly]("FulfillDate") = True
                 End If
                 bReturnValue = True
-            Else
-                ' Reached only when the collection does not hold exactly one cancellation, and the
-                ' method then still returns False.
-                If _NewEndIssueForTransferedFromLine > 0 Then
-                    EndIssue = _NewEndIssueForTransferedFromLine
-                End If
             End If
 
             Return bReturnValue
@@ -353,9 +351,10 @@ Namespace OrderInfo
             oSimpleRquest = New SimpleRequest("StartDate", oSqlClause.ToString, Nothing)
 
             oDS = ReturnDataTableQuery(oSimpleRquest)
-            ' With no row, this line's CycleEndDate is cleared, which fails the check below.
+            ' With no row, the transfer fails and this line's CycleEndDate is left as it was.
             If oDS Is Nothing OrElse oDS.Tables.Count = 0 OrElse oDS.Tables(0).Rows.Count = 0 Then
-                CycleEndDate = Nothing
+                TransferSubscriptionToAlternateEditionFailedIssue.Assert(True, Me, "Unable to determine new end date for source order line.")
+                Return False
             Else
                 ' Only the fields change here. CycleEndDate takes the new end date later, in
                 ' FinalizeTransferFromOrder.
@@ -365,10 +364,6 @@ Namespace OrderInfo
                 Description = ParentProduct & " - " & Product.ShortName & " " & CycleBeginDate.ToString("dd-MMM-yyyy", DateTimeFormatInfo.InvariantInfo) & " To " & _NewCycleEndDateForTransferedFromLine.ToString("dd-MMM-yyyy", DateTimeFormatInfo.InvariantInfo)
             End If
 
-            If CycleEndDate = Nothing Then
-                TransferSubscriptionToAlternateEditionFailedIssue.Assert(True, Me, "Unable to determine new end date for source order line.")
-                Return False
-            End If
             Return True
         End Function
 
