@@ -287,7 +287,7 @@ Namespace OrderInfo
 			CALNENIX.API.Base.AccountingInfo.ReceiptAmountMustBeGreaterThanZeroIssue.Assert(Me.Amount <= 0, Me)
 			' An unset date (MinValue) is never flagged. Only a date earlier than the order date
 			' is flagged.
-			InvalidNextGiftDateIssue.Assert(Me.RecurringGiftFlag AndAlso Me.NextRecurringGiftDate > DateTime.MinValue AndAlso Me.NextRecurringGiftDate < Me.OrderMasterAsync.OrderDate, Me)
+			InvalidNextGiftDateIssue.Assert(Me.RecurringGiftFlag AndAlso Me.NextRecurringGiftDate > DateTime.MinValue AndAlso Not Me.OrderMasterAsync Is Nothing AndAlso Me.NextRecurringGiftDate < Me.OrderMasterAsync.OrderDate, Me)
 
 		End Sub
 
@@ -433,7 +433,7 @@ Namespace OrderInfo
 				End If
 				' DateTime.MinValue marks "no next gift date" throughout this class.
 				If Me.NextRecurringGiftDate > DateTime.MinValue Then
-					Me.ReadOnly("CurrentState") = False
+					Me.ReadOnly("NextRecurringGiftDate") = False
 					Me.NextRecurringGiftDate = DateTime.MinValue
 				End If
 				Me.ReadOnly("RecurringGiftStatusCode") = True
