@@ -329,6 +329,7 @@ Partial Public Class OrderDetail
             End If
 
             If Me.OrderMaster Is Nothing Then
+                PreventRecursion = False
                 Exit Sub
             End If
 
