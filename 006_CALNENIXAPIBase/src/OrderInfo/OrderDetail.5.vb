@@ -80,7 +80,7 @@ Partial Public Class OrderDetail
                 InitialBeginDate = CycleBeginDate
             End If
 
-            ProrateFlag = RateCodeItem.ProrateAmountFlag
+            If (Not RateCodeItem Is Nothing) Then ProrateFlag = RateCodeItem.ProrateAmountFlag
         End If
         If (Product.ZeroPriceFlag = True AndAlso String.IsNullOrEmpty(RateCodeString)) Then
             RateCode.Code = GetDefaultRateCode()
@@ -542,7 +542,7 @@ endOfComputePricing:
                     PriceItem = Product.PricingList.GetPrice(DetailQualifiedRateStructures, CurrentOrderDate, Me.OrderMaster.CurrencyCodeString, False)
                     ' A manual rate override keeps its preserved rate code unless the qualified
                     ' structure sorts ahead of the line's structure.
-                    If Me.ManualRateOverrideFlag AndAlso Me.OrderMaster.PreservedOrderDetails IsNot Nothing AndAlso Me.OrderMaster.PreservedOrderDetails.ContainsKey("RateCode", Me.OrderLineNumber) AndAlso SortPriority(PriceItem.RateStructureString) >= SortPriority(Me.RateStructureString) Then
+                    If Me.ManualRateOverrideFlag AndAlso PriceItem IsNot Nothing AndAlso Me.OrderMaster.PreservedOrderDetails IsNot Nothing AndAlso Me.OrderMaster.PreservedOrderDetails.ContainsKey("RateCode", Me.OrderLineNumber) AndAlso SortPriority(PriceItem.RateStructureString) >= SortPriority(Me.RateStructureString) Then
                         PriceItem = Product.PricingList.GetPrice(RateStructureString, CStr(Me.OrderMaster.PreservedOrderDetails.GetValue("RateCode", Me.OrderLineNumber)), CurrentOrderDate, OrderMaster.CurrencyCodeString, False)
                     End If
                 End If
