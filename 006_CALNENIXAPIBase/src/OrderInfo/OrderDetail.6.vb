@@ -44,7 +44,7 @@ Namespace OrderInfo
         End If
       End If
 
-      If (Me.DetailQualifiedRateStructures Is Nothing) Then
+      If (Me.DetailQualifiedRateStructures Is Nothing OrElse Me.DetailQualifiedRateStructures.Count = 0) Then
         Dim defStructure As New OrderDefaultStructure
         If ShipCustomer IsNot Nothing AndAlso Me.OrderMaster.BillToCustomer IsNot Nothing Then
           Me.DetailQualifiedRateStructures = defStructure.GetRateStructuresForCustomer(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, Me.ShipCustomer.MasterCustomerId, Me.ShipCustomer.SubCustomerId, Me.OrderMaster.BillToCustomer.MasterCustomerId, Me.OrderMaster.BillToCustomer.SubCustomerId, Me.OrderDate, Me.RateStructureString, Me.ParentProduct, Me.ProductCode)
