@@ -169,7 +169,9 @@ Namespace OrderInfo
                     End If
 
                     ' This is empty when no account was found and the product is not a pledge.
-                    Me.PayFrequencyCode.Code = strRevenueRecogMethodCode
+                    If Me.CanChangeAccountDates OrElse strRevenueRecogMethodCode.Length > 0 Then
+                        Me.PayFrequencyCode.Code = strRevenueRecogMethodCode
+                    End If
                     'Set Recognition Status Code 
                     Me.RecognitionStatusCode.Code = "A"
                 End If
@@ -469,7 +471,7 @@ Namespace OrderInfo
         End Function
 
         Private Function GetShipViaCodeForLine() As Tuple(Of String, String)
-            Dim oAppOrgUnit As IApplicationOrganizationUnit = Me.OrderMaster.OrganizationUnitInfo
+            Dim oAppOrgUnit As IApplicationOrganizationUnit = If(Me.OrderMaster Is Nothing, CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(Me.OrganizationId, OrganizationUnitId), Me.OrderMaster.OrganizationUnitInfo)
             Dim oOrderDomesticShipCountry As IOrderDomesticShipCountry
             Dim strShipCountryCode As String = String.Empty
             Dim strDefaultShipViaCode As String
