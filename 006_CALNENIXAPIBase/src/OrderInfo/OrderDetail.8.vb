@@ -147,7 +147,7 @@ Namespace OrderInfo
                         If Not AllowForcedRecalculateDuesAmount Then
                             If Me.OrderMaster.PreservedOrderDetails IsNot Nothing AndAlso Me.OrderMaster.PreservedOrderDetails.ContainsKey("ShipMasterCustomerId", OrderLineNumber) AndAlso Me.OrderMaster.PreservedOrderDetails.GetValue("ShipMasterCustomerId", OrderLineNumber) <> Me.ShipMasterCustomerId Then
                                 blnIsShipCustomerDifferent = True
-                            ElseIf Me.OrderMaster.PreservedOrderDetails.GetValue("ShipSubCustomerId", OrderLineNumber) <> Me.ShipSubCustomerId Then
+                            ElseIf Me.OrderMaster.PreservedOrderDetails IsNot Nothing AndAlso Me.OrderMaster.PreservedOrderDetails.GetValue("ShipSubCustomerId", OrderLineNumber) <> Me.ShipSubCustomerId Then
                                 blnIsShipCustomerDifferent = True
                             End If
                             ' The end date is recomputed unless only the ship customer changed
