@@ -78,16 +78,16 @@ Namespace OrderInfo
                 DetailQualifiedRateStructures.Insert(0, RateStructureString)
             End If
             If objRateStructureHelper.ValidationIssues.Count > 0 Then
-                ' The Return inside the loop ends the method after the first pass. Only the last
-                ' helper issue is moved per call, and String.Empty means no structure qualified.
+                ' Every helper issue is moved to the line before returning, and String.Empty
+                ' means no structure qualified.
                 For i As Int16 = CType(objRateStructureHelper.ValidationIssues.Count - 1, Int16) To 0 Step -1
                     Dim intIndex As Integer = ValidationIssues.Add(objRateStructureHelper.ValidationIssues.Item(i))
                     If ValidationIssues.Item(intIndex).Responded Then
                         ValidationIssues.Remove(intIndex)
                     End If
                     objRateStructureHelper.ValidationIssues.Remove(objRateStructureHelper.ValidationIssues.Item(i).Key)
-                    Return String.Empty
                 Next
+                Return String.Empty
             End If
             ' The qualification mode is updated only when the helper raised no issues.
             RateStructureQualificationMode = objRateStructureHelper.CustomerQualificationMode
@@ -298,10 +298,16 @@ Namespace OrderInfo
                     End If
                 End If
                 ' The total is this line, plus unsaved new lines in this order for the same
-                ' product and ship customer, plus the database sum of saved non-cancelled lines.
+                ' product and ship customer, plus the database sum of saved non-cancelled lines,
+                ' less this line's own saved quantity when that sum holds it.
                 ' For example, 2 + 1 + 3 = 6, which exceeds a limit of 5.
                 Dim intOtherUnsavedRegistrations As Integer = GetUnsavedMeetingQuantityForOtherLines()
                 Dim intOtherActualRegistrations As Integer = ShipCustomerAlreadyUsedQuantityAcrossOrders()
+                If Not IsNewObjectFlag AndAlso
+                    Not StringsEqual(DirectCast(Me, IBusinessObject).GetOriginalPropertyValue("LineStatusCode"), "C") AndAlso
+                    Not IsPropertyValueChanged("ShipMasterCustomerId") AndAlso Not IsPropertyValueChanged("ShipSubCustomerId") Then
+                    intOtherActualRegistrations -= CInt(DirectCast(Me, IBusinessObject).GetOriginalPropertyValue("OrderQuantity"))
+                End If
                 Dim qty As Integer = OrderQuantity + intOtherUnsavedRegistrations + intOtherActualRegistrations
 
                 ' A MaxRegistrantRegistrations of 0 means no per-registrant limit is checked.
