@@ -437,7 +437,9 @@ Namespace OrderInfo
 					' restored.
 					If tmpAllowChange AndAlso Not SetBinLocationAndInventoryValues(Value) Then
 						'undo changes
+						Me.IsWarehouseManuallyChanged = False
 						Me.BinLocation = tmpCurrentBinLocation
+						Me.IsWarehouseManuallyChanged = True
 					End If
 				End If
 			End Set
