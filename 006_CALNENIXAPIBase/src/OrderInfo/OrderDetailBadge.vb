@@ -64,14 +64,14 @@ Public Class OrderDetailBadge
         If _orderDetail Is Nothing Then
             If Not (Container.ParentObject Is Nothing) AndAlso (TypeOf (Container.ParentObject) Is IOrderDetail) Then
                 _orderDetail = DirectCast(Container.ParentObject, IOrderDetail)
-                ' Defaults are filled only for MTG and XBT lines whose container parent is an
-                ' order detail.
-                If Not (StringsEqual(_orderDetail.Subsystem, "MTG")) AndAlso Not (StringsEqual(_orderDetail.Subsystem, "XBT")) Then
-                    Exit Sub
-                End If
             Else
                 Exit Sub
             End If
+        End If
+        ' Defaults are filled only for MTG and XBT lines whose container parent is an
+        ' order detail.
+        If Not (StringsEqual(_orderDetail.Subsystem, "MTG")) AndAlso Not (StringsEqual(_orderDetail.Subsystem, "XBT")) Then
+            Exit Sub
         End If
         SetDefaultsFromOrderDetail(_orderDetail)
     End Sub
@@ -211,8 +211,7 @@ Public Class OrderDetailBadge
 
             If String.IsNullOrEmpty(.BadgeTypeCode.Code) Then
                 ' This sets the code object directly, bypassing the BadgeTypeCode setter, so names
-                ' are not reset here. It also happens before LastName below, so that setter sees
-                ' SELF and keeps the full name built with the middle name.
+                ' are not reset here.
                 .BadgeTypeCode.Code = "SELF"
             End If
 
@@ -236,9 +235,11 @@ Public Class OrderDetailBadge
             End If
             If oDetail.ShipCustomer.LastName.Length <> 0 Then
                 Dim value As Object = oDetail.ShipCustomer.LastName
-                .LastName = value
+                ' The base property is set, so the LastName setter does not rebuild FullName
+                ' without the middle name while a non-SELF code is still held.
+                MyBase.LastName = value
                 If String.Compare(.LastName, value) <> 0 Then
-                    .LastName = value
+                    MyBase.LastName = value
                 End If
             End If
             If oDetail.ShipCustomer.PrimaryJobTitle.Length <> 0 Then
