@@ -770,7 +770,7 @@ Public Class OrderDetailCCInfo
     If Not String.IsNullOrEmpty(Message) AndAlso Message = "Approved" AndAlso Not String.IsNullOrEmpty(SubscriptionID) Then
       Message = String.Empty
       Me.CustomerCreditCardProfileId = NewCreditCardProfileId
-    ElseIf String.IsNullOrEmpty(Message) Then
+    ElseIf String.IsNullOrEmpty(Message) OrElse Message = "Approved" Then
       Message = "Could not create Credit Card Profile"
     End If
     ' Cleared after every attempt so an old expired id is not reused for a later card.
