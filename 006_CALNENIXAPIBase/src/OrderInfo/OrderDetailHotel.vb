@@ -82,7 +82,7 @@ Namespace OrderInfo
             url.Append([Global].InterfaceParameters.GetParamValue("PASSKEY", "VERSION"))
             url.Append("&Mode=S&OP=GetForRedirectResWeb&Destination=2")
             url.Append("&LastName=")
-            url.Append(Me.LastName)
+            url.Append(Uri.EscapeDataString(If(Me.LastName, String.Empty)))
             url.Append("&BridgeID=")
             url.Append(Me.HotelReservationBridgeId)
 
@@ -106,7 +106,7 @@ Namespace OrderInfo
             url.Append("eventID=")
             url.Append(Me.OrderDetail.Product.MeetingProduct.HotelReservationEventID)
             url.Append("&LastName=")
-            url.Append(Me.LastName)
+            url.Append(Uri.EscapeDataString(If(Me.LastName, String.Empty)))
             url.Append("&resAckNum=")
             url.Append(Me.HotelReservationId)
 
