@@ -191,9 +191,9 @@ Public Class OrderDetails
                     'The selected Order Line contained Credit Card or EFT information. Would you like to copy this payment information to the remaining Order Lines?
 
                     'Copy the EFT information
-                    If Utilities.StringsEqual(oSourceOrderDetail.AutoPayMethodCodeString, "DD") Then
+                    If Utilities.StringsEqual(oSourceOrderDetail.AutoPayMethodCodeString, "DD") AndAlso oSourceOrderDetail.EftInfo IsNot Nothing Then
                         CopyEFTInfo(oSourceOrderDetail)
-                    ElseIf Utilities.StringsEqual(oSourceOrderDetail.AutoPayMethodCodeString, "CC") Then
+                    ElseIf Utilities.StringsEqual(oSourceOrderDetail.AutoPayMethodCodeString, "CC") AndAlso oSourceOrderDetail.CCInfo IsNot Nothing Then
                         CopyCCInfo(oSourceOrderDetail)
                     End If
                 End If
@@ -204,6 +204,7 @@ Public Class OrderDetails
             End If
         End If
 
+        Return True
     End Function
 
     ''' <summary>
