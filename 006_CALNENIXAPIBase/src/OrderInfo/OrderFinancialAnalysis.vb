@@ -354,10 +354,10 @@ Namespace OrderInfo
                         ' Receipts from FAR003B are counted again as reversals, split by whether
                         ' the receipt has a card reference. They also stay in the cleared or
                         ' unposted totals.
-                        If arTransaction.Application = "FAR003B" AndAlso arTransaction.ReceiptInfo.CCReference.Length = 0 Then
+                        If arTransaction.Application = "FAR003B" AndAlso (arTransaction.ReceiptInfo Is Nothing OrElse Functions.NVLString(arTransaction.ReceiptInfo.CCReference).Length = 0) Then
                             _BaseReversedReceipts += arTransaction.BaseAmount
                             _InvReversedReceipts += arTransaction.ActualAmount
-                        ElseIf arTransaction.Application = "FAR003B" AndAlso arTransaction.ReceiptInfo.CCReference.Length > 0 Then
+                        ElseIf arTransaction.Application = "FAR003B" AndAlso Functions.NVLString(arTransaction.ReceiptInfo.CCReference).Length > 0 Then
                             _BaseReversedCCRejects += arTransaction.BaseAmount
                             _InvReversedCCRejects += arTransaction.ActualAmount
                         End If
