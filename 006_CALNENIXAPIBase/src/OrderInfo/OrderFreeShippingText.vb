@@ -56,7 +56,7 @@ Namespace OrderInfo
         ''' </summary>
         Private Function IsDatesOverlapping() As Boolean
 
-            ' Check the general rule, any range overlap will get from below two conditions
+            ' Check the general rule, any range overlap will get from below conditions
             '
             ' For new FS start date N1 (x/9), there are 2 conditions to consider:
             '   1: Start date is within existing FS  N1 (m1 ~ end) where existing FS end date is m2 and start date is m1
@@ -71,24 +71,25 @@ Namespace OrderInfo
             End If
             ' Items are late-bound as Object, so every container item must expose these members.
             ' An unset end on the other item is Date.MinValue and counts as open. This test finds
-            ' this start inside another range; the next finds this end inside one.
+            ' this start inside another range; the next finds this end inside one, or another start
+            ' inside this range.
             Dim result As Boolean = Me.Container.Cast(Of Object)().FirstOrDefault(Function(obj) FreeShippingTextId <> obj.FreeShippingTextId AndAlso WebDisplayBeginDate >= obj.WebDisplayBeginDate AndAlso (obj.WebDisplayEndDate = Date.MinValue OrElse WebDisplayBeginDate <= obj.WebDisplayEndDate)) IsNot Nothing
 
             ' For new FS end date N2 (x/21), there are 3 conditions to consider
             ' 1: End date is within existing  N2 (m1 ~ m2)
             ' 2: End date is after existing  N2 (m1 ~ end)
             ' 3: Date is not after existing so within the date range  N2 (start ~ m2)
-            ' Method: Again, we just need to check whether end date is between existing date range
+            ' Method: Again, we check whether end date is between existing date range, and whether existing start date is within our range
 
             If Not result Then
-                result = Me.Container.Cast(Of Object)().FirstOrDefault(Function(obj) FreeShippingTextId <> obj.FreeShippingTextId AndAlso dtEndDate >= obj.WebDisplayBeginDate AndAlso (obj.WebDisplayEndDate = Date.MinValue OrElse dtEndDate <= obj.WebDisplayEndDate)) IsNot Nothing
+                result = Me.Container.Cast(Of Object)().FirstOrDefault(Function(obj) FreeShippingTextId <> obj.FreeShippingTextId AndAlso ((dtEndDate >= obj.WebDisplayBeginDate AndAlso (obj.WebDisplayEndDate = Date.MinValue OrElse dtEndDate <= obj.WebDisplayEndDate)) OrElse (obj.WebDisplayBeginDate >= WebDisplayBeginDate AndAlso obj.WebDisplayBeginDate <= dtEndDate))) IsNot Nothing
             End If
 
             ' The database is queried only when the sibling check found nothing and the parent is
             ' not an organization unit.
             If Not result AndAlso ParentObject IsNot Nothing AndAlso Not TypeOf ParentObject Is IApplicationOrganizationUnit Then
                 ' get existing free shipping text with an id other than this object
-                Dim sql As String = String.Format("SELECT FREE_SHIPPING_TEXT_ID FROM ORD_FREE_SHIPPING_TEXT WHERE FREE_SHIPPING_TEXT_ID <> {2} AND ({0} BETWEEN WEB_DISPLAY_BEGIN_DATE AND ISNULL(WEB_DISPLAY_END_DATE, '31-DEC-9999') OR {1} BETWEEN WEB_DISPLAY_BEGIN_DATE AND ISNULL(WEB_DISPLAY_END_DATE, '31-DEC-9999')) ", Functions.QuoteString(Functions.InvariantDateFormat(WebDisplayBeginDate)), Functions.QuoteString(Functions.InvariantDateFormat(dtEndDate)), FreeShippingTextId)
+                Dim sql As String = String.Format("SELECT FREE_SHIPPING_TEXT_ID FROM ORD_FREE_SHIPPING_TEXT WHERE FREE_SHIPPING_TEXT_ID <> {2} AND ({0} BETWEEN WEB_DISPLAY_BEGIN_DATE AND ISNULL(WEB_DISPLAY_END_DATE, '31-DEC-9999') OR {1} BETWEEN WEB_DISPLAY_BEGIN_DATE AND ISNULL(WEB_DISPLAY_END_DATE, '31-DEC-9999') OR WEB_DISPLAY_BEGIN_DATE BETWEEN {0} AND {1}) ", Functions.QuoteString(Functions.InvariantDateFormat(WebDisplayBeginDate)), Functions.QuoteString(Functions.InvariantDateFormat(dtEndDate)), FreeShippingTextId)
                 ' A Long result of 0 equals Nothing, so only a non-zero id counts as an overlap.
                 result = CommonHelper.ExecuteSQLAndReturnSingleValue(Of Long)(sql) <> Nothing
             End If
