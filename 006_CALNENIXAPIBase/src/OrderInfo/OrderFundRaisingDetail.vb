@@ -149,7 +149,7 @@ Public Class OrderFundRaisingDetail
 
                     IncludeCurrentPaymentInformationIssue.Assert(False, Me)
                 Else
-                    IncludeCurrentPaymentInformationIssue.Assert(Not CusCreditCardProfileExists(), Me)
+                    IncludeCurrentPaymentInformationIssue.Assert(Me.RecurringGiftFlag, Me)
                 End If
             End Set
         End Property
