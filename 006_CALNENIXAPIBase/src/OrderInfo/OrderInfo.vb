@@ -27,6 +27,7 @@ Namespace OrderInfo
             Set(value As Boolean)
                 ' Only False changes the issue. True leaves Severity and Message as they were. If
                 ' both properties are set False, Message holds whichever was set last.
+                _DoesLineWithCreditExist = value
                 If value = False Then
                     Severity = Core.Validation.IssueSeverityEnum.Error
                     ResponseRequired = False
@@ -43,6 +44,7 @@ Namespace OrderInfo
             Set(value As Boolean)
                 ' Shares Message with DoesLineWithCreditExist, so the later False assignment
                 ' decides the text shown.
+                _DoesLineWithDebitExist = value
                 If value = False Then
                     Severity = Core.Validation.IssueSeverityEnum.Error
                     ResponseRequired = False
@@ -154,6 +156,7 @@ Namespace OrderInfo
         Private _IsRevenueDistributionOnProductIsNotAvailableAsPerTransferDate As Boolean
         Private _InvalidEndDateIssue As Boolean
         Private _IsTransferDateLessThanTransferredBeginDate As Boolean
+        Private _IsTransferDateBiggerThanTransferredEndDate As Boolean
         Private _IsTransferDateLessThanTransferredMeetingInvoiceDate As Boolean
         Private _NoUnfulfilledIssues As Boolean
         Private _transferredProductHasRequiredProduct As Boolean
@@ -216,6 +219,7 @@ Namespace OrderInfo
             End Get
             Set(value As Boolean)
                 ' Only True raises the error. False leaves Severity and Message unchanged.
+                _IsLastIssueFulfillDateForTransferredOrderLaterThanTransferDate = value
                 If value Then
                     Severity = Core.Validation.IssueSeverityEnum.Error
                     ResponseRequired = False
@@ -263,9 +267,10 @@ Namespace OrderInfo
 
         Public Property IsTransferDateLessThanTransferredBeginDate As Boolean
             Get
-                Return _IsLastIssueFulfillDateForTransferredOrderLaterThanTransferDate
+                Return _IsTransferDateLessThanTransferredBeginDate
             End Get
             Set(value As Boolean)
+                _IsTransferDateLessThanTransferredBeginDate = value
                 If value Then
                     Severity = Core.Validation.IssueSeverityEnum.Error
                     ResponseRequired = False
@@ -287,9 +292,10 @@ Namespace OrderInfo
         End Property
         Public Property IsTransferDateBiggerThanTransferredEndDate As Boolean
             Get
-                Return _IsLastIssueFulfillDateForTransferredOrderLaterThanTransferDate
+                Return _IsTransferDateBiggerThanTransferredEndDate
             End Get
             Set(value As Boolean)
+                _IsTransferDateBiggerThanTransferredEndDate = value
                 If value Then
                     Severity = Core.Validation.IssueSeverityEnum.Error
                     ResponseRequired = False
