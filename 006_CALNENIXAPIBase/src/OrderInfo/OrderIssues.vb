@@ -640,6 +640,8 @@ Namespace OrderInfo
         End Sub
         Public Sub New(BusinessObject As IBusinessObject, CreditTermName As String)
             MyBase.New(BusinessObject)
+            ResponseRequired = False
+            Caption = "Credit Terms Invalid Issue"
             Me._CreditTermName = CreditTermName
         End Sub
         Public Shared Function GetKey(BusinessObject As IBusinessObject) As String
