@@ -86,7 +86,7 @@ Partial Public Class OrderMaster
                         End If
                         'OM-1494 End
 
-                        If Not Me.Details(iCounter).PriceItem Is Nothing Then PriceCalculationRule = GetPricingCalculationRuleForOrderDetail(Me.Details(iCounter))
+                        If Not Me.Details(iCounter).PriceItem Is Nothing Then PriceCalculationRule = GetPricingCalculationRuleForOrderDetail(Me.Details(iCounter)) Else PriceCalculationRule = PriceCalculationRule.NoRule
                         If PriceCalculationRule = PriceCalculationRule.NoRule Then
                             ' Base to order currency: actual = base * Xrate. For example, 100 at
                             ' Xrate 1.25 gives 125. These are set only when no price calculation
@@ -334,23 +334,23 @@ LineTypeCheking:        'This check for lietypeCode 'IC' to prevent any IL which
             ' A zero or negative Xrate leaves every base amount unchanged instead of dividing by
             ' it. Example: actual 125 at Xrate 1.25 gives base 100.
             If .Xrate > 0 Then
-                .BaseTotalAmount = Currency.Round(CType(.ActualTotalAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseTaxAmount = Currency.Round(CType(.ActualTaxAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseShipTaxAmount = Currency.Round(CType(.ActualShipTaxAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseShipAmount = Currency.Round(CType(.ActualShipAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseUnitPrice = Currency.Round(CType(.ActualUnitPrice / .Xrate, Decimal), CurrencyCodeString)
-                .BaseUnitPriceTaxable = Currency.Round(CType(.ActualUnitPriceTaxable / .Xrate, Decimal), CurrencyCodeString)
-                .BaseUnitDiscount = Currency.Round(CType(.ActualUnitDiscount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseExtendedAmount = Currency.Round(CType(.ActualExtendedAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseAdjustment = Currency.Round(CType(.ActualAdjustment / .Xrate, Decimal), CurrencyCodeString)
-                .BaseCancellationAmount = Currency.Round(CType(.ActualCancellationAmount / .Xrate, Decimal), CurrencyCodeString)
+                .BaseTotalAmount = Currency.Round(CType(.ActualTotalAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseTaxAmount = Currency.Round(CType(.ActualTaxAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseShipTaxAmount = Currency.Round(CType(.ActualShipTaxAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseShipAmount = Currency.Round(CType(.ActualShipAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseUnitPrice = Currency.Round(CType(.ActualUnitPrice / .Xrate, Decimal), BaseCurrency)
+                .BaseUnitPriceTaxable = Currency.Round(CType(.ActualUnitPriceTaxable / .Xrate, Decimal), BaseCurrency)
+                .BaseUnitDiscount = Currency.Round(CType(.ActualUnitDiscount / .Xrate, Decimal), BaseCurrency)
+                .BaseExtendedAmount = Currency.Round(CType(.ActualExtendedAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseAdjustment = Currency.Round(CType(.ActualAdjustment / .Xrate, Decimal), BaseCurrency)
+                .BaseCancellationAmount = Currency.Round(CType(.ActualCancellationAmount / .Xrate, Decimal), BaseCurrency)
 
-                .AgencyUnitDiscount = Currency.Round(CType(.ActualAgencyUnitDiscount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseSpaceCreditAmount = Currency.Round(CType(.ActualSpaceCreditAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseTradeForServiceAmount = Currency.Round(CType(.ActualTradeForServiceAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseVatTaxAmount = Currency.Round(CType(.ActualVatTaxAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseCouponAmount = Currency.Round(CType(.ActualCouponAmount / .Xrate, Decimal), CurrencyCodeString)
-                .BaseSalesTaxAmount = Currency.Round(CType(.ActualSalesTaxAmount / .Xrate, Decimal), CurrencyCodeString)
+                .AgencyUnitDiscount = Currency.Round(CType(.ActualAgencyUnitDiscount / .Xrate, Decimal), BaseCurrency)
+                .BaseSpaceCreditAmount = Currency.Round(CType(.ActualSpaceCreditAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseTradeForServiceAmount = Currency.Round(CType(.ActualTradeForServiceAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseVatTaxAmount = Currency.Round(CType(.ActualVatTaxAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseCouponAmount = Currency.Round(CType(.ActualCouponAmount / .Xrate, Decimal), BaseCurrency)
+                .BaseSalesTaxAmount = Currency.Round(CType(.ActualSalesTaxAmount / .Xrate, Decimal), BaseCurrency)
             End If
         End With
     End Sub
@@ -446,7 +446,7 @@ LineTypeCheking:        'This check for lietypeCode 'IC' to prevent any IL which
         If IsDetailErrorExists Then Return Nothing
 
         If Not NewLinesAdded Is Nothing Then AddNewLinesFromComponents(AllNewLinesAdded, NewLinesAdded, iCurrentLineNumber)
-        Me.ValidationIssues.TriggerValidationIssueEvent = False
+        Me.ValidationIssues.TriggerValidationIssueEvent = True
         Return AllNewLinesAdded 'DTS00307+Add to Order
     End Function
 
@@ -648,7 +648,7 @@ LineTypeCheking:        'This check for lietypeCode 'IC' to prevent any IL which
                         .Xrate = oParentOrderDetail.Xrate
                         .XrateDate = oParentOrderDetail.XrateDate
 
-                        If Not SetSubSystemValues(oOrderDetail) Then IsDetailErrorExists = True
+                        If Not SetSubSystemValues(oOrderDetail) Then blnNoError = False
 
                         .LineStatusCode.Code = "P"
                     Else
