@@ -103,6 +103,7 @@ Partial Public Class OrderMaster
         ' Walks the list from the end because issues are removed while it runs. Removing at index
         ' i leaves the lower indices, still to be visited, in place.
         For i = Me.ValidationIssues.Count - 1 To 0 Step -1
+            If i >= Me.ValidationIssues.Count Then Continue For
 
             If Not Me.ValidationIssues(i) Is Nothing AndAlso Me.ValidationIssues(i).Severity = Core.Validation.IssueSeverityEnum.Error AndAlso Me.ValidationIssues(i).Responded = True Then
                 'If OrderingCustomerChanged, then address should automatically be set to the new customer's default billto address.
@@ -140,6 +141,7 @@ Partial Public Class OrderMaster
                     ' list.
                     If customerIssue.Response.StandardResponseValue <> Core.Validation.StandardResponseEnum.Accepted Then
                         Me.ValidationIssues.Remove(customerIssue)
+                        Continue For
                     End If
                 End If
 
@@ -173,6 +175,7 @@ Partial Public Class OrderMaster
                     If customerIssue.Response.StandardResponseValue <> Core.Validation.StandardResponseEnum.Accepted Then
                         Me.ValidationIssues.Remove(customerIssue)
                         Me._IsBillAddressBad = False
+                        Continue For
                     End If
                 End If
 
@@ -196,6 +199,7 @@ Partial Public Class OrderMaster
                             End If
                             ' Stops once nothing is left to process.
                             If Me.ValidationIssues.Count = 0 Then Exit For
+                            Continue For
                         End If
                     ElseIf Outofstock.Response.StandardResponseValue = Core.Validation.StandardResponseEnum.Yes Then
                         Dim PQA As Integer
@@ -205,6 +209,7 @@ Partial Public Class OrderMaster
                             PQA = Outofstock.Response.Reference
                             Me.ValidationIssues.Remove(Me.ValidationIssues(i).Key)
                             Me.RecomputeOrderLines(OrderDetailPropertyEnum.OrderQuantity.ToString, PQA, Outofstock.OrderLineNo)
+                            Continue For
                         ElseIf Outofstock.CanBackOrder AndAlso Outofstock.Response.StandardResponseValue <> Core.Validation.StandardResponseEnum.Yes Then 'Can Backorder
                             Dim PartId As Long
                             PartId = Me.ValidationIssues(i).Reference
@@ -212,6 +217,7 @@ Partial Public Class OrderMaster
                             Me.DeleteErrorLines(lineNo, False, 0, False)
                             Me.AddProduct(PartId)
                             If Me.ValidationIssues.Count = 0 Then Exit For
+                            Continue For
                         End If
                     End If
                 End If
@@ -226,6 +232,7 @@ Partial Public Class OrderMaster
                             If Me.ValidationIssues.Count = 0 Then
                                 Exit For
                             End If
+                            Continue For
                         End If
                     End If
                 End If
@@ -240,6 +247,7 @@ Partial Public Class OrderMaster
                             If Me.ValidationIssues.Count = 0 Then
                                 Exit For
                             End If
+                            Continue For
                         End If
                     End If
                 End If
@@ -254,6 +262,7 @@ Partial Public Class OrderMaster
                             If Me.ValidationIssues.Count = 0 Then
                                 Exit For
                             End If
+                            Continue For
                         End If
                     End If
                 End If
@@ -276,6 +285,7 @@ Partial Public Class OrderMaster
                             If Me.ValidationIssues.Count = 0 Then
                                 Exit For
                             End If
+                            Continue For
                         End If
                     End If
                 End If
@@ -307,6 +317,7 @@ Partial Public Class OrderMaster
                             If Me.ValidationIssues.Count = 0 Then
                                 Exit For
                             End If
+                            Continue For
                         End If
                     End If
                 End If
@@ -314,15 +325,15 @@ Partial Public Class OrderMaster
                 If TypeOf Me.ValidationIssues(i) Is MasterBillCustomerChangeIssue Then
                     Dim Invalid As MasterBillCustomerChangeIssue = Me.ValidationIssues(i)
                     If Invalid.Responded AndAlso Invalid.Response.StandardResponseValue = Core.Validation.StandardResponseEnum.Rejected Then
-                        ' Raised around restoring the previous bill customer, bill sub-customer
-                        ' and bill address, then lowered.
+                        ' Kept raised while restoring the previous bill customer, bill
+                        ' sub-customer and bill address.
                         _PreventRecursion = True
                         Me.BillMasterCustomerId = Invalid.PreviousCustomer
                         Me.BillSubCustomerId = Invalid.PreviousSubCustomer
                         Me.BillAddressId = Invalid.PreviousAddressId
-                        _PreventRecursion = False
-                        Me.ValidationIssues.Remove(key)
+                        Me.ValidationIssues.Remove(Invalid)
                         _BillCustomerChagneResponse = False
+                        Continue For
                     End If
 
                 End If
@@ -355,6 +366,7 @@ Partial Public Class OrderMaster
                     ElseIf Invalid.Response.StandardResponseValue = Core.Validation.StandardResponseEnum.Accepted Then
                         ' Accepted removes the issue. Yes keeps it but reactivates the line.
                         Me.ValidationIssues.Remove(Me.ValidationIssues(i).Key)
+                        Continue For
                     End If
                 End If
 
@@ -376,6 +388,7 @@ Partial Public Class OrderMaster
                     If Me.ValidationIssues.Count = 0 Then
                         Exit For
                     End If
+                    Continue For
                 End If
 
                 ' The address is invalid issue should be removed only in the new order scenario and the addess became invalid due to the return order.
@@ -474,7 +487,7 @@ Partial Public Class OrderMaster
             Case Enumerations.OrderInfo.OrderCustomer.Ship
                 Me.ShipMasterCustomerId = _PreservedOrderMaster.GetValue(OrderMasterPropertyEnum.ShipMasterCustomerId.ToString, 0)
                 Me.ShipSubCustomerId = _PreservedOrderMaster.GetValue(OrderMasterPropertyEnum.ShipSubCustomerId.ToString, 0)
-                Me.ShipAddressId = _PreservedOrderMaster.GetValue(OrderMasterPropertyEnum.BillAddressId.ToString, 0)
+                Me.ShipAddressId = _PreservedOrderMaster.GetValue(OrderMasterPropertyEnum.ShipAddressId.ToString, 0)
                 Me.ShipAddressTypeCode.Code = _PreservedOrderMaster.GetValue(OrderMasterPropertyEnum.ShipAddressTypeCode.ToString, 0)
                 Me.ShipCustomerClassCode.Code = _PreservedOrderMaster.GetValue(OrderMasterPropertyEnum.ShipCustomerClassCode.ToString, 0)
                 Me.ShipCustomerStatusCode.Code = _PreservedOrderMaster.GetValue(OrderMasterPropertyEnum.ShipCustomerStatusCode.ToString, 0)
