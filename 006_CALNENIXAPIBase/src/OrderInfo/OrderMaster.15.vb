@@ -42,7 +42,6 @@ Namespace OrderInfo
             Dim lNextInvNumber As Long
             Dim sCreditTermName As String = String.Empty, sDefaultCreditTermsString As String = String.Empty
             Dim sValidationKey As String = String.Empty, sCreditTermsInvalid As String = String.Empty
-            Dim sIssueKey As String = String.Empty
             Dim oValidationIssue As CreditTermsInvalidIssue
             Dim bPreserveDataFlag As Boolean
             Dim bIsModified As Boolean 'used for new pmt sched code
@@ -243,7 +242,7 @@ Namespace OrderInfo
 
             Next
 
-            If ValidationIssues.Contains(sIssueKey) Then ValidationIssues.Remove(sIssueKey)
+            If ValidationIssues.Contains(sValidationKey) Then ValidationIssues.Remove(sValidationKey)
 
             Return True
         End Function
