@@ -577,6 +577,7 @@ Namespace OrderInfo
 
                 End With
             Next
+            Return True
         End Function
 
 #End Region
