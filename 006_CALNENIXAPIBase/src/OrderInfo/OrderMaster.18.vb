@@ -219,12 +219,14 @@ Partial Public Class OrderMaster
                                 objDetail.CycleBeginDate = CDate(strObjectsProdElements(intLoop).Value1)
                                 objDetail.CycleEndDate = CDate(strObjectsProdElements(intLoop).Value2)
                             End If
-                            If AdvId > 0 Then
-                                objDetail.OrderAdvertisingDetail.AdvertisementId = AdvId
-                            End If
+                            If Not objDetail.OrderAdvertisingDetail Is Nothing Then
+                                If AdvId > 0 Then
+                                    objDetail.OrderAdvertisingDetail.AdvertisementId = AdvId
+                                End If
 
-                            If AdvText.Length > 0 Then
-                                objDetail.OrderAdvertisingDetail.AdvertisementText = AdvText
+                                If AdvText.Length > 0 Then
+                                    objDetail.OrderAdvertisingDetail.AdvertisementText = AdvText
+                                End If
                             End If
 
                             For intLoopPd = 0 To strObjectsSurchargeIds.Count - 1
