@@ -63,7 +63,7 @@ Namespace OrderInfo
                     AndAlso StringsEqual(oMembershipRateSubscription.SubscriptionProduct.SubscriptionProduct.AuditAgencyCodeString, "BPA") Then
                     oSubProduct = oMembershipRateSubscription.SubscriptionProduct.SubscriptionProduct
                     ' Exit For here leaves only the rate-subscription loop. The scan of order
-                    ' lines continues, so a later line that matches can replace this result.
+                    ' lines then stops at the end of this line, so the first match is kept.
                     Exit For
                   End If
                 End If
@@ -93,6 +93,7 @@ Namespace OrderInfo
             Next
           End If
         End If
+        If oSubProduct IsNot Nothing Then Exit For
       Next
       Return oSubProduct
     End Function
