@@ -369,7 +369,7 @@ Partial Public Class OrderMaster
                     If Me.AmountDisplayMode = Enumerations.OrderInfo.CurrencyToDisplay.OrderCurrency Then
                         _TotalCouponAmount = _TotalCouponAmount + (oLine.BaseCouponAmount * oLine.OrderQuantity)
                     Else
-                        _TotalCouponAmount = _TotalCouponAmount + (oLine.BaseCouponAmount * oLine.OrderQuantity)
+                        _TotalCouponAmount = _TotalCouponAmount + (oLine.ActualCouponAmount * oLine.OrderQuantity)
                     End If
 
                 Next
