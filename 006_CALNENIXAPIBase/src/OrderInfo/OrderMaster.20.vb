@@ -217,11 +217,11 @@ Namespace OrderInfo
                             For Each iLineNumber In PreviousShipAmounts.Keys
 
                                 oLineDetail = Details.FindObject("OrderLineNumber", iLineNumber)
-                                ' A positive difference means this line's ship charge rose by that
-                                ' much on cancellation, e.g. previous 10.00 and actual 15.00 give
-                                ' 5.00; lines with zero or negative change are left alone.
-                                dTransferedAmount = oLineDetail.ActualShipAmount - PreviousShipAmounts.Item(iLineNumber)
                                 If Not oLineDetail Is Nothing Then
+                                    ' A positive difference means this line's ship charge rose by that
+                                    ' much on cancellation, e.g. previous 10.00 and actual 15.00 give
+                                    ' 5.00; lines with zero or negative change are left alone.
+                                    dTransferedAmount = oLineDetail.ActualShipAmount - PreviousShipAmounts.Item(iLineNumber)
                                     If dTransferedAmount > 0 Then
                                         For Each oTxn As API.AccountingInfo.IARTransaction In oLineDetail.OrderTransactions
                                             If StringsEqual(oTxn.TransactionTypeCodeString, "9") Then
@@ -291,9 +291,10 @@ Namespace OrderInfo
                                 ' payment.
                                 If oTxn.BaseAmount = 0 Then         ' If the txn is a payment distribution
                                     oCancelledLine = Details.FindObject("OrderLineNumber", oTxn.OrderLineNumber)
-                                    If StringsEqual(oCancelledLine.LineStatusCodeString, "C") Then
+                                    If oCancelledLine IsNot Nothing AndAlso StringsEqual(oCancelledLine.LineStatusCodeString, "C") Then
                                         Exit For                      ' Oh Yeahhhhh!!!!! we need to deal With this cancelation since txn sorted in desc order
                                     End If
+                                    oCancelledLine = Nothing
                                 End If
                             End If
                         End If
