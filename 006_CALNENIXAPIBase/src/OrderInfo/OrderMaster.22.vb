@@ -229,7 +229,7 @@ Partial Public Class OrderMaster
         Dim odtl As IOrderDetail = Nothing
 
         If CheckComponents = False Then
-            odtl = Details.FindObject("OrderLineNo", OrderLineNo)
+            odtl = Details.FindObject("OrderLineNumber", OrderLineNo)
             Return (odtl.PaidAmount = 0)
         End If
 
@@ -738,7 +738,7 @@ Partial Public Class OrderMaster
                 CurrencyChangeAfterInvoicePrintedIssue.Assert(True, Me)
                 blnRetVal = False
             ElseIf IsPaymentReceived Then
-                CurrencyChangeAfterInvoicePrintedIssue.Assert(True, Me)
+                CurrencyChangeAfterReceiptIssue.Assert(True, Me)
                 blnRetVal = False
             Else
                 CurrencyChangeAfterInvoicePrintedIssue.Assert(False, Me)
