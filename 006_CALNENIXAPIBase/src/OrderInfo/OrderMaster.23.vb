@@ -467,12 +467,13 @@ Namespace OrderInfo
                 For Each oDetail As IARTransactionDetail In lTxn.Details
                     If OrderLineNumber > 0 AndAlso oDetail.OrderLineNumber = OrderLineNumber Then
                         da += oDetail.BaseAmount
-                    Else
+                    ElseIf OrderLineNumber <= 0 Then
                         da += oDetail.BaseAmount
                     End If
                 Next
             Next
-            ' Balanced means the base amounts of all transaction detail rows net to exactly zero.
+            ' Balanced means the base amounts of the counted transaction detail rows (the given
+            ' line's, or all of them for line 0) net to exactly zero.
             ' An order without transactions also counts as balanced.
             If da = 0 Then
                 lReturn = True
