@@ -193,7 +193,9 @@ Namespace OrderInfo
             Dim OML As IOrderMembershipAssociates
             OML = GetCollection(NamespaceEnum.OrderInfo, "OrderMembershipAssociates")
             OML.Filter.Add("OrderNumber", OrderNumber)
-            OML.Filter.Add("OrderLineNumber", OrderLineNumber)
+            If OrderLineNumber > 0 Then
+                OML.Filter.Add("OrderLineNumber", OrderLineNumber)
+            End If
             OML.Fill()
             If OML.Count > 0 Then
                 For Each om As IOrderMembershipAssociate In OML
@@ -234,13 +236,13 @@ Namespace OrderInfo
                 OD = CType(Details.FindObject("OrderLineNumber", OrderLineNumber), IOrderDetail)
                 ' Consolidated Associate ('CAC') lines cannot be renewed one line at a time. Only
                 ' a call with line number 0 renews them.
-                If StringsEqual(OD.Product.ProductTypeCodeString, "CAC") Then
+                If Not OD Is Nothing AndAlso Not OD.Product Is Nothing AndAlso StringsEqual(OD.Product.ProductTypeCodeString, "CAC") Then
                     Dim message As String
                     message = "Consolidated Associate products can only be renewed at the membership level."
                     ErrorOnRenewalIssue.Assert(True, Me, message)
                     Return Nothing
                 Else
-                    If Not OD.Product Is Nothing _
+                    If Not OD Is Nothing AndAlso Not OD.Product Is Nothing _
                     Then
                         ' Only master products may be renewed as a single line.
                         If OD.Product.MasterProductFlag = False Then
@@ -253,7 +255,7 @@ Namespace OrderInfo
                 End If
 
                 ' Only lines that are renewable are checked for an expired stored card.
-                If OD.IsOrderLineRenewable(False) Then
+                If Not OD Is Nothing AndAlso OD.IsOrderLineRenewable(False) Then
                     If Not OD.CCInfo Is Nothing _
                         AndAlso Not OD.CCInfo.CustomerCreditCardProfile Is Nothing _
                         AndAlso OD.CCInfo.CustomerCreditCardProfile.IsCardExpired Then
