@@ -472,6 +472,7 @@ Namespace OrderInfo
             ' Bug Fix : 14588 - Start
             If IsPOSBatchRequired Then
                 ' Callers must handle Nothing when a point-of-sale batch is required.
+                Me.IsRateStructureChangedManually = True
                 Return Nothing
             End If
 
