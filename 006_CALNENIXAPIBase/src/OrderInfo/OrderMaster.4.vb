@@ -101,9 +101,9 @@ Partial Public Class OrderMaster
     If Not CreateOrder(ProductId) Then
       ' If there were errors on a sub detail, delete this line (and its children) from the Order, and attach the errors to the parent line
       IsDetailErrorExists = False
-      ' CreateSubProductLine leaves _SubProductDetail pointing at the failed line, so it has to be
-      ' read here, before it is cleared below. Errors are moved to the parent before the lines are
-      ' removed.
+      ' _SubProductDetail points at the sub-product line (CreateSubProductLine leaves it on a failed
+      ' line, CreateOrder sets it when a later step fails), so it has to be read here, before it is
+      ' cleared below. Errors are moved to the parent before the lines are removed.
       Me.BuildValidationIssuesForParentLine(_SubProductDetail.OrderLineNumber)
       DeleteErrorLines(_SubProductDetail.OrderLineNumber, False, ProductId, True)
       _ParentDetail = Nothing
@@ -271,6 +271,7 @@ Partial Public Class OrderMaster
         'Create additional lines for the sub product.
         oLineDetail = Details.FindObject("OrderLineNumber", spLineNo)
         subComponentLines = CreateAdditionalDetailLines(oLineDetail)
+        If _SubProductDetail Is Nothing Then _SubProductDetail = oLineDetail
 
     End Select
 
@@ -375,7 +376,7 @@ Partial Public Class OrderMaster
           .CouponCode = strCouponCode
 
           If Not .IsCouponValid Then
-            SetNull("CouponCode")
+            .SetNull("CouponCode")
           Else
             .ApplyCouponAmount(strCouponCode)
           End If
