@@ -220,10 +220,9 @@ Partial Public Class OrderMaster
     ''' IsDetailErrorExists.
     ''' </summary>
     Private Function AddZipLinkedPRoductForComponents(ByVal ParentDetail As IOrderDetail, ByVal LastLineNo As Integer) As ArrayList
-        Dim iMemberLine As Integer
         Dim oZipProducts As New ArrayList
         If ParentDetail.Subsystem = "MBR" Then
-            oZipProducts = GetZipLinkedOrderDetails(ParentDetail, iMemberLine)
+            oZipProducts = GetZipLinkedOrderDetails(ParentDetail, LastLineNo)
             If IsDetailErrorExists Then Return Nothing
         End If
         Return oZipProducts
