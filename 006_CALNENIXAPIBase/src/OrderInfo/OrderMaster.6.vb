@@ -92,7 +92,7 @@ Partial Public Class OrderMaster
                             ' InStr returns 0 when the text is not found, and 0 compares equal to
                             ' False. So the pricing check runs only for lines whose number is not
                             ' already in the no-cascade list.
-                            If InStr(sbLineNosWithNoCascades.ToString, .OrderLineNumber) = False Then
+                            If InStr(sbLineNosWithNoCascades.ToString, .OrderLineNumber.ToString.PadLeft(3, "0")) = False Then
                                 ' For a header-level change, pricing is checked against the header
                                 ' rate structure with no rate code. Removal is then based on the
                                 ' line's own current rate values.
@@ -213,7 +213,7 @@ Partial Public Class OrderMaster
                                 ' The flag is raised only while the line's rate differs from the
                                 ' preserved value. Changing the rate back to the preserved value
                                 ' clears it.
-                                oDetail.ManualRateOverrideFlag = Not StringsEqual(CType(PreservedOrderDetails.GetValue("RateStructureCode", OrderLineNo), String), oDetail.RateStructureString)
+                                oDetail.ManualRateOverrideFlag = Not StringsEqual(CType(PreservedOrderDetails.GetValue("RateStructure", OrderLineNo), String), oDetail.RateStructureString)
                             ElseIf StringsEqual(PropertyName, "RateCode") Then
                                 oDetail.ManualRateOverrideFlag = Not StringsEqual(CType(PreservedOrderDetails.GetValue("RateCode", OrderLineNo), String), oDetail.RateCodeString)
                             End If
@@ -237,11 +237,12 @@ Partial Public Class OrderMaster
                 'the array will contain the order line which user is editing
                 If OrderLineNo = 0 Then
                     ' Marks a header-level change. The ShipMasterCustomerId early return below
-                    ' relies on this flag, and it is cleared only on the successful path at the
-                    ' end.
+                    ' relies on this flag. A line-level change clears it, and so does the
+                    ' successful path at the end.
                     _IsOrderMasterChange = True
                     Me.LineCurrentlyEdited = Nothing
                 Else
+                    _IsOrderMasterChange = False
                     Me.LineCurrentlyEdited = OrderLineNo
                 End If
                 ' A non-zero Length counts as True, so removal runs only when lines were
@@ -335,6 +336,10 @@ skip:
                                         Continue For
                                     End If
                                 End If
+                                If Not UpdateChangesToDetail(oDetail.OrderLineNumber, PropertyName, PropertyValue) Then
+                                    UndoOrderChange(LinesToProcess)
+                                    Return False
+                                End If
                             Else
                                 ' A    'only set to TRUE for the current orderline
                                 ' B    'only set to FALSE for all other orderlines
@@ -352,8 +357,9 @@ skip:
                         End If
 
                         ' For discount and agency unit discount changes, the loop stops after the
-                        ' first line that needed an update.
-                        If StringsEqual(PropertyName, "ProductDiscountId") Then
+                        ' first line that needed an update, other than a package line and its
+                        ' component lines.
+                        If StringsEqual(PropertyName, "ProductDiscountId") AndAlso Not (StringsEqual(oDetail.LineTypeCodeString, "PK") OrElse (StringsEqual(oDetail.LineTypeCodeString, "PC") AndAlso oDetail.PackageProductId = mainPackageId)) Then
                             Exit For
                         ElseIf StringsEqual(PropertyName, "AgencyUnitDiscount") Then
                             Exit For
