@@ -39,6 +39,7 @@ Namespace OrderInfo
             Dim strStructureBeforeDeleting As String = String.Empty
 
             oDetail = CType(Details.FindObject("OrderLineNumber", OrderLineNumber), IOrderDetail)
+            If oDetail Is Nothing Then Return True
 
             ' Lines of product type CAC can only be removed here if they are already marked for
             ' delete.
