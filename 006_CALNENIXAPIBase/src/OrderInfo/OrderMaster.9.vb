@@ -391,6 +391,7 @@ Partial Public Class OrderMaster
                             End If
                         Else
                             .BaseTaxAmount = 0
+                            .ActualTaxAmount = 0
                             'ISSUE# 34276 -  Transfer the VatTax Amount and set the local vat amount to 0
                             .BaseVatTaxAmount = .BaseTaxAmount
                             .ActualVatTaxAmount = .ActualTaxAmount
@@ -552,7 +553,7 @@ Partial Public Class OrderMaster
                                     vatTaxAmount += orderTax.BaseTaxAmount
                                     salesTaxAmount += orderTax.ActualTaxAmount
                                 Next
-                                .BaseShipTaxAmount = Currency.Round(vatTaxAmount, .CurrencyCode)
+                                .BaseShipTaxAmount = Currency.Round(vatTaxAmount, BaseCurrency)
                                 .ActualShipTaxAmount = Currency.Round(salesTaxAmount, .CurrencyCode)
                                 ' Ship tax is added on top of the line tax set by
                                 ' CalculateTaxForOrder, so that method must run first. For
@@ -661,10 +662,11 @@ Partial Public Class OrderMaster
                         .LineStatusCode.Code = originalLineStatusCodeString
                     End If
                 End If
-            ElseIf StringsEqual(.LineStatusCodeString, "W") Then
-                If Not CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(.OrganizationId, .OrganizationUnitId).CommitMeetingInventoryFlag AndAlso
-                   StringsEqual(.LineStatusCodeString, "B") AndAlso
-                   Not CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(.OrganizationId, .OrganizationUnitId).CommitInventoryFlag AndAlso
+            Else
+                If ((Not CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(.OrganizationId, .OrganizationUnitId).CommitMeetingInventoryFlag AndAlso
+                   StringsEqual(.LineStatusCodeString, "W")) OrElse
+                   (StringsEqual(.LineStatusCodeString, "B") AndAlso
+                   Not CachedApplicationData.ApplicationDataCache.ApplicationOrganizationUnit(.OrganizationId, .OrganizationUnitId).CommitInventoryFlag)) AndAlso
                    StringsEqual(originalLineStatusCodeString, "P") Then
 
                     .LineStatusCode.Code = originalLineStatusCodeString
