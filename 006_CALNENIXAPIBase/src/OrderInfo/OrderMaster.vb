@@ -574,7 +574,7 @@ Namespace OrderInfo
                 ' The auto-renew list is built only on the first receipt and only while that list
                 ' is still Nothing. An empty list is still assigned, so Details is scanned once
                 ' per receipt object rather than on every read.
-                If Me._ReceiptsToCreate IsNot Nothing AndAlso _ReceiptsToCreate(0) IsNot Nothing AndAlso _ReceiptsToCreate(0).OrderNumberAndLinesForAutoRenew Is Nothing Then
+                If Me._ReceiptsToCreate IsNot Nothing AndAlso _ReceiptsToCreate.Count > 0 AndAlso _ReceiptsToCreate(0) IsNot Nothing AndAlso _ReceiptsToCreate(0).OrderNumberAndLinesForAutoRenew Is Nothing Then
                     listAll = New List(Of Tuple(Of String, Integer))
 
                     For Each itemDetail As IOrderDetail In Details
