@@ -99,7 +99,7 @@ Public Class OrderMasterAsync
       resultSet = [Global].App.GetData(New CALNENIX.DataAccess.SimpleRequest("T1", sqlstatement.ToString(), Nothing))
 
       dsSchedules = resultSet.Unpack
-      Return dsSchedules IsNot Nothing AndAlso dsSchedules.Tables.Count = 1 AndAlso dsSchedules.Tables(0).Rows.Count = 1
+      Return dsSchedules IsNot Nothing AndAlso dsSchedules.Tables.Count = 1 AndAlso dsSchedules.Tables(0).Rows.Count > 0
     End Function
 
 #End Region
