@@ -673,7 +673,7 @@ Namespace OrderInfo
                 ' Changing the product will set the default rate structure.
                 ' Some subsystems will not have a rate structure, so only set it if given a value
                 ' because trying to set a value when the list is empty will cause a validation error
-                If RateStructure IsNot Nothing AndAlso Not CALNENIX.Common.Utilities.StringsEqual(detail.RateCodeString, RateStructure) Then
+                If RateStructure IsNot Nothing AndAlso Not CALNENIX.Common.Utilities.StringsEqual(detail.RateStructureString, RateStructure) Then
                     detail.RateStructure.Code = RateStructure
                 End If
 
@@ -746,7 +746,9 @@ Namespace OrderInfo
                 If Not String.IsNullOrEmpty(strDetailbenifitvalues) Then
                     _sbBenefitsAvailable.AppendFormat("{0}~", strDetailbenifitvalues)
                 End If
-                info.AddValue("IsDomesticAddress", Me.Item(ii).IsDomesticAddress, GetType(Boolean))
+                If ii = 0 Then
+                    info.AddValue("IsDomesticAddress", Me.Item(ii).IsDomesticAddress, GetType(Boolean))
+                End If
 
                 For j As Integer = 0 To Me.Item(ii).Details.Count - 1
                     If Me.Item(ii).Details(j).IsNewObjectFlag Then
@@ -792,7 +794,7 @@ Namespace OrderInfo
 
         Public Overrides Property IsDomesticAddress As Boolean
             Get
-                If _deSerializedData IsNot Nothing Then
+                If _deSerializedData IsNot Nothing AndAlso Not String.IsNullOrEmpty(_deSerializedData("IsDomesticAddress")) Then
                     Return CBool(_deSerializedData("IsDomesticAddress"))
                 End If
                 Return False
@@ -822,7 +824,7 @@ Namespace OrderInfo
             End Get
             Set(value As String)
                 MyBase.WorkflowId = value
-                _shoppingCartinfoRetrieved = Not String.IsNullOrEmpty(CStr(_shoppingCartinfoRetrieved))
+                _shoppingCartinfoRetrieved = Not String.IsNullOrEmpty(value)
             End Set
         End Property
 
@@ -835,7 +837,7 @@ Namespace OrderInfo
             End Get
             Set(value As String)
                 MyBase.WorkflowName = value
-                _shoppingCartinfoRetrieved = Not String.IsNullOrEmpty(CStr(_shoppingCartinfoRetrieved))
+                _shoppingCartinfoRetrieved = Not String.IsNullOrEmpty(value)
             End Set
         End Property
 
@@ -1173,9 +1175,10 @@ Namespace OrderInfo
                             ' in one fell swoop.
                             .SetReadOnlyPropertiesOnUpdate()
 
-                            boolTransSuccess = IsTransactionsCorrectlyPosted(oDetail)
+                            Dim boolLineSuccess As Boolean = IsTransactionsCorrectlyPosted(oDetail)
+                            boolTransSuccess = boolTransSuccess AndAlso boolLineSuccess
 
-                            InvalidFinancialTransactionsPostedIssue.Assert(Not boolTransSuccess, oDetail)
+                            InvalidFinancialTransactionsPostedIssue.Assert(Not boolLineSuccess, oDetail)
                         End With
                     Next
                 Next
