@@ -496,7 +496,7 @@ Partial Public Class OrderReturn
                             End If
                             ' ActualRefund and CumOrderRefund must move together, or later caps
                             ' against ReceiptTotal are measured wrongly.
-                            ActualRefund = ActualRefund - oReceiptOrderDetail.ActualRefundAmount - previousRefundAmount ' CALNENIX-408
+                            ActualRefund = ActualRefund - (oReceiptOrderDetail.ActualRefundAmount - previousRefundAmount) ' CALNENIX-408
                             CumOrderRefund = CumOrderRefund + (oReceiptOrderDetail.ActualRefundAmount - previousRefundAmount)
                         Else
                             oReceiptOrderDetail.ActualRefundAmount = 0
