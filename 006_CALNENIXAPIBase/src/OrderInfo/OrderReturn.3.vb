@@ -63,9 +63,9 @@ Partial Public Class OrderReturn
                         If oReturn.OrderBalance < 0 Then
                             ' The part of this return's refund that sits on other receipts is
                             ' taken out of the line total. For example, with ActualRefund 50, this
-                            ' line at 20 and ReceiptTotal -100, the line target is 100 - 30 = 70.
+                            ' line at 20 and ReceiptTotal 100, the line target is 100 - 30 = 70.
                             RemainingReceiptLineRefundAmt = oReturn.ActualRefund - oReceiptOrderDetail.ActualRefundAmount
-                            originalLineRefundAmt = (-1 * oReturn.ReceiptTotal) - RemainingReceiptLineRefundAmt
+                            originalLineRefundAmt = oReturn.ReceiptTotal - RemainingReceiptLineRefundAmt
                             'Consider Receipt line refund amount from other lines
                             If (originalLineRefundAmt > 0 AndAlso TotalReceiptRefundAmount > 0) Then
                                 ' The line gets the smallest of its target, what it has available
@@ -457,13 +457,13 @@ Partial Public Class OrderReturn
         ' return.
         If Not RecomputeFlag.HasValue Then
             For Each oDetail As IOrderDetail In _OrderMaster.Details
-                If _Detail.ProductDiscountId.Length > 0 AndAlso Not Utilities.StringInArr(_Detail.LineStatusCodeString, New String() {"R", "C"}) Then
+                If oDetail.ProductDiscountId.Length > 0 AndAlso Not Utilities.StringInArr(oDetail.LineStatusCodeString, New String() {"R", "C"}) Then
                     If ProductDiscounts Is Nothing Then
                         ProductDiscounts = CachedApplicationData.ApplicationDataCache.ProductDiscounts(_OrderMaster.OrganizationId, _OrderMaster.OrganizationUnitId)
                         ' uses Shared data dictionary NOT the org scoped copy - we're talking ALL product discounts here...
                     End If
                     If Not ProductDiscounts Is Nothing Then
-                        aProductDiscount = CType(ProductDiscounts.FindObject("ProductDiscountId", _Detail.ProductDiscountId), IProductDiscount)
+                        aProductDiscount = CType(ProductDiscounts.FindObject("ProductDiscountId", oDetail.ProductDiscountId), IProductDiscount)
                         If Not aProductDiscount Is Nothing AndAlso aProductDiscount.OrderLevelFlag AndAlso Not aProductDiscount.ManualFlag Then
                             RecomputeFlagValue = True
                         End If
