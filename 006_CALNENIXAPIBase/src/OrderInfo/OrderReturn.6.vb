@@ -139,7 +139,7 @@ Namespace OrderInfo
 										If _Detail.OrderQuantity - _ActualQuantityReturned > 0 AndAlso StringsEqual(_Detail.LineTypeCodeString, "IC") Then
 											' Prorates by returned over original quantity, for
 											' example 100 × 2 / (3 + 2) = 40.
-											decARTransactionBaseAmount = CDec(CDbl(oTxnDetail.BaseAmount) * (CDbl(QuantityReturned) / CDbl(_Detail.OrderQuantity + _Detail.ReturnedQuantity)))
+											decARTransactionBaseAmount = CALNENIX.Common.Currency.Round(CDec(CDbl(oTxnDetail.BaseAmount) * (CDbl(QuantityReturned) / CDbl(_Detail.OrderQuantity + _Detail.ReturnedQuantity))), InvoiceCurrency)
 											AddReverseFarTxnDetail(oTxnDetails, oTxnDetail, lngTargetFarTxnNo, decARTransactionBaseAmount, oTxnDetail.TransactionFunctionCode)
 										Else
 											decARTransactionBaseAmount = 0D
@@ -245,10 +245,10 @@ Namespace OrderInfo
 						End If
 
 						' Details were divided by the rate, so the total is multiplied back before
-						' rounding; CSng below keeps about seven significant digits.
+						' rounding.
 						decARAmount = CType(CALNENIX.Common.Currency.Round(CDec(decARAmount * Me._Detail.Xrate), InvoiceCurrency), Double)
 						' The header must exist before 228 looks it up by this number.
-						AddFarTxn(oActiveOrderLineDtl, lngTargetFarTxnNo, CSng(decARAmount * -1), "6", strReverseFarTxnComments, 0, 0)
+						AddFarTxn(oActiveOrderLineDtl, lngTargetFarTxnNo, CDec(decARAmount * -1), "6", strReverseFarTxnComments, 0, 0)
 
 						Dim oActiveOrderLineTranObject As CALNENIX.API.AccountingInfo.IARTransaction
 						oActiveOrderLineTranObject = CType(_OrderMaster.Transactions.FindObject("ARTransactionNumber", lngTargetFarTxnNo), CALNENIX.API.AccountingInfo.IARTransaction)
@@ -263,6 +263,7 @@ Namespace OrderInfo
 								End If
 							Next
 						End If
+						oCurrentOrderLineFARTxnDetails.Dispose()
 					Next
 				End If
 
