@@ -130,7 +130,7 @@ Partial Public Class OrderReturn
   End Sub
 
 
-  Private Sub AddFarTxn(ByVal oDetail As IOrderDetail, ByVal plngFarTxnNo As Long, ByVal psngAmount As Single, ByVal pstrTxnType As String, ByVal pstrComments As String, Optional ByVal plngReceiptNo As Long = 0, Optional ByVal plngVoucherNo As Long = 0)
+  Private Sub AddFarTxn(ByVal oDetail As IOrderDetail, ByVal plngFarTxnNo As Long, ByVal psngAmount As Decimal, ByVal pstrTxnType As String, ByVal pstrComments As String, Optional ByVal plngReceiptNo As Long = 0, Optional ByVal plngVoucherNo As Long = 0)
 
     ' Add a far transaction row.
     Dim oNewFarTxn As IARTransaction
@@ -157,7 +157,7 @@ Partial Public Class OrderReturn
         .TransactionTypeCode.Code = pstrTxnType
         '' RESASTER - 21591 - Need to set batch first as the batch is being used in the computation of transaction date.
         .ActualAmount = CDec(psngAmount)
-        .BaseAmount = Currency.Round(CDec((psngAmount) / Convert.ToSingle(.Xrate)), oDetail.CurrencyCode)
+        .BaseAmount = Currency.Round(CDec((psngAmount) / CDec(.Xrate)), oDetail.CurrencyCode)
         .OrganizationId = oDetail.OrganizationId
         .OrganizationUnitId = oDetail.OrganizationUnitId
         .Comments = pstrComments
