@@ -227,13 +227,13 @@ Namespace OrderInfo
                         If oTransaction.OrderLineNumber = LineToBeReturned AndAlso StringsEqual(oTransaction.TransactionTypeCodeString, "9") Then
                             If oTransaction.ReceiptNumber > 0 AndAlso oTransaction.ActualAmount <> 0 Then
                                 ' A receipted, non-zero transaction is reset to the negated new
-                                ' line total, with the base in invoice-currency rounding. Example:
+                                ' line total, with the base in base-currency rounding. Example:
                                 ' NewLineTotal 40, Xrate 0.8 gives actual -40 and base -50.
                                 ' Otherwise both amounts are zeroed.
                                 oTransaction.ActualAmount = NewLineTotal * -1
                                 oTransaction.BaseAmount = Currency.Round(oTransaction.ActualAmount / _
                                                                          oTransaction.Xrate, _
-                                                                         InvoiceCurrency)
+                                                                         _OrderMaster.BaseCurrency())
                             Else
                                 oTransaction.BaseAmount = 0
                                 oTransaction.ActualAmount = 0
