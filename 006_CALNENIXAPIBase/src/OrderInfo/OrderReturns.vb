@@ -36,9 +36,6 @@ Namespace OrderInfo
         ''' Clears the current collection of all existing items 
         ''' </remarks>
         Public Overloads Sub Dispose() Implements IReturns.Dispose
-            For Each oChild As OrderReturns In MyBase.Items
-                If oChild IsNot Nothing Then oChild.Dispose()
-            Next
             ' Clear sends a single Reset notification to bound controls.
             MyBase.Clear()
         End Sub
