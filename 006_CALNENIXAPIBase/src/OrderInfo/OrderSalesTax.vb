@@ -359,7 +359,7 @@ Namespace OrderInfo
             End Get
             Set(ByVal Value As Boolean)
                 If Not Common.Utilities.StringsEqual(CStr(MyBase.ShippingTaxableFlag), CStr(Value)) Then
-                    If IsChangeValid("EffectiveBeginDate") Then
+                    If IsChangeValid("ShippingTaxableFlag") Then
                         MyBase.ShippingTaxableFlag = Value
                     End If
                 End If
