@@ -121,21 +121,21 @@ Namespace OrderInfo
 
       Select Case CountryCode
         Case "USA"
-          If Not System.Text.RegularExpressions.Regex.IsMatch(PostalCode, "\d{5}(-\d{4})?") Then
+          If Not System.Text.RegularExpressions.Regex.IsMatch(PostalCode, "^\d{5}(-\d{4})?$") Then
             'Invalid Postal Code
             bRetVal = False
           End If
 
         Case "CAN"
           ' Letters must be uppercase, with one space between the halves, e.g. K1A 0B1.
-          If Not System.Text.RegularExpressions.Regex.IsMatch(PostalCode, "[ABCEGHJKLMNPRSTVXY]\d[ABCEGHJKLMNPRSTVWXYZ] \d[ABCEGHJKLMNPRSTVWXYZ]\d$") Then
+          If Not System.Text.RegularExpressions.Regex.IsMatch(PostalCode, "^[ABCEGHJKLMNPRSTVXY]\d[ABCEGHJKLMNPRSTVWXYZ] \d[ABCEGHJKLMNPRSTVWXYZ]\d$") Then
             'Invalid Postal Code
             bRetVal = False
           End If
 
         Case "UK"
           ' Example of an accepted value: SW1A 1AA.
-          If Not System.Text.RegularExpressions.Regex.IsMatch(PostalCode, "[A-Z]{1,2}\d[A-Z\d]? \d[ABD-HJLNP-UW-Z]{2}") Then
+          If Not System.Text.RegularExpressions.Regex.IsMatch(PostalCode, "^[A-Z]{1,2}\d[A-Z\d]? \d[ABD-HJLNP-UW-Z]{2}$") Then
             'Invalid Postal Code
             bRetVal = False
           End If
