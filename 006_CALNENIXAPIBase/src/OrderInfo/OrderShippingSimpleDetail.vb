@@ -98,6 +98,8 @@ Namespace OrderInfo
                                 Me.ShippingCalculationCodeString = ShippingCalculation.BY_WEIGHT Then
 
                     'don't reset order amount to 0 if user changes shipping calculation code
+                    Me.Schema("AmountOrPercent").IsReadOnly.OnInsert = False
+                    Me.Schema("AmountOrPercent").IsReadOnly.OnUpdate = False
                 ElseIf Me.ShippingCalculationCodeString = ShippingCalculation.FLAT_RATE Then
                     'Clear the amount Or percentage And don't  let the user enterthe amount Or rate
                     Me.Schema("AmountOrPercent").IsReadOnly.OnInsert = IIf(oValue.Code = ShippingCalculation.FLAT_RATE, True, False)
@@ -176,7 +178,8 @@ Namespace OrderInfo
 
                 Dim olstPrevShippingdetails As List(Of IOrderShippingSimpleDetail) = (From oShippingDetail As Object In Me.Container
                                                                                       Let item = DirectCast(oShippingDetail, IOrderShippingSimpleDetail)
-                                                                                      Where Utilities.StringsEqual(item.OrganizationId, Me.OrganizationId) AndAlso
+                                                                                      Where item IsNot Me AndAlso
+                                                                                          Utilities.StringsEqual(item.OrganizationId, Me.OrganizationId) AndAlso
                                                                                           Utilities.StringsEqual(item.OrganizationUnitId, Me.OrganizationUnitId) AndAlso
                                                                                           Utilities.StringsEqual(item.ShipViaCodeString, Me.ShipViaCodeString) AndAlso
                                                                                           Utilities.StringsEqual(item.CountryCodeString, Me.CountryCodeString) AndAlso
@@ -184,7 +187,7 @@ Namespace OrderInfo
                                                                                       Order By item.EffectiveBeginDate Descending
                                                                                       Select item).ToList()
 
-                ' The filter does not exclude this row, so it can count as its own previous
+                ' The filter excludes this row, so it never counts as its own previous
                 ' record. Every container item must be an IOrderShippingSimpleDetail or DirectCast
                 ' throws. The latest-starting match decides the date: an end date of 31 March
                 ' gives a begin date of 1 April. Ties on begin date keep container order.
