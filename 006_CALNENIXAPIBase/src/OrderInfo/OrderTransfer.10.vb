@@ -118,8 +118,8 @@ Namespace OrderInfo
                         If Not .TransferToNewOrder Then
 
                             For intItemCount = 0 To _TransferToOrderMaster.Details.Count - 1
-                                If ((_TransferredFromOrderMaster.Details(intItemCount).ProductId = .SubProductID) AndAlso _
-                                        (_TransferredFromOrderMaster.Details(intItemCount).OrderLineNumber = .TransferredFromOrderLineNumber)) Then
+                                If ((_TransferToOrderMaster.Details(intItemCount).ProductId = .SubProductID) AndAlso _
+                                        (_TransferToOrderMaster.Details(intItemCount).TransferFromOrderLineNumber = .TransferredFromOrderLineNumber)) Then
                                     subItem = _TransferredFromOrderMaster.Details.FindObject("OrderLineNumber", .TransferredFromOrderLineNumber)
                                     If (subItem IsNot Nothing) Then
                                         _TransferToOrderMaster.Details.RemoveAt(intItemCount)
@@ -151,7 +151,7 @@ Namespace OrderInfo
                 End If
             End If
 
-            strPreRequisite.Append(RequiredOrPreReqForXferToProduct(wantedTransferredToProductID, "REQD"))
+            strPreRequisite = RequiredOrPreReqForXferToProduct(wantedTransferredToProductID, "REQD")
             If strPreRequisite.Length > 0 Then
                 ' Required products already active in the target order need no further action.
                 If IsPrequisteInCurrentOrder("REQD", strPreRequisite, strPreReqsFound) Then
