@@ -77,7 +77,7 @@ Partial Public Class OrderTransfer
         ComputeInitialSummaryAmounts(False)
         ComputeNewOrderSummaryAmounts()
 
-        Return Nothing
+        Return True
     End Function
 
 #End Region
@@ -445,7 +445,9 @@ Partial Public Class OrderTransfer
         ' them when the transfer date changes.
         If _MainTransferredOrderDetailLine.Subsystem <> "MTG" Then
             'SBT-185
-            SetXferredOrderEndDate()
+            If Not SetXferredOrderEndDate() Then
+                Return False
+            End If
 
             If Not ProcessCycleBeginDateForNewOrder() Then
                 Return False
