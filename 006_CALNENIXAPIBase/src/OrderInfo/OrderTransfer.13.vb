@@ -89,18 +89,19 @@ Namespace OrderInfo
 
                     xferProdREQOrPREREQIssue.CancelOrdersForWhichXferredProdREQDorPREREQ = True
                     _MainTransferredOrderDetailLine.ValidationIssues.Add(xferProdREQOrPREREQIssue)
-                    ' Only a Yes answer cancels the dependent lines; any other answer aborts the
-                    ' transfer. If the issue already existed, this block is skipped and nothing is
-                    ' cancelled.
-                    If _MainTransferredOrderDetailLine.ValidationIssues(xferProdREQOrPREREQKey).Responded Then
-                        If _MainTransferredOrderDetailLine.ValidationIssues(xferProdREQOrPREREQKey) _
-                            .Response.StandardResponseValue = StandardResponseEnum.Yes Then
+                End If
+                ' Only a Yes answer cancels the dependent lines; any other answer aborts the
+                ' transfer. An unanswered issue also stops the transfer until it is answered.
+                If _MainTransferredOrderDetailLine.ValidationIssues(xferProdREQOrPREREQKey).Responded Then
+                    If _MainTransferredOrderDetailLine.ValidationIssues(xferProdREQOrPREREQKey) _
+                        .Response.StandardResponseValue = StandardResponseEnum.Yes Then
 
-                            cancelOrderDetails = True
-                        Else
-                            Return False
-                        End If
+                        cancelOrderDetails = True
+                    Else
+                        Return False
                     End If
+                Else
+                    Return False
                 End If
             End If
             If cancelOrderDetails = True Then
