@@ -445,16 +445,18 @@ Namespace OrderInfo
         Public ReadOnly Property IsTransferferredProductFixedPackageComponent() As Boolean Implements CALNENIX.API.Core.IOrderTransfer.IsTransferferredProductFixedPackageComponent
             Get
                 Dim detail As IOrderDetail = Nothing
+                Dim header As IOrderDetail = Nothing
                 ' The package header is the line whose number is the component's RelatedLineNumber
                 ' and whose product is its PackageProductId.
                 If _MainTransferredOrderDetailLine.LineTypeCodeString = "PC" Then
                     For Each detail In _TransferredFromOrderMaster.Details
                         If _MainTransferredOrderDetailLine.RelatedLineNumber = detail.OrderLineNumber And _
                            _MainTransferredOrderDetailLine.PackageProductId = detail.ProductId Then
+                            header = detail
                             Exit For
                         End If
                     Next
-                    If detail IsNot Nothing AndAlso detail.Product.PackageSelectionTypeCodeString = "FIXED" Then
+                    If header IsNot Nothing AndAlso header.Product.PackageSelectionTypeCodeString = "FIXED" Then
                         Return True
                     End If
                 End If
