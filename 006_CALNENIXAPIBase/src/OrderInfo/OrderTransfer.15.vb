@@ -47,6 +47,7 @@ Partial Public Class OrderTransfer
             ' before it is compared.
             Dim PostalCodeString As String = String.Empty
             Dim key As String = String.Empty
+            Dim bBillToEqualShipTo As Boolean = Me.IsBillToEqualShipTo
             _XferToShipSubCustomerId = Value
             If Not _TransferToOrderMaster Is Nothing Then
                 If _MainTransferredOrderDetailLine.ShipMasterCustomerId <> Me._XferToShipMasterCustomerId Or
@@ -110,7 +111,7 @@ Partial Public Class OrderTransfer
                     If bEndDateChange Then
 
                         Me.ResetInitialStart = True
-                        If Me.IsBillToEqualShipTo And Me.XferToNewOrder Then
+                        If bBillToEqualShipTo And Me.XferToNewOrder Then
                             Me.XferToBillMasterCustomerId = Me.XferToShipMasterCustomerId
                             Me.XferToBillSubCustomerId = Me.XferToShipSubCustomerId
                         End If
@@ -714,7 +715,7 @@ Partial Public Class OrderTransfer
                     Exit For
                 ElseIf dtCycleBeginDate = _orderDetail.Product.SubscriptionProduct.Issues(idx).IssueDate AndAlso idx = _orderDetail.Product.SubscriptionProduct.Issues.Count - 1 Then
                     bDateCheck = True
-                    dtCycleBeginDate = _orderDetail.Product.SubscriptionProduct.Issues(idx - 1).IssueDate
+                    dtCycleBeginDate = _orderDetail.Product.SubscriptionProduct.Issues(Math.Max(idx - 1, 0)).IssueDate
                 End If
             Next
         End If
@@ -740,7 +741,7 @@ Partial Public Class OrderTransfer
                     Exit For
                 ElseIf dtCycleEndDate = _orderDetail.Product.SubscriptionProduct.Issues(idx).IssueEndDate AndAlso idx = _orderDetail.Product.SubscriptionProduct.Issues.Count - 1 Then
                     bDateCheck = True
-                    dtCycleEndDate = _orderDetail.Product.SubscriptionProduct.Issues(idx - 1).IssueEndDate
+                    dtCycleEndDate = _orderDetail.Product.SubscriptionProduct.Issues(Math.Max(idx - 1, 0)).IssueEndDate
                 End If
             Next
         End If
