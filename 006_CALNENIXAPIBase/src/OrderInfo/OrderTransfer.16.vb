@@ -189,7 +189,7 @@ Namespace OrderInfo
                     Exit Property
                 End If
 
-                If _NewOrderLineInNewOrder.RateStructure.List.Contains(Value) Then
+                If _NewOrderLineInNewOrder IsNot Nothing AndAlso _NewOrderLineInNewOrder.RateStructure.List.Contains(Value) Then
                     Dim ReadOnlyStatus As Boolean = False
                     ReadOnlyStatus = _NewOrderLineInNewOrder.[ReadOnly]("RateStructure")
                     _NewOrderLineInNewOrder.[ReadOnly]("RateStructure") = False
@@ -291,10 +291,10 @@ Namespace OrderInfo
                 _EndDateChangeDueToRateChange = False
 
                 'Prevent recursion
-                TransferToOrder = _NewMainTransferToOrderLine.PreventRecursion
+                If _NewMainTransferToOrderLine IsNot Nothing Then TransferToOrder = _NewMainTransferToOrderLine.PreventRecursion
                 ' The line's recursion guard is saved here and restored at the end of the setter,
                 ' so it ends in the state the caller left it in.
-                _NewMainTransferToOrderLine.PreventRecursion = True
+                If _NewMainTransferToOrderLine IsNot Nothing Then _NewMainTransferToOrderLine.PreventRecursion = True
 
                 'if Value = Nothing this prevents changes to the new line.
                 If Value <> Nothing AndAlso _NewMainTransferToOrderLine IsNot Nothing Then
@@ -358,7 +358,7 @@ Namespace OrderInfo
                         End If
                     End If
                 End If
-                _NewMainTransferToOrderLine.PreventRecursion = TransferToOrder
+                If _NewMainTransferToOrderLine IsNot Nothing Then _NewMainTransferToOrderLine.PreventRecursion = TransferToOrder
             End Set
         End Property
 
@@ -500,7 +500,7 @@ Namespace OrderInfo
                     _XferToOrderCurrencyCodeList = New CodeList
                     _XferToOrderCurrencyCodeList.Add(_MainTransferredOrderDetailLine.CurrencyCode)
                     'always add the master base currency to the list of valid currencies
-                    If Not Utilities.StringsEqual(_MainTransferredOrderDetailLine.CurrencyCode, _TransferToOrderMaster.BaseCurrency) Then _XferToOrderCurrencyCodeList.Add(_TransferredFromOrderMaster.BaseCurrency)
+                    If Not Utilities.StringsEqual(_MainTransferredOrderDetailLine.CurrencyCode, _TransferToOrderMaster.BaseCurrency) Then _XferToOrderCurrencyCodeList.Add(_TransferToOrderMaster.BaseCurrency)
                 End If
 
                 Return _XferToOrderCurrencyCodeList
@@ -868,6 +868,8 @@ Namespace OrderInfo
                     'add sucessful transfer to Transferred From Line's ValidationIssues object
                     _MainTransferredOrderDetailLine.ValidationIssues.Add(trIssue)
                 End If
+
+                Return _IsLastIssueFulfillDateLaterThanXferDate
             End Get
         End Property
 
