@@ -46,10 +46,10 @@ Namespace OrderInfo
                     ' assignments below, and cleared again at the end.
                     _NewOrderLineInNewOrder.PreventRecursion = False
                     _NewOrderLineInNewOrder.RateCode.Code = Value
-                    ' The display price is taken from the existing-order line's PriceItem.
+                    ' The display price is taken from the new-order line's PriceItem.
                     ' Assigning UpdatedNewLinePrice then runs its setter, which pushes the price
                     ' to the line when IsPriceUpdateRequired.
-                    _NewOrderLineInNewOrder.DisplayUnitPrice = _NewOrderLineInExistingOrder.PriceItem.Price
+                    _NewOrderLineInNewOrder.DisplayUnitPrice = _NewOrderLineInNewOrder.PriceItem.Price
                     Me.UpdatedNewLinePrice = _NewOrderLineInNewOrder.DisplayUnitPrice
 
                     If Container IsNot Nothing Then
