@@ -210,7 +210,7 @@ Namespace OrderInfo
                                                   Not _TransferredFromOrderMaster.Details(i).PriceItem Is Nothing AndAlso
                                                   _TransferredFromOrderMaster.Details(i).PriceItem.Price = 0)
 
-                                If Not blnZeroRateItemExists Then decTransferredUnitPrice = _TransferredFromOrderMaster.Details(i).BaseUnitPrice
+                                decTransferredUnitPrice = If(blnZeroRateItemExists, 0D, _TransferredFromOrderMaster.Details(i).BaseUnitPrice)
 
                                 OrderTransferSubProducts.Add(New OrderTransferSubProduct(.ParentProduct, .ProductId, .ProductCode, .ProductDescription,
                                                               .OrderLineNumber, blnZeroRateItemExists, decTransferredUnitPrice))
