@@ -125,7 +125,7 @@ Partial Public Class OrderTransfer : Implements IOrderTransfer
                                 transferToDetail.ProductDiscountId = transferredDetail.ProductDiscountId
                             End If
                         End If
-                        If CopyDiscountFlag Then
+                        If CopyDiscountFlag AndAlso decBaseUnitPrice <> 0 Then
                             ' The original discount is scaled by the to-line's price. Example:
                             ' 20.00 on 100.00 with a to-line price of 50.00 gives 10.00.
                             decTransferBaseUnitDiscount = Decimal.Round(decBaseUnitDiscount * transferToDetail.BaseUnitPrice / decBaseUnitPrice, 2)
