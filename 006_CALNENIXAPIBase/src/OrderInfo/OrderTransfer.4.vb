@@ -59,7 +59,7 @@ Partial Public Class OrderTransfer
 
         i = 0
 
-        For i = 0 To _OriginalOrderPayments.Count - 1
+        For i = 0 To _OriginalOrderPayments.Count - 2
             If dBaseDue + _OriginalOrderPayments(i).DueAmount < transferredDetailLine.BaseTotalAmount Then
                 dBaseDue += _OriginalOrderPayments(i).DueAmount
                 dActualDue += _OriginalOrderPayments(i).ActualDueAmount
