@@ -398,7 +398,7 @@ End_Function:
 
                 Return True
             Catch ex As Exception
-                Throw New CalnenixException(CType(CInt(ex.Message), CALNENIXExceptionSeverityLevel))
+                Throw
             End Try
 
         End Function
