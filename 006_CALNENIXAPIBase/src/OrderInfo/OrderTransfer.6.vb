@@ -45,9 +45,7 @@ Partial Public Class OrderTransfer
         Dim sFunctionCode As String = String.Empty
         Dim sARCompany As String = String.Empty
         Dim sCompany As String = String.Empty
-        Dim sOSCompany As String = String.Empty
         Dim nSgnAmt As Decimal = 0.0
-        Dim nARTxnNo As Long ' Used to loop through header records.
         Dim blnFindAccounts As Boolean ' Used to Determine if Accounts were found.
 
         oFArTransaction = Nothing
@@ -60,8 +58,7 @@ Partial Public Class OrderTransfer
         Try
 
             For Each oFArTransaction In ARTransactions
-                sOSCompany = ""
-                nARTxnNo = 0
+                Dim handledCompanies As New System.Collections.Generic.List(Of String)
                 If StringsEqual(oFArTransaction.TransactionTypeCodeString, "5") Then Continue For
                 For Each oFARTransactionDetail In oFArTransaction.Details
                     If oDetail.OrderLineNumber <> oFARTransactionDetail.OrderLineNumber Then Continue For
@@ -74,11 +71,9 @@ Partial Public Class OrderTransfer
                     ' balanced again.
                     If StringsEqual(oFARTransactionDetail.TransactionFunctionCode, "DUEFROM") Then Continue For
                     If StringsEqual(oFARTransactionDetail.TransactionFunctionCode, "DUETO") Then Continue For
-                    ' Only the first detail of each run sharing company and transaction number
-                    ' builds a balancing pair. The check compares with the previously handled
-                    ' detail only, so a company that reappears after another company in the same
-                    ' transaction gets a second pair.
-                    If oFARTransactionDetail.CompanyNumber <> sOSCompany OrElse oFARTransactionDetail.ARTransactionNumber <> nARTxnNo Then
+                    ' Only the first detail of each company within a transaction builds a
+                    ' balancing pair.
+                    If Not handledCompanies.Contains(oFARTransactionDetail.CompanyNumber) Then
                         ' With more than two details, the company's rows in this transaction are
                         ' netted, including any DUEFROM or DUETO rows already there. For example,
                         ' rows of 100 and -30 for one company give 70. That yields a DUEFROM row
@@ -92,8 +87,7 @@ Partial Public Class OrderTransfer
                         Else
                             nSgnAmt = oFARTransactionDetail.BaseAmount
                         End If
-                        sOSCompany = oFARTransactionDetail.CompanyNumber
-                        nARTxnNo = oFARTransactionDetail.ARTransactionNumber
+                        handledCompanies.Add(oFARTransactionDetail.CompanyNumber)
                         blnFindAccounts = False
                         ' Find the Due From Account.
                         For Each oGLInterAcct In oInterCompanyAccounts
@@ -335,7 +329,7 @@ Partial Public Class OrderTransfer
             CurrentGroupDetail = CachedApplicationData.ApplicationDataCache.MembershipGroupDetail(transferToDetailLine.OrganizationId, transferToDetailLine.OrganizationUnitId, transferToDetailLine.Product.MembershipProduct.MemberGroupString, transferToDetailLine.Product.MembershipProduct.Level1)
             ' The main transferred line's group must include zip links, and the groups of both the
             ' from-line and the to-line must be zip-linked.
-            If ToGroupDetail IsNot Nothing And FromGroupDetail IsNot Nothing And CurrentGroupDetail IsNot Nothing AndAlso ToGroupDetail.IncludeZipLinksFlag And FromGroupDetail.ZipLinkedFlag And CurrentGroupDetail.ZipLinkedFlag Then
+            If ToGroupDetail IsNot Nothing AndAlso FromGroupDetail IsNot Nothing AndAlso CurrentGroupDetail IsNot Nothing AndAlso ToGroupDetail.IncludeZipLinksFlag AndAlso FromGroupDetail.ZipLinkedFlag AndAlso CurrentGroupDetail.ZipLinkedFlag Then
                 isZipLink = True
             End If
         End If
