@@ -296,8 +296,8 @@ Partial Public Class OrderTransfer
                 .BaseCouponAmount = CALNENIX.Common.Currency.Round(.ActualCouponAmount / .Xrate, baseCurrency)
                 .BaseSalesTaxAmount = CALNENIX.Common.Currency.Round(.ActualSalesTaxAmount / .Xrate, baseCurrency)
                 .SetReadOnlyPropertyForAmounts(True)
-                .PreventRecursion = oldPreventRecursion
             End If
+            .PreventRecursion = oldPreventRecursion
         End With
     End Sub
 
@@ -338,9 +338,10 @@ Partial Public Class OrderTransfer
         End If
 
         With detailLineToProrate
-            ' On a match, the line is rescaled by dueTotal / BaseTotalAmount (1.0003 above) and,
-            ' if it has a ship-via code, gets ManualShipFlag. Without a match nothing changes.
-            If Math.Round(.BaseTotalAmount - dueTotal, 1) = 0 Then
+            ' On a match with a nonzero base total, the line is rescaled by dueTotal / BaseTotalAmount
+            ' (1.0003 above) and, if it has a ship-via code, gets ManualShipFlag. Otherwise nothing
+            ' changes.
+            If Math.Round(.BaseTotalAmount - dueTotal, 1) = 0 AndAlso .BaseTotalAmount <> 0 Then
                 ProrateAmounts(detailLineToProrate, dueTotal / .BaseTotalAmount, False)
                 If .ShipViaCodeString.Length > 0 Then
                     .ManualShipFlag = True
