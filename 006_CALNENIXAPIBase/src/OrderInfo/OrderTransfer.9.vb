@@ -357,7 +357,7 @@ Namespace OrderInfo
             ' keeps the amount edits from cascading without losing the flag's prior state.
             transferToDetail.PreventRecursion = True
             transferToDetail.SetReadOnlyPropertyForAmounts(False)
-            transferToDetail.ActualTotalAmount = transferToDetail.ActualTotalAmount - cDiscountChange - cTaxChange - cShipChange - cAgencyDiscount
+            transferToDetail.ActualTotalAmount = transferToDetail.ActualTotalAmount + cDiscountChange - cTaxChange - cShipChange + cAgencyDiscount
             transferToDetail.ActualUnitDiscount = transferToDetail.ActualUnitDiscount - cDiscountChange
             transferToDetail.ActualTaxAmount = transferToDetail.ActualTaxAmount - cTaxChange
             transferToDetail.ActualShipAmount = transferToDetail.ActualShipAmount - cShipChange
@@ -395,7 +395,7 @@ Namespace OrderInfo
 
             Customers = CType(GetCollection(NamespaceEnum.CustomerInfo, "Customers"), ICustomers)
             Call Customers.Fill(MasterCustomerId, SubCustomerId)
-            If Customers.Count > 0 Then Customer = Customers.Item(0)
+            If Customers.Count > 0 Then Customer = Customers.Item(0) Else Return False
             If Customer.DefaultShippingAddress Is Nothing Then
                 If Customer.PrimaryAddress Is Nothing Then
                     invalidGood = True
