@@ -33,9 +33,6 @@ Namespace OrderInfo
         ''' Clears the current collection of all existing items 
         ''' </remarks>
         Public Overloads Sub Dispose() Implements IOrderTransferSubProducts.Dispose
-            For Each oChild As OrderTransferSubProducts In MyBase.Items
-                If oChild IsNot Nothing Then oChild.Dispose()
-            Next
             ' Clear raises one Reset notification, so bound controls refresh once.
             MyBase.Clear()
         End Sub
