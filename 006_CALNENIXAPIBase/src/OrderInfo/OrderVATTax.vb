@@ -82,7 +82,7 @@ Namespace OrderInfo
 			If Me.ObjectState = BusinessObjectState.Update AndAlso LatestOrderDate <> Nothing Then
 				' Compares the begin date held before the change, because every setter calls this
 				' before it stores the new value.
-				bIsValid = (Me.EffectiveBeginDate <= LatestOrderDate)
+				bIsValid = (Me.EffectiveBeginDate > LatestOrderDate)
 
 				' A False result makes the calling setter drop the new value, so the old value
 				' stays in place.
