@@ -81,6 +81,7 @@ Namespace OrderInfo
         Return _CanOrder
       End Get
       Set(value As Boolean)
+        _CanOrder = value
         If value = False Then
           Severity = IssueSeverityEnum.Forbidden
           ResponseRequired = False
@@ -95,6 +96,7 @@ Namespace OrderInfo
         Return _CommittedLineExists
       End Get
       Set(value As Boolean)
+        _CommittedLineExists = value
         If value Then
           Severity = IssueSeverityEnum.Forbidden
           ResponseRequired = False
@@ -128,11 +130,15 @@ Namespace OrderInfo
           If AlternateProductList IsNot Nothing Then
             soAlternateProductsForBackorder = SetAlternateProductNames()
           End If
+          If soAlternateProductsForBackorder IsNot Nothing AndAlso soAlternateProductsForBackorder.Count = 0 Then
+            soAlternateProductsForBackorder = Nothing
+          End If
 
           If _CanBackOrder AndAlso soAlternateProductsForBackorder Is Nothing Then
             AddBackOrderResponses()
           ElseIf _CanBackOrder = False AndAlso soAlternateProductsForBackorder IsNot Nothing Then
             oResponse = New IssueResponse(StandardResponseEnum.No, _OrderLineNo, "Do not add to order")
+            Responses.Add(oResponse)
             Responses.DefaultResponse = oResponse
 
             If soAlternateProductsForBackorder.Count <= 5 Then
@@ -140,7 +146,7 @@ Namespace OrderInfo
                 AddAlternateProduct(soAlternateProductsForBackorder.GetKey(iCount), soAlternateProductsForBackorder.GetByIndex(iCount))
               Next
             Else
-              Responses.Add(New IssueResponse(StandardResponseEnum.ListSelection, AlternateProductList, AppMessages.GetMessage(MESSAGE_SUBSYSTEM, MESSAGEID_SUBSTITUTE_PRODUCT_LIST)))
+              Responses.Add(New IssueResponse(StandardResponseEnum.ListSelection, soAlternateProductsForBackorder, AppMessages.GetMessage(MESSAGE_SUBSYSTEM, MESSAGEID_SUBSTITUTE_PRODUCT_LIST)))
             End If
 
           ElseIf _CanBackOrder AndAlso soAlternateProductsForBackorder IsNot Nothing Then
@@ -180,9 +186,10 @@ Namespace OrderInfo
       Dim soAlternateProductsForBackorder As SortedList = Nothing
       If AlternateProductList.Count > 0 Then
         Dim iCount As Short
-        Dim oAlternateProductList As CALNENIX.API.ProductInfo.IProducts = [Global].GetCollection(_OrgId, _OrgUnitId, Enumerations.NamespaceEnum.ProductInfo, "Products")
+        Dim oAlternateProductList As CALNENIX.API.ProductInfo.IProducts
         ' Runs backwards so RemoveAt does not shift entries that are still to be visited.
         For iCount = AlternateProductList.Count - 1 To 0 Step -1
+          oAlternateProductList = [Global].GetCollection(_OrgId, _OrgUnitId, Enumerations.NamespaceEnum.ProductInfo, "Products")
           ' Entries must convert to Integer.
           oAlternateProductList.Filter.Add("ProductId", CInt(AlternateProductList(iCount)))
           oAlternateProductList.Filter.Add("ProductStatusCode", "A")
