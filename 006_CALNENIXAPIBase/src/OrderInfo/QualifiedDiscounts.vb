@@ -81,10 +81,10 @@ Public Class QualifiedDiscounts
 
 #Region "IDisposable Support"
     Public Sub Dispose() Implements IDisposable.Dispose
-        Dim objItem As QualifiedDiscounts
+        Dim objItem As Object
         For Each objItem In List
-            If objItem IsNot Nothing Then
-                objItem.Dispose()
+            If TypeOf objItem Is IDisposable Then
+                DirectCast(objItem, IDisposable).Dispose()
             End If
         Next
         List.Clear()
@@ -975,7 +975,7 @@ Public Class QualifiedDiscounts
             End If
             ' A Date equal to Nothing is the default date and means no begin or end limit.
             If poProductDiscount.EffectiveBeginDate <> Nothing Then
-                If _ProcessDate.ToString.Length <> 0 Then
+                If _ProcessDate <> Nothing Then
                     If poProductDiscount.EffectiveBeginDate <= _ProcessDate Then
                     Else
                         Return False
@@ -1138,7 +1138,7 @@ Public Class QualifiedDiscounts
                 ' and the extended amounts are recomputed, and the extended amounts are rounded
                 ' before the coupon is subtracted.
                 ElseIf .IsDiscountManuallyChanged Then
-                    If .AgencyDiscountPercent > 0 Then
+                    If .AgencyDiscountPercent > 0 AndAlso .OrderQuantity <> 0 Then
                         .AgencyUnitDiscount = (((.BaseUnitPrice - .BaseUnitDiscount) + ((.BaseAdjustment - .BaseTradeForServiceAmount) / .OrderQuantity)) * .AgencyDiscountPercent) / 100
                         .AgencyUnitDiscount = CALNENIX.Common.Currency.Round(.AgencyUnitDiscount, _OrderMaster.BaseCurrency)
                         .ActualAgencyUnitDiscount = (((.ActualUnitPrice - .ActualUnitDiscount) + ((.ActualAdjustment - .ActualTradeForServiceAmount) / .OrderQuantity)) * .AgencyDiscountPercent) / 100
