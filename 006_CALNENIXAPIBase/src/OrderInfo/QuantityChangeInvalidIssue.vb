@@ -43,8 +43,10 @@ Namespace OrderInfo
                 Message = "Capacity has already been filled for " & ProductName & ". Additional quantity will not be available."
 
             Case CALNENIX.Enumerations.OrderInfo.InvalidQuantityChangeIssue.EmailCancelled
+                Message = "Cancellation email has been sent for " & ProductName & ". Quantity cannot be changed"
 
             Case CALNENIX.Enumerations.OrderInfo.InvalidQuantityChangeIssue.InvoiceHold
+                Message = ProductName & " is on Invoice Hold. Quantity cannot be changed"
 
             Case CALNENIX.Enumerations.OrderInfo.InvalidQuantityChangeIssue.MoreCapacityOnWaitListOnly
                 Message = "Additional quantity are only available on waitlist for " & ProductName & ". Enter a new line for the customer if you wish to waitlist."
