@@ -283,13 +283,15 @@ Public Class ReceiptDetail
             Dim objAddressDetail As CALNENIX.API.CustomerInfo.ICustomerAddressDetail = CType(coll(0).PayorCustomer.AddressDetails.FindObject(addressLookupFilterList), CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
 
             ' If the address is not among those already loaded, the payer's address details are
-            ' reloaded once and searched again. The result is then used without a further Nothing
-            ' check.
+            ' reloaded once and searched again. If it is still not found, PayorAddress is left as
+            ' it was.
             If objAddressDetail Is Nothing Then
                 coll(0).PayorCustomer.AddressDetails.Fill(False, True, False)
                 objAddressDetail = CType(coll(0).PayorCustomer.AddressDetails.FindObject(addressLookupFilterList), CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
             End If
-            Me.PayorAddress = objAddressDetail.AddressLabel
+            If objAddressDetail IsNot Nothing Then
+                Me.PayorAddress = objAddressDetail.AddressLabel
+            End If
         End If
     End Sub
 
