@@ -371,7 +371,7 @@ Public Class ReceiptDetails
                 ' collection in payment order.
                 Dim oTransList As List(Of IBusinessObject) = SortCollection(oDetail)
                 For x = 0 To oTransList.Count - 1
-                    Dim oTrans As IARTransaction = oDetail.OrderTransactions.FindObject("ReceiptNumber", CType(oTransList(x), IARTransaction).ReceiptNumber)
+                    Dim oTrans As IARTransaction = CType(oTransList(x), IARTransaction)
                     If (Not oTrans Is Nothing) AndAlso
                         (oDetail.OrderLineNumber = oTrans.OrderLineNumber) AndAlso
                         (StringsEqual(oTrans.TransactionTypeCodeString, "1") OrElse
@@ -554,9 +554,9 @@ Public Class ReceiptDetails
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each c As Cancellations In Items
-            If Not c Is Nothing Then
-                c.Dispose()
+        For Each c As ICancellationReceiptDetail In Items
+            If TypeOf c Is IDisposable Then
+                CType(c, IDisposable).Dispose()
             End If
         Next
         Clear()
