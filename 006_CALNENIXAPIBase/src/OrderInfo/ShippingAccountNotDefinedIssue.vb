@@ -33,9 +33,9 @@ Namespace OrderInfo
     End Function
 
     Public Overloads Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As Core.BusinessObject, ByVal ShipViaDescr As String, ByVal OrderMethodCode As String)
-        Dim strIssueGUID As String = GetKey(BusinessObject, ShipViaDescr)
-
         If BusinessObject IsNot Nothing Then
+            Dim strIssueGUID As String = GetKey(BusinessObject, ShipViaDescr)
+
             If Expression Then
                 BusinessObject.ValidationIssues.Add(New ShippingAccountNotDefinedIssue(BusinessObject, ShipViaDescr, OrderMethodCode))
                 ' If the entry under this key was already responded to, it is removed again right
