@@ -468,6 +468,8 @@ Public Class ShippingCharges
                 If (otblMainShipping.Rows(intCounter)("line_type_code") = "IC") Then
                     dblBaseShipAmount = 0
                     dblActualShipAmount = 0
+                    dblTotalSurcharge_Orderline = 0
+                    decActualSurchargeAmt = 0
                 Else
                     ' These must start at zero because GetAllComponentsShipTotal adds into them.
                     Dim dblTempBaseShipAmount_Component As Decimal = 0
@@ -555,8 +557,8 @@ Public Class ShippingCharges
 
 
         If tblRemovedItems IsNot Nothing Then
-            Dim dtr() As DataRow = tblRemovedItems.Select("line_type_code = 'IC' AND order_line_no <> " & intOrderLineNumber & " AND related_line_no = " & intOrderLineNumber)
-            If dtr IsNot Nothing Then
+            Dim dtr() As DataRow = tblRemovedItems.Select("line_type_code = 'IC' AND order_line_no <> " & intOrderLineNumber & " AND related_line_no = " & intOrderLineNumber, String.Empty, DataViewRowState.Deleted)
+            If dtr IsNot Nothing AndAlso dtr.Length > 0 Then
                 blnRemoved = True
                 Return blnRemoved
             End If
