@@ -17464,12 +17464,12 @@ BEGIN
 END $$;
 
 -- The rows of an XML list the security screens send (elements without a root, one per row), as
--- the row's element node; its attributes are read with xpath.
+-- the row's element node; its attributes are read with XMLTABLE, which gives them unescaped.
 CREATE FUNCTION psm_xml_rows(ip_xml text, ip_element text) RETURNS SETOF xml LANGUAGE sql IMMUTABLE AS $$
   SELECT unnest(xpath('/r/' || ip_element, xmlparse(document '<r>' || COALESCE(ip_xml, '') || '</r>')))
 $$;
 CREATE FUNCTION psm_xml_value(ip_row xml, ip_attribute text) RETURNS citext LANGUAGE sql IMMUTABLE AS $$
-  SELECT NULLIF((xpath('/*/@' || ip_attribute, ip_row))[1]::text, '')::citext
+  SELECT NULLIF(v, '')::citext FROM XMLTABLE('/*' PASSING ip_row COLUMNS v text PATH '@' || ip_attribute)
 $$;
 
 -- The application permissions of a group from the APPLPERMISSION rows: a row whose ROW_STATUS

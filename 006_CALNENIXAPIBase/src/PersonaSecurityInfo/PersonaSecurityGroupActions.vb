@@ -490,9 +490,9 @@ Namespace PersonaSecurityInfo
 			For Each dr As DataRow In dtApplPermission.Rows
 				With oSQL
 					.AppendFormat("<{0} ", "APPLPERMISSION")                        ' Element Name
-					.AppendFormat("APPLICATION={1}{0}{1}", dr("APPLICATION").ToString, ControlChars.Quote)
+					.AppendFormat("APPLICATION={1}{0}{1}", System.Security.SecurityElement.Escape(dr("APPLICATION").ToString), ControlChars.Quote)
 					.Append(" ")
-					.AppendFormat("PERMISSION_CODE={1}{0}{1}", dr("PERMISSION_CODE").ToString, ControlChars.Quote)
+					.AppendFormat("PERMISSION_CODE={1}{0}{1}", System.Security.SecurityElement.Escape(dr("PERMISSION_CODE").ToString), ControlChars.Quote)
 					.Append(" ")
 					.AppendFormat("ROW_STATUS={1}{0}{1}", dr("ROW_STATUS").ToString, ControlChars.Quote)
 					.Append(" />")
