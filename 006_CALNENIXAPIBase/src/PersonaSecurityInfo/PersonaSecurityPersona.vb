@@ -271,7 +271,7 @@ Namespace PersonaSecurityInfo
         Return MyBase.OrganizationId
       End Get
       Set(value As Core.ICode)
-        If MyBase.OrganizationId Is Nothing OrElse value Is Nothing OrElse MyBase.OrganizationIdString = value.Code Then
+        If MyBase.OrganizationId Is Nothing OrElse value Is Nothing OrElse MyBase.OrganizationIdString <> value.Code Then
           OrganizationUnitId.Code = ""
         End If
         MyBase.OrganizationId = value
