@@ -1039,11 +1039,13 @@ Namespace PersonaSecurityInfo
 
 			ValidationIssues.Assert(CurrentPassword = "" OrElse NewPassword = "" OrElse NewPasswordConfirmed = "", New PasswordMustNotBeBlankIssue(Me))
 			If ValidationIssues.Count > 0 Then
+				ValidationIssues.TriggerValidationIssueEvent = True
 				Return
 			End If
 
 			ValidationIssues.Assert(Not (NewPassword = NewPasswordConfirmed), New PasswordDoesNotMatchIssue(Me))
 			If ValidationIssues.Count > 0 Then
+				ValidationIssues.TriggerValidationIssueEvent = True
 				Return
 			End If
 
@@ -1054,6 +1056,7 @@ Namespace PersonaSecurityInfo
 					New PasswordSecurityStandardIssue(Me))
 			End If
 			If ValidationIssues.Count > 0 Then
+				ValidationIssues.TriggerValidationIssueEvent = True
 				Return
 			End If
 
@@ -2001,7 +2004,7 @@ Namespace PersonaSecurityInfo
 			Batches = String.Format(",{0},", Batches)
 			Dim clearFinancialBatches As Boolean
 			For Each batch As IARBatch In eBatches
-				If Batches.Contains(batch.UniqueKey) Then
+				If Batches.Contains("," & batch.UniqueKey & ",") Then
 					'If batches was changed by another user, calling "MakeBatchAvailable" will raise an error and it will not be published
 					' and the collection saving can not be performed.
 					batch.MakeBatchAvailable()
@@ -2029,7 +2032,7 @@ Namespace PersonaSecurityInfo
 			End If
 			Batches = String.Format(",{0},", Batches)
 			For Each batch As IARBatch In eBatches
-				If Batches.Contains(batch.UniqueKey) Then
+				If Batches.Contains("," & batch.UniqueKey & ",") Then
 					batch.PostBatch()
 				End If
 
