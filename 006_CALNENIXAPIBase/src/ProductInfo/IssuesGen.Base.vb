@@ -397,9 +397,9 @@ Namespace ProductInfo
 		End Sub
 		Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As Core.BusinessObject, ByVal Coupon As String)
 			If Expression Then
-				BusinessObject.ValidationIssues.Add(New InvalidProductIssue(BusinessObject, Coupon))
+				BusinessObject.ValidationIssues.Add(New InvalidCouponIssue(BusinessObject, Coupon, Coupon))
 			Else
-				Dim GuidIssue As String = InvalidProductIssue.GetKey(BusinessObject)
+				Dim GuidIssue As String = GetKey(BusinessObject)
 				If BusinessObject.ValidationIssues.Contains(GuidIssue) Then
 					BusinessObject.ValidationIssues.Remove(GuidIssue)
 				End If
