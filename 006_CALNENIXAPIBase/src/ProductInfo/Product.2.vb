@@ -64,8 +64,8 @@ Namespace ProductInfo
                 If Not tempOrderMasters Is Nothing Then
                     ' The flag is set before OrderPricing is read below. That read goes through
                     ' GetOrderMaster, which then returns _OrderMaster instead of calling this
-                    ' method again. The flag also stays set if CreateNewOrder throws, so
-                    ' GetOrderMaster does not try again.
+                    ' method again. If building the order throws, the flag is cleared again, so
+                    ' GetOrderMaster tries again.
                     _IsOrderPricingFilled = True
 
                     'If the Previous OrderMaster is not nothing then 
@@ -91,6 +91,8 @@ Namespace ProductInfo
                     CType(Container, CALNENIX.API.Core.BusinessObjectCollection).RaiseListChanged()
                 End If
             Catch ex As Exception
+                _IsOrderPricingFilled = False
+                Throw
             Finally
                 tempOrderMaster = Nothing
                 tempOrderMasters = Nothing
@@ -222,10 +224,10 @@ Namespace ProductInfo
                         'If the deleted object is WEB_SHORT or WEB_LONG then delete the TextId from Webcontrol object
                         '-- Refreshing Webcontrol to refresh the link and loading on UI for respective Text objects
                         If Not WebControl Is Nothing Then
-                            ' Both web text ids are reset whatever type was removed.
+                            ' Only the web text id matching the removed type is reset.
                             ' UpdateWebControl below runs only for WEB_SHORT and WEB_LONG.
-                            WebControl.WebLongTextId = 0
-                            WebControl.WebShortTextId = 0
+                            If StringsEqual(sTextType, "WEB_LONG") Then WebControl.WebLongTextId = 0
+                            If StringsEqual(sTextType, "WEB_SHORT") Then WebControl.WebShortTextId = 0
                         End If
 
                         GetTextList(sTextType)
