@@ -72,8 +72,8 @@ Namespace ProductInfo
                 End If
                 ' Once both codes are set, both are locked against further edits.
                 If ProductCode.Length > 0 AndAlso ParentProduct.Length > 0 Then
-                    MyBase.ReadOnly(ProductCode) = True
-                    MyBase.ReadOnly(ParentProduct) = True
+                    MyBase.ReadOnly("ProductCode") = True
+                    MyBase.ReadOnly("ParentProduct") = True
                 End If
             End Set
         End Property
