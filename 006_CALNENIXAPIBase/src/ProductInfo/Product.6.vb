@@ -549,7 +549,7 @@ Partial Public Class Product
         End If
         ' The discount applies to the summed total. Example: components at 40 and 60 with
         ' PackageDiscountPct 10 give 100 * (1 - 10/100) = 90.
-        If PackageDiscountPct > 0 Then
+        If PackageDiscountPct > 0 AndAlso dblTotal <> -1 Then
             dblTotal *= (1 - (PackageDiscountPct / 100))
         End If
 
