@@ -71,7 +71,7 @@ Public Class MembershipDuesScheduleDetails
                 ElseIf .BasisTo = 0 AndAlso .BasisFrom > 0 AndAlso Count > 1 Then
                     ValidationIssues.Add(New InvalidScheduleBasisIssue(oSchedule, InvalidScheduleBasisIssue.InvalidBasis.BasisToCannotBeZero))
                     Exit Sub
-                ElseIf .BasisTo < .BasisFrom Then
+                ElseIf .BasisTo < .BasisFrom AndAlso .BasisTo <> 0 Then
                     ValidationIssues.Add(New InvalidScheduleBasisIssue(oSchedule, InvalidScheduleBasisIssue.InvalidBasis.BasisToCannotBeLessThanBasisFrom))
                     Exit Sub
                 ElseIf Not IsValueValid(.UniqueKey, .BasisFrom, .BasisTo, IndexOfKey(.UniqueKey), True) Then
