@@ -162,7 +162,7 @@ Namespace SubscriptionInfo
             Dim isValid As Boolean = True
             Select Case CountryCode
                 Case "USA"
-                    If Not Regex.IsMatch(PostalCode, "\d{5}(-\d{4})?") Then isValid = False
+                    If Not Regex.IsMatch(PostalCode, "\A\d{5}(-\d{4})?\z") Then isValid = False
                 Case "CAN"
                     If Not Regex.IsMatch(PostalCode, "[ABCEGHJKLMNPRSTVXY]\d[ABCEGHJKLMNPRSTVWXYZ] \d[ABCEGHJKLMNPRSTVWXYZ]\d$") Then isValid = False
                 Case "UK"
