@@ -50,6 +50,22 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A schedule of one detail open at the top (from 100, BasisTo left 0) saves.
+    ''' </summary>
+    <Fact>
+    Public Sub SingleDuesDetailOpenAtTheTopSaves()
+      Dim schedules As IMembershipDuesSchedules = GetSchedules()
+      Dim schedule As IMembershipDuesSchedule = schedules.AddNew()
+      schedule.Description = "Dues above 100"
+      schedule.BasisCategoryCodeString = "INCOME"
+      schedule.BasisTypeCodeString = "VALUE"
+      schedule.ScheduleApproachCodeString = "SCHEDULE"
+      Dim only As IMembershipDuesScheduleDetail = schedule.Details.AddNew()
+      only.BasisFrom = 100 : only.DuesAmount = 50
+      CustomerTests.AssertSaved(schedules)
+    End Sub
+
+    ''' <summary>
     ''' The membership job on the seed's codes: a new membership product of the REGULAR group takes
     ''' the group's start and end masks and saves; a member's order of the seeded membership MEMBER
     ''' (100.00 a year on LIST/STD) is priced, runs from the order date to the end of the month
