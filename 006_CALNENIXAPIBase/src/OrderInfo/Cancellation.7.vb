@@ -546,7 +546,7 @@ Partial Public Class Cancellation
 			ConsolidateAmounts()
 
 		Catch ex As Exception
-			Throw New CalnenixException(CType(ex.Message, CALNENIXExceptionSeverityLevel))
+			Throw
 		End Try
 
 	End Sub
