@@ -23,9 +23,8 @@ Namespace OrderInfo
     End Function
 
     Public Overloads Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal CustomerName As String)
-        Dim strIssueGUID As String = GetKey(BusinessObject, CustomerName)
-
         If BusinessObject IsNot Nothing Then
+            Dim strIssueGUID As String = GetKey(BusinessObject, CustomerName)
             If Expression Then
                 BusinessObject.ValidationIssues.Add(New ExistingAssociateMemberIssue(BusinessObject, CustomerName))
                 ' Relies on the added issue being stored under GetKey's key. If that entry was
