@@ -27,10 +27,10 @@ Namespace OrderInfo
         Dim objIssue As CALNENIX.API.Base.OrderInfo.ShipViaOrAccountNotDefinedIssue
         Dim blnIssueExists As Boolean = False
 
-        ' The lookup uses the literal key "ShipViaOrAccountNotDefinedIssue". When an entry under
-        ' that key exists, nothing is added.
-        If oBusinessObject.ValidationIssues.Contains("ShipViaOrAccountNotDefinedIssue") Then
-            objIssue = oBusinessObject.ValidationIssues.Item("ShipViaOrAccountNotDefinedIssue")
+        ' The lookup uses the key from GetKey for this object. When an entry under that key
+        ' exists, nothing is added.
+        If oBusinessObject.ValidationIssues.Contains(GetKey(oBusinessObject)) Then
+            objIssue = oBusinessObject.ValidationIssues.Item(GetKey(oBusinessObject))
             blnIssueExists = True
         Else
             objIssue = New CALNENIX.API.Base.OrderInfo.ShipViaOrAccountNotDefinedIssue(oBusinessObject, UniqueKey, strMessage)
