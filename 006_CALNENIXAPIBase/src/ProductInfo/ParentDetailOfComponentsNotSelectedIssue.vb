@@ -37,10 +37,10 @@ Namespace ProductInfo
             Dim blnIssueExists As Boolean = False
             Dim oIssue As ParentDetailOfComponentsNotSelectedIssue
 
-            ' An entry stored under the literal name "ParentDetailOfComponentsNotSelectedIssue"
-            ' counts as already raised, so nothing new is added.
-            If oBusinessObject.ValidationIssues.Contains("ParentDetailOfComponentsNotSelectedIssue") Then
-                oIssue = DirectCast(oBusinessObject.ValidationIssues("ParentDetailOfComponentsNotSelectedIssue"), ParentDetailOfComponentsNotSelectedIssue)
+            ' An entry stored under the key from GetKey counts as already raised, so nothing new
+            ' is added.
+            If oBusinessObject.ValidationIssues.Contains(GetKey(oBusinessObject)) Then
+                oIssue = DirectCast(oBusinessObject.ValidationIssues(GetKey(oBusinessObject)), ParentDetailOfComponentsNotSelectedIssue)
                 blnIssueExists = True
             Else
                 oIssue = New ParentDetailOfComponentsNotSelectedIssue(oBusinessObject, UniqueKey, strMessage)
