@@ -20,13 +20,13 @@ Namespace OrderInfo
         End Function
         ''' <summary>
         ''' This class has no Assert, so it only ever adds the issue. Nothing is added when the
-        ''' collection already holds the key "DuplicateSolicitorFoundIssue".
+        ''' collection already holds the key from GetKey.
         ''' </summary>
         Public Shared Sub Add(ByVal oBusinessObject As CALNENIX.API.Core.IBusinessObject, ByVal pstrTeamIds As String, ByVal strMessage As String)
             Dim oIssue As MultipleSolicitorFoundIssue = Nothing
             Dim bIssueExists As Boolean = False
 
-            If oBusinessObject.ValidationIssues.Contains("DuplicateSolicitorFoundIssue") Then
+            If oBusinessObject.ValidationIssues.Contains(GetKey(oBusinessObject)) Then
                 bIssueExists = True
             Else
                 oIssue = New MultipleSolicitorFoundIssue(oBusinessObject, pstrTeamIds, strMessage)
