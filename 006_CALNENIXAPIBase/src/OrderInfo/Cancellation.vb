@@ -169,7 +169,7 @@ Namespace OrderInfo
                 ' so IsCancellationValid keeps its default of False.
                 If oMaster.OrganizationUnitInfo.GLSystemAccounts.Count = 0 Then
 
-                    If Not _OrderMaster.ValidationIssues.Contains("InvalidGLAccountSetUp") Then
+                    If Not _OrderMaster.ValidationIssues.Contains(InvalidGLAccountSetUpIssue.GetKey(_OrderMaster)) Then
                         Dim oIssue As New InvalidGLAccountSetUpIssue(oMaster)
                         oIssue.Message = "GL Account Information not set for the Organization"
                         _OrderMaster.ValidationIssues.Add(oIssue)
@@ -178,7 +178,7 @@ Namespace OrderInfo
 
                 ElseIf oMaster.OrganizationUnitInfo.GLSystemAccounts.Item(0).PayableAccountString.Length = 0 Then
 
-                    If Not _OrderMaster.ValidationIssues.Contains("InvalidGLAccountSetUp") Then
+                    If Not _OrderMaster.ValidationIssues.Contains(InvalidGLAccountSetUpIssue.GetKey(_OrderMaster)) Then
                         Dim oIssue As New InvalidGLAccountSetUpIssue(oMaster)
                         oIssue.Message = "Payble Account not defined for the Organization."
                         _OrderMaster.ValidationIssues.Add(oIssue)
@@ -189,8 +189,8 @@ Namespace OrderInfo
 
                     ' A valid setup clears any issue left by an earlier failed attempt on the same
                     ' order master.
-                    If _OrderMaster.ValidationIssues.Contains("InvalidGLAccountSetUp") Then
-                        _OrderMaster.ValidationIssues.Remove("InvalidGLAccountSetUp")
+                    If _OrderMaster.ValidationIssues.Contains(InvalidGLAccountSetUpIssue.GetKey(_OrderMaster)) Then
+                        _OrderMaster.ValidationIssues.Remove(InvalidGLAccountSetUpIssue.GetKey(_OrderMaster))
                     End If
 
                     PayableAccount = oMaster.OrganizationUnitInfo.GLSystemAccounts.Item(0).PayableAccountString
