@@ -38,7 +38,7 @@ Namespace OrderInfo
             If CouponToApply.Length = 0 Then
                 BaseCouponAmount = 0
                 ActualCouponAmount = 0
-
+                PreventRecursion = recursion
                 Exit Sub
             End If
             If IsSkipDiscountWhenCouponApplied Then
@@ -148,7 +148,7 @@ Namespace OrderInfo
             If tmpMeetingRoomSchedules.Count > 0 Then
                 For Each tmpOrderDetail In OrderMaster.Details
                     If tmpOrderDetail.OrderLineNumber <> OrderLineNumber Then
-                        If StringsEqual(Subsystem, "FAC") Then
+                        If StringsEqual(tmpOrderDetail.Subsystem, "FAC") Then
                             For Each tmpMeetingRoomSchedule In _
                                 tmpOrderDetail.FacilityOrderDetails(0).MeetingRoomScheduleMasters
                                 If StringsEqual(tmpMeetingRoomSchedule.FacilityMasterCustomer,
@@ -353,7 +353,7 @@ Namespace OrderInfo
             tmpQueryStrBuilder.Append(QuoteString(InvariantDateFormat(TransactionDate)))
             tmpQueryStrBuilder.AppendLine(" and (EFFECTIVE_END_DATE IS NULL OR EFFECTIVE_END_DATE >= ")
             tmpQueryStrBuilder.Append(QuoteString(InvariantDateFormat(TransactionDate)))
-            tmpQueryStrBuilder.AppendLine(" ) order by EFFECTIVE_BEGIN_DATE ASC")
+            tmpQueryStrBuilder.AppendLine(" ) order by EFFECTIVE_BEGIN_DATE DESC")
 
             tmpResultSet = App.GetData(New SimpleRequest("WRITEOFF_ACCOUNT", tmpQueryStrBuilder.ToString, Nothing))
             tmpDataset = tmpResultSet.Unpack
@@ -492,14 +492,20 @@ Namespace OrderInfo
                 Return MyBase.TypeOfAdjustment
             End Get
             Set(value As AdjustmentType)
-                If value = AdjustmentType.SetRevenueToZero Then
-                    CurrentAdjustmentAmount = MaxRevenueAdjustableAmount() * -1
-                    CommentsForAdjustment = "Revenue adjustment to zero"
-                Else
-                    CurrentAdjustmentAmount = 0
-                    CommentsForAdjustment = String.Empty
-                End If
+                ' The new type and comments are set first, so the amount is applied under them.
                 MyBase.TypeOfAdjustment = value
+                If value = AdjustmentType.SetRevenueToZero Then
+                    CommentsForAdjustment = "Revenue adjustment to zero"
+                    CurrentAdjustmentAmount = MaxRevenueAdjustableAmount() * -1
+                Else
+                    CommentsForAdjustment = String.Empty
+                    ' A zero amount has nothing to write off, so for a write-off it is only stored.
+                    If value = AdjustmentType.WriteOffOrAdjustment Then
+                        _CurrentAdjustmentAmount = 0
+                    Else
+                        CurrentAdjustmentAmount = 0
+                    End If
+                End If
                 NotifyPropertyChanged("CommentsForAdjustment")
             End Set
         End Property
