@@ -540,7 +540,8 @@ Namespace CustomerInfo
                                                      , Message _
                                                       , expiredProfileID)
                 ' Same success rule as the update path. A processor message other than Approved is
-                ' kept as the error, and an empty one becomes the generic failure text.
+                ' kept as the error, and an empty one, or Approved without a transaction number,
+                ' becomes the generic failure text.
                 If Not String.IsNullOrEmpty(Message) AndAlso Message = "Approved" AndAlso Not String.IsNullOrEmpty(TransactionNumber) Then
                     Message = String.Empty
                     ' set the profileId from the call so if they want to get a reference 
@@ -602,7 +603,7 @@ Namespace CustomerInfo
                         End If
                     End If
 
-                ElseIf String.IsNullOrEmpty(Message) Then
+                ElseIf String.IsNullOrEmpty(Message) OrElse Message = "Approved" Then
                     Message = "Could not create Credit Card Profile"
 
                 End If
