@@ -93,6 +93,17 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A line whose coupon is cleared (an empty code applied) is still repriced by a new quantity.
+    ''' </summary>
+    <Fact>
+    Public Sub ClearedCouponLeavesTheLineRepriced()
+      Dim line As IOrderDetail = NewOrder(NewOrders(), Handbook, 1).Details(0)
+      line.ApplyCouponAmount(String.Empty)
+      line.OrderQuantity = 3
+      Assert.Equal(75D, line.BaseTotalAmount)
+    End Sub
+
+    ''' <summary>
     ''' An order is refused for an inactive customer, and without any line.
     ''' </summary>
     <Fact>
