@@ -251,5 +251,24 @@ Namespace Areas
       Assert.Equal({"1 25 0 0 0", "2 10 0 0 0"}, details.Rows.Cast(Of DataRow)().Select(Function(row) String.Format("{0} {1:0.##} {2:0.##} {3:0.##} {4:0.##}", row("Order_Line_No"), row("Base_Total_Amount"), row("Prepayment"), row("Base_WriteOff_Amount"), row("Future_Payment"))).ToArray())
       Assert.All(details.Rows.Cast(Of DataRow)(), Sub(row) Assert.Equal(order.Details(0).InvoiceNumber, CStr(row("Invoice_No"))))
     End Sub
+
+    ''' <summary>
+    ''' A free-shipping text whose display range holds another text's whole range overlaps it and
+    ''' is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub FreeShippingTextAroundAnotherIsRefused()
+      Dim texts As IOrderFreeShippingTextList = CType(ProgramTests.Area(NamespaceEnum.OrderInfo, "OrderFreeShippingTextList"), IOrderFreeShippingTextList)
+      Dim inner As IOrderFreeShippingText = texts.AddNew()
+      inner.WebLine1Text = "Free shipping in the second decade"
+      inner.WebDisplayBeginDate = New Date(2030, 1, 10)
+      inner.WebDisplayEndDate = New Date(2030, 1, 20)
+      Dim outer As IOrderFreeShippingText = texts.AddNew()
+      outer.WebLine1Text = "Free shipping all month"
+      outer.WebDisplayBeginDate = New Date(2030, 1, 1)
+      outer.WebDisplayEndDate = New Date(2030, 1, 31)
+      outer.Validate()
+      Assert.Contains("InvalidDateSetupIssue", AccountingTests.IssueKinds(outer))
+    End Sub
   End Class
 End Namespace
