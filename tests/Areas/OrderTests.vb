@@ -104,6 +104,16 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' Deleting a line number the order does not hold deletes nothing and still succeeds.
+    ''' </summary>
+    <Fact>
+    Public Sub DeletingALineTheOrderDoesNotHoldChangesNothing()
+      Dim order As IOrderMaster = NewOrder(NewOrders(), Handbook, 1)
+      Assert.True(order.Delete(9))
+      Assert.Equal(1, Assert.Single(order.Details.Cast(Of IOrderDetail)()).OrderLineNumber)
+    End Sub
+
+    ''' <summary>
     ''' An order is refused for an inactive customer, and without any line.
     ''' </summary>
     <Fact>
