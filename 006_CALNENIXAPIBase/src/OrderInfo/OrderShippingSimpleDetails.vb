@@ -68,8 +68,8 @@ Namespace OrderInfo
 				Next
 			End If
 
-			' A collection with a single row is never checked.
-			If oCol.Count > 1 Then
+			' Every row is checked, including a single row.
+			If oCol.Count > 0 Then
 				'loop over collection
 				For iCtr As Integer = 0 To oCol.Count - 1
 					oIOrderShippingSimpleDetail = oCol(iCtr)
