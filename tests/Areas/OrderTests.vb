@@ -280,5 +280,18 @@ Namespace Areas
       outer.Validate()
       Assert.Contains("InvalidDateSetupIssue", AccountingTests.IssueKinds(outer))
     End Sub
+
+    ''' <summary>
+    ''' A shipping rate whose only period ends before it begins is refused with its date issue.
+    ''' </summary>
+    <Fact>
+    Public Sub ShippingRateEndingBeforeItBeginsIsRefused()
+      Dim rates As IOrderShippingSimpleDetails = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderShippingSimpleDetails"), IOrderShippingSimpleDetails)
+      Dim rate As IOrderShippingSimpleDetail = rates.AddNew()
+      rate.EffectiveBeginDate = New Date(2026, 3, 1)
+      rate.EffectiveEndDate = New Date(2026, 2, 1)
+      Assert.False(rates.Validate())
+      Assert.Single(rate.ValidationIssues.Cast(Of IIssue)().OfType(Of API.Base.OrderInfo.InvalidEndDateSetupIssue)())
+    End Sub
   End Class
 End Namespace
