@@ -56,13 +56,6 @@ Namespace OrderInfo
         ' Performs application-defined tasks associated with
         ' freeing, releasing, or resetting unmanaged resources.
         Friend Overloads Sub Dispose() Implements IDisposable.Dispose
-            Dim oOrderTax As QualifiedDiscounts
-
-            For Each oOrderTax In Me.List
-                If oOrderTax IsNot Nothing Then
-                    oOrderTax.Dispose()
-                End If
-            Next
             Me.List.Clear()
         End Sub
 
