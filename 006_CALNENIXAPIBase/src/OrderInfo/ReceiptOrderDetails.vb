@@ -25,18 +25,7 @@ Namespace OrderInfo
         Private _BusinessContext As CALNENIX.API.Core.BusinessContext
 
 
-        ''' <summary>
-        ''' Every entry must be a Cancellations object. CType raises an InvalidCastException for any
-        ''' other type, and the list is then not cleared.
-        ''' </summary>
         Public Sub Dispose() Implements ICancellationOrderReceiptDetails.Dispose
-            Dim tmpOrder As Cancellations
-            For Each entry In MyBase.Items
-                tmpOrder = CType(entry, Cancellations)
-                If tmpOrder IsNot Nothing Then
-                    tmpOrder.Dispose()
-                End If
-            Next
             MyBase.Clear()
         End Sub
 
