@@ -1,5 +1,6 @@
 Imports Xunit
 Imports CALNENIX.API.Core.Validation
+Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.API.SubscriptionInfo
 Imports CALNENIX.Enumerations
@@ -66,6 +67,17 @@ Namespace Areas
       january.OrderedQuantity = 20
       Assert.Contains(january.ValidationIssues.Cast(Of IIssue)(), Function(i) TypeOf i Is Global.CALNENIX.API.Base.SubscriptionInfo.InvalidSubscriptionsIssueQuantity)
       Assert.Equal(70L, january.AvailableQuantity)
+    End Sub
+
+    ''' <summary>
+    ''' An order line of the seeded journal (fulfilled by issue, without back issues) has its start
+    ''' issue cleared: 0 is no issue of the journal, and the line keeps it.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderLineTakesAStartIssueTheJournalDoesNotDefine()
+      Dim line As IOrderDetail = OrderTests.NewOrder(OrderTests.NewOrders(), 90011, 1).Details(0)
+      line.StartIssue = 0
+      Assert.Equal(0L, line.StartIssue)
     End Sub
   End Class
 End Namespace
