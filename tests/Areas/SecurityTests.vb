@@ -113,6 +113,31 @@ Namespace Areas
       Assert.NotEqual("NULL", User(outsider).EncryptedPassword)
     End Sub
 
+    ''' <summary>
+    ''' A group's application permissions are saved as they are named, an ampersand included.
+    ''' </summary>
+    <Fact>
+    Public Sub GroupSavesAnApplicationPermissionNamedWithAnAmpersand()
+      Dim groups As IPersonaSecurityGroups = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityGroups"), IPersonaSecurityGroups)
+      Dim group As IPersonaSecurityGroup = groups.AddNew()
+      group.GroupId = "G" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
+      group.GroupName = "Research clerks"
+      group.ActiveFlag = True
+      Assert.True(groups.Save(), AccountingTests.Issues(group))
+      Dim permissions As New DataTable()
+      permissions.Columns.Add("APPLICATION")
+      permissions.Columns.Add("PERMISSION_CODE")
+      permissions.Columns.Add("ROW_STATUS")
+      permissions.Rows.Add("R&D", "VIEW", "A")
+      Assert.True(group.SaveApplicationPermissions(permissions))
+
+      Dim again As IPersonaSecurityGroups = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityGroups"), IPersonaSecurityGroups)
+      again.Filter.Add("GroupId", group.GroupId)
+      again.Fill()
+      Dim saved As IPersonaSecurityGroup = Assert.Single(again.Cast(Of IPersonaSecurityGroup)())
+      Assert.Equal("R&D", Assert.Single(saved.MemberApplicationPermissions.Cast(Of IPersonaSecurityApplicationPermission)()).Application)
+    End Sub
+
     ''' <summary>A user's e-mail needs a dot in its domain, which may hold a hyphen.</summary>
     <Fact>
     Public Sub UserEmailNeedsADotInItsDomain()
