@@ -558,7 +558,8 @@ Namespace MembershipInfo
 
             ' Later-row checks run only when a later row shares this row's key, so the last row
             ' for a key is not compared with any following row.
-            If GetNextSubscriptionWithKeyMatch(CurrentIndex) > -1 Then
+            Dim index As Integer = GetNextSubscriptionWithKeyMatch(CurrentIndex)
+            If index > -1 Then
 
                 If (MBRRateSubscription.ObjectState = BusinessObjectState.Deleted) Then
                     '' condition can be true only when object is first marked for delete and then un-deleted.
@@ -567,7 +568,6 @@ Namespace MembershipInfo
                     MBRRateSubscription.SetEndDateForPreviousRecord()
                 End If
 
-                Dim index As Integer = GetNextSubscriptionWithKeyMatch(CurrentIndex)
                 If index > -1 Then
 
                     MBRRateSubscriptionNext = Item(index)

@@ -5,7 +5,6 @@ Imports CALNENIX.API.Interfaces
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces
 Imports System.Text
-Imports System.Collections.Generic
 Imports System.Runtime.Serialization
 Imports CALNENIX.API.MetaDataInfo
 

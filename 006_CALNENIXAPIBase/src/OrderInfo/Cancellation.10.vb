@@ -351,9 +351,7 @@ Namespace OrderInfo
                 ' numbers. Later changes to Details do not rebuild it or recompute the receipt
                 ' descriptions and flags.
                 If (Me._ReceiptDetails Is Nothing AndAlso Me.Details.Count > 0 AndAlso Not _LineNos Is Nothing AndAlso _LineNos.Length > 0) Then
-                    If _LineNos.Length > 0 Then
-                        _ReceiptDetails = New ReceiptDetails(Me, Me._OrderMaster, Me._LineNos)
-                    End If
+                    _ReceiptDetails = New ReceiptDetails(Me, Me._OrderMaster, Me._LineNos)
                     ' Counts as multiple or single receipts only when something is left to refund.
                     ' With no paid amount left, the order is treated as having no receipt,
                     ' whatever the count.

@@ -7,7 +7,6 @@ Imports CALNENIX.API.Globals
 Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.Common
-Imports CALNENIX.Exceptions
 Imports CALNENIX.API.Constants
 Imports CALNENIX.API.AccountingInfo
 Imports Milerel.DataServices.Common

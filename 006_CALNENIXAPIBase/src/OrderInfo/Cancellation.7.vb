@@ -1,5 +1,4 @@
 Option Explicit On
-Imports CALNENIX.Exceptions
 Imports CALNENIX.Enumerations
 Imports CALNENIX.Enumerations.OrderInfo
 Imports CALNENIX.Enumerations.AccountingInfo

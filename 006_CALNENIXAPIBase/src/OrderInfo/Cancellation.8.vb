@@ -5,7 +5,6 @@ Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.Base.AccountingInfo
 Imports CALNENIX.API.Base.GeneralLedgerInfo
 Imports CALNENIX.Common
-Imports CALNENIX.Exceptions
 Imports System.ComponentModel
 
 Namespace OrderInfo

@@ -108,13 +108,7 @@ Partial Class OrderDetail
                     ' Reference carries the partial quantity set above. E.g. a modified line
                     ' loaded with 5 and 3 available becomes 8; a new line becomes 3.
                     intPartQtyAvailable = CInt(OutOfStockIssue.Reference)
-                    If Me.ObjectState = BusinessObjectState.Modified Then
-                        'Reference already holds the original order quantity increased by Available Quantity
-                        OrderQuantity = intPartQtyAvailable
-                    Else
-                        'If we have enough Available Quantity,then order quantity will be same as out available qty
-                        OrderQuantity = intPartQtyAvailable
-                    End If
+                    OrderQuantity = intPartQtyAvailable
                     BolContinueWithOrder = True
                 ElseIf OutOfStockIssue.CanBackOrder AndAlso Not OutOfStockIssue.ShouldBackOrder Then
                     LineStatusCode.Code = "B"
@@ -421,7 +415,6 @@ Partial Class OrderDetail
             If IsSingleCopySaleIssue Then
                 'Start IssueSeq and EndIssueSeq will be same for Single copy sale.
                 'We will pick a maximum issue cycle having issues.
-                SingleCopySaleIssue = Nothing
 
                 For Each productIssue As ISubscriptionIssue In ProductIssues
                     ' The issue with the latest FulfillDate whose stock exceeds the order quantity

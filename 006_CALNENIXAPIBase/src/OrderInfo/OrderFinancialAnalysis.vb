@@ -357,7 +357,7 @@ Namespace OrderInfo
                         If arTransaction.Application = "FAR003B" AndAlso (arTransaction.ReceiptInfo Is Nothing OrElse Functions.NVLString(arTransaction.ReceiptInfo.CCReference).Length = 0) Then
                             _BaseReversedReceipts += arTransaction.BaseAmount
                             _InvReversedReceipts += arTransaction.ActualAmount
-                        ElseIf arTransaction.Application = "FAR003B" AndAlso Functions.NVLString(arTransaction.ReceiptInfo.CCReference).Length > 0 Then
+                        ElseIf arTransaction.Application = "FAR003B" AndAlso arTransaction.ReceiptInfo.CCReference.Length > 0 Then
                             _BaseReversedCCRejects += arTransaction.BaseAmount
                             _InvReversedCCRejects += arTransaction.ActualAmount
                         End If

@@ -639,9 +639,7 @@ Namespace OrderInfo
             Caption = "Credit Terms Invalid Issue"
         End Sub
         Public Sub New(BusinessObject As IBusinessObject, CreditTermName As String)
-            MyBase.New(BusinessObject)
-            ResponseRequired = False
-            Caption = "Credit Terms Invalid Issue"
+            Me.New(BusinessObject)
             Me._CreditTermName = CreditTermName
         End Sub
         Public Shared Function GetKey(BusinessObject As IBusinessObject) As String

@@ -102,7 +102,7 @@ Partial Public Class OrderMaster
       ' If there were errors on a sub detail, delete this line (and its children) from the Order, and attach the errors to the parent line
       IsDetailErrorExists = False
       ' _SubProductDetail points at the sub-product line (CreateSubProductLine leaves it on a failed
-      ' line, CreateOrder sets it when a later step fails), so it has to be read here, before it is
+      ' line, CreateOrder sets it once the line is made), so it has to be read here, before it is
       ' cleared below. Errors are moved to the parent before the lines are removed.
       Me.BuildValidationIssuesForParentLine(_SubProductDetail.OrderLineNumber)
       DeleteErrorLines(_SubProductDetail.OrderLineNumber, False, ProductId, True)

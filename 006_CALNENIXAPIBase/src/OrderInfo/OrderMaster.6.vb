@@ -336,10 +336,6 @@ skip:
                                         Continue For
                                     End If
                                 End If
-                                If Not UpdateChangesToDetail(oDetail.OrderLineNumber, PropertyName, PropertyValue) Then
-                                    UndoOrderChange(LinesToProcess)
-                                    Return False
-                                End If
                             Else
                                 ' A    'only set to TRUE for the current orderline
                                 ' B    'only set to FALSE for all other orderlines
@@ -348,11 +344,11 @@ skip:
                                 ElseIf StringsEqual(PropertyName, "MarketCode") AndAlso (oDetail.OrderLineNumber <> OrderLineNo) Then
                                     MarketCodeAppliedOnOrderline = False
                                 End If
+                            End If
 
-                                If Not UpdateChangesToDetail(oDetail.OrderLineNumber, PropertyName, PropertyValue) Then
-                                    UndoOrderChange(LinesToProcess)
-                                    Return False
-                                End If
+                            If Not UpdateChangesToDetail(oDetail.OrderLineNumber, PropertyName, PropertyValue) Then
+                                UndoOrderChange(LinesToProcess)
+                                Return False
                             End If
                         End If
 

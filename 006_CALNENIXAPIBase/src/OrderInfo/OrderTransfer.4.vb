@@ -68,9 +68,9 @@ Partial Public Class OrderTransfer
             End If
         Next
 
-        ' When the first schedule alone covers the line, that original schedule is overwritten
-        ' with the line totals and copied as the only row. With a zero line total, no rows are
-        ' built and the division below is never reached.
+        ' When the first schedule alone covers the line, or is the only one, that original
+        ' schedule is overwritten with the line totals and copied as the only row. With a zero
+        ' line total, no rows are built and the division below is never reached.
         If i = 0 Then
             If (_OriginalOrderPayments.Count > 0) AndAlso (transferredDetailLine.BaseTotalAmount > 0) Then
                 i = i + 1

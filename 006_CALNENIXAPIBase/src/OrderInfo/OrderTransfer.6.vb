@@ -58,7 +58,7 @@ Partial Public Class OrderTransfer
         Try
 
             For Each oFArTransaction In ARTransactions
-                Dim handledCompanies As New System.Collections.Generic.List(Of String)
+                Dim handledCompanies As New List(Of String)
                 If StringsEqual(oFArTransaction.TransactionTypeCodeString, "5") Then Continue For
                 For Each oFARTransactionDetail In oFArTransaction.Details
                     If oDetail.OrderLineNumber <> oFARTransactionDetail.OrderLineNumber Then Continue For

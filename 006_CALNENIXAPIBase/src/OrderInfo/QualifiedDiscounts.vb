@@ -81,12 +81,6 @@ Public Class QualifiedDiscounts
 
 #Region "IDisposable Support"
     Public Sub Dispose() Implements IDisposable.Dispose
-        Dim objItem As Object
-        For Each objItem In List
-            If TypeOf objItem Is IDisposable Then
-                DirectCast(objItem, IDisposable).Dispose()
-            End If
-        Next
         List.Clear()
     End Sub
 #End Region

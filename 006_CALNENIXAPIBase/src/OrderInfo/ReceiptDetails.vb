@@ -554,11 +554,6 @@ Public Class ReceiptDetails
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each c As ICancellationReceiptDetail In Items
-            If TypeOf c Is IDisposable Then
-                CType(c, IDisposable).Dispose()
-            End If
-        Next
         Clear()
     End Sub
 
