@@ -224,8 +224,8 @@ Namespace ApplicationInfo
                 .IsRequired = True
                 .IsReadOnly.OnUpdate = True
                 ' KeyPosition orders the composite key: OrganizationId 1, OrganizationUnitId 2,
-                ' CompanyNumber 3, ProfileCode 4. Every key column is read-only on update, so a
-                ' row's key can be set only when the row is first written.
+                ' CompanyNumber 3, ProfileCode 4, MaxRejectPaymentCollectionAttempts 5. The first
+                ' four are read-only on update, so they can be set only when the row is first written.
                 .KeyPosition = 1
                 .MaxLength = 8
                 .Capitalization = CapitalizationRuleEnum.UpperCase

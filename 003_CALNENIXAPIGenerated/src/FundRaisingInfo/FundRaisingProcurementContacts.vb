@@ -256,8 +256,8 @@ Namespace FundRaisingInfo
                 .Description = "Primary Email Address"
                 .IsValueType = True
                 .MaxLength = 100
-                ' An address has to match this pattern to pass validation, which needs text, an @
-                ' and word characters after it.
+                ' An address has to match this pattern to pass validation, which needs text, an @,
+                ' word characters or hyphens, a dot and more word characters.
                 .ValidationExpression = "^.+@[\w-]+\.\w+"
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.ReadOnly
                 .TypeRef = "EMAIL_ADDRESS"

@@ -48,8 +48,7 @@ Public Class RoleBasedSecurityPermissions
 		' The filter is reset first so that no earlier criteria narrow this load to fewer rows.
 		Filter.Reset()
 		Filter.Add("PermissionId", PermissionId)
-		' This calls the parameterless base Fill. Because this overload is Shadows, a call made
-		' through a base-typed reference does not reach it.
+		' This calls the parameterless base Fill.
 		MyBase.Fill()
 	End Sub
 	Public Function Add(ByVal [Item] As CALNENIX.API.RoleBasedSecurityInfo.IRoleBasedSecurityPermission) As Integer

@@ -285,8 +285,7 @@ Namespace AbstractInfo
 
             MyBase.OnFillComplete()
 
-            ' Recomputed from all three flags together, because each flag setter writes this
-            ' requirement from its own flag alone.
+            ' Recomputed from all three flags together, as in each flag setter.
             Me.Required("MasterCustomerId") = PresentingAuthorFlag OrElse CorrespondingAuthorFlag OrElse PrimaryAuthorFlag
             Me.Required("AddressTypeCode") = MasterCustomerId.Length > 0
             Me.Required("EmailAddress") = PrimaryAuthorFlag OrElse CorrespondingAuthorFlag

@@ -30,12 +30,11 @@ Namespace AbstractInfo
 #End Region
 
         Protected Overrides Function Validate() As Boolean
-            Dim isValid As Boolean = MyBase.Validate()
+            MyBase.Validate()
             ' No lead reviewer or a single one is allowed. Two or more items with LeadReviewerFlag
             ' True raise the issue.
-            Dim hasMultipleLeads As Boolean = GetLeadReviewerCount("LeadReviewerFlag") > 1
-            MultipleLeadReviewerIssue.Assert(hasMultipleLeads, Me)
-            Return isValid AndAlso Not hasMultipleLeads
+            MultipleLeadReviewerIssue.Assert(GetLeadReviewerCount("LeadReviewerFlag") > 1, Me)
+            Return Me.IsValid
         End Function
 
         Private Function GetLeadReviewerCount(ByVal oProperty As String) As Integer

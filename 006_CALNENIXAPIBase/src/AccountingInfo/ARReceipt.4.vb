@@ -388,15 +388,7 @@ Partial Public Class ARReceipt
         Dim bolBatchDetailOk As Boolean
         ' The batch must hold a detail with the same receipt type and currency. A batch with no
         ' details fails.
-        If Me.IsNewObjectFlag AndAlso Me.BatchInfo IsNot Nothing Then
-            For Each objBatchDetail As CALNENIX.API.AccountingInfo.IARBatchDetail In Me.BatchInfo.Details
-                If objBatchDetail.ReceiptTypeCodeString = Me.ReceiptTypeCodeString AndAlso
-                    objBatchDetail.CurrencyCodeString = Me.CurrencyCode Then
-                    bolBatchDetailOk = True
-                    Exit For
-                End If
-            Next
-        ElseIf Me.BatchInfo IsNot Nothing Then
+        If Me.BatchInfo IsNot Nothing Then
             For Each objBatchDetail As CALNENIX.API.AccountingInfo.IARBatchDetail In Me.BatchInfo.Details
                 If objBatchDetail.ReceiptTypeCodeString = Me.ReceiptTypeCodeString AndAlso
                     objBatchDetail.CurrencyCodeString = Me.CurrencyCode Then

@@ -335,14 +335,9 @@ Namespace AccountingInfo
 #End Region
 
         ''' <summary>
-        ''' Each item is disposed before the list is emptied; null entries are skipped.
+        ''' An item holds no resources of its own, so the list is only emptied.
         ''' </summary>
         Public Sub Dispose() Implements ICustomerUnappliedReceiptsAndCreditsList.Dispose
-            For Each item As ICustomerUnappliedReceiptsAndCredits In Items
-                If Not item Is Nothing AndAlso TypeOf item Is IDisposable Then
-                    CType(item, IDisposable).Dispose()
-                End If
-            Next
             Clear()
         End Sub
 

@@ -63,14 +63,7 @@ Namespace AccountingInfo
         ''' Cleans this object up when it is no longer needed.
         ''' </summary>
         Public Sub Dispose() Implements IDisposable.Dispose
-            ' First, dispose of the children (items).
-            Dim listItem As IOrderAdvancedAdjustmentInfo
-            For Each listItem In Me.Items
-                Dim disposableItem As IDisposable = TryCast(listItem, IDisposable)
-                If Not disposableItem Is Nothing Then
-                    disposableItem.Dispose()
-                End If
-            Next
+            ' An adjustment holds no resources of its own, so the items are only cleared.
             Me.Clear()
         End Sub ' Dispose
 

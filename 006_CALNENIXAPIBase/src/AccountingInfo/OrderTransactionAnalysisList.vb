@@ -65,14 +65,8 @@ Namespace AccountingInfo
             MyBase.OnListChanged(e)
         End Sub
 
-        ' needed to dispose the subordinate beo's when the list itself is disposed.
+        ' An analysis row holds no resources of its own, so the rows are only cleared.
         Public Sub Dispose()
-            Dim vloOrderTransactionAnalysis As IOrderTransactionAnalysis
-            For Each vloOrderTransactionAnalysis In Items
-                If TypeOf vloOrderTransactionAnalysis Is IDisposable Then
-                    CType(vloOrderTransactionAnalysis, IDisposable).Dispose()
-                End If
-            Next
             Me.Clear()
         End Sub
 
@@ -330,6 +324,7 @@ Namespace AccountingInfo
             TotalRefundAmount = 0
             TotalScheduledAmount = 0
             TotalBalanceAmount = 0
+            TotalNetBalanceAmount = 0
             If vlds IsNot Nothing AndAlso (vlds.Tables.Count > 0 AndAlso vlds.Tables(0).Rows.Count > 0 AndAlso vlds.Tables(0).Rows(0).Item(0) > 0) Then
 
                 Dim i As Integer

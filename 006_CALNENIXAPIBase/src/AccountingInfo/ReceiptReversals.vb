@@ -168,8 +168,8 @@ Namespace AccountingInfo
                     oDetail.BalanceAmount = oDetail.BilledAmount - (oDetail.ThisReceiptAmount + oDetail.OtherReceiptAmount)
                     oDetail.BalanceAmount = Format(Global.CALNENIX.Common.Currency.Round(oDetail.BalanceAmount, CType(oDetail.FarReceipt, IARReceipt).CurrencyCode), "#,###0.00")
                     Add(oDetail)
-                    ' Per-line sums start over here, while TotalBilledAmount keeps adding across
-                    ' lines.
+                    ' Per-line sums start over here, while TotalBilledAmount and TotalUnappliedAmount
+                    ' keep adding across lines.
                     amountApplied = Nothing
                     amountAppliedOthers = Nothing
                     baseAmounts = Nothing

@@ -245,14 +245,11 @@ Namespace CustomerInfo
                             tempLabelName = ConcatLabelNameORSalutationComponents("", tempFirstNameInitials, tempMiddleNameInitials, tempLastName, "", "")
                     End Select
                     If (tempLabelName.Length <= 80) Then
-                        LabelName = tempLabelName
                         Exit For
                     End If
                 Next
-                LabelName = tempLabelName
-            Else
-                LabelName = tempLabelName
             End If
+            LabelName = tempLabelName
         End Sub
 
         Protected Overrides Sub ComputeFormalSalutation()

@@ -1,4 +1,3 @@
-Imports System.Collections.Specialized
 Imports CALNENIX.Common
 Imports CALNENIX.DataAccess
 Imports CALNENIX.Interfaces

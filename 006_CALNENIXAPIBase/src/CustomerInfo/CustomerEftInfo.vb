@@ -67,13 +67,12 @@ Public Class CustomerEftInfo
     End Property
 
     ''' <summary>
-    ''' Clears the issue, then checks ORDER_DETAIL_EFT_INFO once for this account's ID and caches
-    ''' the answer for the object's lifetime. A failed query leaves it False, which permits
-    ''' deletion.
+    ''' Checks ORDER_DETAIL_EFT_INFO once for this account's ID and caches the answer for the
+    ''' object's lifetime, raising or clearing the issue on every read. A failed query leaves it
+    ''' False, which permits deletion.
     ''' </summary>
     Private ReadOnly Property IsConsumedOnOrder As Boolean
         Get
-            CanNotDeleteBankAccountIssue.Assert(False, Me)
             If Not _IsConsumedOnOrder.HasValue Then
                 Dim oItem As CALNENIX.SqlObjects.IQueryResult
                 _IsConsumedOnOrder = False

@@ -29,14 +29,13 @@ Namespace CustomerInfo
 #Region " Validation Logic "
 
 		Protected Overrides Function Validate() As Boolean
-			Dim isValid As Boolean = MyBase.Validate()
+			MyBase.Validate()
 
 			' Base validation runs first; the duplicate check covers the whole list, not a single
 			' row.
-			Dim hasDuplicate As Boolean = DoesDuplicateExist()
-			Me.ValidationIssues.Assert(hasDuplicate, New DuplicateSegmentControlExistsIssue(Me))
+			Me.ValidationIssues.Assert(DoesDuplicateExist(), New DuplicateSegmentControlExistsIssue(Me))
 
-			Return isValid AndAlso Not hasDuplicate
+			Return Me.IsValid
 		End Function
 
 #End Region

@@ -148,10 +148,8 @@ Namespace FundRaisingInfo
                 If Not String.IsNullOrEmpty(LocationMasterCustomerId) Then
                     ' The customer's label replaces the stored name whenever a location id is
                     ' present and its customer is found.
-                    If LocationMasterCustomerId.Length > 0 Then
-                        If LocationCustomer IsNot Nothing Then
-                            strLocationName = LocationCustomer.LabelName
-                        End If
+                    If LocationCustomer IsNot Nothing Then
+                        strLocationName = LocationCustomer.LabelName
                     End If
                 End If
                 Return strLocationName

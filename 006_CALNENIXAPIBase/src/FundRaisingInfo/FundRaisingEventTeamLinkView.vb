@@ -195,7 +195,7 @@ Namespace FundRaisingInfo
 				If _IsForecastingValuesSet = False Then
 					' The flag is set before the fill so that any read of this property during
 					' SetForecastingValues returns the field instead of starting the fill again.
-					' The fill runs only once, on the first read.
+					' The fill runs only once, on the first read or write.
 					_IsForecastingValuesSet = True
 					SetForecastingValues()
 				End If

@@ -78,7 +78,7 @@ Namespace GeneralLedgerInfo
                 ' Split keeps empty entries, so "100--200" yields an empty middle part that
                 ' matches only a segment defined with an empty value.
                 Dim lAccount As String() = Account.Split((OrganizationInfo.GLAccountSeparator))
-                Dim lSeparator As String = CStr(OrganizationInfo.GLAccountSeparator)
+                Dim lSeparator As String = OrganizationInfo.GLAccountSeparator
                 Dim lValidAccount As String = String.Empty
                 lFlag = False
                 ' Every read of IsValidSegmentAccount reloads all of this organization's segment

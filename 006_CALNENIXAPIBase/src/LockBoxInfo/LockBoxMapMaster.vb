@@ -175,8 +175,6 @@ Public Class LockBoxMapMaster
         End If
 
         If sbError.Length > 0 Then
-            ' Reset the flag
-            ValidationIssues.Remove(ValidateLckSetupIssue.GetKey(Me))
             ValidationIssues.Add(New ValidateLckSetupIssue(Me, sbError.ToString))
         End If
         ' The result comes from the same flags as the messages, so True never comes with a message
@@ -251,8 +249,6 @@ Public Class LockBoxMapMaster
         Next
 
         If sbError.Length > 0 Then
-            ' Reset the flag
-            ValidationIssues.Remove(ValidateLckSetupIssue.GetKey(Me))
             ValidationIssues.Add(New ValidateLckSetupIssue(Me, sbError.ToString))
             bStartAndEndPosValid = False
         End If

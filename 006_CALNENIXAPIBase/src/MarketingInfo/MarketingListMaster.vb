@@ -931,8 +931,6 @@ Namespace MarketingInfo
                     If Utilities.StringsEqual(ListCode, RelatedLists(i).RelatedListCode) Then
                         blnInvalidList = True
                         Exit For
-                    Else
-                        blnInvalidList = False
                     End If
                 Next
 

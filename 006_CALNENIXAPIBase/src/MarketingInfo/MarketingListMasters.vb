@@ -125,19 +125,8 @@ Namespace MarketingInfo
         ''' </summary>
         Private Function IncrementDecrementUsageLimit(ByVal pParentUsageLimit As Long, ByVal pDetailUsageLimit As Long) As Integer
 
-            Dim iDifference As Long
-
-            If pDetailUsageLimit > pParentUsageLimit Then
-                iDifference = pDetailUsageLimit - pParentUsageLimit
-                pDetailUsageLimit = pDetailUsageLimit - iDifference
-            ElseIf pDetailUsageLimit < pParentUsageLimit Then
-                iDifference = pParentUsageLimit - pDetailUsageLimit
-                pDetailUsageLimit = pDetailUsageLimit + iDifference
-            Else
-                pDetailUsageLimit = pParentUsageLimit
-            End If
-
-            Return CInt(pDetailUsageLimit)
+            ' Raised or lowered, the entry's limit becomes the list's.
+            Return CInt(pParentUsageLimit)
         End Function
 
     End Class

@@ -408,7 +408,7 @@ Public Class GeneralSessionStartAndEndDateTimeUpdateIssue
     End Function
     Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
         If Expression Then
-            If BusinessObject.ValidationIssues.IndexOf(GetKey(BusinessObject)) < 0 AndAlso BusinessObject IsNot Nothing Then
+            If BusinessObject.ValidationIssues.IndexOf(GetKey(BusinessObject)) < 0 Then
                 BusinessObject.ValidationIssues.Add(New GeneralSessionStartAndEndDateTimeUpdateIssue(BusinessObject))
             End If
         Else

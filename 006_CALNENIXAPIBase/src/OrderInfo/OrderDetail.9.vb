@@ -304,9 +304,9 @@ Namespace OrderInfo
                 Dim intOtherUnsavedRegistrations As Integer = GetUnsavedMeetingQuantityForOtherLines()
                 Dim intOtherActualRegistrations As Integer = ShipCustomerAlreadyUsedQuantityAcrossOrders()
                 If Not IsNewObjectFlag AndAlso
-                    Not StringsEqual(DirectCast(Me, IBusinessObject).GetOriginalPropertyValue("LineStatusCode"), "C") AndAlso
+                    Not StringsEqual(GetOriginalPropertyValue("LineStatusCode"), "C") AndAlso
                     Not IsPropertyValueChanged("ShipMasterCustomerId") AndAlso Not IsPropertyValueChanged("ShipSubCustomerId") Then
-                    intOtherActualRegistrations -= CInt(DirectCast(Me, IBusinessObject).GetOriginalPropertyValue("OrderQuantity"))
+                    intOtherActualRegistrations -= CInt(GetOriginalPropertyValue("OrderQuantity"))
                 End If
                 Dim qty As Integer = OrderQuantity + intOtherUnsavedRegistrations + intOtherActualRegistrations
 

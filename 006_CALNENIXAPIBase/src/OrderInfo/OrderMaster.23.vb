@@ -465,9 +465,7 @@ Namespace OrderInfo
             Dim da As Decimal = 0
             For Each lTxn As IARTransaction In Transactions
                 For Each oDetail As IARTransactionDetail In lTxn.Details
-                    If OrderLineNumber > 0 AndAlso oDetail.OrderLineNumber = OrderLineNumber Then
-                        da += oDetail.BaseAmount
-                    ElseIf OrderLineNumber <= 0 Then
+                    If OrderLineNumber <= 0 OrElse oDetail.OrderLineNumber = OrderLineNumber Then
                         da += oDetail.BaseAmount
                     End If
                 Next

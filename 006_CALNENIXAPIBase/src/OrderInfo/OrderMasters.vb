@@ -746,9 +746,6 @@ Namespace OrderInfo
                 If Not String.IsNullOrEmpty(strDetailbenifitvalues) Then
                     _sbBenefitsAvailable.AppendFormat("{0}~", strDetailbenifitvalues)
                 End If
-                If ii = 0 Then
-                    info.AddValue("IsDomesticAddress", Me.Item(ii).IsDomesticAddress, GetType(Boolean))
-                End If
 
                 For j As Integer = 0 To Me.Item(ii).Details.Count - 1
                     If Me.Item(ii).Details(j).IsNewObjectFlag Then
@@ -759,6 +756,7 @@ Namespace OrderInfo
                     End If
                 Next
                 If ii = 0 Then
+                    info.AddValue("IsDomesticAddress", Me.Item(ii).IsDomesticAddress, GetType(Boolean))
                     info.AddValue("THE_BILL_PRIMARY_EMPLOYER", Me.Item(ii).CanBillPrimaryEmployer.ToString, GetType(String))
                 End If
             Next

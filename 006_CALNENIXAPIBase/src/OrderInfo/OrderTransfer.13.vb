@@ -92,14 +92,11 @@ Namespace OrderInfo
                 End If
                 ' Only a Yes answer cancels the dependent lines; any other answer aborts the
                 ' transfer. An unanswered issue also stops the transfer until it is answered.
-                If _MainTransferredOrderDetailLine.ValidationIssues(xferProdREQOrPREREQKey).Responded Then
-                    If _MainTransferredOrderDetailLine.ValidationIssues(xferProdREQOrPREREQKey) _
+                If _MainTransferredOrderDetailLine.ValidationIssues(xferProdREQOrPREREQKey).Responded AndAlso
+                    _MainTransferredOrderDetailLine.ValidationIssues(xferProdREQOrPREREQKey) _
                         .Response.StandardResponseValue = StandardResponseEnum.Yes Then
 
-                        cancelOrderDetails = True
-                    Else
-                        Return False
-                    End If
+                    cancelOrderDetails = True
                 Else
                     Return False
                 End If
