@@ -56,8 +56,10 @@ Namespace ProductInfo
                         Me.Children("MembershipProduct").AddNew()
                     End If
                 Case "MTG"
-                    ' The type is set before the checks below read ProductTypeCodeString.
-                    ProductTypeCode = Me.ProductTypeCode.List("M").ToCodeObject
+                    ' The type is defaulted, when none is set, before the checks below read ProductTypeCodeString.
+                    If String.IsNullOrEmpty(Me.ProductTypeCodeString) Then
+                        ProductTypeCode = Me.ProductTypeCode.List("M").ToCodeObject
+                    End If
                     MTG = Me.MeetingProduct
                     If MTG Is Nothing Then
                         ' The new child is kept in MTG so the meeting rules below also apply to a
@@ -298,8 +300,9 @@ Namespace ProductInfo
             If Not Utilities.StringsEqual(Me.ProductClassCodeString, Me.ParentProductInfo.ProductClassCodeString) Then
                 ' this is system managed so it should be flagged as read only by default
                 MyBase.ReadOnly("ProductClassCode") = False
-                ' The class code is unlocked for this assignment and is not locked again here.
+                ' The class code is unlocked for this assignment and locked again after it.
                 Me.ProductClassCode = ParentProductInfo.ProductClassCode
+                MyBase.ReadOnly("ProductClassCode") = True
             End If
 
             ' copy SpaceReductionFees
