@@ -607,6 +607,8 @@ Namespace ProductInfo
                     End With
                 End If
             Next
+            isSuccess = True
+            Return isSuccess
         End Function
 
     End Class
