@@ -84,7 +84,8 @@ Namespace ProductInfo
         ''' </summary>
         Public Overrides Sub MovePrioritySequenceUp()
 
-            If PrioritySeq <> 1 Then
+            If PrioritySeq <> 1 AndAlso (From CC As IProductComponent In Container _
+                                         Where CC.PrioritySeq < PrioritySeq AndAlso CC.ProductId = ProductId).Any() Then
                 ''Maximum priority seq lesser than the current priority seq
                 Dim maxPriority As Long = (From CC As IProductComponent In Container _
                                            Where CC.PrioritySeq < PrioritySeq AndAlso CC.ProductId = ProductId Select CC.PrioritySeq).Max
@@ -512,7 +513,7 @@ Namespace ProductInfo
                 Products.Filter.Add("ProductStatusCode", "A")
                 Products.Fill()
 
-                FilterBy = String.Empty
+                FilterBy = InvalidProductIssue.GetKey(Me)
                 ' An empty expiration date means the product never expires. A date before today's
                 ' server date rejects it.
                 If Products.Count = 1 AndAlso Not Products(0).ExpirationDate = Nothing Then
