@@ -105,6 +105,8 @@ Public Class ProductComponents
                 ' other answer keeps the master.
                 If pIssue.Responses.SelectedResponse.Value = pIssue.Responses(StandardResponseEnum.Yes).Value Then
                     DeleteRelatedComponents(pComp.ComponentProductId)
+                    ' Related removals may shift the master, so find its current position again.
+                    index = IndexOf(pComp)
                 Else
                     pRemove = False
                 End If
