@@ -112,11 +112,10 @@ Public Class ProductCopyArgs
     ''' <remarks></remarks>
     Public Sub New(ByVal ProductCodeNew As String, ByVal ParentProductNew As String, ByVal ProductClassCodeNew As String,
                              ByVal ProductTypeCodeNew As String, ByVal AvailableDateNew As Date)
-        ' The type code is passed in but not stored here. GetCopyProductArgsObject sets it
-        ' afterwards through the property.
+        ' The type code is passed in and stored here.
         _ProductCodeNew = ProductCodeNew
         _ParentProductNew = ParentProductNew
-        _ProdDescNew = ProdDescNew
+        _ProductTypeCodeNew = ProductTypeCodeNew
         _ProductClassCodeNew = ProductClassCodeNew
         _AvailableDateNew = AvailableDateNew
     End Sub
@@ -676,11 +675,9 @@ Public Class ProductCopyArgs
                            Optional ByVal RecognitionMethodCodeNew As String = Nothing,
                            Optional ByVal RecognitionDateNew As Date = Nothing, Optional ByVal CopyQuestionnaire As Boolean = True, Optional ByVal CopyImages As Boolean = False, Optional ByVal CopyRotatingImages As Boolean = False, Optional ByVal IsRepeatingMeeting As Boolean = False) As ProductCopyArgs
 
-        ' The constructor covers only the code, parent, class and available date. Everything else
-        ' is assigned below.
+        ' The constructor covers only the code, parent, class, type code and available date.
+        ' Everything else is assigned below.
         Dim pCopyArgs = New ProductCopyArgs(ProductCodeNew, ParentProductNew, ProductClassCodeNew, ProductTypeCodeNew, AvailableDateNew)
-        ' The constructor does not store the type code, so it is set here.
-        pCopyArgs.ProductTypeCodeNew = ProductTypeCodeNew
         pCopyArgs.ProductNameTo = ProductNameTo
         ' The description is assigned only here, after construction.
         pCopyArgs.ProdDescNew = ProdDescNew
