@@ -69,6 +69,7 @@ Namespace ProductInfo
                     ' Set through MyBase, so the ParentProduct override and its product check are
                     ' not run for a code that was already resolved.
                     MyBase.ParentProduct = objProduct.ParentProduct
+                    InvalidProductIssue.Assert(False, Me, value)
                 Else
                     MyBase.ProductCode = value
                     MyBase.ParentProduct = String.Empty
@@ -81,6 +82,8 @@ Namespace ProductInfo
                             ' Raised only when both the filtered catalogue and the reloaded
                             ' Product fail to find the value.
                             InvalidProductIssue.Assert(True, Me, value)
+                        Else
+                            InvalidProductIssue.Assert(False, Me, value)
                         End If
                     Else
                         ' Reached for an empty code or a matching one. Passing False records that
@@ -104,7 +107,10 @@ Namespace ProductInfo
 
                     If Not IsDiscountProductValid() Then
                         RefreshChildObject("Product")
-                        If Product IsNot Nothing Then Return
+                        If Product IsNot Nothing Then
+                            InvalidProductIssue.Assert(False, Me, value)
+                            Return
+                        End If
                         InvalidProductIssue.Assert(True, Me, value)
                         Return
                     End If
@@ -131,8 +137,9 @@ Namespace ProductInfo
         ''' </summary>
         Public Overrides Property ProductDescription() As String
             Get
-                ' Read from the loaded Product rather than from the stored value. Product must be
-                ' loaded, and a value written through the setter is not what this returns.
+                ' Read from the loaded Product rather than from the stored value; with no Product
+                ' found, the stored value is returned.
+                If MyBase.Product Is Nothing Then Return MyBase.ProductDescription
                 Return MyBase.Product.ShortName
             End Get
             Set(ByVal value As String)
