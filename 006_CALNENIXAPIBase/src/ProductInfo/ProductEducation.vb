@@ -192,7 +192,7 @@ Namespace ProductInfo
             Set(ByVal value As Integer)
                 MyBase.ProctorSubCustomer = value
 
-                InvalidEducationCustomerIssue.Assert(ProctorMasterCustomer.Length > 0 AndAlso ProctorMasterCustomer Is Nothing, _
+                InvalidEducationCustomerIssue.Assert(ProctorMasterCustomer.Length > 0 AndAlso ProctorCustomer Is Nothing, _
                         Me, "PROCTOR")
             End Set
         End Property
@@ -449,7 +449,11 @@ Namespace ProductInfo
             Dim flag As Boolean = True
             Dim objErrorDesc As New StringBuilder
 
-            If Utilities.StringsEqual(Program.RelatedProductTypeCodeString, "NONE") AndAlso _
+            If Program Is Nothing Then
+
+                objErrorDesc.Append("Selected program does not exist.")
+
+            ElseIf Utilities.StringsEqual(Program.RelatedProductTypeCodeString, "NONE") AndAlso _
                 Utilities.StringsEqual(Product.SubsystemString, "MBR") Then
 
                 objErrorDesc.Append("Related product type should not be none for selected Program.")
