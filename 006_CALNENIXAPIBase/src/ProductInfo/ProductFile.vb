@@ -102,8 +102,10 @@ Public Class ProductFile
     ''' changes.
     ''' </summary>
     Private Sub SetNewSortOrder(ByVal newSortOrder As Integer)
-        Dim collection As IProductFiles = CType(Container, IProductFiles)
-        Dim oldSortOrderProductFile As IProductFile = CType(collection.FindObject("SortOrder", newSortOrder), IProductFile)
+        Dim oldSortOrderProductFile As IProductFile = (From ProductFile As IProductFile In Container
+            Where ProductFile.SortOrder = newSortOrder AndAlso
+                    ProductFile.ProductId = ProductId
+            Select ProductFile).FirstOrDefault()
         If oldSortOrderProductFile IsNot Nothing Then
             oldSortOrderProductFile.SortOrder = SortOrder
             SortOrder = newSortOrder
