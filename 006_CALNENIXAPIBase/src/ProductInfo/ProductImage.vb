@@ -63,13 +63,13 @@ Public Class ProductImage
     End Property
 
     ''' <summary>
-    ''' New images can always be deleted. A saved image needs both its own rule and its resource to
-    ''' allow it.
+    ''' New images can always be deleted. A saved image needs its own rule to allow it, and its
+    ''' resource too when one is attached.
     ''' </summary>
     Public Overrides ReadOnly Property CanDelete() As Boolean
         Get
             If Not IsNewObjectFlag Then
-                If Not MyBase.CanDelete OrElse Not ResourceInfo.CanDelete Then
+                If Not MyBase.CanDelete OrElse (ResourceInfo IsNot Nothing AndAlso Not ResourceInfo.CanDelete) Then
                     Return False
                 End If
             End If
