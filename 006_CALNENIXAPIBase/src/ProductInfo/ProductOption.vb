@@ -181,6 +181,7 @@ Public Class ProductOption
             ProductOption2Code.Code = Option2
             [ReadOnly]("ProductOption2Code") = readOnlyCode
         End If
+        Return True
     End Function
 
 End Class
