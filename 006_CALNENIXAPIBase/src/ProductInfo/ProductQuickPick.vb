@@ -62,7 +62,7 @@ Public Class ProductQuickPick
 
   Public Overrides ReadOnly Property ProductDescription As String
     Get
-      Return MyBase.Product().ShortName
+      Return If(MyBase.Product() Is Nothing, String.Empty, MyBase.Product().ShortName)
     End Get
   End Property
 
