@@ -206,7 +206,7 @@ Public Class ProductRateCodes
 
     For Each oPropertyInfo As IValuePropertyInfo In Me.Schema.ValueProperties
       oPropertyInfo.IsReadOnly.OnInsert = True
-      oPropertyInfo.IsReadOnly.OnInsert = False
+      oPropertyInfo.IsReadOnly.OnUpdate = True
     Next
 
   End Sub
