@@ -68,7 +68,7 @@ Namespace ProductInfo
         MyBase.MasterCustomerId = value
         ' An empty id skips the check. The issue's condition is true when no customer resolves or
         ' the customer is neither active nor deceased.
-        If value.Length > 0 Then
+        If Not String.IsNullOrEmpty(value) Then
           InvalidOrInactiveCustomerIssue.Assert(Not (Not Me.Customer Is Nothing AndAlso (Me.Customer.IsCustomerActive OrElse Me.Customer.CustomerStatusCodeString = "DECEASED")), Me)
         End If
       End Set
@@ -99,7 +99,7 @@ Namespace ProductInfo
 
     Public Overrides Sub Validate()
       ' Fill an empty subsystem from the product before base validation runs.
-      If Me.Subsystem.Length = 0 AndAlso Me.Product.SubsystemString.Length > 0 Then
+      If Me.Subsystem.Length = 0 AndAlso Not Me.Product Is Nothing AndAlso Me.Product.SubsystemString.Length > 0 Then
         Me.Subsystem = Me.Product.SubsystemString
       End If
       MyBase.Validate()
