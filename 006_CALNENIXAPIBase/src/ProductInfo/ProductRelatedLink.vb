@@ -45,8 +45,7 @@ Namespace ProductInfo
 
 
     Private Sub SetNewSortOrder(ByVal newSortOrder As Integer)
-      Dim c As IProductRelatedLinks = DirectCast(Me.Container, IProductRelatedLinks)
-      Dim p As IProductRelatedLink = DirectCast(DirectCast(c, IBusinessObjectCollection).FindObject("SortOrder", newSortOrder), IProductRelatedLink)
+      Dim p As IProductRelatedLink = Me.Container.Cast(Of Object).Select(Function(obj) DirectCast(obj, IProductRelatedLink)).FirstOrDefault(Function(obj) obj.SortOrder = newSortOrder AndAlso obj.ProductId = Me.ProductId)
       If Not p Is Nothing Then
         ' Give the other link the current order before overwriting it. If no link holds the target
         ' order, nothing changes.
