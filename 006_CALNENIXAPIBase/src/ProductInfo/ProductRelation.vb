@@ -203,7 +203,7 @@ Public Class ProductRelation
         Set(ByVal value As ICode)
 
             ' Assigning the current code again is ignored, so no change is raised.
-            If (ObjectState <> BusinessObjectState.Modifiable) OrElse Utilities.StringsEqual(value.Code, MyBase.RelationTypeCodeString) = True Then
+            If (ObjectState <> BusinessObjectState.Modifiable) OrElse (value IsNot Nothing AndAlso Utilities.StringsEqual(value.Code, MyBase.RelationTypeCodeString) = True) Then
                 Exit Property
             End If
 
@@ -225,7 +225,7 @@ Public Class ProductRelation
         End Get
         Set(ByVal value As String)
 
-            If (ParentProduct.Length > 0 AndAlso ObjectState = BusinessObjectState.Modifiable) Then
+            If (value.Length > 0 AndAlso ObjectState = BusinessObjectState.Modifiable) Then
                 If (IsRelatedProductValidated = True) Then
                     _ParentProduct = value
                 ElseIf (IsRelatedProductValid()) Then
@@ -606,8 +606,8 @@ Public Class ProductRelation
 
                     blnFail = False
                     ' Another relation of the same kind that starts later and has an end date
-                    ' counts as crossed.
-                    If Relation.StartDate > StartDate AndAlso Relation.ExpirationDate <> Nothing Then blnFail = True
+                    ' counts as crossed when this relation has no end date or ends on or after that start.
+                    If Relation.StartDate > StartDate AndAlso Relation.ExpirationDate <> Nothing AndAlso (ExpirationDate = Nothing OrElse ExpirationDate >= Relation.StartDate) Then blnFail = True
                     InvalidDateIssue.Assert(blnFail, Me, Global.CALNENIX.Enumerations.ProductInfo.ProductInfoEnumerations.InvalidDateissueType.StartEndDatesCrossed)
                     If blnFail Then Return False
                 End If
