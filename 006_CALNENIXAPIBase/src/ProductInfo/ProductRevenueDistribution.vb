@@ -512,7 +512,7 @@ Namespace ProductInfo
 
             ' Renumbering runs only for a DistributionMethodCode change. Other columns leave
             ' priorities untouched.
-            Dim counter As Integer
+            Dim counter As Integer = 1
             Dim result As Boolean
             For Each dist As CALNENIX.API.ProductInfo.IProductRevenueDistribution In CType(Me.Container, CALNENIX.API.ProductInfo.IProductRevenueDistributions)
                 dist.PreventRecursion = True
