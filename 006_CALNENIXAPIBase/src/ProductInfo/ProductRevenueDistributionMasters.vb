@@ -138,18 +138,26 @@ Public Class ProductRevenueDistributionMasters
           PrevBeginDate = oDistributionMaster.EffectiveBeginDate
           ' The latest set and its accounts have their end dates cleared. Read-only flags are
           ' lifted only around the write and then restored.
-          If oDistributionMaster.EffectiveEndDate <> Nothing Then
-            oDistributionMaster.EffectiveEndDate = Nothing
-            For Each oAccount As IProductRevenueDistribution In oDistributionMaster.RevenueAccounts
-              oAccount.Schema.Item("EffectiveEndDate").IsReadOnly.OnInsert = False
-              oAccount.Schema.Item("EffectiveEndDate").IsReadOnly.OnUpdate = False
-              oAccount.ReadOnly("EffectiveEndDate") = False
-              oAccount.EffectiveEndDate = Nothing
-              oAccount.ReadOnly("EffectiveEndDate") = True
-              oAccount.Schema.Item("EffectiveEndDate").IsReadOnly.OnInsert = True
-              oAccount.Schema.Item("EffectiveEndDate").IsReadOnly.OnUpdate = True
-            Next
-          End If
+          For Each oLatestMaster As IProductRevenueDistributionMaster In Me
+            If oLatestMaster.EffectiveBeginDate = PrevBeginDate AndAlso oLatestMaster.EffectiveEndDate <> Nothing Then
+              oLatestMaster.ReadOnly("EffectiveEndDate") = False
+              Me.Schema.Item("EffectiveEndDate").IsReadOnly.OnInsert = False
+              Me.Schema.Item("EffectiveEndDate").IsReadOnly.OnUpdate = False
+              oLatestMaster.EffectiveEndDate = Nothing
+              oLatestMaster.ReadOnly("EffectiveEndDate") = True
+              Me.Schema.Item("EffectiveEndDate").IsReadOnly.OnInsert = True
+              Me.Schema.Item("EffectiveEndDate").IsReadOnly.OnUpdate = True
+              For Each oAccount As IProductRevenueDistribution In oLatestMaster.RevenueAccounts
+                oAccount.Schema.Item("EffectiveEndDate").IsReadOnly.OnInsert = False
+                oAccount.Schema.Item("EffectiveEndDate").IsReadOnly.OnUpdate = False
+                oAccount.ReadOnly("EffectiveEndDate") = False
+                oAccount.EffectiveEndDate = Nothing
+                oAccount.ReadOnly("EffectiveEndDate") = True
+                oAccount.Schema.Item("EffectiveEndDate").IsReadOnly.OnInsert = True
+                oAccount.Schema.Item("EffectiveEndDate").IsReadOnly.OnUpdate = True
+              Next
+            End If
+          Next
         End If
       End If
 
