@@ -563,7 +563,7 @@ Public Class ProductShipping
 
                         'TT831-New shipping option cannot have date range overlap an existing record
                     ElseIf shipping.EffectiveBeginDate < Me.EffectiveBeginDate AndAlso _
-                    shipping.EffectiveEndDate <> Date.MinValue AndAlso Me.EffectiveBeginDate < shipping.EffectiveEndDate Then
+                    shipping.EffectiveEndDate <> Date.MinValue AndAlso Me.EffectiveBeginDate <= shipping.EffectiveEndDate Then
                         InvalidDateIssue.Assert(True, Me, InvalidDateissueType.BeginDateOverlapsExistingShippingEndDate)
                         Return False
                     End If
