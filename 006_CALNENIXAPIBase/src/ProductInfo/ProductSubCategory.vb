@@ -45,7 +45,7 @@ Namespace ProductInfo
             Set(ByVal Value As String)
                 Dim codes As Core.ICodeList = Me.ProductSubCategoryList
 
-                If codes IsNot Nothing AndAlso Value.Length > 0 AndAlso codes.Count > 0 AndAlso codes.Contains(Value) Then
+                If codes IsNot Nothing AndAlso Not String.IsNullOrEmpty(Value) AndAlso codes.Count > 0 AndAlso codes.Contains(Value) Then
                     MyBase.ProductSubCategory = Value
                 Else
                     MyBase.ProductSubCategory = String.Empty
