@@ -138,7 +138,7 @@ Namespace ProductInfo
             requestSet.Add(MyBase.GetCommands())
             If ActiveFlag = False AndAlso _IsUpdateActiveFlag.HasValue Then
                 requestSet.Add(GetCommandForUpdateInventoryProductDetail())
-                _IsUpdateActiveFlag = False
+                _IsUpdateActiveFlag = Nothing
             End If
             Return requestSet
         End Function
