@@ -91,7 +91,6 @@ Public Class Products
         Dim oMembershipRevenueAccount As IProductRevenueDistributionMaster = Nothing
         Dim oMembershipDeferredAccount As IProductRevenueDistribution = Nothing
         Dim oIssue As Validation.IIssue
-        Dim blnRet As Boolean
 
         'Defect #31433: Membership: Issue with receiving error on copy when changing master
         'Check the Programming notes on this defect for more information
@@ -157,7 +156,7 @@ Public Class Products
 
         Next
 
-        Return blnRet
+        Return Me.IsValid
 
     End Function
 
@@ -1288,9 +1287,9 @@ Public Class Products
         End If
 
 
-        oCopiedMasterDist = Nothing
-
         For Each oMasterDist As IProductRevenueDistributionMaster In SourceProduct.RevenueDistributionMasters
+
+            oCopiedMasterDist = Nothing
 
             ' A master is kept unless it ended before the available date.
             If oMasterDist.EffectiveBeginDate >= oCopiedProduct.AvailableDate OrElse
@@ -2032,12 +2031,12 @@ Public Class Products
                     End If
 
                     tempResourceLocation = System.IO.Path.Combine(tempResourceLocation, oProductImage.ResourceInfo.FileName)
-                    ' A file already present under the same name is reused without downloading.
-                    ' Images with equal file names from different products therefore share one
-                    ' local file.
-                    If Not System.IO.File.Exists(tempResourceLocation) Then
-                        oProductImage.ResourceInfo.DownloadResource(tempResourceLocation)
+                    ' A file already present under the same name is replaced by a fresh
+                    ' download, so each image gets its own current content.
+                    If System.IO.File.Exists(tempResourceLocation) Then
+                        System.IO.File.Delete(tempResourceLocation)
                     End If
+                    oProductImage.ResourceInfo.DownloadResource(tempResourceLocation)
 
                     Dim oNewProductImage As IProductImage = CloneProductInfo(oProductImage, oCopiedProduct.ProductImages)
                     ' The new image points to the local file rather than to the source resource.
