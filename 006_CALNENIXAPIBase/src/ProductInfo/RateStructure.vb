@@ -181,15 +181,13 @@ Public Class RateStructure
 				For Each DelerateStrecture In DefaultRates
 					If DelerateStrecture.IsProductExistsForRate Then
 						Return False
-					Else
-						Return True
 					End If
 				Next
 			Else
 				' With no default rates, the structure can be deleted unless products or orders
 				' use it. The issue follows the result.
 				If CanDeleteStructure = True Then
-					IsDelete = True
+					IsDelete = MyBase.CanDelete
 				Else
 					IsDelete = False
 				End If
