@@ -908,7 +908,7 @@ Public Class ShippingMaintenanceOrders
                 lValidationMessages.Append(lResult.ValidationMessages(i))
                 lValidationMessages.Append(Environment.NewLine)
             Next
-            ValidationIssues.Add(New StoredProcedureExecutionError("INV620", lValidationMessages.ToString()))
+            AddValidationIssue(New StoredProcedureExecutionError("INV620", lValidationMessages.ToString()))
             ' On failure both slots are set to "" and no report is attempted.
             For j As Integer = 0 To 1
                 retval(j) = ""
@@ -1666,7 +1666,7 @@ Public Class ShippingMaintenanceOrders
                     'Lets say this order is backordered and only on component B item is available on this shipment. The component B would get shipped at the required time,
                     'but the parent A parent will still be stuck at stage 'L'. We are allowing an override action to move parent A to Shipped stage "S" 
 
-                    If oOrderDetail.ParentDetail.LineStatusCodeString = "A" AndAlso oOrderDetail.ParentDetail.Subsystem = "INV" AndAlso
+                    If oOrderDetail.ParentDetail IsNot Nothing AndAlso oOrderDetail.ParentDetail.LineStatusCodeString = "A" AndAlso oOrderDetail.ParentDetail.Subsystem = "INV" AndAlso
                         oOrderDetail.ParentDetail.Product.ProductTypeCodeString = "S" AndAlso
                         oOrderDetail.ParentDetail.Product.PricingMethodCodeString = "PROD" AndAlso
                         oOrderDetail.ParentDetail.InvoiceDate = Nothing AndAlso
@@ -1684,8 +1684,8 @@ Public Class ShippingMaintenanceOrders
                         oOrderDetail.ParentDetail.ReadOnly("FulfillStatusCode") = False
                         oOrderDetail.ParentDetail.FulfillStatusCode = oOrderDetail.ParentDetail.FulfillStatusCode.List.Item("S").ToCodeObject
                         oOrderDetail.ParentDetail.ReadOnly("FulfillStatusCode") = blnReadOnlyPrevValue
-                        oOrderDetail.FulfillDate = App.ServerDateTime.Date
-                        oOrderDetail.ShipDate = ShipConfLine.ShipDate
+                        oOrderDetail.ParentDetail.FulfillDate = App.ServerDateTime.Date
+                        oOrderDetail.ParentDetail.ShipDate = ShipConfLine.ShipDate
                         ' parent should be stamped with the same invoice #, # date
                         oOrderDetail.ParentDetail.InvoiceNumber = oOrderDetail.InvoiceNumber
                         oOrderDetail.ParentDetail.InvoiceDate = oOrderDetail.InvoiceDate
@@ -2295,6 +2295,10 @@ Public Class ShippingMaintenanceOrders
         Dim CCProcessingInterface As CALNENIX.API.Core.CCProcessingInterface
         CCPReqAnsOriginal.Filter.Add("AuthReference", DeferredAuthReference)
         CCPReqAnsOriginal.Fill()
+        If CCPReqAnsOriginal.Count = 0 Then
+            ErrorMessage = "Invalid Credit Card Authorization reference " + DeferredAuthReference
+            Return False
+        End If
         Dim CreditCardGateway As String = CCPReqAnsOriginal.Item(0).PaymentHandler
         Dim MerchantId As String = CCPReqAnsOriginal.Item(0).MerchantId
 
@@ -2393,11 +2397,6 @@ Public Class ShippingMaintenanceOrders
             End If
         End If
 
-        If CCPReqAnsOriginal.Count = 0 Then
-            ErrorMessage = "Invalid Credit Card Authorization reference " + DeferredAuthReference
-            Return False
-        End If
-
         CCProcessingInterface = New CALNENIX.API.Core.CCProcessingInterface
 
         ' On the first attempt with this handler the profile id is dropped. If that attempt is
@@ -2423,7 +2422,7 @@ Public Class ShippingMaintenanceOrders
 
         If CCPReqAnsOriginal.Item(0).ApprovedFlag = False Then
             If CCPReqAnsOriginal.Item(0).PaymentHandler = "VERISIGN" AndAlso Not UseOriginalToken Then
-                Return RenewExpiredPreAuth(DeferredAuthReference, CusCreditCardProfileId, DeferredBaseAmount, DeferredPaymentAmount, True, NewCCPReqID, ErrorMessage, IsNetworkError)
+                Return RenewExpiredPreAuth(DeferredAuthReference, CusCreditCardProfileId, DeferredBaseAmount, DeferredPaymentAmount, True, NewCCPReqID, ErrorMessage, IsNetworkError, DeferredTaxAmount)
             Else
                 ErrorMessage = CCPReqAnsOriginal.Item(0).RejectReason
                 ' Check if this is a network failure.
