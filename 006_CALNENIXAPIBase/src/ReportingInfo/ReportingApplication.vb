@@ -310,7 +310,7 @@ Namespace ReportingInfo
             Get
 
                 ' The list is rebuilt whenever it is empty, so an application with no setups
-                ' rebuilds it on every read. OnFillComplete does not clear this cache.
+                ' rebuilds it on every read. OnFillComplete clears this cache.
                 If oUserSetupCode Is Nothing OrElse oUserSetupCode.Count = 0 Then
                     oUserSetupCode = New CodeList
                     For Each oUserSetup As IReportingUserSetup In Me.UserSetupList
@@ -385,6 +385,7 @@ Namespace ReportingInfo
             ' the purpose of this code is to make sure that we refresh our collection based on collection fill.
 
             _PublicUserSetupList = Nothing
+            oUserSetupCode = Nothing
         End Sub
 
 #End Region
