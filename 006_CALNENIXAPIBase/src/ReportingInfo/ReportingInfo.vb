@@ -65,7 +65,7 @@ Namespace ReportingInfo
           CanNotCacelJobIssue.Assert(True, oReportingJob)
         End If
       Catch ex As Exception
-        isSuccess = False
+        Throw
       End Try
 
       Return isSuccess
@@ -88,6 +88,9 @@ Namespace ReportingInfo
       If Not bolAlreadyRunning AndAlso AlreadyRunning(Application) Then
         Return False
       End If
+
+      oReportingJob = FindObject("ReportingJobId", lngJobId)
+      If Not StringsEqual(oReportingJob.StatusCodeString, "HOLD") Then Return False
 
       ReleaseJobId(lngJobId)
       Save()
@@ -124,7 +127,7 @@ Namespace ReportingInfo
         Save()
         Return oReportingJob.ReportingJobId
       Catch ex As Exception
-        Return -1
+        Throw
       End Try
 
     End Function
@@ -394,6 +397,7 @@ Namespace ReportingInfo
           End If
         Catch ex As SystemException
           Me.ValidationIssues.Add(New CALNENIX.API.Core.ValidationIssues.SQLValidationIssue(ex.Message + " AlreadyRunning " + Me.GetType().ToString))
+          Throw
         Finally
           select1 = Nothing
           rs = Nothing
@@ -491,7 +495,7 @@ Namespace ReportingInfo
         For Each sPamameter As String In arrParameters
           oListItem = Me.FindObject("ParameterName", sPamameter.Replace("#", ""))
           If oListItem IsNot Nothing Then
-            SQLString = SQLString.Replace(sPamameter, DirectCast(oListItem, API.ReportingInfo.IReportingUserParameter).DefaultValue.ToString)
+            SQLString = SQLString.Replace(sPamameter, DirectCast(oListItem, API.ReportingInfo.IReportingUserParameter).DefaultValue.ToString.Replace("'", "''"))
           End If
         Next
       End If
