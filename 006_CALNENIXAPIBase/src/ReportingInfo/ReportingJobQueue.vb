@@ -207,6 +207,7 @@ Namespace ReportingInfo
               ' target job just before the current item.
               VeryOldJobsInProcess.JobPriority = CInt(CurrentPriority)
               CType(List.Item(count - 2), IReportingJob).JobPriority = CInt(NextPriority)
+              AdjustPriority = True
               Exit For
             End If
 
