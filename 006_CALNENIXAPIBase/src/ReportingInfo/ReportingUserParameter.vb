@@ -81,7 +81,7 @@ Namespace ReportingInfo
     Public Overrides Property DefaultValue() As String
       Get
         Dim DateVal As Date
-        Dim datatype As String = GetApplParameter(Me.ParameterName).DatatypeCodeString
+        Dim datatype As String = If(GetApplParameter(Me.ParameterName) IsNot Nothing, GetApplParameter(Me.ParameterName).DatatypeCodeString, String.Empty)
 
         'try to get the time portion of the date and if it is 12:00 am then display only the date otherwise display both
         If Not String.IsNullOrEmpty(datatype) AndAlso Utilities.StringsEqual(datatype, "D") AndAlso IsDate(MyBase.DefaultValue) Then
@@ -98,7 +98,7 @@ Namespace ReportingInfo
       End Get
       Set(ByVal Value As String)
         'If the datatype is date then set invariant format
-        If IsDate(Value) AndAlso StringsEqual(GetApplParameter(Me.ParameterName).DatatypeCodeString, "D") Then
+        If IsDate(Value) AndAlso GetApplParameter(Me.ParameterName) IsNot Nothing AndAlso StringsEqual(GetApplParameter(Me.ParameterName).DatatypeCodeString, "D") Then
           ' Stored in invariant format, so reading it back does not depend on the user's culture.
           ' Other values are stored as given.
           MyBase.DefaultValue = InvariantDateFormat(CDate(Value))
@@ -114,7 +114,7 @@ Namespace ReportingInfo
         ' ever stored.
         If MyBase.HelpText.Length > 0 Then
           Return MyBase.HelpText
-        ElseIf Me.ParameterName.Length > 0 Then
+        ElseIf Me.ParameterName.Length > 0 AndAlso GetApplParameter(Me.ParameterName) IsNot Nothing Then
           Return GetApplParameter(Me.ParameterName).HelpText
         Else
           Return ""
@@ -127,7 +127,7 @@ Namespace ReportingInfo
         ' clears one.
         If Value.Length > 0 AndAlso
            Not StringsEqual(MyBase.HelpText, Value) AndAlso
-           Not StringsEqual(GetApplParameter(Me.ParameterName).HelpText, Value) Then
+           (GetApplParameter(Me.ParameterName) Is Nothing OrElse Not StringsEqual(GetApplParameter(Me.ParameterName).HelpText, Value)) Then
           MyBase.HelpText = Value
         End If
       End Set
