@@ -133,10 +133,9 @@ Namespace ReportingInfo
                         ConfirmDefaultFlagChangeIssue.Assert(bExist, Me, strName)
                         igsIssue = CType(ValidationIssues.Item(ConfirmDefaultFlagChangeIssue.GetKey(Me)), IIssue)
 
-                        ' This is False whenever the issue is missing or has no selected response.
-                        ' It is True only when the selected response has the value of the
-                        ' NoResponse entry.
-                        bConfirmed = (Not igsIssue Is Nothing AndAlso Not igsIssue.Responses.SelectedResponse Is Nothing AndAlso igsIssue.Responses.SelectedResponse.Value = igsIssue.Responses.Item(StandardResponseEnum.NoResponse).Value)
+                        ' This is True only when a response was selected and it is not the No
+                        ' entry; a missing issue or no selected response gives False.
+                        bConfirmed = (Not igsIssue Is Nothing AndAlso Not igsIssue.Responses.SelectedResponse Is Nothing AndAlso igsIssue.Responses.SelectedResponse.Value <> igsIssue.Responses.Item(StandardResponseEnum.No).Value)
 
                         If Not igsIssue Is Nothing Then
                             ' The issue is removed straight away, so it is not left in
