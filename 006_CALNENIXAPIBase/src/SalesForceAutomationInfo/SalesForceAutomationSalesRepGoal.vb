@@ -84,17 +84,17 @@ Public Class SalesForceAutomationSalesTerritoryGoals
                 If .SalesTerritoryGoalId <> lngMappingId Then   'We dont want to compare previous information. Only unsaved records.
                     ' An EndDate of Date.MinValue means the goal has no end. An open-ended goal
                     ' conflicts with any range that begins on or after its BeginDate, or that ends
-                    ' after it.
+                    ' on or after it.
                     If .EndDate = Date.MinValue AndAlso dtEndDate = Date.MinValue AndAlso dtBeginDate >= .BeginDate Then
                         blnIsValid = False
                         Exit For
                     ElseIf .EndDate = Date.MinValue AndAlso dtBeginDate >= .BeginDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf .EndDate = Date.MinValue AndAlso dtEndDate > .BeginDate Then
+                    ElseIf .EndDate = Date.MinValue AndAlso dtEndDate >= .BeginDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate >= .EndDate Then
+                    ElseIf dtBeginDate <= .BeginDate AndAlso (dtEndDate >= .EndDate OrElse dtEndDate = Date.MinValue) Then
                         blnIsValid = False
                         Exit For
                     ElseIf dtBeginDate >= .BeginDate AndAlso dtEndDate <= .EndDate Then
@@ -103,7 +103,7 @@ Public Class SalesForceAutomationSalesTerritoryGoals
                     ElseIf dtBeginDate >= .BeginDate AndAlso dtBeginDate <= .EndDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate > .BeginDate AndAlso dtEndDate <= .EndDate Then
+                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate >= .BeginDate AndAlso dtEndDate <= .EndDate Then
                         blnIsValid = False
                         Exit For
                     End If
@@ -300,10 +300,10 @@ Public Class SalesForceAutomationSalesTerritorySalesRepGoals
                     ElseIf .EndDate = Date.MinValue AndAlso dtBeginDate >= .BeginDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf .EndDate = Date.MinValue AndAlso dtEndDate > .BeginDate Then
+                    ElseIf .EndDate = Date.MinValue AndAlso dtEndDate >= .BeginDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate >= .EndDate Then
+                    ElseIf dtBeginDate <= .BeginDate AndAlso (dtEndDate >= .EndDate OrElse dtEndDate = Date.MinValue) Then
                         blnIsValid = False
                         Exit For
                     ElseIf dtBeginDate >= .BeginDate AndAlso dtEndDate <= .EndDate Then
@@ -312,7 +312,7 @@ Public Class SalesForceAutomationSalesTerritorySalesRepGoals
                     ElseIf dtBeginDate >= .BeginDate AndAlso dtBeginDate <= .EndDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate > .BeginDate AndAlso dtEndDate <= .EndDate Then
+                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate >= .BeginDate AndAlso dtEndDate <= .EndDate Then
                         blnIsValid = False
                         Exit For
                     End If
@@ -411,10 +411,10 @@ Public Class SalesForceAutomationSalesTerritorySalesReps
                     ElseIf .EndDate = Date.MinValue AndAlso dtBeginDate >= .BeginDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf .EndDate = Date.MinValue AndAlso dtEndDate > .BeginDate Then
+                    ElseIf .EndDate = Date.MinValue AndAlso dtEndDate >= .BeginDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate >= .EndDate Then
+                    ElseIf dtBeginDate <= .BeginDate AndAlso (dtEndDate >= .EndDate OrElse dtEndDate = Date.MinValue) Then
                         blnIsValid = False
                         Exit For
                     ElseIf dtBeginDate >= .BeginDate AndAlso dtEndDate <= .EndDate Then
@@ -423,7 +423,7 @@ Public Class SalesForceAutomationSalesTerritorySalesReps
                     ElseIf dtBeginDate >= .BeginDate AndAlso dtBeginDate <= .EndDate Then
                         blnIsValid = False
                         Exit For
-                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate > .BeginDate AndAlso dtEndDate <= .EndDate Then
+                    ElseIf dtBeginDate <= .BeginDate AndAlso dtEndDate >= .BeginDate AndAlso dtEndDate <= .EndDate Then
                         blnIsValid = False
                         Exit For
                     End If
@@ -612,10 +612,12 @@ Public Class SalesForceAutomationSalesRepGoal
             OBJlist = Me.Container.GetSortedList("BeginDate", System.ComponentModel.ListSortDirection.Ascending)
             If OBJlist.Count > 0 Then
                 ' The goal with the latest BeginDate is taken, and the new goal starts the day
-                ' after its EndDate. If that goal has no end date, the result is the day after
-                ' Date.MinValue.
+                ' after its EndDate. If that goal has no end date, today's server date is
+                ' kept.
                 salesrepgoal = CType(OBJlist(OBJlist.Count - 1), ISalesForceAutomationSalesRepGoal)
-                defaultBeginDate = DateAdd(DateInterval.Day, Double.Parse("1"), salesrepgoal.EndDate)
+                If salesrepgoal.EndDate > Date.MinValue Then
+                    defaultBeginDate = DateAdd(DateInterval.Day, Double.Parse("1"), salesrepgoal.EndDate)
+                End If
             End If
         End If
 
