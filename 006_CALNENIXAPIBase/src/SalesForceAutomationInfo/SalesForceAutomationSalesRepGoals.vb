@@ -101,8 +101,8 @@ Public Class SalesForceAutomationSalesRepGoals
                 With oSalesRepGoal
                     'Used for validating dates for existing records
                     If Not .SalesForceAutomationSalesRepGoalId = lngMappingId Then
-                        ' Against an open-ended goal, a range conflicts if it begins on or after
-                        ' that goal's begin or ends after it.
+                        ' Against an open-ended goal, a range conflicts if it begins or ends on or
+                        ' after that goal's begin.
                         If (.EndDate = Nothing) AndAlso (dtEndDate = Nothing) AndAlso (dtBeginDate >= .BeginDate) Then
                             blnValid = False
                             Exit For
@@ -111,14 +111,14 @@ Public Class SalesForceAutomationSalesRepGoals
                             blnValid = False
                             Exit For
                         End If
-                        If (.EndDate = Nothing) AndAlso (dtEndDate > .BeginDate) Then
+                        If (.EndDate = Nothing) AndAlso (dtEndDate >= .BeginDate) Then
                             blnValid = False
                             Exit For
                         End If
                         ' Closed ranges are inclusive at both ends. With an existing goal of 1 Jan
                         ' to 31 Mar, a range of 31 Mar to 30 Jun conflicts because its begin
                         ' equals the other end, while 1 Apr to 30 Jun passes.
-                        If (dtBeginDate <= .BeginDate) AndAlso (dtEndDate >= .EndDate) Then
+                        If (dtBeginDate <= .BeginDate) AndAlso ((dtEndDate >= .EndDate) OrElse (dtEndDate = Nothing)) Then
                             blnValid = False
                             Exit For
                         End If
@@ -130,10 +130,10 @@ Public Class SalesForceAutomationSalesRepGoals
                             blnValid = False
                             Exit For
                         End If
-                        ' A range starting before the other goal conflicts only if it ends after
-                        ' that goal's begin. Ending on the same day as the other begin passes,
+                        ' A range starting before the other goal conflicts only if it ends on or after
+                        ' that goal's begin. Ending on the same day as the other begin conflicts,
                         ' e.g. 1 Dec to 1 Jan against 1 Jan to 31 Mar.
-                        If (dtBeginDate <= .BeginDate) AndAlso (dtEndDate > .BeginDate) AndAlso (dtEndDate <= .EndDate) Then
+                        If (dtBeginDate <= .BeginDate) AndAlso (dtEndDate >= .BeginDate) AndAlso (dtEndDate <= .EndDate) Then
                             blnValid = False
                             Exit For
                         End If
