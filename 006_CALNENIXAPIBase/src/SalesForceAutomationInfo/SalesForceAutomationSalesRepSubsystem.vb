@@ -370,7 +370,7 @@ Namespace SalesForceAutomationInfo
 
                 ' A match with an open end date, or one not yet past, counts as a live duplicate.
                 ' A match that has already ended does not raise the issue.
-                If Not businessObject Is Nothing Then
+                If Not businessObject Is Nothing AndAlso Not businessObject Is Me Then
                     'if the first object's (original object) end date, is MinValue or greater than or equal to server date
                     If businessObject.EndDate = Date.MinValue OrElse businessObject.EndDate >= App.ServerDateTime.Date Then
                         DuplicateSubsystemForSalesRepIssue.Assert(True, Me)
