@@ -168,7 +168,7 @@ Namespace SalesForceAutomationInfo
 
                         ' The parent must be ACTIVE and exactly one level number lower. For
                         ' example, a level 3 territory needs an active level 2 parent.
-                        If Value.Length > 0 Then
+                        If Not String.IsNullOrEmpty(Value) Then
                             'Check whether the parent sales territory is active and the sales territory group level is 1 less than this value and
                             ' if not issue a new validation issue - CurrentParentSalesTerritoryIssue
                             If (Me.ParentSalesTerritoryInfo Is Nothing OrElse Not StringsEqual(Me.ParentSalesTerritoryInfo.SalesTerritoryStatusCodeString, "ACTIVE") OrElse Me.ParentSalesTerritoryInfo.SalesTerritoryGroupLevelNumber <> Me.SalesTerritoryGroupLevelNumber - 1) Then
