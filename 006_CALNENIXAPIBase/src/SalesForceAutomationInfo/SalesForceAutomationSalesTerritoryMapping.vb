@@ -137,7 +137,7 @@ Namespace SalesForceAutomationInfo
           If MapToCustomerClassFlag = False Then
 
             'Set required properties
-            CustomerClassCode = CustomerClassCode.List("").ToCodeObject
+            MyBase.CustomerClassCode = CustomerClassCode.List("").ToCodeObject
 
             Required("CustomerClassCode") = False
             [ReadOnly]("CustomerClassCode") = True
@@ -172,8 +172,8 @@ Namespace SalesForceAutomationInfo
           If MapToCustomerDemographicFlag = False Then
 
             'Set required properties
-            CustomerDemographicCode = CustomerDemographicCode.List("").ToCodeObject
-            CustomerDemographicSubcode = CustomerDemographicSubcode.List("").ToCodeObject
+            MyBase.CustomerDemographicCode = CustomerDemographicCode.List("").ToCodeObject
+            MyBase.CustomerDemographicSubcode = CustomerDemographicSubcode.List("").ToCodeObject
 
             Required("CustomerDemographicCode") = False
             [ReadOnly]("CustomerDemographicCode") = True
@@ -692,8 +692,8 @@ Namespace SalesForceAutomationInfo
 
         objSalesTerritory = Nothing
 
-        ' These defaults match all flags being off. The MapTo setters and OnFillComplete change
-        ' them later.
+        ' These defaults match the flags' schema defaults: address on, customer class and
+        ' demographic off. The MapTo setters and OnFillComplete change them later.
         Required("AddressLevelMappingCode") = True
 
         [ReadOnly]("CustomerClassCode") = True
@@ -889,7 +889,8 @@ Namespace SalesForceAutomationInfo
                           "ASSEMBLY_DISTRICT", _
                           "SCHOOL_DISTRICT", _
                           "CONGRESSIONAL_DISTRICT", _
-                          "WARD_DISTRICT") Then
+                          "WARD_DISTRICT", _
+                          "COMMISSION_DISTRICT") Then
 
         MyBase.CountryCode = "USA"
 
@@ -984,8 +985,7 @@ Namespace SalesForceAutomationInfo
                                                 "CENSUS_REGION", "CENSUS_DIVISION"))
 
       Required("CensusDivisionCode") = (AddressLevelMappingCodeString.Length > 0 AndAlso _
-                                         Utilities.StringInArr(AddressLevelMappingCodeString, _
-                                                          "CENSUS_REGION", "CENSUS_DIVISION"))
+                                         Utilities.StringsEqual(AddressLevelMappingCodeString, "CENSUS_DIVISION"))
 
       Required("StateCode") = (AddressLevelMappingCodeString.Length > 0 AndAlso _
                                IsStateCodeUpdateable())
