@@ -42,6 +42,7 @@ Namespace SubscriptionInfo
                 ' The previous number is kept so the assignment can be rolled back when the
                 ' customer cannot be used.
                 Dim CustomerNumber As String = MyBase.AuthorMasterCustomer
+                Dim PreviousSubCustomer As Integer = MyBase.AuthorSubCustomer
                 ' An empty value leaves the current customer unchanged.
                 If Value.Length > 0 Then
                     MyBase.AuthorMasterCustomer = Value
@@ -51,10 +52,12 @@ Namespace SubscriptionInfo
                     RefreshChildObject("AuthorCustomer")
                     If AuthorCustomer Is Nothing Then
                         MyBase.AuthorMasterCustomer = CustomerNumber
+                        MyBase.AuthorSubCustomer = PreviousSubCustomer
                     ElseIf AuthorCustomer.IsCustomerActive OrElse AuthorCustomer.CustomerStatusCodeString = "DECEASED" Then
                         AuthorName = AuthorCustomer.LabelName
                     Else
                         MyBase.AuthorMasterCustomer = CustomerNumber
+                        MyBase.AuthorSubCustomer = PreviousSubCustomer
                     End If
                 End If
 
