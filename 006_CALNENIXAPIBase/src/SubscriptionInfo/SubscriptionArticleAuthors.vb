@@ -45,8 +45,8 @@ Namespace SubscriptionInfo
                 ' The customer link is set only when a master customer is given. With Nothing,
                 ' AuthorSubCustomer is ignored and both fields keep their defaults.
                 If Not (AuthorMasterCustomer Is Nothing) Then
-                    .AuthorSubCustomer = AuthorSubCustomer
                     .AuthorMasterCustomer = AuthorMasterCustomer
+                    .AuthorSubCustomer = AuthorSubCustomer
                 End If
             End With
 
