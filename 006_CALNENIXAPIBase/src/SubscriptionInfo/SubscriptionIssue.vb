@@ -299,11 +299,11 @@ Namespace SubscriptionInfo
                 oDataSet = ReturnDataSet(oSelectRequest)
                 ' Only a single-row result is cached. A failed query returns Nothing from
                 ' ReturnDataSet, so nothing is cached and the next read queries again. NULL dates
-                ' leave the fields at their earlier values.
+                ' set the fields to DateTime.MinValue.
                 If Not oDataSet Is Nothing AndAlso oDataSet.Tables.Count > 0 AndAlso Not oDataSet.Tables(0) Is Nothing AndAlso oDataSet.Tables(0).Rows.Count = 1 Then
                     oDataRow = oDataSet.Tables(0).Rows(0)
-                    If Not oDataRow("LastIssueDate") Is Nothing AndAlso Not IsDBNull(oDataRow("LastIssueDate")) Then _LastIssueDateForCurrentVolume = oDataSet.Tables(0).Rows(0)("LastIssueDate")
-                    If Not oDataRow("FirstIssueDate") Is Nothing AndAlso Not IsDBNull(oDataRow("FirstIssueDate")) Then _FirstIssueDateForCurrentVolume = oDataSet.Tables(0).Rows(0)("FirstIssueDate")
+                    If Not oDataRow("LastIssueDate") Is Nothing AndAlso Not IsDBNull(oDataRow("LastIssueDate")) Then _LastIssueDateForCurrentVolume = oDataSet.Tables(0).Rows(0)("LastIssueDate") Else _LastIssueDateForCurrentVolume = DateTime.MinValue
+                    If Not oDataRow("FirstIssueDate") Is Nothing AndAlso Not IsDBNull(oDataRow("FirstIssueDate")) Then _FirstIssueDateForCurrentVolume = oDataSet.Tables(0).Rows(0)("FirstIssueDate") Else _FirstIssueDateForCurrentVolume = DateTime.MinValue
 
                     oLastAndFirstIssueDateTuple = Tuple.Create(_LastIssueDateForCurrentVolume.Date, _FirstIssueDateForCurrentVolume.Date)
                     DirectCast(Me.Container, ISubscriptionIssues).VolumeFirstLastIssueDateTable.Add(strKey, oLastAndFirstIssueDateTuple)
