@@ -157,6 +157,7 @@ Namespace SubscriptionInfo
             Dim lngPreviousProductID As Long
             Dim dtCurrentQualificationDate As Date
             Dim dtPreviousQualificationDate As Date
+            Dim objPreviousEntry As IBusinessObject = Nothing
             ' Groups are found by comparing each product id with the previous one, so entries of
             ' one product must sit next to each other in this list.
             Dim arrSortedList As List(Of IBusinessObject) = CType(Container, ISubscriptionQualMasters).GetSortedQualificationData()
@@ -164,15 +165,15 @@ Namespace SubscriptionInfo
                 If AuditAgencyCodeString = CType(arrSortedList(intCount), ISubscriptionQualMaster).AuditAgencyCodeString Then
                     lngCurrentProductID = CType(arrSortedList(intCount), ISubscriptionQualMaster).ProductId
                     dtCurrentQualificationDate = CType(arrSortedList(intCount), ISubscriptionQualMaster).QualificationDate
-                    If blnIsCopied = False Then
+                    If blnIsCopied = False OrElse Not lngPreviousProductID = lngCurrentProductID Then
                         If Not lngPreviousProductID = lngCurrentProductID Then
                             ' A previous id of 0 means no group has been seen yet. This product's
                             ' own group is never given an inserted copy.
-                            If Not lngPreviousProductID = 0 AndAlso Not lngPreviousProductID = ProductId Then
+                            If Not blnIsCopied AndAlso Not lngPreviousProductID = 0 AndAlso Not lngPreviousProductID = ProductId Then
                                 InsertQualificationData(lngPreviousProductID)
-                                ' The copy also goes into the entry just before the current one,
-                                ' the last one seen of the group that ended.
-                                UpdateQualificationData(arrSortedList(intCount - 1))
+                                ' The copy also goes into the last entry seen of the group
+                                ' that ended.
+                                UpdateQualificationData(objPreviousEntry)
                                 blnIsCopied = True
                             End If
                             If Not lngCurrentProductID = ProductId Then
@@ -199,13 +200,14 @@ Namespace SubscriptionInfo
                     End If
                     lngPreviousProductID = lngCurrentProductID
                     dtPreviousQualificationDate = dtCurrentQualificationDate
+                    objPreviousEntry = arrSortedList(intCount)
                 End If
             Next
             ' The last group gets no closing boundary inside the loop, so it is handled here in
             ' the same way.
             If Not blnIsCopied AndAlso Not lngCurrentProductID = ProductId Then
                 InsertQualificationData(lngCurrentProductID)
-                UpdateQualificationData(arrSortedList(arrSortedList.Count - 1))
+                UpdateQualificationData(objPreviousEntry)
                 blnIsCopied = True
             End If
         End Sub
