@@ -20,7 +20,7 @@ Namespace TranscriptInfo
     ''' </summary>
     Public Shared Sub Assert(ByVal Expression As Boolean, ByVal BusinessObject As BusinessObject, Message As String)
       If Expression Then
-        BusinessObject.ValidationIssues.Add(New InvalidCECreditIssue(BusinessObject, "CE Credits can not exceed the maximum allowed CE Credits defined for this Program"))
+        BusinessObject.ValidationIssues.Add(New InvalidCECreditIssue(BusinessObject, Message))
       Else
         Dim Key As String = GetKey(BusinessObject)
         If BusinessObject.ValidationIssues.Contains(Key) Then BusinessObject.ValidationIssues.Remove(Key)
