@@ -948,9 +948,9 @@ Namespace TranscriptInfo
     Private Sub SetApprovedProgramInfo()
 
 
-      ' Clearing the description here goes through its setter above.
+      ' Clearing the description here bypasses its setter above, so the program stays selected.
       Me.ReadOnly("AdHocActivityDescription") = False
-      AdHocActivityDescription = ""
+      MyBase.AdHocActivityDescription = ""
       Required("ProgramId") = True
 
       ' Fields are unlocked first so the program's values can be copied in, then locked again at
