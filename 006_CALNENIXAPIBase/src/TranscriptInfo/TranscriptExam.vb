@@ -337,21 +337,22 @@ Namespace TranscriptInfo
 
     ''' <summary>
     ''' Returns True for products of the MTG, MISC, INV or SUB subsystems, and a True result blocks
-    ''' the link. A product missing from the exam's list, or with no Product, returns False and
-    ''' passes this check.
+    ''' the link. The product is read by its id, so one not yet linked to any exam is checked
+    ''' too; an unknown product id returns False and passes this check.
     ''' </summary>
     Private Function IsProductAssociatedFromTheValidSubsystem(ByVal ProductId As Long) As Boolean
       Dim lvIsProductAssociatedToASubsysten As Boolean = False
-      Dim lvProductEducationObj As CALNENIX.API.ProductInfo.IProductEducation
+      Dim lvProducts As CALNENIX.API.ProductInfo.IProducts
 
 
       If Me.ProductEducationInfo IsNot Nothing Then
-        lvProductEducationObj = CType(Me.ProductEducationInfo.FindObject("ProductId", ProductId), CALNENIX.API.ProductInfo.IProductEducation)
+        lvProducts = CType(Me.GetCollectionReadOnly(NamespaceEnum.ProductInfo, "Products"), CALNENIX.API.ProductInfo.IProducts)
+        lvProducts.Filter.Add("ProductId", CStr(ProductId))
+        lvProducts.Fill()
 
-        If lvProductEducationObj IsNot Nothing AndAlso
-           lvProductEducationObj.Product IsNot Nothing Then
+        If lvProducts.Count > 0 Then
 
-          Select Case lvProductEducationObj.Product.SubsystemString
+          Select Case lvProducts(0).SubsystemString
             Case "MTG"
               lvIsProductAssociatedToASubsysten = True
             Case "MISC"
