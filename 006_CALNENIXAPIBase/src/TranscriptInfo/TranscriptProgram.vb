@@ -452,7 +452,7 @@ Public Class TranscriptProgram
         ' for a sequence above 0.
         Dim IsChanged As Boolean = Not (SubIssueSeq = value)
 
-        If IsChanged AndAlso SubIssueSeq = Long.MinValue Then
+        If IsChanged AndAlso value = Long.MinValue Then
           SetNull(TranscriptProgramFieldNames.SubIssueSeq)
         Else
           MyBase.SubIssueSeq = value
@@ -626,7 +626,7 @@ Public Class TranscriptProgram
     ''' Forwards with an empty sub program default.
     ''' </summary>
     Public Overrides Function UploadASCIIFile(ByVal pstrFileName As String, ByVal pintUploadBatchId As Integer, ByVal pstrCECreditType As String, ByVal pdecCECredits As Decimal, ByVal pdtCECreditDate As Date) As Boolean
-      UploadASCIIFile(pstrFileName, pintUploadBatchId, pstrCECreditType, pdecCECredits, pdtCECreditDate, String.Empty)
+      Return UploadASCIIFile(pstrFileName, pintUploadBatchId, pstrCECreditType, pdecCECredits, pdtCECreditDate, String.Empty)
     End Function
 
     ''' <summary>
@@ -789,7 +789,7 @@ Public Class TranscriptProgram
         If Not String.IsNullOrEmpty(strSkippedLineNo) Then
           ' When lines were skipped, the batch is saved only if the user answers OK to the raised
           ' issue.
-          If Not ContinueUploadingWithErrors(nTranscriptUploads, strSkippedLineNo) Then
+          If Not ContinueUploadingWithErrors(nTranscriptUpload, strSkippedLineNo) Then
             boolAllowToUpload = False
           End If
         End If
