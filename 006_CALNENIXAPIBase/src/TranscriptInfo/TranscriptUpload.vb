@@ -56,7 +56,7 @@ Namespace TranscriptInfo
 
     ''' <summary>
     ''' Builds one insert for the schema table from the current row, leaving out ADDDATE,
-    ''' SEQUENCE_NO and any column whose quoted value is null.
+    ''' SEQUENCE_NO and any column whose quoted value is null or an empty string.
     ''' </summary>
     Function GetTrnUploadInsertCommand() As IRequestSet
       Dim request_set As IRequestSet = New DataAccess.RequestSet
@@ -69,7 +69,7 @@ Namespace TranscriptInfo
         key = vp.ColumnName
         value = vp.QuotedValue(Me.SourceRow(vp.ColumnName))
         Select Case True
-          Case String.Compare(value, " Then ''", True) = 0 OrElse String.Compare(value, "null", True) = 0
+          Case String.Compare(value, "''", True) = 0 OrElse String.Compare(value, "null", True) = 0
             'Exclude empty columns in the SQL by doing nothing here.
           Case String.Compare(key.ToUpper, "ADDDATE", True) = 0
           Case String.Compare(key.ToUpper, "SEQUENCE_NO", True) = 0
