@@ -103,6 +103,7 @@ Namespace VolunteerInfo
                 DirectCast(Me.Children("VolEventJobs"), CALNENIX.API.VolunteerInfo.IVolunteerEventJobs).RemoveAll()
                 Me.Container.Remove(Me)
             End If
+            Return Not blnMustStop
         End Function
     End Class
 
