@@ -407,7 +407,7 @@ Partial Public Class VolunteerEventJob
                 If sb Is Nothing Then
                     sb = New StringBuilder
                 End If
-                sb.AppendFormat("{0}|", _currentDate.ToString("dddd"))
+                sb.AppendFormat("{0}|", _currentDate.ToString("dddd", System.Globalization.CultureInfo.InvariantCulture))
                 _currentDate = _currentDate.AddDays(1)
             Loop
             If sb IsNot Nothing Then
