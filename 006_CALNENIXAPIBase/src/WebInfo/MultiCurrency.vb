@@ -58,7 +58,7 @@ Namespace WebInfo
         End Property
         Public ReadOnly Property BaseCurrencyPrecision As Integer
             Get
-                If String.IsNullOrEmpty(_BaseCurrencyPrecision) Then
+                If _BaseCurrencyPrecision = 0 Then
                     _BaseCurrencyPrecision = Convert.ToInt32(CachedApplicationData.ApplicationDataCache.Currency(BaseCurrency).CurrencyPrecision)
                 End If
                 Return _BaseCurrencyPrecision
