@@ -199,9 +199,10 @@ Public Class WebMembershipRenewalOrderView
                     AddProductToTheOrder(oSelectedProduct)
                 End If
             Next
+            Me.OrderMaster.DeferOrderCalculations = False
+            Return DirectCast(Me.OrderMaster.Container, CALNENIX.API.OrderInfo.IOrderMasters)
         End If
-        Me.OrderMaster.DeferOrderCalculations = False
-        Return DirectCast(Me.OrderMaster.Container, CALNENIX.API.OrderInfo.IOrderMasters)
+        Return Nothing
     End Function
 
     Private Sub UpdateProductOrderLine(ByVal oProduct As SelectedProduct)
