@@ -101,7 +101,13 @@ Namespace WebInfo
             End Get
             Set(value As Boolean)
                 For Each oMemRenewAltView As IWebMembershipRenewalProdAltView In DirectCast(Me.Container, IWebMembershipRenewalProdAltViewList)
-                    oMemRenewAltView.IsSelected = False
+                    Dim oAltView As WebMembershipRenewalProdAltView = TryCast(oMemRenewAltView, WebMembershipRenewalProdAltView)
+                    If (oAltView IsNot Nothing) Then
+                        If Not (oAltView._OrderDetailPopulated) Then
+                            oAltView.PopulateOrderDetails()
+                        End If
+                        oAltView._Selected = False
+                    End If
                 Next
                 _Selected = value
             End Set
@@ -153,7 +159,7 @@ Namespace WebInfo
 
         Public Overrides ReadOnly Property HasRelatedProducts As Boolean
             Get
-                Return (HasRelatedSubscriptions AndAlso HasRelatedMiscProducts)
+                Return (HasRelatedSubscriptions OrElse HasRelatedMiscProducts)
             End Get
         End Property
 #End Region
@@ -287,7 +293,11 @@ Namespace WebInfo
             Dim sbSummary As New StringBuilder()
             sbSummary.AppendLine("<TABLE class='tblOrderSummary'>")
             Dim decTotalValue As Double
-            For Each RenewProd As SelectedProduct In Me.GetSelectedProducts()
+            Dim oSelectedList As ArrayList = Me.GetSelectedProducts()
+            If (oSelectedList Is Nothing) Then
+                oSelectedList = New ArrayList
+            End If
+            For Each RenewProd As SelectedProduct In oSelectedList
                 sbSummary.AppendFormat("<TR class='trMainProduct'><TD class='tdMainProductName'>{0}</TD><TD class='tdMainProductPrice'>{1}</TD></TR>", RenewProd.MainProduct.ProductName, RenewProd.MainProduct.ProductPrice)
                 ' The first character, taken as a one-character currency symbol, is dropped before
                 ' parsing. For example "$125.50" becomes 125.5. Val returns 0 for text that is not
