@@ -55,10 +55,15 @@ Namespace WebInfo
             End Get
             Set(value As Boolean)
                 ' Selecting clears the other options through the field, so their setters are not
-                ' re-entered. An option never read yet still turns selected on its first read if
-                ' it matches an order line.
+                ' re-entered. Each option's order-line lookup runs before its flag is written.
+                If Not (_OrderDetailPopulated) Then
+                    PopulateOrderDetails()
+                End If
                 If (value) Then
                     For Each oMemRenewAltPriceView As WebMembershipRenewalProdPriceView In DirectCast(Me.Container, WebMembershipRenewalProdPriceViewList)
+                        If Not (oMemRenewAltPriceView._OrderDetailPopulated) Then
+                            oMemRenewAltPriceView.PopulateOrderDetails()
+                        End If
                         oMemRenewAltPriceView._Selected = False
                     Next
                 End If
@@ -76,12 +81,19 @@ Namespace WebInfo
         End Property
 
         ''' <summary>
-        ''' The price is the cached entry for this product and rate structure whose rate code
-        ''' matches. With no match the getter reaches its end and returns 0.
+        ''' An option matching an order line takes that line's amount. Otherwise the price is the
+        ''' cached entry for this product and rate structure whose rate code matches. With no match
+        ''' the getter returns -1.
         ''' </summary>
         Public Overrides ReadOnly Property YourPrice As Decimal
 
             Get
+                If Not (_OrderDetailPopulated) Then
+                    PopulateOrderDetails()
+                End If
+                If (_YourPrice >= 0) Then
+                    Return _YourPrice
+                End If
 
                 CacheLoader.LoadProductsFromCache(Me.ProductId)
                 Dim lstPrices = CachedApplicationData.ApplicationDataCache.LoadProductPricesFromCache(Me.ProductId, Me.RateStructureString)
@@ -90,6 +102,7 @@ Namespace WebInfo
                         Return lstPrices(index).Price
                     End If
                 Next
+                Return -1
             End Get
         End Property
 
@@ -212,12 +225,16 @@ Namespace WebInfo
 
             ' Each chapter or SIG is selected exactly when its UniqueKey is in the list. Donations
             ' are handled separately by SetDonationSelections.
-            For intRowIndex As Integer = 0 To Me.Chapters.Count - 1
-                Me.Chapters.Item(intRowIndex).IsSelected = (arrSelectedKeys.IndexOf(Me.Chapters.Item(intRowIndex).UniqueKey) > -1)
-            Next
-            For intRowIndex As Integer = 0 To Me.SIGs.Count - 1
-                Me.SIGs.Item(intRowIndex).IsSelected = (arrSelectedKeys.IndexOf(Me.SIGs.Item(intRowIndex).UniqueKey) > -1)
-            Next
+            If (Me.Chapters IsNot Nothing) Then
+                For intRowIndex As Integer = 0 To Me.Chapters.Count - 1
+                    Me.Chapters.Item(intRowIndex).IsSelected = (arrSelectedKeys.IndexOf(Me.Chapters.Item(intRowIndex).UniqueKey) > -1)
+                Next
+            End If
+            If (Me.SIGs IsNot Nothing) Then
+                For intRowIndex As Integer = 0 To Me.SIGs.Count - 1
+                    Me.SIGs.Item(intRowIndex).IsSelected = (arrSelectedKeys.IndexOf(Me.SIGs.Item(intRowIndex).UniqueKey) > -1)
+                Next
+            End If
             Return True
         End Function
 
