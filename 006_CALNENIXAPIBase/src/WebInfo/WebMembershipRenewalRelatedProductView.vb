@@ -65,6 +65,9 @@ Namespace WebInfo
                 Return _Selected
             End Get
             Set(value As Boolean)
+                If Not (_OrderDetailPopulated) Then
+                    PopulateOrderDetails()
+                End If
                 _Selected = value
             End Set
         End Property
