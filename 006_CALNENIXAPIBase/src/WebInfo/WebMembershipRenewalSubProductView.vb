@@ -38,7 +38,7 @@ Namespace WebInfo
 #Region "Overrides"
         ''' <summary>
         ''' The price is the cached entry whose rate code matches. With no match the getter reaches
-        ''' its end and returns 0.
+        ''' its end and returns -1.
         ''' </summary>
         Public Overrides ReadOnly Property YourPrice As Decimal
 
@@ -52,6 +52,7 @@ Namespace WebInfo
                         Return lstPrices(index).Price
                     End If
                 Next
+                Return _YourPrice
             End Get
         End Property
         Public Overrides ReadOnly Property OrderNo As String
@@ -93,6 +94,9 @@ Namespace WebInfo
                 Return _Selected
             End Get
             Set(value As Boolean)
+                If Not (_OrderDetailPopulated) Then
+                    PopulateOrderDetails()
+                End If
                 _Selected = value
             End Set
         End Property
