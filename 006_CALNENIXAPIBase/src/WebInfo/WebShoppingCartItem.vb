@@ -97,6 +97,7 @@ Public Class WebShoppingCartItem
         End Get
         Set(ByVal Value As Int64)
             MyBase.ProductId = Value
+            _transientPropertiesFilled = False
             ' Children are expanded only for new items that are being added to the order. Child
             ' items are created with AddToOrderFlag False, so assigning their ProductId does not
             ' expand them again.
@@ -546,7 +547,7 @@ Public Class WebShoppingCartItem
             End If
         Else
             ' First load with no product: the fields are cleared and marked filled, so later reads
-            ' do no lookup.
+            ' do no lookup until ProductId is set.
             If ProductId = 0 Then
                 clearTransientProperties()
                 _transientPropertiesFilled = True
@@ -916,7 +917,7 @@ Public Class WebShoppingCartItem
         Dim DCD_SetupList As IDigitalContentDeliverySetupList = CType([Global].GetCollection(OrganizationId, OrganizationUnitId, NamespaceEnum.DigitalContentDeliveryInfo, "DigitalContentDeliverySetupList"), IDigitalContentDeliverySetupList)
         DCD_SetupList.Filter.Add("ProductId", PID.ToString)
         DCD_SetupList.Filter.Add("ValidFrom", QueryOperatorEnum.LessorEqual, [Global].App.ServerDateTime.Date)
-        DCD_SetupList.Filter.Add(New FilterItem("((VALID_TO IS NULL ) OR (VALID_TO >= '" & [Global].App.ServerDateTime.Date & "' ))"))
+        DCD_SetupList.Filter.Add(New FilterItem("((VALID_TO IS NULL ) OR (VALID_TO >= '" & InvariantDateFormat([Global].App.ServerDateTime.Date) & "' ))"))
         DCD_SetupList.Fill()
         Return DCD_SetupList
     End Function
