@@ -62,10 +62,12 @@ Public Class WebUser
         Set(value As Integer)
             MyBase.SubCustomerId = value
 
-            ' Credentials are cleared first so that DefaultInfoForNewRecords sees an empty UserId
-            ' and builds new ones for the new sub customer.
-            Me.UserId = ""
-            Me.Password = ""
+            ' On unsaved rows credentials are cleared first so that DefaultInfoForNewRecords sees an
+            ' empty UserId and builds new ones for the new sub customer.
+            If Me.SourceRow.RowState = DataRowState.Added OrElse Me.SourceRow.RowState = DataRowState.Detached Then
+                Me.UserId = ""
+                Me.Password = ""
+            End If
 
             Call DefaultInfoForNewRecords()
         End Set
@@ -83,8 +85,8 @@ Public Class WebUser
             ' reread the old value.
             Dim IsDuplicateUserId As Boolean = CheckForDuplicateUserId(Value)
 
-            SameUserIDIssue.Assert(IsDuplicateUserId, Me, _DuplicateMasterCustomerId, _DuplicateSubCustomerId)
             SameUserIDIssue.Assert(False, Me, _DuplicateMasterCustomerId, _DuplicateSubCustomerId)
+            SameUserIDIssue.Assert(IsDuplicateUserId, Me, _DuplicateMasterCustomerId, _DuplicateSubCustomerId)
 
             If Not IsDuplicateUserId Then
                 MyBase.UserId = Value
@@ -110,11 +112,13 @@ Public Class WebUser
             Else
                 validationMask = CALNENIX.[Global].App.ApplicationRuntimeParameters.PasswordValidationMask
 
-                ' With no mask configured IsValid stays False, so the password is not stored.
+                ' With no mask configured any password is accepted.
                 If Not String.IsNullOrEmpty(validationMask) Then
                     IsValid = System.Text.RegularExpressions.Regex.IsMatch(Value, validationMask)
 
                     CALNENIX.API.Base.PersonaSecurityInfo.PasswordSecurityStandardIssue.Assert(Not IsValid, Me)
+                Else
+                    IsValid = True
                 End If
             End If
 
