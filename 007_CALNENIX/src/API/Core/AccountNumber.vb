@@ -98,6 +98,9 @@ Public Class AccountNumber
         Get
             ' An empty org id falls back to the context's org id, and the fallback is stored, so
             ' later reads no longer consult the context.
+            If Not _Parameters.Contains("org_id") Then
+                _Parameters.Add("org_id", String.Empty)
+            End If
             If String.IsNullOrEmpty(_Parameters.Item("org_id").Value) AndAlso BusinessContext IsNot Nothing Then
                 _Parameters.Add("org_id", BusinessContext.OrgId)
             End If
