@@ -151,8 +151,9 @@ Namespace API.Core
                     ExecuteCodeRequest(requests, False)
                 End If
             Catch ex As Exception
-                ' Errors are only written to trace output and never reach the caller.
+                ' Errors are written to trace output and then passed on to the caller.
                 Trace.WriteLine(ex.ToString())
+                Throw
             Finally
                 sr1 = Nothing
                 sr2 = Nothing
