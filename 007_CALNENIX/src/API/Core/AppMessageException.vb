@@ -17,7 +17,7 @@ Namespace API.Core
 
         _Subsystem = Subsystem
         _MessageId = MessageId
-        _Parameters = New String() {0}
+        _Parameters = New String() {}
 
     End Sub
 
