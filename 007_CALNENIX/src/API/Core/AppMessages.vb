@@ -215,7 +215,7 @@ Namespace API.Core
             For Each Value As Object In Values
                 If Value IsNot Nothing Then
                     i += 1
-                    Message = System.Text.RegularExpressions.Regex.Replace(Message, "#" & i & "#", CType(Value, String))
+                    Message = Message.Replace("#" & i & "#", CType(Value, String))
                 End If
             Next
             Return Message
