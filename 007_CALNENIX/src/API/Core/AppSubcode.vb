@@ -152,7 +152,8 @@ Public Class AppSubcode
 
 							For Each oRow In oResult.DataSet.Tables("AppSubCode").Rows
 								' A row with a null subcode adds no entry.
-								If Not oRow.IsNull("subcode") Then oList.Add(oRow("subcode"), oRow("DESCR"))
+								If Not oRow.IsNull("subcode") Then
+								oList.Add(oRow("subcode"), oRow("DESCR"))
 
 								'withdraw permission where the user lacks the code's access point
 								If (Not oRow.IsNull("AccessPoint_Code") AndAlso Not ([Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(oRow("AccessPoint_Code")))) Then
@@ -160,6 +161,7 @@ Public Class AppSubcode
 									CType(oList(i), CodeEntry).HasPermission = False
 								End If
 								i = i + 1
+								End If
 							Next
 
 							i = 0
