@@ -76,12 +76,12 @@ Public Class AppType
 			' Inactive types are never listed, whatever parameters are supplied.
 			.Parameters.Add(New ParameterItem("AppType", "Active_Flag", "Active_Flag", "Y", ParameterDirection.Input))
 			' Column-reference parameters read the bound row when it is present and non-null.
-			' Otherwise the stored value is used.
+			' Otherwise plain parameters use the stored value; an unresolved column reference adds no filter.
 			For Each oParam As ICodeParameter In _Parameters
 				If oParam.IsColumnReference AndAlso _Row IsNot Nothing AndAlso Not _Row.IsNull(oParam.Value) Then
 					.Parameters.Add(
 					 New ParameterItem("AppType", oParam.Name, oParam.Name, _Row(oParam.Value), ParameterDirection.Input))
-				Else
+				ElseIf Not oParam.IsColumnReference Then
 					.Parameters.Add(
 					 New ParameterItem("AppType", oParam.Name, oParam.Name, oParam.Value, ParameterDirection.Input))
 				End If
