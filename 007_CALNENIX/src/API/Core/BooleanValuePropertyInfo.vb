@@ -92,9 +92,13 @@ Namespace API.Core
         End If
 
       Else
-        ' Keeps the first character uppercased, so "yes" gives "Y", "true" gives "T" and "0" gives
-        ' "0". An empty string throws ArgumentOutOfRangeException.
-        Return CStr(Value).ToUpper.Substring(0, 1)
+        ' Uses the same true set as SetColumnValue, so text gives the stored "Y" or "N".
+        Select Case CStr(Value).ToUpper
+          Case "Y", "TRUE", "YES", "T", "1"
+            Return "Y"
+          Case Else
+            Return "N"
+        End Select
       End If
     End Function
 
