@@ -518,11 +518,11 @@ Namespace API.Core
             oRequestSet = New DataAccess.RequestSet
             strHashKey = Me.HashKey
             ' The key is cut back to its first four colon-separated segments only when it has at
-            ' least three and segments 1 to 3 are non-empty, e.g. "a:b:c:d:e" becomes "a:b:c:d";
+            ' least four and segments 1 to 3 are non-empty, e.g. "a:b:c:d:e" becomes "a:b:c:d";
             ' otherwise the full key is used. Lists whose keys differ only after the fourth
             ' segment share one cache entry.
             haskey = strHashKey.Split(CChar(":"))
-            If haskey.GetUpperBound(0) > 1 Then
+            If haskey.GetUpperBound(0) > 2 Then
                 If haskey(1).Length > 0 AndAlso haskey(2).Length > 0 AndAlso haskey(3).Length > 0 Then
                     strHashKey = haskey(0) + ":" + haskey(1) + ":" + haskey(2) + ":" + haskey(3)
                 End If
