@@ -92,12 +92,12 @@ Namespace API.Core
 
     Private Sub OnRemoveBusinessObjectCollection(ByVal value As IBusinessObject)
 
-      ' A child collection hands its pending request set to the parent object's container, so a
+      ' A child collection hands each delete command to the parent object's container, so a
       ' save started at the top level also sends the child's deletes.
       If Not value.ParentObject Is Nothing Then
         Dim collection As BusinessObjectCollection = CType(value.ParentObject.Container, BusinessObjectCollection)
         If collection._PendingCommands Is Nothing Then collection._PendingCommands = New RequestSet
-        collection._PendingCommands.Add(_PendingCommands)
+        collection._PendingCommands.Add(CType(value, BusinessObject).GetDeleteCommand())
       End If
     End Sub
 
@@ -783,7 +783,7 @@ Namespace API.Core
         ' When the object has a child collection under the entity's object name, the rows are
         ' built from that collection instead.
         If Obj.Schema(BOName) IsNot Nothing Then
-          ListValues = BuildDataServicesReturnArray(CType(Obj.Getter(BOName), IBusinessObjectCollection), SearchParams, EntityGUID)
+          ListValues.AddRange(BuildDataServicesReturnArray(CType(Obj.Getter(BOName), IBusinessObjectCollection), SearchParams, EntityGUID))
         End If
         ' Rows are added only when this collection's name matches the entity's object name or the
         ' second segment of its MapPath, ignoring case; MapPath needs at least two dot-separated
@@ -807,16 +807,17 @@ Namespace API.Core
       SO.Target = TargetCollection
 
       Try
-        ' The setting is converted to Integer on assignment; a missing or non-numeric value
-        ' throws, is caught, and the search object's own limit is left as it was.
-        SearchWarnings = ConfigurationManager.AppSettings("QueryWarningLimitLevel")
+        ' The setting is converted to Integer on assignment; a missing one gives 1000 (10000 for
+        ' errors), and a non-numeric one throws, is caught, and the search object's own limit is
+        ' left as it was.
+        SearchWarnings = If(ConfigurationManager.AppSettings("QueryWarningLimitLevel"), "1000")
         SO.WarningLimit = SearchWarnings
       Catch ex As Exception
         SearchWarnings = 1000
       End Try
 
       Try
-        SearchError = ConfigurationManager.AppSettings("QueryErrorLimitLevel")
+        SearchError = If(ConfigurationManager.AppSettings("QueryErrorLimitLevel"), "10000")
         SO.ErrorLimit = SearchError
       Catch ex As Exception
         SearchError = 10000
