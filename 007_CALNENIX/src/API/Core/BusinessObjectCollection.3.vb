@@ -269,7 +269,7 @@ Namespace API.Core
                             'Couldnt figure out how to set a property to a reftype to "Nothing" using this call.
                             'So the update is unfortunately iterated. A different design could be used at some point in the future.
                             Try
-                                If TypeOf TheNewBOA.Schema.Item(AnEntityProperty.Name) Is ICodePropertyInfo Then
+                                If TypeOf TheNewBOA.Schema.Item(ConvertedPropertyName) Is ICodePropertyInfo Then
                                     ExistingProperty.SetValue(ReturnEntity, TheNewBOA.GetCodeInfo(CType(TheNewBOA.Schema.Item(ConvertedPropertyName), ICodePropertyInfo)).Code, Nothing)
                                 Else
                                     If ExistingProperty.Name.Contains("EntityGUID") Then
@@ -465,7 +465,7 @@ Namespace API.Core
                     If SearchParams.Filters.Count = 0 Then
                         Try
                             ' A setting that cannot be converted to Int32 falls back to 10 rows.
-                            MaxRecordsToFetch = ConfigurationManager.AppSettings("MaxRowsToFetchWithNoWherePredicate")
+                            MaxRecordsToFetch = If(ConfigurationManager.AppSettings("MaxRowsToFetchWithNoWherePredicate"), "10")
                         Catch ex As Exception
                             'Default 10 records to be fetched.
                             MaxRecordsToFetch = 10
@@ -486,12 +486,14 @@ Namespace API.Core
                     TheSearchObject.PageNumber = SearchParams.PageNumber
 
                     ' Sort settings index Parameters by ColumnName, so they depend on the
-                    ' parameters added above. Every sort column gets SortOrder 1. Paging and
-                    ' sorting must be set before Search runs.
+                    ' parameters added above. Each sort column gets SortOrder by its position,
+                    ' starting at 1. Paging and sorting must be set before Search runs.
+                    Dim SortPriority As Int32 = 0
                     For Each sortParam In SearchParams.OrderByColumns
                         'set sortorder to priority of the item existing in the collection. Priority 1 = SortOrder1...etc.
                         'set sortdirection to aerc/desc
-                        TheSearchObject.Parameters(sortParam.ColumnName).SortOrder = 1
+                        SortPriority += 1
+                        TheSearchObject.Parameters(sortParam.ColumnName).SortOrder = SortPriority
                         If sortParam.Ascending = True Then
                             TheSearchObject.Parameters(sortParam.ColumnName).SortDirection = CALNENIX.Enumerations.SortDirection.Asc
                         Else
@@ -525,7 +527,9 @@ Namespace API.Core
                             ' Names with the suffix are trimmed before the schema lookup, so
                             ' "CityString" is looked up as "City".
                             If dsproperty.APIPropertyName.ToLower.EndsWith("string") Then
-                                DirectCast(TheBOC.Schema(dsproperty.APIPropertyName.Substring(0, dsproperty.APIPropertyName.Length - 6)), IValuePropertyInfo).DatabaseFillPriority = 6
+                                If TheBOC.Schema(dsproperty.APIPropertyName.Substring(0, dsproperty.APIPropertyName.Length - 6)) IsNot Nothing Then
+                                    DirectCast(TheBOC.Schema(dsproperty.APIPropertyName.Substring(0, dsproperty.APIPropertyName.Length - 6)), IValuePropertyInfo).DatabaseFillPriority = 6
+                                End If
                             Else
                                 If TheBOC.Schema(dsproperty.APIPropertyName) IsNot Nothing Then
                                     DirectCast(TheBOC.Schema(dsproperty.APIPropertyName), IValuePropertyInfo).DatabaseFillPriority = 6
