@@ -128,7 +128,7 @@ Namespace API.Core
                                             ValidationIssueListMessage.AppendLine(TheIssue.Message)
                                         End If
                                     Else 'Then Check at Service level
-                                        For Each TheGlobalIssue As IIssue In BOC.ValidationIssues
+                                        For Each TheGlobalIssue As IIssue In New IIssue() {TheIssue}
                                             parts2 = TheGlobalIssue.GetType().Name.Split(".")
                                             IssueName = parts2(parts2.Length - 1)
                                             Dim pp2 As Milerel.DataServices.Common.ServiceInfoDefinition.ValidationIssue
