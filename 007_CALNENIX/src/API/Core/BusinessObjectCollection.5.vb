@@ -78,14 +78,16 @@ Namespace API.Core
 
                 bResetFilter = True
                 ' IndexOfKey compares the UniqueKey property against KeyToReset.ToString() without
-                ' regard to case. The key must match an item in this collection, since a miss
-                ' gives index -1.
-                oObject = Me(IndexOfKey(KeyToReset.ToString()))
-
-                oObject.CancelEdit()
+                ' regard to case. A key that matches no item gives index -1, and the item reset
+                ' is skipped.
+                Dim iIndex As Integer = IndexOfKey(KeyToReset.ToString())
+                If iIndex >= 0 Then
+                    oObject = Me(iIndex)
+                End If
 
                 'Reset the selected object
                 If oObject IsNot Nothing Then
+                    oObject.CancelEdit()
                     oObject.ResetItem()
                 End If
 
