@@ -240,17 +240,25 @@ Partial Public MustInherit Class BusinessObjectCollection
                 Dim VPI As IValuePropertyInfo
                 VPI = CType(PI, IValuePropertyInfo)
                 ' Sequence numbers from 1 to 1023 are used as keys as they are; any other number
-                ' is shifted by the current count, e.g. sequence 0 with 5 entries already listed
-                ' gets key 5. Keys must stay distinct because SortedList.Add throws on a
-                ' duplicate.
+                ' is shifted by the current count, e.g. an unset sequence (read as 1024) with 5
+                ' entries already listed gets key 1029. A key already taken, e.g. by two properties
+                ' of one number, moves up to the next free one. Keys must stay distinct because
+                ' SortedList.Add throws on a duplicate.
                 If VPI.PropertySequenceNumber > 0 AndAlso VPI.PropertySequenceNumber < 1024 Then
-                    sortedList.Add(VPI.PropertySequenceNumber, VPI.Name)
+                    sortedList.Add(NextFreeSequenceKey(sortedList, CInt(VPI.PropertySequenceNumber)), VPI.Name)
                 Else
-                    sortedList.Add(VPI.PropertySequenceNumber + sortedList.Count, VPI.Name)
+                    sortedList.Add(NextFreeSequenceKey(sortedList, CInt(VPI.PropertySequenceNumber + sortedList.Count)), VPI.Name)
                 End If
             End If
         Next
         Return sortedList
+    End Function
+
+    Private Shared Function NextFreeSequenceKey(ByVal list As Collections.SortedList, ByVal key As Integer) As Integer
+        While list.ContainsKey(key)
+            key += 1
+        End While
+        Return key
     End Function
 
     ''' <summary>
