@@ -414,21 +414,25 @@ Namespace API.Core
         Private Function GetKey(ByVal row As DataRow) As String
             Dim strKey As New System.Text.StringBuilder()
             Dim oObject As Object
+            Dim strPart As String
 
 
-            ' Primary-key values are joined in key order with no separator, and DBNull parts are
-            ' left out. Column names are upper-cased before the row lookup.
+            ' Primary-key values are joined in key order, each written as its length, a colon and
+            ' its text, and DBNull parts are written as "~;", so distinct keys give distinct text.
+            ' Column names are upper-cased before the row lookup.
             For Each oPropertyInfo As IValuePropertyInfo In Schema.PrimaryKey
                 oObject = row(oPropertyInfo.ColumnName.ToUpper)
                 If Not TypeOf (oObject) Is DBNull Then
                     If TypeOf (oObject) Is Decimal Then
-                        ' Decimals use the current culture's "n" format, which has group
-                        ' separators and two decimals. For example, 1234.5 becomes "1,234.50"
-                        ' under en-US, so the same value always yields the same text.
-                        strKey.AppendFormat("{0:n}", oObject)
+                        ' Decimals use the invariant culture with full precision and no
+                        ' trailing zeros, so the same value always yields the same text.
+                        strPart = DirectCast(oObject, Decimal).ToString("G29", System.Globalization.CultureInfo.InvariantCulture)
                     Else
-                        strKey.Append(CStr(oObject))
+                        strPart = CStr(oObject)
                     End If
+                    strKey.Append(strPart.Length).Append(":").Append(strPart)
+                Else
+                    strKey.Append("~;")
                 End If
 
             Next
@@ -512,10 +516,11 @@ Namespace API.Core
 
 
         ''' <summary>
-        ''' A MaximumRows of 0 or less means no limit. For example, 50 gives " Top 50 ".
+        ''' A MaximumRows of 0 or less means no limit. For example, 50 gives " Top 50 ". A paged
+        ''' fill takes no Top, as its Offset and Fetch Next limit the rows.
         ''' </summary>
         Private Function TopN() As String
-            If Me.MaximumRows > 0 Then
+            If Me.MaximumRows > 0 AndAlso Not Me.UsePagination Then
                 Return " Top " & Me.MaximumRows.ToString & " "
             Else
                 Return ""
@@ -546,9 +551,9 @@ Namespace API.Core
                     ' The row offset is (PageNumber - 1) * RowsPerPage. For example, page 3 with
                     ' 20 rows per page skips 40 rows.
                     If PageNumber = 1 Then
-                        Return " Order By " & strResultClause & " Offset By " & (PageNumber - 1).ToString & " Rows Fetch Next " & RowsPerPage.ToString & " Rows Only"
+                        Return " Order By " & strResultClause & " Offset " & (PageNumber - 1).ToString & " Rows Fetch Next " & RowsPerPage.ToString & " Rows Only"
                     Else
-                        Return " Order By " & strResultClause & " Offset By " & ((PageNumber - 1) * RowsPerPage).ToString & " Rows Fetch Next " & RowsPerPage.ToString & " Rows Only"
+                        Return " Order By " & strResultClause & " Offset " & ((PageNumber - 1) * RowsPerPage).ToString & " Rows Fetch Next " & RowsPerPage.ToString & " Rows Only"
                     End If
                 Else
                     Return " order by " & strResultClause
