@@ -81,7 +81,7 @@ Namespace API.Core
                 Me.PageNumber = -1
 
             Catch ex As Exception
-                Throw New CalnenixException(_Schema.TableName & " not found", ex, CALNENIXExceptionSeverityLevel.High)
+                Throw New CalnenixException(If(_Schema IsNot Nothing, _Schema.TableName, Me.GetType().Name) & " not found", ex, CALNENIXExceptionSeverityLevel.High)
 
             End Try
 
@@ -210,7 +210,7 @@ Namespace API.Core
                 Me.RowsPerPage = -1
                 Me.PageNumber = -1
             Catch ex As Exception
-                Throw New CalnenixException(_Schema.TableName & " not found", ex, CALNENIXExceptionSeverityLevel.High)
+                Throw New CalnenixException(If(_Schema IsNot Nothing, _Schema.TableName, Me.GetType().Name) & " not found", ex, CALNENIXExceptionSeverityLevel.High)
             End Try
         End Sub
 
@@ -770,7 +770,7 @@ Namespace API.Core
         ''' </summary>
         Protected Sub LoadPrefetchRequests(ElementName As String)
 
-            Dim fileStream As FileStream
+            Dim fileStream As FileStream = Nothing
             Dim doc As XmlDocument
 
             Try
@@ -794,6 +794,9 @@ Namespace API.Core
                 Diagnostics.DiagnosticsServices.DiagnosticsLogging.Error(Diagnostics.DiagnosticsEventCategory.Validation, ex, "An error occurred reading the prefetch file {0}", C_PREFETCH_FILENAME)
 
             Finally
+                If fileStream IsNot Nothing Then
+                    fileStream.Dispose()
+                End If
                 fileStream = Nothing
                 doc = Nothing
             End Try
@@ -822,9 +825,9 @@ Namespace API.Core
                 ' uppercased before matching.
                 prefetchElement = TopLevelElement.SelectSingleNode(String.Format("Element [@Name='{0}']", ElementName.ToUpper))
                 If prefetchElement IsNot Nothing Then
-                    ' Each child of the matched element is read as an XmlElement. Children without
-                    ' a Name attribute, or with an empty one, are skipped.
-                    For Each elementValue In prefetchElement.ChildNodes
+                    ' Only element children of the matched element are read. Children without a
+                    ' Name attribute, or with an empty one, are skipped.
+                    For Each elementValue In prefetchElement.SelectNodes("*")
                         propertyNameElement = elementValue.Attributes("Name")
                         If propertyNameElement IsNot Nothing Then
                             propertyName = propertyNameElement.Value
@@ -995,8 +998,8 @@ Namespace API.Core
                         If olistPropInfo IsNot Nothing Then
                             olistRelation = olistPropInfo.Relationship
                             ' see if relationship's source properties exist with in the property values in filter
-                            blnAddFetch = IsValueProvidedInFilter(olistRelation, oFilter)
-                            If blnAddFetch Then
+                            If IsValueProvidedInFilter(olistRelation, oFilter) Then
+                                blnAddFetch = True
                                 oQueryRequestCollection.Add(GetSelectRequest(olistRelation, oFilter))
                             End If
                         End If
@@ -1030,8 +1033,8 @@ Namespace API.Core
                     If olistPropInfo IsNot Nothing Then
                         olistRelation = olistPropInfo.Relationship
 
-                        blnAddFetch = IsColumnExistsInTableForFilter(olistRelation, oFilter)
-                        If blnAddFetch Then
+                        If IsColumnExistsInTableForFilter(olistRelation, oFilter) Then
+                            blnAddFetch = True
 
                             If oRequestSet.Contains(olistRelation.TargetSchema.TableName) = False Then
                                 ' DataTableCollection returns Nothing for an unknown name, so a
