@@ -22,6 +22,13 @@ Public Class BusinessObjectNotFoundException
   Public Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, _
     ByVal context As System.Runtime.Serialization.StreamingContext)
     MyBase.New(info, context)
+    val_Predicates = CType(info.GetValue("Predicates", GetType(ListDictionary)), ListDictionary)
+  End Sub
+
+  Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, _
+    ByVal context As System.Runtime.Serialization.StreamingContext)
+    MyBase.GetObjectData(info, context)
+    info.AddValue("Predicates", val_Predicates, GetType(ListDictionary))
   End Sub
 
   Public ReadOnly Property Predicates() As ListDictionary
