@@ -112,8 +112,9 @@ Namespace API.Core
             ' The handler's response is written onto the same request row and saved a second time.
             Me.UpdateCCPRequestAnswer(CCPResponse, CreditCardReqAnswers(0), Message)
             If Not CreditCardReqAnswers.Save() Then
+                Message = String.Empty
                 For Each Issue As CALNENIX.API.Core.Validation.IIssue In CreditCardReqAnswers.ValidationIssues
-                    Message = Issue.Message & Environment.NewLine
+                    Message &= Issue.Message & Environment.NewLine
                 Next
                 If String.IsNullOrEmpty(Message) Then Message = "Unable to update secondary creditcard request answer with response: " & CCPResponse.ResponseCode & " Authorization reference: " & CCPResponse.TransactionReference
             End If
@@ -461,8 +462,9 @@ Namespace API.Core
                     End If
                 Next
                 If Not CreditCardReqAnswers.Save() Then
+                    Message = String.Empty
                     For Each Issue As CALNENIX.API.Core.Validation.IIssue In CreditCardReqAnswers.ValidationIssues
-                        Message = Issue.Message & Environment.NewLine
+                        Message &= Issue.Message & Environment.NewLine
                     Next
                     Return Nothing
                 End If
