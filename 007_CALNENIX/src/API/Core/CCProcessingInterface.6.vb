@@ -297,7 +297,7 @@ Partial Public Class CCProcessingInterface
         Message = authorization.Process(response)
         Return response
     End Function
-    Private Function AccountVerificationFromReceipt(ByVal CreditCardReqAnswer As IBusinessObject, ByVal FARReceipt As IBusinessObject, ByVal PaymentHandler As String, ByVal MerchantId As String, ByVal Application As String, ByRef AuhtReference As String, ByVal Message As String) As Response
+    Private Function AccountVerificationFromReceipt(ByVal CreditCardReqAnswer As IBusinessObject, ByVal FARReceipt As IBusinessObject, ByVal PaymentHandler As String, ByVal MerchantId As String, ByVal Application As String, ByRef AuhtReference As String, ByRef Message As String) As Response
         Dim authorization As AccountVerification
         Dim response As Response = Nothing
 
