@@ -38,11 +38,11 @@ Namespace API.Core
                 ElseIf String.Compare(response.TransactionStatus, "SUCCESS", True) = 0 Then
                     ' The status test ignores case, so "success" also counts as approved.
                     Message = "Approved"
-                ElseIf response.ResponseMessage IsNot Nothing AndAlso response.ResponseMessage.Length > 0 Then
-                    ' For a failed status, ResponseMessage takes priority over AuthorizationLog.
-                    Message = response.ResponseMessage
                 ElseIf Not String.IsNullOrEmpty(response.AuthorizationLog) Then
+                    ' For a failed status, AuthorizationLog takes priority over ResponseMessage.
                     Message = response.AuthorizationLog
+                ElseIf response.ResponseMessage IsNot Nothing AndAlso response.ResponseMessage.Length > 0 Then
+                    Message = response.ResponseMessage
                 Else
                     If String.IsNullOrEmpty(Message) Then Message = "Rejected"
                 End If
@@ -236,14 +236,16 @@ Namespace API.Core
                     FARReceipts = CALNENIX.Global.GetCollectionReadOnly(orgId, orgUnitId, Enumerations.NamespaceEnum.AccountingInfo, Enumerations.CollectionName.ARReceipts)
                     ReceiptNumber = CreditCardReqAnswer.GetPropertyValue("ReceiptNumber")
                     With FARReceipts
-                        ' With no positive ReceiptNumber, no filter is added, so Fill runs
-                        ' unfiltered and the first row found is used.
-                        If ReceiptNumber > 0 Then .Filter.Add("ReceiptNumber", ReceiptNumber)
-                        .Fill()
-                        If .Count > 0 Then
-                            ' UseDeferredTax takes the tax from DeferredTaxAmount rather than the
-                            ' receipt. A Nothing result adds no level 2 data.
-                            SetLevel2InfoToRequest(request, CreateNewLevel2Info(FARReceipts(0), CreditCardReqAnswer, True))
+                        ' With no positive ReceiptNumber, no receipt is loaded and no level 2
+                        ' data is added.
+                        If ReceiptNumber > 0 Then
+                            .Filter.Add("ReceiptNumber", ReceiptNumber)
+                            .Fill()
+                            If .Count > 0 Then
+                                ' UseDeferredTax takes the tax from DeferredTaxAmount rather than the
+                                ' receipt. A Nothing result adds no level 2 data.
+                                SetLevel2InfoToRequest(request, CreateNewLevel2Info(FARReceipts(0), CreditCardReqAnswer, True))
+                            End If
                         End If
                     End With
                 End If
