@@ -56,11 +56,11 @@ Namespace API.Core
                 End With
 
                 For Each cp As ICodeParameter In Me._Parameters
-                    ' A non-null row field wins; otherwise a non-blank literal value is used, and
-                    ' the parameter is skipped entirely if neither applies.
+                    ' A column reference uses its non-null row field; a literal uses its non-blank
+                    ' value, and the parameter is skipped entirely if neither applies.
                     If cp.IsColumnReference AndAlso _Row IsNot Nothing AndAlso Not _Row.IsNull(cp.Value) Then
                         .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, cp.Name, cp.Name, _Row(cp.Value)))
-                    ElseIf Not String.IsNullOrWhiteSpace(cp.Value) Then
+                    ElseIf Not cp.IsColumnReference AndAlso Not String.IsNullOrWhiteSpace(cp.Value) Then
                         .Parameters.Add(New ParameterItem(C_TABLE_ALIAS, cp.Name, cp.Name, cp.Value))
                     End If
                 Next
