@@ -80,7 +80,7 @@ Public Class CommitteePositionCode
                 End If
             End If
             ' The default is taken only from exactly one non-null row.
-            If ds.Tables.Contains("defaultcode") AndAlso ds.Tables("defaultcode").Rows.Count = 1 AndAlso ds.Tables("defaultcode").Rows(0).Item(0) IsNot DBNull.Value Then
+            If Not ds Is Nothing AndAlso ds.Tables.Contains("defaultcode") AndAlso ds.Tables("defaultcode").Rows.Count = 1 AndAlso ds.Tables("defaultcode").Rows(0).Item(0) IsNot DBNull.Value Then
                 DefaultCode = ds.Tables("defaultcode").Rows(0).Item(0).ToString
             End If
 
