@@ -130,9 +130,10 @@ Public Class CustomerAddressTypeLookup
 
 
         Catch ex As Exception
-            ' Exceptions are written to the trace and not rethrown, so callers never see a failure
+            ' Exceptions are written to the trace and then rethrown, so callers see a failure
             ' from this fill.
             Trace.WriteLine(ex.ToString())
+            Throw
         Finally
             SelectRequest1 = Nothing
             SelectRequest2 = Nothing
