@@ -39,9 +39,13 @@ Public Class CustomerRelationshipTypeList
 
             For Each oParam In _Parameters
                 ' A row-supplied value is matched by equality on the column named after the
-                ' parameter. The FOR_RECORD_TYPE mapping below is not used here.
+                ' parameter, except RecordType, which uses the FOR_RECORD_TYPE mapping below.
                 If oParam.IsColumnReference AndAlso _Row IsNot Nothing AndAlso Not _Row.IsNull(oParam.Value) Then
-                    .Parameters.Add(New SqlObjects.ParameterItem("Cus_Relationship_Type", oParam.Name, oParam.Name, _Row(oParam.Value)))
+                    If oParam.Name.ToUpper = "RECORDTYPE" Then
+                        .Parameters.Add(New SqlObjects.ParameterItem("Cus_Relationship_Type", "FOR_RECORD_TYPE", oParam.Name, _Row(oParam.Value), ParameterDirection.Input, SqlObjects.QueryOperatorType.BitAnd))
+                    Else
+                        .Parameters.Add(New SqlObjects.ParameterItem("Cus_Relationship_Type", oParam.Name, oParam.Name, _Row(oParam.Value)))
+                    End If
                 Else
                     ' RecordType is matched case-insensitively by name. Its value is combined with
                     ' FOR_RECORD_TYPE by bitwise AND rather than compared for equality.
@@ -74,7 +78,11 @@ Public Class CustomerRelationshipTypeList
                     sHash.Append(":")
 
                     If oParam.Name.ToUpper = "RECORDTYPE" Then
-                        sHash.Append(oParam.Value.ToUpper)
+                        If oParam.IsColumnReference AndAlso _Row IsNot Nothing AndAlso Not _Row.IsNull(oParam.Value) Then
+                            sHash.Append(_Row(oParam.Value).ToString().ToUpper)
+                        Else
+                            sHash.Append(oParam.Value.ToUpper)
+                        End If
                     End If
 
                 Next
