@@ -168,9 +168,9 @@ Namespace API.Core
 				Throw New System.ApplicationException("Unable to determine Database Server Date / Time.")
 			End If
 
-			' Days are worked out first, then hours and minutes as differences of clock fields.
-			' Example: server 10:40 and local 09:10 on the same date give 0 days, 1 hour and 30
-			' minutes.
+			' Days are worked out first from the dates, then hours and minutes from the remaining
+			' difference. Example: server 10:40 and local 09:10 on the same date give 0 days and a
+			' net offset of 90 minutes.
 			ServerTimeDaysOffset(ServerDateTime)
 			ServerTimeHoursOffset(ServerDateTime)
 			ServerTimeMinutesOffset(ServerDateTime)
@@ -178,22 +178,22 @@ Namespace API.Core
 		End Function
 
 		Private Shared Sub ServerTimeDaysOffset(ServerTime As DateTime)
-			' Whole days between the server time and local midnight. A server time later today
-			' gives 0.
-			_ServerDaysOffset = (ServerTime - System.DateTime.Now.Date).Days
+			' Whole days between the server's date and the local date. A server time later today
+			' gives 0, and one still on the previous date gives -1.
+			_ServerDaysOffset = (ServerTime.Date - System.DateTime.Now.Date).Days
 		End Sub
 
 		Private Shared Sub ServerTimeHoursOffset(ServerTime As DateTime)
 			'we reset the days offset already, so we only need the hour
-			_ServerHoursOffset = ServerTime.Hour - System.DateTime.Now.Hour
+			_ServerHoursOffset = CInt(Math.Round(((ServerTime - System.DateTime.Now).TotalMinutes - _ServerDaysOffset * 1440) / 60))
 		End Sub
 
 		Private Shared Sub ServerTimeMinutesOffset(ServerTime As DateTime)
 			'figure out the minute offset if not a flat hour (some countries declare DST by 15, 30 or 45 minute
 			'differences), so we can deal with the previous minute/hour in case it falls on the other side of DST
-			Dim TempMinuteIntervals As Integer = ServerTime.Minute - System.DateTime.Now.Minute
-			' The minute difference is snapped to ±15, ±30 or ±45, allowing one minute of clock
-			' drift. Anything else counts as 0, e.g. 31 gives 30 and 20 gives 0.
+			Dim TempMinuteIntervals As Integer = CInt(Math.Round((ServerTime - System.DateTime.Now).TotalMinutes)) - _ServerDaysOffset * 1440 - _ServerHoursOffset * 60
+			' The minutes left beside the rounded hours are snapped to ±15 or ±30, allowing one minute
+			' of clock drift. Anything else counts as 0, e.g. 29 gives 30 and 20 gives 0.
 			If TempMinuteIntervals >= 14 AndAlso TempMinuteIntervals <= 16 Then
 				_ServerMinutesOffset = 15
 			ElseIf TempMinuteIntervals <= -14 AndAlso TempMinuteIntervals >= -16 Then
@@ -202,10 +202,6 @@ Namespace API.Core
 				_ServerMinutesOffset = 30
 			ElseIf TempMinuteIntervals <= -29 AndAlso TempMinuteIntervals >= -31 Then
 				_ServerMinutesOffset = -30
-			ElseIf TempMinuteIntervals >= 44 AndAlso TempMinuteIntervals <= 46 Then
-				_ServerMinutesOffset = 45
-			ElseIf TempMinuteIntervals <= -44 AndAlso TempMinuteIntervals >= -46 Then
-				_ServerMinutesOffset = -45
 			Else
 				_ServerMinutesOffset = 0
 			End If
