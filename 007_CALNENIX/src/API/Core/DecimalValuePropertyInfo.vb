@@ -98,8 +98,8 @@ Namespace API.Core
             If Value Is Nothing OrElse Value Is System.DBNull.Value Then
                 Return "null"
             Else
-                ' Unlike QuotedValue, this uses a plain String conversion.
-                Return CType(Value, String)
+                ' Like QuotedValue, the invariant culture keeps a point as the decimal separator.
+                Return Convert.ToString(Value, System.Globalization.CultureInfo.InvariantCulture)
             End If
 
         End Function
