@@ -67,6 +67,8 @@ Namespace API.Core
 									.Parameters.Add(New ParameterItem(C_TABLE_NAME, oParameter.Value, oParameter.Value, _Row(oParameter.Value)))
 								End If
 							End If
+						ElseIf oParameter.Name = "OrgId" Then
+							.Parameters.Add(New ParameterItem(C_TABLE_NAME, "Org_ID", "Org_ID", oParameter.Value))
 						End If
 					Next
 				Else
@@ -116,10 +118,11 @@ Namespace API.Core
 			Dim sSql As New System.Text.StringBuilder
 			Dim i As Integer
 			Dim bFirst As Boolean
+			Dim sJoin As String = " where "
 
 
 			bFirst = True
-			sSql.Append("select Company_Number, Company_Name from FGL_Company pr (nolock) where  ")
+			sSql.Append("select Company_Number, Company_Name from FGL_Company pr (nolock)")
 			For i = 0 To _Parameters.Count - 1
 				Dim p As ICodeParameter = _Parameters.Item(i)
 
@@ -128,16 +131,14 @@ Namespace API.Core
 						If Not _Row.IsNull(p.Value) Then
 							' Single quotes are doubled so that a value such as O'Neil becomes
 							' O''Neil inside the literal.
-							sSql.Append("pr." & p.Name & "=" & "'" & CStr(_Row(p.Value)).Replace("'", "''") & "'")
+							sSql.Append(sJoin & "pr." & p.Name & "=" & "'" & CStr(_Row(p.Value)).Replace("'", "''") & "'")
+							sJoin = " and "
 						End If
 					Else
 						' With no bound row, the column is required to be null.
-						sSql.Append("pr." & p.Name & " IS NULL")
+						sSql.Append(sJoin & "pr." & p.Name & " IS NULL")
+						sJoin = " and "
 					End If
-				End If
-
-				If i <> _Parameters.Count - 1 Then
-					sSql.Append(" and ")
 				End If
 			Next
 
