@@ -34,8 +34,9 @@ Namespace API.Core
             ' Retrieve the option param if there is one
             Dim param As ICodeParameter
             ' softcreditflag maps "y" (any case) to SOFT and any other value to HARD. option_1 is
-            ' used as given. If both appear, the later parameter wins. _option1 is not reset here,
-            ' so a value from an earlier fill carries over.
+            ' used as given. If both appear, the later parameter wins. _option1 is reset here,
+            ' so a value from an earlier fill does not carry over.
+            _option1 = String.Empty
             For Each param In _Parameters
                 If param.IsColumnReference AndAlso Not _Row Is Nothing AndAlso Not _Row.IsNull(param.Value) Then
                     If param.Name.ToLower = "softcreditflag" Then
