@@ -82,7 +82,7 @@ Namespace API.Core
 										.Parameters.Add(New ParameterItem("MeetingRoomScheduleMaster", "Facility_Mast_Cust", "Facility_Mast_Cust", _Row(oParameter.Value)))
 									ElseIf Utilities.StringsEqual(oParameter.Name.ToLower, "facilitysubcustomer") Then
 										.Parameters.Add(New ParameterItem("MeetingRoomScheduleMaster", "Facility_Sub_Cust", "Facility_Sub_Cust", _Row(oParameter.Value)))
-									ElseIf Utilities.StringsEqual(oParameter.Name.ToLower, "ProductId") Then
+									ElseIf Utilities.StringsEqual(oParameter.Name.ToLower, "productid") Then
 										.Parameters.Add(New ParameterItem("MeetingRoomScheduleMaster", "Product_Id", "Product_Id", _Row(oParameter.Value)))
 									End If
 								End If
