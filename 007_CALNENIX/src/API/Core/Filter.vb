@@ -70,6 +70,7 @@ Public Class Filter
         Return Add(New FilterItem(PropInfo, [Operator], PropInfo.SQLValue(Value)))
       End If
     End If
+    Return -1
   End Function
 
   Public Function Add(ByVal RelationshipName As String, ByVal PropertyName As String, ByVal Value As String) As Integer
@@ -79,6 +80,7 @@ Public Class Filter
         Return Add(New FilterItem(PropInfo, Enumerations.QueryOperatorEnum.Equal, Value))
       End If
     End If
+    Return -1
   End Function
 
   Public Function Add(ByVal Filter As IFilter) As Integer Implements IFilter.Add
