@@ -121,6 +121,10 @@ Public Class FilterItem
               .Append(" Like '%")
               .Append(Value.Replace("'", "''"))
             .Append("'")
+            Case Enumerations.QueryOperatorEnum.[Like]
+              .Append(" Like '")
+              .Append(Value.Replace("'", "''"))
+              .Append("'")
             Case Enumerations.QueryOperatorEnum.Null
               .Append(" Is Null")
             Case Enumerations.QueryOperatorEnum.NotNull
