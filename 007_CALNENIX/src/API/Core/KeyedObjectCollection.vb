@@ -78,6 +78,9 @@ Namespace API.Core
                 ByVal value As Object)
             ' Items must implement IKeyedObject or this cast fails. If the key is already indexed,
             ' its pointer is replaced by the new index.
+            For i As Integer = index + 1 To InnerList.Count - 1
+                _KeyIndex.Add(CType(InnerList(i), IKeyedObject).Key, i)
+            Next
             _KeyIndex.Add( _
                 CType(value, IKeyedObject).Key, _
                 index)
@@ -87,6 +90,9 @@ Namespace API.Core
                 ByVal value As Object)
             _KeyIndex.Remove( _
                 CType(value, IKeyedObject).Key)
+            For i As Integer = index To InnerList.Count - 1
+                _KeyIndex.Add(CType(InnerList(i), IKeyedObject).Key, i)
+            Next
         End Sub
 
         Protected Overrides Sub OnSetComplete(ByVal index As Integer, _
