@@ -25,7 +25,7 @@ Namespace API.Core
             MyBase.New(Row, ColumnName)
             ' Added as a fixed value rather than a column reference, so the table name itself goes
             ' into the condition instead of a row value.
-            Parameters.Add("TableName", TableName, False)
+            Parameters.Add("TABLE_NAME", TableName, False)
             _BusinessObject = oBusinessObject
         End Sub
         Public Sub New(Row As DataRow, ColumnName As String, oBusinessObject As BusinessObject)
@@ -79,11 +79,12 @@ Namespace API.Core
 
                 For Each paramItem In _Parameters
                     ' Single quotes are doubled so the value stays inside the SQL literal, e.g.
-                    ' O'Brien becomes O''Brien.
+                    ' O'Brien becomes O''Brien. A column reference's value names both the row column
+                    ' and the INFORMATION_SCHEMA column (TABLE_NAME); a literal's name does.
                     If paramItem.IsColumnReference AndAlso Not _Row Is Nothing AndAlso Not _Row.IsNull(paramItem.Value) Then
                         selectReq.AddCondition(paramItem.Value & "='" & Replace(CStr(_Row(paramItem.Value)), "'", "''") & "'")
                     Else
-                        selectReq.AddCondition(paramItem.Value & "='" & Replace(paramItem.Value, "'", "''") & "'")
+                        selectReq.AddCondition(If(paramItem.IsColumnReference, paramItem.Value, paramItem.Name) & "='" & Replace(paramItem.Value, "'", "''") & "'")
                     End If
                 Next
                 ' selectReq only aliases request; clearing it leaves the request itself intact for
