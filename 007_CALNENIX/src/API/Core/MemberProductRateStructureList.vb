@@ -70,8 +70,8 @@ Namespace API.Core
         End If
 
         If Me._Parameters.Count > 1 Then
-          ' Both reads depend on the first parameter being a column reference.
-          If Me._Parameters.Item(0).IsColumnReference Then
+          ' Each read depends on its own parameter being a column reference.
+          If Me._Parameters.Item(1).IsColumnReference Then
             If Not Me._Row Is Nothing AndAlso Me._Row.Item(Me._Parameters.Item(1).Value) IsNot DBNull.Value Then
               productcodeValue = CType(Me._Row.Item(Me._Parameters.Item(1).Value), String)
             End If
