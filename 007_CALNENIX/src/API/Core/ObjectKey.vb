@@ -87,8 +87,8 @@ Public Class ObjectKey
             Dim key As String = String.Empty
             Dim sb As New System.Text.StringBuilder
             For i = 0 To _KeyParts.Length - 1
-                If key.Length > 0 Then
-                    sb.Append("\|")
+                If i > 0 Then
+                    sb.Append("|")
                 End If
                 sb.Append(_KeyParts(i))
             Next
