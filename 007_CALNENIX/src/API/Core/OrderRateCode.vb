@@ -11,16 +11,16 @@ Namespace API.Core
       MyBase.New(oBusinessContext)
     End Sub
     ''' <summary>
-    ''' Parameters are added as column references. Their names become pr column names in FillList.
+    ''' Parameters are added as values. Their names map to pr column names in FillList.
     ''' </summary>
     Public Sub New(ByVal Row As DataRow, ByVal ColumnName As String, ByVal ProductId As Long)
       MyBase.New(Row, ColumnName)
-      Parameters.Add("ProductId", ProductId, True)
+      Parameters.Add("ProductId", ProductId, False)
     End Sub
 
     Public Sub New(ByVal Row As DataRow, ByVal ColumnName As String, ByVal ProductId As Long, ByVal RateStructure As String)
       MyBase.New(Row, ColumnName)
-      Parameters.Add("ProductId", ProductId, True)
+      Parameters.Add("ProductId", ProductId, False)
       Parameters.Add("RateStructure", RateStructure, True)
     End Sub
 
@@ -84,18 +84,20 @@ Namespace API.Core
                         Success = False
                     Else
                         ' Other column references become equality conditions on the pr column that
-                        ' has the parameter's name, in both parts.
-                        o_Where.Append(" and pr." & param.Name & "='" & SqlText(_Row(param.Value)) & "'")
-                        o_DirectAV.Append(" and pr." & param.Name & "='" & SqlText(_Row(param.Value)) & "'")
+                        ' matches the parameter's name, in both parts.
+                        o_Where.Append(" and pr." & PrColumn(param.Name) & "='" & SqlText(_Row(param.Value)) & "'")
+                        o_DirectAV.Append(" and pr." & PrColumn(param.Name) & "='" & SqlText(_Row(param.Value)) & "'")
                     End If
                 End If
 
             Else
-                ' Parameters that are not column references still read their value from _Row,
-                ' using the name held in Value.
-                If Success Then
-                    o_Where.Append(" and pr." & param.Name & "='" & SqlText(_Row(param.Value)) & "'")
-                    o_DirectAV.Append(" and pr." & param.Name & "='" & SqlText(_Row(param.Value)) & "'")
+                ' Parameters that are not column references use Value itself. Column references
+                ' with no row attached leave the list unfilled.
+                If param.IsColumnReference Then
+                    Success = False
+                ElseIf Success Then
+                    o_Where.Append(" and pr." & PrColumn(param.Name) & "='" & SqlText(param.Value) & "'")
+                    o_DirectAV.Append(" and pr." & PrColumn(param.Name) & "='" & SqlText(param.Value) & "'")
                 End If
             End If
         Next
@@ -124,6 +126,19 @@ Namespace API.Core
     Private Shared Function SqlText(ByVal Value As Object) As String
       If Value Is Nothing OrElse TypeOf Value Is DBNull Then Return String.Empty
       Return CStr(Value).Replace("'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Maps a parameter name to its product_rate_code column name.
+    ''' </summary>
+    Private Shared Function PrColumn(ByVal Name As String) As String
+      Select Case Name
+        Case "ProductId"
+          Return "product_id"
+        Case "RateStructure"
+          Return "rate_structure"
+      End Select
+      Return Name
     End Function
 
     '/// Dispose generated object and associated memory
