@@ -79,7 +79,7 @@ Public Class OrganizationAllLookup
                 ' Rows with a null Org_ID are left out. The display value is read by its
                 ' Description alias.
                 If Not objRow.IsNull(C_VALUE_MEMBER_ALIAS) Then
-                    oList.Add(CStr(objRow.Item(C_VALUE_MEMBER_ALIAS)), CStr(objRow(C_DISPLAY_MEMBER_ALIAS)))
+                    oList.Add(CStr(objRow.Item(C_VALUE_MEMBER_ALIAS)), Convert.ToString(objRow(C_DISPLAY_MEMBER_ALIAS)))
                 End If
             Next
 
@@ -87,6 +87,7 @@ Public Class OrganizationAllLookup
             [Global].App.CodeCache.Store(Me.HashKey, oList)
 
         Catch
+            Throw
         Finally
 
         End Try
