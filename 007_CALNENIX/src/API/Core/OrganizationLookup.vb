@@ -102,7 +102,7 @@ Public Class OrganizationLookup
                 ' Rows with a null Org_ID are skipped. Both fields are read by their Code and
                 ' Description aliases.
                 If Not objRow.IsNull(C_VALUE_MEMBER_ALIAS) Then
-                    oList.Add(CStr(objRow.Item(C_VALUE_MEMBER_ALIAS)), CStr(objRow(C_DISPLAY_MEMBER_ALIAS)))
+                    oList.Add(CStr(objRow.Item(C_VALUE_MEMBER_ALIAS)), Convert.ToString(objRow(C_DISPLAY_MEMBER_ALIAS)))
                 End If
             Next
 
@@ -110,6 +110,7 @@ Public Class OrganizationLookup
             [Global].App.CodeCache.Store(Me.HashKey, oList)
 
         Catch
+            Throw
         Finally
 
         End Try
