@@ -877,7 +877,8 @@ Namespace API.Core
                 CanUseWebServicesDesigner = False AndAlso _
                 HasPermissionToAnyAdminAccessPoints = False AndAlso _
                 HasPermissionToAnyAdminScreen = False Then
-                    ' The role is marked determined here without setting _IsAdministrator.
+                    ' The role is marked determined here and the user is not an administrator.
+                    _IsAdministrator = False
                     _IsAdministrativeRoleDetermined = True
                     Return
                 End If
