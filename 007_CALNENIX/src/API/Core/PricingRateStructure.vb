@@ -49,6 +49,8 @@ Namespace API.Core
         If param.IsColumnReference AndAlso Not Me._Row Is Nothing AndAlso Not Me._Row.IsNull(param.Value) Then
           ' The cell value is appended unquoted, so the column is expected to hold a numeric id.
           SqlCMD.Append(Me._Row(param.Value))
+        ElseIf Not param.IsColumnReference Then
+          SqlCMD.Append(param.Value)
         Else
           SqlCMD.Append("0")
         End If
