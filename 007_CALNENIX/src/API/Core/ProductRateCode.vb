@@ -21,7 +21,8 @@ Namespace API.Core
 
       Public Sub New(ByVal Row As DataRow, ByVal ColumnName As String, ByVal ProductId As Long)
           MyBase.New(Row, ColumnName)
-          Parameters.Add("ProductId", ProductId, True)
+          Parameters.Add("Product_Id", ProductId, True)
+          _IsForUI = True
       End Sub
 
 
@@ -82,6 +83,10 @@ Namespace API.Core
           SqlCMD.Append(" and ")
         End If
       Next
+
+      If _Parameters.Count = 0 Then
+        SqlCMD.Append("1=1)")
+      End If
 
 
       Fill(New CALNENIX.DataAccess.SimpleRequest("PRODUCT_RATE_CODE", SqlCMD.ToString, Nothing), SqlCMD.ToString, "PRODUCT_RATE_CODE", "RATE_CODE", "DESCR", Success, False)
