@@ -42,6 +42,8 @@ Namespace API.Core
                 ' When x is IComparable it decides the order, and y is passed as is. Both values
                 ' therefore need types that x's CompareTo accepts.
                 result = DirectCast(xValue, IComparable).CompareTo(yValue)
+            ElseIf xValue Is Nothing Then
+                result = If(yValue Is Nothing, 0, -1)
             ElseIf xValue.Equals(yValue) Then
                 result = 0
             Else
