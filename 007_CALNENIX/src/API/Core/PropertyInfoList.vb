@@ -150,7 +150,7 @@ Namespace API.Core
             ' Only value properties have a column name.
             If Not _ixColumn Is Nothing AndAlso CType(value, IPropertyInfo).IsValueType Then
                 Name = CType(value, IValuePropertyInfo).ColumnName
-                If Not _ixColumn.Contains(Name) Then _ixColumn.Add(Name, index)
+                If Not Name Is Nothing AndAlso Not _ixColumn.Contains(Name) Then _ixColumn.Add(Name, index)
             End If
 
         End Sub
@@ -161,14 +161,23 @@ Namespace API.Core
 
             If Not _ixName Is Nothing Then
                 Name = CType(value, IPropertyInfo).Name
-                If _ixName.Contains(Name) Then _ixName.Remove(Name)
+                If _ixName.Contains(Name) AndAlso CInt(_ixName.Item(Name)) = index Then _ixName.Remove(Name)
+                ShiftIndex(_ixName, index)
             End If
 
             If Not _ixColumn Is Nothing AndAlso CType(value, IPropertyInfo).IsValueType Then
                 Name = CType(value, IValuePropertyInfo).ColumnName
-                If _ixColumn.Contains(Name) Then _ixColumn.Remove(Name)
+                If Not Name Is Nothing AndAlso _ixColumn.Contains(Name) AndAlso CInt(_ixColumn.Item(Name)) = index Then _ixColumn.Remove(Name)
             End If
+            If Not _ixColumn Is Nothing Then ShiftIndex(_ixColumn, index)
 
+        End Sub
+
+        Private Shared Sub ShiftIndex(ByVal ix As SortedList, ByVal index As Integer)
+            Dim i As Integer
+            For i = 0 To ix.Count - 1
+                If CInt(ix.GetByIndex(i)) > index Then ix.SetByIndex(i, CInt(ix.GetByIndex(i)) - 1)
+            Next
         End Sub
 
         Private Sub CreateNameIndex()
