@@ -53,8 +53,8 @@ Public Class QualificationMethodCode
       ElseIf StringsEqual(oParameter.Name.ToUpper, "OPTION_2") Then
         ' The OPTION_2 parameter holds a column name, not a value. The sub-system is read from
         ' that column of the bound row, so this lookup needs the row-bound constructor. A DBNull
-        ' column gives "" here, and the list is then filtered on OPTION_2 = "".
-        strSubSystem = _Row(oParameter.Value).ToString
+        ' column or a missing row gives "" here, and the list is then filtered on OPTION_2 = "".
+        If _Row IsNot Nothing Then strSubSystem = _Row(oParameter.Value).ToString
       End If
     Next
     Request = New SelectRequest(C_TABLE_NAME)
