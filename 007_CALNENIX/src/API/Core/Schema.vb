@@ -531,6 +531,7 @@ Namespace API.Core
 							' Just pass it directly to the sub schema
 							Return ThisSchema.FindAll(Property_Path(1))
 						End If
+						Property_Info = Nothing
 					End If
 
 				Else
