@@ -36,10 +36,11 @@ Namespace API.Core
         If PrefetchData Is Nothing Then
           requests = New QueryRequestCollection
           requests.Add(New TableSchemaRequest(TableName))
+          Dim requested As New System.Collections.Generic.HashSet(Of String)(New String() {TableName}, StringComparer.OrdinalIgnoreCase)
 
           If Not String.IsNullOrEmpty(PrefetchTableList) Then
             For Each sTableName In PrefetchTableList.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
-              If Not _prefetchData.Tables.Contains(sTableName) Then requests.Add(New TableSchemaRequest(sTableName))
+              If Not _prefetchData.Tables.Contains(sTableName) AndAlso requested.Add(sTableName) Then requests.Add(New TableSchemaRequest(sTableName))
             Next
           End If
 
@@ -83,17 +84,15 @@ Namespace API.Core
       Dim TableName As String
 
       TableName = Schema.TableName
-      If Not _data.Tables.Contains(TableName) Then
-        SyncLock _SyncRoot
-          ' Checked again under the lock so two threads that both missed do not both fetch.
-          If Not _data.Tables.Contains(TableName) Then
-            CreateSchemaTable(Schema)
-          End If
-        End SyncLock
-      End If
+      SyncLock _SyncRoot
+        ' Checked under the lock so two threads that both missed do not both fetch.
+        If Not _data.Tables.Contains(TableName) Then
+          CreateSchemaTable(Schema)
+        End If
 
-      table = _data.Tables(TableName)
-      Return table.Clone
+        table = _data.Tables(TableName)
+        Return table.Clone
+      End SyncLock
     End Function
 
     Private Function CreateSchemaTable(ByVal Schema As ISchema) As DataTable
@@ -191,13 +190,15 @@ Namespace API.Core
     ''' Prefetched copies survive, so a rebuilt schema is made without another server call.
     ''' </summary>
     Public Function Clear(Optional ByVal TableName As String = "") As Boolean
-      If TableName = "" Then
-        _data.Tables.Clear()
-      Else
-        If _data.Tables.Contains(TableName) Then
-          _data.Tables.Remove(TableName)
+      SyncLock _SyncRoot
+        If TableName = "" Then
+          _data.Tables.Clear()
+        Else
+          If _data.Tables.Contains(TableName) Then
+            _data.Tables.Remove(TableName)
+          End If
         End If
-      End If
+      End SyncLock
     End Function
 
     ''' <summary>
