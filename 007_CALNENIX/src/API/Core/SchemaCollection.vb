@@ -44,7 +44,7 @@ Namespace API.Core
 
 
 		Public Function Add(ByVal Item As ISchema) As Integer Implements ISchemaCollection.Add
-			List.Add(Item)
+			Return List.Add(Item)
 		End Function
 
 		Public Sub Remove(ByVal Item As ISchema) Implements ISchemaCollection.Remove
@@ -72,6 +72,19 @@ Namespace API.Core
 			If _ixName.Contains(key) Then
 				_ixName.Remove(key)
 			End If
+			' Schemas after the removed one move down one place.
+			For i As Integer = 0 To _ixName.Count - 1
+				If CInt(_ixName.GetByIndex(i)) > index Then
+					_ixName.SetByIndex(i, CInt(_ixName.GetByIndex(i)) - 1)
+				End If
+			Next
+			' A remaining schema with the same name keeps the key, the newest one first.
+			For i As Integer = InnerList.Count - 1 To 0 Step -1
+				If CType(InnerList(i), ISchema).Name.ToLower = key Then
+					_ixName(key) = i
+					Exit For
+				End If
+			Next
 		End Sub
 	End Class
 
