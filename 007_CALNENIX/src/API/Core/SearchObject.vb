@@ -922,8 +922,8 @@ nextName:
                     orderBy.AppendLine(String.Format("{0} {1}", CType(columnInfo, ValuePropertyInfo).ColumnName, "Asc"))
                 End If
             Next
-            If PageNumber = 1 Then
-                orderBy.AppendLine(String.Format("Offset {0} Rows Fetch Next {1} Rows Only", PageNumber - 1, RowsPerPage))
+            If PageNumber <= 1 Then
+                orderBy.AppendLine(String.Format("Offset {0} Rows Fetch Next {1} Rows Only", 0, RowsPerPage))
             Else
                 orderBy.AppendLine(String.Format("Offset {0} Rows Fetch Next {1} Rows Only", (PageNumber - 1) * RowsPerPage, RowsPerPage))
             End If
@@ -1037,9 +1037,9 @@ nextName:
             Case QueryOperatorEnum.NotEqualTo
                 If SearchProperty.RenderAs = SearchParameterRenderAsEnum.DateValue Then
                     If propertyInfo.Unicode Then
-                        builder.Append(String.Format("<N'{0}' OR {1} >=N'{2}'", propertyInfo.SQLValue(CDate(nextValue)), column, propertyInfo.SQLValue(CDate(nextValue).AddDays(1))))
+                        builder.Insert(0, "(").Append(String.Format("<N'{0}' OR {1} >=N'{2}')", propertyInfo.SQLValue(CDate(nextValue)), column, propertyInfo.SQLValue(CDate(nextValue).AddDays(1))))
                     Else
-                        builder.Append(String.Format("<'{0}' OR {1} >='{2}'", propertyInfo.SQLValue(CDate(nextValue)), column, propertyInfo.SQLValue(CDate(nextValue).AddDays(1))))
+                        builder.Insert(0, "(").Append(String.Format("<'{0}' OR {1} >='{2}')", propertyInfo.SQLValue(CDate(nextValue)), column, propertyInfo.SQLValue(CDate(nextValue).AddDays(1))))
                     End If
                 Else
                     If propertyInfo.Unicode Then
