@@ -88,6 +88,9 @@ Namespace API.Core
                     Next
 
                     If n > 0 Then
+                        Do While MyBase.IndexOf(CType(Item, SearchProperty).Key & "__" & n.ToString) > -1
+                            n += 1
+                        Loop
                         ' This changes the caller's object, not a copy.
                         CType(Item, SearchProperty).Key = CType(Item, SearchProperty).Key & "__" & n.ToString
                     End If
