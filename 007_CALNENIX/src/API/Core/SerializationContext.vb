@@ -479,7 +479,6 @@ Namespace API.Core
         ''' </summary>
         Private Sub ReadValidationIssuesIntoShadowCollection(ByVal businessObjectCollection As IBusinessObjectCollection, ByVal xmlReader As XmlReader)
             Dim xmlReaderOuter As XmlReader
-            Dim alreadyExecuted As Boolean
 
             If Not xmlReader.IsStartElement() Then Exit Sub
 
@@ -496,7 +495,6 @@ Namespace API.Core
             xmlReader.ReadStartElement()
 
             While xmlReader.IsStartElement()
-                alreadyExecuted = True
                 If xmlReader.Name = "ValidationIssue" Then
                     xmlReader.ReadStartElement()
                     Dim key As String = Nothing
@@ -526,8 +524,6 @@ Namespace API.Core
 
             xmlReader.Close() ' otherwise the stream remains locked.
             xmlReaderOuter.Skip()
-
-            If alreadyExecuted AndAlso xmlReaderOuter.NodeType = XmlNodeType.EndElement Then xmlReaderOuter.ReadEndElement()
         End Sub
 
         ''' <summary>
