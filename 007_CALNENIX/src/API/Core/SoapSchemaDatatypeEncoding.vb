@@ -26,7 +26,7 @@ Public Class SoapSchemaDatatypeEncoding
         ' Case is reported as "int". Enums, nullable types and any unlisted type throw
         ' NotSupportedException.
         Select Case type.FullName
-            Case "System.Int32", "System.Int64", "System.Int16", "System.Byte"
+            Case "System.Int32", "System.Int16", "System.Byte"
                 Return "int"
 
             Case "System.Int64"
@@ -53,9 +53,9 @@ Public Class SoapSchemaDatatypeEncoding
     ''' </summary>
     Public Shared Function ConvertTypeValueIntoSoapFormat(ByVal type As Type, ByVal value As Object) As String
         Select Case type.FullName
-            ' These types are written with their own ToString, with no type-specific formatting.
+            ' These types are written with the invariant culture, with no type-specific formatting.
             Case "System.Int32", "System.Int64", "System.Int16", "System.Byte", "System.String", "System.Decimal", "System.Single", "System.Double"
-                Return value.ToString()
+                Return Convert.ToString(value, Globalization.CultureInfo.InvariantCulture)
             Case "System.Boolean"
                 ' XML Schema booleans are lowercase, while Boolean.ToString gives "True" or
                 ' "False".
@@ -116,6 +116,8 @@ Public Class SoapSchemaDatatypeEncoding
             ' into sibling elements.
             xmlReader = xmlReader.ReadSubtree()
             If (Not xmlReader.ReadToDescendant("Value")) Then
+                xmlReader.Close()
+                OriginalXmlReader.Read()
                 Return Nothing
             End If
 
@@ -141,13 +143,13 @@ Public Class SoapSchemaDatatypeEncoding
                 Case "string"
                     Return rawXmlValue
                 Case "decimal"
-                    Return Decimal.Parse(rawXmlValue)
+                    Return Decimal.Parse(rawXmlValue, Globalization.CultureInfo.InvariantCulture)
                 Case "boolean"
                     Return Boolean.Parse(rawXmlValue)
-                Case "float"
-                    Return Single.Parse(rawXmlValue)
+                Case "float", "single"
+                    Return Single.Parse(rawXmlValue, Globalization.CultureInfo.InvariantCulture)
                 Case "double"
-                    Return Double.Parse(rawXmlValue)
+                    Return Double.Parse(rawXmlValue, Globalization.CultureInfo.InvariantCulture)
                 Case "datetime"
                     ' Only a value starting with "0001", as written for Date.MinValue, becomes a
                     ' Date. Any other date-time comes back as the raw string.
@@ -191,12 +193,12 @@ Public Class SoapSchemaDatatypeEncoding
 
         Dim milliseconds As Integer = 0
         If (parseMatch.Groups("milliseconds").Length > 0) Then
-            milliseconds = CInt(parseMatch.Groups("milliseconds").Value.Substring(1))
+            milliseconds = CInt(parseMatch.Groups("milliseconds").Value.Substring(1).PadRight(3, "0"c).Substring(0, 3))
         End If
 
         ' The fields are taken as UTC before any offset is applied. For example, a fraction of .5
         ' gives 500 ms and .1234567 gives 123 ms.
-        Dim resultDate As Date = New Date(CInt(parseMatch.Groups("year").Value), CInt(parseMatch.Groups("month").Value), CInt(parseMatch.Groups("day").Value), CInt(parseMatch.Groups("hour").Value), CInt(parseMatch.Groups("minute").Value), CInt(parseMatch.Groups("second").Value), CInt((1000 * CDbl("0." & milliseconds.ToString()))), DateTimeKind.Utc)
+        Dim resultDate As Date = New Date(CInt(parseMatch.Groups("year").Value), CInt(parseMatch.Groups("month").Value), CInt(parseMatch.Groups("day").Value), CInt(parseMatch.Groups("hour").Value), CInt(parseMatch.Groups("minute").Value), CInt(parseMatch.Groups("second").Value), milliseconds, DateTimeKind.Utc)
 
         ' Compute the timezone offset
         If parseMatch.Groups("timezonehour").Length > 0 Then
@@ -204,6 +206,9 @@ Public Class SoapSchemaDatatypeEncoding
             Dim timezoneMinute As Integer = 0
             If parseMatch.Groups("timezoneminute").Length > 0 Then
                 timezoneMinute = CInt(parseMatch.Groups("timezoneminute").Value)
+            End If
+            If parseMatch.Groups("timezonehour").Value.StartsWith("-") Then
+                timezoneMinute = -timezoneMinute
             End If
             Dim tzOffset As TimeSpan = New TimeSpan(timezoneHour, timezoneMinute, 0)
             ' Subtracting the offset converts to UTC. For example, 10:00:00+02:00 becomes 08:00:00
