@@ -104,10 +104,11 @@ Public Class StringValuePropertyInfo
         NoValue = Value Is Nothing OrElse TypeOf Value Is DBNull OrElse CStr(Value).Length = 0
         If (NoValue) Then
             ' For a required auto-numbered column, an empty value leaves the row unchanged and
-            ' falls through to validation. Any other empty value is stored as DBNull and skips
+            ' skips every check below. Any other empty value is stored as DBNull and skips
             ' every check below.
             If _IsAutoNumbered AndAlso _IsRequired Then
                 'ASSUME that unassigned autonumbers are assigned by the db
+                Exit Sub
             Else
                 Row(_ColumnName) = DBNull.Value
                 Exit Sub
@@ -127,8 +128,7 @@ Public Class StringValuePropertyInfo
 
         ' A value that is too short is reported and not written, so the row keeps its previous
         ' value.
-        If (NoValue) OrElse
-           (_MinLength > 0 AndAlso (CStr(Value).Length < _MinLength)) Then
+        If (_MinLength > 0 AndAlso (CStr(Value).Length < _MinLength)) Then
 
             IsValid = False
 
