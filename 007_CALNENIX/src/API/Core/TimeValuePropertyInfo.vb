@@ -35,10 +35,13 @@ Public Class TimeValuePropertyInfo
             If ValidateMinute(Value) Then
                 If String.IsNullOrEmpty(Value) Then
                     _Minute = "00"
+                ElseIf Not Common.Functions.IsNumeric(Value) Then
+                    _Minute = "00"
                 ElseIf Value.Length = 1 Then
                     _Minute = "0" & Value
+                Else
+                    _Minute = Value
                 End If
-                _Minute = Value
             End If
         End Set
     End Property
@@ -145,10 +148,10 @@ Public Class TimeValuePropertyInfo
         Dim pComps(3) As String
 
         If Me.AMPM = AMPM_TIME.AM Then
-            pComps(0) = Me.Hour
+            pComps(0) = If(CInt(Me.Hour) = 12, "00", Me.Hour)
         ElseIf Me.AMPM = AMPM_TIME.PM Then
-            ' PM adds 12 to the hour, so 3 and 30 PM gives "15:30".
-            pComps(0) = CStr(CInt(Me.Hour) + 12)
+            ' PM adds 12 to hours below 12, so 3 and 30 PM gives "15:30".
+            pComps(0) = If(CInt(Me.Hour) = 12, Me.Hour, CStr(CInt(Me.Hour) + 12))
         End If
         pComps(1) = C_SEPARATOR_CHAR
         pComps(2) = Me.Minute
