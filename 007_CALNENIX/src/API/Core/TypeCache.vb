@@ -148,12 +148,14 @@ Namespace API.Core
       Dim sb As New StringBuilder(oType.FullName)
       Dim props As ComponentModel.PropertyDescriptorCollection
 
-      ' Only attribute types go into the key, e.g.
-      ' "Ns.Person_System.ComponentModel.BrowsableAttribute". With an empty array the key is just
+      ' Attribute types and their value hash codes go into the key, e.g.
+      ' "Ns.Person_System.ComponentModel.BrowsableAttribute_1". With an empty array the key is just
       ' the FullName, shared with the single-argument overload.
       For Each a As Attribute In attr
         sb.Append("_")
         sb.Append(a.GetType.FullName)
+        sb.Append("_")
+        sb.Append(a.GetHashCode())
       Next
 
       key = sb.ToString
