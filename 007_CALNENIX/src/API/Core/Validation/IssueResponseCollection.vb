@@ -23,7 +23,11 @@ Namespace API.Core.Validation
             End Get
             Set(ByVal value As IssueResponse)
                 ' A response that is not in the list sets -1, which clears Responded.
-                _SelectedIndex = IndexOf(value)
+                If value Is Nothing Then
+                    _SelectedIndex = -1
+                Else
+                    _SelectedIndex = IndexOf(value)
+                End If
                 If _logger.IsTraceEnabled Then
                     Try
                         ' Logging failures are swallowed so tracing never blocks the selection.
@@ -90,9 +94,19 @@ Namespace API.Core.Validation
         Public Sub Remove(ByVal Response As IssueResponse)
             Dim Index As Integer = IndexOf(Response.Value)
             If Index >= 0 Then
-                ' Later entries shift down, so stored selected and default positions may then
-                ' point at a different response.
+                ' Later entries shift down, so stored selected and default positions are
+                ' adjusted to keep pointing at the same response.
                 List.RemoveAt(Index)
+                If _SelectedIndex = Index Then
+                    _SelectedIndex = -1
+                ElseIf _SelectedIndex > Index Then
+                    _SelectedIndex -= 1
+                End If
+                If _DefaultIndex = Index Then
+                    _DefaultIndex = -1
+                ElseIf _DefaultIndex > Index Then
+                    _DefaultIndex -= 1
+                End If
             End If
         End Sub
 
