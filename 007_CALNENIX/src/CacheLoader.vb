@@ -295,6 +295,7 @@ Public Class CacheLoader
                     Exit Sub
                 Else
                     _ChangedFile = e.FullPath
+                    _ChangeTime = currentTime
                     ' Expiry runs under _SyncRoot so that two watcher events cannot expire tables
                     ' at the same time.
                     SyncLock _SyncRoot
@@ -371,6 +372,7 @@ Public Class CacheLoader
         ' AdditionalFilter share one cache entry. Example: for table T and where clause "(A =
         ' '1')", the key is "T||A = '1'|".
         Dim filterHashKey As String = (boCollection.Schema.TableName & "|" & fltr.WhereClause(False)).ToUpper().Replace("(", "|").Replace(")", "|")
+        Dim whereClauseWithoutAdditionalFilter As String = fltr.WhereClause(False)
         Dim additionalFilterItem As CALNENIX_Core.FilterItem = Nothing
         If Not String.IsNullOrEmpty(AdditionalFilter) Then
             additionalFilterItem = New CALNENIX_Core.FilterItem(AdditionalFilter)
@@ -379,7 +381,7 @@ Public Class CacheLoader
             fltr.Add(additionalFilterItem)
         End If
 
-        If Not SmartFindHashKey(filterHashKey, fltr.WhereClause(False)) Then
+        If Not SmartFindHashKey(filterHashKey, whereClauseWithoutAdditionalFilter) Then
             PopulateDataCache(boCollection.Schema, fltr, filterHashKey, AdditionalFilter)
         End If
 
@@ -487,12 +489,14 @@ Public Class CacheLoader
         If Not CacheDataSet.Tables.Contains(TableName) Then Exit Sub
         Dim list As New ArrayList
 
-        For Each key As String In CacheFilterHash.Keys
-            ' Relies on every filter key starting with the table name followed by "|".
-            If key.Contains(TableName & "|") Then
-                list.Add(key)
-            End If
-        Next
+        SyncLock CacheFilterHash
+            For Each key As String In CacheFilterHash.Keys
+                ' Relies on every filter key starting with the table name followed by "|".
+                If key.Contains(TableName.ToUpper() & "|") Then
+                    list.Add(key)
+                End If
+            Next
+        End SyncLock
         If Common.Utilities.StringsEqual(CALMEDOR_WPVIEW, TableName, True) Then
             ProductPriceCache.Clear()
             PricingKeysToExpire.Clear()
@@ -587,11 +591,13 @@ Public Class CacheLoader
 
         'If not we go on to the secondary check
         Dim flag As Boolean
-        For Each KeysInDatatable As String In CacheFilterHash.Keys
-            If searchHashkey.Contains(KeysInDatatable) AndAlso (searchHashkey.Length > KeysInDatatable.Length) AndAlso searchHashkey.Substring(KeysInDatatable.Length, 1) = "|" Then
-                flag = True
-            End If
-        Next
+        SyncLock CacheFilterHash
+            For Each KeysInDatatable As String In CacheFilterHash.Keys
+                If searchHashkey.Contains(KeysInDatatable) AndAlso (searchHashkey.Length > KeysInDatatable.Length) AndAlso searchHashkey.Substring(KeysInDatatable.Length, 1) = "|" Then
+                    flag = True
+                End If
+            Next
+        End SyncLock
 
         If flag AndAlso Not CacheFilterHash.ContainsKey(searchHashkey) Then
             SyncLock CacheFilterHash
@@ -748,7 +754,11 @@ Public Class CacheLoader
         If missingIds.Count > 0 Then
             PopulateProductsAndPricesCache(missingIds.ToArray(), False)
             For Each missingId As String In missingIds
-                productRows.Add(CacheDataSet.Tables(CALMEDOR_WPVIEW).Rows.Find(missingId))
+                If CacheDataSet.Tables.Contains(CALMEDOR_WPVIEW) Then
+                    productRows.Add(CacheDataSet.Tables(CALMEDOR_WPVIEW).Rows.Find(missingId))
+                Else
+                    productRows.Add(Nothing)
+                End If
             Next
         End If
         Return productRows
@@ -1080,7 +1090,7 @@ Public Class CacheLoader
         If CacheDataSet.Tables.Contains(CALMEDOR_WPVIEW) Then
             Dim productRows As DataRow() = CacheDataSet.Tables(CALMEDOR_WPVIEW).Select("product_id = " & productId.ToString())
             If productRows IsNot Nothing AndAlso productRows.Count = 1 Then
-                SyncLock CacheDataSet.Tables(CALMEDOR_WPVIEW)
+                SyncLock CacheFilterHash
                     ' Delete followed by AcceptChanges removes the row outright, so it no longer
                     ' appears in Find or Select results.
                     productRows(0).Delete()
@@ -1106,14 +1116,16 @@ Public Class CacheLoader
                             PricingKeysToExpire.Remove(product)
                             ' Select returns an array, so deleting rows while looping over it is
                             ' allowed.
-                            For Each priceRow As DataRow In CacheDataSet.Tables("CACHED_PRICES").Select("product_id = " & product)
-                                priceRow.Delete()
-                                CacheDataSet.AcceptChanges()
-                            Next
-                            For Each productRow As DataRow In CacheDataSet.Tables(CALMEDOR_WPVIEW).Select("product_id = " & product)
-                                productRow.Delete()
-                                CacheDataSet.AcceptChanges()
-                            Next
+                            SyncLock CacheFilterHash
+                                For Each priceRow As DataRow In CacheDataSet.Tables("CACHED_PRICES").Select("product_id = " & product)
+                                    priceRow.Delete()
+                                    CacheDataSet.AcceptChanges()
+                                Next
+                                For Each productRow As DataRow In CacheDataSet.Tables(CALMEDOR_WPVIEW).Select("product_id = " & product)
+                                    productRow.Delete()
+                                    CacheDataSet.AcceptChanges()
+                                Next
+                            End SyncLock
                         End SyncLock
                     End If
                 Next
@@ -1138,9 +1150,11 @@ Public Class CacheLoader
             End If
         End If
 
+        Dim pollStartTime As DateTime = DateTime.UtcNow
         changedData = FetchFromDB("APP_DATA_CACHE_INFO", String.Format("ADD_DATE_UTC > '{0}'", LastAccessed))
-        ' The poll time is reset right after the query, so the next poll starts from this point.
-        SetCacheLastAccessedTime()
+        ' The poll time is set to when this query started, so the next poll also reads records
+        ' added while the query ran.
+        LastAccessed = pollStartTime
         If changedData IsNot Nothing Then
             If changedData.Tables.Count = 0 Then
                 Exit Sub
@@ -1182,7 +1196,7 @@ Public Class CacheLoader
                     If CacheDataSet.Tables.Contains(tableName) Then
                         If Not String.IsNullOrEmpty(whereClause) Then
                             If String.Compare(CStr(changedData.Tables(0).Rows(i)("SQL_ACTION")), "DELETE", True) = 0 Then
-                                SyncLock CacheDataSet
+                                SyncLock CacheFilterHash
                                     For Each deletedRow As DataRow In CacheDataSet.Tables(tableName).Select(whereClause)
                                         deletedRow.Delete()
                                         CacheDataSet.AcceptChanges()
@@ -1190,8 +1204,8 @@ Public Class CacheLoader
                                 End SyncLock
                             Else
                                 refreshedData = FetchFromDB(tableName, whereClause)
-                                If changedData IsNot Nothing Then
-                                    SyncLock CacheDataSet
+                                If refreshedData IsNot Nothing Then
+                                    SyncLock CacheFilterHash
                                         CacheDataSet.Merge(refreshedData, False, MissingSchemaAction.Add)
                                     End SyncLock
                                     RaiseEvent RefreshCache(CStr(changedData.Tables(0).Rows(i)("TABLE_NAME")))
