@@ -53,7 +53,7 @@ Namespace DataAccess
 			' adding to collection
 			Me.InnerList.AddRange(CType(List, Collections.ICollection))
 			' return index of last item added
-			Return CType(List, Collections.ICollection).Count - 1
+			Return Me.InnerList.Count - 1
 		End Function
 
 		Public Sub Remove(ByVal Item As Interfaces.IRequest) Implements Interfaces.IRequestSet.Remove
@@ -531,19 +531,19 @@ Namespace DataAccess
 				Dim sColumn As String
 
 				For i As Integer = 0 To Me._Columns.Count - 1
-					sColumn = Me._Columns(i)
+					sColumn = Me._Columns.Keys(i)
 					If i = 0 Then
 						Sql.Append("select ")
 					Else
 						Sql.Append(", ")
 					End If
-					If Me._Columns(sColumn) = "" OrElse Me._Columns(sColumn) = sColumn Then
+					If Me._Columns(i) = "" OrElse Me._Columns(i) = sColumn Then
 						Sql.Append(sColumn)
 					Else
-						Sql.Append(Me._Columns(sColumn))
+						Sql.Append(sColumn)
 						Sql.Append(" as ")
 						Sql.Append("'")
-						Sql.Append(sColumn)
+						Sql.Append(Me._Columns(i))
 						Sql.Append("'")
 					End If
 				Next
