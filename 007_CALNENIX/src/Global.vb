@@ -16,7 +16,7 @@ Public NotInheritable Class [Global]
   Private Shared _ServiceInformation As Milerel.DataServices.Common.ServiceInfoDefinition.ServiceInformation
   Private Shared _applicationFacade As New ApplicationFacade
   Private Shared _interfaceParameters As API.ApplicationInfo.IApplicationInterfaceParameters
-  Private Shared _syncRoot As Object
+  Private Shared _syncRoot As Object = New Object
   Private Shared _milerelDataContext As New MilerelDataContext(Enumerations.ApplicationName.CRM)
   Private Shared _instanceId As Long
   Private Shared _UseContextInQuery As Boolean = True
@@ -67,9 +67,6 @@ Public NotInheritable Class [Global]
   ''' </summary>
   Private Shared ReadOnly Property SyncRoot As Object
     Get
-      If _syncRoot Is Nothing Then
-        _syncRoot = New Object
-      End If
       Return _syncRoot
     End Get
   End Property
@@ -788,7 +785,7 @@ Public NotInheritable Class [Global]
         Return oField
       End If
     Catch ex As Exception
-      Throw New Exception("Can't create an instance of " & oLocalType.Name, ex)
+      Throw New Exception("Can't create an instance of " & If(oLocalType, oType).Name, ex)
     End Try
     Return Nothing
   End Function
@@ -1002,7 +999,7 @@ Public NotInheritable Class [Global]
             ' ** Save the resized image as an array of bytes **
             Dim msResizedImage As New MemoryStream
             resizedImage.Save(msResizedImage, ImageFormat)
-            Return msResizedImage.GetBuffer()
+            Return msResizedImage.ToArray()
 
           End Using
         End Using
