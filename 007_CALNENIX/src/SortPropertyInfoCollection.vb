@@ -28,11 +28,11 @@ Public Class SortPropertyInfoCollection
     ''' Builds a SortPropertyInfo and goes through the replace-or-append Add below.
     ''' </summary>
     Public Function Add(ByVal PropertyName As String) As Integer Implements ISortPropertyInfoCollection.Add
-        Add(New SortPropertyInfo(PropertyName))
+        Return Add(New SortPropertyInfo(PropertyName))
     End Function
 
     Public Function Add(ByVal PropertyName As String, ByVal Direction As Enumerations.SortDirection) As Integer Implements ISortPropertyInfoCollection.Add
-        Add(New SortPropertyInfo(PropertyName, Direction))
+        Return Add(New SortPropertyInfo(PropertyName, Direction))
     End Function
 
     Public Function Add(ByVal Item As ISortPropertyInfo) As Integer Implements ISortPropertyInfoCollection.Add
