@@ -314,7 +314,7 @@ Namespace ThirdPartyInterfaces
             Catch ex As System.Exception
 
                 Status = ex.Message
-                rtnValue = Status
+                rtnValue = ""
 
             End Try
 
@@ -402,7 +402,7 @@ Namespace ThirdPartyInterfaces
             ByVal LogFileHandler As Int32, _
             ByVal LogFileNamewithId As String, _
             ByRef outMissingParameters As String, _
-            ByVal outAllParameters As String) As String
+            ByRef outAllParameters As String) As String
 
             Dim Request As New GenerateTRSODBCReportRequest()
             Dim Response As GenerateTRSODBCReportResponse
@@ -555,10 +555,11 @@ Namespace ThirdPartyInterfaces
                     outToken = Response.Token
                     If Response.Status = 0 Then statusMsg = STR_SUCCESS Else statusMsg = "FAILURE"
                 Else
+                    Dim localFileExt As String = FileType
                     If FileType.ToUpper() = LOG_FILE_TYPE Then
-                        FileType = "lg"
+                        localFileExt = "lg"
                     End If
-                    localication = System.IO.Path.GetTempPath() & ReportFileName & "_" & TrsjobId & "." & FileType
+                    localication = System.IO.Path.GetTempPath() & ReportFileName & "_" & TrsjobId & "." & localFileExt
                     If My.Computer.FileSystem.FileExists(localication) Then
                         outReportURL = localication
                         If DownloadFlag = "N" Then
@@ -803,12 +804,12 @@ Namespace ThirdPartyInterfaces
                 parameterKey = ""
                 Dim parameterValue As String = ""
                 For Each pdrWithRow In ReportParameters.Tables(0).Rows
-                    If pdrWithRow("Parameter_Name") Is Nothing Then
+                    If pdrWithRow("Parameter_Name") Is Nothing OrElse IsDBNull(pdrWithRow("Parameter_Name")) Then
                         parameterKey = ""
                     Else
                         parameterKey = pdrWithRow("Parameter_Name")
                     End If
-                    If pdrWithRow("Default_Value") Is Nothing Then
+                    If pdrWithRow("Default_Value") Is Nothing OrElse IsDBNull(pdrWithRow("Default_Value")) Then
                         parameterValue = ""
                     Else
                         parameterValue = pdrWithRow("Default_Value")
@@ -818,6 +819,7 @@ Namespace ThirdPartyInterfaces
 
                 retValue = ""
                 pstrReportResult = OnlineReportGenerateURL(OrgId, OrgUnitId, CrystalReportFile, pcCollOfParams, retValue)
+                RptQueryString = retValue
 
                 Return pstrReportResult
 
@@ -964,6 +966,7 @@ Namespace ThirdPartyInterfaces
 
                 oStbBoParms.Replace("&lsSrunfrombrowser=N", "&lsSrunfrombrowser=Y")
 
+                If theUrl.IndexOf("/OpenDocument/") < iPortPos Then Return ""
                 strScmsName = theUrl.Substring(iPortPos, theUrl.IndexOf("/OpenDocument/") - iPortPos)
 
                 oStbBoParms.Append("&lsScmssiteaddress=")
