@@ -1042,8 +1042,8 @@ Public Class BusinessObjectsSecurityManagement
             .Add("PSM_USER", "SUPER_USER_FLAG", "pSuperUserFlag", "N")
             .Add("PSM_APPLICATION_PERMISSION", "APPLICATION", "pApplication", "TRS301")
             .Add("PSM_APPLICATION_PERMISSION", "PERMISSION_CODE", "pPermissionCode", "VIEW")
-            If OrgId.Length >= 0 Then .Add("PSM_GROUP_MEMBER", "ORG_ID", "pOrgId", OrgId)
-            If OrgUnitId.Length >= 0 Then .Add("PSM_GROUP_MEMBER", "ORG_UNIT_ID", "pOrgUnitId", OrgUnitId)
+            If OrgId.Length > 0 Then .Add("PSM_GROUP_MEMBER", "ORG_ID", "pOrgId", OrgId)
+            If OrgUnitId.Length > 0 Then .Add("PSM_GROUP_MEMBER", "ORG_UNIT_ID", "pOrgUnitId", OrgUnitId)
         End With
 
         Dim ColumnItem As CALNENIX.SqlObjects.SelectedColumn
