@@ -126,7 +126,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
                 ' rejected here, as is any negative amount.
                 If .TransactionAmount <= 0 Then oStatus = oStatus & "Transaction amount is missing or it has invalid amount." & Environment.NewLine
                 If .CalnenixReferenceCode.Trim = "" Then oStatus = oStatus &
-                    "Milerel reference code for the transaction is not set."
+                    "Milerel reference code for the transaction is not set." & Environment.NewLine
                 If .PaymentHandler.Trim = "" Then oStatus = oStatus & "Payment Handler is missing." & Environment.NewLine
                 If .MerchantID.Trim = "" Then oStatus = oStatus & "Merchant Id is missing." & Environment.NewLine
                 ' Only the authorization requires the merchant logon.
