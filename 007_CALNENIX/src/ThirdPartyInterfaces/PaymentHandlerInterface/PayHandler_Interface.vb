@@ -27,15 +27,15 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
 #Region " Variables "
 
         ''' <summary>
-        ''' Shared, so every Settlement instance reads and writes this one request. A value set
-        ''' through one instance stays on the message for later instances and later Process calls
+        ''' Held per instance, so each Settlement instance reads and writes its own request. A value
+        ''' set through an instance stays on its message for later Process calls on that instance
         ''' until it is set again.
         ''' </summary>
-        Private Shared oRequestMessage As New SettlementRequest
+        Private oRequestMessage As New SettlementRequest
 
 
         ''' <summary>
-        ''' Held per instance, unlike the shared request, and copied onto the request only inside
+        ''' Held per instance, like the request, and copied onto the request only inside
         ''' Process. It stays Nothing until AddToExtendData is first called.
         ''' </summary>
         Private _ExtendedData As IDictionary(Of String, String) = Nothing
@@ -46,7 +46,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
 #Region " 'Methods "
 
         ''' <summary>
-        ''' Loads handler and merchant settings into the shared request and sends it synchronously.
+        ''' Loads handler and merchant settings into the request and sends it synchronously.
         ''' "SUCCESS" only means the server call returned without an exception; whether the
         ''' settlement was accepted must be read from oResponseMessage. On every other path
         ''' oResponseMessage is left as the caller passed it, so check the returned text first.
@@ -95,8 +95,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
                 End If
 
                 ' Assigned on every call, so an instance that never added extended data sends
-                ' Nothing here and replaces whatever an earlier instance had placed on the shared
-                ' request.
+                ' Nothing here.
                 oRequestMessage.ExtendedData = _ExtendedData
 
                 ' Send to the server to proccess credit card
@@ -123,7 +122,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
         ''' give two messages and return False. Returns True only when nothing was added. Handler
         ''' and merchant are trimmed here, so whitespace-only values fail.
         ''' </summary>
-        Private Shared Function ValidateParameterValues(ByRef oStatus As String) As Boolean
+        Private Function ValidateParameterValues(ByRef oStatus As String) As Boolean
             'Transaction Amount
             If oRequestMessage.TransactionAmount <= 0 Then
                 ' An unset Decimal is 0, so an amount that was never assigned fails here, just as
@@ -161,7 +160,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
         '-----------------------------------------------------------------------
         Public WriteOnly Property CustomerFirstName As String
             Set(ByVal value As String)
-                ' Write-only pass-throughs: each setter stores straight into the shared request.
+                ' Write-only pass-throughs: each setter stores straight into this instance's request.
                 ' Nothing can be read back, and a field keeps its value until it is set again.
                 oRequestMessage.CustomerFirstName = value
             End Set
@@ -371,10 +370,10 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
 #Region " Variables "
 
         ''' <summary>
-        ''' Shared like the Settlement request, so all Refund instances fill and send the same
-        ''' CreditRequest. Fields that are not set again keep their earlier values.
+        ''' Held per instance like the Settlement request, so each Refund instance fills and sends
+        ''' its own CreditRequest. Fields that are not set again keep their earlier values.
         ''' </summary>
-        Private Shared oRequestMessage As New CreditRequest
+        Private oRequestMessage As New CreditRequest
 
         Private _ExtendedData As IDictionary(Of String, String) = Nothing
         ' Dictionary object of supplemental parameters to pass payment handler
@@ -427,8 +426,8 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
                     oStatus = "Error: Merchant logon/id associated with this receipt type has not been configured for the payment handler " + oRequestMessage.PaymentHandler + " in APP014"
                     Return oStatus
                 End If
-                ' Assigned on every call, so this instance's extended data, or Nothing, replaces
-                ' what an earlier Refund instance left on the shared request.
+                ' Assigned on every call, so this instance's extended data, or Nothing, is sent
+                ' with the request.
                 oRequestMessage.ExtendedData = _ExtendedData
 
                 ' Send to the server to proccess credit card
@@ -450,7 +449,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
         ''' rather than Trim, so a whitespace-only handler or merchant ID passes here. A refund
         ''' needs either a capture reference or a card number.
         ''' </summary>
-        Private Shared Function ValidateParameterValues(ByRef oStatus As String) As Boolean
+        Private Function ValidateParameterValues(ByRef oStatus As String) As Boolean
             'Transaction Amount
             If oRequestMessage.TransactionAmount <= 0 Then
                 ' A zero amount, including an amount that was never set, fails here.
@@ -491,7 +490,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
         '-----------------------------------------------------------------------
         Public WriteOnly Property CustomerFirstName As String
             Set(ByVal value As String)
-                ' Write-only pass-throughs into the shared CreditRequest. Values persist until
+                ' Write-only pass-throughs into this instance's CreditRequest. Values persist until
                 ' they are overwritten.
                 oRequestMessage.CustomerFirstName = value
             End Set
@@ -713,10 +712,10 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
 #Region " Variables "
 
         ''' <summary>
-        ''' Shared across all ReferenceTransaction instances, so fields carry over between instances
-        ''' and calls until they are overwritten.
+        ''' Held per ReferenceTransaction instance, so fields carry over between calls on that
+        ''' instance until they are overwritten.
         ''' </summary>
-        Private Shared oRequestMessage As New ReferenceTransactionRequest
+        Private oRequestMessage As New ReferenceTransactionRequest
 
 
         Private _ExtendedData As IDictionary(Of String, String) = Nothing
@@ -770,8 +769,8 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
                     oStatus = "Error: Merchant logon/id associated with this receipt type has not been configured for the payment handler " + oRequestMessage.PaymentHandler + " in APP014"
                     Return oStatus
                 End If
-                ' Assigned on every call, so this instance's extended data, or Nothing, replaces
-                ' what an earlier instance left on the shared request.
+                ' Assigned on every call, so this instance's extended data, or Nothing, is sent
+                ' with the request.
                 oRequestMessage.ExtendedData = _ExtendedData
 
                 ' Send to the server to proccess credit card
@@ -793,7 +792,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
         ''' checked, so a charge can be built from the stored profile alone. All failures are
         ''' collected before returning.
         ''' </summary>
-        Private Shared Function ValidateParameterValues(ByRef oStatus As String) As Boolean
+        Private Function ValidateParameterValues(ByRef oStatus As String) As Boolean
             'Transaction Amount
             If oRequestMessage.TransactionAmount <= 0 Then
                 ' A zero amount, including an amount that was never set, fails here.
@@ -829,7 +828,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
         '-----------------------------------------------------------------------
         Public WriteOnly Property CustomerFirstName As String
             Set(ByVal value As String)
-                ' Write-only pass-throughs into the shared request. Values persist until they are
+                ' Write-only pass-throughs into this instance's request. Values persist until they are
                 ' overwritten.
                 oRequestMessage.CustomerFirstName = value
             End Set
