@@ -15,10 +15,10 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
         ''' </summary>
         Private _ExtendedData As IDictionary(Of String, String) = Nothing    ' TT#106252 - Missing Extended Data Values
         ''' <summary>
-        ''' Shared: every instance and every thread writes into this one request, so values set
-        ''' through one instance are seen, and sent, by all of them.
+        ''' Per instance: values set through one instance are seen, and sent, only by that
+        ''' instance.
         ''' </summary>
-        Private Shared oRequestMessage As New CALNENIX.Server.UniversalPaymentHandler.Messages.VoidAuthorizationRequest()
+        Private oRequestMessage As New CALNENIX.Server.UniversalPaymentHandler.Messages.VoidAuthorizationRequest()
 
 
         ''' <summary>
@@ -87,7 +87,7 @@ Namespace ThirdPartyInterfaces.PaymentHandlerInterface
         ''' Appends to oStatus rather than replacing it, and returns True only when nothing was
         ''' appended. Whitespace-only values count as missing.
         ''' </summary>
-        Private Shared Function ValidateParameterValues(ByRef oStatus As String) As Boolean
+        Private Function ValidateParameterValues(ByRef oStatus As String) As Boolean
 
             If oRequestMessage.AuthReference.Trim = "" Then
                 oStatus &= "Authorization reference number from the pre-authorization is not set in this void transaction."
