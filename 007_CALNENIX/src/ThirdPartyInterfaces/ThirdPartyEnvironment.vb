@@ -322,8 +322,8 @@ Namespace ThirdPartyInterfaces
         End Function
 
         ''' <summary>
-        ''' Any failure while querying or unpacking is caught here, and the caller gets Nothing.
-        ''' Callers must handle a null DataSet.
+        ''' Any failure while querying or unpacking is passed on to the caller with its original
+        ''' exception.
         ''' </summary>
         Public Shared Function ReturnDataTableQuery(ByVal pSelectRequest As CALNENIX.DataAccess.SelectRequest) As System.Data.DataSet
             Dim rs As CALNENIX.Interfaces.IResultSet = Nothing
@@ -338,6 +338,7 @@ Namespace ThirdPartyInterfaces
                 rs = Global.App.GetData(pSelectRequest)
                 ReturnDataTableQuery = rs.Unpack
             Catch ex As System.Exception
+                Throw
             Finally
                 If Not rqs Is Nothing Then
                     rqs.Clear()
