@@ -42,9 +42,10 @@ Namespace SecurityInfo
             For Each Item As ISecurityApplication In Me
                 With Item
                     If .BatchApplicationFlag Then
-                        ' Only records in the Added state are handled. Existing batch applications
-                        ' get no new operations here.
-                        If .ObjectState = BusinessObjectState.Added Then
+                        ' Only records in the Added state without a PREVIEW operation are handled,
+                        ' so a second validation adds none. Existing batch applications get no new
+                        ' operations here.
+                        If .ObjectState = BusinessObjectState.Added AndAlso .ApplicationOperations.FindObject("Operation", "PREVIEW") Is Nothing Then
                             AppOperation = .ApplicationOperations.AddNew
                             With AppOperation
                                 ' All tab levels are 0, so the operation sits at application
