@@ -43,6 +43,18 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A job that is not on hold is not released: ReleaseHold answers False and logs no status.
+    ''' </summary>
+    <Fact>
+    Public Sub JobNotOnHoldIsNotReleased()
+      Dim jobs As IReportingJobs = CType(Area("ReportingJobs"), IReportingJobs)
+      Dim job As IReportingJob = jobs.CreateJob("H3RPT", "MONTHLY", "NEW", "Monthly renewals")
+      Assert.True(jobs.Save(), AccountingTests.Issues(job))
+      Assert.False(jobs.ReleaseHold("H3RPT", job.ReportingJobId))
+      Assert.Equal("NEW", Assert.Single(job.Statuses.Cast(Of IReportingJobStatus)()).StatusCodeString)
+    End Sub
+
+    ''' <summary>
     ''' A weekly schedule starting in the past with no weekday is refused on both counts; starting
     ''' tomorrow on Mondays it is taken, and runs next on the first Monday from its start.
     ''' </summary>
