@@ -63,5 +63,29 @@ Namespace Areas
       last.Validate()
       Assert.IsType(Of NoDefaultQueueIssue)(Assert.Single(last.ValidationIssues))
     End Sub
+
+    ''' <summary>
+    ''' A second setup of the seeded application made the default takes the default from the
+    ''' seeded setup once the user says Yes.
+    ''' </summary>
+    <Fact>
+    Public Sub SetupConfirmedAsTheDefaultTakesItOver()
+      Dim apps As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ReportingInfo, "ReportingApplications")
+      apps.Filter.Add("Application", "H3RPT")
+      apps.Fill()
+      Dim setups As IReportingUserSetupList = CType(Assert.Single(apps), IReportingApplication).UserSetupList
+      Dim monthly As IReportingUserSetup = CType(setups.FindObject("SetupCode", "MONTHLY"), IReportingUserSetup)
+      Assert.True(monthly.DefaultFlag)
+      Dim weekly As IReportingUserSetup = setups.AddNew()
+      weekly.SetupCode = "WEEKLY"
+      [Global].App.AutoResponses.Add(apps.ItemType, GetType(ConfirmDefaultFlagChangeIssue), StandardResponseEnum.Yes)
+      Try
+        weekly.DefaultFlag = True
+      Finally
+        [Global].App.AutoResponses.Remove(apps.ItemType, GetType(ConfirmDefaultFlagChangeIssue))
+      End Try
+      Assert.True(weekly.DefaultFlag)
+      Assert.False(monthly.DefaultFlag)
+    End Sub
   End Class
 End Namespace
