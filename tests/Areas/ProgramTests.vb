@@ -164,6 +164,14 @@ Namespace Areas
       Assert.Equal("Park clean-up", Assert.Single(found.Cast(Of IVolunteerEvent)()).EventDescription)
     End Sub
 
+    ''' <summary>An event with no job assignments is deleted: it leaves its collection.</summary>
+    <Fact>
+    Public Sub VolunteerEventWithoutAssignmentsIsDeleted()
+      Dim events As IVolunteerEvents = CType(Area(NamespaceEnum.VolunteerInfo, "VolunteerEvents"), IVolunteerEvents)
+      Assert.True(events.AddNew().DeleteEvent())
+      Assert.Empty(events)
+    End Sub
+
     ''' <summary>
     ''' A submission to a saved call's submission type, added through the type's submissions (its
     ''' call and type keys are read-only on the submission and come from the type), with two
