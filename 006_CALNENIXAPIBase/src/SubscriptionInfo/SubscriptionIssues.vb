@@ -627,6 +627,7 @@ Namespace SubscriptionInfo
 
                     VolumeNumber = VolumeNumber + 1
                 Next
+                Return True
             Else
                 'Handle MainApp Initiazled Properties
                 Me.ValidationIssues.Add(New InvalidFunctionCallIssue("CreateVolume", "SubscriptionProduct"))
@@ -729,10 +730,10 @@ Namespace SubscriptionInfo
                 oIssue = oBusinessObject.ValidationIssues.Item(ConfirmDeleteSuplement.GetKey(oBusinessObject))
             End If
 
-            ' This is True only when a response was selected and it equals the No entry. No
+            ' This is True only when a response was selected and it equals the Yes entry. No
             ' answer, or any other answer, gives False.
             Dim bDelete = If(Not oIssue Is Nothing AndAlso Not oIssue.Responses.SelectedResponse Is Nothing AndAlso _
-                                oIssue.Responses.SelectedResponse.Value = oIssue.Responses.Item(StandardResponseEnum.No).Value, 1, 0)
+                                oIssue.Responses.SelectedResponse.Value = oIssue.Responses.Item(StandardResponseEnum.Yes).Value, 1, 0)
 
             ' The prompt is removed so it does not remain on the object after the check.
             If Not oIssue Is Nothing Then oBusinessObject.ValidationIssues.Remove(oIssue)
