@@ -78,10 +78,10 @@ Namespace SubscriptionInfo
             For sequence As Integer = 0 To listShipping.Count - 1 Step 1
                 Dim splitString As String() = Split(CStr(listShipping(sequence)), ",")
                 For Each bo As ISubscriptionPostalZoneDetail In Me
-                    ' Any earlier postal entry for the record is removed first, so only the
-                    ' current first failure is reported.
+                    ' Any earlier postal entry for the record is removed on the first
+                    ' combination's pass only, so later passes keep the issues found before.
                     Dim key As String = InvalidPostalCodeIssue.GetKey(bo)
-                    If ValidationIssues.Contains(key) Then ValidationIssues.Remove(key)
+                    If sequence = 0 AndAlso ValidationIssues.Contains(key) Then ValidationIssues.Remove(key)
                     With bo
                         ' A range needs both ends or neither.
                         If .DestPostalHigh.Length > 0 AndAlso .DestPostalLow.Length = 0 Then
