@@ -196,7 +196,7 @@ Namespace FundRaisingInfo
       If oRelationships Is Nothing Then
         oRelationships = Me.GetCollection(Enumerations.NamespaceEnum.CustomerInfo, "CustomerRelationships")
         oRelationships.Filter.Add("RelationshipType", "Fundraising")
-        oRelationships.Filter.Add(New CALNENIX.API.Core.FilterItem("End_Date is null or End_Date > '" & App.ServerDateTime.Date & "'"))
+        oRelationships.Filter.Add(New CALNENIX.API.Core.FilterItem("End_Date is null or End_Date > '" & InvariantDateFormat(App.ServerDateTime.Date) & "'"))
         oRelationships.Fill()
       End If
 
@@ -237,7 +237,7 @@ Namespace FundRaisingInfo
       relationship.Filter.Add("ReciprocalCode", "Primary Contact")
       relationship.Filter.Add("Related_Master_Customer_ID", plan.PrimaryContactMasterCustomerId)
       relationship.Filter.Add("Related_Sub_Customer_ID", CStr(plan.PrimaryContactSubCustomerId))
-      relationship.Filter.Add(New CALNENIX.API.Core.FilterItem("End_Date is null or End_Date > '" & App.ServerDateTime.Date & "'"))
+      relationship.Filter.Add(New CALNENIX.API.Core.FilterItem("End_Date is null or End_Date > '" & InvariantDateFormat(App.ServerDateTime.Date) & "'"))
 
       relationship.Fill()
 
