@@ -6,8 +6,8 @@ Imports CALNENIX.Enumerations
 Namespace Areas
   ''' <summary>
   ''' A customer's web login made in the back office: a new web user given a customer without an
-  ''' e-mail takes the customer id as user id and first password; a user id another customer holds
-  ''' is refused.
+  ''' e-mail takes the customer id as user id and first password, and once saved keeps that user id
+  ''' when its sub customer changes; a user id another customer holds is refused.
   ''' </summary>
   Public Class WebTests
     Private Shared Function GetWebUsers() As IWebUsers
@@ -31,7 +31,10 @@ Namespace Areas
       Dim found As IWebUsers = GetWebUsers()
       found.Filter.Add("UserId", customer.MasterCustomerId)
       found.Fill()
-      Assert.Equal(customer.MasterCustomerId, Assert.Single(found.Cast(Of IWebUser)()).MasterCustomerId)
+      Dim saved As IWebUser = Assert.Single(found.Cast(Of IWebUser)())
+      Assert.Equal(customer.MasterCustomerId, saved.MasterCustomerId)
+      saved.SubCustomerId = 1
+      Assert.Equal(customer.MasterCustomerId, saved.UserId)
 
       Dim otherUser As IWebUser = GetWebUsers().AddNew()
       otherUser.MasterCustomerId = other.MasterCustomerId
