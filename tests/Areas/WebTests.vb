@@ -41,5 +41,14 @@ Namespace Areas
       otherUser.UserId = customer.MasterCustomerId
       Assert.Equal(other.MasterCustomerId, otherUser.UserId)
     End Sub
+
+    ''' <summary>
+    ''' The organization's base currency, US dollars, is shown with its two decimals.
+    ''' </summary>
+    <Fact>
+    Public Sub BaseCurrencyPrecisionIsTheCurrencys()
+      Core.DataAccessTests.Connect()
+      Assert.Equal(2, New Global.CALNENIX.API.Base.WebInfo.MultiCurrency("CALNENIX", "CALNENIX").BaseCurrencyPrecision)
+    End Sub
   End Class
 End Namespace
