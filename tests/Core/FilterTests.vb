@@ -70,5 +70,21 @@ Namespace Core
       customers.Fill()
       Assert.Equal("ORDERCUST001", CType(Assert.Single(customers), API.CustomerInfo.ICustomer).MasterCustomerId)
     End Sub
+
+    ''' <summary>
+    ''' A collection filled one page at a time in its sort order: page 2 of one row holds the second
+    ''' of the two customers by last name.
+    ''' </summary>
+    <Fact>
+    Public Sub SortedFillReadsOnePage()
+      DataAccessTests.Connect()
+      Dim customers As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "Customers")
+      customers.Filter.Add(New FilterItem("MASTER_CUSTOMER_ID IN ('000000000901', '000000000902')"))
+      customers.SortProperties.Add(New SortPropertyInfo("LastName"))
+      customers.RowsPerPage = 1
+      customers.PageNumber = 2
+      customers.Fill()
+      Assert.Equal("Program Committee", CType(Assert.Single(customers), API.CustomerInfo.ICustomer).LastName)
+    End Sub
   End Class
 End Namespace
