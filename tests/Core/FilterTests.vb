@@ -86,5 +86,19 @@ Namespace Core
       customers.Fill()
       Assert.Equal("Program Committee", CType(Assert.Single(customers), API.CustomerInfo.ICustomer).LastName)
     End Sub
+
+    ''' <summary>
+    ''' A filter on a Y/N column given the text of True (as Filter.Add takes text) selects the rows
+    ''' stored "Y".
+    ''' </summary>
+    <Fact>
+    Public Sub BooleanFilterTakesTheTextOfTrueAsY()
+      DataAccessTests.Connect()
+      Dim customers As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "Customers")
+      customers.Filter.Add("MasterCustomerId", "AR0000000001")
+      customers.Filter.Add("CanPlaceOrderFlag", CStr(True))
+      customers.Fill()
+      Assert.Equal("AR0000000001", CType(Assert.Single(customers), API.CustomerInfo.ICustomer).MasterCustomerId)
+    End Sub
   End Class
 End Namespace
