@@ -100,5 +100,17 @@ Namespace Core
       customers.Fill()
       Assert.Equal("AR0000000001", CType(Assert.Single(customers), API.CustomerInfo.ICustomer).MasterCustomerId)
     End Sub
+
+    ''' <summary>
+    ''' A Like item sends its pattern as given, so a collection's Fill takes the rows that match it.
+    ''' </summary>
+    <Fact>
+    Public Sub LikeItemIsFilledWithItsPattern()
+      DataAccessTests.Connect()
+      Dim customers As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "Customers")
+      customers.Filter.Add("MasterCustomerId", QueryOperatorEnum.Like, "ORDERCUST00_")
+      customers.Fill()
+      Assert.Equal({"ORDERCUST001", "ORDERCUST002"}, customers.Cast(Of API.CustomerInfo.ICustomer)().Select(Function(c) c.MasterCustomerId).OrderBy(Function(id) id).ToArray())
+    End Sub
   End Class
 End Namespace
