@@ -112,5 +112,19 @@ Namespace Core
       customers.Fill()
       Assert.Equal({"ORDERCUST001", "ORDERCUST002"}, customers.Cast(Of API.CustomerInfo.ICustomer)().Select(Function(c) c.MasterCustomerId).OrderBy(Function(id) id).ToArray())
     End Sub
+
+    ''' <summary>
+    ''' Search criteria are found by key after an earlier criterion is removed: the later ones
+    ''' moved down a place.
+    ''' </summary>
+    <Fact>
+    Public Sub SearchCriterionIsFoundByKeyAfterAnEarlierOneIsRemoved()
+      Dim criteria As New SearchPropertyCollection
+      criteria.Add("MasterCustomerId", "000123")
+      criteria.Add("LastName", "Mc")
+      criteria.Remove(criteria("MasterCustomerId"))
+      Assert.Null(criteria("MasterCustomerId"))
+      Assert.Equal("Mc", criteria("LastName").Value)
+    End Sub
   End Class
 End Namespace
