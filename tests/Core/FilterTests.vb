@@ -59,6 +59,21 @@ Namespace Core
     End Sub
 
     ''' <summary>
+    ''' A date searched as not equal is a range on both sides, kept in brackets so that the criteria
+    ''' joined to it by AND still hold on either side.
+    ''' </summary>
+    <Fact>
+    Public Sub DateNotEqualIsBracketedForTheCriteriaBesideIt()
+      Dim schema As Schema = CustomerSchema()
+      schema.Add(New DateValuePropertyInfo With {.Name = "BirthDate", .ColumnName = "BIRTH_DATE", .Type = GetType(Date),
+        .PropertyType = PropertyTypeEnum.DataProperty, .IsValueType = True})
+      DataAccessTests.Connect()
+      Dim search As New SearchObject("CALNENIX", "CALNENIX")
+      Dim birth As New SearchProperty("BirthDate", QueryOperatorEnum.NotEqualTo, "2024-03-05") With {.PropertyInfo = schema.Column("BIRTH_DATE"), .RenderAs = SearchParameterRenderAsEnum.DateValue}
+      Assert.Equal("(CUSTOMER.BIRTH_DATE<'2024-03-05T00:00:00' OR CUSTOMER.BIRTH_DATE >='2024-03-06T00:00:00')", search.GetWhereExpression(birth))
+    End Sub
+
+    ''' <summary>
     ''' A filter item of raw SQL (a function call no cached table can evaluate) makes the filter
     ''' not cacheable, so a collection's Fill takes its rows from the database alone.
     ''' </summary>
