@@ -44,6 +44,19 @@ Namespace Core
       Assert.True(_Row.IsNull("LAST_NAME"))
     End Sub
 
+    ''' <summary>
+    ''' A required auto-numbered id left empty on a new row is the database's to assign: the row
+    ''' keeps no value and no issue stops the save.
+    ''' </summary>
+    <Fact>
+    Public Sub EmptyAutoNumberedIdIsLeftToTheDatabase()
+      Dim id As New StringValuePropertyInfo With {.Name = "MasterCustomerId", .ColumnName = "MASTER_CUSTOMER_ID", .MaxLength = 8,
+        .IsRequired = True, .IsAutoNumbered = True}
+      id.SetColumnValue(_Object, _Row, "")
+      Assert.True(_Row.IsNull("MASTER_CUSTOMER_ID"))
+      Assert.Equal(0, _Object.ValidationIssues.Count)
+    End Sub
+
     <Fact>
     Public Sub BooleansAreStoredAsYOrN()
       Dim flag As New BooleanValuePropertyInfo With {.Name = "ActiveFlag", .ColumnName = "ACTIVE_FLAG", .Type = GetType(Boolean), .DefaultValue = False}
