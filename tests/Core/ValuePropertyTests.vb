@@ -58,6 +58,14 @@ Namespace Core
     End Sub
 
     <Fact>
+    Public Sub TwelveOClockIsNoonOrMidnightInMilitaryTime()
+      Dim time As New TimeValuePropertyInfo With {.Hour = "12", .Minute = "30", .AMPM = AMPM_TIME.PM}
+      Assert.Equal("12:30", time.ToMilitaryTime())
+      time.AMPM = AMPM_TIME.AM
+      Assert.Equal("00:30", time.ToMilitaryTime())
+    End Sub
+
+    <Fact>
     Public Sub BooleansAreStoredAsYOrN()
       Dim flag As New BooleanValuePropertyInfo With {.Name = "ActiveFlag", .ColumnName = "ACTIVE_FLAG", .Type = GetType(Boolean), .DefaultValue = False}
       flag.SetColumnValue(_Object, _Row, True)
