@@ -356,7 +356,12 @@ Namespace ProductInfo
                                             .AdvertisingRateCardEndYearCode = ""
                                         Else
                                             .AdvertisingRateCardBeginYearCode = CStr(.PriceBeginDate.Year)
-                                            .AdvertisingRateCardEndYearCode = CStr(dtLastPriceDate.Year - 1)
+                                            .AdvertisingRateCardEndYearCode = ""
+                                            With DirectCast(lstPricings(iCount - 1), IProductPricing)
+                                                .[ReadOnly]("AdvertisingRateCardEndYearCode") = False
+                                                .AdvertisingRateCardEndYearCode = CStr(oPrice.PriceBeginDate.Year - 1)
+                                                .[ReadOnly]("AdvertisingRateCardEndYearCode") = True
+                                            End With
                                         End If
                                     Else
                                         ' The first row of a group gets its begin year as the
@@ -743,8 +748,8 @@ Namespace ProductInfo
 
                 If oPrice.PriceEndDate = Nothing AndAlso GetCountForKey(oPrice) > 1 Then
 
-                    If IsKeyMatch(oPrice, oPrice.ProductRateCode.PricingList(CurrentIndex)) Then
-                        oPrice.SourceRow("price_end_date") = oPrice.ProductRateCode.PricingList(CurrentIndex).PriceBeginDate.AddDays(-1)
+                    If IsKeyMatch(oPrice, Me(CurrentIndex - 1)) Then
+                        oPrice.SourceRow("price_end_date") = Me(CurrentIndex - 1).PriceBeginDate.AddDays(-1)
                     End If
 
                 ElseIf oPrice.PriceEndDate <> Nothing AndAlso GetCountForKey(oPrice) = 1 Then
