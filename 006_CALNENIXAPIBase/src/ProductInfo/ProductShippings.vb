@@ -106,8 +106,8 @@ Namespace ProductInfo
               AndAlso (.DomesticOrForeign.Code = arrKey(2)) Then
 
               'First object in list( current object )
-              If i = 0 Then
-                'The first object in the list is left without an end date
+              If PrevEffectiveBeginDate = Nothing Then
+                'The first object of this key in the list is left without an end date
                 .Schema.Item("EffectiveEndDate").IsReadOnly.OnUpdate = False
                 .Schema.Item("EffectiveEndDate").IsReadOnly.OnInsert = False
                 ' EffectiveEndDate is read-only in the schema. The flags are cleared only around
@@ -282,8 +282,14 @@ Namespace ProductInfo
       'check for other shipping dates overlap / BeginDate = Enddate
       If CurrentIndex <> Count - 1 Then
 
-        ' The neighbour is the next row in newest-first order, the one that began before this row.
-        With CType(Me(CurrentIndex + 1), IProductShipping)
+        ' The neighbour is the next row with the same key in newest-first order, the one that began
+        ' before this row.
+        Dim intNext As Integer = CurrentIndex + 1
+        While intNext < Count - 1 AndAlso Not (Utilities.StringsEqual(CType(Me(intNext), IProductShipping).ShipViaCodeString, oShipping.ShipViaCodeString) AndAlso
+               Utilities.StringsEqual(CType(Me(intNext), IProductShipping).DomesticOrForeignString, oShipping.DomesticOrForeign.Code))
+          intNext += 1
+        End While
+        With CType(Me(intNext), IProductShipping)
 
           If Utilities.StringsEqual(.ShipViaCodeString, oShipping.ShipViaCodeString) AndAlso
              Utilities.StringsEqual(.DomesticOrForeignString, oShipping.DomesticOrForeign.Code) Then
