@@ -121,7 +121,7 @@ Namespace ProductInfo
                                          Optional ByVal TextId As Long = 0) As IProductText
       Dim Language As String = "EN-US"
       ' Uses "EN-US" as the language.
-      Return CreateText(Text, TextType, Language, 0)
+      Return CreateText(Text, TextType, Language, TextId)
     End Function
 
     Public Overrides Function CreateText(ByVal Text As String, _
@@ -165,7 +165,7 @@ Namespace ProductInfo
     Public Overrides Function CreateText(ByVal RelatedProductId As Long, ByVal Text As String, _
                                          ByVal TextType As String, Optional ByVal TextId As Long = 0) As IProductText
       Dim Language As String = "EN-US"
-      Return CreateText(RelatedProductId, Text, TextType, Language, 0)
+      Return CreateText(RelatedProductId, Text, TextType, Language, TextId)
     End Function
 
     Public Overrides Function CreateText(ByVal RelatedProductId As Long, ByVal Text As String, _
@@ -174,7 +174,7 @@ Namespace ProductInfo
 
       ' The row is created first. RelatedProductId is set only for RELATED_PROD with a non-zero
       ' id.
-      Dim ProductText As IProductText = CreateText(Text, TextType, Language, 0)
+      Dim ProductText As IProductText = CreateText(Text, TextType, Language, TextId)
 
       If ProductText IsNot Nothing Then
         If Utilities.StringsEqual(TextType, "RELATED_PROD") AndAlso RelatedProductId <> 0 Then
