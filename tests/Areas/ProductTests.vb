@@ -125,6 +125,22 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' An advertising product's prices of two years set their rate card years: the earlier price
+    ''' runs to the year before the later one begins, the later one stays open.
+    ''' </summary>
+    <Fact>
+    Public Sub RateCardYearsOfAdvertisingPricesFollowOneAnother()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products, "ADV", "Ad space")
+      Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
+      Dim year As Integer = Date.Today.Year + 1
+      Dim earlier As IProductPricing = rate.PricingList.CreateNewPrice(New Date(year, 1, 1))
+      Dim later As IProductPricing = rate.PricingList.CreateNewPrice(New Date(year + 1, 1, 1))
+      Assert.Equal({CStr(year), CStr(year), CStr(year + 1), ""},
+                   {earlier.AdvertisingRateCardBeginYearCode, earlier.AdvertisingRateCardEndYearCode, later.AdvertisingRateCardBeginYearCode, later.AdvertisingRateCardEndYearCode})
+    End Sub
+
+    ''' <summary>
     ''' A product that expires before it is available, and a rate code the product already has,
     ''' are refused.
     ''' </summary>
