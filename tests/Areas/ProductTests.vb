@@ -63,6 +63,15 @@ Namespace Areas
       Assert.Equal(25D, found.GetDefaultPrice())
     End Sub
 
+    ''' <summary>The products holding a valid new product validate as valid.</summary>
+    <Fact>
+    Public Sub ProductsOfAValidProductValidate()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products)
+      product.RateCodes.GetRate("LIST", "STD").PricingList.CreateNewPrice(Date.Today).Price = 25D
+      Assert.True(products.Validate(), AccountingTests.Issues(product))
+    End Sub
+
     ''' <summary>
     ''' A new product of a subsystem other than meetings, an e-book (digital content), takes its type,
     ''' its default rate, its account and its revenue distribution from the subsystem's defaults
