@@ -590,9 +590,9 @@ Namespace AccountingInfo
                 'if UseOriginalToken is true then we already used the original token and now should stop processing.
                 If Common.Utilities.StringsEqual(af.Item(0).PaymentHandler, "VERISIGN") AndAlso Not UseOriginalToken Then
                     ' The recursion goes at most one level deep, because the retry passes
-                    ' UseOriginalToken True. The retry sends a tax amount of 0.
+                    ' UseOriginalToken True. The retry sends the same tax amount.
                     Return Me.RenewExpiredPreAuth(DeferredAuthReference, CusCreditCardProfileId, DeferredBaseAmount, DeferredPaymentAmount, True, _
-                        NewCCPReqID, ErrorMessage, IsNetworkError, 0)
+                        NewCCPReqID, ErrorMessage, IsNetworkError, DeferredTaxAmount)
                 Else
                     ErrorMessage = af.Item(0).RejectReason
                     Return False
