@@ -7,13 +7,13 @@ Imports CALNENIX.Common
 Namespace ThirdPartyInterfaces.PaymentHandlerInterface
 Public Class RecurringBilling
     ''' <summary>
-    ''' Being Shared, this single request message is used by every instance. Values set through any
-    ''' instance, or left from an earlier Process call, stay in place until overwritten.
+    ''' Held per instance, so each instance reads and writes its own request. Values set through
+    ''' it, or left from an earlier Process call on it, stay in place until overwritten.
     ''' </summary>
-    Private Shared oRequestMessage As RecurringBillingRequest = New RecurringBillingRequest
+    Private oRequestMessage As RecurringBillingRequest = New RecurringBillingRequest
     ''' <summary>
-    ''' Unlike the request message, extended data belongs to each instance and is copied onto the
-    ''' shared request only when Process runs.
+    ''' Like the request message, extended data belongs to each instance and is copied onto the
+    ''' request only when Process runs.
     ''' </summary>
     Private _ExtendedData As IDictionary(Of String, String) = Nothing
     Public Function Process(ByRef oResponseMessage As Server.UniversalPaymentHandler.Messages.Response) As String
@@ -77,7 +77,7 @@ Public Class RecurringBilling
     ''' oStatus is still empty afterwards. The caller must therefore pass an empty string, or
     ''' validation always fails.
     ''' </summary>
-    Private Shared Function ValidateParameterValues(ByRef oStatus As String) As Boolean
+    Private Function ValidateParameterValues(ByRef oStatus As String) As Boolean
         If String.IsNullOrEmpty(oRequestMessage.CreditCardNumber) Then
             oStatus += "Credit card number is missing." & Environment.NewLine
         End If
