@@ -78,6 +78,24 @@ Namespace Payments
     End Sub
 
     ''' <summary>
+    ''' Each refund the program makes (007's Refund) sends only what it was given: a second refund
+    ''' that names neither a capture reference nor a card is refused, not sent with the card of the
+    ''' refund made before it.
+    ''' </summary>
+    <Fact>
+    Public Sub ARefundWithoutItsOwnCardOrCaptureReferenceIsRefused()
+      Dim first As New ThirdPartyInterfaces.PaymentHandlerInterface.Refund()
+      first.CreditCardNumber = Encryption.Encrypt(GoodCard)
+      Dim second As New ThirdPartyInterfaces.PaymentHandlerInterface.Refund()
+      second.PaymentHandler = "VERISIGN"
+      second.MerchantID = "calnenix"
+      second.CreditCardTransactionAmount = 25D
+      Dim response As Response = Nothing
+      Assert.StartsWith("Settlement / Capture reference number", second.Process(response))
+      Assert.Null(response)
+    End Sub
+
+    ''' <summary>
     ''' A handler name other than the built-in ones is loaded by convention from
     ''' CALNENIX.Server.PaymentHandler.&lt;name&gt;.dll; a name with no such assembly is an error.
     ''' </summary>
