@@ -58,6 +58,22 @@ Namespace Core
     End Sub
 
     ''' <summary>
+    ''' A column that a DataAccess.SelectRequest selects under an alias is read back under the alias.
+    ''' </summary>
+    <Fact>
+    Public Sub SelectRequestReadsAColumnUnderItsAlias()
+      Connect()
+      Dim request As New DataAccess.SelectRequest("APP_CURRENCY")
+      request.AddColumn("CURRENCY_CODE", "Code")
+      request.AddColumn("DESCR")
+      request.AddTable("APP_CURRENCY")
+      request.AddCondition("CURRENCY_CODE = 'USD'")
+      Dim row As DataRow = Assert.Single([Global].GetDataSet(request).Tables("APP_CURRENCY").Rows.Cast(Of DataRow)())
+      Assert.Equal("USD", row("Code"))
+      Assert.Equal("US Dollar", row("DESCR"))
+    End Sub
+
+    ''' <summary>
     ''' Global's data calls sent through the process's delivery strategy to the data-access
     ''' processors: a next number, a save in one transaction, a read, and the authentication web
     ''' service's password query with its values given as name/value pairs.
