@@ -91,5 +91,18 @@ Namespace Core
       codes.Remove(added)
       Assert.True(codes.Save())
     End Sub
+
+    ''' <summary>
+    ''' A cached table expired by its name in lower case is read again from the database on the next
+    ''' call, as it is after an expiry by the upper-case name.
+    ''' </summary>
+    <Fact>
+    Public Sub CodesExpiredByALowerCaseTableNameAreReadAgain()
+      DataAccessTests.Connect()
+      [Global].ClearCachedApplicationData()
+      Assert.NotNull(API.CachedApplicationData.ApplicationDataCache.ApplicationCode("COM", "POSITION", "CHAIR"))
+      API.CachedApplicationData.ApplicationDataCache.Expire("app_code")
+      Assert.NotNull(API.CachedApplicationData.ApplicationDataCache.ApplicationCode("COM", "POSITION", "CHAIR"))
+    End Sub
   End Class
 End Namespace
