@@ -268,7 +268,7 @@ EndLoop:
 			Else
 				If productCancelFee.EffectiveEndDate = nothing AndAlso (GetCountForKey(productCancelFee) > 1) Then 'taking first since the count will be 1 .. No need to add 1 
 					If IsKeyMatch(productCancelFee, productCancelFee.ProductRateCode.CancelFees.Item(currentIndex)) Then
-						productCancelFee.EffectiveEndDate = productCancelFee.ProductRateCode.CancelFees.Item(icurrentCount - 1).EffectiveBeginDate.AddDays(-1)
+						productCancelFee.EffectiveEndDate = productCancelFee.ProductRateCode.CancelFees.Item(icurrentCount).EffectiveBeginDate.AddDays(-1)
 					End If
 				End If
 			End If
