@@ -166,5 +166,32 @@ Namespace Areas
       Assert.Null(product.RateCodes.AddRateCode("LIST", "STD"))
       Assert.Equal(1, product.RateCodes.Count)
     End Sub
+
+    ''' <summary>
+    ''' Option products given by their ids are added to the product's options, and the call
+    ''' answers that it succeeded.
+    ''' </summary>
+    <Fact>
+    Public Sub OptionProductsAreAddedAndTheCallSucceeds()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products)
+      Dim other As IProduct = AddProduct(products)
+      Assert.True(product.AddProductOptions({CStr(other.ProductId), ""}, Nothing, Nothing))
+      Assert.Equal(other.ProductId, Assert.Single(product.ProductMultiGroupOptions.Cast(Of IProductOption)()).OptionProductId)
+    End Sub
+
+    ''' <summary>
+    ''' Once the first of two components is removed, the one left is the top one and moving it up
+    ''' leaves it where it is.
+    ''' </summary>
+    <Fact>
+    Public Sub TopComponentLeftAfterARemovalStaysWhenMovedUp()
+      Dim product As IProduct = AddProduct(NewProducts())
+      product.Components.AddNew()
+      Dim second As IProductComponent = product.Components.AddNew()
+      product.Components.RemoveAt(0)
+      second.MovePrioritySequenceUp()
+      Assert.Equal(2L, second.PrioritySeq)
+    End Sub
   End Class
 End Namespace
