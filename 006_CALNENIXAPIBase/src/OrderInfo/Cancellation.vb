@@ -627,8 +627,7 @@ Namespace OrderInfo
                     _OrderMaster.OrderStatusDate = [Global].App.ServerDateTime.Date
                 End If
 
-                Return CType(If(cNumberOfActiveDetails <= 0 AndAlso _
-                                                    totalDeemedActive <= 0, 0, 1), Boolean)
+                Return True
 
             Catch ex As Exception
 
