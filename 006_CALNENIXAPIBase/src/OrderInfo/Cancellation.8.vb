@@ -37,7 +37,6 @@ Namespace OrderInfo
             Dim dRefundAmountForOrderToMatch As Decimal
             Dim dActualAmountAvailableOriginal As Decimal
             Dim dReceiptDetailTotalForActualAmount As Decimal
-            Dim dPaidLessRefundToMatch As Decimal
             ' Reset IsRecomputeRefundAmount Flags to False
             For Each oReceiptDetailX As ReceiptDetail In Me.ReceiptDetails
                 dReceiptDetailTotalForActualAmount = 0.00
@@ -147,7 +146,6 @@ Namespace OrderInfo
             If dAmount > 0 Then
                 '4. Paid Less Refund
                 ' The cap is on the line's whole refund, so earlier passes' amounts count as matched.
-                dPaidLessRefundToMatch = dRefundAmountForOrderToMatch
                 For Each oReceiptDetailX As ReceiptDetail In Me.ReceiptDetails
                     dReceiptDetailTotalForActualAmount = 0.00
                     oReceiptDetailX.IsRecomputeRefundAmount = False
@@ -160,22 +158,22 @@ Namespace OrderInfo
                                 ' pass, so the remaining amount drops only by the increase.
                                 dOriginalExchangeRate = oReceiptOrderDetailX.ActualRefundAmount
                                 'select new actual refund amount
-                                If dActualAmountAvailableNew < (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dPaidLessRefundToMatch) Then
+                                If dActualAmountAvailableNew < (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dRefundAmountForOrderToMatch) Then
                                     If dActualAmountAvailableNew > dAmount Then
                                         oReceiptOrderDetailX.ActualRefundAmount += dAmount
                                     Else
                                         oReceiptOrderDetailX.ActualRefundAmount += dActualAmountAvailableNew
                                     End If
                                 Else
-                                    If (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dPaidLessRefundToMatch) > dAmount Then
+                                    If (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dRefundAmountForOrderToMatch) > dAmount Then
                                         oReceiptOrderDetailX.ActualRefundAmount += dAmount
                                     Else
-                                        oReceiptOrderDetailX.ActualRefundAmount += (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dPaidLessRefundToMatch)
+                                        oReceiptOrderDetailX.ActualRefundAmount += (oReceiptOrderDetailX.CurrentCancellationObject.PaidLessRefund - dRefundAmountForOrderToMatch)
                                     End If
                                 End If
                                 ' Calculate amount remaining
                                 dAmount = (dAmount - oReceiptOrderDetailX.ActualRefundAmount) + dOriginalExchangeRate
-                                dPaidLessRefundToMatch += (oReceiptOrderDetailX.ActualRefundAmount - dOriginalExchangeRate)
+                                dRefundAmountForOrderToMatch += (oReceiptOrderDetailX.ActualRefundAmount - dOriginalExchangeRate)
                             Else
                                 oReceiptOrderDetailX.ActualRefundAmount = 0.00
                             End If
