@@ -59,7 +59,6 @@ Namespace OrderInfo
                                 ReceiptOrderDetail.IsRecomputeRefundAmount = False
                                 CALNENIX.API.Helper.LogMessage("Cancel -1")
 
-                                refundAmountPortion = 0
                                 CurrentCancellationDetail = ReceiptOrderDetail.CurrentCancellationObject()
                                 If CurrentCancellationDetail Is Nothing Then
                                     ' Throwing here leaves lines already handled in this pass with
@@ -67,6 +66,7 @@ Namespace OrderInfo
                                     Throw New Exception("Cancellation object not found for order line " & CStr(ReceiptOrderDetail.OrderLineNumber))
                                 End If
                                 CALNENIX.API.Helper.LogMessage("Cancel - 2")
+                                refundAmountPortion = Currency.Round(CurrentCancellationDetail.ActualRefund - ReceiptOrderDetail.ActualRefundAmount, InvoiceCurrency)
                                 'If the balance is negative then give it a refund amount only to fullfill the negative balance
                                 If CurrentCancellationDetail.OrderBalance < 0 Then
                                     ' For a cancellation line, ActualRefund equals
@@ -76,7 +76,6 @@ Namespace OrderInfo
                                     ' here 5 gives portion 15 and orderLineRefund 30 - 15 = 15.
                                     ' With 25 available and a pool of 40, the share becomes 15 and
                                     ' the pool drops to 25.
-                                    refundAmountPortion = Currency.Round(CurrentCancellationDetail.ActualRefund - ReceiptOrderDetail.ActualRefundAmount, InvoiceCurrency)
                                     orderLineRefund = Currency.Round((-1 * CurrentCancellationDetail.OrderBalance) - refundAmountPortion, InvoiceCurrency)
                                     CALNENIX.API.Helper.LogMessage("Cancel - 3")
                                     ' A negative-balance line that other receipts already cover,
@@ -106,7 +105,6 @@ Namespace OrderInfo
                                     End If
                                 Else
                                     CALNENIX.API.Helper.LogMessage("Cancel - 5")
-                                    refundAmountPortion = Currency.Round(CurrentCancellationDetail.ActualRefund - ReceiptOrderDetail.ActualRefundAmount, InvoiceCurrency)
 
                                     ' Lines without a negative balance take as much as they have
                                     ' available, up to the whole remaining pool. Because lines are
