@@ -91,10 +91,9 @@ Namespace OrderInfo
             ByVal ReCertificationExists As Boolean, ByVal strFulFillStatus As String)
 
             Dim oIss As CertificationExpirationIssue = Nothing
-            Dim key As String = Nothing
 
             If BusinessObject IsNot Nothing Then
-                key = CertificationExpirationIssue.GetKey(BusinessObject)
+                Dim key As String = CertificationExpirationIssue.GetKey(BusinessObject)
 
                 If Expression Then
                     oIss = New CertificationExpirationIssue(BusinessObject, CertificationExpirationDate, _
