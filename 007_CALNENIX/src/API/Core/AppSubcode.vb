@@ -153,14 +153,14 @@ Public Class AppSubcode
 							For Each oRow In oResult.DataSet.Tables("AppSubCode").Rows
 								' A row with a null subcode adds no entry.
 								If Not oRow.IsNull("subcode") Then
-								oList.Add(oRow("subcode"), oRow("DESCR"))
+									oList.Add(oRow("subcode"), oRow("DESCR"))
 
-								'withdraw permission where the user lacks the code's access point
-								If (Not oRow.IsNull("AccessPoint_Code") AndAlso Not ([Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(oRow("AccessPoint_Code")))) Then
+									'withdraw permission where the user lacks the code's access point
+									If (Not oRow.IsNull("AccessPoint_Code") AndAlso Not ([Global].Personas(BusinessContext.OrgId, BusinessContext.OrgUnitId).HasAccesspointPermission(oRow("AccessPoint_Code")))) Then
 
-									CType(oList(i), CodeEntry).HasPermission = False
-								End If
-								i = i + 1
+										CType(oList(i), CodeEntry).HasPermission = False
+									End If
+									i = i + 1
 								End If
 							Next
 
