@@ -128,27 +128,23 @@ Namespace API.Core
                                             ValidationIssueListMessage.AppendLine(TheIssue.Message)
                                         End If
                                     Else 'Then Check at Service level
-                                        For Each TheGlobalIssue As IIssue In New IIssue() {TheIssue}
-                                            parts2 = TheGlobalIssue.GetType().Name.Split(".")
-                                            IssueName = parts2(parts2.Length - 1)
-                                            Dim pp2 As Milerel.DataServices.Common.ServiceInfoDefinition.ValidationIssue
-                                            ' Service-level definitions are looked up under
-                                            ' DataModelNameSpace. Issues with no definition at
-                                            ' either level get no response.
-                                            pp2 = [Global].ServiceInformation(DataModelNameSpace).ValidationIssues.Where(Function(i) i.Name = IssueName).FirstOrDefault()
-                                            If pp2 IsNot Nothing Then
-                                                For Each Resp As Validation.IssueResponse In TheIssue.Responses
-                                                    If Not (String.IsNullOrEmpty(Resp.Value)) AndAlso Not String.IsNullOrEmpty(pp2.DefaultResponse) AndAlso Resp.Value.ToLower() = pp2.DefaultResponse.ToLower() Then
-                                                        TheIssue.Responses.SelectedResponse = Resp
-                                                        Exit For
-                                                    End If
-                                                Next
-                                                If TheIssue.Responses.SelectedResponse Is Nothing Then
-                                                    ValidationIssueListMessage.AppendLine(TheIssue.Message)
+                                        Dim pp2 As Milerel.DataServices.Common.ServiceInfoDefinition.ValidationIssue
+                                        ' Service-level definitions are looked up under
+                                        ' DataModelNameSpace. Issues with no definition at
+                                        ' either level get no response.
+                                        pp2 = [Global].ServiceInformation(DataModelNameSpace).ValidationIssues.Where(Function(i) i.Name = IssueName).FirstOrDefault()
+                                        If pp2 IsNot Nothing Then
+                                            For Each Resp As Validation.IssueResponse In TheIssue.Responses
+                                                If Not (String.IsNullOrEmpty(Resp.Value)) AndAlso Not String.IsNullOrEmpty(pp2.DefaultResponse) AndAlso Resp.Value.ToLower() = pp2.DefaultResponse.ToLower() Then
+                                                    TheIssue.Responses.SelectedResponse = Resp
+                                                    Exit For
                                                 End If
-
+                                            Next
+                                            If TheIssue.Responses.SelectedResponse Is Nothing Then
+                                                ValidationIssueListMessage.AppendLine(TheIssue.Message)
                                             End If
-                                        Next
+
+                                        End If
                                     End If
 
                                 Next
