@@ -245,9 +245,9 @@ Partial Public MustInherit Class BusinessObjectCollection
                 ' of one number, moves up to the next free one. Keys must stay distinct because
                 ' SortedList.Add throws on a duplicate.
                 If VPI.PropertySequenceNumber > 0 AndAlso VPI.PropertySequenceNumber < 1024 Then
-                    sortedList.Add(NextFreeSequenceKey(sortedList, CInt(VPI.PropertySequenceNumber)), VPI.Name)
+                    sortedList.Add(NextFreeSequenceKey(sortedList, VPI.PropertySequenceNumber), VPI.Name)
                 Else
-                    sortedList.Add(NextFreeSequenceKey(sortedList, CInt(VPI.PropertySequenceNumber + sortedList.Count)), VPI.Name)
+                    sortedList.Add(NextFreeSequenceKey(sortedList, VPI.PropertySequenceNumber + sortedList.Count), VPI.Name)
                 End If
             End If
         Next
