@@ -784,9 +784,6 @@ Namespace API.Core
 
                     fileStream = New FileStream(PrefetchFileName, FileMode.Open, FileAccess.Read, FileShare.Read)
                     doc.Load(fileStream)
-                    fileStream.Close()
-
-                    fileStream.Dispose()
                     ReadPrefetchRequests(ElementName, DirectCast(doc.SelectSingleNode("//Prefetch/Elements"), XmlElement))
                 End If
 
