@@ -84,15 +84,7 @@ Public Class ObjectKey
         ' A single-column key that arrived in several parts is combined into one value and
         ' compared against that one column.
         If keySchema.Count = 1 AndAlso _KeyParts.Length > 1 Then
-            Dim key As String = String.Empty
-            Dim sb As New System.Text.StringBuilder
-            For i = 0 To _KeyParts.Length - 1
-                If i > 0 Then
-                    sb.Append("|")
-                End If
-                sb.Append(_KeyParts(i))
-            Next
-            key = sb.ToString()
+            Dim key As String = String.Join("|", _KeyParts)
             where.Append(Schema.TableName)
             where.Append(".")
             where.Append(CType(keySchema(0), IValuePropertyInfo).ColumnName)
