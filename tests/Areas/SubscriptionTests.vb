@@ -1,6 +1,5 @@
 Imports Xunit
 Imports CALNENIX.API.Core.Validation
-Imports CALNENIX.API.OrderInfo
 Imports CALNENIX.API.ProductInfo
 Imports CALNENIX.API.SubscriptionInfo
 Imports CALNENIX.Enumerations
@@ -75,7 +74,7 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub OrderLineTakesAStartIssueTheJournalDoesNotDefine()
-      Dim line As IOrderDetail = OrderTests.NewOrder(OrderTests.NewOrders(), 90011, 1).Details(0)
+      Dim line As API.OrderInfo.IOrderDetail = OrderTests.NewOrder(OrderTests.NewOrders(), 90011, 1).Details(0)
       line.StartIssue = 0
       Assert.Equal(0L, line.StartIssue)
     End Sub
