@@ -337,8 +337,6 @@ Namespace ThirdPartyInterfaces
 
                 rs = Global.App.GetData(pSelectRequest)
                 ReturnDataTableQuery = rs.Unpack
-            Catch ex As System.Exception
-                Throw
             Finally
                 If Not rqs Is Nothing Then
                     rqs.Clear()
