@@ -23,11 +23,7 @@ Namespace API.Core.Validation
             End Get
             Set(ByVal value As IssueResponse)
                 ' A response that is not in the list sets -1, which clears Responded.
-                If value Is Nothing Then
-                    _SelectedIndex = -1
-                Else
-                    _SelectedIndex = IndexOf(value)
-                End If
+                _SelectedIndex = IndexOf(value)
                 If _logger.IsTraceEnabled Then
                     Try
                         ' Logging failures are swallowed so tracing never blocks the selection.
@@ -119,6 +115,7 @@ Namespace API.Core.Validation
         End Function
 
         Public Function IndexOf(ByVal Response As IssueResponse) As Integer
+            If Response Is Nothing Then Return -1
             Return IndexOf(Response.Value)
         End Function
 
