@@ -103,16 +103,14 @@ Public Class StringValuePropertyInfo
         ' Nothing, DBNull and the empty string all count as no value.
         NoValue = Value Is Nothing OrElse TypeOf Value Is DBNull OrElse CStr(Value).Length = 0
         If (NoValue) Then
-            ' For a required auto-numbered column, an empty value leaves the row unchanged and
-            ' skips every check below. Any other empty value is stored as DBNull and skips
-            ' every check below.
+            ' For a required auto-numbered column, an empty value leaves the row unchanged. Any
+            ' other empty value is stored as DBNull. Either way every check below is skipped.
             If _IsAutoNumbered AndAlso _IsRequired Then
                 'ASSUME that unassigned autonumbers are assigned by the db
-                Exit Sub
             Else
                 Row(_ColumnName) = DBNull.Value
-                Exit Sub
             End If
+            Exit Sub
         End If
 
         Dim IsValid As Boolean = True
