@@ -33,9 +33,7 @@ Public Class TimeValuePropertyInfo
         End Get
         Set(ByVal Value As String)
             If ValidateMinute(Value) Then
-                If String.IsNullOrEmpty(Value) Then
-                    _Minute = "00"
-                ElseIf Not Common.Functions.IsNumeric(Value) Then
+                If Not Common.Functions.IsNumeric(Value) Then
                     _Minute = "00"
                 ElseIf Value.Length = 1 Then
                     _Minute = "0" & Value
