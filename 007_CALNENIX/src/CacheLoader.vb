@@ -371,8 +371,8 @@ Public Class CacheLoader
         ' The key is built before AdditionalFilter is added, so calls that differ only in
         ' AdditionalFilter share one cache entry. Example: for table T and where clause "(A =
         ' '1')", the key is "T||A = '1'|".
-        Dim filterHashKey As String = (boCollection.Schema.TableName & "|" & fltr.WhereClause(False)).ToUpper().Replace("(", "|").Replace(")", "|")
         Dim whereClauseWithoutAdditionalFilter As String = fltr.WhereClause(False)
+        Dim filterHashKey As String = (boCollection.Schema.TableName & "|" & whereClauseWithoutAdditionalFilter).ToUpper().Replace("(", "|").Replace(")", "|")
         Dim additionalFilterItem As CALNENIX_Core.FilterItem = Nothing
         If Not String.IsNullOrEmpty(AdditionalFilter) Then
             additionalFilterItem = New CALNENIX_Core.FilterItem(AdditionalFilter)
