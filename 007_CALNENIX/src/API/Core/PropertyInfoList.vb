@@ -101,8 +101,8 @@ Namespace API.Core
         End Property
 
         Private Function NameIndexPosition(ByVal Name As String) As Integer
-            ' The index is built from the current contents on first use. After that, the insert
-            ' and remove hooks keep it up to date.
+            ' The index is built from the current contents on first use and after a removal. In
+            ' between, the insert hook keeps it up to date.
             If _ixName Is Nothing Then CreateNameIndex()
             If _ixName.Contains(Name) Then
                 Return CInt(_ixName.Item(Name))
@@ -157,27 +157,11 @@ Namespace API.Core
 
         Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
 
-            Dim Name As String
+            ' Later entries move down a place, so both indexes are dropped and built again from
+            ' the current contents on their next use.
+            _ixName = Nothing
+            _ixColumn = Nothing
 
-            If Not _ixName Is Nothing Then
-                Name = CType(value, IPropertyInfo).Name
-                If _ixName.Contains(Name) AndAlso CInt(_ixName.Item(Name)) = index Then _ixName.Remove(Name)
-                ShiftIndex(_ixName, index)
-            End If
-
-            If Not _ixColumn Is Nothing AndAlso CType(value, IPropertyInfo).IsValueType Then
-                Name = CType(value, IValuePropertyInfo).ColumnName
-                If Not Name Is Nothing AndAlso _ixColumn.Contains(Name) AndAlso CInt(_ixColumn.Item(Name)) = index Then _ixColumn.Remove(Name)
-            End If
-            If Not _ixColumn Is Nothing Then ShiftIndex(_ixColumn, index)
-
-        End Sub
-
-        Private Shared Sub ShiftIndex(ByVal ix As SortedList, ByVal index As Integer)
-            Dim i As Integer
-            For i = 0 To ix.Count - 1
-                If CInt(ix.GetByIndex(i)) > index Then ix.SetByIndex(i, CInt(ix.GetByIndex(i)) - 1)
-            Next
         End Sub
 
         Private Sub CreateNameIndex()
