@@ -119,7 +119,7 @@ Namespace AwardInfo
 
         If Not TableNames Is Nothing AndAlso Not ColumnName Is Nothing AndAlso Not Value Is Nothing Then
             For Each sTableName As String In TableNames
-                If Not String.IsNullOrEmpty(sTableName) AndAlso sTableName.Trim().Length > 0 Then
+                If Not String.IsNullOrWhiteSpace(sTableName) Then
                     bRetVal = IsRecordExist(OrgId, OrgUnitId, sTableName, ColumnName, Value, AddOrgColumns)
 
                     If bRetVal Then
