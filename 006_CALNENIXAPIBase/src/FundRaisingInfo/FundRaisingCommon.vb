@@ -86,7 +86,7 @@ Public Class FundRaisingCommon
         Dim blnRecordExist As Boolean = True
         If Not TableNames Is Nothing AndAlso Not ColumnName Is Nothing AndAlso Not Value Is Nothing Then
             For Each TableName As String In TableNames
-                If Not String.IsNullOrEmpty(TableName) AndAlso TableName.Trim().Length > 0 Then
+                If Not String.IsNullOrWhiteSpace(TableName) Then
                     blnRecordExist = IsRecordExist(OrgId, OrgUnitId, TableName, ColumnName, Value, AddOrgColumns)
                     ' In case it is set to true no need to check the subsequent tables
                     If blnRecordExist Then
