@@ -83,13 +83,12 @@ Public Class CustomerSalesAssignment
                     otherTypeCode = "SALES_REP"
             End Select
             If otherTypeCode.Length > 0 Then
-                For Each item As Object In CType(Container, System.Collections.IEnumerable)
-                    Dim other As CustomerSalesAssignment = TryCast(item, CustomerSalesAssignment)
-                    If other IsNot Nothing AndAlso other.ActiveFlag AndAlso String.Equals(other.SalesAssignmentTypeCodeString, otherTypeCode, StringComparison.OrdinalIgnoreCase) Then
-                        SalesAssignmentTypeCodeIssue.Assert(True, Me)
-                        Exit For
-                    End If
-                Next
+                Dim activeOther As New System.Collections.Specialized.ListDictionary
+                activeOther.Add("SalesAssignmentTypeCode", otherTypeCode)
+                activeOther.Add("ActiveFlag", True)
+                If Container.FindObject(activeOther) IsNot Nothing Then
+                    SalesAssignmentTypeCodeIssue.Assert(True, Me)
+                End If
             End If
         End If
     End Sub
