@@ -138,7 +138,7 @@ Namespace FundRaisingInfo
         Public Overrides Property AuctionTypeCodeValue() As String
             Get
                 ' Falls back to the code string of AuctionTypeCode until a value is set through
-                ' this property.
+                ' this property. Assigning AuctionTypeCode or loading the row drops that value.
                 If _AuctionTypeCodeValue.Length = 0 Then Return Me.AuctionTypeCodeString Else Return _AuctionTypeCodeValue
             End Get
             Set(value As String)
