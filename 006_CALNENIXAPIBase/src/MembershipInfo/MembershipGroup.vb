@@ -568,43 +568,40 @@ Namespace MembershipInfo
                     MBRRateSubscription.SetEndDateForPreviousRecord()
                 End If
 
-                If index > -1 Then
+                MBRRateSubscriptionNext = Item(index)
+                If (MBRRateSubscriptionNext.ObjectState = BusinessObjectState.Deleted AndAlso GetNextSubscriptionWithKeyMatch(index) = -1) Then
+                    ''condition can be true only when object is first marked for delete and then un-deleted. 
+                    ''if Other object is the last object that is marked for delete state, then its next record (going from  bottom to up) state is also
+                    ''modified during the delete operation. Below code makes sure that previous record that was marked 
+                    ''modified during delete operation is changed to original state
+                    MBRRateSubscriptionNext.SetEndDateForPreviousRecord()
+                End If
 
-                    MBRRateSubscriptionNext = Item(index)
-                    If (MBRRateSubscriptionNext.ObjectState = BusinessObjectState.Deleted AndAlso GetNextSubscriptionWithKeyMatch(index) = -1) Then
-                        ''condition can be true only when object is first marked for delete and then un-deleted. 
-                        ''if Other object is the last object that is marked for delete state, then its next record (going from  bottom to up) state is also
-                        ''modified during the delete operation. Below code makes sure that previous record that was marked 
-                        ''modified during delete operation is changed to original state
-                        MBRRateSubscriptionNext.SetEndDateForPreviousRecord()
-                    End If
-
-                    ' Rows are sorted by begin date, so the next matching row never begins
-                    ' earlier. An equal begin date is reported as its own issue.
-                    If MBRRateSubscription.EffectiveBeginDate = MBRRateSubscriptionNext.EffectiveBeginDate Then
-                        InvalidIdenticalBeginDatesIssue.Assert(True, MBRRateSubscription)
-                        Return False
-                    End If
+                ' Rows are sorted by begin date, so the next matching row never begins
+                ' earlier. An equal begin date is reported as its own issue.
+                If MBRRateSubscription.EffectiveBeginDate = MBRRateSubscriptionNext.EffectiveBeginDate Then
+                    InvalidIdenticalBeginDatesIssue.Assert(True, MBRRateSubscription)
+                    Return False
+                End If
 
 
-                    ' Two open-ended rows for one key cannot coexist. Otherwise the current row
-                    ' must end no later than the next one begins. Ending on day 40 while the next
-                    ' begins on day 30 is an overlap, and so is an open-ended row that begins
-                    ' before the next one.
-                    If (MBRRateSubscription.EffectiveEndDate = Nothing AndAlso MBRRateSubscriptionNext.EffectiveEndDate = Nothing) Then
+                ' Two open-ended rows for one key cannot coexist. Otherwise the current row
+                ' must end no later than the next one begins. Ending on day 40 while the next
+                ' begins on day 30 is an overlap, and so is an open-ended row that begins
+                ' before the next one.
+                If (MBRRateSubscription.EffectiveEndDate = Nothing AndAlso MBRRateSubscriptionNext.EffectiveEndDate = Nothing) Then
 
-                        InvalidNullEndDateIssue.Assert(True, MBRRateSubscription)
-                        Return False
+                    InvalidNullEndDateIssue.Assert(True, MBRRateSubscription)
+                    Return False
 
-                    ElseIf MBRRateSubscription.EffectiveEndDate > MBRRateSubscriptionNext.EffectiveBeginDate OrElse _
-                        (MBRRateSubscription.EffectiveEndDate = Nothing AndAlso
-                        MBRRateSubscription.EffectiveBeginDate < MBRRateSubscriptionNext.EffectiveBeginDate) Then
+                ElseIf MBRRateSubscription.EffectiveEndDate > MBRRateSubscriptionNext.EffectiveBeginDate OrElse _
+                    (MBRRateSubscription.EffectiveEndDate = Nothing AndAlso
+                    MBRRateSubscription.EffectiveBeginDate < MBRRateSubscriptionNext.EffectiveBeginDate) Then
 
 
-                        InvalidBeginDateIssue2.Assert(True, MBRRateSubscription)
-                        Return False
+                    InvalidBeginDateIssue2.Assert(True, MBRRateSubscription)
+                    Return False
 
-                    End If
                 End If
             End If
             ' response is never set, so reaching here means the row passed every check.
