@@ -78,13 +78,9 @@ Namespace ProductInfo
                         ' Marks the Product child as not filled, so the next read of Product loads
                         ' it for the new code instead of returning the product loaded earlier.
                         RefreshChildObject("Product")
-                        If Product Is Nothing Then
-                            ' Raised only when both the filtered catalogue and the reloaded
-                            ' Product fail to find the value.
-                            InvalidProductIssue.Assert(True, Me, value)
-                        Else
-                            InvalidProductIssue.Assert(False, Me, value)
-                        End If
+                        ' Raised only when both the filtered catalogue and the reloaded
+                        ' Product fail to find the value.
+                        InvalidProductIssue.Assert(Product Is Nothing, Me, value)
                     Else
                         ' Reached for an empty code or a matching one. Passing False records that
                         ' this value has no product issue.
@@ -107,11 +103,7 @@ Namespace ProductInfo
 
                     If Not IsDiscountProductValid() Then
                         RefreshChildObject("Product")
-                        If Product IsNot Nothing Then
-                            InvalidProductIssue.Assert(False, Me, value)
-                            Return
-                        End If
-                        InvalidProductIssue.Assert(True, Me, value)
+                        InvalidProductIssue.Assert(Product Is Nothing, Me, value)
                         Return
                     End If
 
