@@ -186,11 +186,7 @@ Public Class RateStructure
 			Else
 				' With no default rates, the structure can be deleted unless products or orders
 				' use it. The issue follows the result.
-				If CanDeleteStructure = True Then
-					IsDelete = MyBase.CanDelete
-				Else
-					IsDelete = False
-				End If
+				If Not CanDeleteStructure Then IsDelete = False
 				CanNotDeleteRateStructureIssue.Assert(IsDelete = False, Me)
 			End If
 			Return IsDelete
