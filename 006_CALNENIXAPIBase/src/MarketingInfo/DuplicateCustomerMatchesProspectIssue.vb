@@ -25,9 +25,9 @@ Namespace MarketingInfo
         ''' <param name="BusinessObject"></param>
         ''' <returns>string</returns>
         ''' <remarks></remarks>
-        Overloads Shared Function GetKey(ByVal BusinessObject As IMarketingProspect) As String
+        Overloads Shared Function GetKey(ByVal BusinessObject As Core.IBusinessObject) As String
             ' Same "<Guid>:<full type name>:" shape as the other issue keys. It is built from the
-            ' prospect's Guid.
+            ' business object's Guid.
             Return String.Format("{0}:{1}:", BusinessObject.Guid, GetType(DuplicateCustomerMatchesProspectIssue).FullName)
         End Function
 
@@ -41,12 +41,9 @@ Namespace MarketingInfo
         Public Overloads Shared Sub Add(ByVal oBusinessObject As Core.IBusinessObject, ByVal pstrDupCustomerIds As String, ByVal strMessage As String)
             Dim pblnExists As Boolean
             Dim objIssue As DuplicateCustomerMatchesProspectIssue = Nothing
-            ' For a prospect, existence is tested by GetKey; otherwise by the literal name
-            ' "DuplicateCustomerMatchesProspectIssue". When the key is present nothing is created,
-            ' so the stored customer ids and message stay as they were.
-            Dim oProspect As IMarketingProspect = TryCast(oBusinessObject, IMarketingProspect)
-            Dim strKey As String = If(oProspect IsNot Nothing, GetKey(oProspect), "DuplicateCustomerMatchesProspectIssue")
-            If oBusinessObject.ValidationIssues.Contains(strKey) Then
+            ' Existence is tested by GetKey. When the key is present nothing is created, so the
+            ' stored customer ids and message stay as they were.
+            If oBusinessObject.ValidationIssues.Contains(GetKey(oBusinessObject)) Then
                 pblnExists = True
             Else
                 objIssue = New DuplicateCustomerMatchesProspectIssue(oBusinessObject, pstrDupCustomerIds, strMessage)
