@@ -432,7 +432,7 @@ INSERT INTO product_relation (product_id, related_product_id, relation_type_code
 INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'ADMIN');
 
--- The hotel reservation bridge (job 5): a conference whose registrants are bridged to the hotel
+-- The hotel reservation bridge: a conference whose registrants are bridged to the hotel
 -- reservation system's event EVT1 (its stand-in listens on port 8773), and a registration of
 -- the customer on order HOTEL1.
 INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES

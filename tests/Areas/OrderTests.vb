@@ -182,7 +182,7 @@ Namespace Areas
     End Sub
 
     ''' <summary>
-    ''' The hotel bridge (job 5): the registrant of order HOTEL1's conference line is sent to the
+    ''' The hotel bridge: the registrant of order HOTEL1's conference line is sent to the
     ''' hotel reservation system at PASSKEY's test host, and the bridge id it answers is kept on
     ''' the line with a link to the booking page; a line once bridged is not bridged again. (A
     ''' bridge of an earlier run goes first.)
