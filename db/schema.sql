@@ -19173,7 +19173,7 @@ CREATE VIEW far_orderline_summary_vw AS
   FROM far_txn t JOIN order_detail d ON d.order_no = t.order_no AND d.order_line_no = t.order_line_no
   JOIN product p ON p.product_id = d.product_id
   WHERE t.receipt_no IS NOT NULL;
--- This view and the next also hold the columns the given SQL (UnappliedReceiptList, RefundAnalysisList) reads.
+-- This view and the next also hold the columns the program's SQL (UnappliedReceiptList, RefundAnalysisList) reads.
 CREATE VIEW far_unapplied_receipt_vw AS
   SELECT t.far_txn_no, t.txn_date, t.order_no, t.receipt_no, t.base_amount, t.actual_amount, t.actual_currency_code,
     t.xrate, (-t.actual_amount)::citext AS available_for_transfer, t.batch,
