@@ -66,9 +66,9 @@ Namespace Areas
       schedule.SchedulePatternCode = "W"
       schedule.ScheduleStartDate = Date.Today.AddDays(-1).AddHours(9)
       schedule.Validate()
-      Dim kinds As String = AccountingTests.Issues(schedule)
-      Assert.Contains("Start Date cannot be less than current date.", kinds)
-      Assert.Contains("No Day has been selected for Weekly Schedule.", kinds)
+      Dim issues As String = AccountingTests.Issues(schedule)
+      Assert.Contains("Start Date cannot be less than current date.", issues)
+      Assert.Contains("No Day has been selected for Weekly Schedule.", issues)
 
       Dim start As Date = Date.Today.AddDays(1).AddHours(9)
       schedule.ScheduleStartDate = start

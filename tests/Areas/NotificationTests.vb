@@ -63,9 +63,9 @@ Namespace Areas
       Dim item As INotificationserviceNotification = AddNotification(Notifications(), "MOBILE")
       item.IntervalDays = 50
       item.Validate()
-      Dim kinds As String = AccountingTests.Issues(item)
-      Assert.Contains("InvalidIntervalDaysIssue", kinds)
-      Assert.Contains("MobileSubject", kinds)
+      Dim issues As String = AccountingTests.Issues(item)
+      Assert.Contains("InvalidIntervalDaysIssue", issues)
+      Assert.Contains("MobileSubject", issues)
     End Sub
   End Class
 End Namespace
