@@ -173,7 +173,7 @@ Namespace CALNENIX.Stubs
       Return Regex.Replace(If(value, ""), "\s+", " ").Trim()
     End Function
 
-    ''' <summary>Upper case letters and digits only, for comparing.</summary>
+    ''' <summary>Upper case, with only letters, digits, @ and . kept (e-mail addresses compare too), for comparing.</summary>
     Private Shared Function Normal(value As String) As String
       Return Regex.Replace(If(value, "").ToUpperInvariant(), "[^A-Z0-9@.]", "")
     End Function
