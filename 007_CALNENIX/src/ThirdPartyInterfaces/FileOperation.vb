@@ -1,4 +1,3 @@
-Imports CALNENIX.Messaging
 Imports CALNENIX.Server.BusinessMessages.FileUploadDownload
 
 Namespace ThirdPartyInterfaces
@@ -92,7 +91,7 @@ Namespace ThirdPartyInterfaces
     End Function
 
     Private Shared Function Send(ByVal request As FileOperationRequest) As FileOperationResponse
-      Return CType(CType([Global].App.CurrentDeliveryStrategy, ISynchronousMessageProcessor).ProcessSync(request), FileOperationResponse)
+      Return CType([Global].App.CurrentDeliveryStrategy.ProcessSync(request), FileOperationResponse)
     End Function
   End Class
 End Namespace

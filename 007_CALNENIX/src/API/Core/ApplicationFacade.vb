@@ -50,7 +50,7 @@ Namespace API.Core
     Public Shared ReadOnly Property Context() As CALNENIX.Common.ApplicationContext
       Get
         If [Global].BaseRemotingContext Is Nothing Then Return Nothing
-        For Each oEntry As Object In CType([Global].BaseRemotingContext.Contexts, IDictionary(Of String, Object)).Values
+        For Each oEntry As Object In [Global].BaseRemotingContext.Contexts.Values
           If TypeOf oEntry Is CALNENIX.Common.ApplicationContext Then Return CType(oEntry, CALNENIX.Common.ApplicationContext)
         Next
         Return Nothing
