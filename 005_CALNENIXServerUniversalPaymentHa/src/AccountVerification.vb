@@ -8,8 +8,8 @@ Public Class AccountVerification
         Dim req As AccountVerificationRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.AccountVerificationTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.AccountVerificationTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

@@ -8,8 +8,8 @@ Public Class Authorization
         Dim req As AuthorizationRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.AuthorizeTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.AuthorizeTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

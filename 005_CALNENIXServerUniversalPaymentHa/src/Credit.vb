@@ -8,8 +8,8 @@ Public Class Credit
         Dim req As CreditRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.CreditTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.CreditTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

@@ -8,8 +8,8 @@ Public Class CustomerProfile
         Dim req As CustomerProfileRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.CustomerProfileTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.CustomerProfileTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

@@ -8,8 +8,8 @@ Public Class Inquire
         Dim req As InquireRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.InquiryTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.InquiryTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

@@ -8,8 +8,8 @@ Public Class ManualAuthorization
         Dim req As ManualAuthorizationRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.ManualAuthorization()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.ManualAuthorization()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

@@ -8,8 +8,8 @@ Public Class eCheckTransaction
         Dim req As eCheckAuthorizationRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.eCheckTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.eCheckTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}
