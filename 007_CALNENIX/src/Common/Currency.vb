@@ -29,8 +29,7 @@ Partial Public Module Common
 
     Private Shared Function ReadPrecision(ByVal CurrencyCode As String) As Integer
       Dim Filter() As CacheFilterItem = {New CacheFilterItem("CurrencyCode", CurrencyCode)}
-      Dim Currencies As API.Core.IBusinessObjectCollection = CacheLoader.LoadBOCFromCache(GetType(API.ApplicationInfo.IApplicationCurrencies), Filter)
-      For Each Item As API.Core.IBusinessObject In Currencies
+      For Each Item As API.Core.IBusinessObject In CacheLoader.LoadBOCFromCache(GetType(API.ApplicationInfo.IApplicationCurrencies), Filter)
         If Utilities.StringsEqual(CStr(Item.GetPropertyValue("CurrencyCode")), CurrencyCode, True) Then
           Return CInt(Item.GetPropertyValue("CurrencyPrecision"))
         End If
