@@ -10,8 +10,8 @@ Public Class RecurringBilling
         Dim req As RecurringBillingRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.RecurringBillingTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.RecurringBillingTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

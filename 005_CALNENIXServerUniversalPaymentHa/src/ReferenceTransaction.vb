@@ -10,8 +10,8 @@ Public Class ReferenceTransaction
         Try
             ' A new ProcessTransaction is built on every call, because SetupStrategy registers
             ' a single ReferenceTransaction instance for all reference requests.
-            Dim x As New ProcessTransaction(req)
-            resp = x.ReferenceTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.ReferenceTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

@@ -10,8 +10,8 @@ Public Class Settlement
         Dim req As SettlementRequest = message
         Dim resp As Response
         Try
-            Dim x As New ProcessTransaction(req)
-            resp = x.SettleTransaction()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.SettleTransaction()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}

@@ -10,8 +10,8 @@ Public Class VoidAuthorization
         Try
             ' A new ProcessTransaction per call keeps request data off this handler, which
             ' SetupStrategy registers once and shares across all void requests.
-            Dim x As New ProcessTransaction(req)
-            resp = x.VoidAuthorization()
+            Dim processor As New ProcessTransaction(req)
+            resp = processor.VoidAuthorization()
             Return resp
         Catch ex As Exception
             Return New Response With {.TransactionStatus = "ERROR", .ResponseMessage = ex.Message, .AuthorizationLog = ex.Message}
