@@ -670,7 +670,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 INSERT INTO app_org_unit_sales_commission (org_id, org_unit_id, subsystem, default_commission_pct_rule_code, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'SFA', 'RATE_CODE', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO sfa_sales_territory (org_id, org_unit_id, sales_territory, sales_territory_descr, sales_territory_group_level_no, sales_territory_status_date, sales_territory_type_code, sales_territory_group_code, commission_pct_rule_code, sales_territory_status_code, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'H2CLOSED', 'Closed region', 1, DATE '2020-01-01', 'SALES', 'REGION', 'SALES_REP_PCT', 'INACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('CALNENIX', 'CALNENIX', 'CLOSEDREG', 'Closed region', 1, DATE '2020-01-01', 'SALES', 'REGION', 'SALES_REP_PCT', 'INACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
 
 -- Subscriptions and facilities: the subscription subsystem, its product type and its issue
 -- fulfillment type; a meeting room type; a company kept as a meeting facility and an individual
@@ -766,7 +766,7 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('NTS', 'NTS_SERVICE_TYPE', 'EMAIL', 'E-mail', 1, 'Y', 'Y', 'ADMIN'),
   ('NTS', 'NTS_SERVICE_TYPE', 'MOBILE', 'Mobile', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO nts_notification_queue (service_queue_name, service_queue_description, active_flag, org_id, org_unit_id, addoper) VALUES
-  ('H3_QUEUE', 'Member notices', 'Y', 'CALNENIX', 'CALNENIX', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('NOTICEQ', 'Member notices', 'Y', 'CALNENIX', 'CALNENIX', 'ADMIN') ON CONFLICT DO NOTHING;
 -- The organization's own notification procedure (the notification service lists the usp_NTS_NOTIFY_
 -- functions): the customers it mails.
 CREATE OR REPLACE FUNCTION usp_NTS_NOTIFY_RENEWALS() RETURNS TABLE (MASTER_CUSTOMER_ID citext, SUB_CUSTOMER_ID integer) LANGUAGE sql STABLE AS $$
@@ -790,15 +790,15 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('TRS', 'APPLICATION_TYPE', 'REPORT', 'Report', 1, 'Y', 'Y', 'ADMIN'),
   ('TRS', 'SUBMIT_TYPE', 'BATCH', 'Batch', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_application (application, program_name, job_priority, allow_kill_flag, allow_concurrent_runs_flag, addoper) VALUES
-  ('H3RPT', 'renewals.rpt', 5, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('RENEWRPT', 'renewals.rpt', 5, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_appl_parameter (application, parameter_name, param_caption, display_order, datatype_code, addoper) VALUES
-  ('H3RPT', 'REGION', 'Region', 1, 'S', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('RENEWRPT', 'REGION', 'Region', 1, 'S', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_job_queue (job_queue, job_queue_name, active_flag, jobs_on_hold_flag, max_jobs_allowed, default_queue_flag, addoper) VALUES
-  ('H3Q', 'Renewal reports', 'Y', 'N', 5, 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('RENEWQ', 'Renewal reports', 'Y', 'N', 5, 'N', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_user_setup (application, org_id, org_unit_id, setup_code, description, job_priority, public_flag, default_flag, job_queue, addoper) VALUES
-  ('H3RPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'Monthly renewals', 3, 'Y', 'Y', 'H3Q', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('RENEWRPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'Monthly renewals', 3, 'Y', 'Y', 'RENEWQ', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO trs_user_parameter (application, org_id, org_unit_id, setup_code, parameter_name, default_value, prompt_flag, addoper) VALUES
-  ('H3RPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'REGION', 'WEST', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('RENEWRPT', 'CALNENIX', 'CALNENIX', 'MONTHLY', 'REGION', 'WEST', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
 -- Metadata: the control types of a user table's columns.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, addoper) VALUES
   ('META', 'Metadata', 'Y', 'N', 'N', 'ADMIN') ON CONFLICT DO NOTHING;

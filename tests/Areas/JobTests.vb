@@ -25,9 +25,9 @@ Namespace Areas
     <Fact>
     Public Sub JobIsCreatedFromItsSetupAndSaved()
       Dim jobs As IReportingJobs = CType(Area("ReportingJobs"), IReportingJobs)
-      Dim job As IReportingJob = jobs.CreateJob("H3RPT", "MONTHLY", "NEW", "Monthly renewals")
+      Dim job As IReportingJob = jobs.CreateJob("RENEWRPT", "MONTHLY", "NEW", "Monthly renewals")
       Assert.Equal(3, job.JobPriority)
-      Assert.Equal("H3Q", job.JobQueueString)
+      Assert.Equal("RENEWQ", job.JobQueueString)
       Assert.True(jobs.Save(), AccountingTests.Issues(job))
 
       Dim found As IReportingJobs = CType(Area("ReportingJobs"), IReportingJobs)
@@ -48,9 +48,9 @@ Namespace Areas
     <Fact>
     Public Sub JobNotOnHoldIsNotReleased()
       Dim jobs As IReportingJobs = CType(Area("ReportingJobs"), IReportingJobs)
-      Dim job As IReportingJob = jobs.CreateJob("H3RPT", "MONTHLY", "NEW", "Monthly renewals")
+      Dim job As IReportingJob = jobs.CreateJob("RENEWRPT", "MONTHLY", "NEW", "Monthly renewals")
       Assert.True(jobs.Save(), AccountingTests.Issues(job))
-      Assert.False(jobs.ReleaseHold("H3RPT", job.ReportingJobId))
+      Assert.False(jobs.ReleaseHold("RENEWRPT", job.ReportingJobId))
       Assert.Equal("NEW", Assert.Single(job.Statuses.Cast(Of IReportingJobStatus)()).StatusCodeString)
     End Sub
 
@@ -61,7 +61,7 @@ Namespace Areas
     <Fact>
     Public Sub ScheduleStartsAheadOnAChosenDay()
       Dim schedule As IReportingScheduleSetup = CType(Area("ReportingScheduleSetupList").AddNew(), IReportingScheduleSetup)
-      schedule.Application = "H3RPT"
+      schedule.Application = "RENEWRPT"
       schedule.SetupCode = "MONTHLY"
       schedule.SchedulePatternCode = "W"
       schedule.ScheduleStartDate = Date.Today.AddDays(-1).AddHours(9)

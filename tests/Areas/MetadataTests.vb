@@ -31,39 +31,39 @@ Namespace Areas
     End Sub
 
     ''' <summary>
-    ''' A new user table H3_NOTE with a key and an amount is saved as USR_H3_NOTE: its metadata
+    ''' A new user table MEMO_NOTE with a key and an amount is saved as USR_MEMO_NOTE: its metadata
     ''' reads back with the system columns added after them, and the table stands on the database
     ''' with those columns. A table left by an earlier run is dropped with its metadata first.
     ''' </summary>
     <Fact>
     Public Sub UserTableIsCreatedWhenSaved()
       Dim earlier As IMetadataTables = Tables()
-      earlier.Filter.Add("TableName", "USR_H3_NOTE")
+      earlier.Filter.Add("TableName", "USR_MEMO_NOTE")
       earlier.Fill()
       While earlier.Count > 0
         earlier.Remove(earlier(0))
       End While
       Assert.True(earlier.Save())
       Dim drop As New DataAccess.RequestSet()
-      drop.Add(New DataAccess.SimpleRequest("USR_H3_NOTE", "DROP TABLE IF EXISTS USR_H3_NOTE"))
+      drop.Add(New DataAccess.SimpleRequest("USR_MEMO_NOTE", "DROP TABLE IF EXISTS USR_MEMO_NOTE"))
       [Global].SaveData(drop)
 
       Dim tablesToSave As IMetadataTables = Tables()
       Dim table As IMetadataTable = tablesToSave.AddNew()
-      table.TableName = "H3_NOTE"
+      table.TableName = "MEMO_NOTE"
       AddColumn(table, "NOTE_ID", "varchar", 10, True)
       AddColumn(table, "AMOUNT", "numeric", 10, False)
       Assert.True(tablesToSave.Save(), AccountingTests.Issues(table))
 
       Dim found As IMetadataTables = Tables()
-      found.Filter.Add("TableName", "USR_H3_NOTE")
+      found.Filter.Add("TableName", "USR_MEMO_NOTE")
       found.Fill()
       Dim saved As IMetadataTable = Assert.Single(found.Cast(Of IMetadataTable)())
-      Assert.Equal("H3 Note", saved.TableDescription)
+      Assert.Equal("Memo Note", saved.TableDescription)
       Dim names As String() = {"NOTE_ID", "AMOUNT", "ADDOPER", "ADDDATE", "MODOPER", "MODDATE", "CONCURRENCY_ID"}
       Assert.Equal(names, saved.Columns.Cast(Of IMetadataColumn)().OrderBy(Function(c) c.DisplayOrder).Select(Function(c) c.ColumnName))
 
-      Dim created As DataTable = [Global].GetDataSet(New DataAccess.SimpleRequest("USR_H3_NOTE", "SELECT * FROM USR_H3_NOTE")).Tables(0)
+      Dim created As DataTable = [Global].GetDataSet(New DataAccess.SimpleRequest("USR_MEMO_NOTE", "SELECT * FROM USR_MEMO_NOTE")).Tables(0)
       Assert.Equal(names, created.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
     End Sub
 
@@ -74,11 +74,11 @@ Namespace Areas
     <Fact>
     Public Sub TableNameIsAPrefixedPlainName()
       Dim table As IMetadataTable = Tables().AddNew()
-      table.TableName = "usr_h3_memo"
-      Assert.Equal("USR_H3_MEMO", table.TableName)
-      Dim refused As ArgumentException = Assert.Throws(Of ArgumentException)(Sub() table.TableName = "h3 memo;")
+      table.TableName = "usr_memo_draft"
+      Assert.Equal("USR_MEMO_DRAFT", table.TableName)
+      Dim refused As ArgumentException = Assert.Throws(Of ArgumentException)(Sub() table.TableName = "memo draft;")
       Assert.Contains("' '", refused.Message)
-      Assert.Equal("USR_H3_MEMO", table.TableName)
+      Assert.Equal("USR_MEMO_DRAFT", table.TableName)
     End Sub
   End Class
 End Namespace

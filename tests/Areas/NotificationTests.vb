@@ -21,11 +21,11 @@ Namespace Areas
     ''' <summary>A notification of the given service type, run by the seeded queue and procedure.</summary>
     Private Shared Function AddNotification(list As INotificationserviceNotifications, serviceType As String) As INotificationserviceNotification
       Dim item As INotificationserviceNotification = list.AddNew()
-      item.NotificationName = "H3 renewal reminder"
+      item.NotificationName = "Renewal reminder"
       item.NotificationDescription = "Reminds members to renew"
       item.Subsystem = item.Subsystem.List("NTS").ToCodeObject()
       item.NotificationServiceTypeCode = item.NotificationServiceTypeCode.List(serviceType).ToCodeObject()
-      item.ServiceQueue = item.ServiceQueue.List("H3_QUEUE").ToCodeObject()
+      item.ServiceQueue = item.ServiceQueue.List("NOTICEQ").ToCodeObject()
       item.SpName = item.SpName.List("usp_NTS_NOTIFY_RENEWALS").ToCodeObject()
       Return item
     End Function

@@ -71,7 +71,7 @@ Namespace Areas
     <Fact>
     Public Sub SetupConfirmedAsTheDefaultTakesItOver()
       Dim apps As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ReportingInfo, "ReportingApplications")
-      apps.Filter.Add("Application", "H3RPT")
+      apps.Filter.Add("Application", "RENEWRPT")
       apps.Fill()
       Dim setups As IReportingUserSetupList = CType(Assert.Single(apps), IReportingApplication).UserSetupList
       Dim monthly As IReportingUserSetup = CType(setups.FindObject("SetupCode", "MONTHLY"), IReportingUserSetup)

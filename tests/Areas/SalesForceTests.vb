@@ -18,7 +18,7 @@ Namespace Areas
     ''' <summary>A new active sales territory of the given group, keyed uniquely.</summary>
     Private Shared Function AddTerritory(territories As ISalesForceAutomationSalesTerritories, group As String) As ISalesForceAutomationSalesTerritory
       Dim territory As ISalesForceAutomationSalesTerritory = territories.AddNew()
-      territory.SalesTerritory = "H2" & Guid.NewGuid().ToString("N").Substring(0, 12).ToUpperInvariant()
+      territory.SalesTerritory = "T" & Guid.NewGuid().ToString("N").Substring(0, 12).ToUpperInvariant()
       territory.SalesTerritoryDescription = "East"
       territory.SalesTerritoryTypeCodeString = "SALES"
       territory.SalesTerritoryStatusCodeString = "ACTIVE"
@@ -65,7 +65,7 @@ Namespace Areas
       Dim territories As ISalesForceAutomationSalesTerritories = GetTerritories()
       Dim district As ISalesForceAutomationSalesTerritory = AddTerritory(territories, "DISTRICT")
       Assert.Equal(2, district.SalesTerritoryGroupLevelNumber)
-      district.CurrentParentSalesTerritory = "H2CLOSED"
+      district.CurrentParentSalesTerritory = "CLOSEDREG"
       Assert.Equal("", district.CurrentParentSalesTerritory)
       Assert.Contains(district.ValidationIssues.Cast(Of IIssue)(), Function(i) TypeOf i Is API.Base.SalesForceAutomationInfo.CurrentParentSalesTerritoryIssue)
 
