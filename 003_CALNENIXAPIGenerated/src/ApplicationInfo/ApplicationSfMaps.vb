@@ -312,7 +312,7 @@ Namespace ApplicationInfo
 				.Relationship.MaxOccurs = 0
 				' Detail rows are linked by ApplicationSfMapId on both sides, one map to many
 				' ModelDetails rows.
-				.Relationship.Add(New RelationshipPair("ApplicationSfMapId", "ApplicationSfMapId", True, CType(4, Enumerations.ValuePropogationFlags)))
+				.Relationship.Add(New RelationshipPair("ApplicationSfMapId", "ApplicationSfMapId", True, Enumerations.ValuePropogationFlags.CodesToValues))
 				.Relationship.RelationshipType = CALNENIX.Enumerations.RelationshipTypeEnum.x1_n
 				.AccessModifier = CALNENIX.Enumerations.AccessModifiers.Regular_Access
 			End With

@@ -587,10 +587,10 @@ Namespace AwardInfo
                 .Relationship.MaxOccurs = 1
                 ' The review process is matched on award, stage and both organization fields.
                 ' Changing AwardId or ReviewStageCode changes which process this row links to.
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardId", "AwardId", True, CType(4, ValuePropogationFlags)))
-				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("ReviewStageCode", "ReviewStageCode", True, CType(4, ValuePropogationFlags)))
-				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("OrganizationId", "OrganizationId", True, CType(4, ValuePropogationFlags)))
-				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, CType(4, ValuePropogationFlags)))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardId", "AwardId", True, ValuePropogationFlags.CodesToValues))
+				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("ReviewStageCode", "ReviewStageCode", True, ValuePropogationFlags.CodesToValues))
+				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.CodesToValues))
+				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.CodesToValues))
                 .Relationship.RelationshipType = RelationshipTypeEnum.Composite
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
             End With
@@ -609,14 +609,14 @@ Namespace AwardInfo
                 ' The two lists of many rows use MaxOccurs 0 with a Child relationship. The
                 ' single-record links use MaxOccurs 1 and Composite.
                 .Relationship.MaxOccurs = 0
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardId", "AwardId", True, CType(4, ValuePropogationFlags)))
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardNomineeId", "AwardNomineeId", True, CType(4, ValuePropogationFlags)))
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardReviewerId", "AwardReviewerId", True, CType(4, ValuePropogationFlags)))
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("ReviewStageCode", "ReviewStageCode", True, CType(4, ValuePropogationFlags)))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardId", "AwardId", True, ValuePropogationFlags.CodesToValues))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardNomineeId", "AwardNomineeId", True, ValuePropogationFlags.CodesToValues))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardReviewerId", "AwardReviewerId", True, ValuePropogationFlags.CodesToValues))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("ReviewStageCode", "ReviewStageCode", True, ValuePropogationFlags.CodesToValues))
                 ' Scorings match on five fields, this row's id among them. A scoring with the same
                 ' award, nominee, reviewer and stage but a different AwardNomineeReviewerId does
                 ' not belong to this row.
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardNomineeReviewerId", "AwardNomineeReviewerId", True, CType(4, ValuePropogationFlags)))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardNomineeReviewerId", "AwardNomineeReviewerId", True, ValuePropogationFlags.CodesToValues))
                 .Relationship.RelationshipType = RelationshipTypeEnum.Child
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
             End With
@@ -632,13 +632,13 @@ Namespace AwardInfo
                 .Relationship.TargetCollectionInterface = GetType(CALNENIX.API.AwardInfo.IAwardProgramAwardScoringQuestions)
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardId", "AwardId", True, CType(4, ValuePropogationFlags)))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardId", "AwardId", True, ValuePropogationFlags.CodesToValues))
                 ' Questions are keyed like the review process, by award, stage and organization,
                 ' not by nominee or reviewer. All reviewers of one award and stage share the same
                 ' question list.
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("ReviewStageCode", "ReviewStageCode", True, CType(4, ValuePropogationFlags)))
-				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("OrganizationId", "OrganizationId", True, CType(4, ValuePropogationFlags)))
-				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, CType(4, ValuePropogationFlags)))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("ReviewStageCode", "ReviewStageCode", True, ValuePropogationFlags.CodesToValues))
+				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("OrganizationId", "OrganizationId", True, ValuePropogationFlags.CodesToValues))
+				.Relationship.Add(New CALNENIX.API.Core.RelationshipPair("OrganizationUnitId", "OrganizationUnitId", True, ValuePropogationFlags.CodesToValues))
                 .Relationship.RelationshipType = RelationshipTypeEnum.Composite
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
             End With
@@ -656,7 +656,7 @@ Namespace AwardInfo
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 1
                 ' The nominee record is found by AwardNomineeId alone.
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardNomineeId", "AwardNomineeId", True, CType(4, ValuePropogationFlags)))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardNomineeId", "AwardNomineeId", True, ValuePropogationFlags.CodesToValues))
                 .Relationship.RelationshipType = RelationshipTypeEnum.Composite
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
             End With
@@ -674,7 +674,7 @@ Namespace AwardInfo
                 .Relationship.MinOccurs = 0
                 .Relationship.MaxOccurs = 0
                 ' Nomination reviewers are tied only to this row's AwardNomineeReviewerId.
-                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardNomineeReviewerId", "AwardNomineeReviewerId", True, CType(4, ValuePropogationFlags)))
+                .Relationship.Add(New CALNENIX.API.Core.RelationshipPair("AwardNomineeReviewerId", "AwardNomineeReviewerId", True, ValuePropogationFlags.CodesToValues))
                 .Relationship.RelationshipType = RelationshipTypeEnum.Child
                 .AccessModifier = CALNENIX.Enumerations.AccessModifiers.Public
             End With

@@ -474,11 +474,11 @@ Public Class AwardProgramAwardReviewProcessList
             .Relationship.MaxOccurs = 0
             ' Reviewers are matched to a stage on all five fields; only the first pair passes
             ' True.
-            .Relationship.Add(New RelationshipPair("AwardProgramAwardReviewProcessId", "AwardProgramAwardReviewProcessId", True, CType(4, ValuePropogationFlags)))
-            .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", False, CType(4, ValuePropogationFlags)))
-            .Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", False, CType(4, ValuePropogationFlags)))
-            .Relationship.Add(New RelationshipPair("AwardId", "AwardId", False, CType(4, ValuePropogationFlags)))
-            .Relationship.Add(New RelationshipPair("ReviewStageCode", "ReviewStageCode", False, CType(4, ValuePropogationFlags)))
+            .Relationship.Add(New RelationshipPair("AwardProgramAwardReviewProcessId", "AwardProgramAwardReviewProcessId", True, ValuePropogationFlags.CodesToValues))
+            .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", False, ValuePropogationFlags.CodesToValues))
+            .Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", False, ValuePropogationFlags.CodesToValues))
+            .Relationship.Add(New RelationshipPair("AwardId", "AwardId", False, ValuePropogationFlags.CodesToValues))
+            .Relationship.Add(New RelationshipPair("ReviewStageCode", "ReviewStageCode", False, ValuePropogationFlags.CodesToValues))
             ' Composition ties these child rows to the stage, unlike the Association used for
             ' AwardInfo.
             .Relationship.RelationshipType = RelationshipTypeEnum.Composition
@@ -499,7 +499,7 @@ Public Class AwardProgramAwardReviewProcessList
             .Relationship.MinOccurs = 0
             ' AwardInfo allows at most one related award program, matched on AwardId alone.
             .Relationship.MaxOccurs = 1
-            .Relationship.Add(New RelationshipPair("AwardId", "AwardId", True, CType(0, ValuePropogationFlags)))
+            .Relationship.Add(New RelationshipPair("AwardId", "AwardId", True, ValuePropogationFlags.None))
             .Relationship.RelationshipType = RelationshipTypeEnum.Association
             .AccessModifier = AccessModifiers.FriendOrProtected
             
@@ -519,11 +519,11 @@ Public Class AwardProgramAwardReviewProcessList
             .Relationship.MaxOccurs = 0
             ' Scoring questions use the same five-field match as Reviewers, so both child lists
             ' line up with the same stage row.
-            .Relationship.Add(New RelationshipPair("AwardProgramAwardReviewProcessId", "AwardProgramAwardReviewProcessId", True, CType(4, ValuePropogationFlags)))
-            .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", False, CType(4, ValuePropogationFlags)))
-            .Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", False, CType(4, ValuePropogationFlags)))
-            .Relationship.Add(New RelationshipPair("AwardId", "AwardId", False, CType(4, ValuePropogationFlags)))
-            .Relationship.Add(New RelationshipPair("ReviewStageCode", "ReviewStageCode", False, CType(4, ValuePropogationFlags)))
+            .Relationship.Add(New RelationshipPair("AwardProgramAwardReviewProcessId", "AwardProgramAwardReviewProcessId", True, ValuePropogationFlags.CodesToValues))
+            .Relationship.Add(New RelationshipPair("OrganizationId", "OrganizationId", False, ValuePropogationFlags.CodesToValues))
+            .Relationship.Add(New RelationshipPair("OrganizationUnitId", "OrganizationUnitId", False, ValuePropogationFlags.CodesToValues))
+            .Relationship.Add(New RelationshipPair("AwardId", "AwardId", False, ValuePropogationFlags.CodesToValues))
+            .Relationship.Add(New RelationshipPair("ReviewStageCode", "ReviewStageCode", False, ValuePropogationFlags.CodesToValues))
             .Relationship.RelationshipType = RelationshipTypeEnum.Composition
             .AccessModifier = AccessModifiers.FriendOrProtected
             
