@@ -203,7 +203,7 @@ Namespace ApplicationInfo
             sbReg.Append("(")
             For i = 0 To poAccountStructure.Details.Count - 1
                 sbReg.Append(seprator)
-                sbReg.Append(Text.RegularExpressions.Regex.Escape(CStr(poAccountStructure.Details(i).SegmentValue)))
+                sbReg.Append(Text.RegularExpressions.Regex.Escape(poAccountStructure.Details(i).SegmentValue))
                 seprator = "|"
             Next
             sbReg.Append(")")

@@ -255,7 +255,7 @@ Namespace CallCenterInfo
         Inherits Validation.IssueBase
 
         Public Sub New(ByVal BusinessObject As CALNENIX.API.CallCenterInfo.ICallCenterStaffAssignment)
-            MyBase.New(CType(BusinessObject, IBusinessObject), String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, "The staff user is already assigned to this call topic and subcode.")
+            MyBase.New(BusinessObject, String.Empty, Validation.IssueSeverityEnum.Error, Nothing, False, "The staff user is already assigned to this call topic and subcode.")
         End Sub
 
         ''' <summary>

@@ -157,7 +157,7 @@ Partial Public Class OrderReturn
         .TransactionTypeCode.Code = pstrTxnType
         '' RESASTER - 21591 - Need to set batch first as the batch is being used in the computation of transaction date.
         .ActualAmount = CDec(psngAmount)
-        .BaseAmount = Currency.Round(CDec((psngAmount) / CDec(.Xrate)), oDetail.CurrencyCode)
+        .BaseAmount = Currency.Round(psngAmount / .Xrate, oDetail.CurrencyCode)
         .OrganizationId = oDetail.OrganizationId
         .OrganizationUnitId = oDetail.OrganizationUnitId
         .Comments = pstrComments

@@ -285,8 +285,8 @@ Namespace ProductInfo
         ' The neighbour is the next row with the same key in newest-first order, the one that began
         ' before this row.
         Dim intNext As Integer = CurrentIndex + 1
-        While intNext < Count - 1 AndAlso Not (Utilities.StringsEqual(CType(Me(intNext), IProductShipping).ShipViaCodeString, oShipping.ShipViaCodeString) AndAlso
-               Utilities.StringsEqual(CType(Me(intNext), IProductShipping).DomesticOrForeignString, oShipping.DomesticOrForeign.Code))
+        While intNext < Count - 1 AndAlso Not (Utilities.StringsEqual(Me(intNext).ShipViaCodeString, oShipping.ShipViaCodeString) AndAlso
+               Utilities.StringsEqual(Me(intNext).DomesticOrForeignString, oShipping.DomesticOrForeign.Code))
           intNext += 1
         End While
         With CType(Me(intNext), IProductShipping)
