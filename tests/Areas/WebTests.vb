@@ -6,8 +6,8 @@ Imports CALNENIX.Enumerations
 Namespace Areas
   ''' <summary>
   ''' A customer's web login made in the back office: a new web user given a customer without an
-  ''' e-mail takes the customer id as user id and first password, and once saved keeps that user id
-  ''' when its sub customer changes; a user id another customer holds is refused.
+  ''' e-mail takes the customer id as user id and a random first password, and once saved keeps that
+  ''' user id when its sub customer changes; a user id another customer holds is refused.
   ''' </summary>
   Public Class WebTests
     Private Shared Function GetWebUsers() As IWebUsers
@@ -25,7 +25,7 @@ Namespace Areas
       Dim webUser As IWebUser = webUsers.AddNew()
       webUser.MasterCustomerId = customer.MasterCustomerId
       Assert.Equal(customer.MasterCustomerId, webUser.UserId)
-      Assert.Equal(customer.MasterCustomerId, webUser.Password)
+      Assert.Matches("^[A-Za-z][A-Za-z0-9_@#$%&]{2}[0-9][A-Za-z0-9_@#$%&]{2}[_@#$%&][A-Za-z0-9_@#$%&]$", webUser.Password)
       CustomerTests.AssertSaved(webUsers)
 
       Dim found As IWebUsers = GetWebUsers()

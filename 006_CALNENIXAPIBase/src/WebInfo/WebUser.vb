@@ -180,12 +180,8 @@ Public Class WebUser
         ' UserId was accepted.
         Me.UserId = lstrNewName
 
-        ' The default password is the same name, cut to 20 characters.
-        If lstrNewName.Length > 20 Then
-            Me.Password = lstrNewName.Substring(0, 20)
-        Else
-            Me.Password = lstrNewName
-        End If
+        ' The default password is a random one from the password generator's template.
+        Me.Password = CALNENIX.RandomPasswordGenerator.GeneratePassword()
     End Sub
 
     Private Function CheckForDuplicateUserId(ByVal UserId As String) As Boolean
