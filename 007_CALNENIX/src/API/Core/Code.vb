@@ -442,6 +442,7 @@ Public Class Code
                 Dim l As New CodeList
                 If addBlank Then
                     l.Add(String.Empty, String.Empty)
+                    index = 1
                 End If
                 Dim dr As DataRow
                 For Each dr In ds.Tables(tableName).Rows
@@ -494,6 +495,7 @@ Public Class Code
                 l = New CodeList
                 If addBlank Then
                     l.Add(String.Empty, String.Empty)
+                    index = 1
                 End If
                 ' A failed query or a result without tables still caches a list, which is empty or
                 ' holds only the blank entry.
@@ -559,6 +561,7 @@ Public Class Code
                 Dim l As New CodeList
                 If addBlank Then
                     l.Add(String.Empty, String.Empty)
+                    index = 1
                 End If
                 Dim dr As DataRow
 
