@@ -822,9 +822,9 @@ Public Class VeriSign
             ' Capture needs the authorization reference set through AuthReference. Without it, the
             ' log is replaced with a rejection and no request is sent.
             If _AuthReference <> "" Then
-                ' This test runs after FillValues, which clears the card number once it has built
-                ' a card.
-                If (CreditCardNumber = "") Then
+                ' FillValues clears the card number once it has built a card, so the card tender
+                ' it built tells a card capture from a check capture.
+                If Card Is Nothing Then
                     'Capture Echeck
                     trans = New CaptureTransaction(_AuthReference, User, Connection, Inv, PayflowUtility.RequestId)
                 Else

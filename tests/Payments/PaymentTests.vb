@@ -139,6 +139,18 @@ Namespace Payments
       Assert.True(voided.TransactionStatus = "SUCCESS", voided.AuthorizationLog)
     End Sub
 
+    ''' <summary>A capture that carries the card sends it: the authorized card settles, a bad card is declined (VeriSign only).</summary>
+    <Fact>
+    Public Sub CardCaptureSendsTheCard()
+      Dim auth As Response = Send(Request(Of AuthorizationRequest)("VERISIGN", GoodCard))
+      For Each card As String In {GoodCard, BadCard}
+        Dim settle As SettlementRequest = Request(Of SettlementRequest)("VERISIGN", card)
+        settle.AuthReference = auth.TransactionReference
+        Dim settled As Response = Send(settle)
+        Assert.True(settled.TransactionStatus = If(card = GoodCard, "SUCCESS", "FAILED"), settled.AuthorizationLog)
+      Next
+    End Sub
+
     ''' <summary>
     ''' A sale authorized by phone: the verbal code and the authorization it follows. (Vantiv's
     ''' handler does nothing for a manual authorization.)
