@@ -120,5 +120,13 @@ Namespace Areas
       Assert.Equal({"(555) 010-0100", "555-0199"}, {temp.PrimaryHomePhone, temp.PrimaryWorkPhone})
       Assert.Empty(AccountingTests.IssueKinds(temp))
     End Sub
+
+    ''' <summary>A snapshot of product maps names their four keys in the table's key order.</summary>
+    <Fact>
+    Public Sub ProductMapSnapshotListsItsKeysInOrder()
+      Dim maps As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingGenericProductMaps")
+      Dim snapshot As String = SnapshotHelper.TakeSnapshot(maps, False)
+      Assert.Equal({"FundRaisingGenericProductMapId", "OrganizationId", "OrganizationUnitId", "ProductId"}, Xml.Linq.XDocument.Parse(snapshot).Root.Element("PrimaryKeys").Elements().Select(Function(e) e.Value))
+    End Sub
   End Class
 End Namespace

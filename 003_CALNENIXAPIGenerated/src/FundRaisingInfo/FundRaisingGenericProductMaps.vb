@@ -196,7 +196,7 @@ Public Class FundRaisingGenericProductMaps
             ' The organization key can be set on insert but is read-only on update. It is stored
             ' in upper case, at most 8 characters.
             .IsReadOnly.OnUpdate = True
-            .KeyPosition = 1
+            .KeyPosition = 2
             .MaxLength = 8
             .Capitalization = CapitalizationRuleEnum.Uppercase
             .AccessModifier = AccessModifiers.ProtectedSet
@@ -215,7 +215,7 @@ Public Class FundRaisingGenericProductMaps
             .IsValueType = True
             .IsRequired = True
             .IsReadOnly.OnUpdate = True
-            .KeyPosition = 2
+            .KeyPosition = 3
             .MaxLength = 8
             .Capitalization = CapitalizationRuleEnum.Uppercase
             .AccessModifier = AccessModifiers.ProtectedSet
