@@ -349,5 +349,20 @@ Namespace Areas
       found.Fill("000000000902", "0")
       Assert.Equal("MASTER_CUSTOMER_ID='000000000902' and SUB_CUSTOMER_ID=0", found.DatabaseWhereClause)
     End Sub
+
+    ''' <summary>A column set up for auditing without a flag is saved as not audited, N.</summary>
+    <Fact>
+    Public Sub NewAuditSetupIsSavedAsNotAudited()
+      Core.DataAccessTests.Connect()
+      Dim setups As ICustomerAuditSetupList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerAuditSetupList"), ICustomerAuditSetupList)
+      Dim setup As ICustomerAuditSetup = setups.AddNew()
+      setup.TableName = "CUSTOMER"
+      setup.ColumnName = "LAST_NAME" & Date.Now.Ticks Mod 100000
+      AssertSaved(setups)
+      Dim found As ICustomerAuditSetupList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerAuditSetupList"), ICustomerAuditSetupList)
+      found.Filter.Add("ColumnName", setup.ColumnName)
+      found.Fill()
+      Assert.Equal("N", found.Item(0).AuditThisColumn)
+    End Sub
   End Class
 End Namespace

@@ -155,7 +155,7 @@ Public Class CustomerAuditSetupList
 					.Caption = "Audit This Column"
 					.Description = "This value property displays the Audit This Column information."
 					.IsValueType = True
-					.DefaultValue = "False"
+					.DefaultValue = "N"
 					.MaxLength = 1
 					.AccessModifier = AccessModifiers.PUBLIC
 					.TypeRef = "YES_NO"
