@@ -277,6 +277,20 @@ Namespace Areas
       Assert.Single(line.ValidationIssues.OfType(Of CannotChangeControlCount)())
     End Sub
 
+    ''' <summary>
+    ''' A posted batch without receipts keeps its line, so deleting the batch is refused at once
+    ''' and the batch stays.
+    ''' </summary>
+    <Fact>
+    Public Sub PostedBatchWithoutReceiptsIsKept()
+      Dim batches As IARBatches = CType(Collection("ARBatches"), IARBatches)
+      batches.Fill("CALNENIX", "CALNENIX", NewBatch().Batch)
+      Dim posted As IARBatch = Assert.Single(batches.Cast(Of IARBatch)())
+      Assert.True(posted.PostBatch(), Issues(posted))
+      Assert.True(Task.Run(Sub() batches.Remove(posted)).Wait(10000))
+      Assert.Same(posted, Assert.Single(batches.Cast(Of IARBatch)()))
+    End Sub
+
     ''' <summary>An order's receipt applied to the invoice of its first line, in a batch then posted.</summary>
     Private Shared Function PostedReceipt(order As IOrderMaster, amount As Decimal) As IARReceipt
       Dim batch As IARBatch = NewBatch()

@@ -88,7 +88,8 @@ Namespace AccountingInfo
         ''' <summary>
         ''' Deletes bottom-up: transaction details, then transactions, then receipts, then batch
         ''' details. Always removing index 0 until empty avoids changing a collection while it is
-        ''' being enumerated. Always returns True.
+        ''' being enumerated. Returns False, the batch keeping its remaining details, when the details
+        ''' collection refuses to remove one.
         ''' </summary>
         Private Function RemoveBatch(ByVal oBatch As CALNENIX.API.AccountingInfo.IARBatch) As Boolean
             Dim ReturnVar As Boolean = True
@@ -106,8 +107,10 @@ Namespace AccountingInfo
                     oBatchDetail.Receipts.RemoveAt(0)
                 End While
             Next
-            While (oBatch.Details.Count > 0)
+            While (oBatch.Details.Count > 0 AndAlso ReturnVar)
+                Dim DetailCount As Integer = oBatch.Details.Count
                 oBatch.Details.RemoveAt(0)
+                ReturnVar = (oBatch.Details.Count < DetailCount)
             End While
             Return ReturnVar
         End Function
@@ -146,7 +149,7 @@ Namespace AccountingInfo
             End If
             ' Child rows are cleared before the base removes the batch itself.
             If ReturnVar Then
-                RemoveBatch(Item)
+                ReturnVar = RemoveBatch(Item)
             End If
             Return ReturnVar
         End Function
