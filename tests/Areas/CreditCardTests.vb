@@ -101,5 +101,15 @@ Namespace Areas
         Assert.True(batch.CloseBatchForEdit(), AccountingTests.Issues(batch))
       End Try
     End Sub
+
+    ''' <summary>A card number written in groups, with dashes or spaces, fits the VISA type as it does whole.</summary>
+    <Fact>
+    Public Sub GroupedCardNumberFitsItsReceiptType()
+      Dim types As IARReceiptTypes = CType(AccountingTests.Collection("ARReceiptTypes"), IARReceiptTypes)
+      CType(types, IBusinessObjectCollection).Fill()
+      For Each card As String In {"4111111111111111", "4111-1111-1111-1111", "4111 1111 1111 1111"}
+        Assert.Contains("VISA", types.GetValidReceiptTypesForCreditCard(card))
+      Next
+    End Sub
   End Class
 End Namespace

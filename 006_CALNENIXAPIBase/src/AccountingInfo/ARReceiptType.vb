@@ -126,9 +126,9 @@ Namespace AccountingInfo
         ''' <returns>Boolean indicating whether the credit card number meets the card type requirements</returns>
         Public Overrides Function IsCreditCardNumberValidForReceiptType(ByVal CreditCardNumber As String) As Boolean
             ' Returns False for a type that is not credit card, and for an empty or non-numeric
-            ' number. Dashes, spaces and underscores are removed before the length, start-digit
-            ' and check-digit test.
-            If Not CreditCardReceiptFlag OrElse String.IsNullOrEmpty(CreditCardNumber) OrElse Not Functions.IsNumeric(CreditCardNumber) OrElse Not CType(Me.Container, IARReceiptTypes).CCProcessingInterface.IsCreditCardNumberValid(Regex.Replace(CreditCardNumber, "[- _]", String.Empty), CCLength, CCStartDigits, ValidateCheckDigitFlag) Then
+            ' number. Dashes, spaces and underscores are removed before the numeric, length,
+            ' start-digit and check-digit test.
+            If Not CreditCardReceiptFlag OrElse String.IsNullOrEmpty(CreditCardNumber) OrElse Not Functions.IsNumeric(Regex.Replace(CreditCardNumber, "[- _]", String.Empty)) OrElse Not CType(Me.Container, IARReceiptTypes).CCProcessingInterface.IsCreditCardNumberValid(Regex.Replace(CreditCardNumber, "[- _]", String.Empty), CCLength, CCStartDigits, ValidateCheckDigitFlag) Then
                 Return False
             End If
             Return True
