@@ -111,5 +111,20 @@ Namespace Areas
         Assert.Contains("VISA", types.GetValidReceiptTypesForCreditCard(card))
       Next
     End Sub
+
+    ''' <summary>
+    ''' A request answer's validation asks for the fields of its payment handler as it is then: the
+    ''' PayPal transaction for PAYPAL, the card number for another handler.
+    ''' </summary>
+    <Fact>
+    Public Sub AnswerNeedsTheFieldsOfItsPaymentHandler()
+      Dim answer As API.CreditCardInfo.ICreditCardReqAnswer = CType(ProgramTests.Area(Enumerations.NamespaceEnum.CreditCardInfo, "CreditCardReqAnswers").AddNew(), API.CreditCardInfo.ICreditCardReqAnswer)
+      For Each handler As String In {"PAYPAL", "VERISIGN"}
+        answer.PaymentHandler = handler
+        answer.Validate()
+        Dim missing As String() = answer.ValidationIssues.OfType(Of BusinessObjectPropertyMissingIssue)().Select(Function(i) i.PropertyName).ToArray()
+        Assert.Equal({handler = "PAYPAL", handler <> "PAYPAL"}, {missing.Contains("PaypalTransactionId"), missing.Contains("CCAcctNumber")})
+      Next
+    End Sub
   End Class
 End Namespace

@@ -26,11 +26,11 @@ Namespace CreditCardInfo
 
         ''' <summary>
         ''' Required flags are set both here and after a fill, so they follow PaymentHandler for
-        ''' loaded rows and for edits alike. Here they are applied after MyBase.Validate returns.
+        ''' loaded rows and for edits alike. Here they are applied before MyBase.Validate checks them.
         ''' </summary>
         Public Overrides Sub Validate()
-            MyBase.Validate()
             MakeRequiredCreditCardProperties()
+            MyBase.Validate()
         End Sub
 
         Public Overrides Sub OnFillComplete()
