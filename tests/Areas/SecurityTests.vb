@@ -188,6 +188,31 @@ Namespace Areas
       Assert.Equal("B", parameter.ParameterValueComponent2)
     End Sub
 
+    ''' <summary>
+    ''' An IMS role given an image file is saved with it, and filled again reads the same image back
+    ''' from the server's files.
+    ''' </summary>
+    <Fact>
+    Public Sub ImsRoleReadsBackItsSavedImage()
+      Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "role" & Guid.NewGuid().ToString("N") & ".png")
+      Using picture As New Drawing.Bitmap(32, 32)
+        picture.Save(file, Drawing.Imaging.ImageFormat.Png)
+      End Using
+      Dim roles As API.ApplicationInfo.IApplicationIMSRoles = CType(ProgramTests.Area(NamespaceEnum.ApplicationInfo, "ApplicationIMSRoles"), API.ApplicationInfo.IApplicationIMSRoles)
+      Dim role As API.ApplicationInfo.IApplicationIMSRole = roles.AddNew()
+      role.IMSRole = "R" & Guid.NewGuid().ToString("N").Substring(0, 7).ToUpperInvariant()
+      role.Description = "Reviewers"
+      Assert.True(role.SetImage(file))
+      IO.File.Delete(file)
+      Assert.True(CType(roles, API.Core.IBusinessObjectCollection).Save(), AccountingTests.Issues(role))
+
+      Dim found As API.Core.IBusinessObjectCollection = ProgramTests.Area(NamespaceEnum.ApplicationInfo, "ApplicationIMSRoles")
+      found.Filter.Add("IMSRole", role.IMSRole)
+      found.Fill()
+      Dim saved As API.ApplicationInfo.IApplicationIMSRole = CType(Assert.Single(found), API.ApplicationInfo.IApplicationIMSRole)
+      Assert.Equal(role.GetImageBytes(), saved.GetImageBytes())
+    End Sub
+
     ''' <summary>A new user, saved with its user id as default password.</summary>
     Private Shared Function NewUser() As String
       Dim users As IPersonaSecurityUsers = CType(ProgramTests.Area(NamespaceEnum.PersonaSecurityInfo, "PersonaSecurityUsers"), IPersonaSecurityUsers)

@@ -104,7 +104,7 @@ Namespace ApplicationInfo
             ' and if we are just pulling this file up from the database.
             If Not IsNewObjectFlag AndAlso Not (ImageFileName.Length = 0) AndAlso _ImageBytes Is Nothing Then
                 Try
-                    _ImageBytes = CALNENIX.ThirdPartyInterfaces.FileOperation.DownLoadFile(Server.BusinessMessages.FileUploadDownload.UploadResourceType.ApplicationIMSRoleImage, ImageFileName, "")
+                    _ImageBytes = CALNENIX.ThirdPartyInterfaces.FileOperation.DownLoadFile(Server.BusinessMessages.FileUploadDownload.UploadResourceType.ApplicationResources, ImageFileName, "")
                 Catch ex As Exception
 
                 End Try
