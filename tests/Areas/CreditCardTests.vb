@@ -102,6 +102,42 @@ Namespace Areas
       End Try
     End Sub
 
+    ''' <summary>
+    ''' A card receipt paying an e-book that is available now (its download valid from today) is
+    ''' all deposit: nothing of it is deferred as for a pre-order.
+    ''' </summary>
+    <Fact>
+    Public Sub AvailableDownloadPaidByCardIsNotDeferred()
+      Dim products As API.ProductInfo.IProducts = ProductTests.NewProducts()
+      Dim product As API.ProductInfo.IProduct = ProductTests.AddProduct(products, "ECD", "E-book")
+      Dim file As API.DigitalContentDeliveryInfo.IDigitalContentDeliverySetup = product.DCDFiles.AddNew()
+      file.ContentSourceCode = file.ContentSourceCode.List("URL").ToCodeObject()
+      file.FileName = "https://example.org/e-book.pdf"
+      file.DocumentTitle = "E-book"
+      Dim rate As API.ProductInfo.IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
+      rate.EcommerceFlag = False
+      rate.PricingList.CreateNewPrice(Date.Today).Price = 15D
+      Assert.True(product.ValidateProduct(True), AccountingTests.Issues(product))
+      Assert.True(products.Save(), AccountingTests.Issues(product))
+      Dim orders As API.OrderInfo.IOrderMasters = OrderTests.NewOrders()
+      Dim order As API.OrderInfo.IOrderMaster = OrderTests.NewOrder(orders, product.ProductId, 1)
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
+
+      Dim batch As IARBatch = OpenCardBatch()
+      Try
+        Dim receipt As IARReceipt = CType(AccountingTests.Collection("ARReceipts"), IARReceipts).AddNew()
+        receipt.ReceiptTypeCode = receipt.ReceiptTypeCode.List("VISA").ToCodeObject()
+        receipt.MasterCustomerId = "ORDERCUST001"
+        receipt.BillMasterCustomerId = "ORDERCUST001"
+        Assert.True(receipt.ShowOpenOrderByInvoice(order.Details(0).InvoiceNumber))
+        receipt.ApplyCash(15D)
+        receipt.Validate()
+        Assert.Equal({15D, 0D}, {receipt.ActualAmount, receipt.ActualDeferredAmount})
+      Finally
+        Assert.True(batch.CloseBatchForEdit(), AccountingTests.Issues(batch))
+      End Try
+    End Sub
+
     ''' <summary>A card number written in groups, with dashes or spaces, fits the VISA type as it does whole.</summary>
     <Fact>
     Public Sub GroupedCardNumberFitsItsReceiptType()

@@ -258,10 +258,10 @@ Namespace AccountingInfo
                 queryResult.DataSet IsNot Nothing AndAlso
                 queryResult.DataSet.Tables.Count = 1 AndAlso
                 queryResult.DataSet.Tables(0).Rows.Count > 0 Then
-                Return False
+                Return True
             End If
             ' A failed query also ends here.
-            Return True
+            Return False
 
         End Function
 
