@@ -205,6 +205,28 @@ Namespace Areas
       Assert.NotEmpty(company.ValidationIssues)
     End Sub
 
+    ''' <summary>
+    ''' An individual whose primary employer has a work e-mail: the corporate communications hold
+    ''' the employer's e-mail.
+    ''' </summary>
+    <Fact>
+    Public Sub CorporateCommunicationsHoldThePrimaryEmployersOwn()
+      Dim customers As ICustomers = GetCustomers()
+      Dim person As ICustomer = AddIndividual(customers, Nothing)
+      Dim company As ICustomer = customers.AddNew()
+      company.RecordType = "C"
+      company.LastName = "Acme" & company.MasterCustomerId
+      company.LabelName = company.LastName
+      Dim work As ICustomerCommunication = company.Communications.AddNew()
+      work.CommTypeCodeString = "EMAIL"
+      work.CommLocationCode = work.CommLocationCode.List("WORK").ToCodeObject()
+      work.FormattedPhoneAddress = "info@acme.example.org"
+      AssertSaved(customers)
+      person.CreateRelationship(company.MasterCustomerId, 0, "EMPLOYMENT", "EMPLOYEE", "EMPLOYER").PrimaryEmployerFlag = True
+      AssertSaved(customers)
+      Assert.Equal("info@acme.example.org", Assert.Single(Find(person.MasterCustomerId).CommunicationsCorporate.Cast(Of ICustomerCommunication)()).FormattedPhoneAddress)
+    End Sub
+
     Private Shared Function Find(master As String) As ICustomer
       Dim found As ICustomers = GetCustomers()
       found.Filter.Add("MasterCustomerId", master)

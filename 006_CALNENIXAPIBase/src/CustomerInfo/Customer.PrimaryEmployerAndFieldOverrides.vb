@@ -69,11 +69,13 @@ Namespace CustomerInfo
                     If .Tables.Count = 1 AndAlso .Tables(0).Rows.Count > 0 Then
                         ' have data - only have one table
                         For Each oOldRow In oData.Tables(0).Rows    ' iterate through all the rows of data in the original datatable
-                            oNewRow = oOldRow.Table.NewRow  ' create a new row in the memory table
+                            oNewRow = Me._CommunicationsCorporate.Table.NewRow  ' create a new row in the memory table
                             For Each oColumn In oData.Tables(0).Columns ' assign each of the column values from Original to memory table
                                 oNewRow.Item(oColumn.ColumnName) = oOldRow.Item(oColumn.ColumnName)
                             Next ' for each column in the original data
-                            Me._CommunicationsCorporate.AddNew() ' add this record to the internal database collection
+                            Me._CommunicationsCorporate.Table.Rows.Add(oNewRow)
+                            oNewRow.AcceptChanges() ' a stored record, not a new one
+                            Me._CommunicationsCorporate.FillList(New DataRow() {oNewRow}, True) ' add this record to the internal database collection
                         Next ' for each row all the query selections on whole company for this individual
                     End If ' root records have data to fill from
                 End With ' oData
