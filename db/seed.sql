@@ -133,6 +133,14 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('CUS', 'CUSTOMER_TYPE', 'I', 'Individual', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'CUSTOMER_TYPE', 'C', 'Company', 2, 'Y', 'Y', NULL, 'ADMIN'),
   ('CUS', 'SEGMENT_RULE', 'ORG_UNIT', 'Organization unit', 1, 'Y', 'Y', NULL, 'ADMIN') ON CONFLICT DO NOTHING;
+-- A customer's bank account statuses; an account ended today or before is CLOSED or DO_NOT_USE,
+-- as the question its end date raises is answered.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('EFT', 'BANK_ACCOUNT_STATUS', 'Bank account status', 'Y', 'Y', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('EFT', 'BANK_ACCOUNT_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', 'ADMIN'),
+  ('EFT', 'BANK_ACCOUNT_STATUS', 'CLOSED', 'Closed', 2, 'Y', 'Y', 'ADMIN'),
+  ('EFT', 'BANK_ACCOUNT_STATUS', 'DO_NOT_USE', 'Do not use', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- Customers' phones and relationships: the phone structure of the seeded country (area code in
 -- parentheses, a seven-digit number, no extension), the employment relationship of individuals
 -- and companies (an employer and its employee), and the text of the issue a relationship with

@@ -343,6 +343,27 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A bank account's end date set to yesterday: answered No (do not use), its status is
+    ''' DO_NOT_USE; answered Yes, CLOSED.
+    ''' </summary>
+    <Fact>
+    Public Sub EndedBankAccountTakesTheStatusOfTheAnswer()
+      Core.DataAccessTests.Connect()
+      Dim accounts As ICustomerEftInfoList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerEftInfoList"), ICustomerEftInfoList)
+      Dim ended = Function(answer As StandardResponseEnum) As String
+                    Dim account As ICustomerEftInfo = CType(accounts.AddNew(), ICustomerEftInfo)
+                    [Global].App.AutoResponses.Add(accounts.ItemType, GetType(API.Base.CustomerInfo.CustomerEFTEndDateIssue), answer)
+                    Try
+                      account.EndDate = Date.Today.AddDays(-1)
+                    Finally
+                      [Global].App.AutoResponses.Remove(accounts.ItemType, GetType(API.Base.CustomerInfo.CustomerEFTEndDateIssue))
+                    End Try
+                    Return account.BankAccountStatusCodeString
+                  End Function
+      Assert.Equal({"DO_NOT_USE", "CLOSED"}, {ended(StandardResponseEnum.No), ended(StandardResponseEnum.Yes)})
+    End Sub
+
+    ''' <summary>
     ''' Volunteer service periods: one from day 1 to day 5 entered after one from day 10 to day 11
     ''' does not overlap it, while one starting on day 3 overlaps the period from day 1 to day 5.
     ''' </summary>

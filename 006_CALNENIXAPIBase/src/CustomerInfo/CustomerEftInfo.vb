@@ -171,9 +171,9 @@ Public Class CustomerEftInfo
                 Dim oIssue As IIssue = Me.ValidationIssues.Item((CustomerEFTEndDateIssue.GetKey(Me)))
                 If Not oIssue Is Nothing AndAlso Not oIssue.Responses.SelectedResponse Is Nothing Then
                     If oIssue.Responses.SelectedResponse.Value = oIssue.Responses.Item(StandardResponseEnum.No).Value Then
-                        BankAccountStatusCodeString = "CLOSED"
-                    Else
                         BankAccountStatusCodeString = "DO_NOT_USE"
+                    Else
+                        BankAccountStatusCodeString = "CLOSED"
                     End If
                 End If
                 CustomerEFTEndDateIssue.Assert(False, Me)
