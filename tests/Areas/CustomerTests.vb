@@ -384,6 +384,31 @@ Namespace Areas
       Assert.Equal({"OverlappingVolunteerServiceDateIssue"}, AccountingTests.IssueKinds(inside))
     End Sub
 
+    ''' <summary>
+    ''' A volunteer given a manager: the manager relationship is made, and the call says so.
+    ''' </summary>
+    <Fact>
+    Public Sub VolunteerManagerRelationshipIsMadeAndReported()
+      Dim customers As ICustomers = GetCustomers()
+      Dim person As ICustomer = AddIndividual(customers, Nothing)
+      Dim manager As ICustomer = AddIndividual(customers, Nothing)
+      person.OrganizationId = "CALNENIX"
+      person.OrganizationUnitId = "CALNENIX"
+      AssertSaved(customers)
+      Dim volunteers As ICustomerVolunteers = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerVolunteers"), ICustomerVolunteers)
+      Dim record As ICustomerVolunteer = volunteers.AddNew()
+      record.MasterCustomerId = person.MasterCustomerId
+      record.SubCustomerId = 0
+      For Each code As ICode In {record.VolunteerStatusCode, record.VolunteerTypeCode}
+        code.ValidateCode = False
+        code.Code = "PENDING"
+      Next
+      AssertSaved(volunteers)
+      Dim volunteer As ICustomer = Find(person.MasterCustomerId)
+      Assert.True(volunteer.Volunteers.CreateVolunteerManagerRelationship(manager.MasterCustomerId, 0))
+      Assert.Equal(manager.MasterCustomerId, Assert.Single(volunteer.Relationships.Cast(Of ICustomerRelationship)()).RelatedMasterCustomerId)
+    End Sub
+
     ''' <summary>Filled by a customer's id and sub id, the demographics are read for that customer.</summary>
     <Fact>
     Public Sub DemographicsAreFilledByTheirCustomer()

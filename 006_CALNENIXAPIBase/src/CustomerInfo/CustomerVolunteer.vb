@@ -122,7 +122,7 @@ Public Class [CustomerVolunteer]
     ''' <param name="ManagerMasterCustomerId">  Manager Master Customer Id. </param>
     ''' <param name="ManagerSubCustomerId">     Manager Sub Customer Id. </param>
     '''
-    ''' <returns>   Return True or False based on saving of relationship.
+    ''' <returns>   Return True or False based on creation of relationship.
     ''' </returns>
     Public Overrides Function CreateVolunteerManagerRelationship(ManagerMasterCustomerId As String, ManagerSubCustomerId As Integer) As Boolean
         Dim blnCreatedRelationship As Boolean
@@ -148,7 +148,7 @@ Public Class [CustomerVolunteer]
                 End If
             End If
         Next
-        objThisCustomer.CreateRelationship(ManagerMasterCustomerId, ManagerSubCustomerId, "VOLUNTEER", "VOLUNTEER", "MANAGER")
+        blnCreatedRelationship = objThisCustomer.CreateRelationship(ManagerMasterCustomerId, ManagerSubCustomerId, "VOLUNTEER", "VOLUNTEER", "MANAGER") IsNot Nothing
         Return blnCreatedRelationship
     End Function
 #End Region
