@@ -128,5 +128,15 @@ Namespace Areas
       Dim snapshot As String = SnapshotHelper.TakeSnapshot(maps, False)
       Assert.Equal({"FundRaisingGenericProductMapId", "OrganizationId", "OrganizationUnitId", "ProductId"}, Xml.Linq.XDocument.Parse(snapshot).Root.Element("PrimaryKeys").Elements().Select(Function(e) e.Value))
     End Sub
+
+    ''' <summary>An event's fiscal year list, read by a copy screen and set back, is taken.</summary>
+    <Fact>
+    Public Sub EventTakesItsCopyFiscalYearListBack()
+      Dim events As IFundRaisingEventMasters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingEventMasters"), IFundRaisingEventMasters)
+      Dim master As IFundRaisingEventMaster = events.AddNew()
+      Dim years As ICodeList = master.CopyFiscalyearList
+      master.CopyFiscalyearList = years
+      Assert.Equal(years.Count, master.CopyFiscalyearList.Count)
+    End Sub
   End Class
 End Namespace

@@ -183,7 +183,7 @@ Namespace FundRaisingInfo
                 Return MyBase.FiscalYearCode.List
             End Get
             Set(value As Core.ICodeList)
-                MyBase.CopyFiscalyear = DirectCast(CObj(value), String)
+                MyBase.CopyFiscalyearList = value
             End Set
         End Property
 
