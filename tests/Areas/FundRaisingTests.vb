@@ -138,5 +138,24 @@ Namespace Areas
       master.CopyFiscalyearList = years
       Assert.Equal(years.Count, master.CopyFiscalyearList.Count)
     End Sub
+
+    ''' <summary>
+    ''' Two recognition levels of one donor type, with different codes and the same minimum amount:
+    ''' the second is refused for its duplicate minimum amount.
+    ''' </summary>
+    <Fact>
+    Public Sub RecognitionLevelsOfOneDonorTypeNeedTheirOwnMinimumAmounts()
+      Dim levels As IFundRaisingRecognitionLevels = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingRecognitionLevels"), IFundRaisingRecognitionLevels)
+      Dim level As IFundRaisingRecognitionLevel = Nothing
+      For Each code As String In {"GOLD", "SILVER"}
+        level = CType(levels.AddNew(), IFundRaisingRecognitionLevel)
+        level.RecognitionStructure = "DONORS"
+        level.CustomerTypeCode = level.CustomerTypeCode.List("I").ToCodeObject()
+        level.RecognitionLevelCode = code
+        level.MinimumAmount = 1000D
+      Next
+      level.Validate()
+      Assert.Equal({"DuplicateMinimumAmountIssue"}, AccountingTests.IssueKinds(level))
+    End Sub
   End Class
 End Namespace

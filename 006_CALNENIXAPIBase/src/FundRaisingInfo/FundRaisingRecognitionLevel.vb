@@ -129,15 +129,14 @@ Namespace FundRaisingInfo
                 ' when no duplicate is found.
                 Dim DuplicateMinimumAmount As Boolean = False
 
-                'Look for another level with the same customer type, level code and minimum amount
+                'Look for another level with the same customer type and minimum amount
                 For ii As Integer = Container.Count - 1 To 0 Step -1
                     Dim ThisRecognitionLevel As IFundRaisingRecognitionLevel = CType(Container(ii), IFundRaisingRecognitionLevel)
 
-                    ' This level is skipped by UniqueKey. A match needs the same customer type,
-                    ' level code and minimum amount.
+                    ' This level is skipped by UniqueKey. A match needs the same customer type and
+                    ' minimum amount, whatever its level code.
                     If Me.UniqueKey <> ThisRecognitionLevel.UniqueKey AndAlso
                         Me.CustomerTypeCodeString = ThisRecognitionLevel.CustomerTypeCodeString AndAlso
-                        Me.RecognitionLevelCode = ThisRecognitionLevel.RecognitionLevelCode AndAlso
                         Me.MinimumAmount = ThisRecognitionLevel.MinimumAmount Then
                         DuplicateMinimumAmount = True
                         Exit For
@@ -158,8 +157,7 @@ Namespace FundRaisingInfo
                     Dim ThisRecognitionLevel As IFundRaisingRecognitionLevel =
                         CType(Container(ii), IFundRaisingRecognitionLevel)
 
-                    ' Matches on customer type and level code only, so any pair flagged by the
-                    ' minimum-amount check is also flagged here.
+                    ' Matches on customer type and level code only, whatever the minimum amounts.
                     If Me.UniqueKey <> ThisRecognitionLevel.UniqueKey AndAlso
                         Me.CustomerTypeCodeString = ThisRecognitionLevel.CustomerTypeCodeString AndAlso
                         Me.RecognitionLevelCode = ThisRecognitionLevel.RecognitionLevelCode Then
