@@ -71,5 +71,26 @@ Namespace Areas
       CustomerTests.AssertSaved(lists)
       Assert.Equal(5, entry.MailUseNumber)
     End Sub
+
+    ''' <summary>
+    ''' An entry whose deletability is read twice (a grid shows it, a check asks again) and that is
+    ''' then removed takes one entry off its list's counts.
+    ''' </summary>
+    <Fact>
+    Public Sub RemovedEntryLeavesTheListCountsOnce()
+      Dim lists As IMarketingListMasters = GetLists()
+      Dim list As IMarketingListMaster = lists.AddNew()
+      list.Description = "Winter mailing"
+      list.CreationMethodCodeString = "LIST_SERV"
+      list.ListExpirationDate = Date.Today.AddYears(1)
+      Dim entry As IMarketingListDetail = list.Details.AddNew()
+      entry.MasterCustomerId = "000000000902"
+      list.Details.AddNew().MasterCustomerId = "ORDERCUST001"
+      CustomerTests.AssertSaved(lists)
+      Assert.Equal({2L, 2L}, {list.RecordsUploaded, list.CustomersReferenced})
+      Assert.True(entry.CanDelete AndAlso entry.CanDelete)
+      list.Details.Remove(entry)
+      Assert.Equal({1L, 1L}, {list.RecordsUploaded, list.CustomersReferenced})
+    End Sub
   End Class
 End Namespace

@@ -18,6 +18,7 @@ Namespace MarketingInfo
     Inherits Generated.MarketingInfo.MarketingListDetail
 
     Private _ListCountsAdded As Boolean
+    Private _ListCountsRemoved As Boolean
 
 #Region "Constructors"
 
@@ -60,8 +61,11 @@ Namespace MarketingInfo
         End If
 
         ' When the date check passes, this entry's counts are taken off the parent list before the
-        ' base rule decides.
-        UpdateListCounts(-1)
+        ' base rule decides, once only, however often the property is read.
+        If Not _ListCountsRemoved Then
+          UpdateListCounts(-1)
+          _ListCountsRemoved = True
+        End If
         Return MyBase.CanDelete
       End Get
     End Property
