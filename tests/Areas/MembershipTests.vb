@@ -66,6 +66,25 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A new member group takes the code it is given and is saved under it.
+    ''' </summary>
+    <Fact>
+    Public Sub NewMemberGroupTakesItsCodeAndSaves()
+      Core.DataAccessTests.Connect()
+      Dim groups As IMembershipGroups = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.MembershipInfo, "MembershipGroups"), IMembershipGroups)
+      Dim group As IMembershipGroup = groups.AddNew()
+      Dim code As String = "G" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+      group.MemberGroup = code
+      group.Description = "Student members"
+      group.ProrationIntervalCode.ValidateCode = False
+      group.ProrationIntervalCode.Code = "MONTH"
+      Assert.Equal(code, group.MemberGroup)
+      CustomerTests.AssertSaved(groups)
+      Dim found As IMembershipGroups = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.MembershipInfo, "MembershipGroups"), IMembershipGroups)
+      Assert.Equal("Student members", CType(CType(found, IBusinessObjectCollection).FindObject("MemberGroup", code), IMembershipGroup).Description)
+    End Sub
+
+    ''' <summary>
     ''' The membership job on the seed's codes: a new membership product of the REGULAR group takes
     ''' the group's start and end masks and saves; a member's order of the seeded membership MEMBER
     ''' (100.00 a year on LIST/STD) is priced, runs from the order date to the end of the month

@@ -122,9 +122,10 @@ Namespace MembershipInfo
                 Return MyBase.MemberGroup
             End Get
             Set(ByVal Value As String)
-                ' Only a persisted group takes the new code. It then copies the code into every
-                ' detail's MemberGroup, so details keep pointing at the renamed group.
-                If ObjectState = Enumerations.BusinessObjectState.Persisted Then
+                ' A new, stored or edited group takes the new code (one being deleted does not). It
+                ' then copies the code into every detail's MemberGroup, so details keep pointing at
+                ' the renamed group.
+                If ObjectState <> Enumerations.BusinessObjectState.Deleted Then
                     MyBase.MemberGroup = Value
                     If Details.Count <> 0 Then
                         For Each item As IMembershipGroupDetail In Details
