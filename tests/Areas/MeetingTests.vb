@@ -109,5 +109,53 @@ Namespace Areas
       staged.Tables.Add("TRS_PROCESSEDRECORD_FOR_ACS")
       Assert.Empty([Global].App.Execute(New QueryRequest(staged)).DataSet.Tables(0).Rows)
     End Sub
+
+    ''' <summary>
+    ''' Two meetings book one room of the Grand Hall (000000910001), at 9:00 and at 14:00; the
+    ''' second one's saved schedule moved to 10:00 is refused, as the first holds the room then.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedScheduleMovedOntoABookedRoomIsRefused()
+      Const Hall As String = "000000910001"
+      Dim facilities As ICustomerFacilities = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerFacilities"), ICustomerFacilities)
+      facilities.Filter.Add("FacilityMasterCustomer", Hall)
+      facilities.Fill()
+      Dim facility As ICustomerFacility = If(facilities.Count = 0, facilities.AddNew(), facilities(0))
+      facility.FacilityMasterCustomer = Hall
+      Dim room As IMeetingFacilityRoom = facility.MeetingFacilityRooms.AddNew()
+      room.FacilityRoomId = "R" & Guid.NewGuid().ToString("N").Substring(0, 8)
+      room.Description = "Ballroom"
+      room.RoomTypeCode = room.RoomTypeCode.List("HALL").ToCodeObject()
+      CustomerTests.AssertSaved(facilities)
+      Dim day As Date = Date.Today.AddDays(90)
+      Dim code As String = Nothing
+      For Each hour As Integer In {9, 14}
+        Dim products As IProducts = ProductTests.NewProducts()
+        Dim product As IProduct = ProductTests.AddProduct(products, "MTG", "Meeting at " & hour)
+        code = product.ProductCode
+        Dim meeting As IMeetingProduct = product.MeetingProduct
+        meeting.StartDate = day.AddHours(8)
+        meeting.EndDate = day.AddHours(18)
+        meeting.EnforceMasterBlockFlag = True
+        Dim rate As IProductRateCode = product.RateCodes.GetRate("LIST", "STD")
+        rate.EcommerceFlag = False
+        rate.PricingList.CreateNewPrice(Date.Today).Price = 40D
+        Dim schedule As IMeetingRoomScheduleMaster = meeting.RoomScheduleMasters.AddNew()
+        schedule.FacilityMasterCustomer = Hall
+        schedule.FacilityRoomID.Code = room.FacilityRoomId
+        schedule.StartDate = day.AddHours(hour)
+        schedule.EndDate = day.AddHours(hour + 2)
+        Assert.True(product.ValidateProduct(True), AccountingTests.Issues(product))
+        Assert.True(products.Save(), AccountingTests.Issues(product) & " " & AccountingTests.Issues(schedule))
+      Next
+
+      Dim saved As IMeetingRoomScheduleMaster = ProductTests.Find(code).MeetingProduct.RoomScheduleMasters(0)
+      saved.Validate()
+      Assert.DoesNotContain("RoomAlreadyBlockedIssue", AccountingTests.IssueKinds(saved))
+      saved.StartDate = day.AddHours(10)
+      saved.EndDate = day.AddHours(12)
+      saved.Validate()
+      Assert.Contains("RoomAlreadyBlockedIssue", AccountingTests.IssueKinds(saved))
+    End Sub
   End Class
 End Namespace

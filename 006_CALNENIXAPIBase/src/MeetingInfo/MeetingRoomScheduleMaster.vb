@@ -1064,8 +1064,9 @@ Namespace MeetingInfo
 
 
                     For Each oSchedule As IMeetingRoomScheduleMaster In oMasters
-                        'If new Schedule then restrict the user from assgning new schedule to existing room
-                        If oSchedule.ObjectState = BusinessObjectState.ForInsert Then
+                        'A stored schedule restricts the user from assigning this schedule to its room; those held
+                        'in this container were checked above with their current values
+                        If Me.Container.FindObject("MeetingRoomScheduleMasterId", oSchedule.MeetingRoomScheduleMasterId) Is Nothing Then
                             If oSchedule.FacilityRoomIDString = Me.FacilityRoomIDString Then
                                 If ((TypeOf (Me.ParentObject) Is IMeetingProduct) AndAlso (DirectCast(Me.ParentObject, IMeetingProduct).RoomScheduleMasters IsNot Nothing)) OrElse ((TypeOf (Me.ParentObject) Is IMeetingProductLocation) AndAlso (DirectCast(Me.ParentObject, IMeetingProductLocation).RoomScheduleMasters IsNot Nothing)) Then
 
