@@ -354,6 +354,15 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('FND', 'FULFILL_STATUS', 'A', 'Active', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'FND', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- The processing states of a donation taken in for later processing (an async order's lines).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('FND', 'PROCESSING_STATUS', 'Processing status', 'Y', 'Y', 'PENDING', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FND', 'PROCESSING_STATUS', 'PENDING', 'Pending', 1, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'PROCESSING_STATUS', 'GIFT_CREATED', 'Gift created', 2, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'PROCESSING_STATUS', 'PLEDGE_CREATED', 'Pledge created', 3, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'PROCESSING_STATUS', 'UNAPPLIED_RECEIPT', 'Unapplied receipt', 4, 'Y', 'Y', 'ADMIN'),
+  ('FND', 'PROCESSING_STATUS', 'FAILED', 'Failed', 5, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_parameter (subsystem, parameter_name, parameter_value, description, addoper) VALUES
   ('FND', 'DEFAULT_PLEDGE_PYMT_FREQUENCY', 'IMMEDIATE', 'Pay frequency of a new pledge', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fnd_campaign (org_id, org_unit_id, campaign, description, begin_date, end_date, goal_amount, campaign_class_code, date_restricted_flag, in_tribute_to_sub_cust, tribute_primary_cont_sub_cust, addoper) VALUES

@@ -293,5 +293,40 @@ Namespace Areas
       Assert.False(rates.Validate())
       Assert.Single(rate.ValidationIssues.Cast(Of IIssue)().OfType(Of API.Base.OrderInfo.InvalidEndDateSetupIssue)())
     End Sub
+
+    ''' <summary>
+    ''' A donation taken in for later processing, of two lines, the second for the conference
+    ''' (90003, which has no default rate): processed, the order fails and is not saved, and neither
+    ''' line is left as created with an order number.
+    ''' </summary>
+    <Fact>
+    Public Sub AsyncRecordWhoseLaterLineFailsLeavesNoLineCreated()
+      Dim asyncs As IOrderMasterAsyncs = CType(ProgramTests.Area(NamespaceEnum.OrderInfo, "OrderMasterAsyncs"), IOrderMasterAsyncs)
+      Dim record As IOrderMasterAsync = asyncs.AddNew()
+      record.OrderDate = Date.Today
+      record.ShipMasterCustomerId = Customer
+      record.BillMasterCustomerId = Customer
+      record.PayorMasterCustomerId = Customer
+      record.CCTransactionId = "0"
+      record.ReceiptTypeCode.ValidateCode = False
+      record.ReceiptTypeCode.Code = "CASH"
+      record.ProcessingStatusCode.Code = "PENDING"
+      For Each product As Long In {Handbook, 90003L}
+        Dim detail As IOrderDetailAsync = record.Details.AddNew()
+        detail.OnsiteOrderLineNumber = record.Details.Count
+        detail.ProductId = product
+        detail.Amount = 25
+        detail.ProcessingStatusCode.Code = "PENDING"
+      Next
+      CustomerTests.AssertSaved(CType(asyncs, IBusinessObjectCollection))
+      Assert.True(CType(ProgramTests.Area(NamespaceEnum.OrderInfo, "OrderMasterAsyncs"), IOrderMasterAsyncs).ProcessToProduction(record.OrderMasterAsyncId, 0))
+
+      Dim found As IOrderMasterAsyncs = CType(ProgramTests.Area(NamespaceEnum.OrderInfo, "OrderMasterAsyncs"), IOrderMasterAsyncs)
+      found.Filter.Add("OrderMasterAsyncId", record.OrderMasterAsyncId.ToString())
+      found.Fill()
+      Dim lines As IOrderDetailAsync() = CType(Assert.Single(found), IOrderMasterAsync).Details.Cast(Of IOrderDetailAsync)().OrderBy(Function(d) d.OnsiteOrderLineNumber).ToArray()
+      Assert.Equal({"FAILED", "FAILED"}, lines.Select(Function(d) d.ProcessingStatusCodeString))
+      Assert.DoesNotContain(lines, Function(d) d.ProcessedToProductionFlag OrElse d.OrderNumber.Length > 0)
+    End Sub
   End Class
 End Namespace

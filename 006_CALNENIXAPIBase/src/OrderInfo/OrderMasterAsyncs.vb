@@ -438,10 +438,21 @@ Namespace OrderInfo
                 End If
             Next
 
-            ' If the order collected validation issues, the async container is saved so the FAILED
-            ' statuses persist. The order is then dropped. A Nothing result keeps
+            ' If the order collected validation issues, the lines already put on it fail with it
+            ' (no longer created, with no order number), and the async container is saved so the
+            ' FAILED statuses persist. The order is then dropped. A Nothing result keeps
             ' ProcessAsyncMaster from attaching receipt requests.
             If Not oOrderMaster Is Nothing AndAlso oOrderMaster.ValidationIssues.Count > 0 Then
+                For Each oDetail As API.OrderInfo.IOrderDetailAsync In AsyncMaster.Details
+                    If oDetail.ProcessedToProductionFlag AndAlso oDetail.OrderNumber = oOrderMaster.OrderNumber Then
+                        oDetail.ProcessedToProductionFlag = False
+                        DirectCast(oDetail, Core.IBusinessObject).ReadOnly("ProcessingStatusCode") = False
+                        oDetail.ProcessingStatusCode = AsyncMaster.ProcessingStatusCode.List("FAILED").ToCodeObject
+                        oDetail.OrderFailedReason = oOrderMaster.ValidationIssues(0).Message
+                        oDetail.OrderNumber = String.Empty
+                        oDetail.OrderLineNumber = 0
+                    End If
+                Next
                 DirectCast(AsyncMaster, Core.IBusinessObject).Container.Save()
                 oOrderMaster = Nothing
             End If
