@@ -181,7 +181,7 @@ Public Class WebUser
         Me.UserId = lstrNewName
 
         ' The default password is a random one from the password generator's template.
-        Me.Password = CALNENIX.RandomPasswordGenerator.GeneratePassword()
+        Me.Password = RandomPasswordGenerator.GeneratePassword()
     End Sub
 
     Private Function CheckForDuplicateUserId(ByVal UserId As String) As Boolean
