@@ -263,6 +263,17 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A membership line whose associate members were added or deleted skips the associates'
+    ''' recalculation check: its associates validate.
+    ''' </summary>
+    <Fact>
+    Public Sub EditedAssociateMembersStillValidate()
+      Dim line As IOrderDetail = NewOrder(NewOrders(), 90010, 1).Details(0)
+      line.IsAssociateMembersEdited = True
+      Assert.True(line.MembershipAssociates.Validate(), AccountingTests.Issues(line))
+    End Sub
+
+    ''' <summary>
     ''' A free-shipping text whose display range holds another text's whole range overlaps it and
     ''' is refused.
     ''' </summary>

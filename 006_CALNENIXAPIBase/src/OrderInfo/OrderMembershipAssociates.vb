@@ -64,9 +64,6 @@ Namespace OrderInfo
                                 bValid = False
                             End If
                         End If
-                    Else
-                        ' When associate members were edited, this check always fails validation.
-                        bValid = False
                     End If
                 End If
             End If
