@@ -741,6 +741,14 @@ INSERT INTO product_revenue_distribution_master (product_id, effective_begin_dat
   (90011, DATE '2000-01-01', 90011, 'PERCENT', 'ADMIN');
 INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
   (90011, DATE '2000-01-01', '4000', 90011, 100, 1, 'ADMIN');
+-- Order MBRSUB1: the customer's membership line, which holds the journal as its member-benefit
+-- subscription (not transferred to another edition).
+INSERT INTO order_master (order_no, order_date, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_status_code, currency_code, addoper) VALUES
+  ('MBRSUB1', DATE '2020-01-01', 'CALNENIX', 'CALNENIX', 'ORDERCUST001', 0, 'ORDERCUST001', 0, 90001, 'HOME', 'A', 'USD', 'ADMIN');
+INSERT INTO order_detail (order_no, order_line_no, order_date, product_id, org_id, org_unit_id, parent_product, product_code, subsystem, product_type_code, line_status_code, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_qty, currency_code, addoper) VALUES
+  ('MBRSUB1', 1, DATE '2020-01-01', 90010, 'CALNENIX', 'CALNENIX', 'REGULAR', 'MEMBER', 'MBR', 'I', 'A', 'ORDERCUST001', 0, 90001, 'HOME', 1, 'USD', 'ADMIN');
+INSERT INTO order_mbr_subscription (order_no, order_line_no, master_customer_id, sub_customer_id, sub_product_id, cus_address_id, order_qty, transfer_print_digital_code, addoper) VALUES
+  ('MBRSUB1', 1, 'ORDERCUST001', 0, 90011, 90001, 1, 'N', 'ADMIN');
 -- Credit cards: a VISA receipt type authorized through the VERISIGN payment handler for the
 -- merchant CALNENIX, its GL cash account, the handler's and the merchant's settings (APP014; the
 -- gateway is the stand-in of stubs/), and a customer who pays by card.

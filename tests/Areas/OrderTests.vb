@@ -274,6 +274,24 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' Deleting the member-benefit journal of order MBRSUB1's membership line asks first: the
+    ''' journal stays while the question is open, and goes once the user answers Yes.
+    ''' </summary>
+    <Fact>
+    Public Sub MemberBenefitSubscriptionIsDeletedOnceTheUserAgrees()
+      Dim subscriptions As IOrderMembershipSubscriptions = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.OrderInfo, "OrderMembershipSubscriptions"), IOrderMembershipSubscriptions)
+      subscriptions.Filter.Add("OrderNumber", "MBRSUB1")
+      subscriptions.Fill()
+      Dim journal As IOrderMembershipSubscription = subscriptions(0)
+      subscriptions.Remove(journal)
+      Assert.Single(subscriptions)
+      Dim question As IIssue = Assert.Single(journal.ValidationIssues.Cast(Of IIssue)().OfType(Of API.Base.OrderInfo.SubscriptionBenfitRemovalInformation)())
+      question.Responses.SelectedResponse = question.Responses(StandardResponseEnum.Yes)
+      subscriptions.Remove(journal)
+      Assert.Empty(subscriptions)
+    End Sub
+
+    ''' <summary>
     ''' A free-shipping text whose display range holds another text's whole range overlaps it and
     ''' is refused.
     ''' </summary>

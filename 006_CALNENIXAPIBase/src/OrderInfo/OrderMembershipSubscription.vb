@@ -217,8 +217,9 @@ Namespace OrderInfo
                 Dim res As Boolean = MyBase.CanDelete
 
                 ' Both issues are cleared first, so a refusal from an earlier check does not
-                ' linger when this check takes another path.
-                SubscriptionBenfitRemovalInformation.Assert(False, Me)
+                ' linger when this check takes another path. An answered removal question is kept
+                ' for the check below to read.
+                If ValidationIssues(SubscriptionBenfitRemovalInformation.GetKey(Me)) Is Nothing OrElse Not ValidationIssues(SubscriptionBenfitRemovalInformation.GetKey(Me)).Responded Then SubscriptionBenfitRemovalInformation.Assert(False, Me)
                 SubscriptionBenefitCannotBeDeletedIssue.Assert(False, Me)
 
                 If res Then
@@ -238,17 +239,16 @@ Namespace OrderInfo
                             SubscriptionBenefitCannotBeDeletedIssue.Assert(True, Me)
                             res = False
                         Else
-                            SubscriptionBenfitRemovalInformation.Assert(True, Me)
                             Dim se As String = SubscriptionBenfitRemovalInformation.GetKey(Me)
+                            If ValidationIssues.Item(se) Is Nothing Then SubscriptionBenfitRemovalInformation.Assert(True, Me)
                             ' Deleting needs a question and an answer. The first pass finds no
-                            ' response, retracts the question and refuses. Once the user has
-                            ' responded, No refuses, any other answer allows the delete, and the
+                            ' response, leaves the question for the user and refuses. Once the user
+                            ' has responded, No refuses, any other answer allows the delete, and the
                             ' answered issue is removed either way.
                             If ValidationIssues.Item(se).Responded Then
                                 If ValidationIssues.Item(se).Response.StandardResponseValue = StandardResponseEnum.No Then res = False
                                 ValidationIssues.Remove(se)
                             Else
-                                SubscriptionBenfitRemovalInformation.Assert(False, Me)
                                 res = False
                             End If
                         End If
