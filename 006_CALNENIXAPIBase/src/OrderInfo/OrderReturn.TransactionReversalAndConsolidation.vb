@@ -190,10 +190,14 @@ Namespace OrderInfo
 				Next
 
 				' Shipping and cancellation lines go to the FAR number of the returned line's own
-				' "n|n" key; without it they keep the last number drawn in the loop, or 0 when
-				' none was drawn.
+				' "n|n" key; without it they keep the last number drawn in the loop. When none was
+				' drawn, one is drawn here under that key, so that the lines are posted below.
 				If Not ohtFarTxnNumbers Is Nothing AndAlso Not ohtFarTxnNumbers(String.Format("{0}|{1}", OrderLineNo, OrderLineNo)) Is Nothing Then
 					lngTargetFarTxnNo = CLng(ohtFarTxnNumbers(String.Format("{0}|{1}", OrderLineNo, OrderLineNo)))
+				ElseIf ohtFarTxnNumbers Is Nothing AndAlso (CancellationFees > 0 OrElse (ShipAmount > 0 And ShipAmount <> OriginalShipAmount)) Then
+					lngTargetFarTxnNo = [Global].App.NextNumber("FAR_TXN", "FAR_TXN_NO")
+					ohtFarTxnNumbers = New Hashtable
+					ohtFarTxnNumbers.Add(String.Format("{0}|{1}", OrderLineNo, OrderLineNo), lngTargetFarTxnNo)
 				End If
 
 				' add the ship amount (if any)
