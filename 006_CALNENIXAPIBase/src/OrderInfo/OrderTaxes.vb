@@ -326,6 +326,12 @@ Namespace OrderInfo
                                 ' A facility line without a facility address returns without
                                 ' setting _ErrorExists, so it goes on with a blank location.
                                 If oCustomerAddress Is Nothing Then Return
+                                Me._TaxableCountry = oCustomerAddress.CountryCodeString
+                                Me._TaxableCity = oCustomerAddress.City
+                                Me._TaxableCounty = oCustomerAddress.County
+                                Me._TaxableState = oCustomerAddress.State
+                                Me._TaxableAddressId = oCustomerAddress.CustomerAddressId
+                                Me._TaxablePostalCode = If(StringsEqual(Me._TaxableCountry, "USA"), Microsoft.VisualBasic.Left(oCustomerAddress.PostalCode, 5), oCustomerAddress.PostalCode)
                             Else
                                 ''Check if shopping cart order
                                 'ADDING SHOPPING CART SHIPPING ADDRESS'S VALUES TO CALCULATE THE TAXES FOR SHOPPING CART ORDERS AS WELL.
