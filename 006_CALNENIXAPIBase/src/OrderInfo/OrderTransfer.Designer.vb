@@ -366,7 +366,7 @@ Namespace OrderInfo
 
                     issues = Me.GetCollection(NamespaceEnum.SubscriptionInfo, "SubscriptionIssues")
 
-                    issues.Filter.Add("ProductID", CStr(_MainTransferredOrderDetailLine.ProductId))
+                    issues.Filter.Add("ProductID", CStr(_TransferToProductID))
                     issues.Fill()
 
                     For Each issue As ISubscriptionIssue In issues
