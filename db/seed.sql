@@ -300,6 +300,7 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('FAR', 'BATCH_TYPE', 'DEFERRED_POSTING', 'Deferred posting', 1, 'Y', 'Y', 'ADMIN'),
   ('FAR', 'BATCH_TYPE', 'DIRECT_POSTING', 'Direct posting', 2, 'Y', 'Y', 'ADMIN'),
+  ('FAR', 'BATCH_TYPE', 'ADJUSTMENT', 'Adjustment', 3, 'Y', 'Y', 'ADMIN'),
   ('FAR', 'BATCH_STATUS', 'AVAILABLE', 'Available', 1, 'Y', 'Y', 'ADMIN'),
   ('FAR', 'BATCH_STATUS', 'EDITING', 'Editing', 2, 'Y', 'Y', 'ADMIN'),
   ('FAR', 'BATCH_STATUS', 'MARKED_FOR_POSTING', 'Marked for posting', 3, 'Y', 'Y', 'ADMIN'),

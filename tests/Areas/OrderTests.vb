@@ -357,5 +357,27 @@ Namespace Areas
       Assert.Equal({"FAILED", "FAILED"}, lines.Select(Function(d) d.ProcessingStatusCodeString))
       Assert.DoesNotContain(lines, Function(d) d.ProcessedToProductionFlag OrElse d.OrderNumber.Length > 0)
     End Sub
+
+    ''' <summary>
+    ''' A handbook line transferred while an adjustment batch is open: the transfer's new line is
+    ''' put in that batch.
+    ''' </summary>
+    <Fact>
+    Public Sub TransferInAnOpenAdjustmentBatchPutsTheNewLineInIt()
+      Dim orders As IOrderMasters = NewOrders()
+      Dim order As IOrderMaster = NewOrder(orders, Handbook, 1)
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
+      Dim batches As IARBatches = CType(AccountingTests.Collection("ARBatches"), IARBatches)
+      Dim batch As IARBatch = batches.AddNew()
+      batch.BatchTypeCode = batch.BatchTypeCode.List("ADJUSTMENT").ToCodeObject()
+      Assert.True(CType(batches, IBusinessObjectCollection).Save(), AccountingTests.Issues(batch))
+      Assert.True(batch.OpenBatchForEdit(), AccountingTests.Issues(batch))
+      Try
+        Dim transfer As IOrderTransfer = order.OrderTransfer(1)(0)
+        Assert.Equal(batch.Batch, CType(transfer.NewOrderLineInExistingOrder, IOrderDetail).Batch)
+      Finally
+        Assert.True(batch.CloseBatchForEdit(), AccountingTests.Issues(batch))
+      End Try
+    End Sub
   End Class
 End Namespace
