@@ -902,7 +902,8 @@ Namespace OrderInfo
                 oApplicationCountries = CType([Global].GetCollection(Me.BusinessContext.OrgId, Me.BusinessContext.OrgUnitId, CALNENIX.Enumerations.NamespaceEnum.ApplicationInfo, "ApplicationCountries"), IApplicationCountries)
                 ' One query fetches both countries, using a comma-separated In filter. A flag
                 ' keeps its incoming value when its country is not found.
-                oApplicationCountries.Filter.Add("CountryCode", QueryOperatorEnum.In, pDefaultCountryCode + "," + pCustomerCountryCode)
+                oApplicationCountries.Filter.Add("CountryCode", QueryOperatorEnum.In, QuoteString(pDefaultCountryCode) + "," + QuoteString(pCustomerCountryCode))
+                oApplicationCountries.Fill()
                 For nCounter = 0 To oApplicationCountries.Count - 1
                     If (StringsEqual(oApplicationCountries.Item(nCounter).CountryCode, pDefaultCountryCode)) Then
                         pDefaultCountryEUFlag = oApplicationCountries.Item(nCounter).EuCountryFlag
