@@ -9,7 +9,7 @@ Namespace ProductInfo
 
 #Region " Constructors "
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-			' Severity is None, so this is informational rather than one of the Error issues here.
+			' Severity is Error, so like the other Error issues here it blocks validation and the save.
 			MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Discontinued status can only be selected for inventoried INV products.")
 		End Sub
 

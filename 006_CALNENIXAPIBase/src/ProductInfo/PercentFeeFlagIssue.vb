@@ -10,7 +10,7 @@ Namespace ProductInfo
 #Region " Constructors "
 
 		Public Sub New(ByVal BusinessObject As CALNENIX.API.Core.IBusinessObject)
-			' Severity is None, so this is informational next to the Error issues in this folder.
+			' Severity is Error, so like the other Error issues in this folder it blocks validation and the save.
 			MyBase.New(BusinessObject, "", IssueSeverityEnum.Error, Nothing, False, "Percent Fee Flag can be checked if Include in Percent Fee flag for advertising product is not checked.")
 		End Sub
 
