@@ -1001,3 +1001,6 @@ INSERT INTO product_revenue_distribution_master (product_id, effective_begin_dat
   (94200, DATE '2000-01-01', 94200, 'PERCENT', 'ADMIN');
 INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
   (94200, DATE '2000-01-01', '4000', 94200, 100, 1, 'ADMIN');
+-- The discontinued product status, which only an inventoried product may take.
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ORD', 'PRODUCT_STATUS', 'D', 'Discontinued', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;

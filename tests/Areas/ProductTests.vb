@@ -168,6 +168,21 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' The discontinued status, which only an inventoried product may take, is refused for a
+    ''' miscellaneous product: the product keeps its status and is not saved until it is changed.
+    ''' </summary>
+    <Fact>
+    Public Sub DiscontinuedStatusOfAProductNotInventoriedIsRefused()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products)
+      product.RateCodes.GetRate("LIST", "STD").PricingList.CreateNewPrice(Date.Today).Price = 25D
+      product.ProductStatusCode = product.ProductStatusCode.List("D").ToCodeObject()
+      Assert.Equal("A", product.ProductStatusCodeString)
+      Assert.Contains("InvalidINVProductStatusIssue", AccountingTests.IssueKinds(product))
+      Assert.False(products.Save())
+    End Sub
+
+    ''' <summary>
     ''' Option products given by their ids are added to the product's options, and the call
     ''' answers that it succeeded.
     ''' </summary>

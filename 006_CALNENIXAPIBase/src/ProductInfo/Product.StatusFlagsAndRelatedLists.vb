@@ -205,8 +205,8 @@ Partial Public Class Product
                 NotifyPropertyChanged("ProductStatusCode")
             End If
 
-            'Turn off any existing validation issues
-            InvalidINVProductStatusIssue.Assert(False, Me)
+            'Turn off any existing validation issues once a status is accepted
+            If ValueIsOkay Then InvalidINVProductStatusIssue.Assert(False, Me)
         End Set
     End Property
 
