@@ -168,6 +168,22 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A price that an earlier price of its rate still runs over is flagged, though a price
+    ''' listed after that one does not overlap it.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceOverlappedByAnEarlierPriceIsFlaggedWhateverFollows()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products)
+      Dim prices As IProductPricingList = product.RateCodes.GetRate("LIST", "STD").PricingList
+      prices.CreateNewPrice(product.AvailableDate).PriceEndDate = product.AvailableDate.AddDays(60)
+      Dim overlapped As IProductPricing = prices.CreateNewPrice(product.AvailableDate.AddDays(30))
+      prices.CreateNewPrice(product.AvailableDate.AddDays(90))
+      Assert.True(overlapped.IsPriceBeginDateValid)
+      Assert.Contains("InvalidDateIssue", AccountingTests.IssueKinds(overlapped))
+    End Sub
+
+    ''' <summary>
     ''' The discontinued status, which only an inventoried product may take, is refused for a
     ''' miscellaneous product: the product keeps its status and is not saved until it is changed.
     ''' </summary>

@@ -280,6 +280,8 @@ Namespace ProductInfo
 									End If
 
 									InvalidDateIssue.Assert(flagValidateDates, Me, InvalidDateissueType.DateRangeCannotOverlap)
+									' The first overlap found stays raised; later rows would clear it.
+									If flagValidateDates Then Exit For
 
 								End If
 							End If
