@@ -1004,3 +1004,16 @@ INSERT INTO product_revenue_distribution (product_id, effective_begin_date, reve
 -- The discontinued product status, which only an inventoried product may take.
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('ORD', 'PRODUCT_STATUS', 'D', 'Discontinued', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A transcript product's types (printed, the one a new product takes, and subscription) and its
+-- default rate in the list-price rate structure.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('TRN', 'PRODUCT_TYPE', 'Product type', 'Y', 'Y', 'PRINTED TRANSCRIPT', 'ADMIN'),
+  ('TRN', 'RATE_STRUCTURE', 'Rate structure', 'Y', 'Y', 'LIST', 'ADMIN'),
+  ('TRN', 'RATE', 'Rate code', 'Y', 'Y', 'STD', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('TRN', 'PRODUCT_TYPE', 'PRINTED TRANSCRIPT', 'Printed transcript', 1, 'Y', 'Y', 'ADMIN'),
+  ('TRN', 'PRODUCT_TYPE', 'SUBSCRIPTION', 'Transcript subscription', 2, 'Y', 'Y', 'ADMIN'),
+  ('TRN', 'RATE_STRUCTURE', 'LIST', 'List price', 1, 'Y', 'Y', 'ADMIN'),
+  ('TRN', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LIST', 'TRN', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;

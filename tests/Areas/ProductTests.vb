@@ -199,6 +199,26 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' The number of units given to the rate of a saved transcript subscription, where it can be
+    ''' edited, is kept and read back.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitsOfATranscriptSubscriptionRateAreKept()
+      Dim products As IProducts = NewProducts()
+      Dim product As IProduct = AddProduct(products, "TRN", "Transcript service")
+      product.ProductTypeCode = product.ProductTypeCode.List("SUBSCRIPTION").ToCodeObject()
+      product.RateCodes.GetRate("LIST", "STD").PricingList.CreateNewPrice(Date.Today).Price = 40D
+      Assert.True(products.Save(), AccountingTests.Issues(product))
+
+      Dim saved As IProducts = NewProducts()
+      saved.Filter.Add("ProductCode", product.ProductCode)
+      saved.Fill()
+      saved(0).RateCodes.GetRate("LIST", "STD").NumberOfUnits = 6
+      Assert.True(saved.Save(), AccountingTests.Issues(saved(0)))
+      Assert.Equal(6, Find(product.ProductCode).RateCodes.GetRate("LIST", "STD").NumberOfUnits)
+    End Sub
+
+    ''' <summary>
     ''' Option products given by their ids are added to the product's options, and the call
     ''' answers that it succeeded.
     ''' </summary>

@@ -631,9 +631,9 @@ Namespace ProductInfo
                 Return Getter("NumberOfUnits")
             End Get
             Set(ByVal value As Integer)
-                ' Only membership, subscription, advertising and fund rates store units. Writes in
-                ' any other subsystem are dropped silently.
-                If Utilities.StringsEqual(Subsystem, "MBR") OrElse Utilities.StringsEqual(Subsystem, "SUB") OrElse Utilities.StringsEqual(Subsystem, "ADV") OrElse Utilities.StringsEqual(Subsystem, "FND") Then
+                ' Only membership, subscription, advertising, fund and transcript rates store units.
+                ' Writes in any other subsystem are dropped silently.
+                If Utilities.StringsEqual(Subsystem, "MBR") OrElse Utilities.StringsEqual(Subsystem, "SUB") OrElse Utilities.StringsEqual(Subsystem, "ADV") OrElse Utilities.StringsEqual(Subsystem, "FND") OrElse Utilities.StringsEqual(Subsystem, "TRN") Then
                     Setter("NumberOfUnits", value)
                 End If
             End Set
