@@ -666,13 +666,14 @@ INSERT INTO cus_activity (cus_activity_id, org_id, org_unit_id, activity_code, r
   (9200002, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'N', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN'),
   (9200003, 'CALNENIX', 'CALNENIX', 'CONTACTTRACKING', 'Y', 'ADMIN', 'BILLING', 'REFUND', 'ADMIN') ON CONFLICT DO NOTHING;
 -- The sales-force codes a territory and its goals take (a region is level 1, a district level
--- 2 in option 1), the sales-force subsystem earning commission at its rate code, and an inactive
--- region.
+-- 2 in option 1), the groups a hierarchy link's related territory is in, the sales-force
+-- subsystem earning commission at its rate code, and an inactive region.
 INSERT INTO app_subsystem (subsystem, subsystem_name, active_flag, financial_flag, product_flag, sales_comm_enabled_flag, addoper) VALUES
   ('SFA', 'Sales force', 'Y', 'N', 'N', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('SFA', 'SALES_TERRITORY_TYPE', 'Sales territory type', 'Y', 'Y', 'SALES', 'ADMIN'),
   ('SFA', 'SALES_TERRITORY_GROUP', 'Sales territory group', 'Y', 'Y', 'REGION', 'ADMIN'),
+  ('SFA', 'RELATED_SALES_TERRITORY_GROUP', 'Related sales territory group', 'Y', 'Y', 'REGION', 'ADMIN'),
   ('SFA', 'SALES_TERRITORY_STATUS', 'Sales territory status', 'Y', 'Y', 'ACTIVE', 'ADMIN'),
   ('SFA', 'COMMISSION_PCT_RULE', 'Commission percent rule', 'Y', 'Y', 'RATE_CODE', 'ADMIN'),
   ('SFA', 'GOAL_PERIOD', 'Goal period', 'Y', 'Y', 'ANNUAL', 'ADMIN') ON CONFLICT DO NOTHING;
@@ -680,6 +681,8 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('SFA', 'SALES_TERRITORY_TYPE', 'SALES', 'Sales', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('SFA', 'SALES_TERRITORY_GROUP', 'REGION', 'Region', 1, 'Y', 'Y', '1', 'ADMIN'),
   ('SFA', 'SALES_TERRITORY_GROUP', 'DISTRICT', 'District', 2, 'Y', 'Y', '2', 'ADMIN'),
+  ('SFA', 'RELATED_SALES_TERRITORY_GROUP', 'REGION', 'Region', 1, 'Y', 'Y', NULL, 'ADMIN'),
+  ('SFA', 'RELATED_SALES_TERRITORY_GROUP', 'DISTRICT', 'District', 2, 'Y', 'Y', NULL, 'ADMIN'),
   ('SFA', 'SALES_TERRITORY_STATUS', 'ACTIVE', 'Active', 1, 'Y', 'Y', NULL, 'ADMIN'),
   ('SFA', 'SALES_TERRITORY_STATUS', 'INACTIVE', 'Inactive', 2, 'Y', 'Y', NULL, 'ADMIN'),
   ('SFA', 'COMMISSION_PCT_RULE', 'RATE_CODE', 'Rate code', 1, 'Y', 'Y', NULL, 'ADMIN'),

@@ -74,5 +74,29 @@ Namespace Areas
       Assert.False(region.Goals.Save())
       Assert.Contains(backwards.ValidationIssues.Cast(Of IIssue)(), Function(i) TypeOf i Is API.Base.SalesForceAutomationInfo.BeginAndEndDateIssue)
     End Sub
+
+    ''' <summary>
+    ''' A hierarchy link built under a district names the district's region with the region's
+    ''' group and level, and is saved and read back so.
+    ''' </summary>
+    <Fact>
+    Public Sub HierarchyLinkTakesItsParentsGroupAndLevel()
+      Dim regions As ISalesForceAutomationSalesTerritories = GetTerritories()
+      Dim region As ISalesForceAutomationSalesTerritory = AddTerritory(regions, "REGION")
+      CustomerTests.AssertSaved(regions)
+      Dim territories As ISalesForceAutomationSalesTerritories = GetTerritories()
+      Dim district As ISalesForceAutomationSalesTerritory = AddTerritory(territories, "DISTRICT")
+      district.CurrentParentSalesTerritory = region.SalesTerritory
+      district.Hierarchies.AddNew()
+      CustomerTests.AssertSaved(territories)
+
+      Dim found As ISalesForceAutomationSalesTerritories = GetTerritories()
+      found.Filter.Add("SalesTerritory", district.SalesTerritory)
+      found.Fill()
+      Dim link As ISalesForceAutomationSalesTerritoryHierarchy = Assert.Single(Assert.Single(found.Cast(Of ISalesForceAutomationSalesTerritory)()).Hierarchies.Cast(Of ISalesForceAutomationSalesTerritoryHierarchy)())
+      Assert.Equal(region.SalesTerritory, link.RelatedSalesTerritory)
+      Assert.Equal("REGION", link.RelatedSalesTerritoryGroupCodeString)
+      Assert.Equal(1, link.RelatedSalesTerritoryGroupLevelNumber)
+    End Sub
   End Class
 End Namespace

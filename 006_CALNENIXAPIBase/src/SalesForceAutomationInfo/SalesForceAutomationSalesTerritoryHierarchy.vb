@@ -40,11 +40,13 @@ Namespace SalesForceAutomationInfo
                 Me.OrganizationId = businessObject.OrganizationId
                 Me.OrganizationUnitId = businessObject.OrganizationUnitId
                 Me.SalesTerritory = businessObject.SalesTerritory
-                ' The related territory is the current parent, but the group code and level copied
-                ' below are this territory's own, not the parent's.
+                ' The related territory is the current parent, with the parent's group code and
+                ' level; a territory without a parent leaves them unset.
                 Me.RelatedSalesTerritory = businessObject.CurrentParentSalesTerritory
-                Me.RelatedSalesTerritoryGroupCode = businessObject.SalesTerritoryGroupCode
-                Me.RelatedSalesTerritoryGroupLevelNumber = businessObject.SalesTerritoryGroupLevelNumber
+                If businessObject.ParentSalesTerritoryInfo IsNot Nothing Then
+                    Me.RelatedSalesTerritoryGroupCode = businessObject.ParentSalesTerritoryInfo.SalesTerritoryGroupCode
+                    Me.RelatedSalesTerritoryGroupLevelNumber = businessObject.ParentSalesTerritoryInfo.SalesTerritoryGroupLevelNumber
+                End If
                 ' New links begin on the server date, so a link built today is in effect from
                 ' today.
                 Me.BeginDate = App.ServerDateTime.Date
