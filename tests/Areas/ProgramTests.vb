@@ -115,6 +115,24 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A course takes back an inventory product it let go (inventory, meeting, subscription and
+    ''' miscellaneous products may be a course's), but not a membership product.
+    ''' </summary>
+    <Fact>
+    Public Sub CourseTakesBackOnlyAProductOfItsSubsystems()
+      Dim courses As ITranscriptCourses = CType(Area(NamespaceEnum.TranscriptInfo, "TranscriptCourses"), ITranscriptCourses)
+      Dim course As API.Base.TranscriptInfo.TranscriptCourse = CType(courses.AddNew(), API.Base.TranscriptInfo.TranscriptCourse)
+      course.CourseCode = NewCode()
+      For Each product As Long In {90001L, 90010L}
+        Assert.True(course.AssociateProduct(product))
+        Assert.True(course.DisassociateProduct(product))
+      Next
+      Assert.True(course.AssociateProduct(90001L))
+      Assert.Contains(course.ProductEducationInfo.Cast(Of API.ProductInfo.IProductEducation)(), Function(e) e.ProductId = 90001L AndAlso e.CourseCode = course.CourseCode)
+      Assert.False(course.AssociateProduct(90010L))
+    End Sub
+
+    ''' <summary>
     ''' A member joins the seed's committee (both active customers) in a position of the
     ''' committee's position list; the member's primary address is taken as the member address.
     ''' </summary>

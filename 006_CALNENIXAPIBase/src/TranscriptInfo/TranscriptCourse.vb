@@ -403,13 +403,13 @@ Public Class TranscriptCourse
             'Second condition will be a newly added condition which can check whether the product is associated from the expected subsystem
             If Not oProductEducation Is Nothing Then
                 If Not oProductEducation.Product Is Nothing Then
-                    ' True only for MTG, MISC, INV and SUB products. False when the product is not
-                    ' in this course's loaded list or its Product is Nothing.
+                    ' True only for products outside MTG, MISC, INV and SUB. False when the product
+                    ' is not in this course's loaded list or its Product is Nothing.
                     Select Case oProductEducation.Product.SubsystemString
                         Case "MTG", "MISC", "INV", "SUB"
-                            bIsProductNotFromValidSubsystem = True
-                        Case Else
                             bIsProductNotFromValidSubsystem = False
+                        Case Else
+                            bIsProductNotFromValidSubsystem = True
                     End Select
                 End If
             End If
