@@ -104,5 +104,23 @@ Namespace Core
       API.CachedApplicationData.ApplicationDataCache.Expire("app_code")
       Assert.NotNull(API.CachedApplicationData.ApplicationDataCache.ApplicationCode("COM", "POSITION", "CHAIR"))
     End Sub
+
+    ''' <summary>An entity of the data model in CachedModelServiceInformation.xml.</summary>
+    Private Class Currency
+      Implements Milerel.DataServices.Common.Interfaces.BusinessEntity
+      Public Property CurrencyCode As String = "none"
+    End Class
+
+    ''' <summary>
+    ''' A new entity of a model entity that the data services fetch from the cache is made from a
+    ''' new business object of its collection.
+    ''' </summary>
+    <Fact>
+    Public Sub NewEntityOfACachedModelEntityIsMade()
+      DataAccessTests.Connect()
+      Dim created As Milerel.DataServices.Common.MilerelAPIIntegration.CreateEntityReturnType = BusinessObjectCollection.CreateNewDataServicesEntity(New Currency(), GetType(Currency).Namespace)
+      Assert.IsAssignableFrom(Of IApplicationCurrencies)(created.BusinessObjectCollection)
+      Assert.Equal("", CType(created.Entity, Currency).CurrencyCode)
+    End Sub
   End Class
 End Namespace

@@ -223,9 +223,9 @@ Namespace API.Core
             'Dont need to fill it.
             Dim TheCurrentEntityGuid = System.Guid.NewGuid.ToString("N")
 
-            ' SearchParams is Nothing here. That works only because the non-cached branch of
-            ' GetBOForDataServices never reads it; the cache branch reads SearchParams.Filters.
-            TheBOCollection = GetBOForDataServices(Nothing, TheDSEntity).BOC
+            ' No search parameters: the cache branch of GetBOForDataServices reads their filters,
+            ' which are empty here.
+            TheBOCollection = GetBOForDataServices(New MilerelApiParams, TheDSEntity).BOC
 
             ' ReturnEntity is the same instance that was passed in, so the caller's entity is
             ' changed in place and then returned.
