@@ -30,13 +30,16 @@ Public Class FinancialBatches
 
     Default Public ReadOnly Property Item(ByVal OrgId As String, ByVal OrgUnitId As String) As OpenBatchInformation
         Get
-            ' Linear scan that returns the first match.
-            For Each a As OpenBatchInformation In Me
-                If (String.Equals(a.OrgId, OrgId, StringComparison.InvariantCultureIgnoreCase) AndAlso _
-                    String.Equals(a.OrgUnitId, OrgUnitId, StringComparison.InvariantCultureIgnoreCase)) Then
-                    Return a
-                End If
-            Next
+            ' Linear scan that returns the first match, under the lock that Add and Clear change
+            ' the list under.
+            SyncLock _SharedObject
+                For Each a As OpenBatchInformation In Me
+                    If (String.Equals(a.OrgId, OrgId, StringComparison.InvariantCultureIgnoreCase) AndAlso _
+                        String.Equals(a.OrgUnitId, OrgUnitId, StringComparison.InvariantCultureIgnoreCase)) Then
+                        Return a
+                    End If
+                Next
+            End SyncLock
             Return Nothing
         End Get
     End Property
