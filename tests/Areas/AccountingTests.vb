@@ -447,5 +447,34 @@ Namespace Areas
       Dim columns As ComponentModel.PropertyDescriptorCollection = CALNENIX.API.Generated.AccountingInfo.ARUnappliedDetailViewList.PropertyDescriptors()
       Assert.Equal({"ARTransactionNumber", "OrderNumber", "TransactionDate", "ReceiptNumber", "BaseAmount", "ActualAmount", "TransferOrder", "ActualCurrencyCode", "ExchangeRate", "Comments", "TransactionTypeCode"}, columns.Cast(Of ComponentModel.PropertyDescriptor)().Select(Function(d) d.Name).Take(11))
     End Sub
+
+    ''' <summary>
+    ''' A saved receipt whose payor is then cleared: saving its card of record stores nothing and
+    ''' answers UPDATE.
+    ''' </summary>
+    <Fact>
+    Public Sub CardOfRecordOfAReceiptWithoutPayorIsNotSaved()
+      Dim batch As IARBatch = NewBatch()
+      Assert.True(batch.OpenBatchForEdit(), Issues(batch))
+      Try
+        Dim receipts As IARReceipts = CType(Collection("ARReceipts"), IARReceipts)
+        Dim receipt As IARReceipt = receipts.AddNew()
+        receipt.MasterCustomerId = "AR0000000001"
+        receipt.BillMasterCustomerId = "AR0000000001"
+        receipt.ActualAmount = 100D
+        receipt.Validate()
+        Dim overpaid As IIssue = Assert.Single(receipt.ValidationIssues)
+        overpaid.Responses.SelectedResponse = overpaid.Responses(StandardResponseEnum.Yes)
+        Assert.True(CType(receipts, IBusinessObjectCollection).Save(), Issues(receipt))
+        Dim saved As IBusinessObjectCollection = Collection("ARReceipts")
+        saved.Filter.Add("ReceiptNumber", receipt.ReceiptNumber.ToString())
+        saved.Fill()
+        Dim read As IARReceipt = CType(Assert.Single(saved), IARReceipt)
+        read.MasterCustomerId = ""
+        Assert.Equal("UPDATE", read.SaveCreditCardOfRecord())
+      Finally
+        Assert.True(batch.CloseBatchForEdit(), Issues(batch))
+      End Try
+    End Sub
   End Class
 End Namespace

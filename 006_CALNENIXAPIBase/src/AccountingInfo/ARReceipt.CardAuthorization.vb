@@ -525,8 +525,8 @@ Namespace AccountingInfo
                     returnCode = "INSERT"
                 End If
             End If
-            ' Cards are saved here only for an existing receipt.
-            If Not Me.IsNewObjectFlag AndAlso Not StringsEqual(returnCode, "ERROR") AndAlso Me.PayorCustomer.CreditCards.Count > 0 Then
+            ' Cards are saved here only for an existing receipt that has a payor.
+            If Not Me.IsNewObjectFlag AndAlso Not StringsEqual(returnCode, "ERROR") AndAlso Me.PayorCustomer IsNot Nothing AndAlso Me.PayorCustomer.CreditCards.Count > 0 Then
                 Me.PayorCustomer.CreditCards.Save()
             End If
             Return returnCode
