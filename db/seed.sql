@@ -653,7 +653,8 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('MRM', 'CALL_TOPIC', 'BILLING', 'Billing', 1, 'Y', 'N', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_subcode (subsystem, type, code, subcode, descr, display_order, active_flag, addoper) VALUES
-  ('MRM', 'CALL_TOPIC', 'BILLING', 'REFUND', 'Refunds', 1, 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+  ('MRM', 'CALL_TOPIC', 'BILLING', 'REFUND', 'Refunds', 1, 'Y', 'ADMIN'),
+  ('MRM', 'CALL_TOPIC', 'BILLING', 'DISPUTE', 'Disputes', 2, 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 -- A logged call: the contact-tracking activity and the call type a new call defaults to.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('CUS', 'ACTIVITY', 'Activity', 'Y', 'Y', 'CONTACTTRACKING', 'ADMIN'),

@@ -49,5 +49,16 @@ Namespace Areas
       Assert.False(assignments.Save())
       Assert.Contains(assignments.ValidationIssues.Cast(Of IIssue)(), Function(i) TypeOf i Is API.Base.CallCenterInfo.DuplicateStaffAssignment)
     End Sub
+
+    ''' <summary>Duplicates put right are no longer refused when the assignments are validated again.</summary>
+    <Fact>
+    Public Sub DuplicatesPutRightAreAccepted()
+      Dim assignments As ICallCenterStaffAssignments = GetAssignments()
+      AddAssignment(assignments)
+      Dim second As ICallCenterStaffAssignment = AddAssignment(assignments)
+      Assert.False(assignments.Validate())
+      second.CallTopicSubcode = second.CallTopicSubcode.List("DISPUTE").ToCodeObject()
+      Assert.True(assignments.Validate(), String.Join(", ", assignments.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
+    End Sub
   End Class
 End Namespace

@@ -44,16 +44,14 @@ Namespace CallCenterInfo
             MyBase.New(Name, ParentObject)
         End Sub
 
-        'Removes the duplicate staff issue, then adds one for each changed assignment that has a duplicate in the collection
+        'Removes the duplicate staff issues, then adds one for each changed assignment that has a duplicate in the collection
         Protected Overrides Function Validate() As Boolean
             MyBase.Validate()
-            ' Leaving the loop right after Remove keeps the enumeration from continuing over the
-            ' collection it just changed. Only the first DuplicateStaffAssignment found is removed
-            ' on each call.
-            For Each Issue As Validation.IIssue In Me.ValidationIssues
+            ' The issues are copied first, so every DuplicateStaffAssignment of the last run is
+            ' removed without changing the collection being enumerated.
+            For Each Issue As Validation.IIssue In Me.ValidationIssues.Cast(Of Validation.IIssue)().ToList()
                 If TypeOf (Issue) Is DuplicateStaffAssignment Then
                     Me.ValidationIssues.Remove(Issue)
-                    Exit For
                 End If
             Next
             For Each StaffAssignment As CALNENIX.API.CallCenterInfo.ICallCenterStaffAssignment In Me
