@@ -1021,3 +1021,14 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('TRN', 'RATE', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO rate_structure_default_rate (org_id, org_unit_id, rate_structure, subsystem, default_rate_code, def_rate_structure_rate_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'TRN', 'STD', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A customer's saved job assignment (900001), requested, and the VOL assignment status codes it
+-- moves through.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('VOL', 'ASSIGNMENT_STATUS', 'Assignment status', 'Y', 'Y', 'REQUESTED', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('VOL', 'ASSIGNMENT_STATUS', 'REQUESTED', 'Requested', 1, 'Y', 'Y', 'ADMIN'),
+  ('VOL', 'ASSIGNMENT_STATUS', 'ASSIGNED', 'Assigned', 2, 'Y', 'Y', 'ADMIN'),
+  ('VOL', 'ASSIGNMENT_STATUS', 'CONFIRMED', 'Confirmed', 3, 'Y', 'Y', 'ADMIN'),
+  ('VOL', 'ASSIGNMENT_STATUS', 'DECLINED', 'Declined', 4, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO cus_volunteer_job_assignment (vol_customer_job_assignment_id, org_id, org_unit_id, vol_event_id, vol_event_job_id, job_code, master_customer_id, sub_customer_id, assignment_status_code, assignment_status_date, addoper) VALUES
+  (900001, 'CALNENIX', 'CALNENIX', 900001, 900001, 'LITTER', '000000000902', 0, 'REQUESTED', DATE '2030-03-01', 'ADMIN');

@@ -432,5 +432,21 @@ Namespace Areas
       found.Fill()
       Assert.Equal("N", found.Item(0).AuditThisColumn)
     End Sub
+
+    ''' <summary>
+    ''' db/seed.sql's saved job assignment (900001) of Grace Hopper, requested, is filled and moved
+    ''' to ASSIGNED, a move a requested assignment may make.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedRequestedJobAssignmentIsMovedToAssigned()
+      Core.DataAccessTests.Connect()
+      Dim assignments As ICustomerVolunteerJobAssignments = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerVolunteerJobAssignments"), ICustomerVolunteerJobAssignments)
+      assignments.Filter.Add("VolCustomerJobAssignmentId", "900001")
+      assignments.Fill()
+      Dim assignment As ICustomerVolunteerJobAssignment = CType(Assert.Single(assignments), ICustomerVolunteerJobAssignment)
+      assignment.AssignmentStatusCode = assignment.AssignmentStatusCode.List("ASSIGNED").ToCodeObject()
+      Assert.Equal("ASSIGNED", assignment.AssignmentStatusCode.Code)
+      Assert.Empty(AccountingTests.IssueKinds(assignment))
+    End Sub
   End Class
 End Namespace

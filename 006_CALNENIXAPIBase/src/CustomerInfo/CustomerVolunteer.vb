@@ -678,7 +678,7 @@ Public Class [CustomerVolunteerJobAssignment]
             ' the issue. The new value is still stored.
             If Me.ObjectState = Enumerations.BusinessObjectState.existing_state Then
                 CannotChangeAssignmentStatusIssue.Assert(
-                       ((DirectCast(Me.GetOriginalPropertyValue("AssignmentStatusCode"), ICode).Code = "REQUESTED") AndAlso (Not Common.StringInArr(value.Code, {"ASSIGNED", "CONFIRMED", "DECLINED"}))), Me)
+                       ((CStr(Me.GetOriginalPropertyValue("AssignmentStatusCode")) = "REQUESTED") AndAlso (Not Common.StringInArr(value.Code, {"ASSIGNED", "CONFIRMED", "DECLINED"}))), Me)
             End If
             MyBase.AssignmentStatusCode = value
             ' The status date is restamped on every set, even when the code is unchanged.
