@@ -1032,3 +1032,9 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('VOL', 'ASSIGNMENT_STATUS', 'DECLINED', 'Declined', 4, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO cus_volunteer_job_assignment (vol_customer_job_assignment_id, org_id, org_unit_id, vol_event_id, vol_event_job_id, job_code, master_customer_id, sub_customer_id, assignment_status_code, assignment_status_date, addoper) VALUES
   (900001, 'CALNENIX', 'CALNENIX', 900001, 900001, 'LITTER', '000000000902', 0, 'REQUESTED', DATE '2030-03-01', 'ADMIN');
+-- The fundraising auction types, their icons in option 2.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('FND', 'AUCTION_TYPE_CODE', 'Auction type', 'Y', 'Y', 'SILENT', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_2, addoper) VALUES
+  ('FND', 'AUCTION_TYPE_CODE', 'SILENT', 'Silent auction', 1, 'Y', 'Y', 'silent.png', 'ADMIN'),
+  ('FND', 'AUCTION_TYPE_CODE', 'LIVE', 'Live auction', 2, 'Y', 'Y', 'live.png', 'ADMIN') ON CONFLICT DO NOTHING;

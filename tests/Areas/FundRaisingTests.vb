@@ -157,5 +157,17 @@ Namespace Areas
       level.Validate()
       Assert.Equal({"DuplicateMinimumAmountIssue"}, AccountingTests.IssueKinds(level))
     End Sub
+
+    ''' <summary>
+    ''' An auction item of the silent auction type shows that type's icon (db/seed.sql: option 2 of
+    ''' the FND auction type code SILENT).
+    ''' </summary>
+    <Fact>
+    Public Sub AuctionItemShowsItsAuctionTypesIcon()
+      Dim items As IFundRaisingAuctionItems = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingAuctionItems"), IFundRaisingAuctionItems)
+      Dim item As IFundRaisingAuctionItem = items.AddNew()
+      item.AuctionTypeCode = item.AuctionTypeCode.List("SILENT").ToCodeObject()
+      Assert.Equal("silent.png", item.AuctionTypeIcon)
+    End Sub
   End Class
 End Namespace

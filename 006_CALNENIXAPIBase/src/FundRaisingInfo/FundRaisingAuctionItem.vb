@@ -371,7 +371,7 @@ Namespace FundRaisingInfo
             _AuctionTypeIcon = String.Empty
             ' The icon is read from Option2 of the cached application code and stays empty when no
             ' code matches.
-            Dim oACode As IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("FND", "AUCTION_TYPE", Me.AuctionTypeCodeString)
+            Dim oACode As IApplicationCode = CachedApplicationData.ApplicationDataCache.ApplicationCode("FND", "AUCTION_TYPE_CODE", Me.AuctionTypeCodeString)
             If Not oACode Is Nothing Then
                 _AuctionTypeIcon = oACode.Option2
             End If
