@@ -1038,3 +1038,6 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, option_2, addoper) VALUES
   ('FND', 'AUCTION_TYPE_CODE', 'SILENT', 'Silent auction', 1, 'Y', 'Y', 'silent.png', 'ADMIN'),
   ('FND', 'AUCTION_TYPE_CODE', 'LIVE', 'Live auction', 2, 'Y', 'Y', 'live.png', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A fundraising moves plan type, which moves plan templates take.
+INSERT INTO fnd_moves_plan_type (org_id, org_unit_id, moves_plan_type, moves_plan_type_descr, active_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'MAJOR', 'Major gifts', 'Y', 'ADMIN');

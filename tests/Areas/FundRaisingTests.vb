@@ -169,5 +169,27 @@ Namespace Areas
       item.AuctionTypeCode = item.AuctionTypeCode.List("SILENT").ToCodeObject()
       Assert.Equal("silent.png", item.AuctionTypeIcon)
     End Sub
+
+    ''' <summary>
+    ''' Two saved moves plan templates of one plan type (db/seed.sql: MAJOR): the second, renamed to
+    ''' the first one's name, is refused as a duplicate.
+    ''' </summary>
+    <Fact>
+    Public Sub MovesPlanTemplateRenamedToAnothersNameIsRefused()
+      Dim templates As IFundRaisingMovesPlanTemplates = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingMovesPlanTemplates"), IFundRaisingMovesPlanTemplates)
+      Dim names As String() = {"Gala" & Date.Now.Ticks, "Lunch" & Date.Now.Ticks}
+      For Each name As String In names
+        Dim template As IFundRaisingMovesPlanTemplate = CType(templates.AddNew(), IFundRaisingMovesPlanTemplate)
+        template.MovesPlanTypeTemplateName = name
+        template.MovesPlanType = template.MovesPlanType.List("MAJOR").ToCodeObject()
+      Next
+      Assert.True(CType(templates, IBusinessObjectCollection).Save(), AccountingTests.Issues(CType(templates(1), IBusinessObject)))
+      Dim found As IFundRaisingMovesPlanTemplates = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.FundRaisingInfo, "FundRaisingMovesPlanTemplates"), IFundRaisingMovesPlanTemplates)
+      found.Fill(CType(templates(1), IFundRaisingMovesPlanTemplate).FundRaisingMovesPlanTemplateId)
+      Dim renamed As IFundRaisingMovesPlanTemplate = CType(Assert.Single(found), IFundRaisingMovesPlanTemplate)
+      renamed.MovesPlanTypeTemplateName = names(0)
+      renamed.Validate()
+      Assert.Equal({"TemplateForPlanAlreadyExistsIssue"}, AccountingTests.IssueKinds(renamed))
+    End Sub
   End Class
 End Namespace

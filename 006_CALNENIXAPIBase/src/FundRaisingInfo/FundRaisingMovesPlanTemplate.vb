@@ -118,8 +118,9 @@ Public Class FundRaisingMovesPlanTemplate
         returnResultSet = App.GetData(New SimpleRequest("T1", sql.ToString, Nothing))
         returnDataSet = returnResultSet.Unpack
 
-        ' A new template is a duplicate if any row matches. An updated one is already stored, so
-        ' its own row matches, and it takes two or more rows. Any other state returns False.
+        ' A new template is a duplicate if any row matches. An updated one is stored under its
+        ' original type and name: while both are unchanged its own row matches and it takes two or
+        ' more rows, else any row is another template. Any other state returns False.
         If ObjectState = CALNENIX.Enumerations.BusinessObjectState.IsNew Then
             If returnDataSet Is Nothing OrElse returnDataSet.Tables.Count <> 1 OrElse returnDataSet.Tables(0).Rows.Count <= 0 Then
                 Return False
@@ -127,7 +128,7 @@ Public Class FundRaisingMovesPlanTemplate
                 Return True
             End If
         ElseIf ObjectState = CALNENIX.Enumerations.BusinessObjectState.IsUpdated Then
-            If returnDataSet Is Nothing OrElse returnDataSet.Tables.Count <> 1 OrElse returnDataSet.Tables(0).Rows.Count <= 1 Then
+            If returnDataSet Is Nothing OrElse returnDataSet.Tables.Count <> 1 OrElse returnDataSet.Tables(0).Rows.Count <= If(StringsEqual(CStr(GetOriginalPropertyValue("MovesPlanType")), MovesPlanTypeString, True) AndAlso StringsEqual(CStr(GetOriginalPropertyValue("MovesPlanTypeTemplateName")), MovesPlanTypeTemplateName, True), 1, 0) Then
                 Return False
             Else
                 Return True
