@@ -241,7 +241,7 @@ Namespace ApplicationInfo
                             ' The start position is 1-based and counts separators. For separator
                             ' "-", a segment starting at 5 is placed at index 3.
                             iCurrentSegemntStart = iCurrentSegemntStart - 1
-                            If iCurrentSegemntStart > 0 Then iCurrentSegemntStart -= sAccountSeprator.Length * i
+                            If iCurrentSegemntStart > 0 Then iCurrentSegemntStart -= sAccountSeprator.Length
                             ' A segment that would run past GLAccountLength is left out of both
                             ' masks.
                             If iCurrentSegemntStart + poAccountStructure.OrganizationInfo.GLAccountStructures(i).GLAccountMaskByLine.ToString.Length <= iMaskLength Then

@@ -140,11 +140,11 @@ Namespace GeneralLedgerInfo
               SetStartPositionForEachSegment(Me.Item(iIndex))
 
               iSegmentStartPosition = Me.Item(iIndex).SegmentStartPosition
-              ' Offset is start minus 1, less one separator length per earlier segment.
+              ' Offset is start minus 1, less the separator that begins the segment's mask.
               ' Example: start 5 with "-" gives offset 3.
               iSegmentEndPosition = (iSegmentStartPosition - 1)
               If iSegmentEndPosition > 0 Then
-                iSegmentEndPosition = iSegmentEndPosition - (iIndex * sAccountSeparator.Length)
+                iSegmentEndPosition = iSegmentEndPosition - sAccountSeparator.Length
               End If
               AccountLengthIsGreaterThanDefined.Assert(((iSegmentEndPosition + Me.Item(iIndex).GLAccountMaskByLine.Length) > iMaxAcctLength), Me.Item(iIndex))
               'Do not add the account mask if the account length is greater than defined, it would fail
