@@ -1041,3 +1041,16 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 -- A fundraising moves plan type, which moves plan templates take.
 INSERT INTO fnd_moves_plan_type (org_id, org_unit_id, moves_plan_type, moves_plan_type_descr, active_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'MAJOR', 'Major gifts', 'Y', 'ADMIN');
+-- General ledger: a segment type, and an organization with accounts of 10 characters separated
+-- by "-" and no accounts yet, whose account structure can still be set up (with the accounting
+-- and acknowledgement methods an organization needs).
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
+  ('FGL', 'GL_SEGMENT_TYPE', 'Segment type', 'Y', 'Y', 'NATURAL', 'ADMIN'),
+  ('APP', 'ACCOUNTING_METHOD', 'Accounting method', 'Y', 'Y', 'ACCRUAL', 'ADMIN'),
+  ('ORD', 'ACK_INVOICE_METHOD', 'Acknowledgement delivery method', 'Y', 'Y', 'MAIL', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('FGL', 'GL_SEGMENT_TYPE', 'NATURAL', 'Natural account', 1, 'Y', 'Y', 'ADMIN'),
+  ('APP', 'ACCOUNTING_METHOD', 'ACCRUAL', 'Accrual', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'ACK_INVOICE_METHOD', 'MAIL', 'Mail', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO app_organization (org_id, org_name, currency_code, default_country_code, fiscal_year_end, default_credit_terms, accounting_method_code, ack_invoice_method_code, gl_fixed_account_length, gl_account_length, gl_account_separator, addoper) VALUES
+  ('GLMASK', 'Ledger masks', 'USD', 'USA', 12, 'NET30', 'ACCRUAL', 'MAIL', 'Y', 10, '-', 'ADMIN');

@@ -54,5 +54,27 @@ Namespace Areas
       Assert.False(account.CanDelete)
       Assert.Contains(account.ValidationIssues.Cast(Of Validation.IIssue)(), Function(i) i.Message = "Account 2400 cannot be deleted: it is referenced in GL Product Account Defaults.")
     End Sub
+
+    ''' <summary>
+    ''' db/seed.sql's organization GLMASK (accounts of 10 characters, separator "-", no accounts
+    ''' yet) given segments of 3, 2 and 2: the mask saved with it holds each segment in its place in
+    ''' the account and the place left over, "###-##-##$".
+    ''' </summary>
+    <Fact>
+    Public Sub AccountStructureSavesTheMaskOfItsSegmentsPlaces()
+      Dim organizations As API.ApplicationInfo.IApplicationOrganizations = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ApplicationInfo, "ApplicationOrganizations"), API.ApplicationInfo.IApplicationOrganizations)
+      organizations.Fill("GLMASK")
+      Dim organization As API.ApplicationInfo.IApplicationOrganization = organizations(0)
+      For Each length As Integer In {3, 2, 2}
+        Dim segment As IGLAccountStructure = CType(organization.GLAccountStructures.AddNew(), IGLAccountStructure)
+        segment.SegmentDescription = "Segment of " & length
+        segment.GLSegmentTypeCode = segment.GLSegmentTypeCode.List("NATURAL").ToCodeObject()
+        segment.SegmentLength = length
+      Next
+      Assert.True(CType(organizations, IBusinessObjectCollection).Save(), AccountingTests.Issues(organization) & " " & AccountingTests.Issues(organization.GLAccountStructures(2)))
+      Dim found As API.ApplicationInfo.IApplicationOrganizations = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ApplicationInfo, "ApplicationOrganizations"), API.ApplicationInfo.IApplicationOrganizations)
+      found.Fill("GLMASK")
+      Assert.Equal("###-##-##$", found(0).GLAccountMask)
+    End Sub
   End Class
 End Namespace

@@ -259,11 +259,12 @@ Namespace ApplicationInfo
                     If sbExsistingMask.ToString = sbCurrentMask.ToString Then
                         Me.GLAccountMask = sbNewMask.ToString
                         poAccountStructure.OrganizationInfo.GLAccountMask = sbNewMask.ToString
+                    Else
+                        ' Otherwise the mask stored on both organizations is the in-range segment
+                        ' masks joined.
+                        Me.GLAccountMask = sbCurrentMask.ToString
+                        poAccountStructure.OrganizationInfo.GLAccountMask = sbCurrentMask.ToString
                     End If
-                    ' The mask stored on both organizations is the in-range segment masks joined
-                    ' without separators.
-                    Me.GLAccountMask = sbCurrentMask.ToString
-                    poAccountStructure.OrganizationInfo.GLAccountMask = sbCurrentMask.ToString
                 End If
             Finally
                 ' Restored even when a step throws.

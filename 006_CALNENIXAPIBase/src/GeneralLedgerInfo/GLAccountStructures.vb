@@ -177,9 +177,10 @@ Namespace GeneralLedgerInfo
               If sbStructureMasks.ToString = sbAccountMask.ToString Then
                 CType(Me.ParentObject, CALNENIX.API.ApplicationInfo.IApplicationOrganization).GLAccountMask = sbStructureMasksParent.ToString
                 Me.Item(0).OrganizationInfo.GLAccountMask = sbStructureMasksParent.ToString
+              Else
+                CType(Me.ParentObject, CALNENIX.API.ApplicationInfo.IApplicationOrganization).GLAccountMask = sbAccountMask.ToString
+                Me.Item(0).OrganizationInfo.GLAccountMask = sbAccountMask.ToString
               End If
-              CType(Me.ParentObject, CALNENIX.API.ApplicationInfo.IApplicationOrganization).GLAccountMask = sbAccountMask.ToString
-              Me.Item(0).OrganizationInfo.GLAccountMask = sbAccountMask.ToString
 
             End If
 
