@@ -92,6 +92,16 @@ Namespace Core
       Assert.True(codes.Save())
     End Sub
 
+    ''' <summary>SetNull clears a code property as an empty code does.</summary>
+    <Fact>
+    Public Sub SetNullClearsACode()
+      DataAccessTests.Connect()
+      Dim abstractCall As IAbstractCall = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.AbstractInfo, "AbstractCalls"), IAbstractCalls).AddNew()
+      abstractCall.CallTypeCode = abstractCall.CallTypeCode.List("PAPER").ToCodeObject
+      Assert.True(abstractCall.SetNull("CallTypeCode"))
+      Assert.Equal("", abstractCall.CallTypeCode.Code)
+    End Sub
+
     ''' <summary>
     ''' A cached table expired by its name in lower case is read again from the database on the next
     ''' call, as it is after an expiry by the upper-case name.

@@ -843,6 +843,7 @@ Namespace API.Core
 
 			' Only a code that passes the code list check is applied. An invalid code leaves the
 			' stored code unchanged and the method returns False.
+			If Value Is Nothing Then Value = New Code()
 			Dim IsCodeValid As Boolean = oCode.IsValid(Value.Code)
 
 			If IsCodeValid Then
