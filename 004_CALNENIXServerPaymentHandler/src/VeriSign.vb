@@ -1569,7 +1569,7 @@ Public Class VeriSign
                     If trxnResponse.Result = 0 Then
                         TransactionStatus = "SUCCESS"
                     Else
-                        If Not String.IsNullOrEmpty(PayflowUtility.GetStatus(Resp)) AndAlso PayflowUtility.GetStatus(Resp) = "Transaction Successful." Then
+                        If Not String.IsNullOrEmpty(PayflowUtility.GetStatus(Resp)) AndAlso PayflowUtility.GetStatus(Resp) <> "Transaction Successful." Then
                             TransactionStatus = "FAILED"
                         End If
                     End If

@@ -237,7 +237,7 @@ Namespace Payments
       Assert.DoesNotContain("PN Reference : " & made.TransactionReference & Environment.NewLine, made.AuthorizationLog)
     End Sub
 
-    ''' <summary>An inquiry names an earlier authorization and reports it; an unknown one is not found (VeriSign only).</summary>
+    ''' <summary>An inquiry names an earlier authorization and reports it; one of an unknown reference fails as not found (VeriSign only).</summary>
     <Fact>
     Public Sub InquiryReportsAnEarlierAuthorization()
       Dim auth As Response = Send(Request(Of AuthorizationRequest)("VERISIGN", GoodCard))
@@ -251,7 +251,7 @@ Namespace Payments
       inquiry = Request(Of InquireRequest)("VERISIGN")
       inquiry.OriginalTransactionReference = "1"
       Dim unknown As Response = Send(inquiry)
-      Assert.NotEqual("SUCCESS", unknown.TransactionStatus)
+      Assert.Equal("FAILED", unknown.TransactionStatus)
       Assert.Contains("is unknown", unknown.ResponseMessage)
     End Sub
 
