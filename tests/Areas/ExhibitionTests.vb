@@ -58,5 +58,19 @@ Namespace Areas
       Assert.Equal(boothProduct.ProductId, saved.BoothProductId)
       Assert.Equal(Date.Today.AddDays(90), saved.BoothProductInfo.ExhibitionProduct.StartDate)
     End Sub
+
+    ''' <summary>An order line of an exhibition with a booth no order holds finds a booth available.</summary>
+    <Fact>
+    Public Sub ExhibitionWithAFreeBoothHasABoothAvailable()
+      Dim products As IProducts = ProductTests.NewProducts()
+      Dim exhibition As IProduct = ProductTests.AddProduct(products, "XBT", "Booth fair")
+      exhibition.ExhibitionProduct.StartDate = Date.Today.AddDays(90)
+      exhibition.ExhibitionProduct.EndDate = Date.Today.AddDays(92)
+      Dim booth As IExhibitionProductBooth = exhibition.Booths.AddNew()
+      booth.BoothNumber = "201"
+      booth.SquareUnits = 100D
+      Assert.True(products.Save(), AccountingTests.Issues(exhibition) & " " & AccountingTests.Issues(booth))
+      Assert.True(OrderTests.NewOrder(OrderTests.NewOrders(), exhibition.ProductId, 1).Details(0).IsBoothAvailable)
+    End Sub
   End Class
 End Namespace

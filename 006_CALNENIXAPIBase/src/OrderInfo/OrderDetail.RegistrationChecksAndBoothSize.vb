@@ -430,7 +430,8 @@ Partial Public Class OrderDetail
             exhibitionproductbooth.FillMode = CollectionFillModeEnum.FilterSort
 
             exhibitionproductbooth.Filter.Add("ProductId", CStr(ProductId))
-            exhibitionproductbooth.Filter.Add("OrderNumber", "12")
+            exhibitionproductbooth.Filter.Add("OrderNumber", QueryOperatorEnum.Null, "")
+            exhibitionproductbooth.Fill()
             If exhibitionproductbooth.Count > 0 Then Return True
 
             Return False
