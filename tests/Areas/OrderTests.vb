@@ -149,6 +149,19 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A yearly schedule of one period with a down payment of 10 on the handbook's 25: the down
+    ''' payment is due first and the other 15 a year on.
+    ''' </summary>
+    <Fact>
+    Public Sub YearlyScheduleWithADownPaymentDuesTheRestAYearOn()
+      Dim line As IOrderDetail = NewOrder(NewOrders(), Handbook, 1).Details(0)
+      line.CreatePaymentSchedule("YEARLY", Date.Today, 1, 10D)
+      Dim dues As IOrderPaymentSchedule() = line.PaymentSchedules.Cast(Of IOrderPaymentSchedule)().ToArray()
+      Assert.Equal({10D, 15D}, dues.Select(Function(d) d.ActualDueAmount))
+      Assert.Equal(dues(0).DueDate.AddYears(1), dues(1).DueDate)
+    End Sub
+
+    ''' <summary>
     ''' A line without a product is refused when the order is saved; without it the order saves.
     ''' </summary>
     <Fact>

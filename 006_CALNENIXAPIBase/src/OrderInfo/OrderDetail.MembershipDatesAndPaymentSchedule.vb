@@ -362,9 +362,12 @@ Namespace OrderInfo
                     'Cal downpayment in X
                     DownPaymentAmountX = DownPaymentAmount / Xrate
                     ' The down payment occupies the first line, so the remaining periods share the
-                    ' rest. With a down payment, SchedulePeriod must be at least 2 or the
-                    ' divisions below divide by zero.
-                    ExistingSchedulePeriod = ExistingSchedulePeriod - 1
+                    ' rest. A single period gets a second line for the rest.
+                    If ExistingSchedulePeriod > 1 Then
+                        ExistingSchedulePeriod = ExistingSchedulePeriod - 1
+                    Else
+                        Me.SchedulePeriod = 2
+                    End If
                     ' Allocation is the percentage left after the down payment. A total of 1200
                     ' with 300 down gives 75.
                     Allocation = CSng(Currency.Round(100 - ((DownPaymentAmount * 100) / ActualTotalAmount), 3))
