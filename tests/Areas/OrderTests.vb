@@ -343,17 +343,35 @@ Namespace Areas
     ''' </summary>
     <Fact>
     Public Sub AsyncRecordWhoseLaterLineFailsLeavesNoLineCreated()
+      Dim lines As IOrderDetailAsync() = ProcessAsyncRecord("0", Handbook, 90003L)
+      Assert.Equal({"FAILED", "FAILED"}, lines.Select(Function(d) d.ProcessingStatusCodeString))
+      Assert.DoesNotContain(lines, Function(d) d.ProcessedToProductionFlag OrElse d.OrderNumber.Length > 0)
+    End Sub
+
+    ''' <summary>
+    ''' A donation paid by a card answer that was never approved (no such answer): its line is
+    ''' kept FAILED with the reason.
+    ''' </summary>
+    <Fact>
+    Public Sub AsyncRecordWithoutACardAuthorizationKeepsItsFailure()
+      Dim line As IOrderDetailAsync = Assert.Single(ProcessAsyncRecord("987654", Handbook))
+      Assert.Equal("FAILED", line.ProcessingStatusCodeString)
+      Assert.StartsWith("Either no valid credit card authorization", line.OrderFailedReason)
+    End Sub
+
+    ''' <summary>A pending donation of 25 a product, processed; its lines as read back.</summary>
+    Private Shared Function ProcessAsyncRecord(cardAnswer As String, ParamArray products As Long()) As IOrderDetailAsync()
       Dim asyncs As IOrderMasterAsyncs = CType(ProgramTests.Area(NamespaceEnum.OrderInfo, "OrderMasterAsyncs"), IOrderMasterAsyncs)
       Dim record As IOrderMasterAsync = asyncs.AddNew()
       record.OrderDate = Date.Today
       record.ShipMasterCustomerId = Customer
       record.BillMasterCustomerId = Customer
       record.PayorMasterCustomerId = Customer
-      record.CCTransactionId = "0"
+      record.CCTransactionId = cardAnswer
       record.ReceiptTypeCode.ValidateCode = False
       record.ReceiptTypeCode.Code = "CASH"
       record.ProcessingStatusCode.Code = "PENDING"
-      For Each product As Long In {Handbook, 90003L}
+      For Each product As Long In products
         Dim detail As IOrderDetailAsync = record.Details.AddNew()
         detail.OnsiteOrderLineNumber = record.Details.Count
         detail.ProductId = product
@@ -366,10 +384,8 @@ Namespace Areas
       Dim found As IOrderMasterAsyncs = CType(ProgramTests.Area(NamespaceEnum.OrderInfo, "OrderMasterAsyncs"), IOrderMasterAsyncs)
       found.Filter.Add("OrderMasterAsyncId", record.OrderMasterAsyncId.ToString())
       found.Fill()
-      Dim lines As IOrderDetailAsync() = CType(Assert.Single(found), IOrderMasterAsync).Details.Cast(Of IOrderDetailAsync)().OrderBy(Function(d) d.OnsiteOrderLineNumber).ToArray()
-      Assert.Equal({"FAILED", "FAILED"}, lines.Select(Function(d) d.ProcessingStatusCodeString))
-      Assert.DoesNotContain(lines, Function(d) d.ProcessedToProductionFlag OrElse d.OrderNumber.Length > 0)
-    End Sub
+      Return CType(Assert.Single(found), IOrderMasterAsync).Details.Cast(Of IOrderDetailAsync)().OrderBy(Function(d) d.OnsiteOrderLineNumber).ToArray()
+    End Function
 
     ''' <summary>
     ''' A handbook line transferred while an adjustment batch is open: the transfer's new line is

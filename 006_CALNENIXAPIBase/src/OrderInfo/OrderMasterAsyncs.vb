@@ -391,8 +391,10 @@ Namespace OrderInfo
                                 DirectCast(oDetail, Core.IBusinessObject).ReadOnly("ProcessingStatusCode") = False
                                 oDetail.ProcessingStatusCode = AsyncMaster.ProcessingStatusCode.List("FAILED").ToCodeObject
                                 oDetail.OrderFailedReason = "Either no valid credit card authorization was found Or recipt exists for authorization."
-                                ' Stops the loop and returns the order built so far, which is
-                                ' Nothing if this was the first detail.
+                                ' Saved immediately, because no order save will carry this
+                                ' detail's change. Stops the loop and returns the order built so
+                                ' far, which is Nothing if this was the first detail.
+                                DirectCast(AsyncMaster, Core.IBusinessObject).Container.Save()
                                 Return oOrderMaster
                             End If
                         End If
