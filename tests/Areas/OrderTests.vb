@@ -78,6 +78,15 @@ Namespace Areas
       Assert.Equal({50D, 50D}, {sale.ActualAmount, saved.OrderBalance})
     End Sub
 
+    ''' <summary>A line of a product the customer already holds on a saved order counts as registered.</summary>
+    <Fact>
+    Public Sub ProductOnASavedOrderCountsAsAlreadyRegistered()
+      Dim orders As IOrderMasters = NewOrders()
+      Dim order As IOrderMaster = NewOrder(orders, Handbook, 1)
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
+      Assert.True(NewOrder(NewOrders(), Handbook, 1).Details(0).IsExhibitionAlreadyRegistered)
+    End Sub
+
     ''' <summary>
     ''' A new quantity on a priced line reprices it; the order's totals follow its lines.
     ''' </summary>

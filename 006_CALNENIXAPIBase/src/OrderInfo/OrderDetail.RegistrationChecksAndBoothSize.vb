@@ -416,6 +416,7 @@ Partial Public Class OrderDetail
             orderDetailList.Filter.Add("ShipMasterCustomerId", ShipMasterCustomerId)
             orderDetailList.Filter.Add("ShipSubCustomerId", CStr(ShipSubCustomerId))
             orderDetailList.Filter.Add("LineStatusCode", "A")
+            orderDetailList.Fill()
 
             ' Any active (A) line for the same product and ship-to customer counts.
             If orderDetailList.Count > 0 Then Return True
