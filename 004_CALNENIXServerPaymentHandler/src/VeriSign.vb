@@ -2016,11 +2016,11 @@ Public Class VeriSign
     Private Sub AuthorizeAVS(ByVal TrxnResponse As TransactionResponse)
         Dim AVS As String = String.Empty
 
-        ' The ZIP result is compared against the AVS list, not the ZIP list. Contains is a
-        ' substring test on the raw setting, so a list such as "NX" also rejects "N". An empty
-        ' list rejects nothing.
+        ' The ZIP result is compared against the ZIP list, the address result against the AVS
+        ' list. Contains is a substring test on the raw setting, so a list such as "NX" also
+        ' rejects "N". An empty list rejects nothing.
         If Me.IgnoreZIP = "N" Then
-            If (String.IsNullOrEmpty(TrxnResponse.AVSZip) = False) AndAlso (Me.RejectedAVSCodes.Contains(TrxnResponse.AVSZip.ToString()) = True) Then
+            If (String.IsNullOrEmpty(TrxnResponse.AVSZip) = False) AndAlso (Me.RejectedZipErrorCodes.Contains(TrxnResponse.AVSZip.ToString()) = True) Then
                 AVS &= "ZIP"
             End If
         End If
