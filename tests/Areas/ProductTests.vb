@@ -244,5 +244,13 @@ Namespace Areas
       second.MovePrioritySequenceUp()
       Assert.Equal(2L, second.PrioritySeq)
     End Sub
+
+    ''' <summary>A component line made on its own, with no product over it, takes its defaults.</summary>
+    <Fact>
+    Public Sub ComponentWithoutAProductTakesItsDefaults()
+      Dim component As IProductComponent = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ProductInfo, "ProductComponents"), IProductComponents).AddNew()
+      Assert.Equal(1L, component.PrioritySeq)
+      Assert.False(component.WaiveShippingFlag)
+    End Sub
   End Class
 End Namespace

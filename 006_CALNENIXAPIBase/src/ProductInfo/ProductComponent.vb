@@ -651,7 +651,7 @@ Namespace ProductInfo
             ComponentQuantity = 1
             ' Existing sequences 1, 2 and 4 give 5. An empty container gives 1.
             PrioritySeq = GetMaxPrioritySequence() + 1
-            WaiveShippingFlag = pk.ZeroPriceFlag
+            WaiveShippingFlag = Not pk Is Nothing AndAlso pk.ZeroPriceFlag
             ' Zero-priced parents waive shipping and lock the flag.
             [ReadOnly]("WaiveShippingFlag") = If(Not pk Is Nothing AndAlso pk.ZeroPriceFlag, True, False)
             SetReadOnlyForRateMethodCode()
@@ -724,7 +724,7 @@ Namespace ProductInfo
             End If
 
             ' Added the check for Subsytem and product type
-            [ReadOnly]("RateMethodCode") = Not pk.IsPackageProduct AndAlso _
+            [ReadOnly]("RateMethodCode") = pk Is Nothing OrElse Not pk.IsPackageProduct AndAlso _
                                             (Not Utilities.StringsEqual(pk.SubsystemString, "INV") OrElse _
                                              Not Utilities.StringsEqual(pk.ProductTypeCodeString, "S") OrElse _
                                              Not Utilities.StringsEqual(pk.PricingMethodCodeString, "COMP"))
