@@ -447,9 +447,9 @@ Partial Public Class Product
 
             If Not i Is Nothing Then
                 If Not i.Responses.SelectedResponse Is Nothing Then
-                    ' Any answer other than No clears ParentProduct. The issue is removed once
+                    ' A No answer clears ParentProduct. The issue is removed once
                     ' answered, so the question is asked again the next time.
-                    If i.Responses.SelectedResponse.Value <> i.Responses.Item(CALNENIX.API.Core.Validation.StandardResponseEnum.No).Value Then
+                    If i.Responses.SelectedResponse.Value = i.Responses.Item(CALNENIX.API.Core.Validation.StandardResponseEnum.No).Value Then
                         SetNull("ParentProduct")
                     End If
 
