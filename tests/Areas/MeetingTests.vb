@@ -157,5 +157,13 @@ Namespace Areas
       saved.Validate()
       Assert.Contains("RoomAlreadyBlockedIssue", AccountingTests.IssueKinds(saved))
     End Sub
+
+    ''' <summary>A room schedule without a product takes no paid option line, with an issue.</summary>
+    <Fact>
+    Public Sub ScheduleWithoutProductTakesNoOptionLine()
+      Dim schedule As IMeetingRoomScheduleMaster = CType(ProgramTests.Area(NamespaceEnum.MeetingInfo, "MeetingRoomScheduleMasters").AddNew(), IMeetingRoomScheduleMaster)
+      Assert.Equal(0, schedule.CreateOptionsOrderDetail(0))
+      Assert.Contains("InvalidUserActionIssue", AccountingTests.IssueKinds(schedule))
+    End Sub
   End Class
 End Namespace

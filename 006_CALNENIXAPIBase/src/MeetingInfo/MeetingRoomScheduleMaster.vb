@@ -683,7 +683,7 @@ Namespace MeetingInfo
         Public Overrides Function CreateOptionsOrderDetail(ByVal SubProductId As Long) As Integer
             Dim oOrderDetail As IOrderDetail
             InvalidUserActionIssue.Assert(False, Me, "")
-            If Me.PaidOptionsList.Count = 0 Then
+            If Me.PaidOptionsList Is Nothing OrElse Me.PaidOptionsList.Count = 0 Then
                 InvalidUserActionIssue.Assert(True, Me, "The room reservation does not have an Options product defined.Paid options requires a product of type FEES ")
                 Return 0
             End If
