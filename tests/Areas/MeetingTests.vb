@@ -165,5 +165,16 @@ Namespace Areas
       Assert.Equal(0, schedule.CreateOptionsOrderDetail(0))
       Assert.Contains("InvalidUserActionIssue", AccountingTests.IssueKinds(schedule))
     End Sub
+
+    ''' <summary>
+    ''' A room schedule linked to an order line that does not exist (db/seed.sql: HOTEL1 has line 1
+    ''' only) is refused with an issue.
+    ''' </summary>
+    <Fact>
+    Public Sub ScheduleLinkedToMissingOrderLineIsRefused()
+      Dim schedule As IMeetingRoomScheduleMaster = CType(ProgramTests.Area(NamespaceEnum.MeetingInfo, "MeetingRoomScheduleMasters").AddNew(), IMeetingRoomScheduleMaster)
+      Assert.False(schedule.LinkReservationToExistingOrder("HOTEL1", 2))
+      Assert.Contains("InvalidUserActionIssue", AccountingTests.IssueKinds(schedule))
+    End Sub
   End Class
 End Namespace

@@ -782,7 +782,7 @@ Namespace MeetingInfo
                 Me._OrderMaster = Me.OrderMasters(0)
                 Me._ReservationOrderDetail = Me._OrderMaster.Details.FindObject("OrderLineNumber", LinkedLineNumber)
                 'Important to validate the order detail. Evan if the order has a line for room reservation for subsystem FAC.
-                If StringsEqual(Me._ReservationOrderDetail.Subsystem, "FAC") AndAlso StringsEqual(Me._ReservationOrderDetail.ProductTypeCodeString, "ROOMRESERVATION") Then
+                If Me._ReservationOrderDetail IsNot Nothing AndAlso StringsEqual(Me._ReservationOrderDetail.Subsystem, "FAC") AndAlso StringsEqual(Me._ReservationOrderDetail.ProductTypeCodeString, "ROOMRESERVATION") Then
                     Me.OrderNumber = LinkedOrderNumber
                     Me.OrderLineNumber = LinkedLineNumber
                     Me._ReservationOrderDetail.FacilityId = Me.FacilityMasterCustomer
