@@ -1005,6 +1005,10 @@ INSERT INTO product_revenue_distribution_master (product_id, effective_begin_dat
   (94200, DATE '2000-01-01', 94200, 'PERCENT', 'ADMIN');
 INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
   (94200, DATE '2000-01-01', '4000', 94200, 100, 1, 'ADMIN');
+-- A room rental (FAC, ROOMRESERVATION) with one option product (FEES) under it and no food service.
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
+  (94210, 'CALNENIX', 'CALNENIX', 'ROOMRENT', 'ROOMRENT', 'Room rental', 'Room rental', 'FAC', 'ROOMRESERVATION', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN'),
+  (94211, 'CALNENIX', 'CALNENIX', 'ROOMRENT', 'PROJECTOR', 'Projector', 'Projector', 'FAC', 'FEES', 'A', 'N', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
 -- The discontinued product status, which only an inventoried product may take.
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('ORD', 'PRODUCT_STATUS', 'D', 'Discontinued', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;

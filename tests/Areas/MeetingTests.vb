@@ -176,5 +176,18 @@ Namespace Areas
       Assert.False(schedule.LinkReservationToExistingOrder("HOTEL1", 2))
       Assert.Contains("InvalidUserActionIssue", AccountingTests.IssueKinds(schedule))
     End Sub
+
+    ''' <summary>
+    ''' A room whose rental product (db/seed.sql: 94210) has an option product and no food service
+    ''' product offers options and no food services.
+    ''' </summary>
+    <Fact>
+    Public Sub ScheduleTellsOptionAndFoodServiceProductsApart()
+      Dim schedule As IMeetingRoomScheduleMaster = CType(ProgramTests.Area(NamespaceEnum.MeetingInfo, "MeetingRoomScheduleMasters").AddNew(), IMeetingRoomScheduleMaster)
+      schedule.ProductId = 94210
+      Assert.Equal({1, 0}, {schedule.PaidOptionsList.Count, schedule.PaidFoodServicesList.Count})
+      Assert.True(schedule.IsOptionProductAvailable)
+      Assert.False(schedule.IsFoodServiceProductAvailable)
+    End Sub
   End Class
 End Namespace

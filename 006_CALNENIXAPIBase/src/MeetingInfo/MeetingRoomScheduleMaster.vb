@@ -1397,12 +1397,12 @@ Namespace MeetingInfo
         End Sub
 
         ''' <summary>
-        ''' True only when the paid option list has already been built and has entries; reading this
-        ''' does not build it.
+        ''' True only when the paid food service list has already been built and has entries;
+        ''' reading this does not build it.
         ''' </summary>
         Public Overrides ReadOnly Property IsFoodServiceProductAvailable As Boolean
             Get
-                If Me._PaidOptionList IsNot Nothing AndAlso Me.PaidOptionsList.Count > 0 Then
+                If Me._PaidFoodServicesList IsNot Nothing AndAlso Me.PaidFoodServicesList.Count > 0 Then
                     Return True
                 Else
                     Return False
@@ -1411,12 +1411,12 @@ Namespace MeetingInfo
         End Property
 
         ''' <summary>
-        ''' True only when the paid food service list has already been built and has entries;
-        ''' reading this does not build it.
+        ''' True only when the paid option list has already been built and has entries; reading this
+        ''' does not build it.
         ''' </summary>
         Public Overrides ReadOnly Property IsOptionProductAvailable As Boolean
             Get
-                If Me._PaidFoodServicesList IsNot Nothing AndAlso Me.PaidFoodServicesList.Count > 0 Then
+                If Me._PaidOptionList IsNot Nothing AndAlso Me.PaidOptionsList.Count > 0 Then
                     Return True
                 Else
                     Return False
