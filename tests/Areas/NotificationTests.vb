@@ -67,5 +67,18 @@ Namespace Areas
       Assert.Contains("InvalidIntervalDaysIssue", issues)
       Assert.Contains("MobileSubject", issues)
     End Sub
+
+    ''' <summary>
+    ''' Of three details, the third moved to second place, the first is deleted: the two left keep
+    ''' their places as 1 and 2.
+    ''' </summary>
+    <Fact>
+    Public Sub DeletedDetailLeavesTheOthersInOrder()
+      Dim item As INotificationserviceNotification = AddNotification(Notifications(), "EMAIL")
+      Dim details As INotificationserviceNotificationDetail() = {item.Details.AddNew(), item.Details.AddNew(), item.Details.AddNew()}
+      details(2).TableOrder = 2
+      item.Details.Remove(details(0))
+      Assert.Equal({2, 1}, {details(1).TableOrder, details(2).TableOrder})
+    End Sub
   End Class
 End Namespace

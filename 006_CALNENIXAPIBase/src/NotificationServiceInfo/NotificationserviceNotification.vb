@@ -821,14 +821,19 @@ Public Class NotificationserviceNotificationDetail
             End If
 
             ' Reading this property changes data. When this detail is not the last by count, every
-            ' detail with a higher order drops by one: with orders 1 to 4 and this detail at 2,
-            ' details 3 and 4 become 2 and 3.
+            ' detail with a higher order drops by one and this detail goes last: with orders 1 to 4
+            ' and this detail at 2, details 3 and 4 become 2 and 3 and this detail 4, so a second
+            ' read changes nothing and a detail kept leaves no gap.
             If Not notComponents Is Nothing AndAlso Me.TableOrder <> notComponents.Count Then
                 For Each detail As INotificationserviceNotificationDetail In Me.Container
                     If detail.TableOrder > Me.TableOrder Then
+                        ' Stored as given, so the setter does not reorder the others again.
+                        detail.PreventRecursion = True
                         detail.TableOrder -= 1
+                        detail.PreventRecursion = False
                     End If
                 Next
+                MyBase.TableOrder = notComponents.Count
             End If
             Return bResult
         End Get
