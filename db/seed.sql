@@ -392,6 +392,15 @@ INSERT INTO app_meta_view_column (application, view_name, column_key, column_nam
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Customer', 'MASTER_CUSTOMER_ID', 2, 'ADMIN'),
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Sub customer', 'SUB_CUSTOMER_ID', 3, 'ADMIN'),
   ('LCK001A', 'LCK_HOLDING_DETAIL', 'Amount', 'ACTUAL_AMOUNT', 4, 'ADMIN');
+-- A bank file in batch LCK0001 whose one validated holding line of 100.00 names no receipt type.
+INSERT INTO far_batch (org_id, org_unit_id, batch, batch_date, batch_type_code, batch_status_code, editing_operator, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LCK0001', DATE '2030-01-02', 'DEFERRED_POSTING', 'AVAILABLE', 'ADMIN', 'ADMIN');
+INSERT INTO far_batch_detail (org_id, org_unit_id, batch, debit_account, xrate, receipt_type_code, currency_code, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LCK0001', '10100000', 1, 'CASH', 'USD', 'ADMIN');
+INSERT INTO lck_holding_master (org_id, org_unit_id, batch, file_id, file_name, posted_flag, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LCK0001', 1, 'bank.txt', 'N', 'ADMIN');
+INSERT INTO lck_holding_detail (org_id, org_unit_id, batch, file_id, bank_seq, master_customer_id, sub_customer_id, base_amount, actual_amount, xrate, status_code, currency_code, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'LCK0001', 1, 1, 'ORDERCUST001', 0, 100, 100, 1, 'V', 'USD', 'ADMIN');
 
 -- Orders (tests/Areas/OrderTests): a customer who orders (and an inactive one), a handbook sold at
 -- 25.00 and a workbook at 10.00 on rate LIST/STD, not on the web.

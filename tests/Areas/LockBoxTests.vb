@@ -9,6 +9,7 @@ Namespace Areas
   ''' fixed positions onto the holding table's columns (db/seed.sql: record and map types, the
   ''' columns of screen LCK001A).
   ''' </summary>
+  <Collection("AR batches")>
   Public Class LockBoxTests
     Public Sub New()
       Core.DataAccessTests.Connect()
@@ -52,6 +53,26 @@ Namespace Areas
       Assert.True(read.ValidFlag)
       Assert.Equal({"ACTUAL_AMOUNT 21-30", "BANK_SEQ 1-5", "MASTER_CUSTOMER_ID 6-17", "SUB_CUSTOMER_ID 18-20"},
                    read.Details.Cast(Of ILockBoxMapDetail)().Select(Function(d) d.TargetColumnString & " " & d.StartPosition & "-" & d.EndPosition).OrderBy(Function(s) s))
+    End Sub
+
+    ''' <summary>
+    ''' A holding line that names no receipt type (db/seed.sql: batch LCK0001) gets no unapplied
+    ''' receipt, and no exception stops the run.
+    ''' </summary>
+    <Fact>
+    Public Sub HoldingLineWithoutReceiptTypeGetsNoReceipt()
+      Dim views As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.LockBoxInfo, "LockBoxHoldingMasterInfoViewList")
+      views.Filter.Add("Batch", "LCK0001")
+      views.Fill()
+      Dim view As ILockBoxHoldingMasterInfoView = CType(Assert.Single(views), ILockBoxHoldingMasterInfoView)
+      Dim batches As API.AccountingInfo.IARBatches = CType(AccountingTests.Collection("ARBatches"), API.AccountingInfo.IARBatches)
+      batches.Fill("CALNENIX", "CALNENIX", "LCK0001")
+      Assert.True(batches(0).OpenBatchForEdit(), AccountingTests.Issues(batches(0)))
+      Try
+        Assert.False(view.CreateUnappliedReceipt("CALNENIX", "CALNENIX", 1, "LCK0001", 1))
+      Finally
+        Assert.True(batches(0).CloseBatchForEdit(), AccountingTests.Issues(batches(0)))
+      End Try
     End Sub
   End Class
 End Namespace

@@ -846,9 +846,8 @@ Namespace LockBoxInfo
                 .ReceiptDate = BatchInfo.BatchDate
                 .Application = "LCK001"
 
-                ' ReceiptTypeInfo is dereferenced here without a null check. The validation
-                ' checks, by contrast, let a missing ReceiptTypeInfo pass.
-                If _oLckHolderDetail.ReceiptTypeInfo.CreditCardReceiptFlag Then
+                ' As in the validation checks, a missing ReceiptTypeInfo counts as no credit card.
+                If Not _oLckHolderDetail.ReceiptTypeInfo Is Nothing AndAlso _oLckHolderDetail.ReceiptTypeInfo.CreditCardReceiptFlag Then
                     .CCAuthorization = "010101"
                     .CCExpirationDate = _oLckHolderDetail.CCExpirationDate
                     .CCReferenceDecrypted = _oLckHolderDetail.ExtractPartialCCNo()
