@@ -973,6 +973,9 @@ INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper)
   ('ABS', 'AUTHOR_ROLE', 'Author role', 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('ABS', 'AUTHOR_ROLE', 'AUTHOR', 'Author', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A saved abstract call reviewer (900001), approved on 2 January 2020.
+INSERT INTO abs_call_submission_type_reviewer (abs_call_submission_type_reviewer_id, org_id, org_unit_id, abs_call_code, submission_type_code, master_customer_id, sub_customer_id, participation_status_code, participation_status_date, addoper) VALUES
+  (900001, 'CALNENIX', 'CALNENIX', 'REVIEWCALL', 'ABSTRACT', '000000000902', 0, 'APPROVED', DATE '2020-01-02', 'ADMIN');
 INSERT INTO cus_address_structure (country_code, field_name, caption, line_no, position, delimiter, screen_flag, label_flag, required_flag, max_length, addoper) VALUES
   ('USA', 'ADDRESS_1', 'Address 1', 1, 1, NULL, 'Y', 'Y', 'N', 80, 'ADMIN'),
   ('USA', 'ADDRESS_2', 'Address 2', 2, 1, NULL, 'Y', 'Y', 'N', 80, 'ADMIN'),

@@ -74,6 +74,18 @@ Namespace Areas
       Saves(calls, c)
     End Sub
 
+    ''' <summary>A saved reviewer (db/seed.sql) edited but not its status keeps its status date.</summary>
+    <Fact>
+    Public Sub ReviewerEditedWithoutStatusChangeKeepsItsStatusDate()
+      Dim reviewers As IAbstractCallSubmissionTypeReviewers = CType(Area(NamespaceEnum.AbstractInfo, "AbstractCallSubmissionTypeReviewers"), IAbstractCallSubmissionTypeReviewers)
+      reviewers.Filter.Add("AbstractCallSubmissionTypeReviewerId", "900001")
+      reviewers.Fill()
+      Dim reviewer As IAbstractCallSubmissionTypeReviewer = Assert.Single(reviewers.Cast(Of IAbstractCallSubmissionTypeReviewer)())
+      reviewer.Comments = "Prefers posters"
+      reviewer.Validate()
+      Assert.Equal(New Date(2020, 1, 2), reviewer.ParticipationStatusDate)
+    End Sub
+
     ''' <summary>
     ''' A program master with one award: the award takes the master's keys and is saved with it
     ''' (the master refuses to save without details).

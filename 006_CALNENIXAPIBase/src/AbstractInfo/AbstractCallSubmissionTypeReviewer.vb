@@ -316,9 +316,8 @@ Namespace AbstractInfo
     End Sub
 
     Private Sub ValidateParticipationStatusCode()
-      ' Existing rows get today's server date on every validation, whether or not the status
-      ' changed. New rows keep theirs.
-      If Not Me.IsNewObjectFlag Then
+      ' Existing rows get today's server date when their status changed. New rows keep theirs.
+      If Not Me.IsNewObjectFlag AndAlso IsPropertyValueChanged("ParticipationStatusCode") Then
 
         [ReadOnly]("ParticipationStatusDate") = False
         'Means when APPROVED and DECLINE the System generats the date and tiem
