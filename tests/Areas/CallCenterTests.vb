@@ -60,5 +60,22 @@ Namespace Areas
       second.CallTopicSubcode = second.CallTopicSubcode.List("DISPUTE").ToCodeObject()
       Assert.True(assignments.Validate(), String.Join(", ", assignments.ValidationIssues.Cast(Of IIssue)().Select(Function(i) i.Message)))
     End Sub
+
+    ''' <summary>An option code without its URL is refused until the code is cleared.</summary>
+    <Fact>
+    Public Sub OptionCodeClearedNoLongerNeedsAUrl()
+      Core.DataAccessTests.Connect()
+      Dim parameters As ICallCenterParameters = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CallCenterInfo, "CallCenterParameters"), ICallCenterParameters)
+      Dim parameter As ICallCenterParameter = CType(parameters.AddNew(), ICallCenterParameter)
+      parameter.DefaultOptionCode1.ValidateCode = False
+      parameter.DefaultOptionCode1.Code = "SEARCH"
+      Dim urlIssues = Function() As Integer
+                        parameter.Validate()
+                        Return parameter.ValidationIssues.OfType(Of API.Base.CallCenterInfo.OptionURLIsRequired)().Count()
+                      End Function
+      Assert.Equal(1, urlIssues())
+      parameter.DefaultOptionCode1.Code = ""
+      Assert.Equal(0, urlIssues())
+    End Sub
   End Class
 End Namespace

@@ -115,17 +115,11 @@ Namespace CallCenterInfo
         End Sub
         Public Overrides Sub Validate()
             MyBase.Validate()
-            ' A URL is required only for option slots that have a code. When a slot's code is
-            ' empty, Assert is not called for that slot.
-            If DefaultOptionCode1String.Length > 0 Then
-                OptionURLIsRequired.Assert("DefaultOptionCode1", DefaultOptionUrl1.Length = 0, Me)
-            End If
-            If DefaultOptionCode2String.Length > 0 Then
-                OptionURLIsRequired.Assert("DefaultOptionCode2", DefaultOptionUrl2.Length = 0, Me)
-            End If
-            If DefaultOptionCode3String.Length > 0 Then
-                OptionURLIsRequired.Assert("DefaultOptionCode3", DefaultOptionUrl3.Length = 0, Me)
-            End If
+            ' A URL is required only for option slots that have a code. A slot whose code is empty
+            ' clears the issue it raised before.
+            OptionURLIsRequired.Assert("DefaultOptionCode1", DefaultOptionCode1String.Length > 0 AndAlso DefaultOptionUrl1.Length = 0, Me)
+            OptionURLIsRequired.Assert("DefaultOptionCode2", DefaultOptionCode2String.Length > 0 AndAlso DefaultOptionUrl2.Length = 0, Me)
+            OptionURLIsRequired.Assert("DefaultOptionCode3", DefaultOptionCode3String.Length > 0 AndAlso DefaultOptionUrl3.Length = 0, Me)
 
         End Sub
     End Class
