@@ -409,6 +409,22 @@ Namespace Areas
       Assert.Equal(manager.MasterCustomerId, Assert.Single(volunteer.Relationships.Cast(Of ICustomerRelationship)()).RelatedMasterCustomerId)
     End Sub
 
+    ''' <summary>Employee segment controls of two sub customers of one master are no duplicates.</summary>
+    <Fact>
+    Public Sub EmployeeSegmentsOfTwoSubCustomersAreNoDuplicates()
+      Core.DataAccessTests.Connect()
+      Dim controls As ICustomerSegmentControls = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerSegmentControls"), ICustomerSegmentControls)
+      For Each subId As String In {"0", "1"}
+        Dim control As ICustomerSegmentControl = CType(controls.AddNew(), ICustomerSegmentControl)
+        control.SegmentRuleCode.ValidateCode = False
+        control.SegmentRuleCode.Code = "EMPLOYEE"
+        control.SegmentQualifier1 = "000000000902"
+        control.SegmentQualifier2 = subId
+      Next
+      controls.Validate()
+      Assert.DoesNotContain(controls.ValidationIssues.Cast(Of IIssue)(), Function(i) TypeOf i Is API.Base.CustomerInfo.DuplicateSegmentControlExistsIssue)
+    End Sub
+
     ''' <summary>Filled by a customer's id and sub id, the demographics are read for that customer.</summary>
     <Fact>
     Public Sub DemographicsAreFilledByTheirCustomer()

@@ -48,11 +48,9 @@ Namespace CustomerInfo
 
 		Private Function DoesDuplicateExist() As Boolean
 
-			' The second lambda selects group elements, not part of the key, so two EMPLOYEE rows
-			' sharing SegmentQualifier1 count as duplicates even when their SegmentQualifier2
-			' values differ.
+			' Two EMPLOYEE rows are duplicates when both SegmentQualifier1 and SegmentQualifier2 match.
 			Dim customerSegmentMemberLists = Me.Where(Function(w) DirectCast(w, CustomerSegmentControl).SegmentRuleCodeString = "EMPLOYEE") _
-				.GroupBy(Function(w) DirectCast(w, CustomerSegmentControl).SegmentQualifier1, Function(w) DirectCast(w, CustomerSegmentControl).SegmentQualifier2) _
+				.GroupBy(Function(w) New With {Key .Qualifier1 = DirectCast(w, CustomerSegmentControl).SegmentQualifier1, Key .Qualifier2 = DirectCast(w, CustomerSegmentControl).SegmentQualifier2}) _
 				.Where(Function(x) x.Count > 1)
 
 			Return customerSegmentMemberLists.Count > 0
