@@ -1048,6 +1048,9 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('VOL', 'ASSIGNMENT_STATUS', 'DECLINED', 'Declined', 4, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO cus_volunteer_job_assignment (vol_customer_job_assignment_id, org_id, org_unit_id, vol_event_id, vol_event_job_id, job_code, master_customer_id, sub_customer_id, assignment_status_code, assignment_status_date, addoper) VALUES
   (900001, 'CALNENIX', 'CALNENIX', 900001, 900001, 'LITTER', '000000000902', 0, 'REQUESTED', DATE '2030-03-01', 'ADMIN');
+-- Grace Hopper's saved volunteer record, pending, with no service history yet.
+INSERT INTO cus_volunteer (org_id, org_unit_id, master_customer_id, sub_customer_id, volunteer_status_code, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', '000000000902', 0, 'PENDING', 'ADMIN');
 -- The fundraising auction types, their icons in option 2.
 INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, primary_code, addoper) VALUES
   ('FND', 'AUCTION_TYPE_CODE', 'Auction type', 'Y', 'Y', 'SILENT', 'ADMIN') ON CONFLICT DO NOTHING;

@@ -425,6 +425,24 @@ Namespace Areas
       Assert.DoesNotContain(controls.ValidationIssues.Cast(Of IIssue)(), Function(i) TypeOf i Is API.Base.CustomerInfo.DuplicateSegmentControlExistsIssue)
     End Sub
 
+    ''' <summary>
+    ''' The saved pending volunteer (db/seed.sql) made active and validated twice before a save
+    ''' opens one service history record.
+    ''' </summary>
+    <Fact>
+    Public Sub VolunteerActivatedAndValidatedTwiceOpensOneServiceRecord()
+      Core.DataAccessTests.Connect()
+      Dim volunteers As ICustomerVolunteers = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerVolunteers"), ICustomerVolunteers)
+      volunteers.Filter.Add("MasterCustomerId", "000000000902")
+      volunteers.Fill()
+      Dim volunteer As ICustomerVolunteer = Assert.Single(volunteers.Cast(Of ICustomerVolunteer)())
+      volunteer.VolunteerStatusCode.ValidateCode = False
+      volunteer.VolunteerStatusCode.Code = "ACTIVE"
+      volunteer.Validate()
+      volunteer.Validate()
+      Assert.Single(volunteer.ServiceHistories.Cast(Of ICustomerVolunteerServiceHistory)())
+    End Sub
+
     ''' <summary>Filled by a customer's id and sub id, the demographics are read for that customer.</summary>
     <Fact>
     Public Sub DemographicsAreFilledByTheirCustomer()

@@ -366,13 +366,15 @@ Public Class [CustomerVolunteer]
     End Property
 
     ''' <summary>
-    ''' Opens a record starting today with source VOLUNTEER. UpdateServiceHistoryRecord later closes
+    ''' Opens a record starting today with source VOLUNTEER, unless a new open record is there
+    ''' already (a validation before the save opened it). UpdateServiceHistoryRecord later closes
     ''' the record whose end date is still Date.MinValue.
     ''' </summary>
     Private Sub CreateServiceHistoryRecord()
         ' ---------------------------------------------------------------------------------------------- '
         ' ====== Add a Service History Record 'to' the Volunteer to keep track of the status     ===== '
         ' ---------------------------------------------------------------------------------------------- '
+        If ServiceHistories.Cast(Of ICustomerVolunteerServiceHistory)().Any(Function(h) h.IsNewObjectFlag AndAlso h.ServiceEndDate = Date.MinValue) Then Exit Sub
         With ServiceHistories.AddNew()
             .ServiceStartDate = AppUtil.App.ServerDateTime.Date
             .VolunteerServiceSourceCode = .VolunteerServiceSourceCode.List("VOLUNTEER").ToCodeObject
