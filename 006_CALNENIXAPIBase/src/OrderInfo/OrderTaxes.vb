@@ -352,13 +352,17 @@ Namespace OrderInfo
                                     Select Case Me._OrderMaster.OrganizationUnitInfo.TaxLevelCodeString
                                         Case "BILL"
                                             If (Me._OrderMaster.BillMasterCustomerId.Length > 0) Then
-                                                oCustomerAddress = CType(Me._OrderMaster.BillToCustomer.AddressDetails.FindObject("CustomerAddressId", Me._OrderMaster.BillAddressId), ICustomerAddressDetail).Address
+                                                If CType(Me._OrderMaster.BillToCustomer.AddressDetails.FindObject("CustomerAddressId", Me._OrderMaster.BillAddressId), ICustomerAddressDetail) IsNot Nothing Then
+                                                    oCustomerAddress = CType(Me._OrderMaster.BillToCustomer.AddressDetails.FindObject("CustomerAddressId", Me._OrderMaster.BillAddressId), ICustomerAddressDetail).Address
+                                                End If
                                                 If oCustomerAddress Is Nothing Then
                                                     ' The address may not be loaded yet. Filling the
                                                     ' details and searching again lets an existing
                                                     ' address be found.
                                                     Me._OrderMaster.BillToCustomer.AddressDetails.Fill(False, True, False)
-                                                    oCustomerAddress = CType(Me._OrderMaster.BillToCustomer.AddressDetails.FindObject("CustomerAddressId", Me._OrderMaster.BillAddressId), ICustomerAddressDetail).Address
+                                                    If CType(Me._OrderMaster.BillToCustomer.AddressDetails.FindObject("CustomerAddressId", Me._OrderMaster.BillAddressId), ICustomerAddressDetail) IsNot Nothing Then
+                                                        oCustomerAddress = CType(Me._OrderMaster.BillToCustomer.AddressDetails.FindObject("CustomerAddressId", Me._OrderMaster.BillAddressId), ICustomerAddressDetail).Address
+                                                    End If
                                                 End If
                                             Else
                                                 Me._ErrorExists = True
