@@ -608,6 +608,8 @@ INSERT INTO fgl_product_account_default (org_id, org_unit_id, subsystem, ar_acco
   ('CALNENIX', 'CALNENIX', 'FND', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'ECD', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'ADV', '1200', '2400', '4900', '4900', '4900', '4900', '4000', '6100', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO fgl_system_account (org_id, org_unit_id, company_number, payable_account, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', '01', '2400', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO fgl_revenue_account_pair (org_id, org_unit_id, subsystem, revenue_account, deferred_account, system_default_flag, active_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'MTG', '4000', '2400', 'Y', 'Y', 'ADMIN'),
   ('CALNENIX', 'CALNENIX', 'MISC', '4000', '2400', 'Y', 'Y', 'ADMIN'),

@@ -476,5 +476,23 @@ Namespace Areas
         Assert.True(batch.CloseBatchForEdit(), Issues(batch))
       End Try
     End Sub
+
+    ''' <summary>
+    ''' A receipt detail made in return mode alone, on a posted receipt's order line, turns a new
+    ''' payment amount into the refund (db/seed.sql: the unit's GL payable account a return needs).
+    ''' </summary>
+    <Fact>
+    Public Sub ReturnModeReceiptDetailRefundsItsPaymentAmount()
+      Dim order As IOrderMaster = InvoicedOrder(90001)
+      PostedReceipt(order, 25D)
+      Dim found As IOrderMasters = OrderTests.NewOrders()
+      found.Fill(order.OrderNumber)
+      Dim lineReturn As New CALNENIX.API.Base.OrderInfo.OrderReturn(CType(found(0), IOrderMaster), 1)
+      Dim paid As ICancellationReceiptDetail = lineReturn.ReceiptDetails(0)
+      Dim detail As New CALNENIX.API.Base.OrderInfo.ReceiptDetail(True) With {.ReceiptNo = paid.ReceiptNo, .ReceiptOrderDetails = paid.ReceiptOrderDetails,
+        .Container = paid.Container, .OrderReturn = lineReturn, .ActualAmountAvailable = paid.ActualAmountAvailable, .CurrencyCode = paid.CurrencyCode}
+      detail.PaymentAmount = 10D
+      Assert.Equal({10D, 10D}, {detail.ActualRefundAmount, detail.BaseEquivalentRefundAmount})
+    End Sub
   End Class
 End Namespace

@@ -619,8 +619,8 @@ Public Class ReceiptDetail
                         _PaymentAmount = decPaymentAmount
                     Else
                         ' Setting ActualRefundAmount next pushes the converted refund to the
-                        ' return or the cancellation. This path needs _OrderMaster, plus
-                        ' OrderReturn in return mode or Cancellation otherwise.
+                        ' return or the cancellation. This path needs OrderReturn in return
+                        ' mode or Cancellation otherwise.
                         decActualRefundAmount = GetActualAmountToApplyForReceipt(value)
 
                         ActualRefundAmount = decActualRefundAmount
@@ -637,8 +637,8 @@ Public Class ReceiptDetail
     Public Property IsPayPalReceipt As Boolean Implements CALNENIX.API.Core.ICancellationReceiptDetail.IsPayPalReceipt
 
     ''' <summary>
-    ''' Return mode is fixed here. This constructor leaves the order master Nothing, but the refund
-    ''' conversion in PaymentAmount needs it.
+    ''' Return mode is fixed here. This constructor leaves the order master Nothing; the refund
+    ''' conversion in PaymentAmount loads it by the receipt order detail's order number.
     ''' </summary>
     Public Sub New(ByVal ReturnMode As Boolean)
         _IsReturnMode = ReturnMode
@@ -781,8 +781,9 @@ Public Class ReceiptDetail
 
     ''' <summary>
     ''' Converts a requested refund payment amount into the order currency for this receipt and sets
-    ''' BaseEquivalentRefundAmount as a side effect. It reads _OrderMaster, so the instance must
-    ''' come from a constructor that takes an order master, and oARReceipt must load a receipt.
+    ''' BaseEquivalentRefundAmount as a side effect. It reads _OrderMaster, which is loaded by the
+    ''' receipt order detail's order number when no constructor set it, and oARReceipt must load a
+    ''' receipt.
     ''' </summary>
     Private Function GetActualAmountToApplyForReceipt(ByVal RefundPaymentAmount As Decimal) As Decimal
         Dim arrOrderInfo As Decimal()
@@ -805,6 +806,13 @@ Public Class ReceiptDetail
                 arrReceiptAmountsInfo = SumFarTxnAmounts("1,3", oReceiptOrderDetail.OrderLineNumber, oARReceipt, RefundPaymentAmount)
             End If
         Next
+
+        ' A receipt detail made in return mode alone loads its order by the line's order number.
+        If _OrderMaster Is Nothing Then
+            Dim oOrderMasters As CALNENIX.API.OrderInfo.IOrderMasters = CType(GetCollection(Enumerations.NamespaceEnum.OrderInfo, "OrderMasters"), CALNENIX.API.OrderInfo.IOrderMasters)
+            oOrderMasters.Fill(oROD.OrderNumber)
+            _OrderMaster = oOrderMasters(0)
+        End If
 
         ' Both arrays always have three elements, so only the amount test decides. If the paid
         ' total (types 1 and 3) minus the order total (type 2) equals the request, this is a full
