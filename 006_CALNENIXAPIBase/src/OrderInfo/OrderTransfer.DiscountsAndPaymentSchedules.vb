@@ -424,8 +424,9 @@ Partial Public Class OrderTransfer : Implements IOrderTransfer
 
             iCount = iCount + 1
             ' A frequency not mapped above leaves period at 0, so only the first installment is
-            ' created, whatever count was returned.
-            If period = 0 Then
+            ' created, whatever count was returned. SCHEDULE is the exception: it makes as many
+            ' installments as the product has payment schedules, all due on the first date.
+            If period = 0 AndAlso Not StringsEqual(frequency, "SCHEDULE", True) Then
                 Exit Do
             End If
         Loop
