@@ -567,7 +567,8 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
   ('ADV', 'MEDIA_CLASS', 'PRINT', 'Print', 1, 'Y', 'Y', 'ADMIN'),
   ('ADV', 'INVOICE_RULE', 'ORDER_DATE', 'Order date', 1, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
 INSERT INTO adv_media (org_id, org_unit_id, media_code, descr, active_flag, requires_contract_flag, media_type_code, media_class_code, invoice_rule_code, addoper) VALUES
-  ('CALNENIX', 'CALNENIX', 'ADS', 'Program book', 'Y', 'N', 'STANDALONE_ADV', 'PRINT', 'ORDER_DATE', 'ADMIN');
+  ('CALNENIX', 'CALNENIX', 'ADS', 'Program book', 'Y', 'N', 'STANDALONE_ADV', 'PRINT', 'ORDER_DATE', 'ADMIN'),
+  ('CALNENIX', 'CALNENIX', 'OLDADS', 'Old program book', 'N', 'N', 'STANDALONE_ADV', 'PRINT', 'ORDER_DATE', 'ADMIN');
 -- A product's account and revenue distribution: its revenue recognition method (invoiced) in each
 -- product subsystem, the percent distribution method, and the accounts of company 01 a new product
 -- of each takes: its account's defaults (AR, prepaid, discounts, cancellation, write-off) and the

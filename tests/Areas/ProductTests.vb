@@ -252,5 +252,17 @@ Namespace Areas
       Assert.Equal(1L, component.PrioritySeq)
       Assert.False(component.WaiveShippingFlag)
     End Sub
+
+    ''' <summary>An advertising product put in an inactive media keeps it when the user goes on with it.</summary>
+    <Fact>
+    Public Sub InactiveMediaTheUserGoesOnWithIsKept()
+      Dim products As IProducts = NewProducts()
+      [Global].App.AutoResponses.Add(products.ItemType, GetType(API.Base.ProductInfo.InactiveMediaIssue), API.Core.Validation.StandardResponseEnum.Yes)
+      Try
+        Assert.Equal("OLDADS", AddProduct(products, "ADV", "Old ads", "OLDADS").ParentProduct)
+      Finally
+        [Global].App.AutoResponses.Remove(products.ItemType, GetType(API.Base.ProductInfo.InactiveMediaIssue))
+      End Try
+    End Sub
   End Class
 End Namespace
