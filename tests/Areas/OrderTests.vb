@@ -285,6 +285,18 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' A workbook added as a component under the handbook line comes back with the order's lines,
+    ''' the workbook among them one level below its parent.
+    ''' </summary>
+    <Fact>
+    Public Sub AddedComponentComesBackWithTheOrderLines()
+      Dim order As IOrderMaster = NewOrder(NewOrders(), Handbook, 1)
+      Dim lines As IOrderDetails = order.AddComponent(Workbook, 1)
+      Assert.NotNull(lines)
+      Assert.Equal(2, Assert.Single(lines.Cast(Of IOrderDetail)(), Function(d) d.ProductId = Workbook).LineLevel)
+    End Sub
+
+    ''' <summary>
     ''' A membership line whose associate members were added or deleted skips the associates'
     ''' recalculation check: its associates validate.
     ''' </summary>

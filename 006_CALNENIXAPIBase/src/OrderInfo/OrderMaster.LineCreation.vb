@@ -191,6 +191,7 @@ Partial Public Class OrderMaster
       IsDetailErrorExists = False
     End If
     _ParentDetail = Nothing
+    Return Me.Details
   End Function
 #End Region
 
