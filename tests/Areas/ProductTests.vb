@@ -264,5 +264,25 @@ Namespace Areas
         [Global].App.AutoResponses.Remove(products.ItemType, GetType(API.Base.ProductInfo.InactiveMediaIssue))
       End Try
     End Sub
+
+    ''' <summary>
+    ''' A price set to show its end date while another price shows its own asks first; once the
+    ''' user answers Yes and sets it again, it takes the flag from the other price.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceShowingItsEndDateTakesItFromAnotherOnceTheUserAgrees()
+      Dim rate As IProductRateCode = AddProduct(NewProducts()).RateCodes.GetRate("LIST", "STD")
+      Dim first As IProductPricing = rate.PricingList.CreateNewPrice(Date.Today)
+      Dim second As IProductPricing = rate.PricingList.CreateNewPrice(Date.Today.AddDays(30))
+      first.DisplayEndDateFlag = True
+      second.DisplayEndDateFlag = True
+      Assert.False(second.DisplayEndDateFlag)
+      Dim secondObject As API.Core.IBusinessObject = CType(second, API.Core.IBusinessObject)
+      Dim question As API.Core.Validation.IIssue = secondObject.ValidationIssues(API.Base.ProductInfo.AnotherSalePriceExistsIssue.GetKey(secondObject))
+      Assert.NotNull(question)
+      question.Responses.SelectedResponse = question.Responses(API.Core.Validation.StandardResponseEnum.Yes)
+      second.DisplayEndDateFlag = True
+      Assert.Equal({False, True}, {first.DisplayEndDateFlag, second.DisplayEndDateFlag})
+    End Sub
   End Class
 End Namespace

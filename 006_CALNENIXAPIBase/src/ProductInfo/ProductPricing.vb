@@ -958,8 +958,9 @@ Namespace ProductInfo
 							Next
 						End If
 						' Without a Yes answer, this row gives up the flag and the change is
-						' announced.
-						AnotherSalePriceExistsIssue.Assert(False, Me)
+						' announced. An unanswered question stays open, so the flag can be set again
+						' once it is answered; a No answer closes it.
+						If (saleIssue IsNot Nothing) AndAlso saleIssue.Responded Then AnotherSalePriceExistsIssue.Assert(False, Me)
 						MyBase.DisplayEndDateFlag = False
 						NotifyPropertyChanged("DisplayEndDateFlag")
 					End If
