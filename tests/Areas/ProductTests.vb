@@ -284,5 +284,16 @@ Namespace Areas
       second.DisplayEndDateFlag = True
       Assert.Equal({False, True}, {first.DisplayEndDateFlag, second.DisplayEndDateFlag})
     End Sub
+
+    ''' <summary>
+    ''' A price given to an advertising product's new pricing row before its rate code is chosen is
+    ''' kept.
+    ''' </summary>
+    <Fact>
+    Public Sub PriceOfAnAdvertisingPricingRowWithoutItsRateCodeIsKept()
+      Dim price As IProductPricing = AddProduct(NewProducts(), "ADV", "Ad space").PricingList.AddNew()
+      price.Price = 12D
+      Assert.Equal(12D, price.Price)
+    End Sub
   End Class
 End Namespace

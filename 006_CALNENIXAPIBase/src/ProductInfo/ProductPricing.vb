@@ -539,10 +539,10 @@ Namespace ProductInfo
 
 				Dim oldAdvScheduleFlagValue As Boolean = MyBase.UseAdvertisingScheduleFlag
 				MyBase.UseAdvertisingScheduleFlag = value
-				' ProductRateCode must be loaded for ADV rows, because PercentFeeFlag is read
-				' whenever the subsystem is ADV. For other subsystems, or percent-fee rate codes,
+				' Kept only for ADV rows whose rate code is resolved and has no percent fee. For
+				' other subsystems, rows without a resolved rate code, or percent-fee rate codes,
 				' the old flag is restored.
-				If Utilities.StringsEqual(SubSystem.ToUpper(), "ADV") AndAlso ProductRateCode.PercentFeeFlag = False Then
+				If Utilities.StringsEqual(SubSystem.ToUpper(), "ADV") AndAlso ProductRateCode IsNot Nothing AndAlso ProductRateCode.PercentFeeFlag = False Then
 					'scheduleId handling
 					If Not MyBase.UseAdvertisingScheduleFlag Then
 						If oldAdvScheduleFlagValue Then
@@ -572,7 +572,7 @@ Namespace ProductInfo
 				MyBase.Price = value
 				' For a percent-fee ADV row using adv_pct, Price cannot change. Otherwise min and
 				' max follow it through the rate-code rules.
-				If Utilities.StringsEqual(SubSystem.ToUpper(), "ADV") AndAlso ProductRateCode.PercentFeeFlag AndAlso PercentCalculationMethodCodeString.ToLower() = "adv_pct" Then
+				If Utilities.StringsEqual(SubSystem.ToUpper(), "ADV") AndAlso ProductRateCode IsNot Nothing AndAlso ProductRateCode.PercentFeeFlag AndAlso PercentCalculationMethodCodeString.ToLower() = "adv_pct" Then
 					MyBase.Price = oldPrice
 				Else
 					SetReadonlyBasedOnRatecode()
@@ -608,7 +608,7 @@ Namespace ProductInfo
 			Set(ByVal value As Decimal)
 				Dim oldMinprice As Decimal = MyBase.MinPrice
 				MyBase.MinPrice = value
-				If Utilities.StringsEqual(SubSystem.ToUpper(), "ADV") AndAlso ProductRateCode.PercentFeeFlag AndAlso PercentCalculationMethodCodeString.ToLower() = "adv_pct" Then
+				If Utilities.StringsEqual(SubSystem.ToUpper(), "ADV") AndAlso ProductRateCode IsNot Nothing AndAlso ProductRateCode.PercentFeeFlag AndAlso PercentCalculationMethodCodeString.ToLower() = "adv_pct" Then
 					MyBase.MinPrice = oldMinprice
 				End If
 			End Set
@@ -620,7 +620,7 @@ Namespace ProductInfo
 			Set(ByVal value As Decimal)
 				Dim oldMaxPrice As Decimal = MyBase.MaxPrice
 				MyBase.MaxPrice = value
-				If Utilities.StringsEqual(SubSystem.ToUpper(), "ADV") AndAlso ProductRateCode.PercentFeeFlag AndAlso PercentCalculationMethodCodeString.ToLower() = "adv_pct" Then
+				If Utilities.StringsEqual(SubSystem.ToUpper(), "ADV") AndAlso ProductRateCode IsNot Nothing AndAlso ProductRateCode.PercentFeeFlag AndAlso PercentCalculationMethodCodeString.ToLower() = "adv_pct" Then
 					MyBase.MaxPrice = oldMaxPrice
 				End If
 			End Set
@@ -656,7 +656,7 @@ Namespace ProductInfo
 				Dim oldPricePercent As Decimal = MyBase.PricePercent
 				MyBase.PricePercent = value
 				' Kept only for ADV rows with a percent-fee rate code.
-				If Not Utilities.StringsEqual(SubSystem, "ADV") OrElse ProductRateCode.PercentFeeFlag = False Then
+				If Not Utilities.StringsEqual(SubSystem, "ADV") OrElse ProductRateCode Is Nothing OrElse ProductRateCode.PercentFeeFlag = False Then
 					MyBase.PricePercent = oldPricePercent
 				End If
 			End Set
