@@ -50,5 +50,20 @@ Namespace Areas
       Core.DataAccessTests.Connect()
       Assert.Equal(2, New Global.CALNENIX.API.Base.WebInfo.MultiCurrency("CALNENIX", "CALNENIX").BaseCurrencyPrecision)
     End Sub
+
+    ''' <summary>
+    ''' A renewal price option taken off its list has no donations, and setting its donation
+    ''' selections answers that it succeeded, as setting its chapter and SIG selections does.
+    ''' </summary>
+    <Fact>
+    Public Sub DonationSelectionsOfAnOptionWithoutDonationsSucceed()
+      Core.DataAccessTests.Connect()
+      Dim prices As IWebMembershipRenewalProdPriceViewList = CType([Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.WebInfo, "WebMembershipRenewalProdPriceViewList"), IWebMembershipRenewalProdPriceViewList)
+      prices.Filter.Add("ProductId", "90010")
+      prices.Fill()
+      Dim priceOption As IWebMembershipRenewalProdPriceView = prices(0)
+      prices.Remove(priceOption)
+      Assert.True(priceOption.SetDonationSelections(New ArrayList()))
+    End Sub
   End Class
 End Namespace

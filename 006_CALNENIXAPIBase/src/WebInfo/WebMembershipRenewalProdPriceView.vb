@@ -243,9 +243,11 @@ Namespace WebInfo
         ''' SetSubProductSelections, this leaves the price option's own selection unchanged.
         ''' </summary>
         Public Overrides Function SetDonationSelections(arrSelectedKeys As System.Collections.ArrayList) As Boolean
-            For intRowIndex As Integer = 0 To Me.Donations.Count - 1
-                Me.Donations.Item(intRowIndex).IsSelected = (arrSelectedKeys.IndexOf(Me.Donations.Item(intRowIndex).UniqueKey) > -1)
-            Next
+            If (Me.Donations IsNot Nothing) Then
+                For intRowIndex As Integer = 0 To Me.Donations.Count - 1
+                    Me.Donations.Item(intRowIndex).IsSelected = (arrSelectedKeys.IndexOf(Me.Donations.Item(intRowIndex).UniqueKey) > -1)
+                Next
+            End If
             Return True
         End Function
 
