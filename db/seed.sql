@@ -938,6 +938,19 @@ INSERT INTO order_adv_detail (order_no, order_line_no, org_id, org_unit_id, inse
 INSERT INTO far_txn (far_txn_no, order_no, order_line_no, org_id, org_unit_id, subsystem, txn_type_code, txn_date, actual_amount, base_amount, bill_master_customer_id, bill_sub_customer_id, invoice_no, addoper) VALUES
   (990001, 'ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'ADV', '4', DATE '2030-01-15', 500, 500, '000000900002', 0, 'ADVINV1', 'ADMIN'),
   (990002, 'ADV0000001', 1, 'CALNENIX', 'CALNENIX', 'ADV', '1', DATE '2030-01-20', -200, -200, '000000900002', 0, 'ADVINV1', 'ADMIN');
+-- Order XFER1: three handbook lines, the first paid 25.00, 15.00 of it by receipt 990101 and
+-- 10.00 by an adjustment that no receipt carries.
+INSERT INTO order_master (order_no, order_date, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_status_code, currency_code, addoper) VALUES
+  ('XFER1', DATE '2020-01-01', 'CALNENIX', 'CALNENIX', 'ORDERCUST001', 0, 'ORDERCUST001', 0, 90001, 'HOME', 'A', 'USD', 'ADMIN');
+INSERT INTO order_detail (order_no, order_line_no, order_date, product_id, org_id, org_unit_id, parent_product, product_code, subsystem, product_type_code, line_status_code, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_qty, currency_code, addoper) VALUES
+  ('XFER1', 1, DATE '2020-01-01', 90001, 'CALNENIX', 'CALNENIX', 'BOOK', 'BOOK', 'INV', 'STOCK', 'A', 'ORDERCUST001', 0, 90001, 'HOME', 1, 'USD', 'ADMIN'),
+  ('XFER1', 2, DATE '2020-01-01', 90001, 'CALNENIX', 'CALNENIX', 'BOOK', 'BOOK', 'INV', 'STOCK', 'A', 'ORDERCUST001', 0, 90001, 'HOME', 1, 'USD', 'ADMIN'),
+  ('XFER1', 3, DATE '2020-01-01', 90001, 'CALNENIX', 'CALNENIX', 'BOOK', 'BOOK', 'INV', 'STOCK', 'A', 'ORDERCUST001', 0, 90001, 'HOME', 1, 'USD', 'ADMIN');
+INSERT INTO far_receipt (receipt_no, org_id, org_unit_id, batch, currency_code, master_customer_id, sub_customer_id, bill_master_customer_id, bill_sub_customer_id, receipt_date, posted_flag, base_amount, actual_amount, receipt_type_code, addoper) VALUES
+  (990101, 'CALNENIX', 'CALNENIX', 'XFER0001', 'USD', 'ORDERCUST001', 0, 'ORDERCUST001', 0, DATE '2020-01-02', 'Y', 15, 15, 'CASH', 'ADMIN');
+INSERT INTO far_txn (far_txn_no, order_no, order_line_no, org_id, org_unit_id, subsystem, txn_type_code, txn_date, actual_amount, base_amount, bill_master_customer_id, bill_sub_customer_id, receipt_no, posted_flag, addoper) VALUES
+  (990101, 'XFER1', 1, 'CALNENIX', 'CALNENIX', 'INV', '1', DATE '2020-01-02', -15, -15, 'ORDERCUST001', 0, 990101, 'Y', 'ADMIN'),
+  (990102, 'XFER1', 1, 'CALNENIX', 'CALNENIX', 'INV', '3', DATE '2020-01-02', -10, -10, 'ORDERCUST001', 0, NULL, 'Y', 'ADMIN');
 
 -- Customers, orders, products: the duplicate relationship (each code with its reciprocal),
 -- the status of a merged duplicate, and the duplicate merge setup: the tables and customer columns

@@ -297,6 +297,24 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' Order XFER1's first line, paid 25.00 (15.00 of it by receipt 990101), has its payment moved
+    ''' on save to lines 2 and 3: together they get the 25.00 once, not the receipt again each.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentMovedToSeveralLinesIsMovedOnce()
+      Dim orders As IOrderMasters = NewOrders()
+      orders.Fill("XFER1")
+      Dim order As IOrderMaster = Assert.Single(orders.Cast(Of IOrderMaster)())
+      order.AutoTransferRecieptInfo = "1|2,3"
+      order.Comments = "Lines 2 and 3 replace line 1"
+      Assert.True(orders.Save(), AccountingTests.Issues(order))
+      Dim moved As IBusinessObjectCollection = AccountingTests.Collection("ARTransactions")
+      moved.Filter.Add("ReceiptNumber", "990101")
+      moved.Fill()
+      Assert.Equal({"2 -15", "3 -10"}, moved.Cast(Of IARTransaction)().Where(Function(t) t.OrderLineNumber > 1).GroupBy(Function(t) t.OrderLineNumber).OrderBy(Function(g) g.Key).Select(Function(g) g.Key & " " & g.Sum(Function(t) t.ActualAmount).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))
+    End Sub
+
+    ''' <summary>
     ''' A membership line whose associate members were added or deleted skips the associates'
     ''' recalculation check: its associates validate.
     ''' </summary>

@@ -1237,10 +1237,10 @@ Namespace OrderInfo
 
             For i As Integer = 0 To ArrFromOrders.Length - 1
                 oTransferFromDetail = oMaster.Details.FindObject("OrderLineNumber", CInt(ArrFromOrders(i)))
+                BaseAmount = oTransferFromDetail.PaidAmount
                 For j As Integer = 0 To ArrToOrders.Length - 1
                     oTransferToDetail = oMaster.Details.FindObject("OrderLineNumber", CInt(ArrToOrders(j)))
-                    BaseAmount = oTransferFromDetail.PaidAmount
-                    BaseAmount = BaseAmount - CalculateAndTransferReceipts(oTransferFromDetail, oTransferToDetail)
+                    BaseAmount = BaseAmount - CalculateAndTransferReceipts(oTransferFromDetail, oTransferToDetail, BaseAmount)
                     If BaseAmount <= 0 Then
                         Exit For
                     End If
@@ -1258,14 +1258,15 @@ Namespace OrderInfo
         ''' </summary>
         ''' <param name="oTransferFromDetail"></param>
         ''' <param name="oTransferToDetail"></param>
+        ''' <param name="AmountToTransfer">What is left of the originating line's paid amount after the earlier target lines.</param>
         ''' <remarks></remarks>
-        Private Function CalculateAndTransferReceipts(oTransferFromDetail As IOrderDetail, oTransferToDetail As IOrderDetail) As Decimal
+        Private Function CalculateAndTransferReceipts(oTransferFromDetail As IOrderDetail, oTransferToDetail As IOrderDetail, AmountToTransfer As Decimal) As Decimal
             Dim AccountBalance As Decimal = 0
             Dim BaseAmount As Decimal = 0
             Dim ReceiptsTransferred As Decimal = 0
             Dim oReceipts As IARReceipts = GetReceiptsForTransfer(oTransferFromDetail)
 
-            AccountBalance = oTransferFromDetail.PaidAmount
+            AccountBalance = AmountToTransfer
 
             For Each ReceiptDetail As IARReceipt In oReceipts
                 If ReceiptDetail.ActualAmount <= AccountBalance Then
