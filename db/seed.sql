@@ -758,6 +758,17 @@ INSERT INTO product_revenue_distribution_master (product_id, effective_begin_dat
   (90011, DATE '2000-01-01', 90011, 'PERCENT', 'ADMIN');
 INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
   (90011, DATE '2000-01-01', '4000', 90011, 100, 1, 'ADMIN');
+-- A magazine of a single issue, the linked product of an issue-based media (MAGADS).
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ADV', 'MEDIA_TYPE', 'ISSUE_BASED', 'Issue based', 2, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_status_code, master_product_flag, available_to_orders_flag, available_date, renewable_flag, create_transaction_flag, valid_flag, addoper) VALUES
+  (90441, 'CALNENIX', 'CALNENIX', 'MAGAZINE', 'MAGAZINE', 'Magazine', 'Magazine', 'SUB', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'Y', 'Y', 'ADMIN');
+INSERT INTO sub_product (product_id, fulfillment_type_code, start_issue_code, shipping_country, renew_window_number, renew_window_code, default_grace_units, addoper) VALUES
+  (90441, 'ISSUE', 'NEXT', 'USA', 3, 'MONTH', 0, 'ADMIN');
+INSERT INTO sub_issue (product_id, issue_seq, supplement_seq, volume, issue, descr, issue_date, mail_date, ordered_qty, damaged_qty, fulfilled_qty, back_issues_qty, single_copy_qty, available_qty, replacement_qty, addoper) VALUES
+  (90441, 1, 0, 0, 1, 'Spring', DATE '2031-03-01', DATE '2031-02-24', 0, 0, 0, 0, 0, 0, 0, 'ADMIN');
+INSERT INTO adv_media (org_id, org_unit_id, media_code, descr, active_flag, requires_contract_flag, media_type_code, media_class_code, invoice_rule_code, linked_product_id, linked_product_subsystem, addoper) VALUES
+  ('CALNENIX', 'CALNENIX', 'MAGADS', 'Magazine ads', 'Y', 'N', 'ISSUE_BASED', 'PRINT', 'ORDER_DATE', 90441, 'SUB', 'ADMIN');
 -- Order MBRSUB1: the customer's membership line, which holds the journal as its member-benefit
 -- subscription (not transferred to another edition).
 INSERT INTO order_master (order_no, order_date, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_status_code, currency_code, addoper) VALUES

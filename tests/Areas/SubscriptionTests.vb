@@ -69,6 +69,19 @@ Namespace Areas
     End Sub
 
     ''' <summary>
+    ''' The single issue of the seed's magazine, edited through the media linked to it, is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub TheOnlyIssueOfAMediaIsSavedWhenChanged()
+      Dim media As API.Core.IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.AdvertisingInfo, "AdvertisingMediaList")
+      media.Filter.Add("MediaCode", "MAGADS")
+      media.Fill()
+      CType(media(0), API.AdvertisingInfo.IAdvertisingMedia).SubscriptionIssues(0).Description = "Summer"
+      Assert.True(media.Save(), AccountingTests.Issues(media(0)))
+      Assert.Equal("Summer", ProductTests.Find("MAGAZINE").SubscriptionProduct.Issues(0).Description)
+    End Sub
+
+    ''' <summary>
     ''' An order line of the seeded journal (fulfilled by issue, without back issues) has its start
     ''' issue cleared: 0 is no issue of the journal, and the line keeps it.
     ''' </summary>

@@ -238,8 +238,8 @@ Namespace SubscriptionInfo
                                                                  Order By oSubIssue.IssueDate Descending, oSubIssue.Volume Descending, oSubIssue.IssueSeq Descending, oSubIssue.SupplementSeq Descending).ToList
 
 
-                ' With a single issue, no update command is queued.
-                If oIssueList IsNot Nothing AndAlso oIssueList.Count > 1 Then
+                ' A single dirty issue is queued too.
+                If oIssueList IsNot Nothing AndAlso oIssueList.Count > 0 Then
                     For i As Integer = 0 To oIssueList.Count - 1
                         oIssue = oIssueList.Item(i)
 
