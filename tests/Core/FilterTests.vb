@@ -141,5 +141,22 @@ Namespace Core
       Assert.Null(criteria("MasterCustomerId"))
       Assert.Equal("Mc", criteria("LastName").Value)
     End Sub
+
+    ''' <summary>
+    ''' Business objects compared with one another follow their collection's first sort property:
+    ''' sorted ascending by Code, the lowest code comes first.
+    ''' </summary>
+    <Fact>
+    Public Sub ObjectsComparedInAnAscendingCollectionSortAscending()
+      DataAccessTests.Connect()
+      Dim codes As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ApplicationInfo, "ApplicationCodes")
+      For Each code As String In {"B", "C", "A"}
+        CType(codes.AddNew(), API.ApplicationInfo.IApplicationCode).Code = code
+      Next
+      codes.SortProperties.Add(New SortPropertyInfo("Code", SortDirection.Ascending))
+      Dim sorted As List(Of IBusinessObject) = codes.ToList()
+      sorted.Sort()
+      Assert.Equal({"A", "B", "C"}, sorted.Select(Function(o) CType(o, API.ApplicationInfo.IApplicationCode).Code))
+    End Sub
   End Class
 End Namespace

@@ -2021,9 +2021,9 @@ SetSel:
 
 			If SortProps.Count > 0 Then
 				If SortProps.Item(0).SortDirection = SortDirection.Ascending Then
-					Return Item2.CompareTo(Item1)
-				Else
 					Return Item1.CompareTo(Item2)
+				Else
+					Return Item2.CompareTo(Item1)
 				End If
 			End If
 			' Catch-all
