@@ -132,5 +132,21 @@ Namespace Core
       Assert.IsAssignableFrom(Of IApplicationCurrencies)(created.BusinessObjectCollection)
       Assert.Equal("", CType(created.Entity, Currency).CurrencyCode)
     End Sub
+
+    ''' <summary>
+    ''' A new advertising media's code lists, fetched again in one batch once the caches are
+    ''' cleared, leave the code that asked at its own list's default: the media type stays
+    ''' STANDALONE_ADV and takes no other code's default (db/seed.sql: ADV app types).
+    ''' </summary>
+    <Fact>
+    Public Sub BatchedCodeListsLeaveOtherCodesDefaultsOutOfTheRow()
+      DataAccessTests.Connect()
+      Dim medias As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.AdvertisingInfo, "AdvertisingMediaList")
+      medias.AddNew()
+      Dim media As API.AdvertisingInfo.IAdvertisingMedia = CType(medias.AddNew(), API.AdvertisingInfo.IAdvertisingMedia)
+      [Global].ClearCachedApplicationData()
+      Assert.NotEmpty(media.MediaTypeCode.List)
+      Assert.Equal("STANDALONE_ADV", media.MediaTypeCode.Code)
+    End Sub
   End Class
 End Namespace

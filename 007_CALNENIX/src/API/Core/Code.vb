@@ -792,9 +792,10 @@ Public Class Code
                                     l.DefaultCode = applicationCodeDefault
 
                                     ' The default is written straight into an added row, bypassing
-                                    ' the validation in SetCodeInternal. It is also attached to
-                                    ' the list being built.
-                                    If Not Me._Row Is Nothing AndAlso Me._Row.RowState = DataRowState.Added Then
+                                    ' the validation in SetCodeInternal, when it is this instance's
+                                    ' own (batched, the list just built is under appCode). It is
+                                    ' also attached to the list being built.
+                                    If Not Me._Row Is Nothing AndAlso Me._Row.RowState = DataRowState.Added AndAlso (Not IsBatchedReqests OrElse appCode = Me.HashKey) Then
                                         Me._Row(Me._ColumnName) = applicationCodeDefault
                                     End If
                                 End If
