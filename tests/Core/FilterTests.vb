@@ -158,5 +158,20 @@ Namespace Core
       sorted.Sort()
       Assert.Equal({"A", "B", "C"}, sorted.Select(Function(o) CType(o, API.ApplicationInfo.IApplicationCode).Code))
     End Sub
+
+    ''' <summary>
+    ''' A collection sorted ascending by a date-time puts a morning before an afternoon of the same
+    ''' day.
+    ''' </summary>
+    <Fact>
+    Public Sub CollectionSortedByADateTimePutsTheMorningFirst()
+      DataAccessTests.Connect()
+      Dim activities As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.CustomerInfo, "CustomerActivities")
+      For Each hour As Integer In {14, 9}
+        CType(activities.AddNew(), API.CustomerInfo.ICustomerActivity).ActivityDate = New Date(2030, 1, 2, hour, 0, 0)
+      Next
+      activities.Sort("ActivityDate", System.ComponentModel.ListSortDirection.Ascending)
+      Assert.Equal({9, 14}, activities.Cast(Of API.CustomerInfo.ICustomerActivity)().Select(Function(a) a.ActivityDate.Hour))
+    End Sub
   End Class
 End Namespace

@@ -3054,13 +3054,13 @@ SetSel:
 
 					If Not Item Is Nothing AndAlso Not TypeOf Item Is DBNull Then
 						' Numbers are zero-padded to 13 digits and dates are written as
-						' yyyyMMddhhmm digits, so comparing the keys as strings follows numeric
+						' yyyyMMddHHmm digits, so comparing the keys as strings follows numeric
 						' and date order. For example, 42 becomes "0000000000042".
 						If Functions.IsNumeric(Item) Then
 							sb.AppendFormat("{0:0############}", Item)
 						ElseIf Functions.IsDate(Item.ToString()) Then
 							'date add 0 for padding. for e.g., 3rd date and 12 date
-							sb.Append(CDate(Item).ToString("yyyy/MM/dd/hh/mm")).Replace("/", "")
+							sb.Append(CDate(Item).ToString("yyyy/MM/dd/HH/mm")).Replace("/", "")
 						Else
 							sb.Append(Item.ToString())
 						End If
