@@ -173,5 +173,20 @@ Namespace Core
       activities.Sort("ActivityDate", System.ComponentModel.ListSortDirection.Ascending)
       Assert.Equal({9, 14}, activities.Cast(Of API.CustomerInfo.ICustomerActivity)().Select(Function(a) a.ActivityDate.Hour))
     End Sub
+
+    ''' <summary>
+    ''' A collection sorted by a sort property given as ASC, as the award questions and the address
+    ''' views are, comes out ascending.
+    ''' </summary>
+    <Fact>
+    Public Sub CollectionSortedAscIsAscending()
+      DataAccessTests.Connect()
+      Dim codes As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ApplicationInfo, "ApplicationCodes")
+      For Each code As String In {"B", "C", "A"}
+        CType(codes.AddNew(), API.ApplicationInfo.IApplicationCode).Code = code
+      Next
+      codes.Sort(New SortPropertyInfo("Code", SortDirection.ASC))
+      Assert.Equal({"A", "B", "C"}, codes.Cast(Of API.ApplicationInfo.IApplicationCode)().Select(Function(c) c.Code))
+    End Sub
   End Class
 End Namespace

@@ -5,8 +5,8 @@ Namespace Enumerations
   Public Enum SortDirection
     Ascending = 0
     Descending = 1
-    ASC
+    ASC = Ascending
     AscendingOrder = Ascending
-    DESC
+    DESC = Descending
   End Enum
 End Namespace
