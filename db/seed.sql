@@ -455,6 +455,30 @@ INSERT INTO product_revenue_distribution (product_id, effective_begin_date, reve
 -- The workbook is sold only with the handbook.
 INSERT INTO product_relation (product_id, related_product_id, relation_type_code, start_date, addoper) VALUES
   (90002, 90001, 'REQD', DATE '2000-01-01', 'ADMIN');
+-- Taxes: a taxable guide (90004, 25.00) whose account forces VAT in the USA; no sales tax row is
+-- kept for its sales tax category GOODS, and its VAT category STD is charged at 20%.
+INSERT INTO app_type (subsystem, type, descr, active_flag, system_flag, addoper) VALUES
+  ('ORD', 'TAX_CATEGORY', 'Tax category', 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'VAT_CATEGORY', 'VAT category', 'Y', 'Y', 'ADMIN');
+INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
+  ('ORD', 'TAX_CATEGORY', 'GOODS', 'Goods', 1, 'Y', 'Y', 'ADMIN'),
+  ('ORD', 'VAT_CATEGORY', 'STD', 'Standard', 1, 'Y', 'Y', 'ADMIN');
+INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
+  (90004, 'CALNENIX', 'CALNENIX', 'GUIDE', 'GUIDE', 'Guide', 'Taxed guide', 'INV', 'STOCK', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
+INSERT INTO product_rate_code (product_id, rate_structure, rate_code, descr, sort_order, active_flag, ecommerce_flag, default_rate_flag, addoper) VALUES
+  (90004, 'LIST', 'STD', 'Standard', 1, 'Y', 'N', 'Y', 'ADMIN');
+INSERT INTO product_pricing (product_id, rate_structure, rate_code, currency_code, price_begin_date, price, addoper) VALUES
+  (90004, 'LIST', 'STD', 'USD', DATE '2000-01-01', 25, 'ADMIN');
+INSERT INTO inv_product (product_id, inventoried_flag, allow_backorders_flag, addoper) VALUES
+  (90004, 'N', 'N', 'ADMIN');
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, force_vat_flag, vat_country, tax_category_code, vat_category_code, addoper) VALUES
+  (90004, DATE '2000-01-01', 1, 'Y', '1200', '4000', 'Y', 'USA', 'GOODS', 'STD', 'ADMIN');
+INSERT INTO product_revenue_distribution_master (product_id, effective_begin_date, linked_product_id, distribution_method_code, addoper) VALUES
+  (90004, DATE '2000-01-01', 90004, 'PERCENT', 'ADMIN');
+INSERT INTO product_revenue_distribution (product_id, effective_begin_date, revenue_account, linked_product_id, distribution_pct, priority, addoper) VALUES
+  (90004, DATE '2000-01-01', '4000', 90004, 100, 1, 'ADMIN');
+INSERT INTO ord_vat_tax (ord_vat_tax_id, org_id, org_unit_id, effective_begin_date, vat_pct, liability_account, vat_category_code, country_code, addoper) VALUES
+  (90001, 'CALNENIX', 'CALNENIX', DATE '2000-01-01', 20, '2300', 'STD', 'USA', 'ADMIN');
 -- The list-price rate structure, the organization's default.
 INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'ADMIN');

@@ -17,6 +17,7 @@ Namespace Areas
     Private Const Customer As String = "ORDERCUST001"
     Private Const Handbook As Long = 90001
     Private Const Workbook As Long = 90002
+    Private Const Guide As Long = 90004
 
     Public Sub New()
       Core.DataAccessTests.Connect()
@@ -100,6 +101,26 @@ Namespace Areas
       AddLine(order, Workbook, 1)
       Assert.Equal(85D, order.TotalOrderAmount)
     End Sub
+
+    ''' <summary>
+    ''' A shopping-cart order shipping to 02110, USA, with a line of the guide, whose account forces
+    ''' VAT and whose tax category has no sales tax row: the line is charged its VAT of 20%, 5.00 on
+    ''' 25.00, and no sales tax.
+    ''' </summary>
+    <Fact>
+    Public Sub ForcedVatIsChargedWhereNoSalesTaxApplies()
+      Dim line As IOrderDetail = AddLine(NewCartOrder(), Guide, 1)
+      Assert.Equal({5D, 0D}, {line.BaseVatTaxAmount, line.BaseSalesTaxAmount})
+    End Sub
+
+    ''' <summary>A new order of the customer in a shopping cart that ships to 02110, USA.</summary>
+    Private Shared Function NewCartOrder() As IOrderMaster
+      Dim order As IOrderMaster = NewOrders().AddNew()
+      order.OrderMethodCodeString = "MAIL"
+      SetCustomer(order, Customer)
+      order.SetShoppingCartShippingLocation("02110", "USA")
+      Return order
+    End Function
 
     ''' <summary>
     ''' A line whose coupon is cleared (an empty code applied) is still repriced by a new quantity.

@@ -742,7 +742,6 @@ Namespace OrderInfo
                     ' product account.
                     If Not _OrderMaster.OrderTaxAddressIds.ContainsKey(_TaxableAddressId.ToString & "-0-" & _OrderDetail.TaxCategoryCodeString & "-" & _IsShippingTax.ToString) Then
                         _OrderMaster.OrderTaxAddressIds.Add(_TaxableAddressId.ToString & "-0-" & _OrderDetail.TaxCategoryCodeString & "-" & _IsShippingTax.ToString, "")
-                        _SalesTaxCalculated = True
                     End If
                 End If
 
