@@ -113,6 +113,16 @@ Namespace Areas
       Assert.Equal({5D, 0D}, {line.BaseVatTaxAmount, line.BaseSalesTaxAmount})
     End Sub
 
+    ''' <summary>
+    ''' A second line of the guide on the same shopping-cart order is charged its VAT as well.
+    ''' </summary>
+    <Fact>
+    Public Sub LaterLineOfTheSameTaxCategoryIsChargedVatToo()
+      Dim order As IOrderMaster = NewCartOrder()
+      AddLine(order, Guide, 1)
+      Assert.Equal({5D, 5D}, {order.Details(0).BaseVatTaxAmount, AddLine(order, Guide, 1).BaseVatTaxAmount})
+    End Sub
+
     ''' <summary>A new order of the customer in a shopping cart that ships to 02110, USA.</summary>
     Private Shared Function NewCartOrder() As IOrderMaster
       Dim order As IOrderMaster = NewOrders().AddNew()

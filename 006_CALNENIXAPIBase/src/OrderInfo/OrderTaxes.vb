@@ -640,8 +640,8 @@ Namespace OrderInfo
                 If IsKeyAdded(oProduct.TaxCategoryCodeString) Then
                     ' Every cached key for this address and category is replayed, whichever
                     ' shipping flag its last segment holds. A marker entry with an empty value
-                    ' still sets _SalesTaxCalculated, which later stops VAT from being calculated
-                    ' for this line.
+                    ' replays nothing and does not set _SalesTaxCalculated, so VAT can still be
+                    ' calculated for this line.
                     For Each strKey In _OrderMaster.OrderTaxAddressIds.Keys
                         KeyInfo = Nothing
                         KeyInfo = strKey.Split("-")
@@ -649,11 +649,11 @@ Namespace OrderInfo
                         If KeyInfo.Length > 0 Then
                             If KeyInfo(0) = _TaxableAddressId.ToString AndAlso _
                                     KeyInfo(2) = oProduct.TaxCategoryCodeString Then
-                                _SalesTaxCalculated = True
                                 OrderAddressTaxInfo = Nothing
                                 OrderAddressTaxInfo = _OrderMaster.OrderTaxAddressIds(strKey).ToString.Split(";")
                                 If OrderAddressTaxInfo IsNot Nothing AndAlso _
                                             OrderAddressTaxInfo.Length > 1 Then
+                                    _SalesTaxCalculated = True
                                     'call function which will calculate tax
                                     CalculateTaxForCustomer(Decimal.Parse(OrderAddressTaxInfo(0)), _
                                                             OrderAddressTaxInfo(1), _
