@@ -466,6 +466,8 @@ Namespace OrderInfo
                     Me._OrderDetail.BaseVatTaxAmount = 0D
                     Me._OrderDetail.ActualVatTaxAmount = 0D
                 End If
+                ' Without a product account for the order date no VAT rate can match the line.
+                If oProduct Is Nothing Then Exit Sub
 
                 ' The VAT id is taken from the same customer as the taxable address: bill-to under
                 ' the BILL tax level, otherwise the ship-to customer.
@@ -611,7 +613,9 @@ Namespace OrderInfo
             oApplicationCodes = Nothing : oApplicationCode = Nothing
             nFilterProductsCount = Me.List.Count
             Try
-                If (_OrderDetail.BlockSalesTaxFlag) Then
+                ' A product with no account for the order date has no tax category, so its line
+                ' gets no sales tax.
+                If (_OrderDetail.BlockSalesTaxFlag) OrElse oProduct Is Nothing Then
                     Exit Sub
                 End If
                 oApplicationCodes = CachedApplicationData.ApplicationDataCache.ApplicationCodes("ORD", "TAX_CATEGORY")
