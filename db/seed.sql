@@ -746,6 +746,9 @@ INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, 
 INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, customer_class_code, customer_status_code, addoper) VALUES
   ('000000910001', 0, 'CALNENIX', 'CALNENIX', 'C', NULL, 'Grand Hall', 'Grand Hall', 'GRAND HALL', 'COMPANY', 'ACTIVE', 'ADMIN'),
   ('000000910002', 0, 'CALNENIX', 'CALNENIX', 'I', 'Ivy', 'Host', 'Ivy Host', 'HOST', 'INDIV', 'ACTIVE', 'ADMIN') ON CONFLICT DO NOTHING;
+-- A saved schedule of the conference (90003) in a room of the Grand Hall.
+INSERT INTO mtg_room_schedule_master (mtg_room_schedule_master_id, org_id, org_unit_id, facility_mast_cust, facility_sub_cust, facility_room_id, start_date, end_date, setup_time, breakdown_time, product_id, schedule_source_code, room_reservation_status_code, addoper) VALUES
+  (990001, 'CALNENIX', 'CALNENIX', '000000910001', 0, 'R1', TIMESTAMP '2030-01-10 09:00', TIMESTAMP '2030-01-10 11:00', 0, 0, 90003, 'MTG', 'MEETING', 'ADMIN');
 -- A subscription's rate, line and start-issue codes (an order starts with the next issue), its
 -- default rate in the list-price rate structure, and a journal at 60.00 for a term of two issues
 -- (rate LIST/STD), set up and valid, with its issues of 2031 (a term ends before the last issue).

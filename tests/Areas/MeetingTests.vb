@@ -189,5 +189,20 @@ Namespace Areas
       Assert.True(schedule.IsOptionProductAvailable)
       Assert.False(schedule.IsFoodServiceProductAvailable)
     End Sub
+
+    ''' <summary>
+    ''' The saved conference schedule (db/seed.sql: 990001) given a product id that no product has
+    ''' is refused with an invalid product issue.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedScheduleGivenAnUnknownProductIsRefused()
+      Dim schedules As IMeetingRoomScheduleMasters = CType(ProgramTests.Area(NamespaceEnum.MeetingInfo, "MeetingRoomScheduleMasters"), IMeetingRoomScheduleMasters)
+      schedules.Filter.Add("MeetingRoomScheduleMasterId", "990001")
+      schedules.Fill()
+      Dim schedule As IMeetingRoomScheduleMaster = schedules(0)
+      schedule.ProductId = 99999999
+      schedule.Validate()
+      Assert.Contains("InvalidProductCodeIssue", AccountingTests.IssueKinds(schedule))
+    End Sub
   End Class
 End Namespace

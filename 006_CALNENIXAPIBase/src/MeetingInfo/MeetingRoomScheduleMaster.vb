@@ -340,7 +340,7 @@ Namespace MeetingInfo
             ElseIf StringsEqual(Me.ScheduleSourceCode, "FAC") AndAlso Me.PlaceOnHold AndAlso Me.ShipMasterCustomerId.Length = 0 Then
                 ' Hold on a FAC reservation needs a ship customer.
                 InvalidProductCodeIssue.Assert(True, Me, "Reservation Customer is required to place a Room Reservation on Hold ")
-            ElseIf Not StringInArr(Me.ScheduleSourceCode, {"FAC", "ORD"}) AndAlso Me.ProductId = 0 AndAlso Me.productInfo Is Nothing Then
+            ElseIf Not StringInArr(Me.ScheduleSourceCode, {"FAC", "ORD"}) AndAlso Me.productInfo Is Nothing Then
                 InvalidProductCodeIssue.Assert(True, Me, "Invalid Product entered or Product is required for Meeting")
             ElseIf Not Me.IsMeetingInfoValid Then
                 InvalidProductCodeIssue.Assert(True, Me, Me.productInfo.ProductCode & "Is Not valid product for Meeting Schudule Master")
