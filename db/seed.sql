@@ -1075,6 +1075,14 @@ INSERT INTO product_revenue_distribution (product_id, effective_begin_date, reve
 INSERT INTO product (product_id, org_id, org_unit_id, parent_product, product_code, short_name, long_name, subsystem, product_type_code, product_status_code, master_product_flag, available_to_orders_flag, available_date, valid_flag, addoper) VALUES
   (94210, 'CALNENIX', 'CALNENIX', 'ROOMRENT', 'ROOMRENT', 'Room rental', 'Room rental', 'FAC', 'ROOMRESERVATION', 'A', 'Y', 'Y', DATE '2000-01-01', 'Y', 'ADMIN'),
   (94211, 'CALNENIX', 'CALNENIX', 'ROOMRENT', 'PROJECTOR', 'Projector', 'Projector', 'FAC', 'FEES', 'A', 'N', 'Y', DATE '2000-01-01', 'Y', 'ADMIN');
+-- An order of the room rental (ROOM1, line 1), to which a room schedule may be linked, and the
+-- rental's account.
+INSERT INTO product_account (product_id, effective_begin_date, pay_priority, taxable_flag, ar_account, ppl_account, addoper) VALUES
+  (94210, DATE '2000-01-01', 1, 'N', '1200', '4000', 'ADMIN');
+INSERT INTO order_master (order_no, order_date, org_id, org_unit_id, bill_master_customer_id, bill_sub_customer_id, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_status_code, currency_code, addoper) VALUES
+  ('ROOM1', DATE '2020-01-01', 'CALNENIX', 'CALNENIX', 'ORDERCUST001', 0, 'ORDERCUST001', 0, 90001, 'HOME', 'A', 'USD', 'ADMIN');
+INSERT INTO order_detail (order_no, order_line_no, related_line_no, order_date, product_id, org_id, org_unit_id, parent_product, product_code, subsystem, product_type_code, line_status_code, ship_master_customer_id, ship_sub_customer_id, ship_address_id, ship_address_type_code, order_qty, currency_code, addoper) VALUES
+  ('ROOM1', 1, 1, DATE '2020-01-01', 94210, 'CALNENIX', 'CALNENIX', 'ROOMRENT', 'ROOMRENT', 'FAC', 'ROOMRESERVATION', 'A', 'ORDERCUST001', 0, 90001, 'HOME', 1, 'USD', 'ADMIN');
 -- The discontinued product status, which only an inventoried product may take.
 INSERT INTO app_code (subsystem, type, code, descr, display_order, active_flag, system_flag, addoper) VALUES
   ('ORD', 'PRODUCT_STATUS', 'D', 'Discontinued', 3, 'Y', 'Y', 'ADMIN') ON CONFLICT DO NOTHING;

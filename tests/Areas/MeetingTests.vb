@@ -204,5 +204,18 @@ Namespace Areas
       schedule.Validate()
       Assert.Contains("InvalidProductCodeIssue", AccountingTests.IssueKinds(schedule))
     End Sub
+
+    ''' <summary>
+    ''' A room schedule of the room rental (db/seed.sql: 94210) with a bill customer, linked to the
+    ''' rental's line on order ROOM1, is linked to that order alone.
+    ''' </summary>
+    <Fact>
+    Public Sub ScheduleWithProductAndBillCustomerIsLinkedToTheExistingOrderAlone()
+      Dim schedule As IMeetingRoomScheduleMaster = CType(ProgramTests.Area(NamespaceEnum.MeetingInfo, "MeetingRoomScheduleMasters").AddNew(), IMeetingRoomScheduleMaster)
+      schedule.ProductId = 94210
+      schedule.BillMasterCustomerId = "ORDERCUST001"
+      Assert.True(schedule.LinkReservationToExistingOrder("ROOM1", 1), AccountingTests.Issues(schedule))
+      Assert.Equal("ROOM1", Assert.Single(schedule.OrderMasters.Cast(Of IOrderMaster)()).OrderNumber)
+    End Sub
   End Class
 End Namespace

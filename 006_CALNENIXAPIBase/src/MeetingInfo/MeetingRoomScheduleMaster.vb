@@ -770,16 +770,15 @@ Namespace MeetingInfo
                 Return False
             End If
 
-            ' Set before OrderMasters is read below, so that read goes through the getter with
-            ' reservation orders enabled.
-            Me._IsRoomReservationOrder = True
-
             Dim vFilter As IFilterItem
             vFilter = New CALNENIX.API.Core.FilterItem(Me.OrderMasters.Schema.Item("OrderNumber"), QueryOperatorEnum.Equal, LinkedOrderNumber)
             Me.OrderMasters.Fill(True, vFilter, True, True)
 
             If Me.OrderMasters.Count = 1 Then
                 Me._OrderMaster = Me.OrderMasters(0)
+                ' Set only once the existing order is bound, so the reads of OrderMasters above
+                ' do not create a new order through NewOrder.
+                Me._IsRoomReservationOrder = True
                 Me._ReservationOrderDetail = Me._OrderMaster.Details.FindObject("OrderLineNumber", LinkedLineNumber)
                 'Important to validate the order detail. Evan if the order has a line for room reservation for subsystem FAC.
                 If Me._ReservationOrderDetail IsNot Nothing AndAlso StringsEqual(Me._ReservationOrderDetail.Subsystem, "FAC") AndAlso StringsEqual(Me._ReservationOrderDetail.ProductTypeCodeString, "ROOMRESERVATION") Then
