@@ -148,11 +148,7 @@ Namespace Core
     ''' </summary>
     <Fact>
     Public Sub ObjectsComparedInAnAscendingCollectionSortAscending()
-      DataAccessTests.Connect()
-      Dim codes As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ApplicationInfo, "ApplicationCodes")
-      For Each code As String In {"B", "C", "A"}
-        CType(codes.AddNew(), API.ApplicationInfo.IApplicationCode).Code = code
-      Next
+      Dim codes As IBusinessObjectCollection = UnsortedCodes()
       codes.SortProperties.Add(New SortPropertyInfo("Code", SortDirection.Ascending))
       Dim sorted As List(Of IBusinessObject) = codes.ToList()
       sorted.Sort()
@@ -180,13 +176,19 @@ Namespace Core
     ''' </summary>
     <Fact>
     Public Sub CollectionSortedAscIsAscending()
+      Dim codes As IBusinessObjectCollection = UnsortedCodes()
+      codes.Sort(New SortPropertyInfo("Code", SortDirection.ASC))
+      Assert.Equal({"A", "B", "C"}, codes.Cast(Of API.ApplicationInfo.IApplicationCode)().Select(Function(c) c.Code))
+    End Sub
+
+    ''' <summary>New application codes B, C and A, in that order.</summary>
+    Private Shared Function UnsortedCodes() As IBusinessObjectCollection
       DataAccessTests.Connect()
       Dim codes As IBusinessObjectCollection = [Global].GetCollection("CALNENIX", "CALNENIX", NamespaceEnum.ApplicationInfo, "ApplicationCodes")
       For Each code As String In {"B", "C", "A"}
         CType(codes.AddNew(), API.ApplicationInfo.IApplicationCode).Code = code
       Next
-      codes.Sort(New SortPropertyInfo("Code", SortDirection.ASC))
-      Assert.Equal({"A", "B", "C"}, codes.Cast(Of API.ApplicationInfo.IApplicationCode)().Select(Function(c) c.Code))
-    End Sub
+      Return codes
+    End Function
   End Class
 End Namespace
