@@ -479,6 +479,13 @@ INSERT INTO product_revenue_distribution (product_id, effective_begin_date, reve
   (90004, DATE '2000-01-01', '4000', 90004, 100, 1, 'ADMIN');
 INSERT INTO ord_vat_tax (ord_vat_tax_id, org_id, org_unit_id, effective_begin_date, vat_pct, liability_account, vat_category_code, country_code, addoper) VALUES
   (90001, 'CALNENIX', 'CALNENIX', DATE '2000-01-01', 20, '2300', 'STD', 'USA', 'ADMIN');
+-- A taxable customer who orders, shipped to her home in Boston.
+INSERT INTO customer (master_customer_id, sub_customer_id, org_id, org_unit_id, record_type, first_name, last_name, label_name, search_name, can_place_order_flag, taxable_flag, customer_class_code, customer_status_code, addoper) VALUES
+  ('TAXCUST001', 0, 'CALNENIX', 'CALNENIX', 'I', 'Tina', 'Taxed', 'Tina Taxed', 'TAXED TINA', 'Y', 'Y', 'INDIV', 'ACTIVE', 'ADMIN');
+INSERT INTO cus_address (cus_address_id, master_customer_id, sub_customer_id, address_1, city, state, postal_code, country_code, address_status_code, addoper) VALUES
+  (90003, 'TAXCUST001', 0, '3 Main St', 'Boston', 'MA', '02110', 'USA', 'GOOD', 'ADMIN');
+INSERT INTO cus_address_detail (master_customer_id, sub_customer_id, cus_address_id, address_type_code, priority_seq, ship_to_flag, bill_to_flag, address_status_code, addoper) VALUES
+  ('TAXCUST001', 0, 90003, 'HOME', 0, 'Y', 'Y', 'GOOD', 'ADMIN');
 -- The list-price rate structure, the organization's default.
 INSERT INTO rate_structure (org_id, org_unit_id, rate_structure, descr, sort_order, default_structure_flag, addoper) VALUES
   ('CALNENIX', 'CALNENIX', 'LIST', 'List price', 1, 'Y', 'ADMIN');

@@ -123,6 +123,16 @@ Namespace Areas
       Assert.Equal({5D, 5D}, {order.Details(0).BaseVatTaxAmount, AddLine(order, Guide, 1).BaseVatTaxAmount})
     End Sub
 
+    ''' <summary>
+    ''' A taxable customer (TAXCUST001) orders the guide, shipped to her Boston address: the line's
+    ''' exemption is looked up by its ship-to address, and it is charged its VAT of 5.00 and no sales tax.
+    ''' </summary>
+    <Fact>
+    Public Sub TaxableCustomersLineIsTaxedByItsShipToAddress()
+      Dim line As IOrderDetail = NewOrder(NewOrders(), Guide, 1, customerId:="TAXCUST001").Details(0)
+      Assert.Equal({5D, 0D}, {line.BaseVatTaxAmount, line.BaseSalesTaxAmount})
+    End Sub
+
     ''' <summary>A new order of the customer in a shopping cart that ships to 02110, USA.</summary>
     Private Shared Function NewCartOrder() As IOrderMaster
       Dim order As IOrderMaster = NewOrders().AddNew()

@@ -3537,6 +3537,28 @@ Partial Public Class OrderDetails
 		objSchema.Add(lstShipAddress)
 #End Region
 
+#Region " ShipAddressDetailInfo List Property Definition "
+		Dim lstShipAddressDetailInfo As New ListPropertyInfo
+		With lstShipAddressDetailInfo
+			.Name = "ShipAddressDetailInfo"
+			.Type = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Ship Address Detail Info"
+			.Description = "This list property displays the ship address detail info."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddressDetails)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("ShipMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ShipSubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ShipAddressId", "CustomerAddressId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ShipAddressTypeCode", "AddressTypeCode", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstShipAddressDetailInfo)
+#End Region
+
 #Region " CertificationDetails List Property Definition "
 		Dim lstCertificationDetails As New ListPropertyInfo
 		With lstCertificationDetails
