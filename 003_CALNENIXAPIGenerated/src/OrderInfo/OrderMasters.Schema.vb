@@ -1376,6 +1376,50 @@ Partial Public Class OrderMasters
 		objSchema.Add(lstBillAddressInfo)
 #End Region
 
+#Region " ShipAddressDetailInfo List Property Definition "
+		Dim lstShipAddressDetailInfo As New ListPropertyInfo
+		With lstShipAddressDetailInfo
+			.Name = "ShipAddressDetailInfo"
+			.Type = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Ship Address Detail Info"
+			.Description = "This list property displays the ship address detail info."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddressDetails)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("ShipMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ShipSubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ShipAddressId", "CustomerAddressId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("ShipAddressTypeCode", "AddressTypeCode", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstShipAddressDetailInfo)
+#End Region
+
+#Region " BillAddressDetailInfo List Property Definition "
+		Dim lstBillAddressDetailInfo As New ListPropertyInfo
+		With lstBillAddressDetailInfo
+			.Name = "BillAddressDetailInfo"
+			.Type = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddressDetail)
+			.PropertyType = PropertyTypeEnum.ListProperty
+			.Caption = "Bill Address Detail Info"
+			.Description = "This list property displays the bill address detail info."
+			.IsValueType = False
+			.Relationship.TargetCollectionInterface = GetType(Global.CALNENIX.API.CustomerInfo.ICustomerAddressDetails)
+			.Relationship.MinOccurs = 0
+			.Relationship.MaxOccurs = 1
+			.Relationship.Add(New RelationshipPair("BillMasterCustomerId", "MasterCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("BillSubCustomerId", "SubCustomerId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("BillAddressId", "CustomerAddressId", True, ValuePropogationFlags.None))
+			.Relationship.Add(New RelationshipPair("BillAddressTypeCode", "AddressTypeCode", True, ValuePropogationFlags.None))
+			.Relationship.RelationshipType = RelationshipTypeEnum.OneToOne
+			.AccessModifier = AccessModifiers.ReadWrite
+		End With
+		objSchema.Add(lstBillAddressDetailInfo)
+#End Region
+
 #Region " OrderDistributionSummaryInfo List Property Definition "
 		Dim lstOrderDistributionSummaryInfo As New ListPropertyInfo
 		With lstOrderDistributionSummaryInfo
