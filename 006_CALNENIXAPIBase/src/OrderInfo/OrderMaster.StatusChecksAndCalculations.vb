@@ -154,8 +154,10 @@ Partial Public Class OrderMaster
 
     ''' <summary>
     ''' LineNoList holds comma-separated line numbers. When it is empty, every line is restored.
+    ''' With nothing preserved there is nothing to restore.
     ''' </summary>
     Private Sub UndoOrderChange(Optional ByVal LineNoList As String = "")
+        If _PreservedOrderMaster Is Nothing Then Return
         Dim isValid As Boolean = True
 
         Dim detail As IOrderDetail = Nothing
