@@ -164,15 +164,16 @@ Namespace Areas
     End Sub
 
     ''' <summary>
-    ''' Saved order HOTEL1 read back and its conference line (a product with no account) recomputed
-    ''' for a dues schedule, as a basis change recomputes a renewed order: the recompute fails and
-    ''' says the change is reset, instead of throwing from an undo with nothing preserved.
+    ''' Saved order HOTEL1 read back: its conference line (a product with no account) is not taxable,
+    ''' and recomputed for a dues schedule, as a basis change recomputes a renewed order, the recompute
+    ''' fails and says the change is reset, instead of throwing from an undo with nothing preserved.
     ''' </summary>
     <Fact>
     Public Sub FailedRecomputeOfASavedOrderReportsItsError()
       Dim orders As IOrderMasters = NewOrders()
       orders.Fill("HOTEL1")
       Dim order As IOrderMaster = Assert.Single(orders.Cast(Of IOrderMaster)())
+      Assert.False(order.Details(0).IsLineTaxable)
       Assert.False(order.RecomputeOrderLines("DuesSchedule", "", 1))
       Assert.Contains("your current change will be reset", AccountingTests.Issues(order))
     End Sub

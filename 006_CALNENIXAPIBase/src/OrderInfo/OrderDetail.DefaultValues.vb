@@ -389,6 +389,8 @@ Namespace OrderInfo
           If Me.Product.IsINVProduct AndAlso (StringsEqual(Me.ProductTypeCodeString, "S") AndAlso StringsEqual(Me.Product.PricingMethodCodeString, "COMP")) Then Return IsTaxableInclude
           ' The product account in effect on the order date supplies the taxable flag.
           oProductAccount = Me.Product.Accounts.GetProductAccountForDate(Me.OrderDate)
+          ' Without an account for the order date, there is no taxable flag and the line is not taxed.
+          If oProductAccount Is Nothing Then Return IsTaxableInclude
 
           If StringsEqual(ShipTo.TaxLevelCodeString, "BILL") Then
             If (oProductAccount.TaxableFlag) Then
